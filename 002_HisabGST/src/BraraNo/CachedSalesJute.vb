@@ -1,0 +1,62 @@
+Namespace BraraNo
+
+''' <summary>
+''' Cache wrapper for the SalesJute report. Values assigned to its properties are discarded.
+''' </summary>
+<Global.System.Drawing.ToolboxBitmapAttribute(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
+Public Class CachedSalesJute
+	Inherits System.ComponentModel.Component
+	Implements CrystalDecisions.ReportSource.ICachedReport
+    
+
+	Public Overridable Overloads Function CreateReport() As CrystalDecisions.CrystalReports.Engine.ReportDocument Implements CrystalDecisions.ReportSource.ICachedReport.CreateReport
+		' Every call returns a new report, and none is held by this class.
+		Dim rpt As New SalesJute()
+  
+		' The report takes over this component's site.
+		rpt.Site = Me.Site
+      
+		Return rpt
+	End Function 
+
+	
+	Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
+		' Nothing is returned for every request, so this method never yields a custom key.
+		Dim key As String = Nothing
+
+		Return key
+	End Function	
+
+#Region "   ICachedReport inherited methods and properties "
+	' You should not make changes in this region.
+	
+	Public Overridable Property IsCacheable() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.IsCacheable
+		Get	
+			Return True
+		End Get
+
+		Set(ByVal value As Boolean)
+        End Set
+	End Property
+
+	Public Overridable Property ShareDBLogonInfo() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.ShareDBLogonInfo
+		Get	
+			Return False
+		End Get
+
+		Set(ByVal value As Boolean)
+        End Set
+	End Property
+	
+	Public Overridable Property CacheTimeOut() As System.TimeSpan Implements CrystalDecisions.ReportSource.ICachedReport.CacheTimeOut
+		Get	
+			Return CrystalDecisions.ReportSource.CachedReportConstants.DEFAULT_TIMEOUT
+		End Get
+
+		Set(ByVal value As System.TimeSpan)
+        End Set
+	End Property
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,66 @@
+Imports System.ComponentModel
+Imports CrystalDecisions
+Imports CrystalDecisions.ReportSource
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.CrystalReports
+Imports CrystalDecisions.CrystalReports.Engine
+
+Namespace BraraNo
+
+''' <summary>
+''' Cache wrapper for SalesReturn. The toolbox icon is report.bmp, looked up in the assembly that
+''' holds ExportOptions.
+''' </summary>
+<ToolboxBitmap(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
+Public Class CachedSalesReturn
+    Inherits System.ComponentModel.Component
+    Implements CrystalDecisions.ReportSource.ICachedReport
+
+    ''' <summary>
+    ''' Each call builds a fresh document, and any reuse is left to the report cache.
+    ''' </summary>
+    Public Overridable Function CreateReport() As CrystalDecisions.CrystalReports.Engine.ReportDocument Implements CrystalDecisions.ReportSource.ICachedReport.CreateReport
+        Dim newReport As New SalesReturn
+        ' Sharing this component's Site puts the document in the same container as the wrapper.
+        newReport.Site = Me.Site
+        CreateReport = newReport
+    End Function
+
+
+    Public Overridable Function GetCustomizedCacheKey(ByVal request As CrystalDecisions.Shared.RequestContext) As String Implements CrystalDecisions.ReportSource.ICachedReport.GetCustomizedCacheKey
+        ' Every request gets Nothing, so no custom cache key is supplied.
+        Dim key As String = Nothing
+        Return key
+    End Function
+
+    Public Overridable Property CacheTimeOut() As System.TimeSpan Implements CrystalDecisions.ReportSource.ICachedReport.CacheTimeOut
+        Get
+            Return CrystalDecisions.ReportSource.CachedReportConstants.DEFAULT_TIMEOUT
+        End Get
+        Set(ByVal Value As System.TimeSpan)
+
+        End Set
+    End Property
+
+
+    Public Overridable Property IsCacheable() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.IsCacheable
+        Get
+            Return True
+        End Get
+        Set(ByVal Value As Boolean)
+
+        End Set
+    End Property
+
+
+    Public Overridable Property ShareDBLogonInfo() As Boolean Implements CrystalDecisions.ReportSource.ICachedReport.ShareDBLogonInfo
+        Get
+            ' Assignments are discarded, and logon details are never shared between cached copies.
+            Return False
+        End Get
+        Set(ByVal Value As Boolean)
+
+        End Set
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,72 @@
+Imports SoldalixSys
+Imports BraraNoEs
+Imports BraraNoEs.GstES
+Imports Newtonsoft.Json
+Imports SoldalixSAP.Sap.SapModel
+
+Namespace BraraNo
+Partial Public Class GaldatecBarcode
+    Inherits SoldalixSys.oFormBase
+
+#Disable Warning IDE1006 ' Naming Styles
+    ''' <summary>
+    ''' Declaring these fields WithEvents lets handlers elsewhere in the partial class bind through
+    ''' Handles clauses. Assigning a different control instance to a field moves those handlers onto
+    ''' the new instance.
+    ''' </summary>
+    Friend WithEvents txtIDiscPer As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents dtExpDt As SoldalixSys.Controls.TxtBoxMYr
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtFree As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtQty As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtMrpAll As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txtBillRate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents lblBillRate As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents lblUnit As SoldalixSys.Controls.LabelSp
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents txtBatch As SoldalixSys.Controls.TxtBox
+    Friend WithEvents txtTotQty As SoldalixSys.Controls.TxtBoxNum
+    ''' <summary>
+    ''' The add/edit mode controller is also WithEvents, so its events reach Handles clauses on this
+    ''' form only while this same instance stays assigned.
+    ''' </summary>
+    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
+    Friend WithEvents txtCessAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtNccdAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtNccdPercent As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents lblTaxSuff As System.Windows.Forms.Label
+    Friend WithEvents txtTaxSuff As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents txtCessPercent As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txtTotPrate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents btnFillItems As SoldalixSys.Controls.CButton
+    Friend WithEvents lblBin As SoldalixSys.Controls.LabelSp
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents TxtNetPurchaseRate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txtAddlCessAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessRt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents Label41 As Label
+    Friend WithEvents txtBarcode As SoldalixSys.Controls.TxtBox
+#Enable Warning IDE1006 ' Naming Styles
+
+    ''' <summary>
+    ''' Until a caller sets them, these auto-properties hold Nothing, 0, Date.MinValue and 0, so
+    ''' code reading them must allow for those defaults.
+    ''' </summary>
+    Public Property myHguid As String
+    Public Property myJournalID As Integer
+    Public Property myJournal_Dt As Date
+    Public Property myCustomerID As Integer
+End Class
+End Namespace

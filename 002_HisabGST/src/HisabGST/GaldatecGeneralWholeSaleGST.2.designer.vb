@@ -1,0 +1,6 @@
+Namespace HisabGST
+Partial Class GaldatecGeneralWholeSaleGST
+    Inherits HisabSys.oFormBase
+
+End Class
+End Namespace

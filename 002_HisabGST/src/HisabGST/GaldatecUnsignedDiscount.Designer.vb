@@ -1,0 +1,73 @@
+Namespace HisabGST
+Partial Class GaldatecUnsignedDiscount
+    Inherits HisabSys.oFormBase
+
+    Friend WithEvents Panel1 As HisabSys.Controls.Panel
+    Friend WithEvents TxtPrate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtTotProfit As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtGrossProfit As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents Panel13 As HisabSys.Controls.Panel
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents dgvPreviousSales As HisabSys.Controls.DataGridView
+    Friend WithEvents Panel2 As HisabSys.Controls.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtTotNet As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txtTotTrade As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txtTotMRP As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents cboTaxPercent As HisabSys.Controls.CboBox
+    Friend WithEvents PanelPurchase As System.Windows.Forms.Panel
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtIdisP As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtMaxPercent As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtLotP As HisabSys.Controls.TxtBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtTdisP As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents txtTdiscAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtBillAmount As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtTotDiscAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtIDiscAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtTaxAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtNetRate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtNetTradeRate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtNetAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TxtTaxPercent As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtGrossAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TxtTaxableAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents txtRemarks As HisabSys.Controls.TxtBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents btnPurchase As HisabSys.Controls.xButton
+    Friend WithEvents txtMyBatch As HisabSys.Controls.TxtBox
+    Friend WithEvents lblMyBatch As Label
+    Friend WithEvents btnItem As HisabSys.Controls.xButton
+    Friend WithEvents txtProductName As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtExtraDiscount As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label13 As Label
+    Friend WithEvents txtTDiscPer As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label9 As Label
+End Class
+End Namespace

@@ -1,0 +1,79 @@
+Namespace HisabGST
+Partial Class frmDischarge
+    Inherits HisabSys.oFormBase
+
+    Friend WithEvents Label5 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtCertificateNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label4 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtAddress As HisabSys.Controls.TxtBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label7 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtRegNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label10 As HisabSys.Controls.LabelSp
+    Friend WithEvents lblDoctor As HisabSys.Controls.LabelSp
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents Label15 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtBedNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label17 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtAge As HisabSys.Controls.TxtBox
+    Friend WithEvents cboDr As HisabSys.Controls.CboBox
+    Friend WithEvents cboSex As HisabSys.Controls.CboBox
+    Friend WithEvents TxtBoxDt1 As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents TxtBoxDt2 As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents LabelSp1 As HisabSys.Controls.LabelSp
+    Friend WithEvents LabelSp2 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtDiognosis As HisabSys.Controls.TxtBox
+    Friend WithEvents LabelSp3 As HisabSys.Controls.LabelSp
+    Friend WithEvents LabelSp4 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtBoxDt3 As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents LabelSp5 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtOperation As HisabSys.Controls.TxtBox
+    Friend WithEvents LabelSp6 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtCourse As HisabSys.Controls.TxtBox
+    Friend WithEvents LabelSp7 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtRestFor As HisabSys.Controls.TxtBox
+    Friend WithEvents LabelSp8 As HisabSys.Controls.LabelSp
+    Friend WithEvents LabelSp9 As HisabSys.Controls.LabelSp
+    Friend WithEvents LabelSp10 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtMedi1 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose1 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi1 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi2 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose2 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi2 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi3 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose3 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi3 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi6 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose6 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi6 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi5 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose5 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi5 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi4 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose4 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi4 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi8 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose8 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi8 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtAdmi7 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDose7 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtMedi7 As HisabSys.Controls.TxtBox
+    Friend WithEvents LabelSp13 As HisabSys.Controls.LabelSp
+    Friend WithEvents cboPatient As HisabSys.Controls.CboBox
+    Friend WithEvents TxtDays1 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDays2 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDays3 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtDays4 As HisabSys.Controls.TxtBox
+
+End Class
+End Namespace

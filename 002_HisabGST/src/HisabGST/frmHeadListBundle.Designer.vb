@@ -1,0 +1,528 @@
+Namespace HisabGST
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmHeadListBundle
+    Inherits HisabSys.oFormBase
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim ExcelZENVAREX1 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter1 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
+        Dim StringFormat1 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
+        Dim StringFormat2 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
+        Dim StringFormat3 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
+        Dim StringFormat4 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmHeadListBundle))
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.btnDelete = New HisabSys.Controls.CButton()
+        Me.btnEdit = New HisabSys.Controls.CButton()
+        Me.btnAdd = New HisabSys.Controls.CButton()
+        Me.btnPrint = New HisabSys.Controls.CButton()
+        Me.btnFind = New HisabSys.Controls.CButton()
+        Me.txtNM = New HisabSys.Controls.TxtBox()
+        Me.Label1 = New HisabSys.Controls.LabelSp()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.cboUnderGroup = New HisabSys.Controls.CboBox()
+        Me.cboIs_ledger = New HisabSys.Controls.CboBox()
+        Me.Label3 = New HisabSys.Controls.LabelSp()
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.RecNavigator1 = New HisabSys.AEM.RecNavigator()
+        Me.btnDetails = New HisabSys.Controls.CButton()
+        Me.DataGridView1 = New HisabSys.Controls.DataGridView()
+        Me.Panel1.SuspendLayout()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.Transparent
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnEdit)
+        Me.Panel1.Controls.Add(Me.btnAdd)
+        Me.Panel1.Controls.Add(Me.btnPrint)
+        Me.Panel1.Controls.Add(Me.btnFind)
+        Me.Panel1.Location = New System.Drawing.Point(362, 122)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(541, 37)
+        Me.Panel1.TabIndex = 7
+        '
+        'btnExit
+        '
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.ModeOn = True
+        Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
+        Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnExit.ForeColor = System.Drawing.Color.Black
+        Me.btnExit.ImageIndex = 0
+        Me.btnExit.IsClicked = False
+        Me.btnExit.Location = New System.Drawing.Point(452, 2)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(87, 33)
+        Me.btnExit.TabIndex = 5
+        Me.btnExit.Text = "E&xit"
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
+        Me.btnDelete.Border.ModeOn = True
+        Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
+        Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnDelete.ForeColor = System.Drawing.Color.Black
+        Me.btnDelete.ImageIndex = 0
+        Me.btnDelete.IsClicked = False
+        Me.btnDelete.Location = New System.Drawing.Point(362, 2)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(87, 33)
+        Me.btnDelete.TabIndex = 4
+        Me.btnDelete.Text = "De&lete"
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnEdit
+        '
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
+        Me.btnEdit.Border.ModeOn = True
+        Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
+        Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnEdit.ForeColor = System.Drawing.Color.Black
+        Me.btnEdit.ImageIndex = 0
+        Me.btnEdit.IsClicked = False
+        Me.btnEdit.Location = New System.Drawing.Point(272, 2)
+        Me.btnEdit.Name = "btnEdit"
+        Me.btnEdit.Size = New System.Drawing.Size(87, 33)
+        Me.btnEdit.TabIndex = 3
+        Me.btnEdit.Text = "&Edit"
+        Me.btnEdit.UseVisualStyleBackColor = True
+        '
+        'btnAdd
+        '
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
+        Me.btnAdd.Border.ModeOn = True
+        Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
+        Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnAdd.ForeColor = System.Drawing.Color.Black
+        Me.btnAdd.ImageIndex = 0
+        Me.btnAdd.IsClicked = False
+        Me.btnAdd.Location = New System.Drawing.Point(182, 2)
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Size = New System.Drawing.Size(87, 33)
+        Me.btnAdd.TabIndex = 2
+        Me.btnAdd.Text = "&Add"
+        Me.btnAdd.UseVisualStyleBackColor = True
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
+        Me.btnPrint.Border.ModeOn = True
+        Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
+        Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnPrint.ForeColor = System.Drawing.Color.Black
+        Me.btnPrint.ImageIndex = 0
+        Me.btnPrint.IsClicked = False
+        Me.btnPrint.Location = New System.Drawing.Point(92, 2)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(87, 33)
+        Me.btnPrint.TabIndex = 1
+        Me.btnPrint.Text = "P&rint"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
+        'btnFind
+        '
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnFind.Border.Color = System.Drawing.Color.DimGray
+        Me.btnFind.Border.ModeOn = True
+        Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
+        Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnFind.ForeColor = System.Drawing.Color.Black
+        Me.btnFind.ImageIndex = 0
+        Me.btnFind.IsClicked = False
+        Me.btnFind.Location = New System.Drawing.Point(2, 2)
+        Me.btnFind.Name = "btnFind"
+        Me.btnFind.Size = New System.Drawing.Size(87, 33)
+        Me.btnFind.TabIndex = 0
+        Me.btnFind.Text = "&Find"
+        Me.btnFind.UseVisualStyleBackColor = True
+        '
+        'txtNM
+        '
+        Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtNM.Location = New System.Drawing.Point(524, 12)
+        Me.txtNM.Name = "txtNM"
+        Me.txtNM.Size = New System.Drawing.Size(383, 29)
+        Me.txtNM.StatusBarText.StatusBarText = Nothing
+        Me.txtNM.TabIndex = 0
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(362, 14)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(61, 24)
+        Me.Label1.TabIndex = 10
+        Me.Label1.Text = "Name"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(362, 52)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(120, 24)
+        Me.Label2.TabIndex = 15
+        Me.Label2.Text = "Under Group"
+        '
+        'cboUnderGroup
+        '
+        Me.cboUnderGroup.DataFillProperty.Sql = Nothing
+        Me.cboUnderGroup.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboUnderGroup.EntryValidity.Required = True
+        Me.cboUnderGroup.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboUnderGroup.IntegralHeight = False
+        Me.cboUnderGroup.IsChangedByDesigner = True
+        Me.cboUnderGroup.Location = New System.Drawing.Point(524, 49)
+        Me.cboUnderGroup.Name = "cboUnderGroup"
+        Me.cboUnderGroup.Size = New System.Drawing.Size(250, 30)
+        Me.cboUnderGroup.TabIndex = 5
+        '
+        'cboIs_ledger
+        '
+        Me.cboIs_ledger.DataFillProperty.Sql = Nothing
+        Me.cboIs_ledger.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboIs_ledger.EntryValidity.Required = True
+        Me.cboIs_ledger.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboIs_ledger.IntegralHeight = False
+        Me.cboIs_ledger.IsChangedByDesigner = True
+        Me.cboIs_ledger.Location = New System.Drawing.Point(524, 85)
+        Me.cboIs_ledger.MaxDropDownItems = 3
+        Me.cboIs_ledger.Name = "cboIs_ledger"
+        Me.cboIs_ledger.Size = New System.Drawing.Size(250, 30)
+        Me.cboIs_ledger.TabIndex = 6
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(362, 88)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(138, 24)
+        Me.Label3.TabIndex = 16
+        Me.Label3.Text = "Group / Ledger"
+        '
+        'oAEM1
+        '
+        Me.oAEM1.CancelByEsc = True
+        Me.oAEM1.FocusForAdd = Me.txtNM
+        Me.oAEM1.FocusForEdit = Me.txtNM
+        Me.oAEM1.HideCloseBoxOnAEM = True
+        '
+        'RecNavigator1
+        '
+        Me.RecNavigator1.AEM_Ref = Me.oAEM1
+        Me.RecNavigator1.ButtonAll.FlatCheckedBackColor = System.Drawing.Color.Empty
+        Me.RecNavigator1.ButtonAll.FlatMouseDownBackColor = System.Drawing.Color.Empty
+        Me.RecNavigator1.ButtonAll.FlatMouseOverBackColor = System.Drawing.Color.Empty
+        Me.RecNavigator1.DisplayCounter.FontSize = 8.25!
+        Me.RecNavigator1.DisplayCounter.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.RecNavigator1.Location = New System.Drawing.Point(521, 165)
+        Me.RecNavigator1.Name = "RecNavigator1"
+        Me.RecNavigator1.ShowTotalRecCounter = True
+        Me.RecNavigator1.Size = New System.Drawing.Size(383, 34)
+        Me.RecNavigator1.TabIndex = 9
+        Me.RecNavigator1.TableChild.FieldsVirtual = Nothing
+        Me.RecNavigator1.TableParent.FieldsVirtual = Nothing
+        '
+        'btnDetails
+        '
+        Me.btnDetails.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnDetails.Border.Color = System.Drawing.Color.DimGray
+        Me.btnDetails.Border.ModeOn = True
+        Me.btnDetails.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnDetails.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
+        Me.btnDetails.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
+        Me.btnDetails.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDetails.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnDetails.ForeColor = System.Drawing.Color.Black
+        Me.btnDetails.ImageIndex = 0
+        Me.btnDetails.IsClicked = False
+        Me.btnDetails.Location = New System.Drawing.Point(366, 165)
+        Me.btnDetails.Name = "btnDetails"
+        Me.btnDetails.Size = New System.Drawing.Size(134, 30)
+        Me.btnDetails.TabIndex = 42
+        Me.btnDetails.Text = "Open Details"
+        Me.btnDetails.UseVisualStyleBackColor = True
+        '
+        'DataGridView1
+        '
+        Me.DataGridView1._RayDefaultState = False
+        Me.DataGridView1.AllowUserToAddRows = False
+        Me.DataGridView1.AllowUserToDeleteRows = False
+        Me.DataGridView1.AlternateForeColor = System.Drawing.Color.Empty
+        Me.DataGridView1.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.DataGridView1.BackgroundColor = System.Drawing.Color.LightGray
+        Me.DataGridView1.BorderStyle = System.Windows.Forms.BorderStyle.None
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridView1.ColHeades.DefaultCellStyle = DataGridViewCellStyle2
+        Me.DataGridView1.ColHeades.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.DataGridView1.ColHeades.HeadersHeight = 23
+        Me.DataGridView1.ColHeades.HeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.DataGridView1.ColImagesArray = Nothing
+        Me.DataGridView1.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        Me.DataGridView1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
+        Me.DataGridView1.ColumnHeadersHeight = 23
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle3.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Gold
+        DataGridViewCellStyle3.SelectionForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.DataGridView1.DefaultCellStyle = DataGridViewCellStyle3
+        Me.DataGridView1.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
+        ExcelZENVAREX1.BooleanFieldToFullRow = False
+        ExcelZENVAREX1.PromptForCompletion = True
+        ExcelZENVAREX1.PromptForSaveFile = False
+        ExcelZENVAREX1.SubTitle = ""
+        ExcelZENVAREX1.Title = ""
+        ExcelZENVAREX1.TransitToFullRow = False
+        Me.DataGridView1.ExcelOptions = ExcelZENVAREX1
+        Me.DataGridView1.Location = New System.Drawing.Point(5, 5)
+        Me.DataGridView1.MultiSelect = False
+        Me.DataGridView1.Name = "DataGridView1"
+        DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
+        DGVPrinter1.CellFormatFlags = System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.CellWidth
+        DGVPrinter1.DocName = Nothing
+        DGVPrinter1.Footer = Nothing
+        DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
+        DGVPrinter1.FooterColor = System.Drawing.Color.Black
+        DGVPrinter1.FooterFont = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        StringFormat1.Alignment = System.Drawing.StringAlignment.Center
+        StringFormat1.FormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        StringFormat1.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat1.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat1.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.FooterFormat = StringFormat1
+        DGVPrinter1.FooterFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.FooterSpacing = 0!
+        DGVPrinter1.HeaderBackColor = System.Drawing.Color.LightGray
+        DGVPrinter1.HeaderCellAlignment = System.Drawing.StringAlignment.Near
+        DGVPrinter1.HeaderCellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.HeaderColorCustom = False
+        DGVPrinter1.HeaderForeColor = System.Drawing.Color.Maroon
+        DGVPrinter1.KeepRowsTogether = True
+        DGVPrinter1.Owner = Nothing
+        DGVPrinter1.PageNumberAlignment = System.Drawing.StringAlignment.Far
+        DGVPrinter1.PageNumberColor = System.Drawing.Color.Black
+        DGVPrinter1.PageNumberFont = New System.Drawing.Font("Tahoma", 8.0!)
+        StringFormat2.Alignment = System.Drawing.StringAlignment.Far
+        StringFormat2.FormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        StringFormat2.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat2.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat2.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.PageNumberFormat = StringFormat2
+        DGVPrinter1.PageNumberFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.PageNumberInHeader = False
+        DGVPrinter1.PageNumberOnSeparateLine = False
+        DGVPrinter1.PageNumbers = True
+        DGVPrinter1.PageSeparator = " of "
+        DGVPrinter1.PageText = "Page "
+        DGVPrinter1.PartText = " - Part "
+        DGVPrinter1.PorportionalColumns = False
+        DGVPrinter1.PreviewDialog = Nothing
+        DGVPrinter1.PreviewDialogIcon = Nothing
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.None
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.FitToBestFit
+        DGVPrinter1.PrintColumnHeaders = Nothing
+        DGVPrinter1.PrinterName = Nothing
+        DGVPrinter1.PrintFooter = True
+        DGVPrinter1.PrintHeader = True
+        DGVPrinter1.PrintMargins = New System.Drawing.Printing.Margins(60, 60, 40, 40)
+        DGVPrinter1.PrintPreviewZoom = 1.0R
+        DGVPrinter1.PrintRowHeaders = False
+        DGVPrinter1.PrintSummary = False
+        DGVPrinter1.RowHeaderCellDefaultText = Global.Microsoft.VisualBasic.ChrW(9)
+        DGVPrinter1.RowHeaderCellStyle = Nothing
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
+        DGVPrinter1.ShowTotalPageNumber = False
+        DGVPrinter1.SkipColumns = ""
+        DGVPrinter1.SubTitle = Nothing
+        DGVPrinter1.SubTitleAlignment = System.Drawing.StringAlignment.Center
+        DGVPrinter1.SubTitleColor = System.Drawing.Color.Black
+        DGVPrinter1.SubTitleFont = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Bold)
+        StringFormat3.Alignment = System.Drawing.StringAlignment.Center
+        StringFormat3.FormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        StringFormat3.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat3.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat3.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.SubTitleFormat = StringFormat3
+        DGVPrinter1.SubTitleFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.SubTitleSpacing = 0!
+        DGVPrinter1.SummryPanel = Nothing
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.InPage_Default
+        DGVPrinter1.Title = Nothing
+        DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
+        DGVPrinter1.TitleColor = System.Drawing.Color.Black
+        DGVPrinter1.TitleFont = New System.Drawing.Font("Tahoma", 18.0!, System.Drawing.FontStyle.Bold)
+        StringFormat4.Alignment = System.Drawing.StringAlignment.Center
+        StringFormat4.FormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        StringFormat4.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat4.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat4.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.TitleFormat = StringFormat4
+        DGVPrinter1.TitleFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) _
+            Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.TitleSpacing = 0!
+        Me.DataGridView1.PrintOptions = DGVPrinter1
+        DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle4.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridView1.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
+        Me.DataGridView1.RowHeadersWidth = 41
+        Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.DataGridView1.Size = New System.Drawing.Size(351, 191)
+        Me.DataGridView1.SumColumns = Nothing
+        Me.DataGridView1.SummaryManager.SummaryRowBackColor = System.Drawing.Color.Empty
+        Me.DataGridView1.TabIndex = 43
+        Me.DataGridView1.VisualSeparator.Color1 = System.Drawing.Color.Empty
+        Me.DataGridView1.VisualSeparator.Color2 = System.Drawing.Color.Empty
+        '
+        'frmHeadListBundle
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Border.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.Border.InnerBorderCorners.All = CType(0, Short)
+        Me.Border.InnerBorderCorners.LowerLeft = CType(0, Short)
+        Me.Border.InnerBorderCorners.LowerRight = CType(0, Short)
+        Me.Border.InnerBorderCorners.UpperLeft = CType(0, Short)
+        Me.Border.InnerBorderCorners.UpperRight = CType(0, Short)
+        Me.Border.InnerBorderSizeAdjust = New System.Drawing.Size(0, 0)
+        Me.Border.InnerFillColor.FillColor = System.Drawing.Color.Empty
+        Me.ClientSize = New System.Drawing.Size(914, 203)
+        Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.btnDetails)
+        Me.Controls.Add(Me.RecNavigator1)
+        Me.Controls.Add(Me.cboIs_ledger)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.cboUnderGroup)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.txtNM)
+        Me.Controls.Add(Me.Panel1)
+        Me.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmHeadListBundle"
+        Me.Opacity = 1.0R
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Accounts (Groups and Ledgers)"
+        Me.ThemeCustom.FillColor = System.Drawing.Color.Empty
+        Me.Controls.SetChildIndex(Me.Panel1, 0)
+        Me.Controls.SetChildIndex(Me.txtNM, 0)
+        Me.Controls.SetChildIndex(Me.Label1, 0)
+        Me.Controls.SetChildIndex(Me.Label2, 0)
+        Me.Controls.SetChildIndex(Me.cboUnderGroup, 0)
+        Me.Controls.SetChildIndex(Me.Label3, 0)
+        Me.Controls.SetChildIndex(Me.cboIs_ledger, 0)
+        Me.Controls.SetChildIndex(Me.RecNavigator1, 0)
+        Me.Controls.SetChildIndex(Me.btnDetails, 0)
+        Me.Controls.SetChildIndex(Me.DataGridView1, 0)
+        Me.Panel1.ResumeLayout(False)
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents txtNM As HisabSys.Controls.TxtBox
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents cboUnderGroup As HisabSys.Controls.CboBox
+    Friend WithEvents cboIs_ledger As HisabSys.Controls.CboBox
+    Friend WithEvents Label3 As HisabSys.Controls.LabelSp
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents btnDetails As HisabSys.Controls.CButton
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+End Class
+End Namespace

@@ -1,0 +1,245 @@
+Namespace HisabGST
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmItemHSN
+    Inherits HisabSys.oFormBase
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmItemHSN))
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
+        Me.btnSaveDetails = New HisabSys.Controls.CButton()
+        Me.btnFillItems = New HisabSys.Controls.CButton()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.HisabGST.WaitForm1), True, True)
+        Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
+        Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.hsn = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.TaxPercent = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.NewHSN = New DevExpress.XtraGrid.Columns.GridColumn()
+        Me.GridColumn1 = New DevExpress.XtraGrid.Columns.GridColumn()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'OpenFileDialog1
+        '
+        Me.OpenFileDialog1.FileName = "OpenFileDialog1"
+        '
+        'btnSaveDetails
+        '
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        CType(Me.btnSaveDetails.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnSaveDetails.Border.ModeOn = True
+        Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
+        Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.pTwoColor
+        Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
+        Me.btnSaveDetails.ImageIndex = 0
+        Me.btnSaveDetails.IsClicked = False
+        Me.btnSaveDetails.Location = New System.Drawing.Point(691, 386)
+        Me.btnSaveDetails.Name = "btnSaveDetails"
+        Me.btnSaveDetails.Size = New System.Drawing.Size(118, 37)
+        Me.btnSaveDetails.TabIndex = 40
+        Me.btnSaveDetails.Text = "Save Details"
+        Me.btnSaveDetails.UseVisualStyleBackColor = True
+        '
+        'btnFillItems
+        '
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        CType(Me.btnFillItems.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnFillItems.Border.ModeOn = True
+        Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
+        Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.pTwoColor
+        Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnFillItems.ForeColor = System.Drawing.Color.Black
+        Me.btnFillItems.ImageIndex = 0
+        Me.btnFillItems.IsClicked = False
+        Me.btnFillItems.Location = New System.Drawing.Point(12, 389)
+        Me.btnFillItems.Name = "btnFillItems"
+        Me.btnFillItems.Size = New System.Drawing.Size(119, 37)
+        Me.btnFillItems.TabIndex = 38
+        Me.btnFillItems.Text = "Fill Items"
+        Me.btnFillItems.UseVisualStyleBackColor = True
+        '
+        'btnExit
+        '
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.ModeOn = True
+        Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
+        Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.pTwoColor
+        Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnExit.ForeColor = System.Drawing.Color.Black
+        Me.btnExit.ImageIndex = 0
+        Me.btnExit.IsClicked = False
+        Me.btnExit.Location = New System.Drawing.Point(973, 443)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(87, 33)
+        Me.btnExit.TabIndex = 45
+        Me.btnExit.Text = "E&xit"
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'GridControl1
+        '
+        Me.GridControl1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.GridControl1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GridControl1.Location = New System.Drawing.Point(10, 12)
+        Me.GridControl1.MainView = Me.GridView1
+        Me.GridControl1.Name = "GridControl1"
+        Me.GridControl1.Size = New System.Drawing.Size(799, 357)
+        Me.GridControl1.TabIndex = 47
+        Me.GridControl1.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.GridView1})
+        '
+        'GridView1
+        '
+        Me.GridView1.Appearance.FocusedCell.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.GridView1.Appearance.FocusedCell.Options.UseBackColor = True
+        Me.GridView1.Appearance.HeaderPanel.Font = New System.Drawing.Font("Tahoma", 12.0!)
+        Me.GridView1.Appearance.HeaderPanel.Options.UseFont = True
+        Me.GridView1.Appearance.Row.Font = New System.Drawing.Font("Tahoma", 14.0!)
+        Me.GridView1.Appearance.Row.Options.UseFont = True
+        Me.GridView1.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.Style3D
+        Me.GridView1.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.hsn, Me.TaxPercent, Me.NewHSN, Me.GridColumn1})
+        Me.GridView1.GridControl = Me.GridControl1
+        Me.GridView1.Name = "GridView1"
+        Me.GridView1.OptionsBehavior.AllowIncrementalSearch = True
+        Me.GridView1.OptionsView.ShowGroupPanel = False
+        '
+        'hsn
+        '
+        Me.hsn.AppearanceCell.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.hsn.AppearanceCell.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.hsn.AppearanceCell.BorderColor = System.Drawing.Color.Yellow
+        Me.hsn.AppearanceCell.Options.UseBackColor = True
+        Me.hsn.AppearanceCell.Options.UseBorderColor = True
+        Me.hsn.AppearanceHeader.Font = New System.Drawing.Font("Tahoma", 12.0!)
+        Me.hsn.AppearanceHeader.Options.UseFont = True
+        Me.hsn.Caption = "HSN"
+        Me.hsn.FieldName = "hsn"
+        Me.hsn.MinWidth = 30
+        Me.hsn.Name = "hsn"
+        Me.hsn.Visible = True
+        Me.hsn.VisibleIndex = 0
+        Me.hsn.Width = 119
+        '
+        'TaxPercent
+        '
+        Me.TaxPercent.AppearanceCell.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.TaxPercent.AppearanceCell.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.TaxPercent.AppearanceCell.BorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.TaxPercent.AppearanceCell.Options.UseBackColor = True
+        Me.TaxPercent.AppearanceCell.Options.UseBorderColor = True
+        Me.TaxPercent.AppearanceHeader.Font = New System.Drawing.Font("Tahoma", 12.0!)
+        Me.TaxPercent.AppearanceHeader.Options.UseFont = True
+        Me.TaxPercent.Caption = "GST"
+        Me.TaxPercent.DisplayFormat.FormatString = "N2"
+        Me.TaxPercent.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+        Me.TaxPercent.FieldName = "TaxPercent"
+        Me.TaxPercent.MinWidth = 30
+        Me.TaxPercent.Name = "TaxPercent"
+        Me.TaxPercent.OptionsColumn.AllowEdit = False
+        Me.TaxPercent.OptionsColumn.AllowIncrementalSearch = False
+        Me.TaxPercent.Visible = True
+        Me.TaxPercent.VisibleIndex = 1
+        Me.TaxPercent.Width = 84
+        '
+        'NewHSN
+        '
+        Me.NewHSN.AppearanceHeader.Font = New System.Drawing.Font("Tahoma", 12.0!)
+        Me.NewHSN.AppearanceHeader.Options.UseFont = True
+        Me.NewHSN.Caption = "New HSN"
+        Me.NewHSN.FieldName = "NewHSN"
+        Me.NewHSN.Name = "NewHSN"
+        Me.NewHSN.OptionsColumn.AllowIncrementalSearch = False
+        Me.NewHSN.Visible = True
+        Me.NewHSN.VisibleIndex = 2
+        Me.NewHSN.Width = 101
+        '
+        'GridColumn1
+        '
+        Me.GridColumn1.AppearanceHeader.Font = New System.Drawing.Font("Tahoma", 12.0!)
+        Me.GridColumn1.AppearanceHeader.Options.UseFont = True
+        Me.GridColumn1.Caption = "HSN Description"
+        Me.GridColumn1.FieldName = "nm"
+        Me.GridColumn1.MinWidth = 30
+        Me.GridColumn1.Name = "GridColumn1"
+        Me.GridColumn1.Visible = True
+        Me.GridColumn1.VisibleIndex = 3
+        Me.GridColumn1.Width = 477
+        '
+        'frmItemHSN
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Border.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.Border.InnerBorderCorners.All = 0
+        Me.Border.InnerBorderCorners.LowerLeft = CType(0, Short)
+        Me.Border.InnerBorderCorners.LowerRight = CType(0, Short)
+        Me.Border.InnerBorderCorners.UpperLeft = CType(0, Short)
+        Me.Border.InnerBorderCorners.UpperRight = CType(0, Short)
+        Me.Border.InnerBorderSizeAdjust = New System.Drawing.Size(0, 0)
+        Me.Border.InnerFillColor.FillColor = System.Drawing.Color.Empty
+        Me.ClientSize = New System.Drawing.Size(821, 435)
+        Me.Controls.Add(Me.GridControl1)
+        Me.Controls.Add(Me.btnExit)
+        Me.Controls.Add(Me.btnSaveDetails)
+        Me.Controls.Add(Me.btnFillItems)
+        Me.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmItemHSN"
+        Me.Opacity = 1.0R
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "HSN and Description"
+        Me.ThemeCustom.FillColor = System.Drawing.Color.Empty
+        Me.Controls.SetChildIndex(Me.btnFillItems, 0)
+        Me.Controls.SetChildIndex(Me.btnSaveDetails, 0)
+        Me.Controls.SetChildIndex(Me.btnExit, 0)
+        Me.Controls.SetChildIndex(Me.GridControl1, 0)
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents btnSaveDetails As HisabSys.Controls.CButton
+    Friend WithEvents btnFillItems As HisabSys.Controls.CButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Private WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn1 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents TaxPercent As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents hsn As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents NewHSN As DevExpress.XtraGrid.Columns.GridColumn
+End Class
+End Namespace

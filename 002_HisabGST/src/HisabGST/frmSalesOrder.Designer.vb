@@ -1,0 +1,1288 @@
+Imports HisabSys
+Imports HisabSys.AEM
+Imports HisabSys.Controls
+
+Namespace HisabGST
+Partial Public Class frmSalesOrder
+    Inherits HisabSys.oFormBase
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim ToExcel1 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel
+        Dim DGVPrinter1 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter
+        Dim StringFormat1 As System.Drawing.StringFormat = New System.Drawing.StringFormat
+        Dim StringFormat2 As System.Drawing.StringFormat = New System.Drawing.StringFormat
+        Dim StringFormat3 As System.Drawing.StringFormat = New System.Drawing.StringFormat
+        Dim StringFormat4 As System.Drawing.StringFormat = New System.Drawing.StringFormat
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSalesOrder))
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.dtJournalDt = New HisabSys.Controls.TxtBoxDt()
+        Me.txtName = New HisabSys.Controls.TxtBox()
+        Me.btnFilter = New HisabSys.Controls.CButton()
+        Me.DataGridView1 = New HisabSys.Controls.DataGridView()
+        Me.Panel3 = New HisabSys.Controls.Panel()
+        Me.btnLedger = New HisabSys.Controls.CButton()
+        Me.txtVAT = New HisabSys.Controls.TxtBoxNum()
+        Me.txtAddAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtLessAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtRoundOffAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtGrossSales = New HisabSys.Controls.TxtBoxNum()
+        Me.txtDrAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtLessDescription = New HisabSys.Controls.TxtBox()
+        Me.txtAddress = New HisabSys.Controls.TxtBox()
+        Me.txtAddDescription = New HisabSys.Controls.TxtBox()
+        Me.txtNarration = New HisabSys.Controls.TxtBox()
+        Me.RecNavigator1 = New HisabSys.AEM.RecNavigator()
+        Me.btnOpenDetails = New HisabSys.Controls.xButton()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.btnDelete = New HisabSys.Controls.CButton()
+        Me.btnEdit = New HisabSys.Controls.CButton()
+        Me.btnAdd = New HisabSys.Controls.CButton()
+        Me.btnPrint = New HisabSys.Controls.CButton()
+        Me.btnFind = New HisabSys.Controls.CButton()
+        Me.cboRoute = New HisabSys.Controls.CboBox()
+        Me.cboCrAc = New HisabSys.Controls.CboBox()
+        Me.txtVouNum = New HisabSys.Controls.TxtBox()
+        Me.txtCess = New HisabSys.Controls.TxtBoxNum()
+        Me.lblApproval = New System.Windows.Forms.Label()
+        Me.lblAddress = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.lblVendor = New System.Windows.Forms.Label()
+        Me.lblRoute = New System.Windows.Forms.Label()
+        Me.lblLedger = New System.Windows.Forms.Label()
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox()
+        Me.txttcs = New HisabSys.Controls.TxtBoxNum()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.cboCostCentre = New HisabSys.Controls.CboBox()
+        Me.lblCostCentre = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.DtBuyerOrderDate = New HisabSys.Controls.TxtBoxDt()
+        Me.TxtBuyerOrderNo = New HisabSys.Controls.TxtBox()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.DtDeliveryDate = New HisabSys.Controls.TxtBoxDt()
+        Me.TxtBuyerRefNo = New HisabSys.Controls.TxtBox()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.TxtOurRefNo = New HisabSys.Controls.TxtBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.CboApprovedBy = New HisabSys.Controls.CboBox()
+        Me.DtApprovedDate = New HisabSys.Controls.TxtBoxDt()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel3.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'oAEM1
+        '
+        Me.oAEM1.CancelByEsc = True
+        Me.oAEM1.FocusForAdd = Me.dtJournalDt
+        Me.oAEM1.FocusForEdit = Me.txtName
+        Me.oAEM1.HideCloseBoxOnAEM = True
+        '
+        'dtJournalDt
+        '
+        Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtJournalDt.CenturyBySystem = False
+        Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
+        Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.dtJournalDt.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.dtJournalDt.EntryValidity.Required = True
+        Me.dtJournalDt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtJournalDt.Location = New System.Drawing.Point(465, 5)
+        Me.dtJournalDt.Name = "dtJournalDt"
+        Me.dtJournalDt.RequiredValidity.Required = True
+        Me.dtJournalDt.Size = New System.Drawing.Size(100, 29)
+        Me.dtJournalDt.StatusBarText.StatusBarText = Nothing
+        Me.dtJournalDt.TabIndex = 1
+        Me.dtJournalDt.Text = "__/__/__"
+        Me.dtJournalDt.Value = "null"
+        '
+        'txtName
+        '
+        Me.txtName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtName.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtName.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtName.Location = New System.Drawing.Point(243, 420)
+        Me.txtName.Name = "txtName"
+        Me.txtName.Size = New System.Drawing.Size(489, 29)
+        Me.txtName.StatusBarText.StatusBarText = Nothing
+        Me.txtName.TabIndex = 5
+        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        '
+        'btnFilter
+        '
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
+        Me.btnFilter.Border.ModeOn = True
+        Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
+        Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnFilter.ForeColor = System.Drawing.Color.Black
+        Me.btnFilter.ImageIndex = 0
+        Me.btnFilter.IsClicked = False
+        Me.btnFilter.Location = New System.Drawing.Point(3, 43)
+        Me.btnFilter.Name = "btnFilter"
+        Me.btnFilter.Size = New System.Drawing.Size(110, 40)
+        Me.btnFilter.TabIndex = 94
+        Me.btnFilter.Text = "Filter"
+        Me.btnFilter.UseVisualStyleBackColor = True
+        '
+        'DataGridView1
+        '
+        Me.DataGridView1._RayDefaultState = False
+        Me.DataGridView1.AllowUserToAddRows = False
+        Me.DataGridView1.AllowUserToDeleteRows = False
+        Me.DataGridView1.AlternateForeColor = System.Drawing.Color.Empty
+        Me.DataGridView1.AlternatingRowOn = True
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(190, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(185, Byte), Integer))
+        Me.DataGridView1.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.DataGridView1.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.DataGridView1.ColHeades.ApplyCustom = True
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridView1.ColHeades.DefaultCellStyle = DataGridViewCellStyle2
+        Me.DataGridView1.ColHeades.FillColor.FillColor = System.Drawing.Color.Maroon
+        Me.DataGridView1.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
+        Me.DataGridView1.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
+        Me.DataGridView1.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
+        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DataGridView1.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
+        Me.DataGridView1.ColHeades.ForeColor = System.Drawing.Color.Black
+        Me.DataGridView1.ColHeades.HeadersHeight = 23
+        Me.DataGridView1.ColHeades.HeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.DataGridView1.ColImagesArray = Nothing
+        Me.DataGridView1.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        Me.DataGridView1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
+        Me.DataGridView1.ColumnHeadersHeight = 23
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle3.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        DataGridViewCellStyle3.ForeColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(53, Byte), Integer))
+        DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Gold
+        DataGridViewCellStyle3.SelectionForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.DataGridView1.DefaultCellStyle = DataGridViewCellStyle3
+        Me.DataGridView1.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
+        ToExcel1.BooleanFieldToFullRow = False
+        ToExcel1.PromptForCompletion = True
+        ToExcel1.PromptForSaveFile = False
+        ToExcel1.SubTitle = ""
+        ToExcel1.Title = ""
+        ToExcel1.TransitToFullRow = False
+        Me.DataGridView1.ExcelOptions = ToExcel1
+        Me.DataGridView1.Location = New System.Drawing.Point(10, 152)
+        Me.DataGridView1.Name = "DataGridView1"
+        DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
+        DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.CellWidth
+        DGVPrinter1.DocName = Nothing
+        DGVPrinter1.Footer = Nothing
+        DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
+        DGVPrinter1.FooterColor = System.Drawing.Color.Black
+        DGVPrinter1.FooterFont = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
+        StringFormat1.Alignment = System.Drawing.StringAlignment.Center
+        StringFormat1.FormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        StringFormat1.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat1.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat1.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.FooterFormat = StringFormat1
+        DGVPrinter1.FooterFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        DGVPrinter1.FooterSpacing = 0!
+        DGVPrinter1.HeaderBackColor = System.Drawing.Color.LightGray
+        DGVPrinter1.HeaderCellAlignment = System.Drawing.StringAlignment.Near
+        DGVPrinter1.HeaderCellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
+        DGVPrinter1.HeaderColorCustom = False
+        DGVPrinter1.HeaderForeColor = System.Drawing.Color.Maroon
+        DGVPrinter1.KeepRowsTogether = True
+        DGVPrinter1.Owner = Nothing
+        DGVPrinter1.PageNumberAlignment = System.Drawing.StringAlignment.Far
+        DGVPrinter1.PageNumberColor = System.Drawing.Color.Black
+        DGVPrinter1.PageNumberFont = New System.Drawing.Font("Tahoma", 8.0!)
+        StringFormat2.Alignment = System.Drawing.StringAlignment.Far
+        StringFormat2.FormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        StringFormat2.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat2.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat2.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.PageNumberFormat = StringFormat2
+        DGVPrinter1.PageNumberFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        DGVPrinter1.PageNumberInHeader = False
+        DGVPrinter1.PageNumberOnSeparateLine = False
+        DGVPrinter1.PageNumbers = True
+        DGVPrinter1.PageSeparator = " of "
+        DGVPrinter1.PageText = "Page "
+        DGVPrinter1.PartText = " - Part "
+        DGVPrinter1.PorportionalColumns = False
+        DGVPrinter1.PreviewDialog = Nothing
+        DGVPrinter1.PreviewDialogIcon = Nothing
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Fit_Page
+        DGVPrinter1.PrintColumnHeaders = Nothing
+        DGVPrinter1.PrinterName = Nothing
+        DGVPrinter1.PrintFooter = True
+        DGVPrinter1.PrintHeader = True
+        DGVPrinter1.PrintMargins = New System.Drawing.Printing.Margins(60, 60, 40, 40)
+        DGVPrinter1.PrintPreviewZoom = 1.0R
+        DGVPrinter1.PrintRowHeaders = New Boolean?(False)
+        DGVPrinter1.PrintSummary = False
+        DGVPrinter1.RowHeaderCellDefaultText = "" & Global.Microsoft.VisualBasic.ChrW(9) & ""
+        DGVPrinter1.RowHeaderCellStyle = Nothing
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.CellHeight
+        DGVPrinter1.ShowTotalPageNumber = False
+        DGVPrinter1.SkipColumns = ""
+        DGVPrinter1.SubTitle = Nothing
+        DGVPrinter1.SubTitleAlignment = System.Drawing.StringAlignment.Center
+        DGVPrinter1.SubTitleColor = System.Drawing.Color.Black
+        DGVPrinter1.SubTitleFont = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Bold)
+        StringFormat3.Alignment = System.Drawing.StringAlignment.Center
+        StringFormat3.FormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        StringFormat3.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat3.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat3.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.SubTitleFormat = StringFormat3
+        DGVPrinter1.SubTitleFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        DGVPrinter1.SubTitleSpacing = 0!
+        DGVPrinter1.SummryPanel = Nothing
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Custom
+        DGVPrinter1.Title = Nothing
+        DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
+        DGVPrinter1.TitleColor = System.Drawing.Color.Black
+        DGVPrinter1.TitleFont = New System.Drawing.Font("Tahoma", 18.0!, System.Drawing.FontStyle.Bold)
+        StringFormat4.Alignment = System.Drawing.StringAlignment.Center
+        StringFormat4.FormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        StringFormat4.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None
+        StringFormat4.LineAlignment = System.Drawing.StringAlignment.Center
+        StringFormat4.Trimming = System.Drawing.StringTrimming.Word
+        DGVPrinter1.TitleFormat = StringFormat4
+        DGVPrinter1.TitleFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
+                    Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
+        DGVPrinter1.TitleSpacing = 0!
+        Me.DataGridView1.PrintOptions = DGVPrinter1
+        Me.DataGridView1.ReadOnly = True
+        DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle4.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridView1.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
+        Me.DataGridView1.RowHeadersWidth = 40
+        Me.DataGridView1.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.DataGridView1.RowHeades.HeadersWidth = 40
+        Me.DataGridView1.RowHeades.RowNumbersOn = True
+        Me.DataGridView1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.DataGridView1.Size = New System.Drawing.Size(985, 260)
+        Me.DataGridView1.SumColumns = Nothing
+        Me.DataGridView1.SummaryManager.SummaryRowBackColor = System.Drawing.Color.Empty
+        Me.DataGridView1.TabIndex = 77
+        Me.DataGridView1.VisualSeparator.Color1 = System.Drawing.Color.Empty
+        Me.DataGridView1.VisualSeparator.Color2 = System.Drawing.Color.Empty
+        '
+        'Panel3
+        '
+        Me.Panel3.Background.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.Panel3.Controls.Add(Me.btnLedger)
+        Me.Panel3.Controls.Add(Me.btnFilter)
+        Me.Panel3.Location = New System.Drawing.Point(10, 425)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(116, 86)
+        Me.Panel3.TabIndex = 78
+        '
+        'btnLedger
+        '
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
+        Me.btnLedger.Border.ModeOn = True
+        Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
+        Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnLedger.ForeColor = System.Drawing.Color.Black
+        Me.btnLedger.ImageIndex = 0
+        Me.btnLedger.IsClicked = False
+        Me.btnLedger.Location = New System.Drawing.Point(3, 3)
+        Me.btnLedger.Name = "btnLedger"
+        Me.btnLedger.Size = New System.Drawing.Size(110, 42)
+        Me.btnLedger.TabIndex = 0
+        Me.btnLedger.Text = "Led&ger"
+        Me.btnLedger.UseVisualStyleBackColor = True
+        '
+        'txtVAT
+        '
+        Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtVAT.EntryNumber.DecimalLength = 2
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtVAT.IsChangedByDesigner = True
+        Me.txtVAT.Location = New System.Drawing.Point(897, 450)
+        Me.txtVAT.Name = "txtVAT"
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtVAT.Size = New System.Drawing.Size(97, 29)
+        Me.txtVAT.StatusBarText.StatusBarText = Nothing
+        Me.txtVAT.TabIndex = 8
+        Me.txtVAT.Text = "0.00"
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtVAT.VfpLike = True
+        '
+        'txtAddAmt
+        '
+        Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtAddAmt.Calculator.SupportOn = True
+        Me.txtAddAmt.EntryNumber.DecimalLength = 2
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtAddAmt.Location = New System.Drawing.Point(859, 482)
+        Me.txtAddAmt.Name = "txtAddAmt"
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
+        Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
+        Me.txtAddAmt.TabIndex = 10
+        Me.txtAddAmt.Text = "0.00"
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtAddAmt.VfpLike = True
+        '
+        'txtLessAmt
+        '
+        Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtLessAmt.Calculator.SupportOn = True
+        Me.txtLessAmt.EntryNumber.DecimalLength = 2
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtLessAmt.Location = New System.Drawing.Point(859, 515)
+        Me.txtLessAmt.Name = "txtLessAmt"
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
+        Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
+        Me.txtLessAmt.TabIndex = 12
+        Me.txtLessAmt.Text = "0.00"
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtLessAmt.VfpLike = True
+        '
+        'txtRoundOffAmt
+        '
+        Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtRoundOffAmt.Calculator.SupportOn = True
+        Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtRoundOffAmt.Location = New System.Drawing.Point(859, 547)
+        Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
+        Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
+        Me.txtRoundOffAmt.TabIndex = 14
+        Me.txtRoundOffAmt.Text = "0.00"
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtRoundOffAmt.VfpLike = True
+        '
+        'txtGrossSales
+        '
+        Me.txtGrossSales.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtGrossSales.EntryNumber.DecimalLength = 2
+        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtGrossSales.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtGrossSales.IsChangedByDesigner = True
+        Me.txtGrossSales.Location = New System.Drawing.Point(858, 581)
+        Me.txtGrossSales.Name = "txtGrossSales"
+        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtGrossSales.Size = New System.Drawing.Size(135, 29)
+        Me.txtGrossSales.StatusBarText.StatusBarText = Nothing
+        Me.txtGrossSales.TabIndex = 17
+        Me.txtGrossSales.Text = "0.00"
+        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtGrossSales.VfpLike = True
+        '
+        'txtDrAmt
+        '
+        Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDrAmt.EntryNumber.DecimalLength = 2
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtDrAmt.IsChangedByDesigner = True
+        Me.txtDrAmt.Location = New System.Drawing.Point(859, 418)
+        Me.txtDrAmt.Name = "txtDrAmt"
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
+        Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
+        Me.txtDrAmt.TabIndex = 6
+        Me.txtDrAmt.Text = "0.00"
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtDrAmt.VfpLike = True
+        '
+        'txtLessDescription
+        '
+        Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtLessDescription.Location = New System.Drawing.Point(243, 518)
+        Me.txtLessDescription.Name = "txtLessDescription"
+        Me.txtLessDescription.Size = New System.Drawing.Size(600, 29)
+        Me.txtLessDescription.StatusBarText.StatusBarText = Nothing
+        Me.txtLessDescription.TabIndex = 11
+        '
+        'txtAddress
+        '
+        Me.txtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtAddress.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtAddress.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtAddress.Location = New System.Drawing.Point(243, 453)
+        Me.txtAddress.Name = "txtAddress"
+        Me.txtAddress.Size = New System.Drawing.Size(311, 29)
+        Me.txtAddress.StatusBarText.StatusBarText = Nothing
+        Me.txtAddress.TabIndex = 7
+        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        '
+        'txtAddDescription
+        '
+        Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtAddDescription.Location = New System.Drawing.Point(243, 486)
+        Me.txtAddDescription.Name = "txtAddDescription"
+        Me.txtAddDescription.Size = New System.Drawing.Size(600, 29)
+        Me.txtAddDescription.StatusBarText.StatusBarText = Nothing
+        Me.txtAddDescription.TabIndex = 9
+        '
+        'txtNarration
+        '
+        Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtNarration.Location = New System.Drawing.Point(243, 549)
+        Me.txtNarration.Name = "txtNarration"
+        Me.txtNarration.Size = New System.Drawing.Size(489, 29)
+        Me.txtNarration.StatusBarText.StatusBarText = Nothing
+        Me.txtNarration.TabIndex = 13
+        '
+        'RecNavigator1
+        '
+        Me.RecNavigator1.AEM_Ref = Me.oAEM1
+        Me.RecNavigator1.ButtonAll.FlatCheckedBackColor = System.Drawing.Color.Empty
+        Me.RecNavigator1.ButtonAll.FlatMouseDownBackColor = System.Drawing.Color.Empty
+        Me.RecNavigator1.ButtonAll.FlatMouseOverBackColor = System.Drawing.Color.Empty
+        Me.RecNavigator1.Location = New System.Drawing.Point(10, 627)
+        Me.RecNavigator1.Name = "RecNavigator1"
+        Me.RecNavigator1.Size = New System.Drawing.Size(308, 30)
+        Me.RecNavigator1.TabIndex = 20
+        Me.RecNavigator1.TableChild.FieldsVirtual = Nothing
+        Me.RecNavigator1.TableParent.FieldsVirtual = Nothing
+        '
+        'btnOpenDetails
+        '
+        Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
+        Me.btnOpenDetails.Corners.All = CType(6, Short)
+        Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
+        Me.btnOpenDetails.Corners.LowerRight = CType(6, Short)
+        Me.btnOpenDetails.Corners.UpperLeft = CType(6, Short)
+        Me.btnOpenDetails.Corners.UpperRight = CType(6, Short)
+        Me.btnOpenDetails.FillColor.FillColor = System.Drawing.Color.Red
+        Me.btnOpenDetails.FillColor.FillColorA = System.Drawing.Color.Gold
+        Me.btnOpenDetails.FillColor.FillColorB = System.Drawing.Color.Yellow
+        Me.btnOpenDetails.FillColor.FillColorC = System.Drawing.Color.OrangeRed
+        Me.btnOpenDetails.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
+        Me.btnOpenDetails.ForeColor = System.Drawing.Color.White
+        Me.btnOpenDetails.Location = New System.Drawing.Point(339, 624)
+        Me.btnOpenDetails.Name = "btnOpenDetails"
+        Me.btnOpenDetails.Size = New System.Drawing.Size(101, 35)
+        Me.btnOpenDetails.TabIndex = 19
+        Me.btnOpenDetails.Text = "&Open Details"
+        Me.btnOpenDetails.TextShadow = System.Drawing.Color.Blue
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.btnExit)
+        Me.Panel1.Controls.Add(Me.btnDelete)
+        Me.Panel1.Controls.Add(Me.btnEdit)
+        Me.Panel1.Controls.Add(Me.btnAdd)
+        Me.Panel1.Controls.Add(Me.btnPrint)
+        Me.Panel1.Controls.Add(Me.btnFind)
+        Me.Panel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Panel1.Location = New System.Drawing.Point(454, 622)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(541, 37)
+        Me.Panel1.TabIndex = 18
+        '
+        'btnExit
+        '
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnExit.Border.Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.ModeOn = True
+        Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
+        Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnExit.ForeColor = System.Drawing.Color.Black
+        Me.btnExit.ImageIndex = 0
+        Me.btnExit.IsClicked = False
+        Me.btnExit.Location = New System.Drawing.Point(452, 2)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(87, 33)
+        Me.btnExit.TabIndex = 5
+        Me.btnExit.Text = "E&xit"
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
+        Me.btnDelete.Border.ModeOn = True
+        Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
+        Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnDelete.ForeColor = System.Drawing.Color.Black
+        Me.btnDelete.ImageIndex = 0
+        Me.btnDelete.IsClicked = False
+        Me.btnDelete.Location = New System.Drawing.Point(362, 2)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(87, 33)
+        Me.btnDelete.TabIndex = 4
+        Me.btnDelete.Text = "De&lete"
+        Me.btnDelete.UseVisualStyleBackColor = True
+        '
+        'btnEdit
+        '
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
+        Me.btnEdit.Border.ModeOn = True
+        Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
+        Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnEdit.ForeColor = System.Drawing.Color.Black
+        Me.btnEdit.ImageIndex = 0
+        Me.btnEdit.IsClicked = False
+        Me.btnEdit.Location = New System.Drawing.Point(272, 2)
+        Me.btnEdit.Name = "btnEdit"
+        Me.btnEdit.Size = New System.Drawing.Size(87, 33)
+        Me.btnEdit.TabIndex = 1
+        Me.btnEdit.Text = "&Edit"
+        Me.btnEdit.UseVisualStyleBackColor = True
+        '
+        'btnAdd
+        '
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
+        Me.btnAdd.Border.ModeOn = True
+        Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
+        Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnAdd.ForeColor = System.Drawing.Color.Black
+        Me.btnAdd.ImageIndex = 0
+        Me.btnAdd.IsClicked = False
+        Me.btnAdd.Location = New System.Drawing.Point(182, 2)
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Size = New System.Drawing.Size(87, 33)
+        Me.btnAdd.TabIndex = 0
+        Me.btnAdd.Text = "&Add"
+        Me.btnAdd.UseVisualStyleBackColor = True
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
+        Me.btnPrint.Border.ModeOn = True
+        Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
+        Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.btnPrint.ForeColor = System.Drawing.Color.Black
+        Me.btnPrint.ImageIndex = 0
+        Me.btnPrint.IsClicked = False
+        Me.btnPrint.Location = New System.Drawing.Point(92, 2)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(87, 33)
+        Me.btnPrint.TabIndex = 3
+        Me.btnPrint.Text = "P&rint"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
+        'btnFind
+        '
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnFind.Border.Color = System.Drawing.Color.DimGray
+        Me.btnFind.Border.ModeOn = True
+        Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
+        Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnFind.ForeColor = System.Drawing.Color.Black
+        Me.btnFind.ImageIndex = 0
+        Me.btnFind.IsClicked = False
+        Me.btnFind.Location = New System.Drawing.Point(2, 2)
+        Me.btnFind.Name = "btnFind"
+        Me.btnFind.Size = New System.Drawing.Size(87, 33)
+        Me.btnFind.TabIndex = 2
+        Me.btnFind.Text = "&Find"
+        Me.btnFind.UseVisualStyleBackColor = True
+        '
+        'cboRoute
+        '
+        Me.cboRoute.DataFillProperty.Sql = Nothing
+        Me.cboRoute.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboRoute.EntryValidity.Required = True
+        Me.cboRoute.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboRoute.IntegralHeight = False
+        Me.cboRoute.IsChangedByDesigner = True
+        Me.cboRoute.Location = New System.Drawing.Point(758, 5)
+        Me.cboRoute.Name = "cboRoute"
+        Me.cboRoute.Size = New System.Drawing.Size(236, 30)
+        Me.cboRoute.TabIndex = 2
+        '
+        'cboCrAc
+        '
+        Me.cboCrAc.DataFillProperty.Sql = Nothing
+        Me.cboCrAc.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboCrAc.EntryValidity.Required = True
+        Me.cboCrAc.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboCrAc.IntegralHeight = False
+        Me.cboCrAc.IsChangedByDesigner = True
+        Me.cboCrAc.Location = New System.Drawing.Point(155, 38)
+        Me.cboCrAc.Name = "cboCrAc"
+        Me.cboCrAc.Size = New System.Drawing.Size(411, 30)
+        Me.cboCrAc.TabIndex = 3
+        '
+        'txtVouNum
+        '
+        Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtVouNum.Location = New System.Drawing.Point(155, 6)
+        Me.txtVouNum.Name = "txtVouNum"
+        Me.txtVouNum.Size = New System.Drawing.Size(185, 29)
+        Me.txtVouNum.StatusBarText.StatusBarText = Nothing
+        Me.txtVouNum.TabIndex = 0
+        '
+        'txtCess
+        '
+        Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCess.EntryNumber.DecimalLength = 2
+        Me.txtCess.EntryValidity.ShowErrorIcon = False
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtCess.Location = New System.Drawing.Point(790, 452)
+        Me.txtCess.Name = "txtCess"
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtCess.Size = New System.Drawing.Size(61, 29)
+        Me.txtCess.StatusBarText.StatusBarText = Nothing
+        Me.txtCess.TabIndex = 105
+        Me.txtCess.Text = "0.00"
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtCess.VfpLike = True
+        '
+        'lblApproval
+        '
+        Me.lblApproval.AutoSize = True
+        Me.lblApproval.BackColor = System.Drawing.Color.Transparent
+        Me.lblApproval.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblApproval.Location = New System.Drawing.Point(145, 425)
+        Me.lblApproval.Name = "lblApproval"
+        Me.lblApproval.Size = New System.Drawing.Size(52, 18)
+        Me.lblApproval.TabIndex = 107
+        Me.lblApproval.Text = "Name"
+        '
+        'lblAddress
+        '
+        Me.lblAddress.AutoSize = True
+        Me.lblAddress.BackColor = System.Drawing.Color.Transparent
+        Me.lblAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblAddress.Location = New System.Drawing.Point(145, 459)
+        Me.lblAddress.Name = "lblAddress"
+        Me.lblAddress.Size = New System.Drawing.Size(69, 18)
+        Me.lblAddress.TabIndex = 107
+        Me.lblAddress.Text = "Address"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(145, 493)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(36, 18)
+        Me.Label7.TabIndex = 107
+        Me.Label7.Text = "Add"
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(145, 525)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(44, 18)
+        Me.Label5.TabIndex = 107
+        Me.Label5.Text = "Less"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.Location = New System.Drawing.Point(145, 556)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(78, 18)
+        Me.Label6.TabIndex = 107
+        Me.Label6.Text = "Narration"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(738, 427)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(112, 18)
+        Me.Label9.TabIndex = 107
+        Me.Label9.Text = "Sales Amount"
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.Location = New System.Drawing.Point(855, 453)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(42, 18)
+        Me.Label10.TabIndex = 107
+        Me.Label10.Text = "GST"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(765, 556)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(85, 18)
+        Me.Label3.TabIndex = 107
+        Me.Label3.Text = "Round Off"
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label8.Location = New System.Drawing.Point(735, 589)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(115, 18)
+        Me.Label8.TabIndex = 107
+        Me.Label8.Text = "Net Sales Amt"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.Location = New System.Drawing.Point(12, 13)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(66, 20)
+        Me.Label12.TabIndex = 107
+        Me.Label12.Text = "Invoice"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(346, 11)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(48, 20)
+        Me.Label2.TabIndex = 107
+        Me.Label2.Text = "Date"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(735, 456)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(49, 20)
+        Me.Label4.TabIndex = 107
+        Me.Label4.Text = "Cess"
+        '
+        'lblVendor
+        '
+        Me.lblVendor.AutoSize = True
+        Me.lblVendor.BackColor = System.Drawing.Color.Transparent
+        Me.lblVendor.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblVendor.ForeColor = System.Drawing.Color.DarkRed
+        Me.lblVendor.Location = New System.Drawing.Point(12, 46)
+        Me.lblVendor.Name = "lblVendor"
+        Me.lblVendor.Size = New System.Drawing.Size(86, 20)
+        Me.lblVendor.TabIndex = 107
+        Me.lblVendor.Text = "Customer"
+        '
+        'lblRoute
+        '
+        Me.lblRoute.AutoSize = True
+        Me.lblRoute.BackColor = System.Drawing.Color.Transparent
+        Me.lblRoute.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblRoute.ForeColor = System.Drawing.Color.DarkRed
+        Me.lblRoute.Location = New System.Drawing.Point(572, 6)
+        Me.lblRoute.Name = "lblRoute"
+        Me.lblRoute.Size = New System.Drawing.Size(152, 20)
+        Me.lblRoute.TabIndex = 107
+        Me.lblRoute.Text = "Route / Salesman"
+        '
+        'lblLedger
+        '
+        Me.lblLedger.AutoSize = True
+        Me.lblLedger.BackColor = System.Drawing.Color.Transparent
+        Me.lblLedger.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLedger.ForeColor = System.Drawing.Color.Blue
+        Me.lblLedger.Location = New System.Drawing.Point(572, 43)
+        Me.lblLedger.Name = "lblLedger"
+        Me.lblLedger.Size = New System.Drawing.Size(135, 20)
+        Me.lblLedger.TabIndex = 107
+        Me.lblLedger.Text = "Ledger Balance"
+        '
+        'PictureBox2
+        '
+        Me.PictureBox2.Image = CType(resources.GetObject("PictureBox2.Image"), System.Drawing.Image)
+        Me.PictureBox2.Location = New System.Drawing.Point(16, 525)
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Size = New System.Drawing.Size(27, 29)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PictureBox2.TabIndex = 108
+        Me.PictureBox2.TabStop = False
+        Me.PictureBox2.Visible = False
+        '
+        'txttcs
+        '
+        Me.txttcs.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txttcs.EntryNumber.DecimalLength = 2
+        Me.txttcs.EntryValidity.ShowErrorIcon = False
+        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txttcs.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txttcs.Location = New System.Drawing.Point(635, 585)
+        Me.txttcs.Name = "txttcs"
+        Me.txttcs.NextKey = HisabSys.eNextByTab.Yes
+        Me.txttcs.Size = New System.Drawing.Size(98, 29)
+        Me.txttcs.StatusBarText.StatusBarText = Nothing
+        Me.txttcs.TabIndex = 110
+        Me.txttcs.Text = "0.00"
+        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txttcs.VfpLike = True
+        '
+        'Label15
+        '
+        Me.Label15.AutoSize = True
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label15.Location = New System.Drawing.Point(584, 588)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(47, 24)
+        Me.Label15.TabIndex = 109
+        Me.Label15.Text = "TCS"
+        '
+        'cboCostCentre
+        '
+        Me.cboCostCentre.DataFillProperty.Sql = Nothing
+        Me.cboCostCentre.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboCostCentre.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboCostCentre.IntegralHeight = False
+        Me.cboCostCentre.Location = New System.Drawing.Point(921, 38)
+        Me.cboCostCentre.Name = "cboCostCentre"
+        Me.cboCostCentre.Size = New System.Drawing.Size(74, 30)
+        Me.cboCostCentre.TabIndex = 4
+        '
+        'lblCostCentre
+        '
+        Me.lblCostCentre.AutoSize = True
+        Me.lblCostCentre.BackColor = System.Drawing.Color.Transparent
+        Me.lblCostCentre.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCostCentre.ForeColor = System.Drawing.Color.DarkRed
+        Me.lblCostCentre.Location = New System.Drawing.Point(810, 43)
+        Me.lblCostCentre.Name = "lblCostCentre"
+        Me.lblCostCentre.Size = New System.Drawing.Size(105, 20)
+        Me.lblCostCentre.TabIndex = 116
+        Me.lblCostCentre.Text = "Cost Centre"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(346, 80)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(98, 20)
+        Me.Label1.TabIndex = 121
+        Me.Label1.Text = "Order Date"
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label13.Location = New System.Drawing.Point(12, 80)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(122, 20)
+        Me.Label13.TabIndex = 122
+        Me.Label13.Text = "BuyerOrderNo"
+        '
+        'DtBuyerOrderDate
+        '
+        Me.DtBuyerOrderDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.DtBuyerOrderDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DtBuyerOrderDate.CenturyBySystem = False
+        Me.DtBuyerOrderDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
+        Me.DtBuyerOrderDate.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.DtBuyerOrderDate.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.DtBuyerOrderDate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DtBuyerOrderDate.Location = New System.Drawing.Point(465, 74)
+        Me.DtBuyerOrderDate.Name = "DtBuyerOrderDate"
+        Me.DtBuyerOrderDate.RequiredValidity.ShowErrorIcon = False
+        Me.DtBuyerOrderDate.Size = New System.Drawing.Size(100, 29)
+        Me.DtBuyerOrderDate.StatusBarText.StatusBarText = Nothing
+        Me.DtBuyerOrderDate.TabIndex = 120
+        Me.DtBuyerOrderDate.Text = "__/__/__"
+        Me.DtBuyerOrderDate.Value = "null"
+        '
+        'TxtBuyerOrderNo
+        '
+        Me.TxtBuyerOrderNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.TxtBuyerOrderNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtBuyerOrderNo.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.TxtBuyerOrderNo.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.TxtBuyerOrderNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtBuyerOrderNo.Location = New System.Drawing.Point(155, 75)
+        Me.TxtBuyerOrderNo.Name = "TxtBuyerOrderNo"
+        Me.TxtBuyerOrderNo.Size = New System.Drawing.Size(185, 29)
+        Me.TxtBuyerOrderNo.StatusBarText.StatusBarText = Nothing
+        Me.TxtBuyerOrderNo.TabIndex = 119
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.Location = New System.Drawing.Point(346, 115)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(116, 20)
+        Me.Label14.TabIndex = 125
+        Me.Label14.Text = "Delivery Date"
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.BackColor = System.Drawing.Color.Transparent
+        Me.Label17.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label17.Location = New System.Drawing.Point(12, 117)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(116, 20)
+        Me.Label17.TabIndex = 126
+        Me.Label17.Text = "Buyer Ref No"
+        '
+        'DtDeliveryDate
+        '
+        Me.DtDeliveryDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.DtDeliveryDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DtDeliveryDate.CenturyBySystem = False
+        Me.DtDeliveryDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
+        Me.DtDeliveryDate.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.DtDeliveryDate.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.DtDeliveryDate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DtDeliveryDate.Location = New System.Drawing.Point(465, 109)
+        Me.DtDeliveryDate.Name = "DtDeliveryDate"
+        Me.DtDeliveryDate.RequiredValidity.ShowErrorIcon = False
+        Me.DtDeliveryDate.Size = New System.Drawing.Size(100, 29)
+        Me.DtDeliveryDate.StatusBarText.StatusBarText = Nothing
+        Me.DtDeliveryDate.TabIndex = 124
+        Me.DtDeliveryDate.Text = "__/__/__"
+        Me.DtDeliveryDate.Value = "null"
+        '
+        'TxtBuyerRefNo
+        '
+        Me.TxtBuyerRefNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.TxtBuyerRefNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtBuyerRefNo.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.TxtBuyerRefNo.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.TxtBuyerRefNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtBuyerRefNo.Location = New System.Drawing.Point(155, 110)
+        Me.TxtBuyerRefNo.Name = "TxtBuyerRefNo"
+        Me.TxtBuyerRefNo.Size = New System.Drawing.Size(185, 29)
+        Me.TxtBuyerRefNo.StatusBarText.StatusBarText = Nothing
+        Me.TxtBuyerRefNo.TabIndex = 123
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label18.Location = New System.Drawing.Point(572, 80)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(99, 20)
+        Me.Label18.TabIndex = 128
+        Me.Label18.Text = "Our Ref No"
+        '
+        'TxtOurRefNo
+        '
+        Me.TxtOurRefNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.TxtOurRefNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtOurRefNo.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.TxtOurRefNo.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.TxtOurRefNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxtOurRefNo.Location = New System.Drawing.Point(693, 73)
+        Me.TxtOurRefNo.Name = "TxtOurRefNo"
+        Me.TxtOurRefNo.Size = New System.Drawing.Size(185, 29)
+        Me.TxtOurRefNo.StatusBarText.StatusBarText = Nothing
+        Me.TxtOurRefNo.TabIndex = 127
+        '
+        'Label19
+        '
+        Me.Label19.AutoSize = True
+        Me.Label19.BackColor = System.Drawing.Color.Transparent
+        Me.Label19.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label19.ForeColor = System.Drawing.Color.DarkRed
+        Me.Label19.Location = New System.Drawing.Point(571, 115)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(105, 20)
+        Me.Label19.TabIndex = 130
+        Me.Label19.Text = "ApprovedBy"
+        '
+        'CboApprovedBy
+        '
+        Me.CboApprovedBy.DataFillProperty.Sql = Nothing
+        Me.CboApprovedBy.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.CboApprovedBy.EntryValidity.Required = True
+        Me.CboApprovedBy.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.CboApprovedBy.IntegralHeight = False
+        Me.CboApprovedBy.IsChangedByDesigner = True
+        Me.CboApprovedBy.Location = New System.Drawing.Point(693, 108)
+        Me.CboApprovedBy.Name = "CboApprovedBy"
+        Me.CboApprovedBy.Size = New System.Drawing.Size(185, 30)
+        Me.CboApprovedBy.TabIndex = 129
+        '
+        'DtApprovedDate
+        '
+        Me.DtApprovedDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.DtApprovedDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DtApprovedDate.CenturyBySystem = False
+        Me.DtApprovedDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
+        Me.DtApprovedDate.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.DtApprovedDate.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.DtApprovedDate.EntryValidity.ShowErrorIcon = False
+        Me.DtApprovedDate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DtApprovedDate.Location = New System.Drawing.Point(893, 108)
+        Me.DtApprovedDate.Name = "DtApprovedDate"
+        Me.DtApprovedDate.RequiredValidity.ShowErrorIcon = False
+        Me.DtApprovedDate.Size = New System.Drawing.Size(100, 29)
+        Me.DtApprovedDate.StatusBarText.StatusBarText = Nothing
+        Me.DtApprovedDate.TabIndex = 131
+        Me.DtApprovedDate.Text = "__/__/__"
+        Me.DtApprovedDate.Value = "null"
+        '
+        'frmSalesOrder
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Border.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.Border.InnerBorderCorners.All = CType(0, Short)
+        Me.Border.InnerBorderCorners.LowerLeft = CType(0, Short)
+        Me.Border.InnerBorderCorners.LowerRight = CType(0, Short)
+        Me.Border.InnerBorderCorners.UpperLeft = CType(0, Short)
+        Me.Border.InnerBorderCorners.UpperRight = CType(0, Short)
+        Me.Border.InnerBorderSizeAdjust = New System.Drawing.Size(0, 0)
+        Me.Border.InnerFillColor.FillColor = System.Drawing.Color.Empty
+        Me.CancelButton = Me.btnExit
+        Me.ClientSize = New System.Drawing.Size(1002, 663)
+        Me.Controls.Add(Me.DtApprovedDate)
+        Me.Controls.Add(Me.Label19)
+        Me.Controls.Add(Me.CboApprovedBy)
+        Me.Controls.Add(Me.Label18)
+        Me.Controls.Add(Me.TxtOurRefNo)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.DtDeliveryDate)
+        Me.Controls.Add(Me.TxtBuyerRefNo)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.DtBuyerOrderDate)
+        Me.Controls.Add(Me.TxtBuyerOrderNo)
+        Me.Controls.Add(Me.lblCostCentre)
+        Me.Controls.Add(Me.cboCostCentre)
+        Me.Controls.Add(Me.txttcs)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.PictureBox2)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.lblAddress)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.lblLedger)
+        Me.Controls.Add(Me.lblRoute)
+        Me.Controls.Add(Me.lblVendor)
+        Me.Controls.Add(Me.Label12)
+        Me.Controls.Add(Me.lblApproval)
+        Me.Controls.Add(Me.txtCess)
+        Me.Controls.Add(Me.dtJournalDt)
+        Me.Controls.Add(Me.cboRoute)
+        Me.Controls.Add(Me.cboCrAc)
+        Me.Controls.Add(Me.txtVouNum)
+        Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.txtVAT)
+        Me.Controls.Add(Me.txtAddAmt)
+        Me.Controls.Add(Me.txtLessAmt)
+        Me.Controls.Add(Me.txtRoundOffAmt)
+        Me.Controls.Add(Me.txtGrossSales)
+        Me.Controls.Add(Me.txtDrAmt)
+        Me.Controls.Add(Me.txtName)
+        Me.Controls.Add(Me.txtLessDescription)
+        Me.Controls.Add(Me.txtAddress)
+        Me.Controls.Add(Me.txtAddDescription)
+        Me.Controls.Add(Me.txtNarration)
+        Me.Controls.Add(Me.RecNavigator1)
+        Me.Controls.Add(Me.btnOpenDetails)
+        Me.Controls.Add(Me.Panel1)
+        Me.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manual
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmSalesOrder"
+        Me.Opacity = 1.0R
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Sales Order"
+        Me.ThemeCustom.FillColor = System.Drawing.Color.Empty
+        Me.Controls.SetChildIndex(Me.Panel1, 0)
+        Me.Controls.SetChildIndex(Me.btnOpenDetails, 0)
+        Me.Controls.SetChildIndex(Me.RecNavigator1, 0)
+        Me.Controls.SetChildIndex(Me.txtNarration, 0)
+        Me.Controls.SetChildIndex(Me.txtAddDescription, 0)
+        Me.Controls.SetChildIndex(Me.txtAddress, 0)
+        Me.Controls.SetChildIndex(Me.txtLessDescription, 0)
+        Me.Controls.SetChildIndex(Me.txtName, 0)
+        Me.Controls.SetChildIndex(Me.txtDrAmt, 0)
+        Me.Controls.SetChildIndex(Me.txtGrossSales, 0)
+        Me.Controls.SetChildIndex(Me.txtRoundOffAmt, 0)
+        Me.Controls.SetChildIndex(Me.txtLessAmt, 0)
+        Me.Controls.SetChildIndex(Me.txtAddAmt, 0)
+        Me.Controls.SetChildIndex(Me.txtVAT, 0)
+        Me.Controls.SetChildIndex(Me.Panel3, 0)
+        Me.Controls.SetChildIndex(Me.DataGridView1, 0)
+        Me.Controls.SetChildIndex(Me.txtVouNum, 0)
+        Me.Controls.SetChildIndex(Me.cboCrAc, 0)
+        Me.Controls.SetChildIndex(Me.cboRoute, 0)
+        Me.Controls.SetChildIndex(Me.dtJournalDt, 0)
+        Me.Controls.SetChildIndex(Me.txtCess, 0)
+        Me.Controls.SetChildIndex(Me.lblApproval, 0)
+        Me.Controls.SetChildIndex(Me.Label12, 0)
+        Me.Controls.SetChildIndex(Me.lblVendor, 0)
+        Me.Controls.SetChildIndex(Me.lblRoute, 0)
+        Me.Controls.SetChildIndex(Me.lblLedger, 0)
+        Me.Controls.SetChildIndex(Me.Label2, 0)
+        Me.Controls.SetChildIndex(Me.Label4, 0)
+        Me.Controls.SetChildIndex(Me.Label9, 0)
+        Me.Controls.SetChildIndex(Me.Label10, 0)
+        Me.Controls.SetChildIndex(Me.Label3, 0)
+        Me.Controls.SetChildIndex(Me.Label8, 0)
+        Me.Controls.SetChildIndex(Me.lblAddress, 0)
+        Me.Controls.SetChildIndex(Me.Label7, 0)
+        Me.Controls.SetChildIndex(Me.Label5, 0)
+        Me.Controls.SetChildIndex(Me.Label6, 0)
+        Me.Controls.SetChildIndex(Me.PictureBox2, 0)
+        Me.Controls.SetChildIndex(Me.Label15, 0)
+        Me.Controls.SetChildIndex(Me.txttcs, 0)
+        Me.Controls.SetChildIndex(Me.cboCostCentre, 0)
+        Me.Controls.SetChildIndex(Me.lblCostCentre, 0)
+        Me.Controls.SetChildIndex(Me.TxtBuyerOrderNo, 0)
+        Me.Controls.SetChildIndex(Me.DtBuyerOrderDate, 0)
+        Me.Controls.SetChildIndex(Me.Label13, 0)
+        Me.Controls.SetChildIndex(Me.Label1, 0)
+        Me.Controls.SetChildIndex(Me.TxtBuyerRefNo, 0)
+        Me.Controls.SetChildIndex(Me.DtDeliveryDate, 0)
+        Me.Controls.SetChildIndex(Me.Label17, 0)
+        Me.Controls.SetChildIndex(Me.Label14, 0)
+        Me.Controls.SetChildIndex(Me.TxtOurRefNo, 0)
+        Me.Controls.SetChildIndex(Me.Label18, 0)
+        Me.Controls.SetChildIndex(Me.CboApprovedBy, 0)
+        Me.Controls.SetChildIndex(Me.Label19, 0)
+        Me.Controls.SetChildIndex(Me.DtApprovedDate, 0)
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace HisabSys
+Partial Public Class oLIB
+
+
+End Class
+End Namespace

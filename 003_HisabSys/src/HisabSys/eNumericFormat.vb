@@ -1,0 +1,11 @@
+Namespace HisabSys
+''' <summary>
+''' General is 0, the value of an unset field. Currency is 3.
+''' </summary>
+Public Enum eNumericFormat
+    General
+    Numeric
+    CommaFormat
+    Currency
+End Enum
+End Namespace

@@ -1,0 +1,77 @@
+Namespace HisabSys
+Partial Class frmConfig
+    Inherits oFormBase
+
+    Friend WithEvents Label1 As Controls.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As Controls.Label
+    Friend WithEvents Label3 As Controls.Label
+    Friend WithEvents btnFolder As Controls.xButton
+    Friend WithEvents btnReset1 As Controls.CButton
+    Friend WithEvents btnRemove As Controls.CButton
+    Friend WithEvents TbControl1 As Controls.TbControl
+    Friend WithEvents tabPgSystemData As System.Windows.Forms.TabPage
+    Friend WithEvents grpBackcolor1 As Controls.GrpBox
+    Friend WithEvents lblFillColorC As Controls.Label
+    Friend WithEvents lblFillColorB As Controls.Label
+    Friend WithEvents lblFillColorA As Controls.Label
+    Friend WithEvents lblFillColor As Controls.Label
+    Friend WithEvents lblNoColor As Controls.Label
+    Friend WithEvents grpWallpaper1 As Controls.GrpBox
+    Friend WithEvents LabelSp1 As Controls.LabelSp
+    Friend WithEvents LabelSp3 As Controls.LabelSp
+    Friend WithEvents LabelSp5 As Controls.LabelSp
+    Friend WithEvents LabelSp7 As Controls.LabelSp
+    Friend WithEvents LabelSp11 As Controls.LabelSp
+    Friend WithEvents LabelSp9 As Controls.LabelSp
+    Friend WithEvents LabelSp12 As Controls.LabelSp
+    Friend WithEvents LabelSp21 As Controls.LabelSp
+    Friend WithEvents LabelSp22 As Controls.LabelSp
+    Friend WithEvents LabelSp30 As Controls.LabelSp
+    Friend WithEvents LabelSp32 As Controls.LabelSp
+    Friend WithEvents LabelSp34 As Controls.LabelSp
+    Friend WithEvents LabelSp46 As Controls.LabelSp
+    Friend WithEvents LabelSp48 As Controls.LabelSp
+    Friend WithEvents TabConfig As System.Windows.Forms.TabPage
+    Friend WithEvents LabelSp57 As Controls.LabelSp
+    Friend WithEvents LabelSp65 As Controls.LabelSp
+    Friend WithEvents LabelSp67 As Controls.LabelSp
+    Friend WithEvents LabelSp121 As Controls.LabelSp
+    Friend WithEvents LabelSp120 As Controls.LabelSp
+    Friend WithEvents LabelSp119 As Controls.LabelSp
+    Friend WithEvents LabelSp118 As Controls.LabelSp
+    Friend WithEvents LabelSp125 As Controls.LabelSp
+    Friend WithEvents LabelSp123 As Controls.LabelSp
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents GuiWallPaper2 As GuiWallPaper
+    Friend WithEvents TxtBoxHint2 As Controls.TxtBoxHint
+    Friend WithEvents TxtBoxHint1 As Controls.TxtBoxHint
+    Friend WithEvents Cbo2 As Controls.Cbo
+    Friend WithEvents TxtBoxDt1 As Controls.TxtBoxDt
+    Friend WithEvents TxtBoxHint3 As Controls.TxtBoxHint
+    Friend WithEvents LabelSp2 As Controls.LabelSp
+    Friend WithEvents TxtBoxHint5 As Controls.TxtBoxHint
+    Friend WithEvents TxtBoxHint4 As Controls.TxtBoxHint
+    Friend WithEvents TxtBoxNum1 As Controls.TxtBoxNum
+    Friend WithEvents LabelSp4 As Controls.LabelSp
+    Friend WithEvents LabelSp102 As Controls.LabelSp
+    Friend WithEvents SupportLogin As Controls.ChkBox
+    Friend WithEvents SupportCompanyOpen As Controls.ChkBox
+    Friend WithEvents Cbo4 As Controls.Cbo
+    Friend WithEvents Cbo3 As Controls.Cbo
+    Friend WithEvents Cbo5 As Controls.Cbo
+    Friend WithEvents LabelSp10 As Controls.LabelSp
+    Friend WithEvents LabelSp8 As Controls.LabelSp
+    Friend WithEvents TxtBox5 As Controls.TxtBox
+    Friend WithEvents btnCode As Controls.CButton
+    Friend WithEvents TxtBoxHint6 As Controls.TxtBoxHint
+    Friend WithEvents LabelSp13 As Controls.LabelSp
+    Friend WithEvents LabelSp14 As Controls.LabelSp
+    Friend WithEvents PwdEye1 As Controls.PwdEye
+    Friend WithEvents LabelSp15 As Controls.LabelSp
+    Friend WithEvents TxtBoxHint7 As Controls.TxtBoxHint
+    Friend WithEvents LabelSp17 As Controls.LabelSp
+    Friend WithEvents Cbo6 As Controls.Cbo
+    Friend WithEvents LabelSp16 As Controls.LabelSp
+End Class
+End Namespace

@@ -1,0 +1,71 @@
+Namespace HisabSys
+Partial Class frmDosReport
+    Inherits HisabSys.oFormBase
+
+    Friend WithEvents Label1 As Controls.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As Controls.Label
+    Friend WithEvents Label3 As Controls.Label
+    Friend WithEvents TbControl1 As Controls.TbControl
+    Friend WithEvents TabConfig As System.Windows.Forms.TabPage
+    Friend WithEvents LabelSp57 As Controls.LabelSp
+    Friend WithEvents LabelSp65 As Controls.LabelSp
+    Friend WithEvents LabelSp67 As Controls.LabelSp
+    Friend WithEvents SkipPage1 As Controls.ChkBox
+    Friend WithEvents LineNoShow As Controls.ChkBox
+    Friend WithEvents AutoPgNo As Controls.ChkBox
+    Friend WithEvents TxtBox1 As Controls.TxtBox
+    Friend WithEvents btnCode2 As Controls.CButton
+    Friend WithEvents TxtBoxHint9 As Controls.TxtBoxHint
+    Friend WithEvents Cbo1 As Controls.Cbo
+    Friend WithEvents LabelSp23 As Controls.LabelSp
+    Friend WithEvents chkFunction As Controls.ChkBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents LabelSp24 As Controls.LabelSp
+    Friend WithEvents LabelSp26 As Controls.LabelSp
+    Friend WithEvents LabelSp27 As Controls.LabelSp
+    Friend WithEvents LabelSp25 As Controls.LabelSp
+    Friend WithEvents TxtBoxNum5 As Controls.TxtBoxNum
+    Friend WithEvents TxtBoxNum4 As Controls.TxtBoxNum
+    Friend WithEvents TxtBoxNum3 As Controls.TxtBoxNum
+    Friend WithEvents TxtBoxNum2 As Controls.TxtBoxNum
+    Friend WithEvents LabelSp28 As Controls.LabelSp
+    Friend WithEvents TxtBox2 As Controls.TxtBox
+    Friend WithEvents LabelSp29 As Controls.LabelSp
+    Friend WithEvents Landscape As Controls.ChkBox
+    Friend WithEvents ClosePreviewAfterPrint As Controls.ChkBox
+    Friend WithEvents PreviewTextMode As Controls.ChkBox
+    Friend WithEvents PreviewMarginBounds As Controls.ChkBox
+    Friend WithEvents PageBreakShow As Controls.ChkBox
+    Friend WithEvents LabelSp31 As Controls.LabelSp
+    Friend WithEvents txtNumCols As Controls.TxtBoxNum
+    Friend WithEvents LabelSp35 As Controls.LabelSp
+    Friend WithEvents btnAddTitleBar1 As System.Windows.Forms.Button
+    Friend WithEvents LabelSp33 As Controls.LabelSp
+    Friend WithEvents DataGridView1 As Controls.DataGridView
+    Friend WithEvents btnAddTitleBar2 As System.Windows.Forms.Button
+    Friend WithEvents btnPgResetZero As System.Windows.Forms.Button
+    Friend WithEvents btnPgReset As System.Windows.Forms.Button
+    Friend WithEvents SetMargins As Controls.ChkBox
+    Friend WithEvents btnDrawALine As System.Windows.Forms.Button
+    Friend WithEvents btnClip As Controls.xButton
+    Friend WithEvents RadioButton1 As Controls.RadioButton
+    Friend WithEvents RadioButton2 As Controls.RadioButton
+    Friend WithEvents btnBlankline As System.Windows.Forms.Button
+    Friend WithEvents LabelSp6 As Controls.LabelSp
+    Friend WithEvents btnBlankline_2 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton4 As Controls.RadioButton
+    Friend WithEvents RadioButton3 As Controls.RadioButton
+    Friend WithEvents btnAddSumryBar2 As System.Windows.Forms.Button
+    Friend WithEvents DataGridView2 As Controls.DataGridView
+    Friend WithEvents txtNumCols_2 As Controls.TxtBoxNum
+    Friend WithEvents LabelSp20 As Controls.LabelSp
+    Friend WithEvents btnAddSumryBar1 As System.Windows.Forms.Button
+    Friend WithEvents btnAddTitleBar2BS As System.Windows.Forms.Button
+    Friend WithEvents Cbo2 As Controls.Cbo
+    Friend WithEvents LabelSp1 As Controls.LabelSp
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn1 As System.Windows.Forms.DataGridViewComboBoxColumn
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace HisabSys
+Partial Class frmPERIOD_MY
+
+End Class
+End Namespace

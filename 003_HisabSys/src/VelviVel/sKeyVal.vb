@@ -1,0 +1,32 @@
+Imports System.ComponentModel
+
+Namespace VelviVel
+''' <summary>
+''' The constructor leaves e as Nothing, so callers assign it before use.
+''' </summary>
+Public Structure sKeyValInt
+
+    Public nKeyValue As Integer
+    Public e As CancelEventArgs
+
+    Public Sub New(ByVal nKeyVal As Integer)
+        nKeyValue = nKeyVal
+    End Sub
+
+End Structure
+
+Public Structure sKeyValStr
+
+    Public cKeyValue As String
+    Public e As CancelEventArgs
+
+    Public Sub New(ByVal cKeyVal As String)
+
+        ' A Nothing key throws at ToString here.
+        cKeyVal = IIf(cKeyVal.ToString.Length > 0, cKeyVal, "")
+        cKeyValue = cKeyVal
+    End Sub
+
+End Structure
+
+End Namespace
