@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports CrystalDecisions.CrystalReports.Engine
 
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Typed wrapper over the embedded ApprovalSlip.rpt. The properties below reach sections and
 ''' parameters by position, so they stay correct only while the .rpt keeps the same order.

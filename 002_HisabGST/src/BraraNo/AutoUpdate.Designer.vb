@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class AutoUpdate
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,16 +25,16 @@ Partial Class AutoUpdate
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AutoUpdate))
-        Me.btnUpdate = New SoldalixSys.Controls.CButton()
+        Me.btnUpdate = New HisabSys.Controls.CButton()
         Me.SuspendLayout()
         '
         'btnUpdate
         '
-        Me.btnUpdate.Border.BorderStyle = SoldalixSys.eBorderStyle.Solid
-        DirectCast(Me.btnUpdate.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnUpdate.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        DirectCast(Me.btnUpdate.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnUpdate.Border.ModeOn = True
         Me.btnUpdate.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnUpdate.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnUpdate.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnUpdate.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnUpdate.ForeColor = System.Drawing.Color.White
         Me.btnUpdate.ImageIndex = 0
@@ -61,12 +61,12 @@ Partial Class AutoUpdate
         Me.ClientSize = New System.Drawing.Size(284, 131)
         Me.Controls.Add(Me.btnUpdate)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.MoveBorderlessForm = False
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.Manually
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.MoveBorderlessForm = False
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manually
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "AutoUpdate"
         Me.Opacity = 1.0R
@@ -78,6 +78,6 @@ Partial Class AutoUpdate
 
     End Sub
 
-    Friend WithEvents btnUpdate As SoldalixSys.Controls.CButton
+    Friend WithEvents btnUpdate As HisabSys.Controls.CButton
 End Class
 End Namespace

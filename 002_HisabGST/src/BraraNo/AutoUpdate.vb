@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 Public Class AutoUpdate
 
     Public CommandLine As String = ""
@@ -17,7 +17,7 @@ Public Class AutoUpdate
                 Thread1.Abort()
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Thread1 As Threading.Thread
@@ -50,10 +50,10 @@ Public Class AutoUpdate
                     My.Computer.FileSystem.CopyFile(Application.StartupPath & "\updates\downloaded\SoldalixEBA.exe", Application.StartupPath & "\SoldalixEBA.exe", True)
 
                 End If
-                If FileCompare(Application.StartupPath & "\Data\soldalix.bak", Application.StartupPath & "\updates\downloaded\soldalix.bak") Then
+                If FileCompare(Application.StartupPath & "\Data\hisab.bak", Application.StartupPath & "\updates\downloaded\hisab.bak") Then
                 Else
-                    My.Computer.FileSystem.CopyFile(Application.StartupPath & "\Data\soldalix.bak", Application.StartupPath & "\updates\running\soldalix.bak", True)
-                    My.Computer.FileSystem.CopyFile(Application.StartupPath & "\updates\downloaded\soldalix.bak", Application.StartupPath & "\Data\soldalix.bak", True)
+                    My.Computer.FileSystem.CopyFile(Application.StartupPath & "\Data\hisab.bak", Application.StartupPath & "\updates\running\hisab.bak", True)
+                    My.Computer.FileSystem.CopyFile(Application.StartupPath & "\updates\downloaded\hisab.bak", Application.StartupPath & "\Data\hisab.bak", True)
                 End If
                 Status = True
             Catch ex As Exception
@@ -62,7 +62,7 @@ Public Class AutoUpdate
             End Try
             Return Status
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Function
 
@@ -73,7 +73,7 @@ Public Class AutoUpdate
             frmWait.ShowDialog()
             frmWait.Dispose()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub Download_files()
@@ -85,12 +85,12 @@ Public Class AutoUpdate
             End If
             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\updates\downloaded")
 
-            client.DownloadFile(updateWebSite & "soldalix.zip", Application.StartupPath & "\updates\downloaded\soldalix.zip")
+            client.DownloadFile(updateWebSite & "hisab.zip", Application.StartupPath & "\updates\downloaded\hisab.zip")
             client.DownloadFile(updateWebSite & "SoldalixEBA.zip", Application.StartupPath & "\updates\downloaded\SoldalixEBA.zip")
             client.DownloadFile(updateWebSite & "Reports.zip", Application.StartupPath & "\updates\downloaded\Reports.zip")
             client.Dispose()
 
-            System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath & "\updates\downloaded\soldalix.zip", Application.StartupPath & "\updates\downloaded")
+            System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath & "\updates\downloaded\hisab.zip", Application.StartupPath & "\updates\downloaded")
             System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath & "\updates\downloaded\SoldalixEBA.zip", Application.StartupPath & "\updates\downloaded")
             System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath & "\updates\downloaded\Reports.zip", Application.StartupPath & "\updates\downloaded")
             MessageBox.Show("Download Completed Succesfully")
@@ -133,7 +133,7 @@ Public Class AutoUpdate
             ' the same.
             Return ((byte1 - byte2) = 0)
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Function
@@ -145,7 +145,7 @@ Public Class AutoUpdate
                 Dim latestversion As String = rClient.DownloadString("http://www.updates-server.example/updates/latestVersion.txt")
                 Dim presentVersion As String = System.Reflection.Assembly.GetEntryAssembly.GetName.Name
                 MessageBox.Show(presentVersion)
-                Dim presentversion_new As String = System.IO.File.ReadAllText(SoldalixSys.SystemData.Master.SoldalixHome + "latestVersion.txt")
+                Dim presentversion_new As String = System.IO.File.ReadAllText(HisabSys.SystemData.Master.HisabHome + "latestVersion.txt")
                 If latestversion <> presentversion_new Then
                     For Each item1 As Process In Process.GetProcesses()
                         If item1.ProcessName = "your program's process name" Then
@@ -158,7 +158,7 @@ Public Class AutoUpdate
                 System.Threading.Thread.Sleep(300000)
             End While
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -3,7 +3,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' The toolbox icon comes from the "report.bmp" resource in the assembly that defines
 ''' ExportOptions, so no bitmap file has to ship with this program.

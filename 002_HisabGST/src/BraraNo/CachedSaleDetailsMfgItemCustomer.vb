@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Cache wrapper for the SaleDetailsMfgItemCustomer report. Every property setter below discards
 ''' the value assigned to it.

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 
 ''' <summary>
 ''' Cache wrapper for the SaleMfgCustDate report. All three property setters ignore what is

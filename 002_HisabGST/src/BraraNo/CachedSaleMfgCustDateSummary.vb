@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Cache wrapper for the SaleMfgCustDateSummary report. The property setters below discard any
 ''' value assigned.

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 
 ''' <summary>
 ''' Cache wrapper for the SaleMfgParticularCustomer report. The setters of the properties below keep

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 
 ''' <summary>
 ''' Cache wrapper for the SalesJute report. Values assigned to its properties are discarded.

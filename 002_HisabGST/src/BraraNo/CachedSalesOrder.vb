@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 
 ''' <summary>
 ''' Cache wrapper for the SalesOrder report. Its property setters keep no value.

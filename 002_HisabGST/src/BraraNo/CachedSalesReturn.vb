@@ -5,7 +5,7 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.CrystalReports.Engine
 
-Namespace BraraNo
+Namespace HisabGST
 
 ''' <summary>
 ''' Cache wrapper for SalesReturn. The toolbox icon is report.bmp, looked up in the assembly that

@@ -6,7 +6,7 @@ Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.CrystalReports.Engine
 
 
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Cache wrapper for ServiceBill17. The toolbox icon is report.bmp, looked up in the assembly that
 ''' holds ExportOptions.

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CustomerGSTN
     Inherits System.Windows.Forms.Form
@@ -27,26 +27,26 @@ Partial Class CustomerGSTN
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel9 As SoldalixSys.ZENVAREX.ToExcel = New SoldalixSys.ZENVAREX.ToExcel()
-        Dim DGVPrinter10 As SoldalixSys.DGVPrinterHelper.DGVPrinter = New SoldalixSys.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel9 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter10 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat10 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat11 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat12 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat13 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Me.CButton1 = New SoldalixSys.Controls.CButton()
-        Me.CButton3 = New SoldalixSys.Controls.CButton()
-        Me.dgvPurchaseOrder = New SoldalixSys.Controls.DataGridView()
+        Me.CButton1 = New HisabSys.Controls.CButton()
+        Me.CButton3 = New HisabSys.Controls.CButton()
+        Me.dgvPurchaseOrder = New HisabSys.Controls.DataGridView()
         CType(Me.dgvPurchaseOrder, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = CType(1, SoldalixSys.eBorderStyle)
-        CType(Me.CButton1.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.CButton1.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        CType(Me.CButton1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = CType(1, SoldalixSys.eFillType)
+        Me.CButton1.FillColor.FillType = CType(1, HisabSys.eFillType)
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -60,11 +60,11 @@ Partial Class CustomerGSTN
         '
         'CButton3
         '
-        Me.CButton3.Border.BorderStyle = CType(1, SoldalixSys.eBorderStyle)
-        CType(Me.CButton3.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.CButton3.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        CType(Me.CButton3.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.CButton3.Border.ModeOn = True
         Me.CButton3.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton3.FillColor.FillType = CType(1, SoldalixSys.eFillType)
+        Me.CButton3.FillColor.FillType = CType(1, HisabSys.eFillType)
         Me.CButton3.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton3.ForeColor = System.Drawing.Color.White
         Me.CButton3.ImageIndex = 0
@@ -83,7 +83,7 @@ Partial Class CustomerGSTN
         Me.dgvPurchaseOrder.AlternateForeColor = System.Drawing.Color.Empty
         Me.dgvPurchaseOrder.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle4
         Me.dgvPurchaseOrder.BorderStyle = System.Windows.Forms.BorderStyle.None
-        CType(Me.dgvPurchaseOrder.ColHeades.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.dgvPurchaseOrder.ColHeades.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.dgvPurchaseOrder.ColImagesArray = Nothing
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Control
@@ -114,7 +114,7 @@ Partial Class CustomerGSTN
         Me.dgvPurchaseOrder.Name = "dgvPurchaseOrder"
         DGVPrinter10.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter10.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter10.ColumnWidth = SoldalixSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataCellsSize
+        DGVPrinter10.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataCellsSize
         DGVPrinter10.DocName = Nothing
         DGVPrinter10.Footer = Nothing
         DGVPrinter10.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -158,8 +158,8 @@ Partial Class CustomerGSTN
         DGVPrinter10.PorportionalColumns = False
         DGVPrinter10.PreviewDialog = Nothing
         DGVPrinter10.PreviewDialogIcon = Nothing
-        DGVPrinter10.PreviewPages = SoldalixSys.ePreviewPages.All
-        DGVPrinter10.PreviewZoom = SoldalixSys.ePreviewZoom.ActualSize
+        DGVPrinter10.PreviewPages = HisabSys.ePreviewPages.All
+        DGVPrinter10.PreviewZoom = HisabSys.ePreviewZoom.ActualSize
         DGVPrinter10.PrintColumnHeaders = Nothing
         DGVPrinter10.PrinterName = Nothing
         DGVPrinter10.PrintFooter = True
@@ -170,7 +170,7 @@ Partial Class CustomerGSTN
         DGVPrinter10.PrintSummary = False
         DGVPrinter10.RowHeaderCellDefaultText = vbTab
         DGVPrinter10.RowHeaderCellStyle = Nothing
-        DGVPrinter10.RowHeight = SoldalixSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataCellsHeight
+        DGVPrinter10.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataCellsHeight
         DGVPrinter10.ShowTotalPageNumber = False
         DGVPrinter10.SkipColumns = ""
         DGVPrinter10.SubTitle = Nothing
@@ -188,7 +188,7 @@ Partial Class CustomerGSTN
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter10.SubTitleSpacing = 0!
         DGVPrinter10.SummryPanel = Nothing
-        DGVPrinter10.TableAlignment = SoldalixSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter10.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
         DGVPrinter10.Title = Nothing
         DGVPrinter10.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter10.TitleColor = System.Drawing.Color.Black
@@ -237,8 +237,8 @@ Partial Class CustomerGSTN
 
     End Sub
 
-    Friend WithEvents CButton1 As SoldalixSys.Controls.CButton
-    Friend WithEvents CButton3 As SoldalixSys.Controls.CButton
-    Friend WithEvents dgvPurchaseOrder As SoldalixSys.Controls.DataGridView
+    Friend WithEvents CButton1 As HisabSys.Controls.CButton
+    Friend WithEvents CButton3 As HisabSys.Controls.CButton
+    Friend WithEvents dgvPurchaseOrder As HisabSys.Controls.DataGridView
 End Class
 End Namespace

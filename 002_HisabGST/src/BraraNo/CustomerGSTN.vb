@@ -1,6 +1,6 @@
-Imports SoldalixSys
+Imports HisabSys
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class CustomerGSTN
     Dim obs As New BindingSource
     Dim isShown As Boolean = False
@@ -88,7 +88,7 @@ WHERE                                               (dbo.acclist.PrimaryLavelID 
 
         Catch ex As Exception
             ' An error ends the loop, and rows checked before it keep their marks.
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

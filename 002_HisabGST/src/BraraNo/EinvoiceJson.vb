@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Root of the e-invoice document; each section is a class of its own below.
 ''' </summary>

@@ -1,12 +1,12 @@
-Imports SoldalixSys
-Imports BraraNoEs
-Imports BraraNoEs.GstES
+Imports HisabSys
+Imports HisabGstES
+Imports HisabGstES.GstES
 Imports Newtonsoft.Json
-Imports SoldalixSAP.Sap.SapModel
+Imports HisabSAP.Sap.SapModel
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecBarcode
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
 #Disable Warning IDE1006 ' Naming Styles
     ''' <summary>
@@ -14,50 +14,50 @@ Partial Public Class GaldatecBarcode
     ''' Handles clauses. Assigning a different control instance to a field moves those handlers onto
     ''' the new instance.
     ''' </summary>
-    Friend WithEvents txtIDiscPer As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents dtExpDt As SoldalixSys.Controls.TxtBoxMYr
+    Friend WithEvents dtExpDt As HisabSys.Controls.TxtBoxMYr
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txtFree As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtFree As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txtQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtMrpAll As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents txtBillRate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
     Friend WithEvents lblBillRate As System.Windows.Forms.Label
     Friend WithEvents Label30 As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents lblUnit As SoldalixSys.Controls.LabelSp
+    Friend WithEvents lblUnit As HisabSys.Controls.LabelSp
     Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents txtBatch As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
+    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
     ''' <summary>
     ''' The add/edit mode controller is also WithEvents, so its events reach Handles clauses on this
     ''' form only while this same instance stays assigned.
     ''' </summary>
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents txtCessAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents txtCessAmt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents txtNccdAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtNccdAmt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txtNccdPercent As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtNccdPercent As HisabSys.Controls.TxtBoxNum
     Friend WithEvents lblTaxSuff As System.Windows.Forms.Label
-    Friend WithEvents txtTaxSuff As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtTaxSuff As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents txtCessPercent As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtCessPercent As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label37 As System.Windows.Forms.Label
-    Friend WithEvents txtTotPrate As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents btnFillItems As SoldalixSys.Controls.CButton
-    Friend WithEvents lblBin As SoldalixSys.Controls.LabelSp
+    Friend WithEvents txtTotPrate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents btnFillItems As HisabSys.Controls.CButton
+    Friend WithEvents lblBin As HisabSys.Controls.LabelSp
     Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents TxtNetPurchaseRate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents TxtNetPurchaseRate As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label39 As System.Windows.Forms.Label
     Friend WithEvents Label40 As System.Windows.Forms.Label
-    Friend WithEvents txtAddlCessAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddlCessRt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label41 As Label
-    Friend WithEvents txtBarcode As SoldalixSys.Controls.TxtBox
+    Friend WithEvents txtBarcode As HisabSys.Controls.TxtBox
 #Enable Warning IDE1006 ' Naming Styles
 
     ''' <summary>

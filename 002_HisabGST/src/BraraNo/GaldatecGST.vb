@@ -1,9 +1,9 @@
-Imports SoldalixSys
-Imports BraraNoES
+Imports HisabSys
+Imports HisabGstES
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

@@ -1,60 +1,60 @@
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
+Imports HisabSys
+Imports HisabSys.DataMaster
 
-Imports BraraNo.Calculation
+Imports HisabGST.Calculation
 
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.Utils
 
-Imports SoldalixSys.AEM.RecTrack
-Imports SoldalixSys.GridChkBox
-Imports SoldalixSys.Controls.DataGridView
-Imports SoldalixSAP.Method2
+Imports HisabSys.AEM.RecTrack
+Imports HisabSys.GridChkBox
+Imports HisabSys.Controls.DataGridView
+Imports HisabSAP.Method2
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecGeneralTradingGST
     Inherits oFormBase
 
-    Friend WithEvents txtIDiscPer As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents dtExpDt As SoldalixSys.Controls.TxtBoxMYr
+    Friend WithEvents dtExpDt As HisabSys.Controls.TxtBoxMYr
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txtFree As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtFree As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txtQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtMrpAll As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents txtBillRate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
     Friend WithEvents lblBillRate As System.Windows.Forms.Label
     Friend WithEvents Label30 As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents lblUnit As SoldalixSys.Controls.LabelSp
+    Friend WithEvents lblUnit As HisabSys.Controls.LabelSp
     Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents txtBatch As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents txtCessAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
+    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents txtCessAmt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents txtNccdAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtNccdAmt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txtNccdPercent As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtNccdPercent As HisabSys.Controls.TxtBoxNum
     Friend WithEvents lblTaxSuff As System.Windows.Forms.Label
-    Friend WithEvents txtTaxSuff As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtTaxSuff As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents txtCessPercent As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtCessPercent As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label37 As System.Windows.Forms.Label
-    Friend WithEvents txtTotPrate As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents btnFillItems As SoldalixSys.Controls.CButton
-    Friend WithEvents lblBin As SoldalixSys.Controls.LabelSp
+    Friend WithEvents txtTotPrate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents btnFillItems As HisabSys.Controls.CButton
+    Friend WithEvents lblBin As HisabSys.Controls.LabelSp
     Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents TxtNetPurchaseRate As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents TxtNetPurchaseRate As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label39 As System.Windows.Forms.Label
     Friend WithEvents Label40 As System.Windows.Forms.Label
-    Friend WithEvents txtAddlCessAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessAmt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label41 As System.Windows.Forms.Label
-    Friend WithEvents txtAddlCessRt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
 
     Public Property myHguid As String
     Public Property myJournalID As Integer
@@ -167,7 +167,7 @@ Partial Public Class GaldatecGeneralTradingGST
 
             fillvalueOnNavigation()
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,10 +1,10 @@
-Imports SoldalixSys
+Imports HisabSys
 Imports DevExpress.XtraEditors
 Imports System.Math
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecGeneralWholeSaleGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     ''' <summary>
     ''' N turns a tax-inclusive bill rate into an exclusive one, so 118 with 18% tax and no cess
@@ -36,7 +36,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 End If
             End If
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -52,7 +52,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 End If
             End If
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 TxtNetPurchaseRate.Text = System.Convert.ToDouble(TxtPrate.Value) + System.Convert.ToDouble(TxtPrate.Value) * TxtTaxPercent.Text * 0.01
 
             Catch ex As Exception
-                Call SoldalixError.clsCommon.ShowError(ex)
+                Call HisabError.clsCommon.ShowError(ex)
             End Try
         End If
     End Sub
@@ -260,7 +260,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 Me.Focus()
             End If
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -286,7 +286,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             Me.Focus()
             Call Me.Refresh()
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Sub
@@ -402,7 +402,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                         End If
                 End Select
             Catch ex As Exception
-                Call SoldalixError.clsCommon.ShowError(ex)
+                Call HisabError.clsCommon.ShowError(ex)
             End Try
         End If
     End Sub

@@ -1,12 +1,12 @@
 Imports System.ComponentModel
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports BraraNo.SoldalixError
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecGeneralWholeSaleGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Private Sub oAEM1_OnEditSave(sender As Object, e As CancelEventArgs) Handles oAEM1.OnEditSave
         Try
@@ -174,9 +174,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             Dim sDeleteTran As String = "ItemTran"
 
             ' Any answer other than Yes cancels the delete.
-            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.def1) = SoldalixSys.eYesNoANS.eYes Then
+            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.def1) = HisabSys.eYesNoANS.eYes Then
 
-                Dim wh As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, SoldalixSys.eDataType.eInt)
+                Dim wh As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, HisabSys.eDataType.eInt)
 
                 oSQL.Run.DeleteCommand(sDeleteTran, wh, eConnString.eSAP)
 

@@ -1,10 +1,10 @@
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports BraraNo.SoldalixError
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecPositiveDiscount
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
 
     Private Sub txtIDiscPer_KeyDown(sender As Object, e As KeyEventArgs) Handles txtIDiscPer.KeyDown

@@ -1,4 +1,4 @@
-Imports SoldalixSys.Controls
+Imports HisabSys.Controls
 Imports DevExpress.Utils
 Imports DevExpress.XtraGrid.Views
 Imports DevExpress.XtraReports.UI
@@ -8,13 +8,13 @@ Imports DevExpress.Utils.Calendar.Model
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports DevExpress.Utils.Extensions
 Imports Newtonsoft.Json.Linq
-Imports SoldalixSys
-Imports SoldalixSys.oLIB
+Imports HisabSys
+Imports HisabSys.oLIB
 Imports System.Xml.Serialization
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class GaldatecUnsignedDiscount
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Private obs As BindingSource
     Private obs1 As BindingSource
@@ -51,34 +51,34 @@ Partial Public Class GaldatecUnsignedDiscount
 
     Private lnTempBillRate As Decimal
 
-    Friend WithEvents TxtPrate As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtTotProfit As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents btnAdd As SoldalixSys.Controls.CButton
-    Friend WithEvents dgvPreviousSales As SoldalixSys.Controls.DataGridView
-    Friend WithEvents txtTotNet As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents TxtPrate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtTotProfit As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents dgvPreviousSales As HisabSys.Controls.DataGridView
+    Friend WithEvents txtTotNet As HisabSys.Controls.TxtBoxNum
     Friend WithEvents PanelPurchase As System.Windows.Forms.Panel
-    Friend WithEvents txtIdisP As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtMaxPercent As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtLotP As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtTdisP As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents DataGridView1 As SoldalixSys.Controls.DataGridView
-    Friend WithEvents txtRemarks As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtMyBatch As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtProductName As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtTDiscPer As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtIDiscPer As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents dtExpDt As SoldalixSys.Controls.TxtBoxMYr
-    Friend WithEvents txtQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtMrpAll As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtBillRate As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtBatch As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents txtNccdPercent As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtTaxSuff As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtCessPercent As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddlCessRt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtIdisP As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtMaxPercent As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtLotP As HisabSys.Controls.TxtBox
+    Friend WithEvents txtTdisP As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents txtRemarks As HisabSys.Controls.TxtBox
+    Friend WithEvents txtMyBatch As HisabSys.Controls.TxtBox
+    Friend WithEvents txtProductName As HisabSys.Controls.TxtBox
+    Friend WithEvents txtTDiscPer As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents dtExpDt As HisabSys.Controls.TxtBoxMYr
+    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
+    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents txtNccdPercent As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtTaxSuff As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtCessPercent As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
 
 
     Private Sub GaldatecUnsignedDiscount_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
@@ -201,7 +201,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
         Catch ex As Exception
 
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
 
         Finally
 
@@ -236,7 +236,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
         Catch ex As Exception
 
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
 
         Finally
 
@@ -512,7 +512,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
         Catch ex As Exception
 
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
 
         Finally
 
@@ -582,7 +582,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
         Catch ex As Exception
 
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
 
         Finally
 

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class MatchItemID
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -27,8 +27,8 @@ Partial Class MatchItemID
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel1 As SoldalixSys.ZENVAREX.ToExcel = New SoldalixSys.ZENVAREX.ToExcel()
-        Dim DGVPrinter1 As SoldalixSys.DGVPrinterHelper.DGVPrinter = New SoldalixSys.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel1 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter1 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat1 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat2 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat3 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
@@ -36,10 +36,10 @@ Partial Class MatchItemID
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MatchItemID))
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
-        Me.dgvImportBill = New SoldalixSys.Controls.DataGridView()
-        Me.btnMatchItem = New SoldalixSys.Controls.CButton()
-        Me.btnSave = New SoldalixSys.Controls.CButton()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
+        Me.dgvImportBill = New HisabSys.Controls.DataGridView()
+        Me.btnMatchItem = New HisabSys.Controls.CButton()
+        Me.btnSave = New HisabSys.Controls.CButton()
+        Me.btnExit = New HisabSys.Controls.CButton()
         CType(Me.dgvImportBill, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -87,7 +87,7 @@ Partial Class MatchItemID
         Me.dgvImportBill.Name = "dgvImportBill"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = SoldalixSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DistributedFill
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DistributedFill
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -131,8 +131,8 @@ Partial Class MatchItemID
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = SoldalixSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = SoldalixSys.ePreviewZoom.WholePage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.WholePage
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -143,7 +143,7 @@ Partial Class MatchItemID
         DGVPrinter1.PrintSummary = False
         DGVPrinter1.RowHeaderCellDefaultText = Global.Microsoft.VisualBasic.ChrW(9)
         DGVPrinter1.RowHeaderCellStyle = Nothing
-        DGVPrinter1.RowHeight = SoldalixSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.CellHeight
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.CellHeight
         DGVPrinter1.ShowTotalPageNumber = False
         DGVPrinter1.SkipColumns = ""
         DGVPrinter1.SubTitle = Nothing
@@ -161,7 +161,7 @@ Partial Class MatchItemID
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0.0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = SoldalixSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -199,13 +199,13 @@ Partial Class MatchItemID
         '
         'btnMatchItem
         '
-        Me.btnMatchItem.Border.BorderStyle = SoldalixSys.eBorderStyle.Raised
+        Me.btnMatchItem.Border.BorderStyle = HisabSys.eBorderStyle.Raised
         Me.btnMatchItem.Border.Color = System.Drawing.Color.DimGray
         Me.btnMatchItem.Border.ModeOn = True
         Me.btnMatchItem.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMatchItem.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnMatchItem.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnMatchItem.FillColor.FillType = SoldalixSys.eFillType.Gradiant
+        Me.btnMatchItem.FillColor.FillType = HisabSys.eFillType.Gradiant
         Me.btnMatchItem.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnMatchItem.ForeColor = System.Drawing.Color.Black
         Me.btnMatchItem.ImageIndex = 0
@@ -219,13 +219,13 @@ Partial Class MatchItemID
         '
         'btnSave
         '
-        Me.btnSave.Border.BorderStyle = SoldalixSys.eBorderStyle.Raised
+        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.Raised
         Me.btnSave.Border.Color = System.Drawing.Color.DimGray
         Me.btnSave.Border.ModeOn = True
         Me.btnSave.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSave.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSave.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSave.FillColor.FillType = SoldalixSys.eFillType.Gradiant
+        Me.btnSave.FillColor.FillType = HisabSys.eFillType.Gradiant
         Me.btnSave.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSave.ForeColor = System.Drawing.Color.Black
         Me.btnSave.ImageIndex = 0
@@ -239,13 +239,13 @@ Partial Class MatchItemID
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.Gradiant
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradiant
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -275,11 +275,11 @@ Partial Class MatchItemID
         Me.Controls.Add(Me.btnMatchItem)
         Me.Controls.Add(Me.dgvImportBill)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.CenterScreen
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "MatchItemID"
         Me.Opacity = 1R
@@ -296,9 +296,9 @@ Partial Class MatchItemID
     End Sub
 
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
-    Friend WithEvents dgvImportBill As SoldalixSys.Controls.DataGridView
-    Friend WithEvents btnMatchItem As SoldalixSys.Controls.CButton
-    Friend WithEvents btnSave As SoldalixSys.Controls.CButton
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
+    Friend WithEvents dgvImportBill As HisabSys.Controls.DataGridView
+    Friend WithEvents btnMatchItem As HisabSys.Controls.CButton
+    Friend WithEvents btnSave As HisabSys.Controls.CButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
 End Class
 End Namespace

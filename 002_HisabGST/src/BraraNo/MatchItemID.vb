@@ -1,8 +1,8 @@
-Imports SoldalixSys
+Imports HisabSys
 
 Imports System.Windows.Forms
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class MatchItemID
     Dim obs As New BindingSource
     Private _PreviousCompany As String = ""
@@ -30,7 +30,7 @@ Public Class MatchItemID
             If Len(_PreviousCompany.Trim) = 3 Then
                 ' Only rows still lacking a NewItemID are loaded. EbaItemName starts blank and is
                 ' filled in during matching.
-                dt = SoldalixSys.DataMaster.oSQL.openQuery("SELECT itemnm, '' as EbaItemName, OldItemID, NewItemID,PrevYear from soldalix" & _PreviousCompany & ".dbo.ItemIdUnatched where NewItemID is null", eConnString.FirmMst, -100)
+                dt = HisabSys.DataMaster.oSQL.openQuery("SELECT itemnm, '' as EbaItemName, OldItemID, NewItemID,PrevYear from hisab" & _PreviousCompany & ".dbo.ItemIdUnatched where NewItemID is null", eConnString.FirmMst, -100)
                 dgvImportBill.DataSource = dt
             Else
                 dt = Nothing
@@ -50,7 +50,7 @@ Public Class MatchItemID
             dgvImportBill.AllowUserToAddRows = False
             dgvImportBill.AllowUserToDeleteRows = False
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub BtnExit_Click_1(sender As Object, e As EventArgs) Handles btnExit.Click
@@ -98,7 +98,7 @@ Public Class MatchItemID
                         Me.Focus()
 
                     Catch ex As Exception
-                        BraraNo.SoldalixError.clsCommon.ShowError(ex)
+                        HisabGST.HisabError.clsCommon.ShowError(ex)
                     End Try
                 End If
 
@@ -133,11 +133,11 @@ Public Class MatchItemID
         Try
             If dt.Rows.Count > 0 Then
 
-                Dim fSql As SoldalixSys.sUpdateSQL
+                Dim fSql As HisabSys.sUpdateSQL
                 For Each row As DataRow In dt.Rows
                     ' Unmatched rows are not written and stay null in the table.
                     If Len(row("NewItemID").ToString.Trim) > 0 Then
-                        fSql.TABLEc = "soldalix" + _PreviousCompany + ".dbo.ItemIdUnatched"
+                        fSql.TABLEc = "hisab" + _PreviousCompany + ".dbo.ItemIdUnatched"
                         fSql.SETc = oLIB.GetExpr("NewItemID", row("NewItemID"), eDataType.eNumber)
 
                         ' OldItemID together with PrevYear identify one row.
@@ -148,7 +148,7 @@ Public Class MatchItemID
             End If
             MessageBox.Show("Completed Successfully")
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,26 +1,26 @@
-Imports SoldalixSys
-Imports SoldalixSys.eConnString
-Imports SoldalixSys.DataMaster
-Imports BraraNo.SoldalixError
+Imports HisabSys
+Imports HisabSys.eConnString
+Imports HisabSys.DataMaster
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class SalesGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
-    Friend WithEvents txtAdjAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAdjustment As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtVAT As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtLessAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtRoundOffAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtGrossSales As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtDrAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtName As SoldalixSys.Controls.TxtBox
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents txtVouNum As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtCess As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txttcs As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddlCess As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtAdjAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAdjustment As HisabSys.Controls.TxtBox
+    Friend WithEvents txtVAT As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtLessAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtRoundOffAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtGrossSales As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtDrAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtName As HisabSys.Controls.TxtBox
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents txtVouNum As HisabSys.Controls.TxtBox
+    Friend WithEvents txtCess As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txttcs As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCess As HisabSys.Controls.TxtBoxNum
 
     Private obsTotal As BindingSource
     Dim strhGUID As String

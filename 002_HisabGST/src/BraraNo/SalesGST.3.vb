@@ -1,10 +1,10 @@
 Imports DevExpress.XtraEditors
-Imports BraraNo.SoldalixError
-Imports SoldalixSys
+Imports HisabGST.HisabError
+Imports HisabSys
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class SalesGST
-Inherits SoldalixSys.oFormBase
+Inherits HisabSys.oFormBase
     ''' <summary>
     ''' Each move reloads everything keyed off the current journalGUID and CrAccID: pending memos,
     ''' item lines, totals, ledger balance and the credit-note buttons.
@@ -79,7 +79,7 @@ Inherits SoldalixSys.oFormBase
                 btnAdj.Visible = False
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     ''' <summary>
@@ -130,7 +130,7 @@ Inherits SoldalixSys.oFormBase
                 PictureBox1.Visible = False
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     ''' <summary>
@@ -145,7 +145,7 @@ Inherits SoldalixSys.oFormBase
             If txtAdjAmt.Value > 0 Then txtAdjAmt.Text = -1 * txtAdjAmt.Value
             Call RoundOff()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub cboCrAc_KeyDown(sender As Object, e As KeyEventArgs) Handles cboCrAc.KeyDown
@@ -174,7 +174,7 @@ Inherits SoldalixSys.oFormBase
                 Me.Refresh()
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub cboCrAc_Validated(sender As Object, e As EventArgs) Handles cboCrAc.Validated
@@ -191,7 +191,7 @@ Inherits SoldalixSys.oFormBase
                 End If
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub EditSales()
@@ -323,7 +323,7 @@ Inherits SoldalixSys.oFormBase
             ' again. An exception skips this line, and the old value remains.
             lsCrNoteGUID = ""
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub lblRoute_DoubleClick(sender As Object, e As EventArgs) Handles lblRoute.DoubleClick
@@ -343,7 +343,7 @@ Inherits SoldalixSys.oFormBase
             Me.cboRoute.SelectedValue = selectedID
             Me.Refresh()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 End Class

@@ -1,20 +1,20 @@
-Imports SoldalixSys.oLIB.Publics.Sign
-Imports SoldalixSys.oLIB.Publics
-Imports SoldalixSys.SystemData
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.oLIB.File
-Imports SoldalixSys.oLIB
-Imports SoldalixSys.oLIB.Sql
-Imports SoldalixSys
-Imports SoldalixSAP.Reports
+Imports HisabSys.oLIB.Publics.Sign
+Imports HisabSys.oLIB.Publics
+Imports HisabSys.SystemData
+Imports HisabSys.DataMaster
+Imports HisabSys.oLIB.File
+Imports HisabSys.oLIB
+Imports HisabSys.oLIB.Sql
+Imports HisabSys
+Imports HisabSAP.Reports
 Imports DevExpress.XtraReports.UI
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraPrinting.BarCode
-Imports BraraNo.SoldalixError
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class SalesGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Private obsReportItemLedger As BindingSource
     Private obsCompany As BindingSource
@@ -112,7 +112,7 @@ Partial Public Class SalesGST
                         bkImage = ""
                         ' Every bill writes this same file, so each print overwrites the previous
                         ' bill's QR image.
-                        bkImage = Master.SoldalixHome & "photos\zenlalor.png"
+                        bkImage = Master.HisabHome & "photos\zenlalor.png"
                         bitmap.Save(bkImage, Imaging.ImageFormat.Png)
                         arylist.Add(bkImage)
 
@@ -271,7 +271,7 @@ Partial Public Class SalesGST
         bkImage = ""
         ' The IRN text is also the file name, so the same IRN always reuses and overwrites one
         ' image file.
-        bkImage = Master.SoldalixHome & "photos\" & IRN.Trim & ".png"
+        bkImage = Master.HisabHome & "photos\" & IRN.Trim & ".png"
         bitmap.Save(bkImage, Imaging.ImageFormat.Png)
         Return bkImage.Trim
     End Function

@@ -1,6 +1,6 @@
-Namespace BraraNo
+Namespace HisabGST
 Partial Class SalesGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -12,53 +12,53 @@ Partial Class SalesGST
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel1 As SoldalixSys.ZENVAREX.ToExcel = New SoldalixSys.ZENVAREX.ToExcel()
-        Dim DGVPrinter1 As SoldalixSys.DGVPrinterHelper.DGVPrinter = New SoldalixSys.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel1 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter1 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat1 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat2 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat3 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat4 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Me.oAEM1 = New SoldalixSys.AEM.oAddEditModeController()
-        Me.dtJournalDt = New SoldalixSys.Controls.TxtBoxDt()
-        Me.txtName = New SoldalixSys.Controls.TxtBox()
-        Me.btnDeAdjust = New SoldalixSys.Controls.xButton()
-        Me.btnFilter = New SoldalixSys.Controls.CButton()
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.dtJournalDt = New HisabSys.Controls.TxtBoxDt()
+        Me.txtName = New HisabSys.Controls.TxtBox()
+        Me.btnDeAdjust = New HisabSys.Controls.xButton()
+        Me.btnFilter = New HisabSys.Controls.CButton()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
-        Me.DataGridView1 = New SoldalixSys.Controls.DataGridView()
-        Me.btnCrSlip = New SoldalixSys.Controls.CButton()
-        Me.btnPrintCrNote = New SoldalixSys.Controls.CButton()
-        Me.btnAdj = New SoldalixSys.Controls.CButton()
-        Me.txtAdjAmt = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtAdjustment = New SoldalixSys.Controls.TxtBox()
-        Me.Panel3 = New SoldalixSys.Controls.Panel()
-        Me.btnCrNote = New SoldalixSys.Controls.CButton()
-        Me.btnCustomer = New SoldalixSys.Controls.CButton()
-        Me.btnCashbook = New SoldalixSys.Controls.CButton()
-        Me.btnLedger = New SoldalixSys.Controls.CButton()
-        Me.txtVAT = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtAddAmt = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtLessAmt = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtRoundOffAmt = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtGrossSales = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtDrAmt = New SoldalixSys.Controls.TxtBoxNum()
-        Me.txtLessDescription = New SoldalixSys.Controls.TxtBox()
-        Me.txtAddress = New SoldalixSys.Controls.TxtBox()
-        Me.txtAddDescription = New SoldalixSys.Controls.TxtBox()
-        Me.txtNarration = New SoldalixSys.Controls.TxtBox()
-        Me.RecNavigator1 = New SoldalixSys.AEM.RecNavigator()
-        Me.btnOpenDetails = New SoldalixSys.Controls.xButton()
+        Me.DataGridView1 = New HisabSys.Controls.DataGridView()
+        Me.btnCrSlip = New HisabSys.Controls.CButton()
+        Me.btnPrintCrNote = New HisabSys.Controls.CButton()
+        Me.btnAdj = New HisabSys.Controls.CButton()
+        Me.txtAdjAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtAdjustment = New HisabSys.Controls.TxtBox()
+        Me.Panel3 = New HisabSys.Controls.Panel()
+        Me.btnCrNote = New HisabSys.Controls.CButton()
+        Me.btnCustomer = New HisabSys.Controls.CButton()
+        Me.btnCashbook = New HisabSys.Controls.CButton()
+        Me.btnLedger = New HisabSys.Controls.CButton()
+        Me.txtVAT = New HisabSys.Controls.TxtBoxNum()
+        Me.txtAddAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtLessAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtRoundOffAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtGrossSales = New HisabSys.Controls.TxtBoxNum()
+        Me.txtDrAmt = New HisabSys.Controls.TxtBoxNum()
+        Me.txtLessDescription = New HisabSys.Controls.TxtBox()
+        Me.txtAddress = New HisabSys.Controls.TxtBox()
+        Me.txtAddDescription = New HisabSys.Controls.TxtBox()
+        Me.txtNarration = New HisabSys.Controls.TxtBox()
+        Me.RecNavigator1 = New HisabSys.AEM.RecNavigator()
+        Me.btnOpenDetails = New HisabSys.Controls.xButton()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.btnDelete = New SoldalixSys.Controls.CButton()
-        Me.btnEdit = New SoldalixSys.Controls.CButton()
-        Me.btnAdd = New SoldalixSys.Controls.CButton()
-        Me.btnPrint = New SoldalixSys.Controls.CButton()
-        Me.btnFind = New SoldalixSys.Controls.CButton()
-        Me.cboRoute = New SoldalixSys.Controls.CboBox()
-        Me.cboCrAc = New SoldalixSys.Controls.CboBox()
-        Me.txtVouNum = New SoldalixSys.Controls.TxtBox()
-        Me.txtCess = New SoldalixSys.Controls.TxtBoxNum()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.btnDelete = New HisabSys.Controls.CButton()
+        Me.btnEdit = New HisabSys.Controls.CButton()
+        Me.btnAdd = New HisabSys.Controls.CButton()
+        Me.btnPrint = New HisabSys.Controls.CButton()
+        Me.btnFind = New HisabSys.Controls.CButton()
+        Me.cboRoute = New HisabSys.Controls.CboBox()
+        Me.cboCrAc = New HisabSys.Controls.CboBox()
+        Me.txtVouNum = New HisabSys.Controls.TxtBox()
+        Me.txtCess = New HisabSys.Controls.TxtBoxNum()
         Me.lblApproval = New System.Windows.Forms.Label()
         Me.lblAddress = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
@@ -77,12 +77,12 @@ Partial Class SalesGST
         Me.lblRoute = New System.Windows.Forms.Label()
         Me.lblLedger = New System.Windows.Forms.Label()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
-        Me.txttcs = New SoldalixSys.Controls.TxtBoxNum()
+        Me.txttcs = New HisabSys.Controls.TxtBoxNum()
         Me.Label15 = New System.Windows.Forms.Label()
-        Me.cboCostCentre = New SoldalixSys.Controls.CboBox()
+        Me.cboCostCentre = New HisabSys.Controls.CboBox()
         Me.lblCostCentre = New System.Windows.Forms.Label()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txtAddlCess = New SoldalixSys.Controls.TxtBoxNum()
+        Me.txtAddlCess = New HisabSys.Controls.TxtBoxNum()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel3.SuspendLayout()
@@ -100,7 +100,7 @@ Partial Class SalesGST
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(0L)
@@ -119,7 +119,7 @@ Partial Class SalesGST
         'txtName
         '
         Me.txtName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtName.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtName.EntryRange.DateMax = New Date(0L)
         Me.txtName.EntryRange.DateMin = New Date(0L)
         Me.txtName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -128,12 +128,12 @@ Partial Class SalesGST
         Me.txtName.Size = New System.Drawing.Size(489, 29)
         Me.txtName.StatusBarText.StatusBarText = Nothing
         Me.txtName.TabIndex = 5
-        Me.txtName.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectWordsClick
+        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectWordsClick
         '
         'btnDeAdjust
         '
         Me.btnDeAdjust.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnDeAdjust.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyCustom
+        Me.btnDeAdjust.Border.BorderStyle = HisabSys.eBorderStyle.OnlyCustom
         Me.btnDeAdjust.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnDeAdjust.Corners.All = CType(2, Short)
         Me.btnDeAdjust.Corners.LowerLeft = CType(2, Short)
@@ -151,13 +151,13 @@ Partial Class SalesGST
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -203,7 +203,7 @@ Partial Class SalesGST
         Me.DataGridView1.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
         Me.DataGridView1.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
         Me.DataGridView1.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
-        Me.DataGridView1.ColHeades.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.Solid
         Me.DataGridView1.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
         Me.DataGridView1.ColHeades.ForeColor = System.Drawing.Color.Black
         Me.DataGridView1.ColHeades.HeadersHeight = 23
@@ -233,7 +233,7 @@ Partial Class SalesGST
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = SoldalixSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.Porportional
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.Porportional
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -277,8 +277,8 @@ Partial Class SalesGST
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = SoldalixSys.ePreviewPages.AllPages
-        DGVPrinter1.PreviewZoom = SoldalixSys.ePreviewZoom.WholePage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.AllPages
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.WholePage
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -289,7 +289,7 @@ Partial Class SalesGST
         DGVPrinter1.PrintSummary = False
         DGVPrinter1.RowHeaderCellDefaultText = ChrW(9)
         DGVPrinter1.RowHeaderCellStyle = Nothing
-        DGVPrinter1.RowHeight = SoldalixSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.CellHeight
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.CellHeight
         DGVPrinter1.ShowTotalPageNumber = False
         DGVPrinter1.SkipColumns = ""
         DGVPrinter1.SubTitle = Nothing
@@ -307,7 +307,7 @@ Partial Class SalesGST
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = SoldalixSys.DGVPrinterHelper.DGVPrinter.Alignment.CenterWithinMargins
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.CenterWithinMargins
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -347,13 +347,13 @@ Partial Class SalesGST
         '
         'btnCrSlip
         '
-        Me.btnCrSlip.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnCrSlip.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnCrSlip.Border.Color = System.Drawing.Color.DimGray
         Me.btnCrSlip.Border.ModeOn = True
         Me.btnCrSlip.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCrSlip.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnCrSlip.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnCrSlip.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnCrSlip.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnCrSlip.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnCrSlip.ForeColor = System.Drawing.Color.Black
         Me.btnCrSlip.ImageIndex = 0
@@ -367,13 +367,13 @@ Partial Class SalesGST
         '
         'btnPrintCrNote
         '
-        Me.btnPrintCrNote.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnPrintCrNote.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnPrintCrNote.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrintCrNote.Border.ModeOn = True
         Me.btnPrintCrNote.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrintCrNote.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnPrintCrNote.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnPrintCrNote.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnPrintCrNote.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnPrintCrNote.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrintCrNote.ForeColor = System.Drawing.Color.Black
         Me.btnPrintCrNote.ImageIndex = 0
@@ -387,13 +387,13 @@ Partial Class SalesGST
         '
         'btnAdj
         '
-        Me.btnAdj.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnAdj.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnAdj.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdj.Border.ModeOn = True
         Me.btnAdj.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdj.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnAdj.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnAdj.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnAdj.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnAdj.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnAdj.ForeColor = System.Drawing.Color.Black
         Me.btnAdj.ImageIndex = 0
@@ -408,25 +408,25 @@ Partial Class SalesGST
         'txtAdjAmt
         '
         Me.txtAdjAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAdjAmt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtAdjAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAdjAmt.Calculator.SupportOn = True
         Me.txtAdjAmt.EntryNumber.DecimalLength = 2
-        Me.txtAdjAmt.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtAdjAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtAdjAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAdjAmt.Location = New System.Drawing.Point(858, 553)
         Me.txtAdjAmt.Name = "txtAdjAmt"
-        Me.txtAdjAmt.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtAdjAmt.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtAdjAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAdjAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAdjAmt.TabIndex = 16
         Me.txtAdjAmt.Text = "0.00"
-        Me.txtAdjAmt.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAdjAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtAdjAmt.VfpLike = True
         '
         'txtAdjustment
         '
         Me.txtAdjustment.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAdjustment.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtAdjustment.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAdjustment.EntryRange.DateMax = New Date(0L)
         Me.txtAdjustment.EntryRange.DateMin = New Date(0L)
         Me.txtAdjustment.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -450,13 +450,13 @@ Partial Class SalesGST
         '
         'btnCrNote
         '
-        Me.btnCrNote.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnCrNote.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnCrNote.Border.Color = System.Drawing.Color.DimGray
         Me.btnCrNote.Border.ModeOn = True
         Me.btnCrNote.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCrNote.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCrNote.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCrNote.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnCrNote.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnCrNote.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCrNote.ForeColor = System.Drawing.Color.Black
         Me.btnCrNote.ImageIndex = 0
@@ -470,13 +470,13 @@ Partial Class SalesGST
         '
         'btnCustomer
         '
-        Me.btnCustomer.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnCustomer.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnCustomer.Border.Color = System.Drawing.Color.DimGray
         Me.btnCustomer.Border.ModeOn = True
         Me.btnCustomer.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCustomer.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnCustomer.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnCustomer.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnCustomer.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnCustomer.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnCustomer.ForeColor = System.Drawing.Color.Black
         Me.btnCustomer.ImageIndex = 0
@@ -490,13 +490,13 @@ Partial Class SalesGST
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -510,13 +510,13 @@ Partial Class SalesGST
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -531,115 +531,115 @@ Partial Class SalesGST
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVAT.EntryNumber.DecimalLength = 2
-        Me.txtVAT.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.IsChangedByDesigner = True
         Me.txtVAT.Location = New System.Drawing.Point(897, 424)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtVAT.Size = New System.Drawing.Size(97, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 8
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtVAT.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(859, 456)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 10
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtAddAmt.VfpLike = True
         '
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(859, 489)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 12
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtLessAmt.VfpLike = True
         '
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(859, 521)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 14
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtRoundOffAmt.VfpLike = True
         '
         'txtGrossSales
         '
         Me.txtGrossSales.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossSales.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGrossSales.EntryNumber.DecimalLength = 2
-        Me.txtGrossSales.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtGrossSales.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossSales.IsChangedByDesigner = True
         Me.txtGrossSales.Location = New System.Drawing.Point(858, 585)
         Me.txtGrossSales.Name = "txtGrossSales"
-        Me.txtGrossSales.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtGrossSales.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossSales.StatusBarText.StatusBarText = Nothing
         Me.txtGrossSales.TabIndex = 17
         Me.txtGrossSales.Text = "0.00"
-        Me.txtGrossSales.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtGrossSales.VfpLike = True
         '
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
-        Me.txtDrAmt.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(859, 392)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 6
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtDrAmt.VfpLike = True
         '
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessDescription.EntryRange.DateMax = New Date(0L)
         Me.txtLessDescription.EntryRange.DateMin = New Date(0L)
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -652,7 +652,7 @@ Partial Class SalesGST
         'txtAddress
         '
         Me.txtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddress.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddress.EntryRange.DateMax = New Date(0L)
         Me.txtAddress.EntryRange.DateMin = New Date(0L)
         Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -661,12 +661,12 @@ Partial Class SalesGST
         Me.txtAddress.Size = New System.Drawing.Size(311, 29)
         Me.txtAddress.StatusBarText.StatusBarText = Nothing
         Me.txtAddress.TabIndex = 7
-        Me.txtAddress.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddDescription.EntryRange.DateMax = New Date(0L)
         Me.txtAddDescription.EntryRange.DateMin = New Date(0L)
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -679,7 +679,7 @@ Partial Class SalesGST
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNarration.EntryRange.DateMax = New Date(0L)
         Me.txtNarration.EntryRange.DateMin = New Date(0L)
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -705,7 +705,7 @@ Partial Class SalesGST
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyCustom
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.OnlyCustom
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -741,14 +741,14 @@ Partial Class SalesGST
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -762,13 +762,13 @@ Partial Class SalesGST
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -782,13 +782,13 @@ Partial Class SalesGST
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -802,13 +802,13 @@ Partial Class SalesGST
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -822,13 +822,13 @@ Partial Class SalesGST
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -842,13 +842,13 @@ Partial Class SalesGST
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = SoldalixSys.eBorderStyle.OnlyByMode
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = SoldalixSys.eFillType.GradientVerticalUp
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -889,7 +889,7 @@ Partial Class SalesGST
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVouNum.EntryRange.DateMax = New Date(0L)
         Me.txtVouNum.EntryRange.DateMin = New Date(0L)
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -902,19 +902,19 @@ Partial Class SalesGST
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(790, 426)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtCess.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtCess.Size = New System.Drawing.Size(61, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 105
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtCess.VfpLike = True
         '
         'lblApproval
@@ -1123,19 +1123,19 @@ Partial Class SalesGST
         'txttcs
         '
         Me.txttcs.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txttcs.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txttcs.EntryNumber.DecimalLength = 2
         Me.txttcs.EntryValidity.ShowErrorIcon = False
-        Me.txttcs.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txttcs.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txttcs.Location = New System.Drawing.Point(635, 589)
         Me.txttcs.Name = "txttcs"
-        Me.txttcs.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txttcs.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txttcs.Size = New System.Drawing.Size(98, 29)
         Me.txttcs.StatusBarText.StatusBarText = Nothing
         Me.txttcs.TabIndex = 110
         Me.txttcs.Text = "0.00"
-        Me.txttcs.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txttcs.VfpLike = True
         '
         'Label15
@@ -1186,19 +1186,19 @@ Partial Class SalesGST
         'txtAddlCess
         '
         Me.txtAddlCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddlCess.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtAddlCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddlCess.EntryNumber.DecimalLength = 2
         Me.txtAddlCess.EntryValidity.ShowErrorIcon = False
-        Me.txtAddlCess.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.AllowNegative
+        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
         Me.txtAddlCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txtAddlCess.Location = New System.Drawing.Point(656, 427)
         Me.txtAddlCess.Name = "txtAddlCess"
-        Me.txtAddlCess.NextKey = SoldalixSys.eNextByTab.OnFocus
+        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.OnFocus
         Me.txtAddlCess.Size = New System.Drawing.Size(77, 26)
         Me.txtAddlCess.StatusBarText.StatusBarText = Nothing
         Me.txtAddlCess.TabIndex = 118
         Me.txtAddlCess.Text = "0.00"
-        Me.txtAddlCess.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
         Me.txtAddlCess.VfpLike = True
         '
         'SalesGST
@@ -1269,11 +1269,11 @@ Partial Class SalesGST
         Me.Controls.Add(Me.btnOpenDetails)
         Me.Controls.Add(Me.Panel1)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.CenterScreen
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "SalesGST"
         Me.Opacity = 1.0R

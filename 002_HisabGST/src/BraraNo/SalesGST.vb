@@ -1,22 +1,22 @@
 Imports System.Data.SqlClient
 Imports System.IO
-Imports BraraNo.SoldalixError
-Imports BraraNo.MailToClient
-Imports SoldalixSys
-Imports SoldalixSys.AEM
-Imports SoldalixSys.Controls
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.ZENVAREX
-Imports SoldalixSAP
+Imports HisabGST.HisabError
+Imports HisabGST.MailToClient
+Imports HisabSys
+Imports HisabSys.AEM
+Imports HisabSys.Controls
+Imports HisabSys.DataMaster
+Imports HisabSys.ZENVAREX
+Imports HisabSAP
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class SalesGST
     Inherits oFormBase
 
     Private obs As BindingSource
     Private obs1 As BindingSource
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents cboCrAc As SoldalixSys.Controls.CboBox
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
 
     Private Sub btnPrint_MouseDown(sender As Object, e As MouseEventArgs) Handles btnPrint.MouseDown
         If e.Button = System.Windows.Forms.MouseButtons.Right Then
@@ -26,12 +26,12 @@ Partial Public Class SalesGST
                     ' The PDF mail is sent only if CreatePdfBill left GSTinvoice.pdf in the
                     ' exports folder; otherwise it is skipped without notice.
                     If File.Exists(oLIB.AddBs(SystemData.Master.ExportsPath) & "GSTinvoice.pdf") Then
-                        clsMailToClient.MailPdfBillBySoldalixGmail(obs.Current("journalGUID").ToString, obs, obs1)
+                        clsMailToClient.MailPdfBillByHisabGmail(obs.Current("journalGUID").ToString, obs, obs1)
                     End If
                     RecNavigator1.DeRefresh()
                     ' Trim lets the server option match despite stray spaces.
                     If ModuleMain1.oOPTION1.MailServer.Trim = "mailhost.example" Then
-                        clsMailToClient.MailBillBySoldalixGmail(obs.Current("journalGUID").ToString, obs, obs1)
+                        clsMailToClient.MailBillByHisabGmail(obs.Current("journalGUID").ToString, obs, obs1)
                     Else
                         clsMailToClient.MailBill(obs.Current("journalGUID").ToString, obs, obs1)
                     End If

@@ -1,10 +1,10 @@
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports BraraNoES
+Imports HisabSys
+Imports HisabGstES
 Imports Newtonsoft.Json
-Imports BraraNo.SoldalixError
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class aMDIParent_SQL
     Inherits Form
 
@@ -24,7 +24,7 @@ Partial Public Class aMDIParent_SQL
             sPeriodParamList.Add(dtFrom)
             sPeriodParamList.Add(dtTo)
 
-            Dim Crystal = New SoldalixSys.sCrystalAttribs
+            Dim Crystal = New HisabSys.sCrystalAttribs
             With Crystal
                 ' SetDefault comes first so that the title and group-tree settings below are
                 ' assigned after it and are the values that remain.
@@ -36,7 +36,7 @@ Partial Public Class aMDIParent_SQL
             End With
 
 
-            Call SoldalixSAP.Reports.Preview("SalesReturn.rpt", Crystal, "", sPeriodParamList)
+            Call HisabSAP.Reports.Preview("SalesReturn.rpt", Crystal, "", sPeriodParamList)
             ' Focus goes back to the main window once the preview call returns.
             Me.Focus()
 
@@ -98,7 +98,7 @@ Partial Public Class aMDIParent_SQL
             sPeriodParamList.Add(dtFrom)
             sPeriodParamList.Add(dtTo)
 
-            Dim Crystal = New SoldalixSys.sCrystalAttribs
+            Dim Crystal = New HisabSys.sCrystalAttribs
             With Crystal
                 .SetDefault()
                 .WinTitle = "Edited Audit"
@@ -108,7 +108,7 @@ Partial Public Class aMDIParent_SQL
             End With
 
 
-            Call SoldalixSAP.Reports.Preview("EditedAudit.rpt", Crystal, "", sPeriodParamList)
+            Call HisabSAP.Reports.Preview("EditedAudit.rpt", Crystal, "", sPeriodParamList)
             Me.Focus()
 
 
@@ -257,7 +257,7 @@ Partial Public Class aMDIParent_SQL
             sPeriodParamList.Add(dtFrom)
             sPeriodParamList.Add(dtTo)
 
-            Dim Crystal = New SoldalixSys.sCrystalAttribs
+            Dim Crystal = New HisabSys.sCrystalAttribs
             With Crystal
                 .SetDefault()
                 .WinTitle = "Sales Order"
@@ -266,7 +266,7 @@ Partial Public Class aMDIParent_SQL
 
             End With
 
-            Call SoldalixSAP.Reports.Preview("SalesOrder.rpt", Crystal, "", sPeriodParamList)
+            Call HisabSAP.Reports.Preview("SalesOrder.rpt", Crystal, "", sPeriodParamList)
             Me.Focus()
 
         Catch ex As Exception
@@ -274,7 +274,7 @@ Partial Public Class aMDIParent_SQL
         End Try
     End Sub
 
-    Private Sub ImportFromAnotherSoldalixDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportFromAnotherSoldalixDatabaseToolStripMenuItem.Click
+    Private Sub ImportFromAnotherHisabDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportFromAnotherHisabDatabaseToolStripMenuItem.Click
         Try
             Dim frm As New frmImportAnotherByType
             frm.ShowDialog()
@@ -286,9 +286,9 @@ Partial Public Class aMDIParent_SQL
         End Try
     End Sub
 
-    Private Sub ImportFromOldSOLDALIXToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ImportFromOldSOLDALIXToolStripMenuItem1.Click
+    Private Sub ImportFromOldHISABToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ImportFromOldHISABToolStripMenuItem1.Click
         Try
-            Dim frm As New frmImportOldSoldalix
+            Dim frm As New frmImportOldHisab
             frm.ShowDialog()
             frm.Dispose()
             frm = Nothing

@@ -1,9 +1,9 @@
-Imports SoldalixSys
+Imports HisabSys
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid
-Imports BraraNoES
+Imports HisabGstES
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class aMDIParent_SQL
     Inherits System.Windows.Forms.Form
 

@@ -1,9 +1,9 @@
 Imports System.Windows.Forms
 Imports DevExpress.XtraReports.UI
-Imports SoldalixSys
-Imports SoldalixSys.SystemData
+Imports HisabSys
+Imports HisabSys.SystemData
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class aMDIParent_SQL
     Inherits System.Windows.Forms.Form
 
@@ -64,7 +64,7 @@ Partial Public Class aMDIParent_SQL
 
             ' No argument list is passed, so the duplicate account report runs without period
             ' parameters.
-            SoldalixSAP.Reports.Preview("DuplicateAccountname.rpt", CrParam, "", Nothing, Nothing)
+            HisabSAP.Reports.Preview("DuplicateAccountname.rpt", CrParam, "", Nothing, Nothing)
         Catch ex As Exception
             MyError.ViewSingle(ex, Nothing)
         End Try
@@ -177,7 +177,7 @@ Partial Public Class aMDIParent_SQL
     End Sub
 
     Private Sub ViewOptionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewOptionsToolStripMenuItem.Click
-        SoldalixSys.ZENVAREX.Dialog.ViewSystemProperties(False)
+        HisabSys.ZENVAREX.Dialog.ViewSystemProperties(False)
     End Sub
 
     Private Sub StockTransferToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StockTransferToolStripMenuItem.Click
@@ -190,7 +190,7 @@ Partial Public Class aMDIParent_SQL
                 o.Dispose()
                 o = Nothing
             Catch ex As Exception
-                SoldalixSys.MyError.ViewSingle(ex, Nothing)
+                HisabSys.MyError.ViewSingle(ex, Nothing)
             Finally
                 GC.Collect()
             End Try
@@ -231,7 +231,7 @@ Partial Public Class aMDIParent_SQL
         args.Add(d2)
         ' Previews the trial balance with the single date argument. The group tree is hidden by
         ' the settings above.
-        SoldalixSAP.Reports.Preview("TrialBalance.rpt", o, "", args)
+        HisabSAP.Reports.Preview("TrialBalance.rpt", o, "", args)
         Me.Focus()
     End Sub
 
@@ -243,7 +243,7 @@ Partial Public Class aMDIParent_SQL
     End Sub
 
     Private Sub ToolStripMenuUpdateCatalog_Click(sender As Object, e As EventArgs) Handles ToolStripMenuUpdateCatalog.Click
-        SoldalixSys.DataMaster.oSQL.DDL.MetaData.Catalog.UpdateIntelligent()
+        HisabSys.DataMaster.oSQL.DDL.MetaData.Catalog.UpdateIntelligent()
     End Sub
 
     Private Sub ToolStripMenuUpdateData_Click(sender As Object, e As EventArgs) Handles ToolStripMenuUpdateData.Click
@@ -274,7 +274,7 @@ Partial Public Class aMDIParent_SQL
                 .ShowGroupTreeButton = False
             End With
 
-            SoldalixSAP.Reports.Preview("SalesRegister.rpt", CrParam, "", args)
+            HisabSAP.Reports.Preview("SalesRegister.rpt", CrParam, "", args)
             Me.Focus()
         Catch Ex As Exception
             MyError.ViewSingle(Ex, Nothing)
@@ -299,7 +299,7 @@ Partial Public Class aMDIParent_SQL
                 .ShowGroupTreeButton = False
             End With
 
-            SoldalixSAP.Reports.Preview("PurchaseRegister.rpt", CrParam, "", args)
+            HisabSAP.Reports.Preview("PurchaseRegister.rpt", CrParam, "", args)
             Me.Focus()
         Catch Ex As Exception
             MyError.ViewSingle(Ex, Nothing)
@@ -322,9 +322,9 @@ Partial Public Class aMDIParent_SQL
             ' The wait form stays up for the whole item loop, which issues one query and one
             ' stored procedure call per item.
             Me.SplashScreenManager1.ShowWaitForm()
-            ' The target database name is "soldalix" plus the current company code. For example,
-            ' code 3 gives soldalix3, and the two statements below address soldalix3.dbo tables.
-            Dim dbname As String = "soldalix" & SystemData.Company.Master.CurCode.ToString
+            ' The target database name is "hisab" plus the current company code. For example,
+            ' code 3 gives hisab3, and the two statements below address hisab3.dbo tables.
+            Dim dbname As String = "hisab" & SystemData.Company.Master.CurCode.ToString
             Dim Qry As String = ""
             ' Adds a row to ItemDetails for every item with is_ledger other than 2 that has none
             ' yet, so that every such item has a row before the stored procedure writes its last

@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class clsMemory
     ''' <summary>
     ''' Constructing this object trims the process working set at once; nothing else needs calling.
@@ -13,7 +13,7 @@ Public Class clsMemory
             ' working set. The returned Boolean is ignored.
             SetProcessWorkingSetSize(MainHandle, -1, -1)
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frmBillWiseDue
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -25,17 +25,17 @@ Partial Class frmBillWiseDue
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmBillWiseDue))
-        Me.btnSubmit = New SoldalixSys.Controls.CButton()
-        Me.Label1 = New SoldalixSys.Controls.LabelSp()
+        Me.btnSubmit = New HisabSys.Controls.CButton()
+        Me.Label1 = New HisabSys.Controls.LabelSp()
         Me.SuspendLayout()
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = SoldalixSys.eBorderStyle.Squared
-        CType(Me.btnSubmit.Border,SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Squared
+        CType(Me.btnSubmit.Border,HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = true
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSubmit.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSubmit.Font = New System.Drawing.Font("Arial", 10!, System.Drawing.FontStyle.Bold)
         Me.btnSubmit.ForeColor = System.Drawing.Color.White
         Me.btnSubmit.ImageIndex = 0
@@ -71,11 +71,11 @@ Partial Class frmBillWiseDue
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.btnSubmit)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"),System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"),System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"),System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"),System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.CenterWithParent
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"),System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"),System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"),System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"),System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterWithParent
         Me.Icon = CType(resources.GetObject("$this.Icon"),System.Drawing.Icon)
         Me.Name = "frmBillWiseDue"
         Me.Opacity = 1R
@@ -87,7 +87,7 @@ Partial Class frmBillWiseDue
         Me.ResumeLayout(false)
 
 End Sub
-    Friend WithEvents btnSubmit As SoldalixSys.Controls.CButton
-    Friend WithEvents Label1 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents btnSubmit As HisabSys.Controls.CButton
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

@@ -1,7 +1,7 @@
-Imports SoldalixSys
-Imports BraraNo.SoldalixError
+Imports HisabSys
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmBillWiseDue
     Dim oACC1 As New oAccounts
     Private Sub btnSubmit_Click(sender As Object, e As EventArgs) Handles btnSubmit.Click

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frmChoiceItemDiscountType
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -24,23 +24,23 @@ Partial Class frmChoiceItemDiscountType
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim CBlendItems1 As SoldalixSys.cBlendItems = New SoldalixSys.cBlendItems()
-        Dim CFocalPoints1 As SoldalixSys.cFocalPoints = New SoldalixSys.cFocalPoints()
+        Dim CBlendItems1 As HisabSys.cBlendItems = New HisabSys.cBlendItems()
+        Dim CFocalPoints1 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmChoiceItemDiscountType))
-        Me.btnOK = New SoldalixSys.Controls.CButton()
-        Me.GrpBox1 = New SoldalixSys.Controls.GrpBox()
-        Me.RadioButton2 = New SoldalixSys.Controls.RadioButton()
-        Me.RadioButton1 = New SoldalixSys.Controls.RadioButton()
+        Me.btnOK = New HisabSys.Controls.CButton()
+        Me.GrpBox1 = New HisabSys.Controls.GrpBox()
+        Me.RadioButton2 = New HisabSys.Controls.RadioButton()
+        Me.RadioButton1 = New HisabSys.Controls.RadioButton()
         Me.GrpBox1.SuspendLayout()
         Me.SuspendLayout()
         '
         'btnOK
         '
-        Me.btnOK.Border.BorderStyle = SoldalixSys.eBorderStyle.mOnePoint
-        CType(Me.btnOK.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnOK.Border.BorderStyle = HisabSys.eBorderStyle.mOnePoint
+        CType(Me.btnOK.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnOK.Border.ModeOn = True
         Me.btnOK.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnOK.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnOK.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnOK.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnOK.ForeColor = System.Drawing.Color.White
         Me.btnOK.ImageIndex = 0
@@ -67,8 +67,8 @@ Partial Class frmChoiceItemDiscountType
         Me.GrpBox1.GrpOptions.FillColorDisabled.FillColor = System.Drawing.Color.Empty
         CBlendItems1.iColor = New System.Drawing.Color() {System.Drawing.Color.White, System.Drawing.Color.Gray, System.Drawing.Color.Black}
         CBlendItems1.iPoint = New Single() {0.0!, 0.5!, 1.0!}
-        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FillColorBlend = CBlendItems1
-        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FocalPoints = CFocalPoints1
+        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FillColorBlend = CBlendItems1
+        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FocalPoints = CFocalPoints1
         Me.GrpBox1.GrpOptions.ImageBackColor = System.Drawing.Color.Empty
         Me.GrpBox1.Location = New System.Drawing.Point(3, 3)
         Me.GrpBox1.Name = "GrpBox1"
@@ -119,11 +119,11 @@ Partial Class frmChoiceItemDiscountType
         Me.Controls.Add(Me.GrpBox1)
         Me.Controls.Add(Me.btnOK)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.CloseBox = False
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.CloseBox = False
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmChoiceItemDiscountType"
         Me.Opacity = 1.0R
@@ -136,9 +136,9 @@ Partial Class frmChoiceItemDiscountType
 
     End Sub
 
-    Friend WithEvents btnOK As SoldalixSys.Controls.CButton
-    Friend WithEvents GrpBox1 As SoldalixSys.Controls.GrpBox
-    Friend WithEvents RadioButton2 As SoldalixSys.Controls.RadioButton
-    Friend WithEvents RadioButton1 As SoldalixSys.Controls.RadioButton
+    Friend WithEvents btnOK As HisabSys.Controls.CButton
+    Friend WithEvents GrpBox1 As HisabSys.Controls.GrpBox
+    Friend WithEvents RadioButton2 As HisabSys.Controls.RadioButton
+    Friend WithEvents RadioButton1 As HisabSys.Controls.RadioButton
 End Class
 End Namespace

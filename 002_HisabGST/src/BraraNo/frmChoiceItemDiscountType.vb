@@ -1,6 +1,6 @@
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmChoiceItemDiscountType
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     ''' <summary>
     ''' 1 means this sale or purchase only, 2 means this item only.
@@ -27,7 +27,7 @@ Public Class frmChoiceItemDiscountType
             RadioButton1.Checked = True
             RadioButton1.Focus()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -40,7 +40,7 @@ Public Class frmChoiceItemDiscountType
             If RadioButton1.Checked Then Me._myChoice = 1
             If RadioButton2.Checked Then Me._myChoice = 2
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -48,7 +48,7 @@ Public Class frmChoiceItemDiscountType
         Try
             If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then Me.Close()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmCompositItem
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -27,34 +27,34 @@ Partial Class frmCompositItem
         Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel3 As SoldalixSys.ZENVAREX.ToExcel = New SoldalixSys.ZENVAREX.ToExcel()
-        Dim DGVPrinter3 As SoldalixSys.DGVPrinterHelper.DGVPrinter = New SoldalixSys.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel3 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter3 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat1 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat2 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat3 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat4 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCompositItem))
-        Me.oAEM1 = New SoldalixSys.AEM.oAddEditModeController()
-        Me.RecNavigator1 = New SoldalixSys.AEM.RecNavigator()
-        Me.Panel13 = New SoldalixSys.Controls.Panel()
-        Me.btnFind = New SoldalixSys.Controls.CButton()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.btnDelete = New SoldalixSys.Controls.CButton()
-        Me.btnEdit = New SoldalixSys.Controls.CButton()
-        Me.btnAdd = New SoldalixSys.Controls.CButton()
-        Me.Label7 = New SoldalixSys.Controls.LabelSp()
-        Me.DataGridView1 = New SoldalixSys.Controls.DataGridView()
-        Me.Label1 = New SoldalixSys.Controls.LabelSp()
-        Me.cboItem = New SoldalixSys.Controls.CboBox()
-        Me.lblUnitMaster = New SoldalixSys.Controls.LabelSp()
-        Me.txtQtyMaster = New SoldalixSys.Controls.TxtBoxNum()
-        Me.Label29 = New SoldalixSys.Controls.LabelSp()
-        Me.lblUnit = New SoldalixSys.Controls.LabelSp()
-        Me.txtQty = New SoldalixSys.Controls.TxtBoxNum()
-        Me.Label3 = New SoldalixSys.Controls.LabelSp()
-        Me.txtNM = New SoldalixSys.Controls.TxtBox()
-        Me.Label2 = New SoldalixSys.Controls.LabelSp()
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.RecNavigator1 = New HisabSys.AEM.RecNavigator()
+        Me.Panel13 = New HisabSys.Controls.Panel()
+        Me.btnFind = New HisabSys.Controls.CButton()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.btnDelete = New HisabSys.Controls.CButton()
+        Me.btnEdit = New HisabSys.Controls.CButton()
+        Me.btnAdd = New HisabSys.Controls.CButton()
+        Me.Label7 = New HisabSys.Controls.LabelSp()
+        Me.DataGridView1 = New HisabSys.Controls.DataGridView()
+        Me.Label1 = New HisabSys.Controls.LabelSp()
+        Me.cboItem = New HisabSys.Controls.CboBox()
+        Me.lblUnitMaster = New HisabSys.Controls.LabelSp()
+        Me.txtQtyMaster = New HisabSys.Controls.TxtBoxNum()
+        Me.Label29 = New HisabSys.Controls.LabelSp()
+        Me.lblUnit = New HisabSys.Controls.LabelSp()
+        Me.txtQty = New HisabSys.Controls.TxtBoxNum()
+        Me.Label3 = New HisabSys.Controls.LabelSp()
+        Me.txtNM = New HisabSys.Controls.TxtBox()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
         Me.Panel13.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -91,13 +91,13 @@ Partial Class frmCompositItem
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = SoldalixSys.eBorderStyle.Round
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Round
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -111,13 +111,13 @@ Partial Class frmCompositItem
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.Round
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Round
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -131,13 +131,13 @@ Partial Class frmCompositItem
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = SoldalixSys.eBorderStyle.Round
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Round
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -151,13 +151,13 @@ Partial Class frmCompositItem
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = SoldalixSys.eBorderStyle.Round
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Round
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -171,13 +171,13 @@ Partial Class frmCompositItem
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = SoldalixSys.eBorderStyle.Round
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Round
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -245,7 +245,7 @@ Partial Class frmCompositItem
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter3.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter3.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter3.ColumnWidth = SoldalixSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
         DGVPrinter3.DocName = Nothing
         DGVPrinter3.Footer = Nothing
         DGVPrinter3.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -289,8 +289,8 @@ Partial Class frmCompositItem
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = SoldalixSys.ePreviewPages.DesignTime
-        DGVPrinter3.PreviewZoom = SoldalixSys.ePreviewZoom.WidthDesign
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.DesignTime
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.WidthDesign
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -301,7 +301,7 @@ Partial Class frmCompositItem
         DGVPrinter3.PrintSummary = False
         DGVPrinter3.RowHeaderCellDefaultText = Global.Microsoft.VisualBasic.ChrW(9)
         DGVPrinter3.RowHeaderCellStyle = Nothing
-        DGVPrinter3.RowHeight = SoldalixSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
+        DGVPrinter3.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter3.ShowTotalPageNumber = False
         DGVPrinter3.SkipColumns = ""
         DGVPrinter3.SubTitle = Nothing
@@ -319,7 +319,7 @@ Partial Class frmCompositItem
             Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
         DGVPrinter3.SubTitleSpacing = 0!
         DGVPrinter3.SummryPanel = Nothing
-        DGVPrinter3.TableAlignment = SoldalixSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
+        DGVPrinter3.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter3.Title = Nothing
         DGVPrinter3.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter3.TitleColor = System.Drawing.Color.Black
@@ -391,21 +391,21 @@ Partial Class frmCompositItem
         'txtQtyMaster
         '
         Me.txtQtyMaster.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQtyMaster.Calculator.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.txtQtyMaster.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.txtQtyMaster.DefaultValue = "1"
         Me.txtQtyMaster.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQtyMaster.EntryNumber.AllowNegative = False
         Me.txtQtyMaster.EntryNumber.DecimalLength = 1
-        Me.txtQtyMaster.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.Numeric
+        Me.txtQtyMaster.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numeric
         Me.txtQtyMaster.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQtyMaster.Location = New System.Drawing.Point(586, 48)
         Me.txtQtyMaster.Name = "txtQtyMaster"
-        Me.txtQtyMaster.NextKey = SoldalixSys.eNextByTab.Enter
+        Me.txtQtyMaster.NextKey = HisabSys.eNextByTab.Enter
         Me.txtQtyMaster.Size = New System.Drawing.Size(110, 29)
         Me.txtQtyMaster.StatusBarText.StatusBarText = Nothing
         Me.txtQtyMaster.TabIndex = 1
         Me.txtQtyMaster.Text = "0.0"
-        Me.txtQtyMaster.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQtyMaster.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
         Me.txtQtyMaster.VfpLike = True
         '
         'Label29
@@ -431,10 +431,10 @@ Partial Class frmCompositItem
         'txtQty
         '
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQty.Calculator.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.txtQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQty.EntryNumber.DecimalLength = 3
-        Me.txtQty.EntryValidity.ValidityTyp = CType((SoldalixSys.eEntryValidity.Empty Or SoldalixSys.eEntryValidity.Numeric), SoldalixSys.eEntryValidity)
+        Me.txtQty.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Empty Or HisabSys.eEntryValidity.Numeric), HisabSys.eEntryValidity)
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(586, 130)
@@ -443,7 +443,7 @@ Partial Class frmCompositItem
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 3
         Me.txtQty.Text = "0.000"
-        Me.txtQty.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
         Me.txtQty.VfpLike = True
         '
         'Label3
@@ -459,7 +459,7 @@ Partial Class frmCompositItem
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -507,11 +507,11 @@ Partial Class frmCompositItem
         Me.Controls.Add(Me.Panel13)
         Me.Controls.Add(Me.RecNavigator1)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.CenterScreen
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCompositItem"
         Me.Opacity = 1R
@@ -538,25 +538,25 @@ Partial Class frmCompositItem
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents Panel13 As SoldalixSys.Controls.Panel
-    Friend WithEvents btnFind As SoldalixSys.Controls.CButton
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnDelete As SoldalixSys.Controls.CButton
-    Friend WithEvents btnEdit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnAdd As SoldalixSys.Controls.CButton
-    Friend WithEvents Label7 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents DataGridView1 As SoldalixSys.Controls.DataGridView
-    Friend WithEvents Label1 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents cboItem As SoldalixSys.Controls.CboBox
-    Friend WithEvents lblUnitMaster As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtQtyMaster As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label29 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents lblUnit As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label3 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtNM As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents Panel13 As HisabSys.Controls.Panel
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents Label7 As HisabSys.Controls.LabelSp
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
+    Friend WithEvents cboItem As HisabSys.Controls.CboBox
+    Friend WithEvents lblUnitMaster As HisabSys.Controls.LabelSp
+    Friend WithEvents txtQtyMaster As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label29 As HisabSys.Controls.LabelSp
+    Friend WithEvents lblUnit As HisabSys.Controls.LabelSp
+    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label3 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtNM As HisabSys.Controls.TxtBox
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

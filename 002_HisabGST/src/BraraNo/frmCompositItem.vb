@@ -3,10 +3,10 @@ Option Explicit On
 Option Infer Off
 Option Compare Binary
 
-Imports SoldalixSys
+Imports HisabSys
 #End Region
 
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Edits the components of one master item. Set myItemGUID, myItemName and myUnit before the form
 ''' loads, because Load filters the navigator by the master GUID.
@@ -66,7 +66,7 @@ Public Class frmCompositItem
             End With
 
             With cboItem
-                .DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm", SoldalixSys.eConnString.Tran, -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm", HisabSys.eConnString.Tran, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "itemGUID"
                 ' No item is preselected, so BeforeSave makes the user pick one.
@@ -82,12 +82,12 @@ Public Class frmCompositItem
 
             If obs.Count > 0 Then
 
-                DataGridView1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
             Else
                 ' A WHERE 1 = 0 query returns the columns with no rows. The grid still gets its
                 ' columns, so the captions, widths and Columns(1) format below work even when the
                 ' master has no components.
-                DataGridView1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE 1 = 0", eConnString.Tran, -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE 1 = 0", eConnString.Tran, -100)
             End If
 
             With DataGridView1
@@ -124,7 +124,7 @@ Public Class frmCompositItem
             Me.RecNavigator1.DeRefresh()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -142,7 +142,7 @@ Public Class frmCompositItem
 
             End With
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Sub
@@ -191,7 +191,7 @@ Public Class frmCompositItem
                 End If
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -226,7 +226,7 @@ Public Class frmCompositItem
             e.Cancel = Not m_OK
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -246,7 +246,7 @@ Public Class frmCompositItem
             Parameter.Add(m_Param2)
             Parameter.Add(m_Param3)
 
-            SoldalixSys.DataMaster.oSQL.Paramertic.RunStored("usp_InsertCompositItem", SoldalixSys.eConnString.Tran, Parameter, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_InsertCompositItem", HisabSys.eConnString.Tran, Parameter, -100)
             If CType(Parameter.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(Parameter.Item(2).Value.ToString)
             End If
@@ -254,7 +254,7 @@ Public Class frmCompositItem
             ' Remember the saved master quantity so the next add shows it again.
             tmpQtyMaster = txtQtyMaster.Value
 
-            DataGridView1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
 
             DataGridView1.GoRowBottom()
 
@@ -262,7 +262,7 @@ Public Class frmCompositItem
             Me.btnAdd.Focus()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -283,12 +283,12 @@ Public Class frmCompositItem
             Parameter.Add(m_Param1)
             Parameter.Add(m_Param2)
 
-            SoldalixSys.DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCompositItem", SoldalixSys.eConnString.Tran, Parameter, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCompositItem", HisabSys.eConnString.Tran, Parameter, -100)
             If CType(Parameter.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(Parameter.Item(2).Value.ToString)
             End If
 
-            DataGridView1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
 
             ' After the reload, select the edited row again by the navigator's current hID.
             DataGridView1.GoRow("hid", Me.RecNavigator1.IdCur)
@@ -297,7 +297,7 @@ Public Class frmCompositItem
             Me.btnAdd.Focus()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -314,14 +314,14 @@ Public Class frmCompositItem
 
             DataMaster.oSQL.Run.DeleteCommand(m_table, m_expr, eConnString.Tran)
 
-            DataGridView1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
 
             Me.CancelButton = Me.btnExit
             oAEM1.CancelByEsc = True
             Me.btnDelete.Select()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -338,7 +338,7 @@ Public Class frmCompositItem
                 Me.txtNM.Text = ""
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -356,7 +356,7 @@ Public Class frmCompositItem
                 tmpQtyMaster = txtQtyMaster.Value
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -365,7 +365,7 @@ Public Class frmCompositItem
             If obs.Count > 0 Then
                 ' obs1 holds the ItemsList row of the current component, and lblUnit is bound to
                 ' its SaleUnit.
-                obs1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & oLIB.Strings.ToSave(obs.Current("itemGUID").ToString), -100)
+                obs1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & oLIB.Strings.ToSave(obs.Current("itemGUID").ToString), -100)
 
                 ' While editing, the grid selection is left alone.
                 If Not oAEM1.editmode = True Then
@@ -373,11 +373,11 @@ Public Class frmCompositItem
                 End If
             Else
                 ' The empty result keeps lblUnit bound when there is no row.
-                obs1.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * FROM ItemsList WHERE 1 = 0", -100)
+                obs1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM ItemsList WHERE 1 = 0", -100)
 
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -394,7 +394,7 @@ Public Class frmCompositItem
                 End With
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 End Class

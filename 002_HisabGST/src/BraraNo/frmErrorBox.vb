@@ -1,9 +1,9 @@
 Imports System.Net.Mail
 Imports System.Net
 Imports System.IO
-Imports BraraNo.SoldalixError
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmErrorBox
     Private _ErrorMessage As Exception
     Private _LocationPath As String
@@ -20,7 +20,7 @@ Public Class frmErrorBox
             o = New MailMessage()
             o.From = New MailAddress("support@mailhost.example") ' Sender's Email ADDress
             o.To.Add("errorlogs@mailhost.example") ' Reciver's Email Address
-            o.Subject = "soldalix EBA ERROR LOG" ' Subject Of Email
+            o.Subject = "hisab EBA ERROR LOG" ' Subject Of Email
             o.IsBodyHtml = False ' We Are Not Sending HTML Mail
             ' Only the outermost exception goes in the body; inner messages appear on screen only.
             ' A null ErrorMessage makes the send fail.

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmExpiryAdjustmant
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -26,9 +26,9 @@ Partial Class frmExpiryAdjustmant
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmExpiryAdjustmant))
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
-        Me.btnSaveDetails = New SoldalixSys.Controls.CButton()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.BraraNo.WaitForm1), True, True)
+        Me.btnSaveDetails = New HisabSys.Controls.CButton()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.HisabGST.WaitForm1), True, True)
         Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
         Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.GridColumn4 = New DevExpress.XtraGrid.Columns.GridColumn()
@@ -39,13 +39,13 @@ Partial Class frmExpiryAdjustmant
         Me.RepositoryItemCheckEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit()
         Me.RepositoryItemCheckedComboBoxEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit()
         Me.RepositoryItemCheckEdit2 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit()
-        Me.btnCancel = New SoldalixSys.Controls.CButton()
+        Me.btnCancel = New HisabSys.Controls.CButton()
         Me.lblExpDt = New System.Windows.Forms.Label()
-        Me.btnSearch = New SoldalixSys.Controls.CButton()
+        Me.btnSearch = New HisabSys.Controls.CButton()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.txtVoucherID = New SoldalixSys.Controls.TxtBox()
+        Me.txtVoucherID = New HisabSys.Controls.TxtBox()
         Me.lblRecords = New System.Windows.Forms.Label()
-        Me.dtExpDt = New SoldalixSys.Controls.TxtBoxDt()
+        Me.dtExpDt = New HisabSys.Controls.TxtBoxDt()
         CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RepositoryItemCheckEdit1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -59,13 +59,13 @@ Partial Class frmExpiryAdjustmant
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = SoldalixSys.eBorderStyle.Flat3D
-        CType(Me.btnSaveDetails.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        CType(Me.btnSaveDetails.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -79,13 +79,13 @@ Partial Class frmExpiryAdjustmant
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.Flat3D
-        CType(Me.btnExit.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -209,11 +209,11 @@ Partial Class frmExpiryAdjustmant
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = SoldalixSys.eBorderStyle.Flat3D
-        CType(Me.btnCancel.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        CType(Me.btnCancel.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -238,13 +238,13 @@ Partial Class frmExpiryAdjustmant
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = SoldalixSys.eBorderStyle.Flat3D
-        CType(Me.btnSearch.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        CType(Me.btnSearch.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSearch.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -270,7 +270,7 @@ Partial Class frmExpiryAdjustmant
         'txtVoucherID
         '
         Me.txtVoucherID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVoucherID.Calculator.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.txtVoucherID.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.txtVoucherID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVoucherID.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVoucherID.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -293,7 +293,7 @@ Partial Class frmExpiryAdjustmant
         'dtExpDt
         '
         Me.dtExpDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtExpDt.Calculator.FillColor.FillType = SoldalixSys.eFillType.Gradient
+        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
         Me.dtExpDt.CenturyBySystem = False
         Me.dtExpDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtExpDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -333,11 +333,11 @@ Partial Class frmExpiryAdjustmant
         Me.Controls.Add(Me.btnExit)
         Me.Controls.Add(Me.btnSaveDetails)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.Default
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmExpiryAdjustmant"
         Me.Opacity = 1.0R
@@ -364,8 +364,8 @@ Partial Class frmExpiryAdjustmant
 
     End Sub
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
-    Friend WithEvents btnSaveDetails As SoldalixSys.Controls.CButton
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
+    Friend WithEvents btnSaveDetails As HisabSys.Controls.CButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
     Private WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
     Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
     Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
@@ -375,14 +375,14 @@ Partial Class frmExpiryAdjustmant
     Friend WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
     Friend WithEvents RepositoryItemCheckedComboBoxEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit
     Friend WithEvents RepositoryItemCheckEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
-    Friend WithEvents btnCancel As SoldalixSys.Controls.CButton
+    Friend WithEvents btnCancel As HisabSys.Controls.CButton
     Friend WithEvents lblExpDt As Label
-    Friend WithEvents btnSearch As SoldalixSys.Controls.CButton
+    Friend WithEvents btnSearch As HisabSys.Controls.CButton
     Friend WithEvents GridColumn4 As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents GridColumn5 As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txtVoucherID As SoldalixSys.Controls.TxtBox
+    Friend WithEvents txtVoucherID As HisabSys.Controls.TxtBox
     Friend WithEvents lblRecords As Label
-    Friend WithEvents dtExpDt As SoldalixSys.Controls.TxtBoxDt
+    Friend WithEvents dtExpDt As HisabSys.Controls.TxtBoxDt
 End Class
 End Namespace

@@ -1,9 +1,9 @@
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.ZENVAREX
-Imports BraraNo.SoldalixError.clsCommon
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabSys.ZENVAREX
+Imports HisabGST.HisabError.clsCommon
 
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Lists batches from ExpiryStockAll that expire on or before the chosen date and books each listed
 ''' quantity against a purchase return voucher through usp_InsertItemTran.

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmFillExpiry
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -27,8 +27,8 @@ Partial Class frmFillExpiry
         Dim DataGridViewCellStyle23 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle24 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle25 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel7 As SoldalixSys.ZENVAREX.ToExcel = New SoldalixSys.ZENVAREX.ToExcel()
-        Dim DGVPrinter3 As SoldalixSys.DGVPrinterHelper.DGVPrinter = New SoldalixSys.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel7 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter3 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat11 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat12 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat13 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
@@ -36,13 +36,13 @@ Partial Class frmFillExpiry
         Dim DataGridViewCellStyle26 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFillExpiry))
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
-        Me.Label4 = New SoldalixSys.Controls.LabelSp()
-        Me.txtDays = New SoldalixSys.Controls.TxtBoxNum()
-        Me.Label5 = New SoldalixSys.Controls.LabelSp()
-        Me.dgvExpiryStock = New SoldalixSys.Controls.DataGridView()
-        Me.Label2 = New SoldalixSys.Controls.LabelSp()
-        Me.btnSaveDetails = New SoldalixSys.Controls.CButton()
-        Me.btnFillItems = New SoldalixSys.Controls.CButton()
+        Me.Label4 = New HisabSys.Controls.LabelSp()
+        Me.txtDays = New HisabSys.Controls.TxtBoxNum()
+        Me.Label5 = New HisabSys.Controls.LabelSp()
+        Me.dgvExpiryStock = New HisabSys.Controls.DataGridView()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.btnSaveDetails = New HisabSys.Controls.CButton()
+        Me.btnFillItems = New HisabSys.Controls.CButton()
         Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(WaitForm1), True, True)
         CType(Me.dgvExpiryStock, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -64,18 +64,18 @@ Partial Class frmFillExpiry
         'txtDays
         '
         Me.txtDays.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDays.Calculator.FillColor.FillType = SoldalixSys.eFillType.SolidVerticalReflection
+        Me.txtDays.Calculator.FillColor.FillType = HisabSys.eFillType.SolidVerticalReflection
         Me.txtDays.EntryValidity.ShowErrorIcon = False
-        Me.txtDays.EntryValidity.ValidityTyp = SoldalixSys.eEntryValidity.acceptZero
+        Me.txtDays.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.acceptZero
         Me.txtDays.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDays.IsChangedByDesigner = True
         Me.txtDays.Location = New System.Drawing.Point(138, 11)
         Me.txtDays.Name = "txtDays"
-        Me.txtDays.NextKey = SoldalixSys.eNextByTab.CR
+        Me.txtDays.NextKey = HisabSys.eNextByTab.CR
         Me.txtDays.Size = New System.Drawing.Size(56, 29)
         Me.txtDays.StatusBarText.StatusBarText = Nothing
         Me.txtDays.TabIndex = 0
-        Me.txtDays.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.SelectOnly
+        Me.txtDays.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectOnly
         Me.txtDays.VfpLike = True
         '
         'Label5
@@ -126,7 +126,7 @@ Partial Class frmFillExpiry
         Me.dgvExpiryStock.Name = "dgvExpiryStock"
         DGVPrinter3.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter3.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter3.ColumnWidth = SoldalixSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.CellWidth
+        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.CellWidth
         DGVPrinter3.DocName = Nothing
         DGVPrinter3.Footer = Nothing
         DGVPrinter3.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -170,8 +170,8 @@ Partial Class frmFillExpiry
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = SoldalixSys.ePreviewPages.All
-        DGVPrinter3.PreviewZoom = SoldalixSys.ePreviewZoom.OneFourth
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.All
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.OneFourth
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -182,7 +182,7 @@ Partial Class frmFillExpiry
         DGVPrinter3.PrintSummary = False
         DGVPrinter3.RowHeaderCellDefaultText = vbTab
         DGVPrinter3.RowHeaderCellStyle = Nothing
-        DGVPrinter3.RowHeight = SoldalixSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
+        DGVPrinter3.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter3.ShowTotalPageNumber = False
         DGVPrinter3.SkipColumns = ""
         DGVPrinter3.SubTitle = Nothing
@@ -200,7 +200,7 @@ Partial Class frmFillExpiry
             Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
         DGVPrinter3.SubTitleSpacing = 0!
         DGVPrinter3.SummryPanel = Nothing
-        DGVPrinter3.TableAlignment = SoldalixSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
+        DGVPrinter3.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter3.Title = Nothing
         DGVPrinter3.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter3.TitleColor = System.Drawing.Color.Black
@@ -244,13 +244,13 @@ Partial Class frmFillExpiry
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = SoldalixSys.eBorderStyle.Get
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Get
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = SoldalixSys.eFillType.SolidVerticalReflection
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.SolidVerticalReflection
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -264,13 +264,13 @@ Partial Class frmFillExpiry
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = SoldalixSys.eBorderStyle.Get
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Get
         Me.btnFillItems.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFillItems.FillColor.FillType = SoldalixSys.eFillType.SolidVerticalReflection
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.SolidVerticalReflection
         Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFillItems.ForeColor = System.Drawing.Color.Black
         Me.btnFillItems.ImageIndex = 0
@@ -303,11 +303,11 @@ Partial Class frmFillExpiry
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.txtDays)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.CenterParent
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterParent
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmFillExpiry"
         Me.Opacity = 1.0R
@@ -328,13 +328,13 @@ Partial Class frmFillExpiry
     End Sub
 
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
-    Friend WithEvents Label4 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtDays As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label5 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents dgvExpiryStock As SoldalixSys.Controls.DataGridView
-    Friend WithEvents btnSaveDetails As SoldalixSys.Controls.CButton
-    Friend WithEvents btnFillItems As SoldalixSys.Controls.CButton
+    Friend WithEvents Label4 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtDays As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label5 As HisabSys.Controls.LabelSp
+    Friend WithEvents dgvExpiryStock As HisabSys.Controls.DataGridView
+    Friend WithEvents btnSaveDetails As HisabSys.Controls.CButton
+    Friend WithEvents btnFillItems As HisabSys.Controls.CButton
     Private WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

@@ -1,16 +1,16 @@
-Imports SoldalixSys
-Imports SoldalixSys.MyControls
-Imports SoldalixSys.Controls
-Imports BraraNo
+Imports HisabSys
+Imports HisabSys.MyControls
+Imports HisabSys.Controls
+Imports HisabGST
 Imports DevExpress.XtraEditors
-Imports SoldalixSys.oLIB.cls
-Imports SoldalixSys.MyEnums
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.SystemData
-Imports BraraNo.SoldalixError
+Imports HisabSys.oLIB.cls
+Imports HisabSys.MyEnums
+Imports HisabSys.DataMaster
+Imports HisabSys.SystemData
+Imports HisabGST.HisabError
 Imports DevExpress
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmFillExpiry
     ''' <summary>
     ''' dt holds each raw query result. dt1 is the one table that is shown in the grid and exported,
@@ -84,11 +84,11 @@ Public Class frmFillExpiry
                         If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                             CoName = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
                         End If
-                        ' An earlier year's database is named "soldalix" followed by a
+                        ' An earlier year's database is named "hisab" followed by a
                         ' three-character code. For example, code A12 gives
-                        ' soldalixA12.dbo.ItemLedger. A code of any other length skips that year.
+                        ' hisabA12.dbo.ItemLedger. A code of any other length skips that year.
                         If Len(CoName.Trim) = 3 Then
-                            CoName = "soldalix" + LTrim(RTrim(CoName))
+                            CoName = "hisab" + LTrim(RTrim(CoName))
                             dtPurchase2 = oSQL.openQuery("select journal_dt,voucher_id,CrParty from " + CoName + ".dbo.ItemLedger where entryScreen='Purchase' and referance= " & oLIB.Strings.ToSave(row("referance").ToString.Trim), -100)
                         End If
                         If dtPurchase2.Rows.Count > 0 Then
@@ -102,7 +102,7 @@ Public Class frmFillExpiry
                             CoName = oSQL.Run.GetValue("SELECT co_code2 FROM PreviousCompany")
                         End If
                         If Len(CoName.Trim) = 3 Then
-                            CoName = "soldalix" + LTrim(RTrim(CoName))
+                            CoName = "hisab" + LTrim(RTrim(CoName))
                             dtPurchase3 = oSQL.openQuery("select journal_dt,voucher_id,CrParty from " + CoName + ".dbo.ItemLedger where entryScreen='Purchase' and referance= " & oLIB.Strings.ToSave(row("referance").ToString.Trim), -100)
                         End If
                         If dtPurchase3.Rows.Count > 0 Then
@@ -116,7 +116,7 @@ Public Class frmFillExpiry
                             CoName = oSQL.Run.GetValue("SELECT co_code3 FROM PreviousCompany")
                         End If
                         If Len(CoName.Trim) = 3 Then
-                            CoName = "soldalix" + LTrim(RTrim(CoName))
+                            CoName = "hisab" + LTrim(RTrim(CoName))
                             dtPurchase4 = oSQL.openQuery("select journal_dt,voucher_id,CrParty from " + CoName + ".dbo.ItemLedger where entryScreen='Purchase' and referance= " & oLIB.Strings.ToSave(row("referance").ToString.Trim), -100)
                         End If
                         If dtPurchase4.Rows.Count > 0 Then
@@ -156,7 +156,7 @@ Public Class frmFillExpiry
             dgvExpiryStock.Columns(7).ReadOnly = True
             dgvExpiryStock.Enabled = True
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
         ' Runs after the Try block, so the wait window closes even when the fill fails.
         ZENVAREX.WaitWind.Stop(Nothing)
@@ -168,7 +168,7 @@ Public Class frmFillExpiry
         Try
             ' Every file in the exports folder is deleted before each export. A missing folder
             ' throws, and the error is shown.
-            Dim exportDir As String = Master.SoldalixHome + "Reports\EXPORTS\"
+            Dim exportDir As String = Master.HisabHome + "Reports\EXPORTS\"
             Dim sword As String = "*.*"
             Dim filenames() As String = System.IO.Directory.GetFiles(exportDir, sword, System.IO.SearchOption.TopDirectoryOnly)
 
@@ -182,7 +182,7 @@ Public Class frmFillExpiry
                 MyExcel.Exports.Excel("Expiry", "Expiry", dt1, True, True, False, False, MyExcel.Exports.eExcel.Xlsx)
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
         System.Windows.Forms.MessageBox.Show("Completed")
 

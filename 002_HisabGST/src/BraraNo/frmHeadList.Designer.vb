@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmHeadList
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -26,28 +26,28 @@ Partial Class frmHeadList
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmHeadList))
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.btnDelete = New SoldalixSys.Controls.CButton()
-        Me.btnEdit = New SoldalixSys.Controls.CButton()
-        Me.btnAdd = New SoldalixSys.Controls.CButton()
-        Me.btnPrint = New SoldalixSys.Controls.CButton()
-        Me.btnFind = New SoldalixSys.Controls.CButton()
-        Me.txtNM = New SoldalixSys.Controls.TxtBox()
-        Me.Label1 = New SoldalixSys.Controls.LabelSp()
-        Me.Label2 = New SoldalixSys.Controls.LabelSp()
-        Me.cboUnderGroup = New SoldalixSys.Controls.CboBox()
-        Me.cboIs_ledger = New SoldalixSys.Controls.CboBox()
-        Me.Label3 = New SoldalixSys.Controls.LabelSp()
-        Me.oAEM1 = New SoldalixSys.AEM.oAddEditModeController()
-        Me.TxtIdentifier = New SoldalixSys.Controls.TxtBox()
-        Me.Label4 = New SoldalixSys.Controls.LabelSp()
-        Me.RecNavigator1 = New SoldalixSys.AEM.RecNavigator()
-        Me.Label5 = New SoldalixSys.Controls.LabelSp()
-        Me.txtAlias = New SoldalixSys.Controls.TxtBox()
-        Me.Label6 = New SoldalixSys.Controls.LabelSp()
-        Me.txtGSTN = New SoldalixSys.Controls.TxtBox()
-        Me.dtJournalDt = New SoldalixSys.Controls.TxtBoxDt()
-        Me.Label7 = New SoldalixSys.Controls.LabelSp()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.btnDelete = New HisabSys.Controls.CButton()
+        Me.btnEdit = New HisabSys.Controls.CButton()
+        Me.btnAdd = New HisabSys.Controls.CButton()
+        Me.btnPrint = New HisabSys.Controls.CButton()
+        Me.btnFind = New HisabSys.Controls.CButton()
+        Me.txtNM = New HisabSys.Controls.TxtBox()
+        Me.Label1 = New HisabSys.Controls.LabelSp()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.cboUnderGroup = New HisabSys.Controls.CboBox()
+        Me.cboIs_ledger = New HisabSys.Controls.CboBox()
+        Me.Label3 = New HisabSys.Controls.LabelSp()
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.TxtIdentifier = New HisabSys.Controls.TxtBox()
+        Me.Label4 = New HisabSys.Controls.LabelSp()
+        Me.RecNavigator1 = New HisabSys.AEM.RecNavigator()
+        Me.Label5 = New HisabSys.Controls.LabelSp()
+        Me.txtAlias = New HisabSys.Controls.TxtBox()
+        Me.Label6 = New HisabSys.Controls.LabelSp()
+        Me.txtGSTN = New HisabSys.Controls.TxtBox()
+        Me.dtJournalDt = New HisabSys.Controls.TxtBoxDt()
+        Me.Label7 = New HisabSys.Controls.LabelSp()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -67,13 +67,13 @@ Partial Class frmHeadList
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.eRFlat
-        CType(Me.btnExit.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.eLinearGradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.eLinearGradient
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -87,13 +87,13 @@ Partial Class frmHeadList
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = SoldalixSys.eBorderStyle.eRFlat
-        CType(Me.btnDelete.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        CType(Me.btnDelete.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = SoldalixSys.eFillType.eLinearGradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.eLinearGradient
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -107,13 +107,13 @@ Partial Class frmHeadList
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = SoldalixSys.eBorderStyle.eRFlat
-        CType(Me.btnEdit.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        CType(Me.btnEdit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = SoldalixSys.eFillType.eLinearGradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.eLinearGradient
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -127,13 +127,13 @@ Partial Class frmHeadList
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = SoldalixSys.eBorderStyle.eRFlat
-        CType(Me.btnAdd.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        CType(Me.btnAdd.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = SoldalixSys.eFillType.eLinearGradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.eLinearGradient
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -147,13 +147,13 @@ Partial Class frmHeadList
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = SoldalixSys.eBorderStyle.eRFlat
-        CType(Me.btnPrint.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = SoldalixSys.eFillType.eLinearGradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.eLinearGradient
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -167,13 +167,13 @@ Partial Class frmHeadList
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = SoldalixSys.eBorderStyle.eRFlat
-        CType(Me.btnFind.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        CType(Me.btnFind.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = SoldalixSys.eFillType.eLinearGradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.eLinearGradient
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -187,8 +187,8 @@ Partial Class frmHeadList
         '
         'txtNM
         '
-        CType(Me.txtNM.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtNM.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.eLinearGradient
+        CType(Me.txtNM.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtNM.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
         Me.txtNM.EntryRange.DateMax = New Date(0L)
         Me.txtNM.EntryRange.DateMin = New Date(0L)
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -264,11 +264,11 @@ Partial Class frmHeadList
         '
         'TxtIdentifier
         '
-        CType(Me.TxtIdentifier.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.TxtIdentifier.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.eLinearGradient
+        CType(Me.TxtIdentifier.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.TxtIdentifier.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
         Me.TxtIdentifier.EntryRange.DateMax = New Date(0L)
         Me.TxtIdentifier.EntryRange.DateMin = New Date(0L)
-        Me.TxtIdentifier.EntryTimeCasing = SoldalixSys.eEntryCaseMask.eUpper
+        Me.TxtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.eUpper
         Me.TxtIdentifier.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtIdentifier.Location = New System.Drawing.Point(157, 85)
         Me.TxtIdentifier.Name = "TxtIdentifier"
@@ -299,7 +299,7 @@ Partial Class frmHeadList
         Me.RecNavigator1.ShowTotalRecCounter = True
         Me.RecNavigator1.Size = New System.Drawing.Size(383, 34)
         Me.RecNavigator1.TabIndex = 9
-        CType(Me.RecNavigator1.TableChild, SoldalixSys.TableInfoManager).FieldsVirtual = Nothing
+        CType(Me.RecNavigator1.TableChild, HisabSys.TableInfoManager).FieldsVirtual = Nothing
         Me.RecNavigator1.TableParent.FieldsVirtual = Nothing
         '
         'Label5
@@ -314,8 +314,8 @@ Partial Class frmHeadList
         '
         'txtAlias
         '
-        CType(Me.txtAlias.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtAlias.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.eLinearGradient
+        CType(Me.txtAlias.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtAlias.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
         Me.txtAlias.EntryRange.DateMax = New Date(0L)
         Me.txtAlias.EntryRange.DateMin = New Date(0L)
         Me.txtAlias.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -337,24 +337,24 @@ Partial Class frmHeadList
         '
         'txtGSTN
         '
-        CType(Me.txtGSTN.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtGSTN.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.eLinearGradient
+        CType(Me.txtGSTN.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtGSTN.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
         Me.txtGSTN.EntryRange.DateMax = New Date(0L)
         Me.txtGSTN.EntryRange.DateMin = New Date(0L)
-        Me.txtGSTN.EntryTimeCasing = SoldalixSys.eEntryCaseMask.eLower
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.eLower
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(156, 123)
         Me.txtGSTN.MaxLength = 15
         Me.txtGSTN.Name = "txtGSTN"
-        Me.txtGSTN.NextKey = SoldalixSys.eNextByTab.eUp_cDown
+        Me.txtGSTN.NextKey = HisabSys.eNextByTab.eUp_cDown
         Me.txtGSTN.Size = New System.Drawing.Size(233, 29)
         Me.txtGSTN.StatusBarText.StatusBarText = Nothing
         Me.txtGSTN.TabIndex = 3
         '
         'dtJournalDt
         '
-        CType(Me.dtJournalDt.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.dtJournalDt.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.eLinearGradient
+        CType(Me.dtJournalDt.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.dtJournalDt.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(0L)
@@ -362,13 +362,13 @@ Partial Class frmHeadList
         Me.dtJournalDt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtJournalDt.Location = New System.Drawing.Point(528, 123)
         Me.dtJournalDt.Name = "dtJournalDt"
-        CType(Me.dtJournalDt.RequiredValidity, SoldalixSys.ValidityManager).ShowErrorIcon = False
+        CType(Me.dtJournalDt.RequiredValidity, HisabSys.ValidityManager).ShowErrorIcon = False
         Me.dtJournalDt.Size = New System.Drawing.Size(98, 29)
-        CType(Me.dtJournalDt, SoldalixSys.Controls.TxtBox).StatusBarText.StatusBarText = Nothing
+        CType(Me.dtJournalDt, HisabSys.Controls.TxtBox).StatusBarText.StatusBarText = Nothing
         Me.dtJournalDt.TabIndex = 4
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.eDynamic
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.eDynamic
         Me.dtJournalDt.Value = "null"
         '
         'Label7
@@ -411,11 +411,11 @@ Partial Class frmHeadList
         Me.Controls.Add(Me.txtNM)
         Me.Controls.Add(Me.Panel1)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.eFormScreen
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.eFormScreen
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmHeadList"
         Me.Opacity = 1.0R
@@ -445,27 +445,27 @@ Partial Class frmHeadList
     End Sub
 
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnDelete As SoldalixSys.Controls.CButton
-    Friend WithEvents btnEdit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnAdd As SoldalixSys.Controls.CButton
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents btnFind As SoldalixSys.Controls.CButton
-    Friend WithEvents txtNM As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label1 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents cboUnderGroup As SoldalixSys.Controls.CboBox
-    Friend WithEvents cboIs_ledger As SoldalixSys.Controls.CboBox
-    Friend WithEvents Label3 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents TxtIdentifier As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label4 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents Label5 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtAlias As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label6 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtGSTN As SoldalixSys.Controls.TxtBox
-    Friend WithEvents dtJournalDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents Label7 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents txtNM As HisabSys.Controls.TxtBox
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents cboUnderGroup As HisabSys.Controls.CboBox
+    Friend WithEvents cboIs_ledger As HisabSys.Controls.CboBox
+    Friend WithEvents Label3 As HisabSys.Controls.LabelSp
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents TxtIdentifier As HisabSys.Controls.TxtBox
+    Friend WithEvents Label4 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label5 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtAlias As HisabSys.Controls.TxtBox
+    Friend WithEvents Label6 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtGSTN As HisabSys.Controls.TxtBox
+    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents Label7 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

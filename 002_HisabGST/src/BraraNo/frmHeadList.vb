@@ -1,8 +1,8 @@
 Imports System.ComponentModel
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
+Imports HisabSys
+Imports HisabSys.DataMaster
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmHeadList
     Dim obs As New BindingSource
 
@@ -36,7 +36,7 @@ Public Class frmHeadList
             cboIs_ledger.SetBind(obs, "is_ledger", "SelectedIndex", False)
             RecNavigator1.DeRefresh()
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Dim oACC1 As New oAccounts
@@ -58,7 +58,7 @@ Public Class frmHeadList
             End If
             txtNM.Focus()
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -101,7 +101,7 @@ Public Class frmHeadList
             e.Cancel = Not ok
 
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -146,7 +146,7 @@ Public Class frmHeadList
                 MessageBox.Show(Prams(2).Value.ToString)
             End If
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -172,7 +172,7 @@ Public Class frmHeadList
             End With
 
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -201,7 +201,7 @@ Public Class frmHeadList
                 End If
             End If
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -230,7 +230,7 @@ Public Class frmHeadList
 
             End If
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -256,7 +256,7 @@ Public Class frmHeadList
             End If
             Me.Refresh()
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -310,7 +310,7 @@ arc:
                 End With
             End If
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -325,7 +325,7 @@ arc:
                 End With
             End If
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -381,7 +381,7 @@ arc:
             Dim pgset As New Reports.tPgSettings
 
             With pgset
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(50, 100, 10, 20)
                 With .AutoPgNo
                 End With
@@ -389,7 +389,7 @@ arc:
 
             Reports.TextFile.PreviewCustom(objTxt.FileNameLast, pgset)
         Catch ex As Exception
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmItemListGrid
     Inherits System.Windows.Forms.Form
@@ -30,9 +30,9 @@ Partial Class frmItemListGrid
         Me.GridColumn2 = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.GridColumn3 = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.GridColumnhID = New DevExpress.XtraGrid.Columns.GridColumn()
-        Me.btnSearch = New SoldalixSys.Controls.CButton()
-        Me.TxtBox2 = New SoldalixSys.Controls.TxtBox()
-        Me.TxtBox1 = New SoldalixSys.Controls.TxtBox()
+        Me.btnSearch = New HisabSys.Controls.CButton()
+        Me.TxtBox2 = New HisabSys.Controls.TxtBox()
+        Me.TxtBox1 = New HisabSys.Controls.TxtBox()
         Me.GridColumn4 = New DevExpress.XtraGrid.Columns.GridColumn()
         CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -124,11 +124,11 @@ Partial Class frmItemListGrid
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = SoldalixSys.eBorderStyle.SimpleType1
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.SimpleType1
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -143,7 +143,7 @@ Partial Class frmItemListGrid
         'TxtBox2
         '
         Me.TxtBox2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox2.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -155,7 +155,7 @@ Partial Class frmItemListGrid
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -201,9 +201,9 @@ Partial Class frmItemListGrid
     Friend WithEvents GridColumn1 As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents GridColumn2 As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents GridColumn3 As DevExpress.XtraGrid.Columns.GridColumn
-    Friend WithEvents btnSearch As SoldalixSys.Controls.CButton
-    Friend WithEvents TxtBox2 As SoldalixSys.Controls.TxtBox
-    Friend WithEvents TxtBox1 As SoldalixSys.Controls.TxtBox
+    Friend WithEvents btnSearch As HisabSys.Controls.CButton
+    Friend WithEvents TxtBox2 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtBox1 As HisabSys.Controls.TxtBox
     Friend WithEvents GridColumnhID As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents GridColumn4 As DevExpress.XtraGrid.Columns.GridColumn
 End Class

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
-Imports SoldalixSys
-Namespace BraraNo
+Imports HisabSys
+Namespace HisabGST
 Public Class frmItemListGrid
     Dim obs As BindingSource = New BindingSource
 
@@ -45,7 +45,7 @@ Public Class frmItemListGrid
                 _myChoice = CInt(obs.Current("hID"))
             End If
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -70,7 +70,7 @@ Public Class frmItemListGrid
             End With
             GridControl1.Focus()
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -164,7 +164,7 @@ Public Class frmItemListGrid
                 End If
             End If
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 End Class

@@ -1,5 +1,5 @@
-Imports SoldalixSys.DataMaster
-Namespace BraraNo
+Imports HisabSys.DataMaster
+Namespace HisabGST
 ''' <summary>
 ''' Manufacturer pick-list returning one hID through myChoice.
 ''' </summary>
@@ -31,7 +31,7 @@ Public Class frmMFG_List
         Try
             ' Lets Enter close the dialog even when another control has focus.
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", SoldalixSys.eConnString.ConnCurrSoldalix, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
             With Me.MFG_list1
                 .DataSource = obs
                 .DisplayMember = "nm"
@@ -39,7 +39,7 @@ Public Class frmMFG_List
             Me.MFG_list1.Focus()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

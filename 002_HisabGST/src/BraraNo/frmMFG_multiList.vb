@@ -1,6 +1,6 @@
 Imports DevExpress.XtraEditors
-Imports SoldalixSys.DataMaster
-Namespace BraraNo
+Imports HisabSys.DataMaster
+Namespace HisabGST
 ''' <summary>
 ''' Multi-select manufacturer list. myChoice returns a where clause rather than an id.
 ''' </summary>
@@ -44,14 +44,14 @@ Public Class frmMFG_MultiList
             End If
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
     Private Sub frmMFG_MultiList_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", SoldalixSys.eConnString.ConnCurrSoldalix, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
             With MFGList
                 .DataSource = obs
                 .DisplayMember = "nm"
@@ -59,7 +59,7 @@ Public Class frmMFG_MultiList
             MFGList.Focus()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

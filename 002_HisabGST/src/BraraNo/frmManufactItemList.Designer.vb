@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmManufactItemList
     Inherits System.Windows.Forms.Form
@@ -25,9 +25,9 @@ Partial Class frmManufactItemList
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ItemList1 = New DevExpress.XtraEditors.ListBoxControl()
-        Me.btnSearch = New SoldalixSys.Controls.CButton()
-        Me.TxtBox2 = New SoldalixSys.Controls.TxtBox()
-        Me.TxtBox1 = New SoldalixSys.Controls.TxtBox()
+        Me.btnSearch = New HisabSys.Controls.CButton()
+        Me.TxtBox2 = New HisabSys.Controls.TxtBox()
+        Me.TxtBox1 = New HisabSys.Controls.TxtBox()
         CType(Me.ItemList1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -51,11 +51,11 @@ Partial Class frmManufactItemList
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = SoldalixSys.eBorderStyle.Classic
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Classic
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = SoldalixSys.eFillType.Uniform
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Uniform
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -70,7 +70,7 @@ Partial Class frmManufactItemList
         'TxtBox2
         '
         Me.TxtBox2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox2.Calculator.FillColor.FillType = SoldalixSys.eFillType.Uniform
+        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Uniform
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -82,7 +82,7 @@ Partial Class frmManufactItemList
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = SoldalixSys.eFillType.Uniform
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Uniform
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -112,8 +112,8 @@ Partial Class frmManufactItemList
 
     End Sub
     Friend WithEvents ItemList1 As DevExpress.XtraEditors.ListBoxControl
-    Friend WithEvents btnSearch As SoldalixSys.Controls.CButton
-    Friend WithEvents TxtBox2 As SoldalixSys.Controls.TxtBox
-    Friend WithEvents TxtBox1 As SoldalixSys.Controls.TxtBox
+    Friend WithEvents btnSearch As HisabSys.Controls.CButton
+    Friend WithEvents TxtBox2 As HisabSys.Controls.TxtBox
+    Friend WithEvents TxtBox1 As HisabSys.Controls.TxtBox
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Imports DevExpress.XtraEditors
-Imports SoldalixSys.DataMaster
-Namespace BraraNo
+Imports HisabSys.DataMaster
+Namespace HisabGST
 ''' <summary>
 ''' Service pick-list. The chosen item's hID is kept in myChoice, which stays 0 if nothing is
 ''' captured.
@@ -31,7 +31,7 @@ Public Class frmManufactItemList
             End If
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -40,7 +40,7 @@ Public Class frmManufactItemList
             ' KeyPreview routes Enter from any child control to the form's KeyPress, so Enter in a
             ' search box also closes the dialog.
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", SoldalixSys.eConnString.ConnCurrSoldalix, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
             With Me.ItemList1
                 .DataSource = obs
                 .DisplayMember = "nm"
@@ -48,7 +48,7 @@ Public Class frmManufactItemList
             Me.ItemList1.Focus()
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -79,9 +79,9 @@ Public Class frmManufactItemList
             strQry = ""
         End If
         If Len(strQry) > 0 Then
-            obs.DataSource = oSQL.openQuery("select nm,hID from items " & strQry & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", SoldalixSys.eConnString.ConnCurrSoldalix, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items " & strQry & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
         Else
-            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", SoldalixSys.eConnString.ConnCurrSoldalix, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
         End If
 
         If obs.Count > 0 Then
@@ -94,7 +94,7 @@ Public Class frmManufactItemList
             ' a new search.
             MessageBox.Show("No item having stock available")
             With Me.ItemList1
-                .DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", SoldalixSys.eConnString.ConnCurrSoldalix, -100)
+                .DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
             End With
             Me.TxtBox1.Focus()
         End If

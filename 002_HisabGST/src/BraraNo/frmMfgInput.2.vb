@@ -1,15 +1,15 @@
-Imports SoldalixSys
-Imports SoldalixSys.DateProcess
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.MyError
-Imports SoldalixSys.ModuleMain
-Imports SoldalixSys.oGlobals
+Imports HisabSys
+Imports HisabSys.DateProcess
+Imports HisabSys.DataMaster
+Imports HisabSys.MyError
+Imports HisabSys.ModuleMain
+Imports HisabSys.oGlobals
 Imports System.Windows.Forms
 Imports DevExpress.XtraEditors
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class frmMfgInput
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 #Region "Events"
 
     Private Sub txtIDiscPer_Validating(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIDiscPer.Validating
@@ -42,7 +42,7 @@ Partial Public Class frmMfgInput
                 End If
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     ''' <summary>
@@ -160,7 +160,7 @@ Partial Public Class frmMfgInput
                     ' YN1 set to True makes cess count on MRP per unit times paid quantity,
                     ' leaving out free quantity. Otherwise cess counts on the taxable value. A
                     ' negative cess percent leaves the cess amount unchanged.
-                    Dim oItemIsMass = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.ConnSoldalix_ES)
+                    Dim oItemIsMass = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
                     If oItemIsMass IsNot Nothing Then
                         If oItemIsMass = True Then
                             Dim Rtm As Decimal = 0.0
@@ -180,7 +180,7 @@ Partial Public Class frmMfgInput
                     End If
                 End If
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oBase = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.ConnSoldalix_ES)
+                    Dim oBase = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
                     If oBase.ToString.Trim <> "" Then
                         ' A flat-rate item is charged the rate per paid unit, for example 2 × 10
                         ' gives 20. Any other value makes the rate a percent of the bill amount.
@@ -294,7 +294,7 @@ Partial Public Class frmMfgInput
                 Case Is = 1
                 Case Is = 2
                     'Update Trade Discount chart
-                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.ConnSoldalix_ES)
+                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
                     If oRetVal IsNot Nothing Then
                         If oRetVal > 0 Then 'person found in trade_discount
                             Dim usql As New sUpdateSQL
@@ -319,7 +319,7 @@ Partial Public Class frmMfgInput
                             Dim Vals As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtTDiscPer.Text.ToString
                             'Insert Trade Discount for the customer and the itemid
                             Try
-                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnSoldalix_ES)
+                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnHisab_ES)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -335,8 +335,8 @@ Partial Public Class frmMfgInput
                     Dim myMfgID As Integer = 0
                     ' The manufacturer is read from the item so the chart row applies to every
                     ' item of that maker.
-                    myMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.ConnSoldalix_ES)
-                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString, eConnString.ConnSoldalix_ES)
+                    myMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
+                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString, eConnString.ConnHisab_ES)
                     If oRetVal IsNot Nothing Then
                         If oRetVal > 0 Then 'person found in trade_discount
                             Dim usql As New sUpdateSQL
@@ -357,7 +357,7 @@ Partial Public Class frmMfgInput
                             Dim Vals As String = _myCustomerID.ToString & "," & myMfgID.ToString & "," & txtTDiscPer.Text.ToString
                             'Insert Trade Discount for the customer and the manufacturer
                             Try
-                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnSoldalix_ES)
+                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnHisab_ES)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -368,7 +368,7 @@ Partial Public Class frmMfgInput
                     End If
                 Case Is = 4
                     'Update Trade Discount chart
-                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.ConnSoldalix_ES)
+                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.ConnHisab_ES)
                     If oRetVal > 0 Then 'person found in trade_discount
                         Dim usql As New sUpdateSQL
                         usql.TABLEc = "trade_discount"
@@ -388,7 +388,7 @@ Partial Public Class frmMfgInput
                         Dim Vals As String = _myCustomerID.ToString & "," & txtTDiscPer.Text.ToString
                         'Insert Trade Discount for the customer
                         Try
-                            oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnSoldalix_ES)
+                            oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnHisab_ES)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)

@@ -1,12 +1,12 @@
-Imports SoldalixSys
-Imports BraraNoES
+Imports HisabSys
+Imports HisabGstES
 
-Imports SoldalixSys.AEM
-Imports SoldalixSys.MyError
+Imports HisabSys.AEM
+Imports HisabSys.MyError
 
-Imports SoldalixSys.oLIB
-Imports SoldalixSys.oLIB.Fields
-Namespace BraraNo
+Imports HisabSys.oLIB
+Imports HisabSys.oLIB.Fields
+Namespace HisabGST
 Partial Public Class frmMfgInput
     Inherits oFormBase
 
@@ -136,7 +136,7 @@ Partial Public Class frmMfgInput
             prmList.Add(prmAddlCessRt)
             prmList.Add(prmAddlCessAmt)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BraraNoCN, prmList, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.HisabGSTCN, prmList, -100)
             ' Positions 0 and 2 of this list are read for the outcome and its message, so
             ' inserting or reordering entries above can change what those positions hold.
             If prmList(0).SqlValue = SqlTypes.SqlBoolean.False Then
@@ -147,7 +147,7 @@ Partial Public Class frmMfgInput
             ' The grid is rebuilt before the row is reselected below, because replacing the data
             ' source drops the previous selection. The grid is keyed by journal GUID, while the
             ' totals use the journal ID.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BraraNoCN, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabGSTCN, -100)
 
             obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & Me._myJournalID.ToString, -100)
 
@@ -178,12 +178,12 @@ Partial Public Class frmMfgInput
             If Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNO, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.DefBtn1) = eYesNoANS.Yes Then
                 Dim tbl As String = "ItemTran"
                 Dim Fld As String = GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(tbl, Fld, eConnString.BraraNoCN)
+                DataMaster.oSQL.Run.DeleteCommand(tbl, Fld, eConnString.HisabGSTCN)
             Else
                 e.Cancel = True
             End If
 
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BraraNoCN, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabGSTCN, -100)
 
             ' Escape is mapped to Exit again once the delete step ends.
             Me.CancelButton = Me.btnExit

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frmMultiSaleBills
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -26,7 +26,7 @@ Partial Class frmMultiSaleBills
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMultiSaleBills))
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
+        Me.btnExit = New HisabSys.Controls.CButton()
         Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(WaitForm1), True, True)
         Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
         Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
@@ -38,14 +38,14 @@ Partial Class frmMultiSaleBills
         Me.RepositoryItemCheckEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit()
         Me.RepositoryItemCheckedComboBoxEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit()
         Me.RepositoryItemCheckEdit2 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit()
-        Me.btnCancel = New SoldalixSys.Controls.CButton()
-        Me.cboCrAc = New SoldalixSys.Controls.CboBox()
+        Me.btnCancel = New HisabSys.Controls.CButton()
+        Me.cboCrAc = New HisabSys.Controls.CboBox()
         Me.lblVendor = New System.Windows.Forms.Label()
-        Me.btnFind = New SoldalixSys.Controls.CButton()
-        Me.btnPrint = New SoldalixSys.Controls.CButton()
-        Me.btnMailPdf = New SoldalixSys.Controls.CButton()
-        Me.btnMailCSV = New SoldalixSys.Controls.CButton()
-        Me.ChkFilterValidEmail = New SoldalixSys.Controls.ChkBox()
+        Me.btnFind = New HisabSys.Controls.CButton()
+        Me.btnPrint = New HisabSys.Controls.CButton()
+        Me.btnMailPdf = New HisabSys.Controls.CButton()
+        Me.btnMailCSV = New HisabSys.Controls.CButton()
+        Me.ChkFilterValidEmail = New HisabSys.Controls.ChkBox()
         CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RepositoryItemCheckEdit1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -59,13 +59,13 @@ Partial Class frmMultiSaleBills
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatBorder
-        CType(Me.btnExit.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.GradientReverseBleedTo
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -189,11 +189,11 @@ Partial Class frmMultiSaleBills
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatBorder
-        CType(Me.btnCancel.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        CType(Me.btnCancel.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = SoldalixSys.eFillType.GradientReverseBleedTo
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -232,13 +232,13 @@ Partial Class frmMultiSaleBills
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatBorder
-        CType(Me.btnFind.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        CType(Me.btnFind.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = SoldalixSys.eFillType.GradientReverseBleedTo
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -252,13 +252,13 @@ Partial Class frmMultiSaleBills
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatBorder
-        CType(Me.btnPrint.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = SoldalixSys.eFillType.GradientReverseBleedTo
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -272,13 +272,13 @@ Partial Class frmMultiSaleBills
         '
         'btnMailPdf
         '
-        Me.btnMailPdf.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatBorder
-        CType(Me.btnMailPdf.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnMailPdf.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        CType(Me.btnMailPdf.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnMailPdf.Border.ModeOn = True
         Me.btnMailPdf.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMailPdf.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnMailPdf.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnMailPdf.FillColor.FillType = SoldalixSys.eFillType.GradientReverseBleedTo
+        Me.btnMailPdf.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
         Me.btnMailPdf.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnMailPdf.ForeColor = System.Drawing.Color.Black
         Me.btnMailPdf.ImageIndex = 0
@@ -292,13 +292,13 @@ Partial Class frmMultiSaleBills
         '
         'btnMailCSV
         '
-        Me.btnMailCSV.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatBorder
-        CType(Me.btnMailCSV.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnMailCSV.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        CType(Me.btnMailCSV.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnMailCSV.Border.ModeOn = True
         Me.btnMailCSV.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMailCSV.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnMailCSV.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnMailCSV.FillColor.FillType = SoldalixSys.eFillType.GradientReverseBleedTo
+        Me.btnMailCSV.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
         Me.btnMailCSV.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnMailCSV.ForeColor = System.Drawing.Color.Black
         Me.btnMailCSV.ImageIndex = 0
@@ -350,11 +350,11 @@ Partial Class frmMultiSaleBills
         Me.Controls.Add(Me.GridControl1)
         Me.Controls.Add(Me.btnExit)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.None
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmMultiSaleBills"
         Me.Opacity = 1.0R
@@ -381,7 +381,7 @@ Partial Class frmMultiSaleBills
 
     End Sub
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
     Private WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
     Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
     Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
@@ -392,14 +392,14 @@ Partial Class frmMultiSaleBills
     Friend WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
     Friend WithEvents RepositoryItemCheckedComboBoxEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit
     Friend WithEvents RepositoryItemCheckEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
-    Friend WithEvents btnCancel As SoldalixSys.Controls.CButton
-    Friend WithEvents cboCrAc As SoldalixSys.Controls.CboBox
+    Friend WithEvents btnCancel As HisabSys.Controls.CButton
+    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
     Friend WithEvents lblVendor As Label
-    Friend WithEvents btnFind As SoldalixSys.Controls.CButton
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents btnMailPdf As SoldalixSys.Controls.CButton
-    Friend WithEvents btnMailCSV As SoldalixSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnMailPdf As HisabSys.Controls.CButton
+    Friend WithEvents btnMailCSV As HisabSys.Controls.CButton
     Friend WithEvents Colunm2 As DevExpress.XtraGrid.Columns.GridColumn
-    Friend WithEvents ChkFilterValidEmail As SoldalixSys.Controls.ChkBox
+    Friend WithEvents ChkFilterValidEmail As HisabSys.Controls.ChkBox
 End Class
 End Namespace

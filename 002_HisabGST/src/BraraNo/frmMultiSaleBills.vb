@@ -1,15 +1,15 @@
 Imports DevExpress.XtraPrinting.BarCode
-Imports BraraNo.ModuleMain1
-Imports SoldalixSys.DataMaster
+Imports HisabGST.ModuleMain1
+Imports HisabSys.DataMaster
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Net.Mime.MediaTypeNames
 Imports System.Drawing.Imaging
 Imports DevExpress.XtraEditors
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmMultiSaleBills
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Private _DateFrom As String = ""
     Private _DateTo As String = ""
@@ -62,7 +62,7 @@ Public Class frmMultiSaleBills
         Try
             Me.CancelButton = btnExit
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -75,9 +75,9 @@ Public Class frmMultiSaleBills
             ' With SundryListType on, the list takes accounts from four primary levels. Otherwise
             ' it takes only levels 35 and 27.
             If oOPTION1.SundryListType = True Then
-                .DataSource = SoldalixSys.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm") 'Customers
+                .DataSource = HisabSys.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm") 'Customers
             Else
-                .DataSource = SoldalixSys.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
+                .DataSource = HisabSys.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
             End If
             ' Leaves no customer chosen, so the customer filter in cboCrAc_Validated stays off
             ' until a name is entered.
@@ -97,13 +97,13 @@ Public Class frmMultiSaleBills
             Else
                 strQuery = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where journal_dt between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If
-            Bills = SoldalixSys.oSQL.openQuery(strQuery, SoldalixSys.eConnString.Acc)
+            Bills = HisabSys.oSQL.openQuery(strQuery, HisabSys.eConnString.Acc)
             With GridControl1
                 .DataSource = Bills
             End With
             GridControl1.Focus()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Sub
@@ -192,7 +192,7 @@ Public Class frmMultiSaleBills
                     ' Every bill writes to the same qrbill.png. The report must be printed before
                     ' the next bill overwrites it, which holds because bills are handled one after
                     ' another.
-                    fname = SystemData.Master.SoldalixHome & "photos\" & "qrbill" & ".png"
+                    fname = SystemData.Master.HisabHome & "photos\" & "qrbill" & ".png"
                     bm1.Save(fname, Imaging.ImageFormat.Png)
 
                     params.Add(fname)
@@ -207,7 +207,7 @@ Public Class frmMultiSaleBills
                     params.Add(QRIRN1)
                     Dim BillAmount As Decimal = 0D
                     BillAmount = oSQL.Run.GetValue("Select dr_amt From journal where hID = " _
-                                                & obs.Current("hID").ToString(), SoldalixSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
 
                     'ACCOUNT LEDGER BALANCE
                     tblCommAgent = oSQL.openQuery("select SUM(amount) as amount FROM journal WHERE DrAccID = " & obs.Current("CrAccID").ToString & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(obs.Current("journal_dt").ToLongDateString) & " having sum(amount)>0")
@@ -246,16 +246,16 @@ Public Class frmMultiSaleBills
                     ' The creator's name comes from the Main connection, while the journal fields
                     ' come from Acc.
                     createUserID = oSQL.Run.GetValue("Select create_user From journal where hID = " _
-                                                & obs.Current("hID").ToString(), SoldalixSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
 
                     Dim CrAt As DateTime = Now
                     CrAt = oSQL.Run.GetValue("Select createTime From journal where hID = " _
-                                                & obs.Current("hID").ToString(), SoldalixSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
 
 
                     Dim creator_NAME As String = ""
                     creator_NAME = oSQL.Run.GetValue("Select user_name From usr where user_id = " _
-                                                      & createUserID.ToString(), SoldalixSys.eConnString.Main)
+                                                      & createUserID.ToString(), HisabSys.eConnString.Main)
                     Dim the_CrAt As String = ""
                     If String.IsNullOrEmpty(creator_NAME) Or String.IsNullOrEmpty(CrAt.ToString) Then
                         the_CrAt = ""
@@ -293,7 +293,7 @@ Public Class frmMultiSaleBills
                     params.Add(lastReceiveAmt)
                     params.Add(journalRemarks)
 
-                    Dim filter As New SoldalixSys.sCrystalAttribs
+                    Dim filter As New HisabSys.sCrystalAttribs
 
                     filter.SetDefault()
                     filter.WinTitle = "Sales"
@@ -301,7 +301,7 @@ Public Class frmMultiSaleBills
                     filter.ShowGroupTreeButton = False
 
                     ' The selection formula limits the report to this bill's item-ledger rows.
-                    SoldalixSAP.Reports.Print("GSTinvoice.rpt", "{ItemLedgerForSaleBillPrint.journalID} = " & obs.Current("hID").ToString, params)
+                    HisabSAP.Reports.Print("GSTinvoice.rpt", "{ItemLedgerForSaleBillPrint.journalID} = " & obs.Current("hID").ToString, params)
                 Else
                     MessageBox.Show("No record")
                 End If
@@ -309,7 +309,7 @@ Public Class frmMultiSaleBills
                 MessageBox.Show("No record")
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -323,7 +323,7 @@ Public Class frmMultiSaleBills
         obs.DataSource = oSQL.openQuery("SELECT * FROM journal WHERE hID = " & myjournalID.ToString)
         obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE JournalGUID = " & oLIB.Strings.ToSave(strGUIDString.ToString))
         obsCompany.DataSource = oSQL.openQuery("SELECT * FROM company")
-        Dim oWin As New BraraNo.oReports.WIN
+        Dim oWin As New HisabGST.oReports.WIN
         Try
             If obs.Count > 0 Then
                 Dim params As New ArrayList
@@ -364,7 +364,7 @@ Public Class frmMultiSaleBills
                     Dim fname As String = ""
                     ' Every bill writes to the same qrbill.png. The export must finish before the
                     ' next bill overwrites it.
-                    fname = SystemData.Master.SoldalixHome & "photos\" & "qrbill" & ".png"
+                    fname = SystemData.Master.HisabHome & "photos\" & "qrbill" & ".png"
                     bm1.Save(fname, System.Drawing.Imaging.ImageFormat.Png)
 
                     params.Add(fname)
@@ -377,7 +377,7 @@ Public Class frmMultiSaleBills
                     params.Add(QRIRN1)
                     Dim BillAmount As Decimal = 0D
                     BillAmount = oSQL.Run.GetValue("Select dr_amt From journal where hID = " _
-                                                & obs.Current("hID").ToString(), SoldalixSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
 
                     'ACCOUNT LEDGER BALANCE
                     tblCommAgent = oSQL.openQuery("select SUM(amount) as amount FROM journal WHERE DrAccID = " & obs.Current("CrAccID").ToString & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(obs.Current("journal_dt").ToLongDateString) & " having sum(amount)>0")
@@ -408,15 +408,15 @@ Public Class frmMultiSaleBills
                     params.Add(nTodaysPayment) 'p18
                     Dim createUserID As Integer = 0
                     createUserID = oSQL.Run.GetValue("Select create_user From journal where hID = " _
-                                                & obs.Current("hID").ToString(), SoldalixSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
 
                     Dim CrAt As DateTime = Now
                     CrAt = oSQL.Run.GetValue("Select createTime From journal where hID = " _
-                                                & obs.Current("hID").ToString(), SoldalixSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
 
                     Dim creator_NAME As String = ""
                     creator_NAME = oSQL.Run.GetValue("Select user_name From usr where user_id = " _
-                                                      & createUserID.ToString(), SoldalixSys.eConnString.Main)
+                                                      & createUserID.ToString(), HisabSys.eConnString.Main)
                     Dim the_CrAt As String = ""
                     If String.IsNullOrEmpty(creator_NAME) Or String.IsNullOrEmpty(CrAt.ToString) Then
                         the_CrAt = ""
@@ -449,20 +449,20 @@ Public Class frmMultiSaleBills
                     params.Add(journalRemarks)
 
                     ' Unlike in BillPrint, these attributes are passed to the export.
-                    Dim filter As New SoldalixSys.sCrystalAttribs
+                    Dim filter As New HisabSys.sCrystalAttribs
 
                     filter.SetDefault()
                     filter.WinTitle = "Sales"
                     filter.DisplayGroupTree = False
                     filter.ShowGroupTreeButton = False
 
-                    SoldalixSAP.Reports.ExportToPdf("GSTinvoice.rpt", filter, "", "", "{ItemLedgerForSaleBillPrint.journalID} = " & obs.Current("hID").ToString, params)
+                    HisabSAP.Reports.ExportToPdf("GSTinvoice.rpt", filter, "", "", "{ItemLedgerForSaleBillPrint.journalID} = " & obs.Current("hID").ToString, params)
                     ' ExportToPdf writes GSTinvoice.pdf into ExportsPath, and the file is mailed
                     ' only if it exists. It is deleted after mailing so that the next bill's
                     ' existence check cannot pick up this bill's PDF.
                     If System.IO.File.Exists(oLIB.AddBs(SystemData.Master.ExportsPath) & "GSTinvoice.pdf") Then
                         'mail here
-                        MailToClient.clsMailToClient.MailPdfBillBySoldalixGmail(obs.Current("journalGUID").ToString, obs, obs1)
+                        MailToClient.clsMailToClient.MailPdfBillByHisabGmail(obs.Current("journalGUID").ToString, obs, obs1)
                         My.Computer.FileSystem.DeleteFile(oLIB.AddBs(SystemData.Master.ExportsPath) & "GSTinvoice.pdf")
                     End If
                 Else
@@ -472,7 +472,7 @@ Public Class frmMultiSaleBills
                 MessageBox.Show("No record")
             End If
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -521,12 +521,12 @@ Public Class frmMultiSaleBills
             ' An exact match on this server name selects the Gmail route. Any other value uses
             ' MailBill.
             If oOPTION1.MailServer.Trim = "mailhost.example" Then
-                MailToClient.clsMailToClient.MailBillBySoldalixGmail(obs.Current("journalGUID").ToString, obs, obs1)
+                MailToClient.clsMailToClient.MailBillByHisabGmail(obs.Current("journalGUID").ToString, obs, obs1)
             Else
                 MailToClient.clsMailToClient.MailBill(obs.Current("journalGUID").ToString, obs, obs1)
             End If
         Catch ex As Exception
-            SoldalixSys.ZENVAREX.WaitWind.Stop()
+            HisabSys.ZENVAREX.WaitWind.Stop()
             MessageBox.Show("Error in sending mail.")
             Me.Focus()
             Exit Sub
@@ -552,13 +552,13 @@ Public Class frmMultiSaleBills
                 strFilter = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where nm = '" & cboCrAc.Text.Trim.Replace("'", "''") & "' and journal_dt " &
                         "between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If
-            Bills = SoldalixSys.oSQL.openQuery(strFilter, SoldalixSys.eConnString.Acc)
+            Bills = HisabSys.oSQL.openQuery(strFilter, HisabSys.eConnString.Acc)
             With GridControl1
                 .DataSource = Bills
             End With
             GridControl1.Focus()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -583,7 +583,7 @@ Public Class frmMultiSaleBills
             oFrm.Dispose()
             oFrm = Nothing
             ' This reload always uses levels 35 and 27, whatever SundryListType is.
-            cboCrAc.DataSource = SoldalixSys.oSQL.openQuery("Select nm, hID from accList WHERE is_ledger<2 And is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
+            cboCrAc.DataSource = HisabSys.oSQL.openQuery("Select nm, hID from accList WHERE is_ledger<2 And is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
             If nID = 0 Then
                 cboCrAc.SelectedIndex = -1
             Else
@@ -592,7 +592,7 @@ Public Class frmMultiSaleBills
             cboCrAc.SelectedValue = nID
             Refresh()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -609,13 +609,13 @@ Public Class frmMultiSaleBills
             Else
                 strQuery = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where journal_dt between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If
-            Bills = SoldalixSys.oSQL.openQuery(strQuery, SoldalixSys.eConnString.Acc)
+            Bills = HisabSys.oSQL.openQuery(strQuery, HisabSys.eConnString.Acc)
             With GridControl1
                 .DataSource = Bills
             End With
             GridControl1.Focus()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -642,7 +642,7 @@ Public Class frmMultiSaleBills
         QRIRN.DrawToBitmap(bm, QRIRN.ClientRectangle)
         Dim g As Graphics = Graphics.FromImage(bm)
         Dim fname As String = ""
-        fname = SystemData.Master.SoldalixHome & "photos\" & IRN.Trim & ".png"
+        fname = SystemData.Master.HisabHome & "photos\" & IRN.Trim & ".png"
         bm.Save(fname, Imaging.ImageFormat.Png)
 
         Return fname.Trim

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPasswordCheck
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,10 +25,10 @@ Partial Class frmPasswordCheck
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPasswordCheck))
-        Me.Label6 = New SoldalixSys.Controls.LabelSp()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.oAEM1 = New SoldalixSys.AEM.oAddEditModeController()
-        Me.txtPassword = New SoldalixSys.Controls.TxtBoxHint()
+        Me.Label6 = New HisabSys.Controls.LabelSp()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.txtPassword = New HisabSys.Controls.TxtBoxHint()
         Me.SuspendLayout()
         '
         'Label6
@@ -43,7 +43,7 @@ Partial Class frmPasswordCheck
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.Mode1
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Mode1
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -54,7 +54,7 @@ Partial Class frmPasswordCheck
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.ColorB
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.ColorB
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -75,7 +75,7 @@ Partial Class frmPasswordCheck
         'txtPassword
         '
         Me.txtPassword.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPassword.Calculator.FillColor.FillType = SoldalixSys.eFillType.ColorB
+        Me.txtPassword.Calculator.FillColor.FillType = HisabSys.eFillType.ColorB
         Me.txtPassword.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPassword.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPassword.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -84,7 +84,7 @@ Partial Class frmPasswordCheck
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(128, 29)
         Me.txtPassword.TabIndex = 0
-        Me.txtPassword.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtPassword.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
         '
         'frmPasswordCheck
         '
@@ -103,11 +103,11 @@ Partial Class frmPasswordCheck
         Me.Controls.Add(Me.btnExit)
         Me.Controls.Add(Me.Label6)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.Mode1
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Mode1
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPasswordCheck"
         Me.Opacity = 1.0R
@@ -122,9 +122,9 @@ Partial Class frmPasswordCheck
 
     End Sub
 
-    Friend WithEvents Label6 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents txtPassword As SoldalixSys.Controls.TxtBoxHint
+    Friend WithEvents Label6 As HisabSys.Controls.LabelSp
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents txtPassword As HisabSys.Controls.TxtBoxHint
 End Class
 End Namespace

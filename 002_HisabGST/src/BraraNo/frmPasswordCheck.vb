@@ -1,5 +1,5 @@
-Imports SoldalixSys
-Namespace BraraNo
+Imports HisabSys
+Namespace HisabGST
 Public Class frmPasswordCheck
 
     Private _myPassword As String = ""

@@ -1,12 +1,12 @@
 Imports System.Drawing.Printing
-Imports SoldalixSys
-Imports SoldalixSys.AEM
-Imports SoldalixSys.oLIB
-Imports SoldalixSys.User
+Imports HisabSys
+Imports HisabSys.AEM
+Imports HisabSys.oLIB
+Imports HisabSys.User
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class frmPurTranWholesaleGST
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Friend WithEvents Label15 As Label
     Friend WithEvents Label21 As Label
@@ -18,7 +18,7 @@ Partial Public Class frmPurTranWholesaleGST
     Friend WithEvents Label37 As Label
     Friend WithEvents Label36 As Label
     Friend WithEvents Label13 As Label
-    Friend WithEvents Label35 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents Label35 As HisabSys.Controls.LabelSp
     Friend WithEvents Label14 As Label
     Friend WithEvents Label12 As Label
     Friend WithEvents Label23 As Label
@@ -34,27 +34,27 @@ Partial Public Class frmPurTranWholesaleGST
     Private WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
 
     Friend WithEvents Label25 As Label
-    Friend WithEvents txtHSN As SoldalixSys.Controls.TxtBox
+    Friend WithEvents txtHSN As HisabSys.Controls.TxtBox
     Friend WithEvents Label30 As Label
-    Friend WithEvents txtCessPercent As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtNccdAmt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtCessPercent As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtNccdAmt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label31 As Label
     Friend WithEvents Label22 As Label
-    Friend WithEvents txtTotNet As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Panel2 As SoldalixSys.Controls.Panel
+    Friend WithEvents txtTotNet As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Panel2 As HisabSys.Controls.Panel
     Friend WithEvents Label33 As Label
-    Friend WithEvents txtTotCess As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents lblUnit As SoldalixSys.Controls.LabelSp
+    Friend WithEvents txtTotCess As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents lblUnit As HisabSys.Controls.LabelSp
     Friend WithEvents chkAddSame As CheckBox
-    Friend WithEvents lblSunit As SoldalixSys.Controls.LabelSp
-    Friend WithEvents lblSaleUnit As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtSaleQty As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents lblSunit As HisabSys.Controls.LabelSp
+    Friend WithEvents lblSaleUnit As HisabSys.Controls.LabelSp
+    Friend WithEvents txtSaleQty As HisabSys.Controls.TxtBoxNum
 
     Friend WithEvents Label41 As Label
-    Friend WithEvents txtAddlCessRt As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents Label38 As Label
-    Friend WithEvents txtAddlCessAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents CboBin As SoldalixSys.Controls.CboBox
+    Friend WithEvents txtAddlCessAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents CboBin As HisabSys.Controls.CboBox
     Friend WithEvents Label39 As Label
 
     Property myHguid As String
@@ -197,7 +197,7 @@ Partial Public Class frmPurTranWholesaleGST
         Catch ex As Exception
             ' Any setup error is only displayed. The form stays open with whatever steps had
             ' already run.
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -215,7 +215,7 @@ Partial Public Class frmPurTranWholesaleGST
             Me.Panel3.Enabled = False
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

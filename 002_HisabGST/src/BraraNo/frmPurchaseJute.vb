@@ -1,18 +1,18 @@
-Imports SoldalixSys
+Imports HisabSys
 Imports System.Data.SqlClient
 Imports System.Windows.Forms.ListView
-Imports SoldalixSys.Controls
+Imports HisabSys.Controls
 Imports Newtonsoft.Json
-Imports SoldalixSys.Classes
+Imports HisabSys.Classes
 Imports DevExpress.XtraReports.UI
 Imports DevExpress.Printing.Core
 Imports System.ComponentModel
-Imports BraraNo.ES
+Imports HisabGST.ES
 
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmPurchaseJute
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     ''' <summary>
     ''' InitializeComponent must run before anything touches a control, because every control field
@@ -47,67 +47,67 @@ Partial Public Class frmPurchaseJute
     ''' them. Assigning a new instance later moves those handlers to it and detaches them from the
     ''' old one.
     ''' </summary>
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents Label6 As SoldalixSys.Controls.Label
-    Friend WithEvents txtNarration As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtDrAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents cboCrAc As SoldalixSys.Controls.CboBox
-    Friend WithEvents txtVouNum As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label2 As SoldalixSys.Controls.Label
-    Friend WithEvents Label1 As SoldalixSys.Controls.Label
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents Label6 As HisabSys.Controls.Label
+    Friend WithEvents txtNarration As HisabSys.Controls.TxtBox
+    Friend WithEvents txtDrAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
+    Friend WithEvents txtVouNum As HisabSys.Controls.TxtBox
+    Friend WithEvents Label2 As HisabSys.Controls.Label
+    Friend WithEvents Label1 As HisabSys.Controls.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnDelete As SoldalixSys.Controls.CButton
-    Friend WithEvents btnEdit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnAdd As SoldalixSys.Controls.CButton
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents btnFind As SoldalixSys.Controls.CButton
-    Friend WithEvents lblVendor As SoldalixSys.Controls.Label
-    Friend WithEvents btnOpenDetails As SoldalixSys.Controls.xButton
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents Label13 As SoldalixSys.Controls.Label
-    Friend WithEvents DataGridView1 As SoldalixSys.Controls.DataGridView
-    Friend WithEvents txtRoundOffAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label3 As SoldalixSys.Controls.Label
-    Friend WithEvents txtLessAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddDescription As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtLessDescription As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label5 As SoldalixSys.Controls.Label
-    Friend WithEvents Label7 As SoldalixSys.Controls.Label
-    Friend WithEvents txtGrossPurchase As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label8 As SoldalixSys.Controls.Label
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents lblVendor As HisabSys.Controls.Label
+    Friend WithEvents btnOpenDetails As HisabSys.Controls.xButton
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents Label13 As HisabSys.Controls.Label
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents txtRoundOffAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label3 As HisabSys.Controls.Label
+    Friend WithEvents txtLessAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddDescription As HisabSys.Controls.TxtBox
+    Friend WithEvents txtLessDescription As HisabSys.Controls.TxtBox
+    Friend WithEvents Label5 As HisabSys.Controls.Label
+    Friend WithEvents Label7 As HisabSys.Controls.Label
+    Friend WithEvents txtGrossPurchase As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label8 As HisabSys.Controls.Label
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents cmdDocuments As SoldalixSys.Controls.CButton
-    Friend WithEvents dtJournalDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents Label4 As SoldalixSys.Controls.Label
-    Friend WithEvents txtVAT As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Panel3 As SoldalixSys.Controls.Panel
-    Friend WithEvents CButton1 As SoldalixSys.Controls.CButton
-    Friend WithEvents btnCashbook As SoldalixSys.Controls.CButton
-    Friend WithEvents btnLedger As SoldalixSys.Controls.CButton
-    Friend WithEvents Label9 As SoldalixSys.Controls.Label
-    Friend WithEvents txtMRno As SoldalixSys.Controls.TxtBox
-    Friend WithEvents dtMrDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents Label10 As SoldalixSys.Controls.Label
-    Friend WithEvents txtBroker As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label11 As SoldalixSys.Controls.Label
-    Friend WithEvents dtChallanDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents Label12 As SoldalixSys.Controls.Label
-    Friend WithEvents txtChallanNo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label14 As SoldalixSys.Controls.Label
-    Friend WithEvents dtRukaDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents Label15 As SoldalixSys.Controls.Label
-    Friend WithEvents txtRukaNo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label16 As SoldalixSys.Controls.Label
-    Friend WithEvents txtExDepo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label17 As SoldalixSys.Controls.Label
-    Friend WithEvents txtLorryNo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label18 As SoldalixSys.Controls.Label
-    Friend WithEvents txtWayBillNo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label19 As SoldalixSys.Controls.Label
+    Friend WithEvents cmdDocuments As HisabSys.Controls.CButton
+    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents Label4 As HisabSys.Controls.Label
+    Friend WithEvents txtVAT As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Panel3 As HisabSys.Controls.Panel
+    Friend WithEvents CButton1 As HisabSys.Controls.CButton
+    Friend WithEvents btnCashbook As HisabSys.Controls.CButton
+    Friend WithEvents btnLedger As HisabSys.Controls.CButton
+    Friend WithEvents Label9 As HisabSys.Controls.Label
+    Friend WithEvents txtMRno As HisabSys.Controls.TxtBox
+    Friend WithEvents dtMrDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents Label10 As HisabSys.Controls.Label
+    Friend WithEvents txtBroker As HisabSys.Controls.TxtBox
+    Friend WithEvents Label11 As HisabSys.Controls.Label
+    Friend WithEvents dtChallanDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents Label12 As HisabSys.Controls.Label
+    Friend WithEvents txtChallanNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label14 As HisabSys.Controls.Label
+    Friend WithEvents dtRukaDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents Label15 As HisabSys.Controls.Label
+    Friend WithEvents txtRukaNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label16 As HisabSys.Controls.Label
+    Friend WithEvents txtExDepo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label17 As HisabSys.Controls.Label
+    Friend WithEvents txtLorryNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label18 As HisabSys.Controls.Label
+    Friend WithEvents txtWayBillNo As HisabSys.Controls.TxtBox
+    Friend WithEvents Label19 As HisabSys.Controls.Label
     Friend WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
-    Friend WithEvents btnFilter As SoldalixSys.Controls.CButton
+    Friend WithEvents btnFilter As HisabSys.Controls.CButton
 
     ''' <summary>
     ''' These initializers run before the constructor body, so the binding sources already exist

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmRegistration
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -24,39 +24,39 @@ Partial Class frmRegistration
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim CBlendItems1 As SoldalixSys.cBlendItems = New SoldalixSys.cBlendItems()
-        Dim cFocalPoints1 As SoldalixSys.cFocalPoints = New SoldalixSys.cFocalPoints()
-        Dim CBlendItems3 As SoldalixSys.cBlendItems = New SoldalixSys.cBlendItems()
-        Dim cFocalPoints2 As SoldalixSys.cFocalPoints = New SoldalixSys.cFocalPoints()
-        Dim CBlendItems2 As SoldalixSys.cBlendItems = New SoldalixSys.cBlendItems()
-        Dim cFocalPoints3 As SoldalixSys.cFocalPoints = New SoldalixSys.cFocalPoints()
+        Dim CBlendItems1 As HisabSys.cBlendItems = New HisabSys.cBlendItems()
+        Dim cFocalPoints1 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CBlendItems3 As HisabSys.cBlendItems = New HisabSys.cBlendItems()
+        Dim cFocalPoints2 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CBlendItems2 As HisabSys.cBlendItems = New HisabSys.cBlendItems()
+        Dim cFocalPoints3 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRegistration))
-        Me.btnRegister = New SoldalixSys.Controls.CButton()
-        Me.GrpBox1 = New SoldalixSys.Controls.GrpBox()
-        Me.Label3 = New SoldalixSys.Controls.LabelSp()
-        Me.txtEmail = New SoldalixSys.Controls.TxtBox()
-        Me.Label2 = New SoldalixSys.Controls.LabelSp()
-        Me.txtPhone = New SoldalixSys.Controls.TxtBox()
-        Me.Label1 = New SoldalixSys.Controls.LabelSp()
-        Me.txtAddress = New SoldalixSys.Controls.TxtBox()
-        Me.Label6 = New SoldalixSys.Controls.LabelSp()
-        Me.txtCompanyName = New SoldalixSys.Controls.TxtBox()
-        Me.GrpBox2 = New SoldalixSys.Controls.GrpBox()
-        Me.Label10 = New SoldalixSys.Controls.LabelSp()
-        Me.txtSoldalixHome = New SoldalixSys.Controls.TxtBox()
-        Me.Label5 = New SoldalixSys.Controls.LabelSp()
-        Me.txtWindowsVersion = New SoldalixSys.Controls.TxtBox()
-        Me.Label7 = New SoldalixSys.Controls.LabelSp()
-        Me.txtIpAddress = New SoldalixSys.Controls.TxtBox()
-        Me.Label8 = New SoldalixSys.Controls.LabelSp()
-        Me.txtComputerName = New SoldalixSys.Controls.TxtBox()
-        Me.GrpBox3 = New SoldalixSys.Controls.GrpBox()
-        Me.cboInstallationType = New SoldalixSys.Controls.CboBox()
-        Me.Label12 = New SoldalixSys.Controls.LabelSp()
-        Me.Label13 = New SoldalixSys.Controls.LabelSp()
-        Me.txtKey = New SoldalixSys.Controls.TxtBox()
-        Me.Label14 = New SoldalixSys.Controls.LabelSp()
-        Me.txtSerial = New SoldalixSys.Controls.TxtBox()
+        Me.btnRegister = New HisabSys.Controls.CButton()
+        Me.GrpBox1 = New HisabSys.Controls.GrpBox()
+        Me.Label3 = New HisabSys.Controls.LabelSp()
+        Me.txtEmail = New HisabSys.Controls.TxtBox()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.txtPhone = New HisabSys.Controls.TxtBox()
+        Me.Label1 = New HisabSys.Controls.LabelSp()
+        Me.txtAddress = New HisabSys.Controls.TxtBox()
+        Me.Label6 = New HisabSys.Controls.LabelSp()
+        Me.txtCompanyName = New HisabSys.Controls.TxtBox()
+        Me.GrpBox2 = New HisabSys.Controls.GrpBox()
+        Me.Label10 = New HisabSys.Controls.LabelSp()
+        Me.txtHisabHome = New HisabSys.Controls.TxtBox()
+        Me.Label5 = New HisabSys.Controls.LabelSp()
+        Me.txtWindowsVersion = New HisabSys.Controls.TxtBox()
+        Me.Label7 = New HisabSys.Controls.LabelSp()
+        Me.txtIpAddress = New HisabSys.Controls.TxtBox()
+        Me.Label8 = New HisabSys.Controls.LabelSp()
+        Me.txtComputerName = New HisabSys.Controls.TxtBox()
+        Me.GrpBox3 = New HisabSys.Controls.GrpBox()
+        Me.cboInstallationType = New HisabSys.Controls.CboBox()
+        Me.Label12 = New HisabSys.Controls.LabelSp()
+        Me.Label13 = New HisabSys.Controls.LabelSp()
+        Me.txtKey = New HisabSys.Controls.TxtBox()
+        Me.Label14 = New HisabSys.Controls.LabelSp()
+        Me.txtSerial = New HisabSys.Controls.TxtBox()
         Me.GrpBox1.SuspendLayout()
         Me.GrpBox2.SuspendLayout()
         Me.GrpBox3.SuspendLayout()
@@ -64,13 +64,13 @@ Partial Class frmRegistration
         '
         'btnRegister
         '
-        Me.btnRegister.Border.BorderStyle = SoldalixSys.eBorderStyle.BS_RoundedTips
-        CType(Me.btnRegister.Border, SoldalixSys.BorderManager).[Color] = System.Drawing.Color.DimGray
+        Me.btnRegister.Border.BorderStyle = HisabSys.eBorderStyle.BS_RoundedTips
+        CType(Me.btnRegister.Border, HisabSys.BorderManager).[Color] = System.Drawing.Color.DimGray
         Me.btnRegister.Border.ModeOn = True
         Me.btnRegister.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnRegister.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnRegister.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnRegister.FillColor.FillType = SoldalixSys.eFillType.FT_GradientB
+        Me.btnRegister.FillColor.FillType = HisabSys.eFillType.FT_GradientB
         Me.btnRegister.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnRegister.ForeColor = System.Drawing.Color.Black
         Me.btnRegister.ImageIndex = 0
@@ -93,19 +93,19 @@ Partial Class frmRegistration
         Me.GrpBox1.Controls.Add(Me.txtAddress)
         Me.GrpBox1.Controls.Add(Me.Label6)
         Me.GrpBox1.Controls.Add(Me.txtCompanyName)
-        CType(Me.GrpBox1.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.GrpBox1.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.GrpBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GrpBox1.GrpOptions.Corners.All = CType(6, Short)
         Me.GrpBox1.GrpOptions.Corners.LowerLeft = CType(6, Short)
         Me.GrpBox1.GrpOptions.Corners.LowerRight = CType(6, Short)
         Me.GrpBox1.GrpOptions.Corners.UpperLeft = CType(6, Short)
         Me.GrpBox1.GrpOptions.Corners.UpperRight = CType(6, Short)
-        CType(Me.GrpBox1.GrpOptions.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.GrpBox1.GrpOptions.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.GrpBox1.GrpOptions.FillColorDisabled.FillColor = System.Drawing.Color.Empty
         CBlendItems1.iColor = New System.Drawing.Color() {System.Drawing.Color.White, System.Drawing.Color.Gray, System.Drawing.Color.Black}
         CBlendItems1.iPoint = New Single() {0.0!, 0.5!, 1.0!}
-        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FillColorBlend = CBlendItems1
-        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FocalPoints = cFocalPoints1
+        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FillColorBlend = CBlendItems1
+        CType(Me.GrpBox1.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FocalPoints = cFocalPoints1
         Me.GrpBox1.GrpOptions.ImageBackColor = System.Drawing.Color.Empty
         Me.GrpBox1.Location = New System.Drawing.Point(12, 12)
         Me.GrpBox1.Name = "GrpBox1"
@@ -127,8 +127,8 @@ Partial Class frmRegistration
         '
         'txtEmail
         '
-        CType(Me.txtEmail.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtEmail.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtEmail.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtEmail.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -150,8 +150,8 @@ Partial Class frmRegistration
         '
         'txtPhone
         '
-        CType(Me.txtPhone.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtPhone.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtPhone.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtPhone.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtPhone.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPhone.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPhone.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -173,8 +173,8 @@ Partial Class frmRegistration
         '
         'txtAddress
         '
-        CType(Me.txtAddress.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtAddress.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtAddress.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtAddress.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -196,8 +196,8 @@ Partial Class frmRegistration
         '
         'txtCompanyName
         '
-        CType(Me.txtCompanyName.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtCompanyName.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtCompanyName.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtCompanyName.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtCompanyName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtCompanyName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtCompanyName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -211,7 +211,7 @@ Partial Class frmRegistration
         '
         Me.GrpBox2.BackColorOfGp = System.Drawing.Color.Empty
         Me.GrpBox2.Controls.Add(Me.Label10)
-        Me.GrpBox2.Controls.Add(Me.txtSoldalixHome)
+        Me.GrpBox2.Controls.Add(Me.txtHisabHome)
         Me.GrpBox2.Controls.Add(Me.Label5)
         Me.GrpBox2.Controls.Add(Me.txtWindowsVersion)
         Me.GrpBox2.Controls.Add(Me.Label7)
@@ -219,19 +219,19 @@ Partial Class frmRegistration
         Me.GrpBox2.Controls.Add(Me.Label8)
         Me.GrpBox2.Controls.Add(Me.txtComputerName)
         Me.GrpBox2.Enabled = False
-        CType(Me.GrpBox2.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.GrpBox2.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.GrpBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GrpBox2.GrpOptions.Corners.All = CType(6, Short)
         Me.GrpBox2.GrpOptions.Corners.LowerLeft = CType(6, Short)
         Me.GrpBox2.GrpOptions.Corners.LowerRight = CType(6, Short)
         Me.GrpBox2.GrpOptions.Corners.UpperLeft = CType(6, Short)
         Me.GrpBox2.GrpOptions.Corners.UpperRight = CType(6, Short)
-        CType(Me.GrpBox2.GrpOptions.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.GrpBox2.GrpOptions.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.GrpBox2.GrpOptions.FillColorDisabled.FillColor = System.Drawing.Color.Empty
         CBlendItems3.iColor = New System.Drawing.Color() {System.Drawing.Color.White, System.Drawing.Color.Gray, System.Drawing.Color.Black}
         CBlendItems3.iPoint = New Single() {0.0!, 0.5!, 1.0!}
-        CType(Me.GrpBox2.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FillColorBlend = CBlendItems3
-        CType(Me.GrpBox2.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FocalPoints = cFocalPoints2
+        CType(Me.GrpBox2.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FillColorBlend = CBlendItems3
+        CType(Me.GrpBox2.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FocalPoints = cFocalPoints2
         Me.GrpBox2.GrpOptions.ImageBackColor = System.Drawing.Color.Empty
         Me.GrpBox2.Location = New System.Drawing.Point(12, 215)
         Me.GrpBox2.Name = "GrpBox2"
@@ -251,18 +251,18 @@ Partial Class frmRegistration
         Me.Label10.TabIndex = 35
         Me.Label10.Text = "Soldalix Home"
         '
-        'txtSoldalixHome
+        'txtHisabHome
         '
-        CType(Me.txtSoldalixHome.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtSoldalixHome.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
-        Me.txtSoldalixHome.EntryRange.DateMax = New Date(CType(0, Long))
-        Me.txtSoldalixHome.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtSoldalixHome.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
-        Me.txtSoldalixHome.Location = New System.Drawing.Point(176, 147)
-        Me.txtSoldalixHome.Name = "txtSoldalixHome"
-        Me.txtSoldalixHome.Size = New System.Drawing.Size(353, 29)
-        Me.txtSoldalixHome.StatusBarText.StatusBarText = Nothing
-        Me.txtSoldalixHome.TabIndex = 34
+        CType(Me.txtHisabHome.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtHisabHome.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        Me.txtHisabHome.EntryRange.DateMax = New Date(CType(0, Long))
+        Me.txtHisabHome.EntryRange.DateMin = New Date(CType(0, Long))
+        Me.txtHisabHome.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
+        Me.txtHisabHome.Location = New System.Drawing.Point(176, 147)
+        Me.txtHisabHome.Name = "txtSoldalixHome"
+        Me.txtHisabHome.Size = New System.Drawing.Size(353, 29)
+        Me.txtHisabHome.StatusBarText.StatusBarText = Nothing
+        Me.txtHisabHome.TabIndex = 34
         '
         'Label5
         '
@@ -276,8 +276,8 @@ Partial Class frmRegistration
         '
         'txtWindowsVersion
         '
-        CType(Me.txtWindowsVersion.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtWindowsVersion.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtWindowsVersion.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtWindowsVersion.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtWindowsVersion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtWindowsVersion.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtWindowsVersion.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -299,8 +299,8 @@ Partial Class frmRegistration
         '
         'txtIpAddress
         '
-        CType(Me.txtIpAddress.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtIpAddress.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtIpAddress.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtIpAddress.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtIpAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIpAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtIpAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -322,8 +322,8 @@ Partial Class frmRegistration
         '
         'txtComputerName
         '
-        CType(Me.txtComputerName.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtComputerName.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtComputerName.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtComputerName.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtComputerName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtComputerName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtComputerName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -342,19 +342,19 @@ Partial Class frmRegistration
         Me.GrpBox3.Controls.Add(Me.txtKey)
         Me.GrpBox3.Controls.Add(Me.Label14)
         Me.GrpBox3.Controls.Add(Me.txtSerial)
-        CType(Me.GrpBox3.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.GrpBox3.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.GrpBox3.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GrpBox3.GrpOptions.Corners.All = CType(6, Short)
         Me.GrpBox3.GrpOptions.Corners.LowerLeft = CType(6, Short)
         Me.GrpBox3.GrpOptions.Corners.LowerRight = CType(6, Short)
         Me.GrpBox3.GrpOptions.Corners.UpperLeft = CType(6, Short)
         Me.GrpBox3.GrpOptions.Corners.UpperRight = CType(6, Short)
-        CType(Me.GrpBox3.GrpOptions.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.GrpBox3.GrpOptions.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
         Me.GrpBox3.GrpOptions.FillColorDisabled.FillColor = System.Drawing.Color.Empty
         CBlendItems2.iColor = New System.Drawing.Color() {System.Drawing.Color.White, System.Drawing.Color.Gray, System.Drawing.Color.Black}
         CBlendItems2.iPoint = New Single() {0.0!, 0.5!, 1.0!}
-        CType(Me.GrpBox3.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FillColorBlend = CBlendItems2
-        CType(Me.GrpBox3.GrpOptions.FillColorDisabled, SoldalixSys.FillColorDisabledManager).FocalPoints = cFocalPoints3
+        CType(Me.GrpBox3.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FillColorBlend = CBlendItems2
+        CType(Me.GrpBox3.GrpOptions.FillColorDisabled, HisabSys.FillColorDisabledManager).FocalPoints = cFocalPoints3
         Me.GrpBox3.GrpOptions.ImageBackColor = System.Drawing.Color.Empty
         Me.GrpBox3.Location = New System.Drawing.Point(571, 12)
         Me.GrpBox3.Name = "GrpBox3"
@@ -401,8 +401,8 @@ Partial Class frmRegistration
         '
         'txtKey
         '
-        CType(Me.txtKey.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtKey.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtKey.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtKey.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtKey.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtKey.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtKey.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -424,8 +424,8 @@ Partial Class frmRegistration
         '
         'txtSerial
         '
-        CType(Me.txtSerial.Calculator.FillColor, SoldalixSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtSerial.Calculator.FillColor, SoldalixSys.FillColorManager).FillType = SoldalixSys.eFillType.FT_GradientB
+        CType(Me.txtSerial.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
+        CType(Me.txtSerial.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
         Me.txtSerial.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSerial.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSerial.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -453,11 +453,11 @@ Partial Class frmRegistration
         Me.Controls.Add(Me.GrpBox1)
         Me.Controls.Add(Me.btnRegister)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.Center
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmRegistration"
         Me.Opacity = 1.0R
@@ -477,31 +477,31 @@ Partial Class frmRegistration
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnRegister As SoldalixSys.Controls.CButton
-    Friend WithEvents GrpBox1 As SoldalixSys.Controls.GrpBox
-    Friend WithEvents Label6 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtCompanyName As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label3 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtEmail As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtPhone As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label1 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtAddress As SoldalixSys.Controls.TxtBox
-    Friend WithEvents GrpBox2 As SoldalixSys.Controls.GrpBox
-    Friend WithEvents Label10 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtSoldalixHome As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label5 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtWindowsVersion As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label7 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtIpAddress As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label8 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtComputerName As SoldalixSys.Controls.TxtBox
-    Friend WithEvents GrpBox3 As SoldalixSys.Controls.GrpBox
-    Friend WithEvents Label12 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents Label13 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtKey As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label14 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtSerial As SoldalixSys.Controls.TxtBox
-    Friend WithEvents cboInstallationType As SoldalixSys.Controls.CboBox
+    Friend WithEvents btnRegister As HisabSys.Controls.CButton
+    Friend WithEvents GrpBox1 As HisabSys.Controls.GrpBox
+    Friend WithEvents Label6 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtCompanyName As HisabSys.Controls.TxtBox
+    Friend WithEvents Label3 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtEmail As HisabSys.Controls.TxtBox
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtPhone As HisabSys.Controls.TxtBox
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtAddress As HisabSys.Controls.TxtBox
+    Friend WithEvents GrpBox2 As HisabSys.Controls.GrpBox
+    Friend WithEvents Label10 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtHisabHome As HisabSys.Controls.TxtBox
+    Friend WithEvents Label5 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtWindowsVersion As HisabSys.Controls.TxtBox
+    Friend WithEvents Label7 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtIpAddress As HisabSys.Controls.TxtBox
+    Friend WithEvents Label8 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtComputerName As HisabSys.Controls.TxtBox
+    Friend WithEvents GrpBox3 As HisabSys.Controls.GrpBox
+    Friend WithEvents Label12 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label13 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtKey As HisabSys.Controls.TxtBox
+    Friend WithEvents Label14 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtSerial As HisabSys.Controls.TxtBox
+    Friend WithEvents cboInstallationType As HisabSys.Controls.CboBox
 End Class
 End Namespace

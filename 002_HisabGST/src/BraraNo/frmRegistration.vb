@@ -6,7 +6,7 @@ Imports System.Net.Sockets
 Imports System.Net.NetworkInformation
 
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmRegistration
 
     Private _ErrorMessage As Exception
@@ -17,9 +17,9 @@ Public Class frmRegistration
         sIPAddress = GetIPv4Address()
         txtComputerName.Text = Net.Dns.GetHostName()
         txtIpAddress.Text = sIPAddress
-        txtWindowsVersion.Text = SoldalixSys.oLIB.Versions.WinDesc() & " " & SoldalixSys.oLIB.Versions.OSVersion.ToString
-        ' This folder is saved as SoldalixAppPath on registration.
-        txtSoldalixHome.Text = Application.StartupPath
+        txtWindowsVersion.Text = HisabSys.oLIB.Versions.WinDesc() & " " & HisabSys.oLIB.Versions.OSVersion.ToString
+        ' This folder is saved as HisabAppPath on registration.
+        txtHisabHome.Text = Application.StartupPath
 
         ' Fields are filled only when a Company value exists; GetValue returns Nothing when either
         ' the key or the value is missing.
@@ -83,7 +83,7 @@ Public Class frmRegistration
         Try
             My.Computer.Registry.CurrentUser.CreateSubKey("Soldalix")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Soldalix", "AppName", "SoldalixEBA")
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Soldalix", "SoldalixAppPath", txtSoldalixHome.Text.Trim)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Soldalix", "SoldalixAppPath", txtHisabHome.Text.Trim)
             ' Written in the current culture's short date format, so the text differs between user
             ' locales.
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Soldalix", "LastUpdate", Now.ToShortDateString)
@@ -169,7 +169,7 @@ Public Class frmRegistration
                 & "<br /><br /><b>Installation Type- " & cboInstallationType.Text.Trim & "</b>" _
                 & "<br /><br /><b>Computer Name    - " & txtComputerName.Text.Trim & "</b>" _
                 & "<br /><br /><b>IP Address       - " & txtIpAddress.Text.Trim & "</b>" _
-                & "<br /><br /><b>Soldalix Home       - " & txtSoldalixHome.Text.Trim & "</b>" _
+                & "<br /><br /><b>Soldalix Home       - " & txtHisabHome.Text.Trim & "</b>" _
                 & "<br /><br />"
 
             mail = New Net.Mail.MailMessage()

@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmRunPrograms
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,16 +25,16 @@ Partial Class frmRunPrograms
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRunPrograms))
-        Me.oAEM1 = New SoldalixSys.AEM.oAddEditModeController()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.btnRun = New SoldalixSys.Controls.CButton()
+        Me.oAEM1 = New HisabSys.AEM.oAddEditModeController()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.btnRun = New HisabSys.Controls.CButton()
         Me.ListBox1 = New System.Windows.Forms.ListBox()
         Me.SuspendLayout()
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatShadow
-        CType(Me.btnExit.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FlatShadow
+        CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
         Me.btnExit.Corners.LowerLeft = CType(3, Short)
@@ -44,7 +44,7 @@ Partial Class frmRunPrograms
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.FiveColor
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.FiveColor
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -58,8 +58,8 @@ Partial Class frmRunPrograms
         '
         'btnRun
         '
-        Me.btnRun.Border.BorderStyle = SoldalixSys.eBorderStyle.FlatShadow
-        CType(Me.btnRun.Border, SoldalixSys.BorderManager).Color = System.Drawing.Color.DimGray
+        Me.btnRun.Border.BorderStyle = HisabSys.eBorderStyle.FlatShadow
+        CType(Me.btnRun.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnRun.Border.ModeOn = True
         Me.btnRun.Corners.All = CType(3, Short)
         Me.btnRun.Corners.LowerLeft = CType(3, Short)
@@ -69,7 +69,7 @@ Partial Class frmRunPrograms
         Me.btnRun.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnRun.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnRun.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnRun.FillColor.FillType = SoldalixSys.eFillType.FiveColor
+        Me.btnRun.FillColor.FillType = HisabSys.eFillType.FiveColor
         Me.btnRun.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnRun.ForeColor = System.Drawing.Color.Black
         Me.btnRun.ImageIndex = 0
@@ -109,11 +109,11 @@ Partial Class frmRunPrograms
         Me.Controls.Add(Me.btnExit)
         Me.Controls.Add(Me.btnRun)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.CenterScreen
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
         Me.Name = "frmRunPrograms"
@@ -127,9 +127,9 @@ Partial Class frmRunPrograms
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnRun As SoldalixSys.Controls.CButton
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnRun As HisabSys.Controls.CButton
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
 End Class
 End Namespace

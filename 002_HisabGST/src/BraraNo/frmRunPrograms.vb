@@ -1,19 +1,19 @@
-Imports SoldalixSys
-Imports SoldalixSys.AEM
-Imports SoldalixSys.DialogResults
-Imports SoldalixSys.Utility
-Imports SoldalixSys.Controls
+Imports HisabSys
+Imports HisabSys.AEM
+Imports HisabSys.DialogResults
+Imports HisabSys.Utility
+Imports HisabSys.Controls
 Imports System.Windows.Forms
-Imports SoldalixSys.SystemData
-Imports BraraNo.SoldalixError
-Imports SoldalixSys.DataMaster
-Namespace BraraNo
+Imports HisabSys.SystemData
+Imports HisabGST.HisabError
+Imports HisabSys.DataMaster
+Namespace HisabGST
 ''' <summary>
 ''' Maintenance form: the Run button or a double-click runs the task picked in ListBox1. The cases
 ''' follow item positions in the list, so reordering the list items changes which task runs.
 ''' </summary>
 Public Class frmRunPrograms
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Private oLookList1 As New oLookList
     Private Sub frmRunPrograms_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -45,7 +45,7 @@ Public Class frmRunPrograms
                 Case 0
                     Try
                         '-----------------------Change Counter to Standalone Counter---------------
-                        Dim strDb As String = "soldalix" & Company.Master.CurCode.ToString
+                        Dim strDb As String = "hisab" & Company.Master.CurCode.ToString
                         Try
                             Dim dt As New DataTable
                             Dim CunterID As Integer = 0

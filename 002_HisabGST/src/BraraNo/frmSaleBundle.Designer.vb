@@ -1,7 +1,7 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frmSaleBundle
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -27,51 +27,51 @@ Partial Class frmSaleBundle
         Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel4 As SoldalixSys.ZENVAREX.ToExcel = New SoldalixSys.ZENVAREX.ToExcel()
-        Dim DGVPrinter2 As SoldalixSys.DGVPrinterHelper.DGVPrinter = New SoldalixSys.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel4 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter2 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat5 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat6 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat7 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat8 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim DataGridViewCellStyle11 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSaleBundle))
-        Me.txtGrossAmount = New SoldalixSys.Controls.TxtBoxNum()
+        Me.txtGrossAmount = New HisabSys.Controls.TxtBoxNum()
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
-        Me.Label4 = New SoldalixSys.Controls.LabelSp()
-        Me.txtQty = New SoldalixSys.Controls.TxtBoxNum()
-        Me.Label11 = New SoldalixSys.Controls.LabelSp()
-        Me.dgvSaleBundle = New SoldalixSys.Controls.DataGridView()
-        Me.Label2 = New SoldalixSys.Controls.LabelSp()
-        Me.btnSaveDetails = New SoldalixSys.Controls.CButton()
-        Me.btnFillItems = New SoldalixSys.Controls.CButton()
-        Me.btnCalculate = New SoldalixSys.Controls.CButton()
-        Me.Label12 = New SoldalixSys.Controls.LabelSp()
-        Me.cboMFG = New SoldalixSys.Controls.CboBox()
-        Me.btnExit = New SoldalixSys.Controls.CButton()
-        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.BraraNo.WaitForm1), True, True)
+        Me.Label4 = New HisabSys.Controls.LabelSp()
+        Me.txtQty = New HisabSys.Controls.TxtBoxNum()
+        Me.Label11 = New HisabSys.Controls.LabelSp()
+        Me.dgvSaleBundle = New HisabSys.Controls.DataGridView()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.btnSaveDetails = New HisabSys.Controls.CButton()
+        Me.btnFillItems = New HisabSys.Controls.CButton()
+        Me.btnCalculate = New HisabSys.Controls.CButton()
+        Me.Label12 = New HisabSys.Controls.LabelSp()
+        Me.cboMFG = New HisabSys.Controls.CboBox()
+        Me.btnExit = New HisabSys.Controls.CButton()
+        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.HisabGST.WaitForm1), True, True)
         CType(Me.dgvSaleBundle, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'txtGrossAmount
         '
         Me.txtGrossAmount.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossAmount.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtGrossAmount.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGrossAmount.Enabled = False
         Me.txtGrossAmount.EntryNumber.DecimalLength = 2
         Me.txtGrossAmount.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossAmount.EntryValidity.ValidityTyp = CType((((SoldalixSys.eEntryValidity.SyntaxCheck Or SoldalixSys.eEntryValidity.Empty) _
-            Or SoldalixSys.eEntryValidity.Negative) _
-            Or SoldalixSys.eEntryValidity.Zero), SoldalixSys.eEntryValidity)
+        Me.txtGrossAmount.EntryValidity.ValidityTyp = CType((((HisabSys.eEntryValidity.SyntaxCheck Or HisabSys.eEntryValidity.Empty) _
+            Or HisabSys.eEntryValidity.Negative) _
+            Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
         Me.txtGrossAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossAmount.Location = New System.Drawing.Point(930, 390)
         Me.txtGrossAmount.Name = "txtGrossAmount"
-        Me.txtGrossAmount.NextKey = SoldalixSys.eNextByTab.Yes
+        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Yes
         Me.txtGrossAmount.ReadOnly = True
         Me.txtGrossAmount.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossAmount.StatusBarText.StatusBarText = Nothing
         Me.txtGrossAmount.TabIndex = 11
         Me.txtGrossAmount.Text = "0.00"
-        Me.txtGrossAmount.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtGrossAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
         Me.txtGrossAmount.VfpLike = True
         '
         'OpenFileDialog1
@@ -91,20 +91,20 @@ Partial Class frmSaleBundle
         'txtQty
         '
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQty.Calculator.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtQty.EntryValidity.ShowErrorIcon = False
-        Me.txtQty.EntryValidity.ValidityTyp = CType((((SoldalixSys.eEntryValidity.SyntaxCheck Or SoldalixSys.eEntryValidity.Empty) _
-            Or SoldalixSys.eEntryValidity.Negative) _
-            Or SoldalixSys.eEntryValidity.Zero), SoldalixSys.eEntryValidity)
+        Me.txtQty.EntryValidity.ValidityTyp = CType((((HisabSys.eEntryValidity.SyntaxCheck Or HisabSys.eEntryValidity.Empty) _
+            Or HisabSys.eEntryValidity.Negative) _
+            Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(653, 10)
         Me.txtQty.Name = "txtQty"
-        Me.txtQty.NextKey = SoldalixSys.eNextByTab.No
+        Me.txtQty.NextKey = HisabSys.eNextByTab.No
         Me.txtQty.Size = New System.Drawing.Size(56, 29)
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 4
-        Me.txtQty.TextSelectionType.SelectionType = SoldalixSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
         Me.txtQty.VfpLike = True
         '
         'Label11
@@ -155,7 +155,7 @@ Partial Class frmSaleBundle
         Me.dgvSaleBundle.Name = "dgvSaleBundle"
         DGVPrinter2.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter2.CellFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip)), System.Drawing.StringFormatFlags)
-        DGVPrinter2.ColumnWidth = SoldalixSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
         DGVPrinter2.DocName = Nothing
         DGVPrinter2.Footer = Nothing
         DGVPrinter2.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -199,8 +199,8 @@ Partial Class frmSaleBundle
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = SoldalixSys.ePreviewPages.All
-        DGVPrinter2.PreviewZoom = SoldalixSys.ePreviewZoom.Page
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.All
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.Page
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -211,7 +211,7 @@ Partial Class frmSaleBundle
         DGVPrinter2.PrintSummary = False
         DGVPrinter2.RowHeaderCellDefaultText = Global.Microsoft.VisualBasic.ChrW(9)
         DGVPrinter2.RowHeaderCellStyle = Nothing
-        DGVPrinter2.RowHeight = SoldalixSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
+        DGVPrinter2.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter2.ShowTotalPageNumber = False
         DGVPrinter2.SkipColumns = ""
         DGVPrinter2.SubTitle = Nothing
@@ -229,7 +229,7 @@ Partial Class frmSaleBundle
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter2.SubTitleSpacing = 0!
         DGVPrinter2.SummryPanel = Nothing
-        DGVPrinter2.TableAlignment = SoldalixSys.DGVPrinterHelper.DGVPrinter.Alignment.[Default]
+        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.[Default]
         DGVPrinter2.Title = Nothing
         DGVPrinter2.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter2.TitleColor = System.Drawing.Color.Black
@@ -272,13 +272,13 @@ Partial Class frmSaleBundle
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = SoldalixSys.eBorderStyle.Curve
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Curve
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -292,13 +292,13 @@ Partial Class frmSaleBundle
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = SoldalixSys.eBorderStyle.Curve
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Curve
         Me.btnFillItems.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFillItems.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFillItems.ForeColor = System.Drawing.Color.Black
         Me.btnFillItems.ImageIndex = 0
@@ -312,13 +312,13 @@ Partial Class frmSaleBundle
         '
         'btnCalculate
         '
-        Me.btnCalculate.Border.BorderStyle = SoldalixSys.eBorderStyle.Curve
+        Me.btnCalculate.Border.BorderStyle = HisabSys.eBorderStyle.Curve
         Me.btnCalculate.Border.Color = System.Drawing.Color.DimGray
         Me.btnCalculate.Border.ModeOn = True
         Me.btnCalculate.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCalculate.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCalculate.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCalculate.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnCalculate.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnCalculate.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCalculate.ForeColor = System.Drawing.Color.Black
         Me.btnCalculate.ImageIndex = 0
@@ -355,13 +355,13 @@ Partial Class frmSaleBundle
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = SoldalixSys.eBorderStyle.Curve
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Curve
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -403,11 +403,11 @@ Partial Class frmSaleBundle
         Me.Controls.Add(Me.txtQty)
         Me.Controls.Add(Me.txtGrossAmount)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = SoldalixSys.eFormPosition.OwnerFormCenterScreenExceptThis
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.OwnerFormCenterScreenExceptThis
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmSaleBundle"
         Me.Opacity = 1R
@@ -431,19 +431,19 @@ Partial Class frmSaleBundle
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents txtGrossAmount As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents txtGrossAmount As HisabSys.Controls.TxtBoxNum
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
-    Friend WithEvents Label4 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label11 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents dgvSaleBundle As SoldalixSys.Controls.DataGridView
-    Friend WithEvents btnSaveDetails As SoldalixSys.Controls.CButton
-    Friend WithEvents btnFillItems As SoldalixSys.Controls.CButton
-    Friend WithEvents btnCalculate As SoldalixSys.Controls.CButton
-    Friend WithEvents Label12 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents cboMFG As SoldalixSys.Controls.CboBox
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
+    Friend WithEvents Label4 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label11 As HisabSys.Controls.LabelSp
+    Friend WithEvents dgvSaleBundle As HisabSys.Controls.DataGridView
+    Friend WithEvents btnSaveDetails As HisabSys.Controls.CButton
+    Friend WithEvents btnFillItems As HisabSys.Controls.CButton
+    Friend WithEvents btnCalculate As HisabSys.Controls.CButton
+    Friend WithEvents Label12 As HisabSys.Controls.LabelSp
+    Friend WithEvents cboMFG As HisabSys.Controls.CboBox
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
     Private WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

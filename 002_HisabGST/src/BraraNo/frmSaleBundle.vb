@@ -1,10 +1,10 @@
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.oLIB
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabSys.oLIB
 
 
-Namespace BraraNo
+Namespace HisabGST
     ''' <summary>
     ''' Lists a bundle's components with their stock batch and tax, works out line amounts and a
     ''' gross total, and saves the lines under the journal given by myJournalID and myJournalGUID.
@@ -77,7 +77,7 @@ Namespace BraraNo
                     .SelectedIndex = -1
                 End With
             Catch ex As Exception
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
         End Sub
 
@@ -168,7 +168,7 @@ Namespace BraraNo
                 dgvSaleBundle.DataSource = dt1
                 dgvSaleBundle.Enabled = True
             Catch ex As Exception
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
         End Sub
 
@@ -203,7 +203,7 @@ Namespace BraraNo
                 dgvSaleBundle.Refresh()
 
             Catch ex As Exception
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
         End Sub
 
@@ -258,7 +258,7 @@ Namespace BraraNo
                 dgvSaleBundle.DataSource = oSQL.openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & get_ToSave(_myJournalGUID.ToString) & " ORDER BY hID", CType(5, eConnString), -100)
                 dgvSaleBundle.Enabled = False
             Catch ex As Exception
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
         End Sub
 

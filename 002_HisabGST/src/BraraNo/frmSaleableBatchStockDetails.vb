@@ -1,17 +1,17 @@
-Imports SoldalixSys.oFormBase
+Imports HisabSys.oFormBase
 
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraEditors
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.DataMaster.oSQL
-Imports SoldalixSys.GetDmItem
-Imports SoldalixSys.PickItems
-Imports SoldalixSys.oLIB
-Imports BraraNo.SoldalixError
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabSys.DataMaster.oSQL
+Imports HisabSys.GetDmItem
+Imports HisabSys.PickItems
+Imports HisabSys.oLIB
+Imports HisabGST.HisabError
 Imports System.Data.SqlClient
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmSaleableBatchStockDetails
     Private obs As New BindingSource
     Private _myItemID As Integer = 0

@@ -1,21 +1,21 @@
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.ZENVAREX
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabSys.ZENVAREX
 Imports System.Data.SqlClient
 Imports DevExpress.XtraReports.UI
 Imports System.ComponentModel
-Imports SoldalixSys.TabFx
+Imports HisabSys.TabFx
 
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.Utils
 Imports CrystalDecisions.CrystalReports.Engine
 Imports DevExpress.XtraEditors
-Imports BraraNo.MailToClient
+Imports HisabGST.MailToClient
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class frmSalesOrder
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
 #Region "declaration"
 
@@ -251,7 +251,7 @@ Partial Public Class frmSalesOrder
                 Try
                     Me.RecNavigator1.DeRefresh()
                     If oOPTION1.MailServer.Trim = "mailhost.example" Then
-                        clsMailToClient.MailBillBySoldalixGmail(Me.obs.Current("journalGUID").ToString, Me.obs, obs1)
+                        clsMailToClient.MailBillByHisabGmail(Me.obs.Current("journalGUID").ToString, Me.obs, obs1)
                     Else
                         clsMailToClient.MailBill(Me.obs.Current("journalGUID").ToString, Me.obs, Me.obs1)
                     End If

@@ -1,12 +1,12 @@
 Imports System.ComponentModel
-Imports SoldalixSys
-Imports SoldalixSys.Controls
-Imports SoldalixSys.oLIB
-Imports SoldalixSys.AEM
+Imports HisabSys
+Imports HisabSys.Controls
+Imports HisabSys.oLIB
+Imports HisabSys.AEM
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class frmSalesOrder
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     Private obsPendingCrNote As BindingSource
 
@@ -131,7 +131,7 @@ Partial Public Class frmSalesOrder
                 ' This is not reached when an overdue or credit-limit check returns early.
                 ZENVAREX.Memory.Clear()
             Catch ex As Exception
-                Call SoldalixSys.MyError.Show(ex, True)
+                Call HisabSys.MyError.Show(ex, True)
             End Try
         End If
     End Sub
@@ -158,7 +158,7 @@ Partial Public Class frmSalesOrder
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM SalesOrderGroupByJournalGUID WHERE 1 = 0", -100)
             End If
         Catch ex As Exception
-            Call SoldalixSys.MyError.Show(ex, True)
+            Call HisabSys.MyError.Show(ex, True)
         End Try
     End Sub
 
@@ -172,7 +172,7 @@ Partial Public Class frmSalesOrder
                 Dim OrderAdjReferance = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave)
             End If
         Catch ex As Exception
-            Call SoldalixSys.MyError.Show(ex, True)
+            Call HisabSys.MyError.Show(ex, True)
         End Try
     End Sub
 
@@ -186,7 +186,7 @@ Partial Public Class frmSalesOrder
             If txtLessAmt.Value > 0 Then txtLessAmt.Text = -1 * txtLessAmt.Value
             RoundOff()
         Catch ex As Exception
-            Call SoldalixSys.MyError.Show(ex, True)
+            Call HisabSys.MyError.Show(ex, True)
         End Try
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class frmSalesOrder
                 Me.Refresh()
             End If
         Catch ex As Exception
-            Call SoldalixSys.MyError.Show(ex, True)
+            Call HisabSys.MyError.Show(ex, True)
         End Try
     End Sub
 
@@ -243,7 +243,7 @@ Partial Public Class frmSalesOrder
                 End If
             End If
         Catch ex As Exception
-            Call SoldalixSys.MyError.Show(ex, True)
+            Call HisabSys.MyError.Show(ex, True)
         End Try
     End Sub
 End Class

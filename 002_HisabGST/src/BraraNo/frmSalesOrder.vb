@@ -1,55 +1,55 @@
 Imports System.ComponentModel
-Imports SoldalixSys
-Imports SoldalixSys.AEM
-Imports SoldalixSys.Controls
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.SystemData
-Imports SoldalixSys.oLIB
+Imports HisabSys
+Imports HisabSys.AEM
+Imports HisabSys.Controls
+Imports HisabSys.DataMaster
+Imports HisabSys.SystemData
+Imports HisabSys.oLIB
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class frmSalesOrder
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents DataGridView1 As SoldalixSys.Controls.DataGridView
-    Friend WithEvents btnLedger As SoldalixSys.Controls.CButton
-    Friend WithEvents txtVAT As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtLessAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtRoundOffAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtGrossSales As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtDrAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtName As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtLessDescription As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtAddress As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtAddDescription As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtNarration As SoldalixSys.Controls.TxtBox
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents btnOpenDetails As SoldalixSys.Controls.xButton
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnDelete As SoldalixSys.Controls.CButton
-    Friend WithEvents btnEdit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnAdd As SoldalixSys.Controls.CButton
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents btnFind As SoldalixSys.Controls.CButton
-    Friend WithEvents dtJournalDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents cboRoute As SoldalixSys.Controls.CboBox
-    Friend WithEvents cboCrAc As SoldalixSys.Controls.CboBox
-    Friend WithEvents txtVouNum As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtCess As SoldalixSys.Controls.TxtBoxNum
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents btnLedger As HisabSys.Controls.CButton
+    Friend WithEvents txtVAT As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtLessAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtRoundOffAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtGrossSales As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtDrAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtName As HisabSys.Controls.TxtBox
+    Friend WithEvents txtLessDescription As HisabSys.Controls.TxtBox
+    Friend WithEvents txtAddress As HisabSys.Controls.TxtBox
+    Friend WithEvents txtAddDescription As HisabSys.Controls.TxtBox
+    Friend WithEvents txtNarration As HisabSys.Controls.TxtBox
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents btnOpenDetails As HisabSys.Controls.xButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents cboRoute As HisabSys.Controls.CboBox
+    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
+    Friend WithEvents txtVouNum As HisabSys.Controls.TxtBox
+    Friend WithEvents txtCess As HisabSys.Controls.TxtBoxNum
     Friend WithEvents lblLedger As System.Windows.Forms.Label
-    Friend WithEvents txttcs As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents cboCostCentre As SoldalixSys.Controls.CboBox
+    Friend WithEvents txttcs As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents cboCostCentre As HisabSys.Controls.CboBox
     Friend WithEvents lblCostCentre As System.Windows.Forms.Label
-    Friend WithEvents DtBuyerOrderDate As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents TxtBuyerOrderNo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents DtDeliveryDate As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents TxtBuyerRefNo As SoldalixSys.Controls.TxtBox
+    Friend WithEvents DtBuyerOrderDate As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents TxtBuyerOrderNo As HisabSys.Controls.TxtBox
+    Friend WithEvents DtDeliveryDate As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents TxtBuyerRefNo As HisabSys.Controls.TxtBox
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents TxtOurRefNo As SoldalixSys.Controls.TxtBox
+    Friend WithEvents TxtOurRefNo As HisabSys.Controls.TxtBox
     Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents CboApprovedBy As SoldalixSys.Controls.CboBox
-    Friend WithEvents DtApprovedDate As SoldalixSys.Controls.TxtBoxDt
+    Friend WithEvents CboApprovedBy As HisabSys.Controls.CboBox
+    Friend WithEvents DtApprovedDate As HisabSys.Controls.TxtBoxDt
 
     Dim obs, obs1 As BindingSource
     Dim obsTotal As BindingSource
@@ -114,14 +114,14 @@ Partial Public Class frmSalesOrder
             With cboRoute
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                CType(cboRoute, ComboBox).DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BraraNo, -100)
+                CType(cboRoute, ComboBox).DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.HisabGST, -100)
                 .SelectedIndex = -1
             End With
 
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                CType(cboCostCentre, ComboBox).DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BraraNo, -100)
+                CType(cboCostCentre, ComboBox).DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.HisabGST, -100)
                 .SelectedIndex = -1
             End With
 
@@ -261,7 +261,7 @@ Partial Public Class frmSalesOrder
                 If obs.Count > 0 Then
                     ' Any row in SalesOrderDetails carrying this order's journalGUID blocks the
                     ' delete. The order is removed only when the count is zero.
-                    Dim lnPRows As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM SalesOrderDetails WHERE journalGUID = " & CType(obs.Current, DataRowView).Item("journalGUID").ToString.ToSave, eConnString.BraraNo)
+                    Dim lnPRows As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM SalesOrderDetails WHERE journalGUID = " & CType(obs.Current, DataRowView).Item("journalGUID").ToString.ToSave, eConnString.HisabGST)
 
                     If lnPRows > 0 Then
                         Dim lessDelete As System.Windows.Forms.DialogResult = Msg.Show("Transaction present purchase delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Warning)
@@ -301,7 +301,7 @@ Partial Public Class frmSalesOrder
                 ' order starts with an empty list.
                 DataGridView1.DataSource = oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free," &
                                                           "totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%'," &
-                                                          "idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.BraraNo, -100)
+                                                          "idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.HisabGST, -100)
 
                 ' A default date strictly inside the company year is used as is. One before the
                 ' opening date is moved to the opening date, and one after the closing date is

@@ -1,5 +1,5 @@
 Imports DevExpress.XtraPrinting
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmSalesProfit
     Dim obs As New BindingSource
 
@@ -17,7 +17,7 @@ Public Class frmSalesProfit
             ' Opens the Preview window.
             grid.ShowPrintPreview()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Sub
@@ -30,7 +30,7 @@ Public Class frmSalesProfit
 
             grid.Print()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Sub
@@ -48,14 +48,14 @@ Public Class frmSalesProfit
             "CASE WHEN Pvalue > 0 THEN CONVERT(Decimal(10, 2), (Sales-Pvalue) * 100 / Pvalue) END AS [Profit Percent] " & vbCrLf &
             "from SalesProfit ORDER BY voucher_no"
 
-            obs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery(vSql, 5000)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery(vSql, 5000)
             ' With no rows the grid is left unbound, so it shows no columns at all.
             If obs.Count > 0 Then
                 GridControl1.DataSource = obs
             End If
 
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
     Private Sub frmSalesProfit_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress

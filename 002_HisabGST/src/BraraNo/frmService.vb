@@ -3,9 +3,9 @@ Imports HisabSys
 Imports HisabSys.AEM
 Imports HisabSys.ZENVAREX
 Imports HisabSys.DataMaster
-Imports BraraNo.HisabError
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmService
     Dim obs As New BindingSource
     Dim obs1 As New BindingSource

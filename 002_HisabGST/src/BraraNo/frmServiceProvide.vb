@@ -1,14 +1,14 @@
-Imports SoldalixSys.UTIL
-Imports SoldalixSys.AEM
-Imports SoldalixSys.DB
-Imports BraraNoES
-Imports SoldalixSAP
-Imports SoldalixSys.Main
+Imports HisabSys.UTIL
+Imports HisabSys.AEM
+Imports HisabSys.DB
+Imports HisabGstES
+Imports HisabSAP
+Imports HisabSys.Main
 
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmServiceProvide
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -17,53 +17,53 @@ Partial Public Class frmServiceProvide
     ''' WithEvents fields move their Handles clauses with the value. Assigning a new control unhooks
     ''' the old one's handlers and hooks the new one's.
     ''' </summary>
-    Friend WithEvents oAEM1 As SoldalixSys.AEM.oAddEditModeController
-    Friend WithEvents Label6 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtNarration As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtDrAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents cboCrAc As SoldalixSys.Controls.CboBox
-    Friend WithEvents txtVouNum As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents Label1 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
+    Friend WithEvents Label6 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtNarration As HisabSys.Controls.TxtBox
+    Friend WithEvents txtDrAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
+    Friend WithEvents txtVouNum As HisabSys.Controls.TxtBox
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
     Friend WithEvents Panel1 As Windows.Forms.Panel
-    Friend WithEvents btnExit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnDelete As SoldalixSys.Controls.CButton
-    Friend WithEvents btnEdit As SoldalixSys.Controls.CButton
-    Friend WithEvents btnAdd As SoldalixSys.Controls.CButton
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents btnFind As SoldalixSys.Controls.CButton
-    Friend WithEvents lblVendor As SoldalixSys.Controls.LabelSp
-    Friend WithEvents btnOpenDetails As SoldalixSys.Controls.xButton
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents Label13 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents DataGridView1 As SoldalixSys.Controls.DataGridView
-    Friend WithEvents txtRoundOffAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label3 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtLessAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddAmt As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddDescription As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtLessDescription As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label5 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents Label7 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtGrossSales As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents Label8 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtAddress As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label9 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtName As SoldalixSys.Controls.TxtBox
-    Friend WithEvents Label10 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents Label11 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents txtVAT As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents cboRoute As SoldalixSys.Controls.CboBox
-    Friend WithEvents lblRoute As SoldalixSys.Controls.LabelSp
-    Friend WithEvents dtJournalDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents Panel3 As SoldalixSys.Controls.Panel
-    Friend WithEvents btnCustomer As SoldalixSys.Controls.CButton
-    Friend WithEvents btnCashbook As SoldalixSys.Controls.CButton
-    Friend WithEvents btnLedger As SoldalixSys.Controls.CButton
+    Friend WithEvents btnExit As HisabSys.Controls.CButton
+    Friend WithEvents btnDelete As HisabSys.Controls.CButton
+    Friend WithEvents btnEdit As HisabSys.Controls.CButton
+    Friend WithEvents btnAdd As HisabSys.Controls.CButton
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents btnFind As HisabSys.Controls.CButton
+    Friend WithEvents lblVendor As HisabSys.Controls.LabelSp
+    Friend WithEvents btnOpenDetails As HisabSys.Controls.xButton
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents Label13 As HisabSys.Controls.LabelSp
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents txtRoundOffAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label3 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtLessAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddAmt As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtAddDescription As HisabSys.Controls.TxtBox
+    Friend WithEvents txtLessDescription As HisabSys.Controls.TxtBox
+    Friend WithEvents Label5 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label7 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtGrossSales As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents Label8 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtAddress As HisabSys.Controls.TxtBox
+    Friend WithEvents Label9 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtName As HisabSys.Controls.TxtBox
+    Friend WithEvents Label10 As HisabSys.Controls.LabelSp
+    Friend WithEvents Label11 As HisabSys.Controls.LabelSp
+    Friend WithEvents txtVAT As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents cboRoute As HisabSys.Controls.CboBox
+    Friend WithEvents lblRoute As HisabSys.Controls.LabelSp
+    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents Panel3 As HisabSys.Controls.Panel
+    Friend WithEvents btnCustomer As HisabSys.Controls.CButton
+    Friend WithEvents btnCashbook As HisabSys.Controls.CButton
+    Friend WithEvents btnLedger As HisabSys.Controls.CButton
     Friend WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
     Friend WithEvents Label4 As Windows.Forms.Label
-    Friend WithEvents txtCess As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents cboCostCentre As SoldalixSys.Controls.CboBox
+    Friend WithEvents txtCess As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents cboCostCentre As HisabSys.Controls.CboBox
     Friend WithEvents lblCostCentre As Windows.Forms.Label
 
     ''' <summary>

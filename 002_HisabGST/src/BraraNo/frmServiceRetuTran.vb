@@ -1,32 +1,32 @@
 Imports System.ComponentModel
 
-Imports BraraNo.SoldalixError
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
-Imports SoldalixSys.ZENVAREX
-Imports SoldalixSys.ZENVAREX.Dialogs
-Imports SoldalixSys.oLIB
-Imports SoldalixSys.oLIB.Strings
+Imports HisabGST.HisabError
+Imports HisabSys
+Imports HisabSys.DataMaster
+Imports HisabSys.ZENVAREX
+Imports HisabSys.ZENVAREX.Dialogs
+Imports HisabSys.oLIB
+Imports HisabSys.oLIB.Strings
 
-Namespace BraraNo
+Namespace HisabGST
 Partial Public Class frmServiceRetuTran
-    Inherits SoldalixSys.oFormBase
+    Inherits HisabSys.oFormBase
 
-    Friend WithEvents txtBatch As SoldalixSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtBillRate As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtTradeRate As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents DataGridView1 As SoldalixSys.Controls.DataGridView
-    Friend WithEvents RecNavigator1 As SoldalixSys.AEM.RecNavigator
-    Friend WithEvents txtMrpAll As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtIDiscPer As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents txtTDiscPer As SoldalixSys.Controls.TxtBoxNum
-    Friend WithEvents cboTaxPercent As SoldalixSys.Controls.CboBox
-    Friend WithEvents cboPreGST As SoldalixSys.Controls.CboBox
-    Friend WithEvents dtJournalDt As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents txtInvoiceNo As SoldalixSys.Controls.TxtBox
-    Friend WithEvents dtInvoiceDtMatched As SoldalixSys.Controls.TxtBoxDt
-    Friend WithEvents txtInvoiceMatched As SoldalixSys.Controls.TxtBox
+    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
+    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtTradeRate As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
+    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
+    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents txtTDiscPer As HisabSys.Controls.TxtBoxNum
+    Friend WithEvents cboTaxPercent As HisabSys.Controls.CboBox
+    Friend WithEvents cboPreGST As HisabSys.Controls.CboBox
+    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents txtInvoiceNo As HisabSys.Controls.TxtBox
+    Friend WithEvents dtInvoiceDtMatched As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents txtInvoiceMatched As HisabSys.Controls.TxtBox
 
     Private obs As BindingSource
     Private obs1 As BindingSource

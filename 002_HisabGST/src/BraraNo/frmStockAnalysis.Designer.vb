@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmStockAnalysis
     Inherits System.Windows.Forms.Form
@@ -26,21 +26,21 @@ Partial Class frmStockAnalysis
         Me.components = New System.ComponentModel.Container()
         Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
         Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
-        Me.btnPrint = New SoldalixSys.Controls.CButton()
-        Me.Label1 = New SoldalixSys.Controls.LabelSp()
-        Me.dtFrom = New SoldalixSys.Controls.DateTimePicker()
-        Me.Label2 = New SoldalixSys.Controls.LabelSp()
-        Me.dtTo = New SoldalixSys.Controls.DateTimePicker()
-        Me.btnSearch = New SoldalixSys.Controls.CButton()
-        Me.btnClear = New SoldalixSys.Controls.CButton()
-        Me.cboUnderGroup = New SoldalixSys.Controls.CboBox()
-        Me.Label3 = New SoldalixSys.Controls.LabelSp()
-        Me.CboBox1 = New SoldalixSys.Controls.CboBox()
-        Me.Label4 = New SoldalixSys.Controls.LabelSp()
-        Me.CboBox2 = New SoldalixSys.Controls.CboBox()
-        Me.Label5 = New SoldalixSys.Controls.LabelSp()
-        Me.CboBox3 = New SoldalixSys.Controls.CboBox()
-        Me.Label6 = New SoldalixSys.Controls.LabelSp()
+        Me.btnPrint = New HisabSys.Controls.CButton()
+        Me.Label1 = New HisabSys.Controls.LabelSp()
+        Me.dtFrom = New HisabSys.Controls.DateTimePicker()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.dtTo = New HisabSys.Controls.DateTimePicker()
+        Me.btnSearch = New HisabSys.Controls.CButton()
+        Me.btnClear = New HisabSys.Controls.CButton()
+        Me.cboUnderGroup = New HisabSys.Controls.CboBox()
+        Me.Label3 = New HisabSys.Controls.LabelSp()
+        Me.CboBox1 = New HisabSys.Controls.CboBox()
+        Me.Label4 = New HisabSys.Controls.LabelSp()
+        Me.CboBox2 = New HisabSys.Controls.CboBox()
+        Me.Label5 = New HisabSys.Controls.LabelSp()
+        Me.CboBox3 = New HisabSys.Controls.CboBox()
+        Me.Label6 = New HisabSys.Controls.LabelSp()
         CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -64,11 +64,11 @@ Partial Class frmStockAnalysis
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = SoldalixSys.eBorderStyle.Simple
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Simple
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnPrint.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPrint.ForeColor = System.Drawing.Color.White
         Me.btnPrint.ImageIndex = 0
@@ -142,13 +142,13 @@ Partial Class frmStockAnalysis
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = SoldalixSys.eBorderStyle.Simple
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Simple
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSearch.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -162,13 +162,13 @@ Partial Class frmStockAnalysis
         '
         'btnClear
         '
-        Me.btnClear.Border.BorderStyle = SoldalixSys.eBorderStyle.Simple
+        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.Simple
         Me.btnClear.Border.Color = System.Drawing.Color.DimGray
         Me.btnClear.Border.ModeOn = True
         Me.btnClear.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnClear.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnClear.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnClear.FillColor.FillType = SoldalixSys.eFillType.Solid
+        Me.btnClear.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnClear.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnClear.ForeColor = System.Drawing.Color.Black
         Me.btnClear.ImageIndex = 0
@@ -296,20 +296,20 @@ Partial Class frmStockAnalysis
     End Sub
     Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
     Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
-    Friend WithEvents btnPrint As SoldalixSys.Controls.CButton
-    Friend WithEvents Label1 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents dtFrom As SoldalixSys.Controls.DateTimePicker
-    Friend WithEvents Label2 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents dtTo As SoldalixSys.Controls.DateTimePicker
-    Friend WithEvents btnSearch As SoldalixSys.Controls.CButton
-    Friend WithEvents btnClear As SoldalixSys.Controls.CButton
-    Friend WithEvents cboUnderGroup As SoldalixSys.Controls.CboBox
-    Friend WithEvents Label3 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents CboBox1 As SoldalixSys.Controls.CboBox
-    Friend WithEvents Label4 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents CboBox2 As SoldalixSys.Controls.CboBox
-    Friend WithEvents Label5 As SoldalixSys.Controls.LabelSp
-    Friend WithEvents CboBox3 As SoldalixSys.Controls.CboBox
-    Friend WithEvents Label6 As SoldalixSys.Controls.LabelSp
+    Friend WithEvents btnPrint As HisabSys.Controls.CButton
+    Friend WithEvents Label1 As HisabSys.Controls.LabelSp
+    Friend WithEvents dtFrom As HisabSys.Controls.DateTimePicker
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents dtTo As HisabSys.Controls.DateTimePicker
+    Friend WithEvents btnSearch As HisabSys.Controls.CButton
+    Friend WithEvents btnClear As HisabSys.Controls.CButton
+    Friend WithEvents cboUnderGroup As HisabSys.Controls.CboBox
+    Friend WithEvents Label3 As HisabSys.Controls.LabelSp
+    Friend WithEvents CboBox1 As HisabSys.Controls.CboBox
+    Friend WithEvents Label4 As HisabSys.Controls.LabelSp
+    Friend WithEvents CboBox2 As HisabSys.Controls.CboBox
+    Friend WithEvents Label5 As HisabSys.Controls.LabelSp
+    Friend WithEvents CboBox3 As HisabSys.Controls.CboBox
+    Friend WithEvents Label6 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

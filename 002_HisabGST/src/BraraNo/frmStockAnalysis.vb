@@ -1,8 +1,8 @@
-Imports SoldalixSys
+Imports HisabSys
 Imports DevExpress.XtraGrid
-Imports BraraNo.SoldalixError
+Imports HisabGST.HisabError
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class frmStockAnalysis
     Dim obs As New BindingSource
 
@@ -21,7 +21,7 @@ Public Class frmStockAnalysis
             ' Opens the Preview window.
             grid.ShowPrintPreview()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -35,7 +35,7 @@ Public Class frmStockAnalysis
 
             grid.Print()
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -48,7 +48,7 @@ Public Class frmStockAnalysis
             obs.DataSource = DataMaster.oSQL.openQuery("SELECT itemname AS 'Item Name',Qty AS Quantity, SaleQty AS 'Sale Quantity', Amount FROM StockSummary", -100)
             GridControl1.DataSource = obs
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmTextFileToForm
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Namespace BraraNo
+Namespace HisabGST
 ''' <summary>
 ''' Pick-list dialogs built on LookList. Each method sets every LookList display property, runs one
 ''' query and returns the key of the chosen row. On any exception the error is shown and the method
@@ -17,17 +17,17 @@ Public Class oLookList
             Dim myReturn As String = "", myResult As String = ""
             ' All seven properties are set on every call, not only the ones that differ, so this
             ' list does not rely on values an earlier list left on LookList.
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Item List"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Name,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "500"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(500, 600)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Item List"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Name,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "500"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(500, 600)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' The 1 is the zero-based position of itemGUID in the SELECT list. In every list in
             ' this class this index lands on the key column, so move it with that column when the
             ' SELECT is reordered.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT nm,itemGUID FROM items ORDER BY nm", 1, "ITEMSLIST", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT nm,itemGUID FROM items ORDER BY nm", 1, "ITEMSLIST", Nothing, 3)
             ' Nothing and "" both leave myResult at "". A caller therefore gets "" when no row is
             ' picked, and Nothing only from the catch below.
             If myReturn IsNot Nothing Then
@@ -37,7 +37,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -48,16 +48,16 @@ Public Class oLookList
     Public Function lookList_ItemStock() As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Item List"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Name,Stock,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "600"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(600, 600)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Item List"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Name,Stock,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "600"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(600, 600)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' FORMAT returns text, so the Stock column is for display only. With 'N1' a quantity
             ' of 1234.56 shows as 1,234.6 under an English session language.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT nm,format(SignedSaleQty,'N1'),itemGUID FROM ItemStock ORDER BY nm", 2, "ITEM STOCK LIST", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT nm,format(SignedSaleQty,'N1'),itemGUID FROM ItemStock ORDER BY nm", 2, "ITEM STOCK LIST", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -65,7 +65,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -76,19 +76,19 @@ Public Class oLookList
     Public Function lookList_BatchStockRetail(ByVal ItemGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,ExpDt,MRP,Trade,Stock,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,ExpDt,MRP,Trade,Stock,itemGUID"
             ' A width of 0 keeps itemGUID in the result set while hiding it from view.
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "180,80,100,90,80,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(550, 200)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "180,80,100,90,80,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(550, 200)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' Doubling single quotes keeps an ItemGUID that contains ' inside the SQL string
             ' literal. The formatted expiry is aliased ExpDt1 so that ORDER BY ExpDt still sorts
             ' on the date column. Aliasing it ExpDt would sort the 'MM/yy' text instead, so a
             ' January expiry of a later year would come before a December of an earlier one.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(SaleQty,'N1'),itemGUID FROM BatchStock WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 0, "BATCH WISE STOCK", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(SaleQty,'N1'),itemGUID FROM BatchStock WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 0, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -96,7 +96,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -107,17 +107,17 @@ Public Class oLookList
     Public Function lookList_BatchStockRetailDetails(ByVal ItemGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,MRP,Trade,Date,Bill,Party,referance,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,80,100,150,0,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(800, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,MRP,Trade,Date,Bill,Party,referance,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,80,100,150,0,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(800, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' CONVERT is what makes this sort on the journal_dt column. The select list aliases
             ' the 'dd/MM/yy' text as journal_dt, and a bare ORDER BY journal_dt would sort that
             ' text, day of month first. Rows from the same day have no fixed order.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),format(mrpall,'N2'),format(TradeRate,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,referance,itemGUID FROM BatchStockDetails WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt)", 7, "BATCH WISE STOCK", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),format(mrpall,'N2'),format(TradeRate,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,referance,itemGUID FROM BatchStockDetails WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt)", 7, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -125,7 +125,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -135,16 +135,16 @@ Public Class oLookList
     Public Function lookList_BatchStockByGodown(ByVal ItemGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,MRP,Trade,Date,Bill,Party,Bin,referance,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,80,100,150,125,0,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(900, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,MRP,Trade,Date,Bill,Party,Bin,referance,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,80,100,150,125,0,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(900, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' Bin is the only added column, so referance moves to index 8 and itemGUID to 9. Index
             ' 9 therefore returns itemGUID, not referance.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),format(mrpall,'N2'),format(TradeRate,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,bin,referance,itemGUID FROM BatchStockBinDetails WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt)", 9, "BATCH WISE STOCK", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),format(mrpall,'N2'),format(TradeRate,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,bin,referance,itemGUID FROM BatchStockBinDetails WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt)", 9, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -152,7 +152,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -162,14 +162,14 @@ Public Class oLookList
     Public Function lookList_BatchStock(ByVal ItemGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,ExpDt,MRP,Trade,Free,Stock,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,70,90,90,50,80,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(550, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(Free,'N2'),format(SaleQty,'N0'),itemGUID FROM BatchStock WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 0, "BATCH WISE STOCK", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,ExpDt,MRP,Trade,Free,Stock,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,70,90,90,50,80,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(550, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(Free,'N2'),format(SaleQty,'N0'),itemGUID FROM BatchStock WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 0, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -177,7 +177,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -188,14 +188,14 @@ Public Class oLookList
     Public Function lookList_BatchStockDetails(ByVal ItemGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,Trade,idis%,Tdis%,Lot,Date,Bill,Party,referance,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,90,80,80,80,80,100,150,0,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1100, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,referance,itemGUID FROM BatchStockDetails WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 11, "BATCH WISE STOCK", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,Trade,idis%,Tdis%,Lot,Date,Bill,Party,referance,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,90,80,80,80,80,100,150,0,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1100, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,referance,itemGUID FROM BatchStockDetails WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 11, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -203,7 +203,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -214,14 +214,14 @@ Public Class oLookList
     Public Function lookList_BatchStockAll(ByVal ItemGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,ExpDt,MRP,Trade,Stock,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,150,100,100,100,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(620, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(SaleQty,'N1'),itemGUID FROM BatchStockAll WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 0, "BATCH WISE STOCK", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,ExpDt,MRP,Trade,Stock,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,150,100,100,100,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(620, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(SaleQty,'N1'),itemGUID FROM BatchStockAll WHERE SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt", 0, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -229,7 +229,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -239,14 +239,14 @@ Public Class oLookList
     Public Function lookList_BatchStockAllDetails(ByVal ItemID As Integer) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,remarks,MRP,Trade,idis%,Tdis%,Lot,Date,Bill,Party,referance,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,90,90,80,80,80,80,100,150,0,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1200, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,remarks,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,referance,itemID FROM BatchStockAllDetails WHERE SaleQty>0 AND ItemID = " & ItemID.ToString & " ORDER BY ExpDt", 12, "BATCH WISE STOCK", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,remarks,MRP,Trade,idis%,Tdis%,Lot,Date,Bill,Party,referance,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,60,90,90,90,90,80,80,80,80,100,150,0,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1200, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,remarks,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,referance,itemID FROM BatchStockAllDetails WHERE SaleQty>0 AND ItemID = " & ItemID.ToString & " ORDER BY ExpDt", 12, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -254,7 +254,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -265,17 +265,17 @@ Public Class oLookList
     Public Function lookList_SalableBatchStockDetails(ByVal ItemID As Integer, ByVal JournalDt As Date) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,Trade,Idis%,Tdis%,Lot,Date,Bill,Party,Remarks,Bin,referance"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "130,65,70,70,90,60,60,50,80,110,170,80,80,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 360)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,Trade,Idis%,Tdis%,Lot,Date,Bill,Party,Remarks,Bin,referance"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "130,65,70,70,90,60,60,50,80,110,170,80,80,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 360)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' The test is strictly greater than, so a batch expiring on JournalDt itself is
             ' 'invalid'. A batch with a NULL ExpDt also falls to 'invalid'. ToLongDateString drops
             ' the time of JournalDt, so only its day takes part in the comparison.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,CASE WHEN ExpDt > " & SoldalixSys.oLIB.Dates.ToSaveSql(JournalDt.ToLongDateString) & " THEN 'valid' ELSE 'invalid' END AS Remarks,BinName,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & ItemID.ToString & " ORDER BY ExpDt", 13, "BATCH WISE STOCK", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,CASE WHEN ExpDt > " & HisabSys.oLIB.Dates.ToSaveSql(JournalDt.ToLongDateString) & " THEN 'valid' ELSE 'invalid' END AS Remarks,BinName,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & ItemID.ToString & " ORDER BY ExpDt", 13, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -283,7 +283,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -294,14 +294,14 @@ Public Class oLookList
     Public Function lookList_SalableBatchStockDetailsforSalesOrder(ByVal ItemID As Integer, ByVal JournalDt As Date, ByVal myItemName As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = myItemName
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,Trade,idis%,Tdis%,Lot,Date,Bill,Party,Remarks,referance"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,80,70,90,90,70,70,80,80,110,170,80,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 360)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,CASE WHEN ExpDt > " & SoldalixSys.oLIB.Dates.ToSaveSql(JournalDt.ToLongDateString) & " THEN 'valid' ELSE 'invalid' END AS Remarks,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & ItemID.ToString & " ORDER BY ExpDt", 12, "BATCH WISE STOCK", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = myItemName
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,Trade,idis%,Tdis%,Lot,Date,Bill,Party,Remarks,referance"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,80,70,90,90,70,70,80,80,110,170,80,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 360)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT batch,format(SaleQty,'N0'),FORMAT(ExpDt,'MM/yy') AS ExpDt1,format(mrpall,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(LotPercent,'N2'),FORMAT(journal_dt,'dd/MM/yy') AS journal_dt, voucher_id, crParty,CASE WHEN ExpDt > " & HisabSys.oLIB.Dates.ToSaveSql(JournalDt.ToLongDateString) & " THEN 'valid' ELSE 'invalid' END AS Remarks,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & ItemID.ToString & " ORDER BY ExpDt", 12, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -309,7 +309,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -321,17 +321,17 @@ Public Class oLookList
     Public Function lookList_ExpiryBatchStockDetails(ByVal ItemGUID As String, ByVal JournalDt As Date) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise expiry stock"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,referance,itemGUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,80,90,90,0,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(430, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch wise expiry stock"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Batch,Stock,ExpDt,MRP,referance,itemGUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,80,90,90,0,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(430, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' SaleQty>0 filters rows before grouping, then the quantities in each group are
             ' summed. MAX(batch) and MAX(ExpDt) are taken independently, so the batch and expiry
             ' shown for a group can come from different rows. Index 4 returns referance.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT MAX(batch),format(SUM(SaleQty),'N0'),FORMAT(MAX(ExpDt),'MM/yy') AS ExpDt1,format(mrpall,'N2'),referance,itemGUID FROM BatchStockAllDetails WHERE ExpDt< " & SoldalixSys.oLIB.Dates.ToSaveSql(JournalDt.ToLongDateString) & " AND SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "' GROUP BY itemGUID,referance,mrpall", 4, "BATCH WISE STOCK", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT MAX(batch),format(SUM(SaleQty),'N0'),FORMAT(MAX(ExpDt),'MM/yy') AS ExpDt1,format(mrpall,'N2'),referance,itemGUID FROM BatchStockAllDetails WHERE ExpDt< " & HisabSys.oLIB.Dates.ToSaveSql(JournalDt.ToLongDateString) & " AND SaleQty>0 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "' GROUP BY itemGUID,referance,mrpall", 4, "BATCH WISE STOCK", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -339,7 +339,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -350,19 +350,19 @@ Public Class oLookList
     Public Function lookList_Batch(ByVal ItemGUID As String, ByVal choice As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch List"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hid,Batch,Sale Qty,Expiry,MRP,Trade"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,150,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(610, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Batch List"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hid,Batch,Sale Qty,Expiry,MRP,Trade"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,150,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(610, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             If choice = "all" Then
                 ' Here the alias is ExpDt itself, so ORDER BY sorts the 'yyyy-MM-dd' text rather
                 ' than the date column. That format sorts in date order, which 'MM/yy' would not.
-                myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(5) hid,batch,saleqty,FORMAT(ExpDt,'yyyy-MM-dd') AS ExpDt,mrpall,TradeRate FROM BatchDetails WHERE ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt ", 0, "BATCH DETAILS", Nothing, 3)
+                myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(5) hid,batch,saleqty,FORMAT(ExpDt,'yyyy-MM-dd') AS ExpDt,mrpall,TradeRate FROM BatchDetails WHERE ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY ExpDt ", 0, "BATCH DETAILS", Nothing, 3)
             ElseIf choice = "stock" Then
-                myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT hid,batch,saleqty,FORMAT(ExpDt,'yyyy-MM-dd') AS ExpDt,mrpall,TradeRate FROM BatchDetails WHERE ItemGUID = '" & Replace(ItemGUID, "'", "''") & "' AND Qty>0 ORDER BY ExpDt ", 0, "BATCH DETAILS", Nothing, 3)
+                myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT hid,batch,saleqty,FORMAT(ExpDt,'yyyy-MM-dd') AS ExpDt,mrpall,TradeRate FROM BatchDetails WHERE ItemGUID = '" & Replace(ItemGUID, "'", "''") & "' AND Qty>0 ORDER BY ExpDt ", 0, "BATCH DETAILS", Nothing, 3)
             End If
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
@@ -371,7 +371,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -385,22 +385,22 @@ Public Class oLookList
             ' The chosen hID is held as an Integer and returned as its text. The caller gets "0",
             ' not "", when the value is zero or less.
             Dim myReturn As Integer = 0, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' Show's result is converted to Integer on assignment. A blank or non-numeric value
             ' throws and ends in the catch, which returns Nothing.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID.ToString & " AND ItemID = " & ItemID.ToString & " ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID.ToString & " AND ItemID = " & ItemID.ToString & " ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
             If myReturn > 0 Then
                 myResult = myReturn
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -411,16 +411,16 @@ Public Class oLookList
     Public Function lookList_CurrentSales_byBatch(ByVal CustomerID As Integer, ByVal ItemID As Integer, ByVal batch As String, ByVal mrp As Decimal, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Qty,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Lot%,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,70,210,100,100,60,70,70,70,70,70,70,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Qty,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Lot%,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,70,210,100,100,60,70,70,70,70,70,70,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' mrp.ToString follows the current culture and goes into the SQL text as written. This
             ' expects a period as the decimal separator: 12.5 reads as a number, 12,5 does not.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,format(totsaleqty,'N2'),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID & " AND ItemID = " & ItemID & " AND (batch =" & SoldalixSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ")  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,format(totsaleqty,'N2'),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID & " AND ItemID = " & ItemID & " AND (batch =" & HisabSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ")  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.ToString.Trim.Length > 0 Then
                     ' This is an implicit conversion from Object: "42" becomes 42. A non-numeric
@@ -430,7 +430,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -441,17 +441,17 @@ Public Class oLookList
     Public Function lookList_CurrentSales_NoMRP(ByVal CustomerID As Integer, ByVal ItemID As Integer, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Qty,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Lot%,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,70,210,100,100,60,70,70,70,70,70,70,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Qty,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Lot%,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,70,210,100,100,60,70,70,70,70,70,70,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             If choice <> 100 Then
-                myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,format(totsaleqty,'N2'),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID & " AND ItemID = " & ItemID & " ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
+                myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,format(totsaleqty,'N2'),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID & " AND ItemID = " & ItemID & " ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
             Else
-                myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP 100 PERCENT hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,format(totsaleqty,'N2'),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID & " AND ItemID = " & ItemID & " ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
+                myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP 100 PERCENT hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,format(totsaleqty,'N2'),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID & " AND ItemID = " & ItemID & " ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
             End If
             If myReturn IsNot Nothing Then
                 If myReturn.ToString.Trim.Length > 0 Then
@@ -460,7 +460,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -471,14 +471,14 @@ Public Class oLookList
     Public Function lookList_CurrentSales_anyCustomer(ByVal ItemGUID As String, ByVal batch As String, ByVal mrp As Decimal, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Qty,Lot%,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,120,210,100,70,70,70,70,70,70,70,70,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1200, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(totsaleqty,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND ItemID = '" & Replace(ItemGUID, "'", "''") & "' AND (batch =" & SoldalixSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ") ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Qty,Lot%,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,120,210,100,70,70,70,70,70,70,70,70,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1200, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(totsaleqty,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE dr_side=0 AND ItemID = '" & Replace(ItemGUID, "'", "''") & "' AND (batch =" & HisabSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ") ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT SALES", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.ToString.Trim.Length > 0 Then
                     myResult = myReturn
@@ -486,25 +486,25 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
     ''' <summary>
-    ''' Reads CurrentItemTran from another database on the same server, named soldalix followed by
-    ''' PreviousCompany. For example, PreviousCompany "X" reads soldalixX.dbo.CurrentItemTran.
+    ''' Reads CurrentItemTran from another database on the same server, named hisab followed by
+    ''' PreviousCompany. For example, PreviousCompany "X" reads hisabX.dbo.CurrentItemTran.
     ''' </summary>
     Public Function lookList_PreviousSales(ByVal CustomerID As Integer, ByVal ItemID As Integer, ByVal PreviousCompany As String, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qnty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(TotQty,'N1'),LotPercent,LotPercentTxt FROM soldalix" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID.ToString & " AND ItemID = " & ItemID.ToString & "  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "PREVIOUS SALES", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qnty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(TotQty,'N1'),LotPercent,LotPercentTxt FROM hisab" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID.ToString & " AND ItemID = " & ItemID.ToString & "  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "PREVIOUS SALES", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If Len(myReturn.ToString) > 0 Then
                     ' Val reads only the leading number and never throws: "17" gives 17, and text
@@ -514,23 +514,23 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
     Public Function lookList_PreviousSales(ByVal CustomerID As Integer, ByVal ItemID As Integer, ByVal choice As Integer) As Integer
         Try
             Dim myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -541,14 +541,14 @@ Public Class oLookList
     Public Function lookList_PreviousSales_byBatch(ByVal CustomerID As Integer, ByVal ItemID As Integer, ByVal batch As String, ByVal mrp As Decimal, ByVal PreviousCompany As String, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Qty,Lot%,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,120,210,100,70,70,70,70,70,70,70,70,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1200, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(totsaleqty,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM soldalix" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID.ToString & " AND ItemID = " & ItemID & " AND (batch =" & SoldalixSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ") ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "PREVIOUS SALES", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date, Bill No,Party,Batch,Expiry,MRP,P. Net,Trade,ID%,TD%,Qty,Lot%,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,90,120,210,100,70,70,70,70,70,70,70,70,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1200, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy'), voucher_id,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(totsaleqty,'N2'),FORMAT(LotPercent,'N2'),LotPercentTxt FROM hisab" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=0 AND CrAccID = " & CustomerID.ToString & " AND ItemID = " & ItemID & " AND (batch =" & HisabSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ") ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "PREVIOUS SALES", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -556,7 +556,7 @@ Public Class oLookList
             End If
             Return CInt(myResult)
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -567,14 +567,14 @@ Public Class oLookList
     Public Function lookList_PreviousSales_anyCustomer(ByVal ItemID As Integer, ByVal batch As String, ByVal mrp As Decimal, ByVal PreviousCompany As String, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hGUID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM soldalix" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=0 AND ItemID = " & ItemID & " AND (batch =" & SoldalixSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ") ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "PREVIOUS SALES", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Sales History"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hGUID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,Party,RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM hisab" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=0 AND ItemID = " & ItemID & " AND (batch =" & HisabSys.oLIB.Strings.ToSave(batch) & " OR mrpall = " & mrp.ToString & ") ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "PREVIOUS SALES", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.ToString.Trim.Length > 0 Then
                     myResult = myReturn
@@ -582,7 +582,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -593,14 +593,14 @@ Public Class oLookList
     Public Function lookList_CurrentPurchase(ByVal VendorGUID As String, ByVal ItemGUID As String, ByVal choice As Integer) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hGUID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hGUID,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=1 AND CrAccGUID = '" & Replace(VendorGUID, "'", "''") & "' AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT PURCHASE", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hGUID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hGUID,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=1 AND CrAccGUID = '" & Replace(VendorGUID, "'", "''") & "' AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT PURCHASE", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -608,7 +608,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -618,14 +618,14 @@ Public Class oLookList
     Public Function lookList_CurrentPurchase(ByVal ItemGUID As String, ByVal choice As Integer) As Integer
         Try
             Dim myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            Dim myReturn As Object = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=1 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT PURCHASE", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            Dim myReturn As Object = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=1 AND ItemGUID = '" & Replace(ItemGUID, "'", "''") & "'  ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT PURCHASE", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -633,7 +633,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -645,14 +645,14 @@ Public Class oLookList
     Public Function lookList_CurrentPurchaseItemGUID(ByVal ItemID As Integer, ByVal choice As Integer) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date,Bill,Party,Batch,Expiry,MRP,P. Net,Trade,I.Disc%,T.Disc%,Qnty,Lot%,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,80,120,180,100,70,70,80,70,70,70,70,70,90"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(TotQty,'N1'),format(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1  AND  ItemID = '" & ItemID.ToString & "'  ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", 0, "CURRENT PURCHASE", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date,Bill,Party,Batch,Expiry,MRP,P. Net,Trade,I.Disc%,T.Disc%,Qnty,Lot%,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,80,120,180,100,70,70,80,70,70,70,70,70,90"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(TotQty,'N1'),format(LotPercent,'N2'),LotPercentTxt FROM CurrentItemTran WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1  AND  ItemID = '" & ItemID.ToString & "'  ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", 0, "CURRENT PURCHASE", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = Val(myReturn)
@@ -660,7 +660,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -671,14 +671,14 @@ Public Class oLookList
     Public Function lookList_CurrentPurchaseBatch(ByVal ItemID As Integer, ByVal ThisBatch As String, ByVal choice As Integer) As String
         Try
             Dim myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            Dim myReturn As Object = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=1 AND ItemID = " & ItemID.ToString & " AND batch = '" & Replace(ThisBatch, "'", "''") & "' ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT PURCHASE", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Current Purchase"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Party,Batch,Expiry,MRP,Net Purchase,Trade,idiscPercent,TradeDiscPercent,Qty,LotPercent,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,150,100,100,100,100,100,100,100,100,100,100"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            Dim myReturn As Object = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,mrpall,prate,TradeRate,idiscPercent,TradeDiscPercent,format(totsaleqty,'N2'),LotPercent,LotPercentTxt FROM CurrentItemTran WHERE dr_side=1 AND ItemID = " & ItemID.ToString & " AND batch = '" & Replace(ThisBatch, "'", "''") & "' ORDER BY CONVERT(DATE, journal_dt) DESC ", 0, "CURRENT PURCHASE", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -686,26 +686,26 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
     ''' <summary>
-    ''' Previous-year purchases from the database named soldalix plus PreviousCompany. Unlike
+    ''' Previous-year purchases from the database named hisab plus PreviousCompany. Unlike
     ''' lookList_CurrentPurchaseItemGUID there is no EntryType filter, so every dr_side 1 row of the
     ''' item is listed.
     ''' </summary>
     Public Function lookList_PreviousYearPurchase(ByVal ItemID As String, ByVal choice As Integer, ByVal PreviousCompany As String) As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Previous Purchase"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date,Bill,Party,Batch,Expiry,MRP,P. Net,Trade,I.Disc%,T.Disc%,Qnty.,Lot%,Lot Ratio"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "0,80,120,180,100,70,70,80,70,70,70,70,70,90"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(TotQty,'N1'),format(LotPercent,'N2'),LotPercentTxt FROM soldalix" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=1 AND ItemID = " & ItemID & "  ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", 0, "PREVIOUS PURCHASE", Nothing, 3)
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Previous Purchase"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "hID,Date,Bill,Party,Batch,Expiry,MRP,P. Net,Trade,I.Disc%,T.Disc%,Qnty.,Lot%,Lot Ratio"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "0,80,120,180,100,70,70,80,70,70,70,70,70,90"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(1160, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT TOP(" & choice.ToString & ") hID,FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party),RTRIM(batch),FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2'),format(prate,'N2'),format(TradeRate,'N2'),format(idiscPercent,'N2'),format(TradeDiscPercent,'N2'),format(TotQty,'N1'),format(LotPercent,'N2'),LotPercentTxt FROM hisab" & PreviousCompany & ".dbo.CurrentItemTran WHERE dr_side=1 AND ItemID = " & ItemID & "  ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", 0, "PREVIOUS PURCHASE", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -713,7 +713,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -723,16 +723,16 @@ Public Class oLookList
     Public Function lookList_Route() As Integer
         Try
             Dim myReturn As Object, myResult As Integer = 0
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Route List"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Route,hID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "250,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(290, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Route List"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Route,hID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "250,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(290, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' nm is aliased to its trimmed value, so ORDER BY nm sorts the trimmed names. A name
             ' stored with leading spaces is not pushed to the top.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT LTRIM(RTRIM(nm)) AS nm,hID FROM ListMaster WHERE underGroupID=2 ORDER BY nm", 1, "ROUTE LIST", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT LTRIM(RTRIM(nm)) AS nm,hID FROM ListMaster WHERE underGroupID=2 ORDER BY nm", 1, "ROUTE LIST", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     ' Val turns a non-numeric result into 0 instead of throwing.
@@ -741,7 +741,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -752,16 +752,16 @@ Public Class oLookList
     Public Function lookList_PendingAdjustment(ByVal myCrAccGUID As String) As String
         Try
             Dim myReturn As String = "", myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Pending Adjustment"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Date,Cr Note,Amount,Remarks,GUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,150,150,200,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(660, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Pending Adjustment"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Date,Cr Note,Amount,Remarks,GUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,150,150,200,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(660, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' A Nothing myCrAccGUID throws at .ToString; the catch shows the error and the method
             ' returns Nothing.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT FORMAT(journal_dt,'dd/MM/yy') AS journal_dt,voucher_id,format(dr_amt,'N2'),RTRIM(LTRIM(journal_remarks)) AS Remarks,hGUID FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND is_memo=1 AND dr_amt<>0 AND CrAccGUID = '" & Replace(myCrAccGUID.ToString, "'", "''") & "' ORDER BY CONVERT(DATE, journal_dt)", 4, "PENDING ADJUSTMENT", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT FORMAT(journal_dt,'dd/MM/yy') AS journal_dt,voucher_id,format(dr_amt,'N2'),RTRIM(LTRIM(journal_remarks)) AS Remarks,hGUID FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND is_memo=1 AND dr_amt<>0 AND CrAccGUID = '" & Replace(myCrAccGUID.ToString, "'", "''") & "' ORDER BY CONVERT(DATE, journal_dt)", 4, "PENDING ADJUSTMENT", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.Length > 0 Then
                     myResult = myReturn
@@ -769,7 +769,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function
@@ -780,18 +780,18 @@ Public Class oLookList
     Public Function lookList_PendingAdjustmentWithGST(ByVal myCrAccID As Integer) As String
         Try
             Dim myReturn As Object, myResult As String = ""
-            SoldalixSys.ZENVAREX.Dialogs.LookList.Title2 = "Pending Adjustment"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.CaptionList = "Date,Cr Note,Amount,Remarks,GUID"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WidthList = "150,150,150,200,0"
-            SoldalixSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(660, 300)
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
-            SoldalixSys.ZENVAREX.Dialogs.LookList.FontSize = 12
-            SoldalixSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
+            HisabSys.ZENVAREX.Dialogs.LookList.Title2 = "Pending Adjustment"
+            HisabSys.ZENVAREX.Dialogs.LookList.CaptionList = "Date,Cr Note,Amount,Remarks,GUID"
+            HisabSys.ZENVAREX.Dialogs.LookList.WidthList = "150,150,150,200,0"
+            HisabSys.ZENVAREX.Dialogs.LookList.WindowSize = New Size(660, 300)
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterColor = Color.Plum
+            HisabSys.ZENVAREX.Dialogs.LookList.FontSize = 12
+            HisabSys.ZENVAREX.Dialogs.LookList.HighlighterCustom = False
             ' The comma join yields one row per journalDetails line. A credit note with several
             ' detail lines therefore appears several times, each row with its own grossamt.
             ' Unqualified columns such as EntryType must exist in only one of the two tables, or
             ' the query fails as ambiguous.
-            myReturn = SoldalixSys.ZENVAREX.Dialogs.LookList.Show("SELECT FORMAT(journal_dt,'dd/MM/yy') AS journal_dt,voucher_id,format(grossamt,'N2'),RTRIM(LTRIM(journal_remarks)) AS Remarks,journal.JournalGUID FROM journal,journalDetails WHERE journalDetails.JournalGUID=journal.JournalGUID and EntryType='SalesReturn' AND dr_side=1 AND is_memo=1 AND dr_amt<>0 AND CrAccID = " & myCrAccID.ToString & " ORDER BY CONVERT(DATE, journal_dt)", 4, "PENDING ADJUSTMENT", Nothing, 3)
+            myReturn = HisabSys.ZENVAREX.Dialogs.LookList.Show("SELECT FORMAT(journal_dt,'dd/MM/yy') AS journal_dt,voucher_id,format(grossamt,'N2'),RTRIM(LTRIM(journal_remarks)) AS Remarks,journal.JournalGUID FROM journal,journalDetails WHERE journalDetails.JournalGUID=journal.JournalGUID and EntryType='SalesReturn' AND dr_side=1 AND is_memo=1 AND dr_amt<>0 AND CrAccID = " & myCrAccID.ToString & " ORDER BY CONVERT(DATE, journal_dt)", 4, "PENDING ADJUSTMENT", Nothing, 3)
             If myReturn IsNot Nothing Then
                 If myReturn.ToString.Length > 0 Then
                     myResult = myReturn.ToString
@@ -799,7 +799,7 @@ Public Class oLookList
             End If
             Return myResult
         Catch ex As Exception
-            Call SoldalixError.clsCommon.ShowError(ex)
+            Call HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-Namespace BraraNo
+Namespace HisabGST
 Public Class oTree
     ''' <summary>
     ''' Adds each row in r1 as a node, then recurses into rows whose txtSubField equals that row's
@@ -15,7 +15,7 @@ Public Class oTree
                 addNodes(oTABLE, r2, n.Nodes, txtField, txtSubField, idField)
             Next
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 
@@ -41,7 +41,7 @@ Public Class oTree
 
             Return matchingNode
         Catch ex As Exception
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
             Return Nothing
         End Try
     End Function

@@ -1,4 +1,4 @@
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' A class that provides data for AemModeChanged events.
 ''' </summary>

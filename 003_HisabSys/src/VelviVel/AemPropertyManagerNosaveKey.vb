@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Windows.Forms
 
-Namespace VelviVel
+Namespace HisabSys
 
 ''' <summary>
 ''' Hides the save-key settings of AemPropertyManager. Each one is shadowed, removed from the grid

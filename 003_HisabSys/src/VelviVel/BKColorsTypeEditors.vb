@@ -1,5 +1,5 @@
 #Region "BorderCustomOnly"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Border whose style follows ModeOn alone: Custom when on, None when off. Direct BorderStyle sets
 ''' are ignored.
@@ -63,7 +63,7 @@ End Namespace
 #Region "BorderOnoffNoclip"
 
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Border whose ClippedBy stays at the base value; it is hidden from the grid and editor, and sets
 ''' are ignored.
@@ -92,7 +92,7 @@ End Namespace
 
 
 #Region "BorderNoclip"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Shown in the property grid as just its ModeOn value, through BorderOnoffNoclipConverter.
 ''' </summary>
@@ -146,7 +146,7 @@ End Namespace
 #End Region
 
 #Region "BorderNoclip Converter"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Shows a BorderManagerOnoffNoclip as "True" or "False". Other targets go to the expandable base
 ''' converter, so the grid still lists child properties.
@@ -171,7 +171,7 @@ End Namespace
 #End Region
 
 #Region "FillColorDisabledManager"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Fill colours for the disabled control, used when ApplyMe is True. Fill type, linear mode, focal
 ''' points and mouse colour are hidden and keep their base values.
@@ -327,7 +327,7 @@ End Namespace
 #End Region
 
 #Region "FillColorDisabledNoMouseManager"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Disabled colours without mouse effects. Mouse colour, hover and click dimming, and the fill
 ''' rectangle are hidden; their sets are ignored.
@@ -399,7 +399,7 @@ End Namespace
 #End Region
 
 #Region "NoMouseFillColorManager"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Fill manager with mouse colour and hover and click dimming hidden and fixed at their base
 ''' values.
@@ -472,7 +472,7 @@ End Namespace
 #End Region
 
 #Region "MouseColor"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Disabled, hover and click colours, each as a blend array and a solid colour. Values change only
 ''' in groups of three through the Set3 methods.
@@ -582,7 +582,7 @@ End Namespace
 #End Region
 
 #Region "RotationManager"
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Rotation manager with TextQuadrant hidden from the grid and fixed at the base value; sets are
 ''' ignored.

@@ -1,4 +1,4 @@
-Namespace VelviVel
+Namespace HisabSys
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BindControlSp
     Inherits System.Windows.Forms.UserControl
@@ -25,8 +25,8 @@ Partial Class BindControlSp
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Label2 = New VelviVel.Controls.Label()
-        Me.Label1 = New VelviVel.Controls.Label()
+        Me.Label2 = New HisabSys.Controls.Label()
+        Me.Label1 = New HisabSys.Controls.Label()
         Me.SuspendLayout()
         '
         'Label2
@@ -66,7 +66,7 @@ Partial Class BindControlSp
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents Label1 As VelviVel.Controls.Label
-    Friend WithEvents Label2 As VelviVel.Controls.Label
+    Friend WithEvents Label1 As HisabSys.Controls.Label
+    Friend WithEvents Label2 As HisabSys.Controls.Label
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 <Designer(GetType(BindControlSpDesigner))>
 <ToolboxBitmap(GetType(System.Windows.Forms.Label))>
 <ToolboxItem(True)>

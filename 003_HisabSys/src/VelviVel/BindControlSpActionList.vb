@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Drawing.Design
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Smart-tag panel for BindControlSp. Each property here mirrors the control property of the same
 ''' name.

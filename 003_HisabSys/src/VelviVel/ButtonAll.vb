@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms
 
-Namespace VelviVel
+Namespace HisabSys
 
 ''' <summary>
 ''' Shared appearance settings for the four navigator buttons. Every setter raises ButtonsChanged so

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
     ''' <summary>
     ''' Shows a ButtonAll in the property grid as just its FlatStyle name. The expandable base still
     ''' lists every property underneath it.

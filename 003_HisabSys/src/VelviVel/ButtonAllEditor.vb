@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Drawing.Design
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Paints a small preview swatch of the ButtonAll settings next to the property in the designer
 ''' grid.

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Windows.Forms
 
-Namespace VelviVel
+Namespace HisabSys
 
 ''' <summary>
 ''' Adds an optional label for the child table's record position. It defaults to Nothing, meaning no

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 
 ''' <summary>
 ''' Font size and colour of the record label. The setters push changes straight to the label given

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 Friend Class DisplayCounterConverter
     Inherits ExpandableObjectConverter
 

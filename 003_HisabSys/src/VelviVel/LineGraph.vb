@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 
 #End Region
 
-Namespace VelviVel
+Namespace HisabSys
 
 <EditorBrowsable(EditorBrowsableState.Advanced), _
 ComVisible(False), _
@@ -620,7 +620,7 @@ Public Class LineGraph : Inherits UserControl
         End If
         DrawLegend(e)
         If CaptionHide_v = False Then
-            e.Graphics.DrawString(Caption, Me.Font, New SolidBrush(ForeColor), CType(GraphRectangle, RectangleF), VelviVel.StringAlign.GetStringFormat(CaptionAlign))
+            e.Graphics.DrawString(Caption, Me.Font, New SolidBrush(ForeColor), CType(GraphRectangle, RectangleF), HisabSys.StringAlign.GetStringFormat(CaptionAlign))
         End If
     End Sub
 

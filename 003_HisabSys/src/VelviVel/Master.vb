@@ -1,6 +1,6 @@
-Imports VelviVel.SystemData
+Imports HisabSys.SystemData
 
-Namespace VelviVel
+Namespace HisabSys
 Namespace Authentication
 ''' <summary>
 ''' Shared licensing state for the whole application: authorization mode, activation status, permit
@@ -160,14 +160,14 @@ Public Class Master
 
         If SystemData.Master.z_code <> security Then Exit Sub
 
-        ' Only SolarMimic and SoldalixKeyGen store nSid. Other modes keep the current hislock_sid,
+        ' Only SolarMimic and HisabKeyGen store nSid. Other modes keep the current hislock_sid,
         ' which is 1 by default.
         Select Case AuthoringMode
             Case eAuthoringMode.SolarMimic
                 solar_app_v = cAppNm
                 solar_key_v = cAppKey
                 hislock_sid_v = nSid
-            Case eAuthoringMode.SoldalixKeyGen
+            Case eAuthoringMode.HisabKeyGen
                 solar_app_v = cAppNm
                 solar_key_v = cAppKey
                 hislock_sid_v = nSid
@@ -219,7 +219,7 @@ Public Class Master
                         chk_code &= "-" & SolarMimic.UnlockKey.Substring(26, 6)
                     Else : chk_code = SolarMimic.UnlockKey
                     End If
-                Case eAuthoringMode.SoldalixKeyGen
+                Case eAuthoringMode.HisabKeyGen
                     ' The first 25 characters split into five groups of five, 29 characters with
                     ' dashes. Anything past 25 is dropped.
                     If oHis_Lock.UnlockKey.Length >= 25 Then

@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 Imports System.Globalization
 Imports System.Drawing
 
-Namespace VelviVel
+Namespace HisabSys
 Partial Public Class MyExcel
 
     Partial Public Class Constants

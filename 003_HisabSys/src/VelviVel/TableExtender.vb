@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 
 ''' <summary>
 ''' Three free-text settings for related tables, in the forms shown by each Description. Fields

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Shows which parts are set. For example, only TableName filled gives "[Table: Yes][Fields:
 ''' No][Relation: No]".

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 
 ''' <summary>
 ''' Table query settings: fields, virtual fields, filter, sort order and an extender for related

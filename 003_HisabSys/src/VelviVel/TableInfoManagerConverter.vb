@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Summarises only FieldsVirtual and Filter, e.g. "[FieldsVirtual: Yes][Filter: No]". A Nothing
 ''' value throws on Length.

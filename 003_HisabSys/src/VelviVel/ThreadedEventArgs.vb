@@ -1,6 +1,6 @@
 Imports System.Threading
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Passed to a worker method: owning form, argument list, a Cancel flag and a Result slot.
 ''' </summary>

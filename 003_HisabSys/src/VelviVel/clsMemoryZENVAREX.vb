@@ -1,4 +1,4 @@
-Namespace VelviVel
+Namespace HisabSys
 Public Class clsMemoryZENVAREX
 
     ''' <summary>

@@ -1,7 +1,7 @@
-Namespace VelviVel
+Namespace HisabSys
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmActionReport
-    Inherits VelviVel.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -31,11 +31,11 @@ Partial Class frmActionReport
         Dim CenterPts6 As cFocalPoints = New cFocalPoints
         Dim CenterPts7 As cFocalPoints = New cFocalPoints
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmActionReport))
-        Me.Label2 = New VelviVel.Controls.Label
-        Me.TxtBox1 = New VelviVel.Controls.TxtBox
-        Me.btnSave = New VelviVel.Controls.xButton
-        Me.btnOpen = New VelviVel.Controls.xButton
-        Me.LabelSp1 = New VelviVel.Controls.LabelSp
+        Me.Label2 = New HisabSys.Controls.Label
+        Me.TxtBox1 = New HisabSys.Controls.TxtBox
+        Me.btnSave = New HisabSys.Controls.xButton
+        Me.btnOpen = New HisabSys.Controls.xButton
+        Me.LabelSp1 = New HisabSys.Controls.LabelSp
         Me.SuspendLayout()
         '
         'Label2
@@ -183,14 +183,14 @@ Partial Class frmActionReport
         CenterPts7.FocusPtY = 0.0!
         Me.FillColor.FocalPoints = CenterPts7
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.SoldalixForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.MaximizeBox = True
-        Me.SoldalixForm.ShowWait = False
-        Me.SoldalixForm.StartPosition = eFormPosition.Center
+        Me.HisabForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.MaximizeBox = True
+        Me.HisabForm.ShowWait = False
+        Me.HisabForm.StartPosition = eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = True
         Me.Name = "frmActionReport"
@@ -206,10 +206,10 @@ Partial Class frmActionReport
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Label2 As VelviVel.Controls.Label
-    Friend WithEvents TxtBox1 As VelviVel.Controls.TxtBox
-    Friend WithEvents btnSave As VelviVel.Controls.xButton
-    Friend WithEvents btnOpen As VelviVel.Controls.xButton
-    Friend WithEvents LabelSp1 As VelviVel.Controls.LabelSp
+    Friend WithEvents Label2 As HisabSys.Controls.Label
+    Friend WithEvents TxtBox1 As HisabSys.Controls.TxtBox
+    Friend WithEvents btnSave As HisabSys.Controls.xButton
+    Friend WithEvents btnOpen As HisabSys.Controls.xButton
+    Friend WithEvents LabelSp1 As HisabSys.Controls.LabelSp
 End Class
 End Namespace

@@ -1,8 +1,8 @@
 Imports System.IO
 
-Imports VelviVel.DataMaster
+Imports HisabSys.DataMaster
 
-Namespace VelviVel
+Namespace HisabSys
 Friend Class frmActionReport
 
 

@@ -1,4 +1,4 @@
-Namespace VelviVel
+Namespace HisabSys
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmErrorBox
     Inherits System.Windows.Forms.Form

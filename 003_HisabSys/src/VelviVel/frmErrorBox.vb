@@ -1,7 +1,7 @@
 Imports System.Net.Mail
 Imports System.IO
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Error dialog that lists an exception and its inner messages, can mail log.txt and screen.jpg
 ''' from LocationPath to support, and opens log files.
@@ -36,7 +36,7 @@ Class frmErrorBox
             mail = New MailMessage()
             mail.From = New MailAddress("support@mail.example")
             mail.To.Add("reports@mail.example")
-            mail.Subject = "soldalix EBA ERROR LOG"
+            mail.Subject = "hisab EBA ERROR LOG"
             mail.IsBodyHtml = False
 
             ' ErrorMessage must be set before sending; with Nothing this line throws and the

@@ -1,7 +1,7 @@
-Namespace VelviVel
+Namespace HisabSys
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPERIODx
-    Inherits VelviVel.oFormBase
+    Inherits HisabSys.oFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -20,20 +20,20 @@ Partial Class frmPERIODx
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CFocalPoints1 As VelviVel.cFocalPoints = New VelviVel.cFocalPoints()
-        Dim CFocalPoints2 As VelviVel.cFocalPoints = New VelviVel.cFocalPoints()
-        Dim CFocalPoints3 As VelviVel.cFocalPoints = New VelviVel.cFocalPoints()
-        Dim CFocalPoints4 As VelviVel.cFocalPoints = New VelviVel.cFocalPoints()
-        Dim CFocalPoints5 As VelviVel.cFocalPoints = New VelviVel.cFocalPoints()
-        Dim CFocalPoints6 As VelviVel.cFocalPoints = New VelviVel.cFocalPoints()
+        Dim CFocalPoints1 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CFocalPoints2 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CFocalPoints3 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CFocalPoints4 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CFocalPoints5 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
+        Dim CFocalPoints6 As HisabSys.cFocalPoints = New HisabSys.cFocalPoints()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPERIODx))
         Me.Label4 = New System.Windows.Forms.Label()
         Me.lblTo = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.btnOK = New System.Windows.Forms.Button()
-        Me.lblMsg1 = New VelviVel.Controls.LabelSp()
-        Me.TxtBoxDt1 = New VelviVel.Controls.TxtBoxDt()
-        Me.TxtBoxDt2 = New VelviVel.Controls.TxtBoxDt()
+        Me.lblMsg1 = New HisabSys.Controls.LabelSp()
+        Me.TxtBoxDt1 = New HisabSys.Controls.TxtBoxDt()
+        Me.TxtBoxDt2 = New HisabSys.Controls.TxtBoxDt()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -101,7 +101,7 @@ Partial Class frmPERIODx
         'TxtBoxDt1
         '
         Me.TxtBoxDt1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxDt1.Calculator.FillColor.FillType = VelviVel.eFillType.GradientLinear
+        Me.TxtBoxDt1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         CFocalPoints2.CenterPtX = 0.5!
         CFocalPoints2.CenterPtY = 0.5!
         CFocalPoints2.FocusPtX = 0.0!
@@ -122,7 +122,7 @@ Partial Class frmPERIODx
         'TxtBoxDt2
         '
         Me.TxtBoxDt2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxDt2.Calculator.FillColor.FillType = VelviVel.eFillType.GradientLinear
+        Me.TxtBoxDt2.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         CFocalPoints3.CenterPtX = 0.5!
         CFocalPoints3.CenterPtY = 0.5!
         CFocalPoints3.FocusPtX = 0.0!
@@ -188,7 +188,7 @@ Partial Class frmPERIODx
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = VelviVel.eFormPosition.Center
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPERIODx"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -208,8 +208,8 @@ Partial Class frmPERIODx
     Friend WithEvents lblTo As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents btnOK As System.Windows.Forms.Button
-    Friend WithEvents lblMsg1 As VelviVel.Controls.LabelSp
-    Friend WithEvents TxtBoxDt1 As VelviVel.Controls.TxtBoxDt
-    Friend WithEvents TxtBoxDt2 As VelviVel.Controls.TxtBoxDt
+    Friend WithEvents lblMsg1 As HisabSys.Controls.LabelSp
+    Friend WithEvents TxtBoxDt1 As HisabSys.Controls.TxtBoxDt
+    Friend WithEvents TxtBoxDt2 As HisabSys.Controls.TxtBoxDt
 End Class
 End Namespace

@@ -1,6 +1,6 @@
-Imports VelviVel.Controls.CommonFunctions
+Imports HisabSys.Controls.CommonFunctions
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' Modal picker for a report period. The caller sets periodSpanType, SpanRestriction, dtFIELD and
 ''' optionally DtStart/DtEnd before showing it, then reads dt1, dt2 and filterFormula after it
@@ -20,7 +20,7 @@ Class frmPERIODx : Inherits oFormBase
     Public dt2_v As Date = CDate(Nothing)
     Public DtStart_v As Date = CDate(Nothing)
     Public DtEnd_v As Date = CDate(Nothing)
-    Private centuryOff_v As Boolean = VelviVel.SystemData.Master.CenturyOn
+    Private centuryOff_v As Boolean = HisabSys.SystemData.Master.CenturyOn
     Private SpanRestriction_v As eSpanRestrict = eSpanRestrict.RestrictBothDates
     Private periodSpanType_v As ePeriodSpan = ePeriodSpan.OpenToClose
 

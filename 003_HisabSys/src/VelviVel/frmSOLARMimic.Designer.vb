@@ -1,4 +1,4 @@
-Namespace VelviVel
+Namespace HisabSys
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSOLARMimic
     Inherits System.Windows.Forms.Form
@@ -42,12 +42,12 @@ Partial Class frmSOLARMimic
         Me.t6 = New System.Windows.Forms.TextBox()
         Me.t7 = New System.Windows.Forms.TextBox()
         Me.picLOGO1 = New System.Windows.Forms.PictureBox()
-        Me.Label4 = New VelviVel.Controls.Label()
-        Me.cmdTrial1 = New VelviVel.Controls.xButton()
-        Me.Label2 = New VelviVel.Controls.LabelSp()
-        Me.LabelSp3 = New VelviVel.Controls.LabelSp()
-        Me.cmdReg1 = New VelviVel.Controls.xButton()
-        Me.Label1 = New VelviVel.Controls.Label()
+        Me.Label4 = New HisabSys.Controls.Label()
+        Me.cmdTrial1 = New HisabSys.Controls.xButton()
+        Me.Label2 = New HisabSys.Controls.LabelSp()
+        Me.LabelSp3 = New HisabSys.Controls.LabelSp()
+        Me.cmdReg1 = New HisabSys.Controls.xButton()
+        Me.Label1 = New HisabSys.Controls.Label()
         CType(Me.picLOGO1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -248,7 +248,7 @@ Partial Class frmSOLARMimic
         'Label4
         '
         Me.Label4.BackColor = System.Drawing.Color.White
-        Me.Label4.Border.BorderStyle = VelviVel.eBorderStyle.Custom
+        Me.Label4.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.Label4.Border.Color = System.Drawing.Color.Black
         Me.Label4.Border.LineStyle = System.Drawing.Drawing2D.DashStyle.Dot
         Me.Label4.Border.Thick = 2
@@ -266,7 +266,7 @@ Partial Class frmSOLARMimic
         'cmdTrial1
         '
         Me.cmdTrial1.BackColorOfGp = System.Drawing.Color.DeepSkyBlue
-        Me.cmdTrial1.Border.BorderStyle = VelviVel.eBorderStyle.Custom
+        Me.cmdTrial1.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.cmdTrial1.ColorBoxColor = System.Drawing.Color.Empty
         Me.cmdTrial1.Corners.All = CType(2, UInteger)
         Me.cmdTrial1.Corners.LowerLeft = CType(2, UInteger)
@@ -274,7 +274,7 @@ Partial Class frmSOLARMimic
         Me.cmdTrial1.Corners.UpperLeft = CType(2, UInteger)
         Me.cmdTrial1.Corners.UpperRight = CType(2, UInteger)
         Me.cmdTrial1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.cmdTrial1.FillColor.FillType = VelviVel.eFillType.Solid
+        Me.cmdTrial1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.cmdTrial1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.cmdTrial1.ForeColor = System.Drawing.Color.White
         Me.cmdTrial1.Location = New System.Drawing.Point(187, 318)
@@ -296,7 +296,7 @@ Partial Class frmSOLARMimic
         '
         'LabelSp3
         '
-        Me.LabelSp3.Appearance = VelviVel.eLabelTyp.Divider
+        Me.LabelSp3.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp3.BackColor = System.Drawing.Color.White
         Me.LabelSp3.Location = New System.Drawing.Point(44, 194)
         Me.LabelSp3.Name = "LabelSp3"
@@ -307,7 +307,7 @@ Partial Class frmSOLARMimic
         'cmdReg1
         '
         Me.cmdReg1.BackColorOfGp = System.Drawing.Color.Lime
-        Me.cmdReg1.Border.BorderStyle = VelviVel.eBorderStyle.Custom
+        Me.cmdReg1.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.cmdReg1.ColorBoxColor = System.Drawing.Color.Empty
         Me.cmdReg1.Corners.All = CType(2, UInteger)
         Me.cmdReg1.Corners.LowerLeft = CType(2, UInteger)
@@ -315,7 +315,7 @@ Partial Class frmSOLARMimic
         Me.cmdReg1.Corners.UpperLeft = CType(2, UInteger)
         Me.cmdReg1.Corners.UpperRight = CType(2, UInteger)
         Me.cmdReg1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.cmdReg1.FillColor.FillType = VelviVel.eFillType.Solid
+        Me.cmdReg1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.cmdReg1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.cmdReg1.ForeColor = System.Drawing.Color.White
         Me.cmdReg1.Location = New System.Drawing.Point(61, 318)
@@ -328,7 +328,7 @@ Partial Class frmSOLARMimic
         'Label1
         '
         Me.Label1.BackColor = System.Drawing.Color.White
-        Me.Label1.Border.BorderStyle = VelviVel.eBorderStyle.Custom
+        Me.Label1.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.Label1.Corners.All = CType(10, UInteger)
         Me.Label1.Corners.LowerLeft = CType(10, UInteger)
         Me.Label1.Corners.LowerRight = CType(10, UInteger)
@@ -387,10 +387,10 @@ Partial Class frmSOLARMimic
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Label2 As VelviVel.Controls.LabelSp
-    Friend WithEvents LabelSp3 As VelviVel.Controls.LabelSp
-    Friend WithEvents cmdReg1 As VelviVel.Controls.xButton
-    Friend WithEvents Label1 As VelviVel.Controls.Label
+    Friend WithEvents Label2 As HisabSys.Controls.LabelSp
+    Friend WithEvents LabelSp3 As HisabSys.Controls.LabelSp
+    Friend WithEvents cmdReg1 As HisabSys.Controls.xButton
+    Friend WithEvents Label1 As HisabSys.Controls.Label
     Friend WithEvents lblAmtRemain As System.Windows.Forms.Label
     Friend WithEvents txtSERIAL_NO1 As System.Windows.Forms.TextBox
     Friend WithEvents lblProdSerialNo1 As System.Windows.Forms.Label
@@ -409,8 +409,8 @@ Partial Class frmSOLARMimic
     Friend WithEvents t1 As System.Windows.Forms.TextBox
     Friend WithEvents t6 As System.Windows.Forms.TextBox
     Friend WithEvents t7 As System.Windows.Forms.TextBox
-    Friend WithEvents cmdTrial1 As VelviVel.Controls.xButton
+    Friend WithEvents cmdTrial1 As HisabSys.Controls.xButton
     Friend WithEvents picLOGO1 As System.Windows.Forms.PictureBox
-    Friend WithEvents Label4 As VelviVel.Controls.Label
+    Friend WithEvents Label4 As HisabSys.Controls.Label
 End Class
 End Namespace

@@ -1,4 +1,4 @@
-Namespace VelviVel
+Namespace HisabSys
 Friend Class frmSOLARMimic
     Public oMyHISRef As SolarMimic = Nothing
 

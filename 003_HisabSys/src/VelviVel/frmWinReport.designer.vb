@@ -1,9 +1,9 @@
 Imports System.ComponentModel
-Imports VelviVel.Controls
+Imports HisabSys.Controls
 
-Namespace VelviVel
+Namespace HisabSys
 Partial Class frmWinReport
-    Inherits VelviVel.oFormBase
+    Inherits HisabSys.oFormBase
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -13,11 +13,11 @@ Partial Class frmWinReport
         Me.components = New System.ComponentModel.Container()
         Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ConditionColumn11 As VelviVel.DGV.ConditionColumn = New VelviVel.DGV.ConditionColumn()
-        Dim ConditionalStyle11 As VelviVel.DGV.ConditionalStyle = New VelviVel.DGV.ConditionalStyle()
+        Dim ConditionColumn11 As HisabSys.DGV.ConditionColumn = New HisabSys.DGV.ConditionColumn()
+        Dim ConditionalStyle11 As HisabSys.DGV.ConditionalStyle = New HisabSys.DGV.ConditionalStyle()
         Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel11 As VelviVel.ZENVAREX.ToExcel = New VelviVel.ZENVAREX.ToExcel()
-        Dim DGVPrinter11 As VelviVel.DGVPrinterHelper.DGVPrinter = New VelviVel.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel11 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter11 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat21 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat22 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat23 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
@@ -25,37 +25,37 @@ Partial Class frmWinReport
         Dim DataGridViewCellStyle11 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle12 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ConditionColumn12 As VelviVel.DGV.ConditionColumn = New VelviVel.DGV.ConditionColumn()
-        Dim ConditionalStyle12 As VelviVel.DGV.ConditionalStyle = New VelviVel.DGV.ConditionalStyle()
+        Dim ConditionColumn12 As HisabSys.DGV.ConditionColumn = New HisabSys.DGV.ConditionColumn()
+        Dim ConditionalStyle12 As HisabSys.DGV.ConditionalStyle = New HisabSys.DGV.ConditionalStyle()
         Dim DataGridViewCellStyle14 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim ToExcel12 As VelviVel.ZENVAREX.ToExcel = New VelviVel.ZENVAREX.ToExcel()
-        Dim DGVPrinter12 As VelviVel.DGVPrinterHelper.DGVPrinter = New VelviVel.DGVPrinterHelper.DGVPrinter()
+        Dim ToExcel12 As HisabSys.ZENVAREX.ToExcel = New HisabSys.ZENVAREX.ToExcel()
+        Dim DGVPrinter12 As HisabSys.DGVPrinterHelper.DGVPrinter = New HisabSys.DGVPrinterHelper.DGVPrinter()
         Dim StringFormat25 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat26 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat27 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim StringFormat28 As System.Drawing.StringFormat = New System.Drawing.StringFormat()
         Dim DataGridViewCellStyle13 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmWinReport))
-        Me.Label1 = New VelviVel.Controls.Label()
+        Me.Label1 = New HisabSys.Controls.Label()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
-        Me.Label2 = New VelviVel.Controls.Label()
-        Me.Label3 = New VelviVel.Controls.Label()
-        Me.TbControl1 = New VelviVel.Controls.TbControl()
+        Me.Label2 = New HisabSys.Controls.Label()
+        Me.Label3 = New HisabSys.Controls.Label()
+        Me.TbControl1 = New HisabSys.Controls.TbControl()
         Me.TabConfig = New System.Windows.Forms.TabPage()
-        Me.btnPreview = New VelviVel.Controls.xButton()
-        Me.btnClip = New VelviVel.Controls.xButton()
+        Me.btnPreview = New HisabSys.Controls.xButton()
+        Me.btnClip = New HisabSys.Controls.xButton()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.btnCustomPage = New VelviVel.Controls.CButton()
-        Me.Label5 = New VelviVel.Controls.Label()
-        Me.btnMorePage = New VelviVel.Controls.CButton()
+        Me.btnCustomPage = New HisabSys.Controls.CButton()
+        Me.Label5 = New HisabSys.Controls.Label()
+        Me.btnMorePage = New HisabSys.Controls.CButton()
         Me.ListBox1 = New System.Windows.Forms.ListBox()
-        Me.btnFont = New VelviVel.Controls.CButton()
+        Me.btnFont = New HisabSys.Controls.CButton()
         Me.btnAddTitleBar2BS = New System.Windows.Forms.Button()
         Me.btnBlankline_2 = New System.Windows.Forms.Button()
-        Me.RadioButton4 = New VelviVel.Controls.RadioButton()
-        Me.RadioButton3 = New VelviVel.Controls.RadioButton()
+        Me.RadioButton4 = New HisabSys.Controls.RadioButton()
+        Me.RadioButton3 = New HisabSys.Controls.RadioButton()
         Me.btnAddSumryBar2 = New System.Windows.Forms.Button()
-        Me.DataGridView2 = New VelviVel.Controls.DataGridView()
+        Me.DataGridView2 = New HisabSys.Controls.DataGridView()
         Me.DataGridViewTextBoxColumn1 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.DataGridViewTextBoxColumn2 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.DataGridViewComboBoxColumn1 = CType(New System.Windows.Forms.DataGridViewComboBoxColumn(), System.Windows.Forms.DataGridViewComboBoxColumn)
@@ -64,19 +64,19 @@ Partial Class frmWinReport
         Me.DataGridViewTextBoxColumn3 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.DataGridViewTextBoxColumn4 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.DataGridViewComboBoxColumn2 = CType(New System.Windows.Forms.DataGridViewComboBoxColumn(), System.Windows.Forms.DataGridViewComboBoxColumn)
-        Me.txtNumCols_2 = New VelviVel.Controls.TxtBoxNum()
-        Me.LabelSp20 = New VelviVel.Controls.LabelSp()
+        Me.txtNumCols_2 = New HisabSys.Controls.TxtBoxNum()
+        Me.LabelSp20 = New HisabSys.Controls.LabelSp()
         Me.btnAddSumryBar1 = New System.Windows.Forms.Button()
-        Me.LabelSp6 = New VelviVel.Controls.LabelSp()
+        Me.LabelSp6 = New HisabSys.Controls.LabelSp()
         Me.btnBlankline = New System.Windows.Forms.Button()
-        Me.RadioButton2 = New VelviVel.Controls.RadioButton()
-        Me.RadioButton1 = New VelviVel.Controls.RadioButton()
+        Me.RadioButton2 = New HisabSys.Controls.RadioButton()
+        Me.RadioButton1 = New HisabSys.Controls.RadioButton()
         Me.btnAddImgTitleBar0 = New System.Windows.Forms.Button()
-        Me.SetMargins = New VelviVel.Controls.ChkBox()
+        Me.SetMargins = New HisabSys.Controls.ChkBox()
         Me.btnPgResetZero = New System.Windows.Forms.Button()
         Me.btnPgReset = New System.Windows.Forms.Button()
         Me.btnAddTitleBar2 = New System.Windows.Forms.Button()
-        Me.DataGridView1 = New VelviVel.Controls.DataGridView()
+        Me.DataGridView1 = New HisabSys.Controls.DataGridView()
         Me.Column1 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.Column2 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.Column3 = CType(New System.Windows.Forms.DataGridViewComboBoxColumn(), System.Windows.Forms.DataGridViewComboBoxColumn)
@@ -85,41 +85,41 @@ Partial Class frmWinReport
         Me.Column6 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.Column7 = CType(New System.Windows.Forms.DataGridViewTextBoxColumn(), System.Windows.Forms.DataGridViewTextBoxColumn)
         Me.Column8 = CType(New System.Windows.Forms.DataGridViewComboBoxColumn(), System.Windows.Forms.DataGridViewComboBoxColumn)
-        Me.txtNumCols = New VelviVel.Controls.TxtBoxNum()
-        Me.LabelSp35 = New VelviVel.Controls.LabelSp()
+        Me.txtNumCols = New HisabSys.Controls.TxtBoxNum()
+        Me.LabelSp35 = New HisabSys.Controls.LabelSp()
         Me.btnAddTitleBar1 = New System.Windows.Forms.Button()
-        Me.LabelSp33 = New VelviVel.Controls.LabelSp()
-        Me.FontTitle1 = New VelviVel.Controls.ChkBox()
-        Me.FontNormal = New VelviVel.Controls.ChkBox()
-        Me.LabelSp31 = New VelviVel.Controls.LabelSp()
-        Me.CellBorderAssignH = New VelviVel.Controls.ChkBox()
-        Me.BottomAlign = New VelviVel.Controls.ChkBox()
-        Me.PageBreakShow = New VelviVel.Controls.ChkBox()
-        Me.ClosePreviewAfterPrint = New VelviVel.Controls.ChkBox()
-        Me.Landscape = New VelviVel.Controls.ChkBox()
-        Me.LabelSp29 = New VelviVel.Controls.LabelSp()
-        Me.TxtBox2 = New VelviVel.Controls.TxtBox()
-        Me.LabelSp28 = New VelviVel.Controls.LabelSp()
-        Me.TxtBoxNum5 = New VelviVel.Controls.TxtBoxNum()
-        Me.TxtBoxNum4 = New VelviVel.Controls.TxtBoxNum()
-        Me.TxtBoxNum3 = New VelviVel.Controls.TxtBoxNum()
-        Me.TxtBoxNum2 = New VelviVel.Controls.TxtBoxNum()
-        Me.LabelSp26 = New VelviVel.Controls.LabelSp()
-        Me.LabelSp27 = New VelviVel.Controls.LabelSp()
-        Me.LabelSp25 = New VelviVel.Controls.LabelSp()
-        Me.LabelSp24 = New VelviVel.Controls.LabelSp()
-        Me.LabelSp57 = New VelviVel.Controls.LabelSp()
-        Me.chkFunction = New VelviVel.Controls.ChkBox()
-        Me.LabelSp65 = New VelviVel.Controls.LabelSp()
-        Me.Cbo1 = New VelviVel.Controls.Cbo()
-        Me.SkipPage1 = New VelviVel.Controls.ChkBox()
-        Me.LabelSp23 = New VelviVel.Controls.LabelSp()
-        Me.LineNoShow = New VelviVel.Controls.ChkBox()
-        Me.AutoPgNo = New VelviVel.Controls.ChkBox()
-        Me.TxtBoxHint9 = New VelviVel.Controls.TxtBoxHint()
-        Me.LabelSp67 = New VelviVel.Controls.LabelSp()
-        Me.TxtBox1 = New VelviVel.Controls.TxtBox()
-        Me.btnCode2 = New VelviVel.Controls.CButton()
+        Me.LabelSp33 = New HisabSys.Controls.LabelSp()
+        Me.FontTitle1 = New HisabSys.Controls.ChkBox()
+        Me.FontNormal = New HisabSys.Controls.ChkBox()
+        Me.LabelSp31 = New HisabSys.Controls.LabelSp()
+        Me.CellBorderAssignH = New HisabSys.Controls.ChkBox()
+        Me.BottomAlign = New HisabSys.Controls.ChkBox()
+        Me.PageBreakShow = New HisabSys.Controls.ChkBox()
+        Me.ClosePreviewAfterPrint = New HisabSys.Controls.ChkBox()
+        Me.Landscape = New HisabSys.Controls.ChkBox()
+        Me.LabelSp29 = New HisabSys.Controls.LabelSp()
+        Me.TxtBox2 = New HisabSys.Controls.TxtBox()
+        Me.LabelSp28 = New HisabSys.Controls.LabelSp()
+        Me.TxtBoxNum5 = New HisabSys.Controls.TxtBoxNum()
+        Me.TxtBoxNum4 = New HisabSys.Controls.TxtBoxNum()
+        Me.TxtBoxNum3 = New HisabSys.Controls.TxtBoxNum()
+        Me.TxtBoxNum2 = New HisabSys.Controls.TxtBoxNum()
+        Me.LabelSp26 = New HisabSys.Controls.LabelSp()
+        Me.LabelSp27 = New HisabSys.Controls.LabelSp()
+        Me.LabelSp25 = New HisabSys.Controls.LabelSp()
+        Me.LabelSp24 = New HisabSys.Controls.LabelSp()
+        Me.LabelSp57 = New HisabSys.Controls.LabelSp()
+        Me.chkFunction = New HisabSys.Controls.ChkBox()
+        Me.LabelSp65 = New HisabSys.Controls.LabelSp()
+        Me.Cbo1 = New HisabSys.Controls.Cbo()
+        Me.SkipPage1 = New HisabSys.Controls.ChkBox()
+        Me.LabelSp23 = New HisabSys.Controls.LabelSp()
+        Me.LineNoShow = New HisabSys.Controls.ChkBox()
+        Me.AutoPgNo = New HisabSys.Controls.ChkBox()
+        Me.TxtBoxHint9 = New HisabSys.Controls.TxtBoxHint()
+        Me.LabelSp67 = New HisabSys.Controls.LabelSp()
+        Me.TxtBox1 = New HisabSys.Controls.TxtBox()
+        Me.btnCode2 = New HisabSys.Controls.CButton()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TbControl1.SuspendLayout()
         Me.TabConfig.SuspendLayout()
@@ -244,7 +244,7 @@ Partial Class frmWinReport
         Me.btnClip.ForeColor = System.Drawing.Color.White
         Me.btnClip.Location = New System.Drawing.Point(1148, 9)
         Me.btnClip.Name = "btnClip"
-        Me.btnClip.Shape = VelviVel.ZENVAREX.eShape.Ellipse
+        Me.btnClip.Shape = HisabSys.ZENVAREX.eShape.Ellipse
         Me.btnClip.Size = New System.Drawing.Size(27, 28)
         Me.btnClip.TabIndex = 286
         Me.btnClip.Text = "..."
@@ -329,7 +329,7 @@ Partial Class frmWinReport
         Me.btnCustomPage.Corners.LowerRight = CType(0, Short)
         Me.btnCustomPage.Corners.UpperLeft = CType(0, Short)
         Me.btnCustomPage.Corners.UpperRight = CType(0, Short)
-        Me.btnCustomPage.FillByCustom = VelviVel.Controls.CButton.eSoldalixBlandColor.Green
+        Me.btnCustomPage.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Green
         Me.btnCustomPage.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCustomPage.FillColor.FillColorA = System.Drawing.Color.PaleTurquoise
         Me.btnCustomPage.FillColor.FillColorB = System.Drawing.Color.DodgerBlue
@@ -368,7 +368,7 @@ Partial Class frmWinReport
         Me.btnMorePage.Corners.LowerRight = CType(0, Short)
         Me.btnMorePage.Corners.UpperLeft = CType(0, Short)
         Me.btnMorePage.Corners.UpperRight = CType(0, Short)
-        Me.btnMorePage.FillByCustom = VelviVel.Controls.CButton.eSoldalixBlandColor.Green
+        Me.btnMorePage.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Green
         Me.btnMorePage.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMorePage.FillColor.FillColorA = System.Drawing.Color.Turquoise
         Me.btnMorePage.FillColor.FillColorB = System.Drawing.Color.LightSeaGreen
@@ -406,7 +406,7 @@ Partial Class frmWinReport
         Me.btnFont.Corners.LowerRight = CType(0, Short)
         Me.btnFont.Corners.UpperLeft = CType(0, Short)
         Me.btnFont.Corners.UpperRight = CType(0, Short)
-        Me.btnFont.FillByCustom = VelviVel.Controls.CButton.eSoldalixBlandColor.Green
+        Me.btnFont.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Green
         Me.btnFont.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFont.FillColor.FillColorA = System.Drawing.Color.Turquoise
         Me.btnFont.FillColor.FillColorB = System.Drawing.Color.LightSeaGreen
@@ -1526,7 +1526,7 @@ Partial Class frmWinReport
         Me.btnCode2.Corners.LowerRight = CType(0, Short)
         Me.btnCode2.Corners.UpperLeft = CType(0, Short)
         Me.btnCode2.Corners.UpperRight = CType(0, Short)
-        Me.btnCode2.FillByCustom = VelviVel.Controls.CButton.eSoldalixBlandColor.Green
+        Me.btnCode2.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Green
         Me.btnCode2.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCode2.FillColor.FillColorA = System.Drawing.Color.YellowGreen
         Me.btnCode2.FillColor.FillColorB = System.Drawing.Color.ForestGreen
@@ -1568,14 +1568,14 @@ Partial Class frmWinReport
         Me.FillColor.FillColor = System.Drawing.Color.Empty
         Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.SoldalixForm.BoxRightOffset = New System.Drawing.Point(6, 0)
-        Me.SoldalixForm.EscCloseSupport = True
-        Me.SoldalixForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.SoldalixForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
-        Me.SoldalixForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.SoldalixForm.StartPosition = eFormPosition.Center
+        Me.HisabForm.BoxRightOffset = New System.Drawing.Point(6, 0)
+        Me.HisabForm.EscCloseSupport = True
+        Me.HisabForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
+        Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
+        Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
+        Me.HisabForm.StartPosition = eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmWinReport"
         Me.Opacity = 1.0R

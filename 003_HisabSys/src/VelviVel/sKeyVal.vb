@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel
+Namespace HisabSys
 ''' <summary>
 ''' The constructor leaves e as Nothing, so callers assign it before use.
 ''' </summary>

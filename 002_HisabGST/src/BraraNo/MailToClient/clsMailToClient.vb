@@ -1,9 +1,9 @@
 Imports System.IO
 Imports System.Net.Mail
-Imports SoldalixSys
+Imports HisabSys
 Imports VB = Microsoft.VisualBasic
 
-Namespace BraraNo.MailToClient
+Namespace HisabGST.MailToClient
 ''' <summary>
 ''' Shared helpers that mail a sales bill or purchase order to the e-mail address held in T8 for the
 ''' bill's account. The CSV senders all write to and attach from Reports\EXPORTS under the program
@@ -34,7 +34,7 @@ Public Class clsMailToClient
             ' Only the first 12 characters of the company name are kept, then spaces and slashes
             ' are removed. For example, "AB CD/EF Agencies" becomes "AB CD/EF Age" and then
             ' "ABCDEFAge".
-            Dim Party = Left(SoldalixSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
+            Dim Party = Left(HisabSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
             Party = Party.Replace(" ", "")
             Party = Party.Replace("/", "")
             Dim invDate As String = ""
@@ -47,7 +47,7 @@ Public Class clsMailToClient
             ' Company part, date part and voucher number are joined with underscores. This name is
             ' used for the CSV, the attachment path and the subject.
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), SoldalixSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.oLocal)
             Dim address As MailAddress
             ' A blank or malformed T8 value makes MailAddress throw, and a missing one makes
             ' ToString throw. Either way the method returns without sending and without reporting
@@ -71,7 +71,7 @@ Public Class clsMailToClient
                     Amount = BsMaster.Current("dr_amt")
                     Bill_No = BsMaster.Current("voucher_id")
                     Bill_Dt = oLIB.Dates.DTOC(BsMaster.Current("journal_dt")).ToString
-                    Billing_Dt = CDate(BsMaster.Current("journal_dt")).ToString(SoldalixSys.oLIB.Dates.Formats.yyyyMMdd)
+                    Billing_Dt = CDate(BsMaster.Current("journal_dt")).ToString(HisabSys.oLIB.Dates.Formats.yyyyMMdd)
                     Remarks = BsMaster.Current("journal_remarks")
                 End If
             End If
@@ -103,10 +103,10 @@ Public Class clsMailToClient
             ' GrossAmt comes from the current BsTran row and is formatted with the current
             ' culture, e.g. 12345.6 gives "12,345.60". It stays 0.00 when BsTran is Nothing or
             ' empty. Remarks and the company name are placed into the HTML as they are.
-            Dim body As String = "An invoice has been raised of rupees " & GrossAmt.ToString("N2") & "<br />Invoice Number - " & Bill_No & "<br />Date - " & Bill_Dt & "<br />" & Remarks & "<br />Yours faithfully.<br /><b>" & SoldalixSys.BusinessData.Options.Company.Name & "</b><br />" & SoldalixSys.BusinessData.Options.Company.Address1
+            Dim body As String = "An invoice has been raised of rupees " & GrossAmt.ToString("N2") & "<br />Invoice Number - " & Bill_No & "<br />Date - " & Bill_Dt & "<br />" & Remarks & "<br />Yours faithfully.<br /><b>" & HisabSys.BusinessData.Options.Company.Name & "</b><br />" & HisabSys.BusinessData.Options.Company.Address1
 
             Try
-                Dim rpt As New SoldalixSys.Reports.WinTable
+                Dim rpt As New HisabSys.Reports.WinTable
                 With rpt
                     Try
                         Dim tblExl As New DataTable
@@ -160,7 +160,7 @@ Public Class clsMailToClient
                         dr = tblExl.NewRow : dr("colRowType") = "H" : dr("colC1") = "Seller" : dr("colC2") = "Bill_No" : dr("colC3") = "Bill_Dt" : dr("cx") = "Bill_amt" : dr("c1") = "Item_nm" : dr("c2") = "Packing" : dr("c3") = "Qty" : dr("c4") = "Free" : dr("c5") = "HSN" : dr("c6") = "Batch" : dr("c7") = "ExpDt" : dr("c8") = "MRP" : dr("c9") = "TradeRt" : dr("c10") = "Rate" : dr("c11") = "I_Disc" : dr("c12") = "T_Disc" : dr("c13") = "Tax_Rate" : dr("c14") = "GST" : dr("c15") = "Amount" : tblExl.Rows.Add(dr)
                         Dim oBs As New BindingSource
                         ' Item lines are read in hid order, so the CSV rows follow that order.
-                        oBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select nm,packing,qty,freeqty,hsn,mybatch,FORMAT(expdt,'dd/MM/yyyy') AS expdt,
+                        oBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,packing,qty,freeqty,hsn,mybatch,FORMAT(expdt,'dd/MM/yyyy') AS expdt,
                         mrpall,billRate,idiscPercent,TradeDiscPercent,TaxRate,
                         TaxPercent,NetAmt from ItemLedgerForSaleBillPrint WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
                         If oBs.Count > 0 Then
@@ -171,7 +171,7 @@ Public Class clsMailToClient
                                 dr = tblExl.NewRow
                                 i = i + 1
                                 dr("colRowType") = "T"
-                                dr("colC1") = SoldalixSys.BusinessData.Options.Company.Name
+                                dr("colC1") = HisabSys.BusinessData.Options.Company.Name
                                 dr("colC2") = Bill_No
                                 dr("colC3") = Bill_Dt
                                 dr("cx") = GrossAmt.ToString
@@ -216,12 +216,12 @@ Public Class clsMailToClient
                         ' header-only CSV.
                         If tblExl Is Nothing = True Or tblExl.Rows.Count = 0 Then
                         Else
-                            SoldalixSys.ZENVAREX.WaitWind.Stop()
+                            HisabSys.ZENVAREX.WaitWind.Stop()
                             ' Every file directly in Reports\EXPORTS is deleted before the new CSV
                             ' is written. After a successful run the folder holds only this
                             ' export, and anything else left there is lost. Two sends running at
                             ' once would delete each other's files.
-                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.SoldalixHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
+                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.HisabHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
                             For Each FileLst As String In aFiles
                                 File.Delete(FileLst)
                             Next
@@ -229,7 +229,7 @@ Public Class clsMailToClient
                             ' separator. For example, INV/12 becomes INV-12.
                             filename = filename.Replace(" ", "")
                             filename = filename.Replace("/", "-")
-                            SoldalixSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
+                            HisabSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
                         End If
 
                     Catch Ex As Exception
@@ -240,7 +240,7 @@ Public Class clsMailToClient
                 End With
             Catch ex As Exception
             End Try
-            Dim AttachmentPath As String = SystemData.Master.SoldalixHome + "Reports\EXPORTS\"
+            Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
             Mail = New MailMessage()
             Mail.From = New MailAddress("billtomail@mailer-service.example")
             Mail.[To].Add(MailToOrders)
@@ -269,7 +269,7 @@ Public Class clsMailToClient
     ''' Purpose : Mails the bill's item details as a CSV attachment to the party's e-mail address through Gmail
     ''' </summary>
     ''' <param name="journalGUID">Need Journal GUID</param>
-    Public Shared Sub MailBillBySoldalixGmail(ByVal journalGUID As String, ByVal BsMaster As BindingSource, ByVal BsTran As BindingSource)
+    Public Shared Sub MailBillByHisabGmail(ByVal journalGUID As String, ByVal BsMaster As BindingSource, ByVal BsTran As BindingSource)
         ' Same flow and CSV as MailBill, but sent through Gmail from the Gmail account. A
         ' backslash is also stripped from the company part of the file name.
         Try
@@ -278,7 +278,7 @@ Public Class clsMailToClient
             Dim smtp As New SmtpClient("smtp.gmail.com")
             Dim Mail As New MailMessage()
 
-            Dim Party = Left(SoldalixSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
+            Dim Party = Left(HisabSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
             Party = Party.Replace(" ", "")
             Party = Party.Replace("/", "")
             Party = Party.Replace("\", "")
@@ -288,7 +288,7 @@ Public Class clsMailToClient
             invDate = invDate & "_" & VB.Year(BsMaster.Current("journal_dt"))
             Dim VoucherNO = BsMaster.Current("voucher_id").ToString().Trim()
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), SoldalixSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.oLocal)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -306,7 +306,7 @@ Public Class clsMailToClient
                     Amount = BsMaster.Current("dr_amt")
                     Bill_No = BsMaster.Current("voucher_id")
                     Bill_Dt = oLIB.Dates.DTOC(BsMaster.Current("journal_dt")).ToString
-                    Billing_Dt = CDate(BsMaster.Current("journal_dt")).ToString(SoldalixSys.oLIB.Dates.Formats.yyyyMMdd)
+                    Billing_Dt = CDate(BsMaster.Current("journal_dt")).ToString(HisabSys.oLIB.Dates.Formats.yyyyMMdd)
                     Remarks = BsMaster.Current("journal_remarks")
                 End If
             End If
@@ -335,10 +335,10 @@ Public Class clsMailToClient
                     AdjDescription = BsTran.Current("AdjDescription")
                 End If
             End If
-            Dim body As String = "An invoice has been raised of rupees " & GrossAmt.ToString("N2") & "<br />Invoice Number - " & Bill_No & "<br />Date - " & Bill_Dt & "<br />" & Remarks & "<br />Yours faithfully.<br /><b>" & SoldalixSys.BusinessData.Options.Company.Name & "</b><br />" & SoldalixSys.BusinessData.Options.Company.Address1
+            Dim body As String = "An invoice has been raised of rupees " & GrossAmt.ToString("N2") & "<br />Invoice Number - " & Bill_No & "<br />Date - " & Bill_Dt & "<br />" & Remarks & "<br />Yours faithfully.<br /><b>" & HisabSys.BusinessData.Options.Company.Name & "</b><br />" & HisabSys.BusinessData.Options.Company.Address1
 
             Try
-                Dim rpt As New SoldalixSys.Reports.WinTable
+                Dim rpt As New HisabSys.Reports.WinTable
                 With rpt
                     Try
                         Dim tblExl As New DataTable
@@ -388,7 +388,7 @@ Public Class clsMailToClient
                         dr = tblExl.NewRow
                         dr = tblExl.NewRow : dr("colRowType") = "H" : dr("colC1") = "Seller" : dr("colC2") = "Bill_No" : dr("colC3") = "Bill_Dt" : dr("cx") = "Bill_amt" : dr("c1") = "Item_nm" : dr("c2") = "Packing" : dr("c3") = "Qty" : dr("c4") = "Free" : dr("c5") = "HSN" : dr("c6") = "Batch" : dr("c7") = "ExpDt" : dr("c8") = "MRP" : dr("c9") = "TradeRt" : dr("c10") = "Rate" : dr("c11") = "I_Disc" : dr("c12") = "T_Disc" : dr("c13") = "Tax_Rate" : dr("c14") = "GST" : dr("c15") = "Amount" : tblExl.Rows.Add(dr)
                         Dim oBs As New BindingSource
-                        oBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select nm,packing,qty,freeqty,hsn,mybatch,FORMAT(expdt,'dd/MM/yyyy') AS expdt,
+                        oBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,packing,qty,freeqty,hsn,mybatch,FORMAT(expdt,'dd/MM/yyyy') AS expdt,
                         mrpall,billRate,idiscPercent,TradeDiscPercent,TaxRate,
                         TaxPercent,NetAmt from ItemLedgerForSaleBillPrint WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
                         If oBs.Count > 0 Then
@@ -397,7 +397,7 @@ Public Class clsMailToClient
                                 dr = tblExl.NewRow
                                 i = i + 1
                                 dr("colRowType") = "T"
-                                dr("colC1") = SoldalixSys.BusinessData.Options.Company.Name
+                                dr("colC1") = HisabSys.BusinessData.Options.Company.Name
                                 dr("colC2") = Bill_No
                                 dr("colC3") = Bill_Dt
                                 dr("cx") = GrossAmt.ToString
@@ -430,9 +430,9 @@ Public Class clsMailToClient
                         ' The caption row guarantees at least one row, so the export always runs.
                         If tblExl Is Nothing = True Or tblExl.Rows.Count = 0 Then
                         Else
-                            SoldalixSys.ZENVAREX.WaitWind.Stop()
+                            HisabSys.ZENVAREX.WaitWind.Stop()
                             ' Deletes every file in Reports\EXPORTS before writing this CSV.
-                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.SoldalixHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
+                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.HisabHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
                             For Each FileLst As String In aFiles
                                 File.Delete(FileLst)
                             Next
@@ -440,7 +440,7 @@ Public Class clsMailToClient
                             ' folder separator.
                             filename = filename.Replace(" ", "")
                             filename = filename.Replace("/", "-")
-                            SoldalixSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
+                            HisabSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
                         End If
 
                     Catch Ex As Exception
@@ -449,7 +449,7 @@ Public Class clsMailToClient
                 End With
             Catch ex As Exception
             End Try
-            Dim AttachmentPath As String = SystemData.Master.SoldalixHome + "Reports\EXPORTS\"
+            Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
             Mail = New MailMessage()
             Mail.From = New MailAddress("info@mailer.example")
             Mail.[To].Add(MailToOrders)
@@ -480,7 +480,7 @@ Public Class clsMailToClient
     ''' Purpose : Mails the exported GST invoice PDF to the party's e-mail address through Gmail
     ''' </summary>
     ''' <param name="journalGUID">Need Journal GUID</param>
-    Public Shared Sub MailPdfBillBySoldalixGmail(ByVal journalGUID As String, ByVal BsMaster As BindingSource, ByVal BsTran As BindingSource)
+    Public Shared Sub MailPdfBillByHisabGmail(ByVal journalGUID As String, ByVal BsMaster As BindingSource, ByVal BsTran As BindingSource)
         ' This variant builds no file. It attaches GSTinvoice.pdf from the exports path, so the
         ' invoice PDF must be exported there before the call. Whatever PDF was last exported under
         ' that name is what goes out.
@@ -490,7 +490,7 @@ Public Class clsMailToClient
             Dim smtp As New SmtpClient("smtp.gmail.com")
 
             Dim Mail As New MailMessage()
-            Dim Party = Left(SoldalixSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
+            Dim Party = Left(HisabSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
             Party = Party.Replace(" ", "")
             Party = Party.Replace("/", "")
             Party = Party.Replace("\", "")
@@ -501,7 +501,7 @@ Public Class clsMailToClient
             Dim VoucherNO = BsMaster.Current("voucher_id").ToString().Trim()
             ' Here the file name is only used as the subject; the attachment has a fixed name.
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), SoldalixSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.oLocal)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -519,7 +519,7 @@ Public Class clsMailToClient
                     Amount = BsMaster.Current("dr_amt")
                     Bill_No = BsMaster.Current("voucher_id")
                     Bill_Dt = oLIB.Dates.DTOC(BsMaster.Current("journal_dt")).ToString
-                    Billing_Dt = CDate(BsMaster.Current("journal_dt")).ToString(SoldalixSys.oLIB.Dates.Formats.yyyyMMdd)
+                    Billing_Dt = CDate(BsMaster.Current("journal_dt")).ToString(HisabSys.oLIB.Dates.Formats.yyyyMMdd)
                     Remarks = BsMaster.Current("journal_remarks")
                 End If
             End If
@@ -547,7 +547,7 @@ Public Class clsMailToClient
                     AdjDescription = BsTran.Current("AdjDescription")
                 End If
             End If
-            Dim body As String = "An invoice has been raised of rupees " & GrossAmt.ToString("N2") & "<br />Invoice Number - " & Bill_No & "<br />Date - " & Bill_Dt & "<br />" & Remarks & "<br />Yours faithfully.<br /><b>" & SoldalixSys.BusinessData.Options.Company.Name & "</b><br />" & SoldalixSys.BusinessData.Options.Company.Address1
+            Dim body As String = "An invoice has been raised of rupees " & GrossAmt.ToString("N2") & "<br />Invoice Number - " & Bill_No & "<br />Date - " & Bill_Dt & "<br />" & Remarks & "<br />Yours faithfully.<br /><b>" & HisabSys.BusinessData.Options.Company.Name & "</b><br />" & HisabSys.BusinessData.Options.Company.Address1
 
             Dim AttachmentPath As String = oLIB.AddBs(SystemData.Master.ExportsPath)
             Mail = New MailMessage()
@@ -602,9 +602,9 @@ Public Class clsMailToClient
             ' Only the dr_side = 1 header row is read, and its first row supplies date, voucher
             ' and account. With no matching row, Current is Nothing, the reads below throw, and
             ' the caller gets error 516.
-            MasterBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrder WHERE dr_side = 1 AND journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID))
-            TrnBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrderDetails WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID))
-            Dim Party = Left(SoldalixSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
+            MasterBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrder WHERE dr_side = 1 AND journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID))
+            TrnBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrderDetails WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID))
+            Dim Party = Left(HisabSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
             Party = Party.Replace(" ", "")
             Party = Party.Replace("/", "")
             Dim invDate As String = ""
@@ -613,7 +613,7 @@ Public Class clsMailToClient
             invDate = invDate & "_" & VB.Year(MasterBs.Current("journal_dt"))
             Dim VoucherNO = MasterBs.Current("voucher_id").ToString().Trim()
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), SoldalixSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), HisabSys.eConnString.oLocal)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -632,7 +632,7 @@ Public Class clsMailToClient
                     ' AuthorizedBy holds the formatted order date. It fills both the Date line of
                     ' the body and the Date column.
                     AuthorizedBy = oLIB.Dates.DTOC(MasterBs.Current("journal_dt")).ToString
-                    Billing_Dt = CDate(MasterBs.Current("journal_dt")).ToString(SoldalixSys.oLIB.Dates.Formats.yyyyMMdd)
+                    Billing_Dt = CDate(MasterBs.Current("journal_dt")).ToString(HisabSys.oLIB.Dates.Formats.yyyyMMdd)
                     b5 = MasterBs.Current("journal_remarks")
                 End If
             End If
@@ -645,7 +645,7 @@ Public Class clsMailToClient
             ' details and the mail recipient therefore come from the same account.
             c1 = MasterBs.Current("CrAccID")
 
-            AddrBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * from VendorList WHERE hID = " & c1.ToString())
+            AddrBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * from VendorList WHERE hID = " & c1.ToString())
 
             If Not AddrBs Is Nothing Then
                 If AddrBs.Count > 0 Then
@@ -655,10 +655,10 @@ Public Class clsMailToClient
                     vT11 = AddrBs.Current("T11").ToString
                 End If
             End If
-            Dim body As String = "Purchase Order<br />To - <br />" & VendorName & "<br />Purchase Order Number - " & VoucherId & "<br />Date - " & AuthorizedBy & "<br />" & b5 & "<br />Yours faithfully.<br /><b>" & SoldalixSys.BusinessData.Options.Company.Name & "</b><br />" & SoldalixSys.BusinessData.Options.Company.Address1
+            Dim body As String = "Purchase Order<br />To - <br />" & VendorName & "<br />Purchase Order Number - " & VoucherId & "<br />Date - " & AuthorizedBy & "<br />" & b5 & "<br />Yours faithfully.<br /><b>" & HisabSys.BusinessData.Options.Company.Name & "</b><br />" & HisabSys.BusinessData.Options.Company.Address1
 
             Try
-                Dim rpt As New SoldalixSys.Reports.WinTable
+                Dim rpt As New HisabSys.Reports.WinTable
                 With rpt
                     Try
                         Dim tblExl As New DataTable
@@ -690,7 +690,7 @@ Public Class clsMailToClient
                         ' narration, supplier, identifier and the own company name under Customer.
                         dr = tblExl.NewRow : dr("c1") = "Item Name" : dr("c2") = "Qty" : dr("c3") = "Free" : dr("c4") = "Remarks" : dr("c5") = "Date" : dr("c6") = "Voucher" : dr("c7") = "Narration" : dr("c8") = "Supplier" : dr("c9") = "Address" : dr("c10") = "Customer" : tblExl.Rows.Add(dr)
                         Dim oBs As New BindingSource
-                        oBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select nm,qty,freeqty,remarks from PurchaseOrderDetails WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
+                        oBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,qty,freeqty,remarks from PurchaseOrderDetails WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
                         If oBs.Count > 0 Then
                             Dim i As Integer = 0
                             For Each Wr As DataRow In oBs.DataSource.Rows
@@ -707,7 +707,7 @@ Public Class clsMailToClient
                                 dr("c7") = b5
                                 dr("c8") = VendorName
                                 dr("c9") = v7
-                                dr("c10") = SoldalixSys.BusinessData.Options.Company.Name
+                                dr("c10") = HisabSys.BusinessData.Options.Company.Name
                                 tblExl.Rows.Add(dr)
                             Next
                         End If
@@ -715,15 +715,15 @@ Public Class clsMailToClient
                         ' even for an order with no lines.
                         If tblExl Is Nothing = True Or tblExl.Rows.Count = 0 Then
                         Else
-                            SoldalixSys.ZENVAREX.WaitWind.Stop()
+                            HisabSys.ZENVAREX.WaitWind.Stop()
                             ' Deletes every file in Reports\EXPORTS before writing this CSV.
-                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.SoldalixHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
+                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.HisabHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
                             For Each FileLst As String In aFiles
                                 File.Delete(FileLst)
                             Next
                             filename = filename.Replace(" ", "")
                             filename = filename.Replace("/", "-")
-                            SoldalixSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
+                            HisabSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
                         End If
 
                     Catch Ex As Exception
@@ -733,7 +733,7 @@ Public Class clsMailToClient
             Catch ex As Exception
             End Try
 
-            Dim AttachmentPath As String = SystemData.Master.SoldalixHome + "Reports\EXPORTS\"
+            Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
             Mail = New MailMessage()
             Mail.From = New MailAddress("billtomail@mailer-service.example")
             Mail.[To].Add(MailToOrders)
@@ -757,12 +757,12 @@ Public Class clsMailToClient
     ''' Gmail counterpart of MailPurchaseOrder, with the same data and CSV layout. A backslash is
     ''' also stripped from the company part of the file name.
     ''' </summary>
-    Public Shared Sub MailPurchaseOrderBySoldalixGmail(ByVal journalGUID As String)
+    Public Shared Sub MailPurchaseOrderByHisabGmail(ByVal journalGUID As String)
         Try
 
             Dim smtp As New SmtpClient("smtp.gmail.com")
             Dim Mail As New MailMessage()
-            Dim Party = Left(SoldalixSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
+            Dim Party = Left(HisabSys.BusinessData.Options.Company.Name, 12).ToString().Trim()
             Party = Party.Replace(" ", "")
             Party = Party.Replace("/", "")
             Party = Party.Replace("\", "")
@@ -771,8 +771,8 @@ Public Class clsMailToClient
             Dim AddrBs As New BindingSource
             ' Only the dr_side = 1 header row is read. If none matches, Current is Nothing and the
             ' reads below end in error 516.
-            MasterBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrder WHERE dr_side = 1 AND journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID))
-            TrnBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrderDetails WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID))
+            MasterBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrder WHERE dr_side = 1 AND journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID))
+            TrnBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * from PurchaseOrderDetails WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID))
 
             Dim invDate As String = ""
             invDate = VB.Day(MasterBs.Current("journal_dt"))
@@ -780,7 +780,7 @@ Public Class clsMailToClient
             invDate = invDate & "_" & VB.Year(MasterBs.Current("journal_dt"))
             Dim VoucherNO = MasterBs.Current("voucher_id").ToString().Trim()
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), SoldalixSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), HisabSys.eConnString.oLocal)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -797,7 +797,7 @@ Public Class clsMailToClient
                 If MasterBs.Count > 0 Then
                     VoucherId = MasterBs.Current("voucher_id")
                     AuthorizedBy = oLIB.Dates.DTOC(MasterBs.Current("journal_dt")).ToString
-                    Billing_Dt = CDate(MasterBs.Current("journal_dt")).ToString(SoldalixSys.oLIB.Dates.Formats.yyyyMMdd)
+                    Billing_Dt = CDate(MasterBs.Current("journal_dt")).ToString(HisabSys.oLIB.Dates.Formats.yyyyMMdd)
                     b5 = MasterBs.Current("journal_remarks")
                 End If
             End If
@@ -809,7 +809,7 @@ Public Class clsMailToClient
             ' The same account id keys both the T8 address lookup and the VendorList row.
             c1 = MasterBs.Current("CrAccID")
 
-            AddrBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT * from VendorList WHERE hID = " & c1.ToString())
+            AddrBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * from VendorList WHERE hID = " & c1.ToString())
 
             If Not AddrBs Is Nothing Then
                 If AddrBs.Count > 0 Then
@@ -818,10 +818,10 @@ Public Class clsMailToClient
                     vT11 = AddrBs.Current("T11").ToString
                 End If
             End If
-            Dim body As String = "Purchase Order<br />To - <br />" & VendorName & "<br />Purchase Order Number - " & VoucherId & "<br />Date - " & AuthorizedBy & "<br />" & b5 & "<br />Yours faithfully.<br /><b>" & SoldalixSys.BusinessData.Options.Company.Name & "</b><br />" & SoldalixSys.BusinessData.Options.Company.Address1
+            Dim body As String = "Purchase Order<br />To - <br />" & VendorName & "<br />Purchase Order Number - " & VoucherId & "<br />Date - " & AuthorizedBy & "<br />" & b5 & "<br />Yours faithfully.<br /><b>" & HisabSys.BusinessData.Options.Company.Name & "</b><br />" & HisabSys.BusinessData.Options.Company.Address1
 
             Try
-                Dim rpt As New SoldalixSys.Reports.WinTable
+                Dim rpt As New HisabSys.Reports.WinTable
                 With rpt
                     Try
                         Dim tblExl As New DataTable
@@ -851,7 +851,7 @@ Public Class clsMailToClient
                         dr = tblExl.NewRow
                         dr = tblExl.NewRow : dr("c1") = "Item Name" : dr("c2") = "Qty" : dr("c3") = "Free" : dr("c4") = "Remarks" : dr("c5") = "Date" : dr("c6") = "Voucher" : dr("c7") = "Narration" : dr("c8") = "Supplier" : dr("c9") = "Address" : dr("c10") = "Customer" : tblExl.Rows.Add(dr)
                         Dim oBs As New BindingSource
-                        oBs.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select nm,qty,freeqty,remarks from PurchaseOrderDetails WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
+                        oBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,qty,freeqty,remarks from PurchaseOrderDetails WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
                         If oBs.Count > 0 Then
                             Dim i As Integer = 0
                             For Each Wr As DataRow In oBs.DataSource.Rows
@@ -866,22 +866,22 @@ Public Class clsMailToClient
                                 dr("c7") = b5
                                 dr("c8") = VendorName
                                 dr("c9") = v7
-                                dr("c10") = SoldalixSys.BusinessData.Options.Company.Name
+                                dr("c10") = HisabSys.BusinessData.Options.Company.Name
                                 tblExl.Rows.Add(dr)
                             Next
                         End If
                         ' The caption row guarantees at least one row, so the export always runs.
                         If tblExl Is Nothing = True Or tblExl.Rows.Count = 0 Then
                         Else
-                            SoldalixSys.ZENVAREX.WaitWind.Stop()
+                            HisabSys.ZENVAREX.WaitWind.Stop()
                             ' Deletes every file in Reports\EXPORTS before writing this CSV.
-                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.SoldalixHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
+                            Dim aFiles() As String = Directory.GetFiles(SystemData.Master.HisabHome & "Reports\EXPORTS\", "*.*", SearchOption.TopDirectoryOnly)
                             For Each FileLst As String In aFiles
                                 File.Delete(FileLst)
                             Next
                             filename = filename.Replace(" ", "")
                             filename = filename.Replace("/", "-")
-                            SoldalixSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
+                            HisabSys.MyExcel.Exports.CSV(filename, filename & ".csv", tblExl)
                         End If
 
                     Catch Ex As Exception
@@ -891,7 +891,7 @@ Public Class clsMailToClient
             Catch ex As Exception
             End Try
 
-            Dim AttachmentPath As String = SystemData.Master.SoldalixHome + "Reports\EXPORTS\"
+            Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
             Mail = New MailMessage()
             Mail.From = New MailAddress("info@mailer.example")
             Mail.[To].Add(MailToOrders)

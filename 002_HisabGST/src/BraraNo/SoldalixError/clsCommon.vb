@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Drawing.Imaging
-Namespace BraraNo.SoldalixError
+Namespace HisabGST.HisabError
 Public Class clsCommon
     ''' <summary>
     ''' Each error gets its own folder under Temp\hisaberrorlog, named by a new GUID, so reports

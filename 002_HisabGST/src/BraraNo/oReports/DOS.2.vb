@@ -1,6 +1,6 @@
-Imports SoldalixSys
+Imports HisabSys
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
 Partial Public Class DOS
 
     ''' <summary>
@@ -15,7 +15,7 @@ Partial Public Class DOS
             eStatus = eRepoStatus.NA
             Dim doc As New Reports.tPgSettings
             With doc
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(0, 20, 20, 20)
                 With .AutoPgNo
                     .SwithOn = False
@@ -676,7 +676,7 @@ Partial Public Class DOS
         Catch ex As Exception
             ' Any failure while reading data or building rows ends up here; it is shown and the
             ' method returns without rethrowing.
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

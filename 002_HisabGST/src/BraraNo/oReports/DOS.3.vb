@@ -1,5 +1,5 @@
-Imports SoldalixSys
-Namespace BraraNo.oReports
+Imports HisabSys
+Namespace HisabGST.oReports
 Partial Public Class DOS
     Public Sub SaleBill8(journalID As Integer, BsMaster As BindingSource, BsTran As BindingSource, BsItemLedger As BindingSource)
         Try
@@ -8,7 +8,7 @@ Partial Public Class DOS
             With o
                 ' The paper size and margins fix the printable width that the 95-character rows
                 ' must fit.
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(0, 20, 20, 20)
                 With .AutoPgNo
                     ' Page numbering is switched off, so the prefix and alignment below are set
@@ -42,7 +42,7 @@ Partial Public Class DOS
                 Dim DueDays As Integer = 0
 
 
-                DueDays = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                DueDays = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
 
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
@@ -94,7 +94,7 @@ Partial Public Class DOS
                     "SUM(TaxAmt) as totTax" &
                     " FROM itemtran WHERE journalID = " & journalID.ToString
 
-                Using dr As SqlClient.SqlDataReader = SoldalixSys.DataMaster.oSQL.Run.Reader(selQry)
+                Using dr As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(selQry)
                     If dr.HasRows Then
                         While dr.Read
                             ' COUNT(ItemID) counts item lines with a non-null ItemID, not distinct
@@ -112,8 +112,8 @@ Partial Public Class DOS
 
                 '-------------------discount 
 
-                DiscFullAmt = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " & journalID.ToString)
-                Ldgr_TotCS = SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " & journalID.ToString)
+                DiscFullAmt = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " & journalID.ToString)
+                Ldgr_TotCS = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " & journalID.ToString)
                 ' The discount total adds the item discount to the trade discount. It is printed
                 ' negated in the summary, so 25.50 shows as -25.50.
                 Ldgr_TotDisc = DiscFullAmt + Ldgr_TotCS
@@ -161,7 +161,7 @@ Partial Public Class DOS
                         ' This takes the newest Receive or Journal entry for the same credited
                         ' account. When there is none, the defaults below stay: Now, 0 and an
                         ' empty remark.
-                        Using dt As DataTable = SoldalixSys.DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
+                        Using dt As DataTable = HisabSys.DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
                             If dt.Rows.Count > 0 Then
                                 lastPymtDate = dt.Rows(0)("journal_dt").ToString
                                 lastPymtAmount = Val(dt.Rows(0)("dr_amt").ToString)
@@ -492,11 +492,11 @@ Partial Public Class DOS
                         ' Otherwise only the journal remark is printed.
                         If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                             Balance = 0.0
-                            Balance = SoldalixSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Current)
+                            Balance = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Current)
                             If IsDBNull(Balance) Then
                             Else
                                 If Balance <> 0 Then
-                                    Balance = SoldalixSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Current)
+                                    Balance = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Current)
                                 Else
                                     Balance = 0.0
                                 End If
@@ -568,7 +568,7 @@ Partial Public Class DOS
         Catch ex As Exception
             ' Any failure while building the slip is shown here, and TableStop is never reached
             ' for that slip.
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

@@ -1,10 +1,10 @@
 Option Explicit On
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports SoldalixSys.Reports
-Imports SoldalixSys.BusinessData.Options.Company
+Imports HisabSys
+Imports HisabSys.Reports
+Imports HisabSys.BusinessData.Options.Company
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
 Partial Public Class DOS
 
     ''' <summary>
@@ -17,7 +17,7 @@ Partial Public Class DOS
             Dim oStatus As eRepoStatus = eRepoStatus.NA
             Dim setts As New Reports.tPgSettings
             With setts
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(0, 20, 20, 20)
                 With .AutoPgNo
                     .SwithOn = False
@@ -199,7 +199,7 @@ Partial Public Class DOS
                     .Cols(1).EscCode = eEscPrint.BoldCondense
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Right
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Name
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.Name
                     .Cols(1).Text = "Memo No: " & memoNumber & " Date:" & dateInvoice & " [Due:" & dateDue & "]"
                 End With
 
@@ -216,19 +216,19 @@ Partial Public Class DOS
                     .Cols(0).EscCode = eEscPrint.Normal
                     .Cols(1).EscCode = eEscPrint.Normal
                     .Cols(1).Align = eHoriAlign.Left
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Address1
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Customer: " & TotalDesc & " [" & printAccountRoute & "]"
                 End With
 
 
                 Dim rowGSTAdd As tDosTbl = .GetClone(rowGST, "TITLE4", justify:=eHoriAlign.Left)
                 With rowGSTAdd
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Address2
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & AdjDesc
                 End With
                 Dim rowGSTTIN As tDosTbl = .GetClone(rowGST, "TITLE5", justify:=eHoriAlign.Left)
                 With rowGSTTIN
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.tin
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.tin
                     ' The length of the trimmed value picks the label. 15 characters prints as
                     ' GSTN, 10 as PAN, anything else as "GSTN : N/A". The phone suffix is appended
                     ' in every case.
@@ -243,7 +243,7 @@ Partial Public Class DOS
                 End With
                 Dim rowDL As tDosTbl = .GetClone(rowGST, "TITLE5", justify:=eHoriAlign.Left)
                 With rowDL
-                    .Cols(0).Text = "DL : " & SoldalixSys.BusinessData.Options.Company.dl_no
+                    .Cols(0).Text = "DL : " & HisabSys.BusinessData.Options.Company.dl_no
                     .Cols(1).Text = "DL : " & Customer
                 End With
 
@@ -611,7 +611,7 @@ Partial Public Class DOS
                         End If
 
                     End If
-                    .Cols(1).Text = "For " & SoldalixSys.BusinessData.Options.Company.Name
+                    .Cols(1).Text = "For " & HisabSys.BusinessData.Options.Company.Name
                 End With
                 .ToSummaryBand(rowSaleHead2)
 
@@ -635,7 +635,7 @@ Partial Public Class DOS
             End With
         Catch ex As Exception
             ' Errors are shown to the user and not rethrown, so the caller sees a normal return.
-            BraraNo.SoldalixError.clsCommon.ShowError(ex)
+            HisabGST.HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
 

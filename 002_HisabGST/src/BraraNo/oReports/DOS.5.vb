@@ -1,9 +1,9 @@
 Imports System.Data.SqlClient
-Imports BraraNo.SoldalixError.clsCommon
-Imports SoldalixSys
-Imports SoldalixSys.DataMaster
+Imports HisabGST.HisabError.clsCommon
+Imports HisabSys
+Imports HisabSys.DataMaster
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class DOS
 
         ''' <summary>
@@ -15,9 +15,9 @@ Namespace BraraNo.oReports
             Try
                 Dim oStatus As eRepoStatus = eRepoStatus.NA
 
-                Dim oPg As New SoldalixSys.Reports.tPgSettings()
+                Dim oPg As New HisabSys.Reports.tPgSettings()
                 With oPg
-                    .SetPaper(.Papers.SoldalixBill)
+                    .SetPaper(.Papers.HisabBill)
                     .SetMargins(0, 20, 20, 20)
                     With .AutoPgNo
                         .SwithOn = False
@@ -26,7 +26,7 @@ Namespace BraraNo.oReports
                     End With
                 End With
 
-                Dim oTab As New SoldalixSys.Reports.DosTable(journalID.ToString(), oPg, eDotPitch.Letter12CPI)
+                Dim oTab As New HisabSys.Reports.DosTable(journalID.ToString(), oPg, eDotPitch.Letter12CPI)
                 With oTab
                     .ShowMarginBoundsInPreview = True
 

@@ -1,4 +1,4 @@
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class DOS
         ''' <summary>
         ''' Builds a GST sales invoice for one journal and prints it through a DosTable. Every row
@@ -15,32 +15,32 @@ Namespace BraraNo.oReports
                 Dim VchNo As String
                 Dim vchdate As String
                 Dim duedate As String
-                Dim oPgProps As SoldalixSys.Reports.tPgSettings
-                oPgProps = New SoldalixSys.Reports.tPgSettings
+                Dim oPgProps As HisabSys.Reports.tPgSettings
+                oPgProps = New HisabSys.Reports.tPgSettings
                 With oPgProps
-                    .SetPaper(.Papers.SoldalixBill)
+                    .SetPaper(.Papers.HisabBill)
                     .SetMargins(0, 20, 20, 20)
                     With .AutoPgNo
                         ' Automatic page numbers are off, so the prefix and alignment below only
                         ' matter if this is switched on.
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = SoldalixSys.eAutoPgnoAlign.RIGHT
+                        .Align = HisabSys.eAutoPgnoAlign.RIGHT
                     End With
                 End With
 
                 'Create a report
-                Dim TBL As New SoldalixSys.Reports.DosTable(journalID.ToString, oPgProps)
+                Dim TBL As New HisabSys.Reports.DosTable(journalID.ToString, oPgProps)
                 With TBL
                     .ShowMarginBoundsInPreview = True
-                    Dim rowTemplate As SoldalixSys.Reports.tDosTbl = .GetNew
+                    Dim rowTemplate As HisabSys.Reports.tDosTbl = .GetNew
                     With rowTemplate
                         .Text = "Row Template"
                     End With
-                    Dim t1head As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate, " TAX INVOICE ")
+                    Dim t1head As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate, " TAX INVOICE ")
                     With t1head
-                        .Align = SoldalixSys.eHoriAlign.CENTER
-                        .EscCode = SoldalixSys.eEscPrint.BOLD_ON
+                        .Align = HisabSys.eHoriAlign.CENTER
+                        .EscCode = HisabSys.eEscPrint.BOLD_ON
                         .SkipFullCompress = True
                     End With
 
@@ -53,7 +53,7 @@ Namespace BraraNo.oReports
                     vchdate = ""
                     duedate = ""
                     Dim duedays As Integer = 0
-                    duedays = CInt(SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " + BsMaster.Current("CrAccID").ToString))
+                    duedays = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " + BsMaster.Current("CrAccID").ToString))
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
                             paidC = CDec(BsMaster.Current("dr_amt"))
@@ -108,7 +108,7 @@ Namespace BraraNo.oReports
                     Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP," +
                         "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED," +
                         "SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " + journalID.ToString
-                    Using dr As Data.SqlClient.SqlDataReader = SoldalixSys.DataMaster.oSQL.Run.Reader(sql, SoldalixSys.eConnString.SoldalixData)
+                    Using dr As Data.SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, HisabSys.eConnString.HisabData)
                         ' The aggregate query yields at most one row, so the loop assigns the
                         ' totals once.
                         If dr.HasRows Then
@@ -126,10 +126,10 @@ Namespace BraraNo.oReports
 
                     ' Line discount is idiscPercent% of the rate net of EDamt, times qty. For
                     ' example, 10% on (50 - 0) * 4 = 20.00.
-                    tDisc1 = CDec(SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString))
+                    tDisc1 = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString))
                     ' Trade discount uses the same base as the line discount. Both are added into
                     ' tDisc, which the summary prints negated.
-                    tDisc2 = CDec(SoldalixSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString))
+                    tDisc2 = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString))
                     tDisc = CDec(tDisc1 + tDisc2)
                     Dim add As String = "Add"
                     Dim less As String = "Less"
@@ -162,7 +162,7 @@ Namespace BraraNo.oReports
                             custRoute = CStr(BsItemLedger.Current("RouteName"))
                             Narration = CStr(BsMaster.Current("journal_remarks"))
                             'get last paid date
-                            Using dt As DataTable = SoldalixSys.DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
+                            Using dt As DataTable = HisabSys.DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
                                 If dt.Rows.Count > 0 Then
                                     LastPaymentDate = CDate(dt.Rows(0)("journal_dt").ToString)
                                     LastPaymentAmt = CDec(Val(dt.Rows(0)("dr_amt").ToString))
@@ -179,9 +179,9 @@ Namespace BraraNo.oReports
                     txtGSTN = BsItemLedger.Current("CrAcGSTN").ToString
 
 
-                    Dim t2title As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate, "TITLE2")
-                    Dim t2Col1 As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate)
-                    Dim t2Col2 As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate)
+                    Dim t2title As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate, "TITLE2")
+                    Dim t2Col1 As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate)
+                    Dim t2Col2 As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate)
                     With t2title
                         .Cols.Add(t2Col1)
                         .Cols.Add(t2Col2)
@@ -194,13 +194,13 @@ Namespace BraraNo.oReports
                         .Cols(0).Align = 0
                         .Cols(1).Align = 2
 
-                        .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Name
+                        .Cols(0).Text = HisabSys.BusinessData.Options.Company.Name
                         .Cols(1).Text = "Memo No: " + VchNo + " Date:" + vchdate + " [Due:" + duedate + "]"
                     End With
 
-                    Dim t3title As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate, "TITLE3")
-                    Dim t3Col1 As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate)
-                    Dim t3Col2 As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate)
+                    Dim t3title As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate, "TITLE3")
+                    Dim t3Col1 As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate)
+                    Dim t3Col2 As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate)
                     With t3title
                         .Cols.Add(t3Col1)
                         .Cols.Add(t3Col2)
@@ -210,21 +210,21 @@ Namespace BraraNo.oReports
                         .Cols(1).EscCode = 0
                         .Cols(1).Align = 0
 
-                        .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Address1
+                        .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address1
                         .Cols(1).Text = "Customer: " + custAddr1 + " [" + custRoute + "]"
                     End With
 
                     ' The clone keeps TITLE3's 45/50 widths and alignment, so only the texts
                     ' change.
-                    Dim t4title As SoldalixSys.Reports.tDosTbl = .GetClone(t3title, "TITLE4")
+                    Dim t4title As HisabSys.Reports.tDosTbl = .GetClone(t3title, "TITLE4")
                     With t4title
-                        .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Address2
+                        .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address2
                         .Cols(1).Text = "Address : " + custAddr2
                     End With
 
-                    Dim t5title As SoldalixSys.Reports.tDosTbl = .GetClone(t3title, "TITLE5")
+                    Dim t5title As HisabSys.Reports.tDosTbl = .GetClone(t3title, "TITLE5")
                     With t5title
-                        .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.tin + "  DL: " + SoldalixSys.BusinessData.Options.Company.dl_no
+                        .Cols(0).Text = HisabSys.BusinessData.Options.Company.tin + "  DL: " + HisabSys.BusinessData.Options.Company.dl_no
                         ' A 15 character trimmed ID prints as GSTN and a 10 character one as PAN.
                         ' Any other length, including empty, prints "GSTN: N/A".
                         If Len(txtGSTN.ToString.Trim) = 15 Then
@@ -258,10 +258,10 @@ Namespace BraraNo.oReports
                     Dim htCol13 As String = "Amount"
                     ' This separator line is used above and below the item header, both on the
                     ' first page and in the repeat band.
-                    Dim tl2 As SoldalixSys.Reports.tDosTbl = .GetLine
+                    Dim tl2 As HisabSys.Reports.tDosTbl = .GetLine
                     '===============================================================================
                     'Get the item rows
-                    Dim itemTbl As SoldalixSys.Reports.tDosTbl = .GetClone(rowTemplate)
+                    Dim itemTbl As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate)
                     'create default columns
                     With itemTbl
                         .Cols.Add(.GetNew()) '.Qty
@@ -334,8 +334,8 @@ Namespace BraraNo.oReports
                             itemTbl.Cols(2).EscCode = 3
                             itemTbl.Cols(7).EscCode = 3
                         Else
-                            itemTbl.Cols(2).EscCode = SoldalixSys.eEscPrint.NORMAL
-                            itemTbl.Cols(7).EscCode = SoldalixSys.eEscPrint.NORMAL
+                            itemTbl.Cols(2).EscCode = HisabSys.eEscPrint.NORMAL
+                            itemTbl.Cols(7).EscCode = HisabSys.eEscPrint.NORMAL
 
                         End If
                         ' MFG is shortened only when it is longer than 4 characters, and then to
@@ -410,7 +410,7 @@ Namespace BraraNo.oReports
                     '==============================================================================
                     'Summary Data
                     .ToSummaryBand(.GetLine)
-                    Dim sumTemplateName As SoldalixSys.Reports.tDosTbl = .GetNew()
+                    Dim sumTemplateName As HisabSys.Reports.tDosTbl = .GetNew()
                     '1st Row
                     With sumTemplateName
                         .Cols.Add(.GetNew())
@@ -468,7 +468,7 @@ Namespace BraraNo.oReports
                     .ToSummaryBand(sumTemplateName)
 
                     '2nd Row                
-                    Dim sumTemplate2 As SoldalixSys.Reports.tDosTbl = .GetNew()
+                    Dim sumTemplate2 As HisabSys.Reports.tDosTbl = .GetNew()
                     With sumTemplate2
                         .Cols.Add(.GetNew())
                         .Cols.Add(.GetNew())
@@ -498,7 +498,7 @@ Namespace BraraNo.oReports
                     End With
                     .ToSummaryBand(sumTemplate2)
                     '3rd row
-                    Dim sumTemplateRow3 As SoldalixSys.Reports.tDosTbl = .GetNew()
+                    Dim sumTemplateRow3 As HisabSys.Reports.tDosTbl = .GetNew()
                     With sumTemplateRow3
                         .Cols.Add(.GetNew())
                         .Cols.Add(.GetNew())
@@ -522,7 +522,7 @@ Namespace BraraNo.oReports
                     .ToSummaryBand(sumTemplateRow3)
 
                     .ToSummaryBand(.GetLine)
-                    Dim sumTemplate1 As SoldalixSys.Reports.tDosTbl = .GetNew()
+                    Dim sumTemplate1 As HisabSys.Reports.tDosTbl = .GetNew()
                     '1, info beside the total net amt 
                     With sumTemplate1
                         .Cols.Add(.GetNew())
@@ -550,12 +550,12 @@ Namespace BraraNo.oReports
                         ' is shown, with the narration when there is one.
                         If oOPTION1.PrintBalanceOnBill Then
                             tBalance = 0
-                            tBalance = CDec(SoldalixSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, SoldalixSys.eConnString.SoldalixData))
+                            tBalance = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, HisabSys.eConnString.HisabData))
 
                             If IsDBNull(tBalance) Then
                             Else
                                 If tBalance <> 0 Then
-                                    tBalance = CDec(SoldalixSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, SoldalixSys.eConnString.SoldalixData))
+                                    tBalance = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, HisabSys.eConnString.HisabData))
                                 Else
                                     tBalance = 0
                                 End If
@@ -583,7 +583,7 @@ Namespace BraraNo.oReports
 
 
                     '3, print the remark msg
-                    Dim sumTemplate3 As SoldalixSys.Reports.tDosTbl = .GetNew()
+                    Dim sumTemplate3 As HisabSys.Reports.tDosTbl = .GetNew()
                     With sumTemplate3
                         .Cols.Add(.GetNew())
                         .Cols.Add(.GetNew())
@@ -591,7 +591,7 @@ Namespace BraraNo.oReports
                         .Cols(0).SetColumnAttribs(60, True, 1)
                         .Cols(1).SetColumnAttribs(35, True, 1)
 
-                        .Cols(0).Align = SoldalixSys.eHoriAlign.LEFT
+                        .Cols(0).Align = HisabSys.eHoriAlign.LEFT
 
                         ' The billRemarks option, when set, takes this line. Without it, the line
                         ' shows the last payment if one above zero was found.
@@ -606,11 +606,11 @@ Namespace BraraNo.oReports
                             End If
                         End If
 
-                        .Cols(1).Text = "For " + SoldalixSys.BusinessData.Options.Company.Name
+                        .Cols(1).Text = "For " + HisabSys.BusinessData.Options.Company.Name
                     End With
                     .ToSummaryBand(sumTemplate3)
                     '4, blank line  
-                    Dim sumTemplate4 As SoldalixSys.Reports.tDosTbl = .GetNew()
+                    Dim sumTemplate4 As HisabSys.Reports.tDosTbl = .GetNew()
                     With sumTemplate4
                         .Cols.Add(.GetNew())
                         .Cols.Add(.GetNew())
@@ -618,7 +618,7 @@ Namespace BraraNo.oReports
                         .Cols(0).SetColumnAttribs(55, True, 1)      'Your info
                         .Cols(1).SetColumnAttribs(40, True, 1)
 
-                        .Cols(0).Align = SoldalixSys.eHoriAlign.LEFT
+                        .Cols(0).Align = HisabSys.eHoriAlign.LEFT
 
                         .Cols(0).Text = ""
                         .Cols(1).Text = ""
@@ -634,7 +634,7 @@ Namespace BraraNo.oReports
                 End With
                 'Error handler                
             Catch ex As Exception
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
         End Sub
 

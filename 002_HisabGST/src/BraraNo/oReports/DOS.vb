@@ -1,6 +1,6 @@
-Imports SoldalixSys
+Imports HisabSys
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class DOS
         ''' <summary>
         ''' Builds one bill for the given journal. BsMaster, BsTran and BsItemLedger are read
@@ -11,9 +11,9 @@ Namespace BraraNo.oReports
             Try
                 Dim p As eRepoStatus = eRepoStatus.NA
 
-                Dim PgSet As New SoldalixSys.Reports.tPgSettings
+                Dim PgSet As New HisabSys.Reports.tPgSettings
                 With PgSet
-                    .SetPaper(.Papers.SoldalixBill)
+                    .SetPaper(.Papers.HisabBill)
                     .SetMargins(0, 20, 20, 20)
                     With .AutoPgNo
                         .SwithOn = False
@@ -625,7 +625,7 @@ Namespace BraraNo.oReports
                                 .Cols(0).Text = "Soldalix EBA"
                             End If
                         End If
-                        .Cols(1).Text = "For " & SoldalixSys.BusinessData.Options.Company.Name
+                        .Cols(1).Text = "For " & HisabSys.BusinessData.Options.Company.Name
                     End With
                     .ToSummaryBand(tRowNetSummary1)
 
@@ -651,7 +651,7 @@ Namespace BraraNo.oReports
             Catch ex As Exception
                 ' Any failure, such as a missing column or a DBNull cast, lands here after
                 ' TableStop has been skipped. The error is shown to the user instead.
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
         End Sub
     End Class

@@ -1,15 +1,15 @@
 Option Explicit On
 Imports System.Drawing.Printing
-Imports SoldalixSys
-Imports SoldalixSys.Reports
-Imports BraraNoES
+Imports HisabSys
+Imports HisabSys.Reports
+Imports HisabGstES
 Imports Microsoft.VisualBasic
 Imports System.Data.SqlClient
 
 Imports DevExpress.XtraPrinting
 Imports DevExpress
 Imports DevExpress.Utils
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
 Partial Public Class DOS
     Sub SaleBill10(ByVal journalID As Integer, ByVal BsMaster As BindingSource, ByVal BsTran As BindingSource, ByVal BsItemLedger As BindingSource)
         Try
@@ -18,7 +18,7 @@ Partial Public Class DOS
 
             Dim gRepoPgSetting As New tPgSettings
             With gRepoPgSetting
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(0, 20, 20, 20)
                 With .AutoPgNo
                     .SwithOn = False
@@ -209,7 +209,7 @@ Partial Public Class DOS
                     .Cols(1).EscCode = eEscPrint.PrtBold
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Left
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Name
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.Name
                     .Cols(1).Text = "Memo No: " & vInvNo & " Date:" & vInvDt
                 End With
 
@@ -226,7 +226,7 @@ Partial Public Class DOS
                     .Cols(0).EscCode = eEscPrint.PrtNormal
                     .Cols(1).EscCode = eEscPrint.PrtNormal
                     .Cols(1).Align = eHoriAlign.Left
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Address1
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Patient : " & vPatName
                 End With
 
@@ -234,17 +234,17 @@ Partial Public Class DOS
                 ' only their texts are replaced.
                 Dim oTitle4 As tDosTbl = .GetClone(oTitle3, "TITLE4", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
                 With oTitle4
-                    .Cols(0).Text = SoldalixSys.BusinessData.Options.Company.Address2
+                    .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address2
 
                     .Cols(1).Text = "Address : " & vPatAddress
                 End With
 
 
                 Dim oTitle5 As tDosTbl = .GetClone(oTitle3, "TITLE5", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
-                If Len(SoldalixSys.BusinessData.Options.Company.tin) > 0 Then
-                    oTitle5.Cols(0).Text = "GSTN-" & SoldalixSys.BusinessData.Options.Company.tin.Trim & "  DL-" & SoldalixSys.BusinessData.Options.Company.dl_no
+                If Len(HisabSys.BusinessData.Options.Company.tin) > 0 Then
+                    oTitle5.Cols(0).Text = "GSTN-" & HisabSys.BusinessData.Options.Company.tin.Trim & "  DL-" & HisabSys.BusinessData.Options.Company.dl_no
                 Else
-                    oTitle5.Cols(0).Text = "DL-" & SoldalixSys.BusinessData.Options.Company.dl_no
+                    oTitle5.Cols(0).Text = "DL-" & HisabSys.BusinessData.Options.Company.dl_no
                 End If
                 ' The doctor comes from the journal remarks when present, otherwise from the
                 ' ledger's RouteName.
@@ -568,7 +568,7 @@ Partial Public Class DOS
                         End If
                     End If
 
-                    .Cols(1).Text = "For " & SoldalixSys.BusinessData.Options.Company.Name
+                    .Cols(1).Text = "For " & HisabSys.BusinessData.Options.Company.Name
                 End With
                 .ToSummaryBand(oTable6)
 
@@ -593,7 +593,7 @@ Partial Public Class DOS
         Catch ex As Exception
             ' Any exception while building the report, including a null or missing column above,
             ' is only shown through ShowError and is not rethrown.
-            SoldalixError.clsCommon.ShowError(ex)
+            HisabError.clsCommon.ShowError(ex)
         End Try
 
     End Sub

@@ -1,12 +1,12 @@
-Imports SoldalixSys
-Imports SoldalixSys.ModuleSystem
-Imports SoldalixSys.Reports
-Imports SoldalixSys.BusinessData
-Imports SoldalixSys.DataMaster
+Imports HisabSys
+Imports HisabSys.ModuleSystem
+Imports HisabSys.Reports
+Imports HisabSys.BusinessData
+Imports HisabSys.DataMaster
 Imports Newtonsoft
 Imports Newtonsoft.Json
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class WIN
 
         ''' <summary>
@@ -19,7 +19,7 @@ Namespace BraraNo.oReports
             Dim RepoStatus As eRepoStatus = eRepoStatus.NA
             Dim t As New tPgSettings
             With t
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(5, 10, 55, 30)
                 .AutoPgNo.SwithOn = False
                 .AutoPgNo.SkipPage1 = True

@@ -1,24 +1,24 @@
 Imports System.Data.SqlClient
-Imports SoldalixSys.Reports
-Imports SoldalixSys.ModuleSystem
-Imports SoldalixSys.DataMaster
+Imports HisabSys.Reports
+Imports HisabSys.ModuleSystem
+Imports HisabSys.DataMaster
 Imports DevExpress.Utils
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.BandedGrid
-Imports SoldalixSys.AdjustAttendence
-Imports SoldalixSys
-Imports BraraNo.ModuleMain1
-Imports SoldalixSys.BusinessData
+Imports HisabSys.AdjustAttendence
+Imports HisabSys
+Imports HisabGST.ModuleMain1
+Imports HisabSys.BusinessData
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
 Partial Public Class WIN
     Function SaleBill5(journalID As Integer, BsMaster As BindingSource, BsTran As BindingSource, BsItemLedger As BindingSource) As eRepoStatus
         Dim oRes As eRepoStatus = eRepoStatus.NA
 
         Dim oPG As New tPgSettings
         With oPG
-            .SetPaper(.Papers.SoldalixBill)
+            .SetPaper(.Papers.HisabBill)
             .SetMargins(5, 10, 55, 30)
             .AutoPgNo.SwithOn = True
             .AutoPgNo.SkipPage1 = True
@@ -323,7 +323,7 @@ Partial Public Class WIN
         Dim oDocuCol31 As tDocuTbl = bi.GetNew
 
         With oDocuCol24
-            .Text = SoldalixSys.BusinessData.Options.Company.Name
+            .Text = HisabSys.BusinessData.Options.Company.Name
             .Font = New Font("Arial", 12, FontStyle.Bold)
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -344,7 +344,7 @@ Partial Public Class WIN
         End With
 
         With oDocuCol22
-            .Text = SoldalixSys.BusinessData.Options.Company.Address1
+            .Text = HisabSys.BusinessData.Options.Company.Address1
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -364,7 +364,7 @@ Partial Public Class WIN
             .Cols.Add(oDocuCol25)
         End With
         With oDocuCol29
-            .Text = SoldalixSys.BusinessData.Options.Company.Address2
+            .Text = HisabSys.BusinessData.Options.Company.Address2
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -385,7 +385,7 @@ Partial Public Class WIN
         End With
 
         With oDocuCol28
-            .Text = "GSTN : " & SoldalixSys.BusinessData.Options.Company.tin & IIf(Len(SoldalixSys.BusinessData.Options.Company.dl_no) > 0, "  DL : " & SoldalixSys.BusinessData.Options.Company.dl_no, "")
+            .Text = "GSTN : " & HisabSys.BusinessData.Options.Company.tin & IIf(Len(HisabSys.BusinessData.Options.Company.dl_no) > 0, "  DL : " & HisabSys.BusinessData.Options.Company.dl_no, "")
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -907,7 +907,7 @@ Partial Public Class WIN
         End With
 
         With oDocuColSign2
-            .Text = "For " & SoldalixSys.BusinessData.Options.Company.Name & Space(5)
+            .Text = "For " & HisabSys.BusinessData.Options.Company.Name & Space(5)
             .Font = New Font("Arial", 10, FontStyle.Bold)
             .Color = Color.Black
             .Align = eHoriAlign.Right

@@ -1,9 +1,9 @@
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports SoldalixSys.Reports
-Imports SoldalixSys.DataMaster
+Imports HisabSys
+Imports HisabSys.Reports
+Imports HisabSys.DataMaster
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class WIN
 #Region "Sales"
 
@@ -15,7 +15,7 @@ Namespace BraraNo.oReports
             Dim ret As eRepoStatus = eRepoStatus.NA
             Dim setp As New tPgSettings()
             With setp
-                .SetPaper(.Papers.SoldalixBill)
+                .SetPaper(.Papers.HisabBill)
                 .SetMargins(5, 10, 45, 30)
                 .AutoPgNo.SwithOn = True
                 .AutoPgNo.SkipPage1 = True
@@ -97,7 +97,7 @@ Namespace BraraNo.oReports
                             & "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED," _
                             & "SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
                         ' The aggregate query returns a single row, so the loop body runs once.
-                        Using dr As SqlClient.SqlDataReader = SoldalixSys.DataMaster.oSQL.Run.Reader(sql, eConnString.Main)
+                        Using dr As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, eConnString.Main)
                             If dr.HasRows Then
                                 Do While dr.Read
                                     totCount = dr("totCount")

@@ -1,12 +1,12 @@
-Imports SoldalixSys
-Imports SoldalixSys.ModuleSystem
-Imports SoldalixSys.BusinessData
+Imports HisabSys
+Imports HisabSys.ModuleSystem
+Imports HisabSys.BusinessData
 Imports System.Data.SqlClient
-Imports SoldalixSys.DataMaster
+Imports HisabSys.DataMaster
 Imports System.IO.Compression
-Imports SoldalixSys.Reports
+Imports HisabSys.Reports
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class WIN
 #Region " SALE "
         ''' <summary>

@@ -1,6 +1,6 @@
-Imports SoldalixSys
+Imports HisabSys
 Imports DevExpress
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class WIN
 
 #Region "PURCHASE RETURN"
@@ -9,7 +9,7 @@ Namespace BraraNo.oReports
             Dim eRet As eRepoStatus = eRepoStatus.NA
             Dim tbl As New Reports.tPgSettings
             With tbl
-                .SetPaper(Reports.tPgSettings.Papers.SoldalixBill)
+                .SetPaper(Reports.tPgSettings.Papers.HisabBill)
                 .SetMargins(15, 10, 50, 25)
                 .AutoPgNo.SwithOn = True
                 ' Page numbering is on but left off the first page. Numbers carry the "Page :"

@@ -1,7 +1,7 @@
-Imports SoldalixSys
-Imports SoldalixSys.ZENVAREX
-Imports SoldalixSys.Reports
-Namespace BraraNo.oReports
+Imports HisabSys
+Imports HisabSys.ZENVAREX
+Imports HisabSys.Reports
+Namespace HisabGST.oReports
 Partial Public Class WIN
     ''' <summary>
     ''' Lays out the cash memo for one sales entry: company header, bill number and date, buyer, one

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports SoldalixSys.ModuleSystem
-Namespace BraraNo.oReports
+Imports HisabSys
+Imports HisabSys.ModuleSystem
+Namespace HisabGST.oReports
 Partial Public Class WIN
 
     ''' <summary>
@@ -16,7 +16,7 @@ Partial Public Class WIN
         Dim ReportStatus As eRepoStatus = eRepoStatus.NA
         Dim Page As New Reports.tPgSettings
         With Page
-            .SetPaper(.Papers.SoldalixBill)
+            .SetPaper(.Papers.HisabBill)
             .SetMargins(5, 10, 55, 30)
             .AutoPgNo.SwithOn = True
             .AutoPgNo.SkipPage1 = True
@@ -24,7 +24,7 @@ Partial Public Class WIN
             .AutoPgNo.AdjustY = 20
             .ClosePreviewAfterPrint = True
         End With
-        Dim WT As New SoldalixSys.Reports.WinTable(Page, 0, SoldalixSys.Reports.WinTable.eWaitWindType.PercentageWindow)
+        Dim WT As New HisabSys.Reports.WinTable(Page, 0, HisabSys.Reports.WinTable.eWaitWindType.PercentageWindow)
         With WT
 
             Dim NET As Decimal = 0

@@ -1,10 +1,10 @@
 Imports System.Data.SqlClient
-Imports SoldalixSys
-Imports SoldalixSys.Reports
-Imports SoldalixSys.DataMaster
+Imports HisabSys
+Imports HisabSys.Reports
+Imports HisabSys.DataMaster
 
 
-Namespace BraraNo.oReports
+Namespace HisabGST.oReports
     Partial Public Class DOS
 
         ''' <summary>
@@ -17,12 +17,12 @@ Namespace BraraNo.oReports
                 Dim _RepoStatus As eRepoStatus = eRepoStatus.NA
                 Dim oPgSettings As New tPgSettings
                 With oPgSettings
-                    .SetPaper(.Papers.SoldalixBill)
+                    .SetPaper(.Papers.HisabBill)
                     .SetMargins(0, 20, 20, 20)
                     With .AutoPgNo
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = SoldalixSys.eAutoPgnoAlign.HeadCentre
+                        .Align = HisabSys.eAutoPgnoAlign.HeadCentre
                     End With
                 End With
                 Dim oRepo As New DosTable(journalID.ToString, oPgSettings, eDotPitch.Normal, 0, 0)
@@ -779,7 +779,7 @@ Namespace BraraNo.oReports
             Catch ex As Exception
                 ' Any failure while building the bill is shown to the user here and is not passed
                 ' on to the caller.
-                SoldalixError.clsCommon.ShowError(ex)
+                HisabError.clsCommon.ShowError(ex)
             End Try
 
         End Sub

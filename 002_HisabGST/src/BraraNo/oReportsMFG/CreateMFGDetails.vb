@@ -1,7 +1,7 @@
-Imports SoldalixSys.oLIB
-Imports SoldalixSys.DataMaster
+Imports HisabSys.oLIB
+Imports HisabSys.DataMaster
 
-Namespace BraraNo.oReportsMFG
+Namespace HisabGST.oReportsMFG
 Public Class CreateMFGdetails
     ''' <summary>
     ''' Rebuilds ManufacturingDetails from every manufacturing voucher. Each voucher's raw
@@ -35,12 +35,12 @@ Public Class CreateMFGdetails
 
         ' The whole table is cleared before rebuilding, so an error part way through leaves it
         ' holding only the vouchers done so far.
-        SoldalixSys.DataMaster.oSQL.Run.NonQuery("delete from ManufacturingDetails", -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("delete from ManufacturingDetails", -100)
 
 
         ' Vouchers come in date then voucher number order, which is the order their rows are
         ' inserted.
-        bsJournal.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select * from journal WHERE dr_side=0 AND entryScreen='Manufacturing' AND EntryType='Manufacturing' order by journal_dt, voucher_no", -100)
+        bsJournal.DataSource = HisabSys.DataMaster.oSQL.openQuery("select * from journal WHERE dr_side=0 AND entryScreen='Manufacturing' AND EntryType='Manufacturing' order by journal_dt, voucher_no", -100)
 
         If bsJournal.Count > 0 Then
 
@@ -54,11 +54,11 @@ Public Class CreateMFGdetails
                 mfgRemarks = rowJournal("journal_remarks")
                 ' Lines with dr_side 0 are read as raw materials and lines with dr_side 1 as
                 ' finished goods.
-                bsRaw.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemID,nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 0 and journalGUID = " & ToSave(JournalGUID), -100)
-                bsFG.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select ItemID,nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 1 and journalGUID = " & ToSave(JournalGUID), -100)
+                bsRaw.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemID,nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 0 and journalGUID = " & ToSave(JournalGUID), -100)
+                bsFG.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemID,nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 1 and journalGUID = " & ToSave(JournalGUID), -100)
                 ' Expenses are separate Journal entries sharing the voucher's journalGUID, joined
                 ' to acclist for the account name.
-                bsExpenses.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("SELECT acclist.hID,acclist.nm,journal.dr_amt 
+                bsExpenses.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT acclist.hID,acclist.nm,journal.dr_amt 
                                         FROM journal 
                                         inner join acclist on journal.DrAccID=acclist.hID
                                         WHERE EntryType='Journal' and dr_side=1 and journalGUID = " & ToSave(JournalGUID), -100)
@@ -126,7 +126,7 @@ Public Class CreateMFGdetails
                     ' Each row is inserted in its own Try, so a failing row is reported and the
                     ' remaining rows and vouchers still run.
                     Try
-                        Dim params As List(Of SqlClient.SqlParameter) = SoldalixSys.DataMaster.oSQL.Paramertic.MkParam3Collection(100)
+                        Dim params As List(Of SqlClient.SqlParameter) = HisabSys.DataMaster.oSQL.Paramertic.MkParam3Collection(100)
 
 
                         Dim ParamJournalGUID As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.NVarChar, ExpenseJournalGUID, ParameterDirection.Input)
@@ -170,20 +170,20 @@ Public Class CreateMFGdetails
                         params.Add(ParamRemarks)
 
                         'using stored procedure here
-                        oSQL.Paramertic.RunStored("usp_AddManufacturingDetails", SoldalixSys.eConnString._DataConnection, params, -100)
+                        oSQL.Paramertic.RunStored("usp_AddManufacturingDetails", HisabSys.eConnString._DataConnection, params, -100)
                         ' A False in the first parameter after the call shows the third
                         ' parameter's value. The loop carries on either way.
                         If params(0).SqlValue = SqlTypes.SqlBoolean.False Then MessageBox.Show(params(2).Value.ToString)
 
                     Catch ex As Exception
-                        SoldalixError.clsCommon.ShowError(ex)
+                        HisabError.clsCommon.ShowError(ex)
                     End Try
 
                 Next
             Next
             ' WHERE 1 = 0 returns the journal columns with no rows, leaving the binding empty
             ' after the run.
-            bsJournal.DataSource = SoldalixSys.DataMaster.oSQL.openQuery("select * from journal WHERE 1 = 0", -100)
+            bsJournal.DataSource = HisabSys.DataMaster.oSQL.openQuery("select * from journal WHERE 1 = 0", -100)
         End If
     End Sub
 

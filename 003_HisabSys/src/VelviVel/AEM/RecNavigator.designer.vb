@@ -1,5 +1,5 @@
-Imports VelviVel.Controls
-Namespace VelviVel.AEM
+Imports HisabSys.Controls
+Namespace HisabSys.AEM
 Partial Class RecNavigator
     Inherits System.Windows.Forms.Control
 

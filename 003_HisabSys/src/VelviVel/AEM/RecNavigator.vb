@@ -1,10 +1,10 @@
 Imports System.ComponentModel
 Imports System.Drawing.Design
-Imports VelviVel.Controls
-Imports VelviVel.DataManager
-Imports VelviVel.BusinessData.AccessDB
+Imports HisabSys.Controls
+Imports HisabSys.DataManager
+Imports HisabSys.BusinessData.AccessDB
 
-Namespace VelviVel.AEM
+Namespace HisabSys.AEM
 <Designer(GetType(RecNaviDesigner))> _
 <ToolboxBitmap(GetType(FlowLayoutPanel))> _
 <ToolboxItem(True)> _
@@ -1620,7 +1620,7 @@ Namespace VelviVel.AEM
 
             If v1 > 0 Then
                 ' Clears any earlier "No record" status message.
-                VelviVel.SystemData.HisabStatusBar.SetMsgText("", False)
+                HisabSys.SystemData.HisabStatusBar.SetMsgText("", False)
                 Me.IdCur_v = KeyValue
                 SetAll5IDs()
                 txtGoTo.SelectionLength = txtGoTo.Text.Length
@@ -1628,7 +1628,7 @@ Namespace VelviVel.AEM
                 txtGoTo.Text = IdCur.ToString
                 txtGoTo.SelectionLength = txtGoTo.Text.Length
                 lblDisplay.Text = "No record " & KeyValue.ToString
-                VelviVel.SystemData.HisabStatusBar.SetMsgText("No record present by KeyValue " & KeyValue.ToString, False)
+                HisabSys.SystemData.HisabStatusBar.SetMsgText("No record present by KeyValue " & KeyValue.ToString, False)
             End If
 
 
@@ -1856,9 +1856,9 @@ Namespace VelviVel.AEM
         If Me.BackColor = Color.Transparent Then
 
             If Not DesignMode Then
-                VelviVel.ZENVAREX.ByParent.FillImage(Me, e)
+                HisabSys.ZENVAREX.ByParent.FillImage(Me, e)
             Else
-                VelviVel.ZENVAREX.ByParent.FillColor(Me, e)
+                HisabSys.ZENVAREX.ByParent.FillColor(Me, e)
             End If
 
 

@@ -4,11 +4,11 @@ Imports System.Data
 Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
-Imports VelviVel.Controls
+Imports HisabSys.Controls
 
-Namespace VelviVel.AEM
+Namespace HisabSys.AEM
 
-<DesignerAttribute(GetType(VelviVel.AEM.RecStrNaviDesigner)), _
+<DesignerAttribute(GetType(HisabSys.AEM.RecStrNaviDesigner)), _
 DefaultProperty("AEM_Ref"), _
 DefaultEvent("AfterNavigation"), _
 Description("The BindingSource Data Navigator String used by Soldalix Systems Pvt."), _
@@ -21,8 +21,8 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
     Private WithEvents btnPrev As New System.Windows.Forms.Button
     Private WithEvents btnNext As New System.Windows.Forms.Button
     Private WithEvents btnBottom As New System.Windows.Forms.Button
-    Private WithEvents txtGoTo As New VelviVel.Controls.TxtBox
-    Private WithEvents lblDisplay As New VelviVel.Controls.LabelSp
+    Private WithEvents txtGoTo As New HisabSys.Controls.TxtBox
+    Private WithEvents lblDisplay As New HisabSys.Controls.LabelSp
 
     Public Sub New()
         MyBase.New()
@@ -440,7 +440,7 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
     End Sub
 
     Public Sub SetConnString()
-        SetConnString(VelviVel.BusinessData.Master.DataBaseType, VelviVel.BusinessData.Master.DataPath, VelviVel.BusinessData.Master.DataFile, VelviVel.BusinessData.Master.DataFilePwd)
+        SetConnString(HisabSys.BusinessData.Master.DataBaseType, HisabSys.BusinessData.Master.DataPath, HisabSys.BusinessData.Master.DataFile, HisabSys.BusinessData.Master.DataFilePwd)
     End Sub
 
     ''' <summary>
@@ -639,12 +639,12 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
                         If Libs.IsThisBsBoundField(ctrl, Me.IdField) Then
                             ' Types are matched by their exact name, so subclasses of these boxes
                             ' take the Text branch.
-                            If ctrl.GetType.ToString = New VelviVel.Controls.TxtBox().GetType.ToString Then
-                                DirectCast(ctrl, VelviVel.Controls.TxtBox).DefaultValue = cKeyValStr.cKeyValue
-                            ElseIf ctrl.GetType.ToString = New VelviVel.Controls.TxtBoxHint().GetType.ToString Then
-                                DirectCast(ctrl, VelviVel.Controls.TxtBoxHint).DefaultValue = cKeyValStr.cKeyValue
-                            ElseIf ctrl.GetType.ToString = New VelviVel.Controls.TxtBoxMask().GetType.ToString Then
-                                DirectCast(ctrl, VelviVel.Controls.TxtBoxMask).DefaultValue = cKeyValStr.cKeyValue
+                            If ctrl.GetType.ToString = New HisabSys.Controls.TxtBox().GetType.ToString Then
+                                DirectCast(ctrl, HisabSys.Controls.TxtBox).DefaultValue = cKeyValStr.cKeyValue
+                            ElseIf ctrl.GetType.ToString = New HisabSys.Controls.TxtBoxHint().GetType.ToString Then
+                                DirectCast(ctrl, HisabSys.Controls.TxtBoxHint).DefaultValue = cKeyValStr.cKeyValue
+                            ElseIf ctrl.GetType.ToString = New HisabSys.Controls.TxtBoxMask().GetType.ToString Then
+                                DirectCast(ctrl, HisabSys.Controls.TxtBoxMask).DefaultValue = cKeyValStr.cKeyValue
                             Else
                                 ctrl.Text = cKeyValStr.cKeyValue
                             End If
@@ -1016,7 +1016,7 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
                 If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse Me.Parent.GetType.BaseType Is New oFormBase().GetType Then
                     Dim li As Form = Parent
                     li.Close()
-                    If SystemData.Master.z_user Then MessageBox.Show("Closing this Form due to Me.ValidCoSupported = True" & vbCrLf & "And SystemData.Company.Master.ValidCo = " & VelviVel.SystemData.Company.Master.ValidCo.ToString, "RecNavigator.SetParent()")
+                    If SystemData.Master.z_user Then MessageBox.Show("Closing this Form due to Me.ValidCoSupported = True" & vbCrLf & "And SystemData.Company.Master.ValidCo = " & HisabSys.SystemData.Company.Master.ValidCo.ToString, "RecNavigator.SetParent()")
                 End If
             End If
         End If
@@ -1123,7 +1123,7 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
                 If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse Me.Parent.GetType.BaseType Is New oFormBase().GetType Then
                     Dim li As Form = Parent
                     li.Close()
-                    If SystemData.Master.z_user Then MessageBox.Show("Closing this Form due to Me.ValidCoSupported = True" & vbCrLf & "And SystemData.Company.Master.ValidCo = " & VelviVel.SystemData.Company.Master.ValidCo.ToString, "RecNavigator.SetParentChild()")
+                    If SystemData.Master.z_user Then MessageBox.Show("Closing this Form due to Me.ValidCoSupported = True" & vbCrLf & "And SystemData.Company.Master.ValidCo = " & HisabSys.SystemData.Company.Master.ValidCo.ToString, "RecNavigator.SetParentChild()")
                 End If
             End If
         End If
@@ -1146,7 +1146,7 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
             sql = "SELECT COUNT(" & Me.IdField & ") FROM " & Me.TableName & " WHERE " & Me.IdField & "=" & oLIB.Strings.ToSave(KeyValue.ToString)
             sql = sql + IIf(Me.TableParent.Filter.Length > 0, " AND (" & Me.TableParent.Filter & ") ", "")
 
-            SystemData.SoldalixStatusBar.SetMsgText("", False)
+            SystemData.HisabStatusBar.SetMsgText("", False)
 
             If KeyValue < 0 OrElse KeyValue >= oRec.Count Then Exit Sub
 
@@ -1572,9 +1572,9 @@ Public Overloads Property CausesValidation() As Boolean
             ' its colour in the designer.
             If Me.BackColor = System.Drawing.Color.Transparent Then
                 If Not Me.DesignMode Then
-                    VelviVel.ZENVAREX.ByParent.FillImage(Me, e)
+                    HisabSys.ZENVAREX.ByParent.FillImage(Me, e)
                 Else
-                    VelviVel.ZENVAREX.ByParent.FillColor(Me, e)
+                    HisabSys.ZENVAREX.ByParent.FillColor(Me, e)
                 End If
             End If
         End If

@@ -3,10 +3,10 @@ Option Explicit On
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports System.ComponentModel
-Imports VelviVel.Controls
-Imports VelviVel.SystemData.Master
+Imports HisabSys.Controls
+Imports HisabSys.SystemData.Master
 
-Namespace VelviVel.AEM
+Namespace HisabSys.AEM
 
     ''' <summary>
     ''' This component drives a screen through browse (NormalNutral), add and edit. It keeps Add,
@@ -624,13 +624,13 @@ Namespace VelviVel.AEM
 
             If bApply Then
                 If myForm IsNot Nothing Then
-                    If oLIB.Controls.IsSoldalixForm(myForm) Then
+                    If oLIB.Controls.IsHisabForm(myForm) Then
                         ' The value before hiding is kept for the restore branch. Before any apply
                         ' it is False, so a restore with no earlier apply writes False.
-                        oldControlBox = CType(myForm, oFormBase).SoldalixForm.CloseBox
+                        oldControlBox = CType(myForm, oFormBase).HisabForm.CloseBox
                         ' By the time this runs, setMode has already set editmode to True, so the
                         ' close box is hidden.
-                        CType(myForm, oFormBase).SoldalixForm.CloseBox = (editmode = False)
+                        CType(myForm, oFormBase).HisabForm.CloseBox = (editmode = False)
                     Else
                         oldControlBox = myForm.ControlBox
                         myForm.ControlBox = (editmode = False)
@@ -639,8 +639,8 @@ Namespace VelviVel.AEM
                 End If
             Else
                 If myForm IsNot Nothing Then
-                    If oLIB.Controls.IsSoldalixForm(myForm) Then
-                        CType(myForm, oFormBase).SoldalixForm.CloseBox = oldControlBox
+                    If oLIB.Controls.IsHisabForm(myForm) Then
+                        CType(myForm, oFormBase).HisabForm.CloseBox = oldControlBox
                     Else
                         myForm.ControlBox = oldControlBox
                     End If
@@ -711,7 +711,7 @@ Namespace VelviVel.AEM
             Dim txtHint As New TxtBoxHint
             Dim txtNum As New TxtBoxNum
             Dim txtMask As New TxtBoxMask
-            Dim dtP As New VelviVel.Controls.DateTimePicker
+            Dim dtP As New HisabSys.Controls.DateTimePicker
             Dim cbo As New CboBox
             Dim cboStr As New TxtBoxDt
             Dim mycbo As New Cbo
@@ -734,7 +734,7 @@ Namespace VelviVel.AEM
                 ElseIf pForm.Controls(p1).GetType.ToString = txtMask.GetType.ToString Then
                     CType(pForm.Controls(p1), TxtBoxMask).RemoveErrFlag()
                 ElseIf pForm.Controls(p1).GetType.ToString = dtP.GetType.ToString Then
-                    CType(pForm.Controls(p1), VelviVel.Controls.DateTimePicker).RemoveErrFlag()
+                    CType(pForm.Controls(p1), HisabSys.Controls.DateTimePicker).RemoveErrFlag()
                 ElseIf pForm.Controls(p1).GetType.ToString = cbo.GetType.ToString Then
                     With CType(pForm.Controls(p1), CboBox)
                         .RemoveErrFlag()
@@ -757,7 +757,7 @@ Namespace VelviVel.AEM
                     ElseIf pForm.Controls(p1).Controls(p2).GetType.ToString = txtMask.GetType.ToString Then
                         CType(pForm.Controls(p1).Controls(p2), TxtBoxMask).RemoveErrFlag()
                     ElseIf pForm.Controls(p1).Controls(p2).GetType.ToString = dtP.GetType.ToString Then
-                        CType(pForm.Controls(p1).Controls(p2), VelviVel.Controls.DateTimePicker).RemoveErrFlag()
+                        CType(pForm.Controls(p1).Controls(p2), HisabSys.Controls.DateTimePicker).RemoveErrFlag()
                     ElseIf pForm.Controls(p1).Controls(p2).GetType.ToString = cbo.GetType.ToString Then
                         With CType(pForm.Controls(p1).Controls(p2), CboBox)
                             .RemoveErrFlag()
@@ -780,7 +780,7 @@ Namespace VelviVel.AEM
                         ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).GetType.ToString = txtMask.GetType.ToString Then
                             CType(pForm.Controls(p1).Controls(p2).Controls(p3), TxtBoxMask).RemoveErrFlag()
                         ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).GetType.ToString = dtP.GetType.ToString Then
-                            CType(pForm.Controls(p1).Controls(p2).Controls(p3), VelviVel.Controls.DateTimePicker).RemoveErrFlag()
+                            CType(pForm.Controls(p1).Controls(p2).Controls(p3), HisabSys.Controls.DateTimePicker).RemoveErrFlag()
                         ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).GetType.ToString = cbo.GetType.ToString Then
                             With CType(pForm.Controls(p1).Controls(p2).Controls(p3), CboBox)
                                 .RemoveErrFlag()
@@ -803,7 +803,7 @@ Namespace VelviVel.AEM
                             ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4).GetType.ToString = txtMask.GetType.ToString Then
                                 CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), TxtBoxMask).RemoveErrFlag()
                             ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4).GetType.ToString = dtP.GetType.ToString Then
-                                CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), VelviVel.Controls.DateTimePicker).RemoveErrFlag()
+                                CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), HisabSys.Controls.DateTimePicker).RemoveErrFlag()
                             ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4).GetType.ToString = cbo.GetType.ToString Then
                                 With CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), CboBox)
                                     .RemoveErrFlag()
@@ -825,7 +825,7 @@ Namespace VelviVel.AEM
             Dim txtHint As New TxtBoxHint
             Dim txtNum As New TxtBoxNum
             Dim txtMask As New TxtBoxMask
-            Dim dtP As New VelviVel.Controls.DateTimePicker
+            Dim dtP As New HisabSys.Controls.DateTimePicker
             Dim cboStr As New TxtBoxDt
 
             ' The same four-level limit applies here. CboBox and Cbo are not handled in this walk.
@@ -839,7 +839,7 @@ Namespace VelviVel.AEM
                 ElseIf pForm.Controls(p1).GetType.ToString = txtMask.GetType.ToString Then
                     CType(pForm.Controls(p1), TxtBoxMask).ResetErrFlag()
                 ElseIf pForm.Controls(p1).GetType.ToString = dtP.GetType.ToString Then
-                    CType(pForm.Controls(p1), VelviVel.Controls.DateTimePicker).ResetErrFlag()
+                    CType(pForm.Controls(p1), HisabSys.Controls.DateTimePicker).ResetErrFlag()
                 ElseIf pForm.Controls(p1).GetType.ToString = cboStr.GetType.ToString Then
                     CType(pForm.Controls(p1), TxtBoxDt).ResetErrFlag()
                 End If
@@ -854,7 +854,7 @@ Namespace VelviVel.AEM
                     ElseIf pForm.Controls(p1).Controls(p2).GetType.ToString = txtMask.GetType.ToString Then
                         CType(pForm.Controls(p1).Controls(p2), TxtBoxMask).ResetErrFlag()
                     ElseIf pForm.Controls(p1).Controls(p2).GetType.ToString = dtP.GetType.ToString Then
-                        CType(pForm.Controls(p1).Controls(p2), VelviVel.Controls.DateTimePicker).ResetErrFlag()
+                        CType(pForm.Controls(p1).Controls(p2), HisabSys.Controls.DateTimePicker).ResetErrFlag()
                     ElseIf pForm.Controls(p1).Controls(p2).GetType.ToString = cboStr.GetType.ToString Then
                         CType(pForm.Controls(p1).Controls(p2), TxtBoxDt).ResetErrFlag()
                     End If
@@ -869,7 +869,7 @@ Namespace VelviVel.AEM
                         ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).GetType.ToString = txtMask.GetType.ToString Then
                             CType(pForm.Controls(p1).Controls(p2).Controls(p3), TxtBoxMask).ResetErrFlag()
                         ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).GetType.ToString = dtP.GetType.ToString Then
-                            CType(pForm.Controls(p1).Controls(p2).Controls(p3), VelviVel.Controls.DateTimePicker).ResetErrFlag()
+                            CType(pForm.Controls(p1).Controls(p2).Controls(p3), HisabSys.Controls.DateTimePicker).ResetErrFlag()
                         ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).GetType.ToString = cboStr.GetType.ToString Then
                             CType(pForm.Controls(p1).Controls(p2).Controls(p3), TxtBoxDt).ResetErrFlag()
                         End If
@@ -884,7 +884,7 @@ Namespace VelviVel.AEM
                             ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4).GetType.ToString = txtMask.GetType.ToString Then
                                 CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), TxtBoxMask).ResetErrFlag()
                             ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4).GetType.ToString = dtP.GetType.ToString Then
-                                CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), VelviVel.Controls.DateTimePicker).ResetErrFlag()
+                                CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), HisabSys.Controls.DateTimePicker).ResetErrFlag()
                             ElseIf pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4).GetType.ToString = cboStr.GetType.ToString Then
                                 CType(pForm.Controls(p1).Controls(p2).Controls(p3).Controls(p4), TxtBoxDt).ResetErrFlag()
                             End If
@@ -998,7 +998,7 @@ Namespace VelviVel.AEM
                         ' therefore written only on a visible screen, and hidden branches are not
                         ' walked at all.
                         If c.Visible = False Then Continue For
-                        If c.GetType Is GetType(TxtBox) Or c.GetType Is GetType(TxtBoxHint) Or c.GetType Is GetType(TxtBoxMask) Or c.GetType Is GetType(TxtBoxNum) Or c.GetType Is GetType(VelviVel.Controls.DateTimePicker) Or c.GetType Is GetType(MonthYrPicker) Or c.GetType Is GetType(TxtBoxDt) Or c.GetType Is GetType(CboBox) Or c.GetType Is GetType(Cbo) Or c.GetType Is GetType(ChkBox) Then
+                        If c.GetType Is GetType(TxtBox) Or c.GetType Is GetType(TxtBoxHint) Or c.GetType Is GetType(TxtBoxMask) Or c.GetType Is GetType(TxtBoxNum) Or c.GetType Is GetType(HisabSys.Controls.DateTimePicker) Or c.GetType Is GetType(MonthYrPicker) Or c.GetType Is GetType(TxtBoxDt) Or c.GetType Is GetType(CboBox) Or c.GetType Is GetType(Cbo) Or c.GetType Is GetType(ChkBox) Then
                             SetDefaultValuesOnAdd(c)
                         Else
                             RecursiveChild_DefaultValuesOnAdd(c)
@@ -1013,7 +1013,7 @@ Namespace VelviVel.AEM
                     'do nothing
                 Else
                     If c.Visible = False Then Continue For
-                    If c.GetType Is GetType(TxtBox) Or c.GetType Is GetType(TxtBoxHint) Or c.GetType Is GetType(TxtBoxMask) Or c.GetType Is GetType(TxtBoxNum) Or c.GetType Is GetType(VelviVel.Controls.DateTimePicker) Or c.GetType Is GetType(MonthYrPicker) Or c.GetType Is GetType(TxtBoxDt) Or c.GetType Is GetType(CboBox) Or c.GetType Is GetType(Cbo) Or c.GetType Is GetType(ChkBox) Then
+                    If c.GetType Is GetType(TxtBox) Or c.GetType Is GetType(TxtBoxHint) Or c.GetType Is GetType(TxtBoxMask) Or c.GetType Is GetType(TxtBoxNum) Or c.GetType Is GetType(HisabSys.Controls.DateTimePicker) Or c.GetType Is GetType(MonthYrPicker) Or c.GetType Is GetType(TxtBoxDt) Or c.GetType Is GetType(CboBox) Or c.GetType Is GetType(Cbo) Or c.GetType Is GetType(ChkBox) Then
                         SetDefaultValuesOnAdd(c)
                     Else
                         RecursiveChild_DefaultValuesOnAdd(c)
@@ -1033,8 +1033,8 @@ Namespace VelviVel.AEM
                 If ppp(0).AEM.Support = eAEMSupport.Support Or ppp(0).AEM.Support = eAEMSupport.AddOnlySupport Then
                     If ppp(0).GetType Is GetType(TxtBox) Or ppp(0).GetType Is GetType(TxtBoxHint) Or ppp(0).GetType Is GetType(TxtBoxMask) Or ppp(0).GetType Is GetType(TxtBoxNum) Then
                         ppp(0).Text = ppp(0).DefaultValue
-                    ElseIf ppp(0).GetType Is GetType(VelviVel.Controls.DateTimePicker) Then
-                        With CType(ppp(0), VelviVel.Controls.DateTimePicker)
+                    ElseIf ppp(0).GetType Is GetType(HisabSys.Controls.DateTimePicker) Then
+                        With CType(ppp(0), HisabSys.Controls.DateTimePicker)
                             Select Case .DefaultValueBy
                                 Case eDefaDateValueBy.Default
                                     .Value = Default_dt
@@ -1336,7 +1336,7 @@ Namespace VelviVel.AEM
                     ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.cboBox) Then
                         ppp(0).SelectedIndex = ppp(0).oldValue
                         CType(ppp(0), CboBox).RestoreOldValue()
-                    ElseIf ppp(0).GetType Is GetType(VelviVel.Controls.DateTimePicker) Then
+                    ElseIf ppp(0).GetType Is GetType(HisabSys.Controls.DateTimePicker) Then
                         ppp(0).Value = ppp(0).oldValue
                     ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.chkBox) Then
                         ' Check boxes and switches are also written to the data source through

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 ''' <summary>
 ''' Describes the table used for lookups. The converter shows it in the property grid as an
 ''' expandable summary. The string members start as "".

@@ -4,9 +4,9 @@ Option Infer Off
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Threading
-Imports VelviVel.Controls
+Imports HisabSys.Controls
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 <Designer(GetType(CboDesigner)), ToolboxBitmapAttribute(GetType(ComboBox)), _
      ToolboxItem(True), ToolboxItemFilter("System.Windows.Forms"), _
      DescriptionAttribute("The ComboBox control used by Soldalix Systems Pvt.")> Public Class Cbo
@@ -1308,7 +1308,7 @@ Namespace VelviVel.Controls
     End Sub
     Private Sub RemoveErrTextmsg()
         erpRequired.SetError(Me, "")
-        VelviVel.SystemData.SoldalixStatusBar.SetMsgText("", False)
+        HisabSys.SystemData.HisabStatusBar.SetMsgText("", False)
     End Sub
 
     ''' <summary>
@@ -1325,7 +1325,7 @@ Namespace VelviVel.Controls
                     End If
                     If Me.EntryValidity.ShowErrorIcon Then
                         erpRequired.SetError(Me, C_FLDVALREQUIRED)
-                        VelviVel.SystemData.SoldalixStatusBar.SetMsgText(C_FLDVALREQUIRED, False)
+                        HisabSys.SystemData.HisabStatusBar.SetMsgText(C_FLDVALREQUIRED, False)
                     End If
                     ' Highlights the whole text so the user can overwrite it at once.
                     Me.SelectionLength = Me.Text.Length

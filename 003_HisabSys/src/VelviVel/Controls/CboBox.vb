@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.ComponentModel.Design
 Imports System.Threading
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
     ''' <summary>
     ''' A controlled and customized ComboBox
     ''' </summary>
@@ -196,12 +196,12 @@ Namespace VelviVel.Controls
             ' Any text change clears the required error and status message left by a failed
             ' validation.
             erpRequired.SetError(Me, "")
-            SystemData.SoldalixStatusBar.SetMsgText("", False)
+            SystemData.HisabStatusBar.SetMsgText("", False)
         End Sub
 
         Private Sub CboBox_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Validated
             erpRequired.SetError(Me, "")
-            SystemData.SoldalixStatusBar.SetMsgText("", False)
+            SystemData.HisabStatusBar.SetMsgText("", False)
         End Sub
 
         Private DefaultValue_v As Integer = 0
@@ -583,7 +583,7 @@ Namespace VelviVel.Controls
                 End With
             Else
                 ' With no StatusLabel, the application status bar shows the description.
-                SystemData.SoldalixStatusBar.SetMsgText(S, False)
+                SystemData.HisabStatusBar.SetMsgText(S, False)
             End If
         End Sub
 
@@ -1559,7 +1559,7 @@ Namespace VelviVel.Controls
                         If AutoDropDown Then If Not DroppedDown Then DroppedDown = True
                         If EntryValidity.ShowErrorIcon Then
                             erpRequired.SetError(Me, C_FLDVALREQUIRED)
-                            SystemData.SoldalixStatusBar.SetMsgText(C_FLDVALREQUIRED, False)
+                            SystemData.HisabStatusBar.SetMsgText(C_FLDVALREQUIRED, False)
                         End If
                         ' Selecting all the text, which is usually the hint, lets the next
                         ' keystroke replace it. Cancelling keeps focus in the box.

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
-Imports VelviVel.oLIB.Com
+Imports HisabSys.oLIB.Com
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 <Drawing.ToolboxBitmap(GetType(System.Windows.Forms.CheckBox)), ToolboxItem(True), ToolboxItemFilter("System.Windows.Forms"), Description("The CheckBox control used by Soldalix Systems Pvt.")> _
 Public Class ChkBox : Inherits System.Windows.Forms.CheckBox
     Public Sub New()
@@ -178,7 +178,7 @@ Public Class ChkBox : Inherits System.Windows.Forms.CheckBox
     Private Sub OnSkinApply()
             If Me.SkinApply Then
                 If Not Me.Parent Is Nothing Then
-                    If VelviVel.oLIB.Controls.IsSoldalixForm(Me.Parent) Then
+                    If HisabSys.oLIB.Controls.IsHisabForm(Me.Parent) Then
                         If CType(Me.Parent, oFormBase).ThemeApply = eThemeApply.Theme Then Me.BackColor = Drawing.Color.Transparent
                     Else
                         If Me.Parent.BackColor = Drawing.Color.Transparent Then Me.BackColor = Drawing.Color.Transparent

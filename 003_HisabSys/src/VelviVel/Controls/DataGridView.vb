@@ -1,13 +1,13 @@
-Imports VelviVel.SystemBase
-Imports VelviVel.DataMaster
-Imports VelviVel.SystemData
-Imports oLIB = VelviVel.Library
-Imports MyWord = VelviVel.ZENVAREXWord
-Imports MyExcel = VelviVel.ZENVAREX.ToExcel
+Imports HisabSys.SystemBase
+Imports HisabSys.DataMaster
+Imports HisabSys.SystemData
+Imports oLIB = HisabSys.Library
+Imports MyWord = HisabSys.ZENVAREXWord
+Imports MyExcel = HisabSys.ZENVAREX.ToExcel
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Reflection
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
     ''' <summary>
     ''' Grid whose headers, border, selection and column layout are driven by the companion objects
     ''' ColHeades, RowHeades, Border, Highlighter, ColDisplay and SummaryManager. Many base
@@ -3247,7 +3247,7 @@ Namespace VelviVel.Controls
             If Me.ShowRecPosition IsNot Nothing Then
                 Me.ShowRecPosition.Text = cRowPosition
             Else
-                If Me.ReadOnly Then SoldalixStatusBar.SetMsgText(cRowPosition, False)
+                If Me.ReadOnly Then HisabStatusBar.SetMsgText(cRowPosition, False)
             End If
         End Sub
         'This property should be used for a handle to setting row-order in other containers
@@ -3262,7 +3262,7 @@ Namespace VelviVel.Controls
         ''' </summary>
         Private Sub DataGridView_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
             If Me.ShowRecPosition Is Nothing Then
-                If Me.ReadOnly Then SoldalixStatusBar.SetMsgText(False)
+                If Me.ReadOnly Then HisabStatusBar.SetMsgText(False)
             End If
         End Sub
         ''' <summary>

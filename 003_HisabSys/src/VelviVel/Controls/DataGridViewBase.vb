@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 ''' <summary>
 ''' A DataGridView that handles Enter as MoveByENTER says and paints its own background and border.
 ''' Border and Highlighter settings are copied into the base grid through change events hooked up in

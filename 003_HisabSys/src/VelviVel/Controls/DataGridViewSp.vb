@@ -5,11 +5,11 @@ Imports System.Design
 Imports System.ComponentModel
 Imports System.Text.RegularExpressions
 Imports System.Data.OleDb
-Imports VelviVel
+Imports HisabSys
 Imports System.Drawing.Design
 Imports System.ComponentModel.Design
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
     <DefaultProperty("Data"), _
      ToolboxBitmap(GetType(System.Windows.Forms.DataGridView)), _
      ToolboxItem(True), _

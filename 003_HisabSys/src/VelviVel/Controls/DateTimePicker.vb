@@ -2,9 +2,9 @@ Option Explicit On
 
 Imports System.ComponentModel
 Imports System.Windows.Forms
-Imports VelviVel
+Imports HisabSys
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
     <System.ComponentModel.Designer(GetType(DatePickerDesigner))> _
     <System.Drawing.ToolboxBitmap(GetType(System.Windows.Forms.DateTimePicker))> _
     <System.ComponentModel.ToolboxItem(True)> _
@@ -923,7 +923,7 @@ Namespace VelviVel.Controls
                         e.Cancel = True
                         If EntryValidity.ShowErrorIcon Then
                             erpRequired.SetError(Me, "Field value is required!")
-                            SystemData.SoldalixStatusBar.SetMsgText("Field value is required!", False)
+                            SystemData.HisabStatusBar.SetMsgText("Field value is required!", False)
                         End If
                     End If
                 Else
@@ -951,7 +951,7 @@ Namespace VelviVel.Controls
                                         Else
                                             MessageBox.Show(msg)
                                         End If
-                                        SystemData.SoldalixStatusBar.SetMsgText(msg, False)
+                                        SystemData.HisabStatusBar.SetMsgText(msg, False)
                                     End If
                                 End If
                             Case eRangeChkTyp.BelowMaxValue
@@ -966,7 +966,7 @@ Namespace VelviVel.Controls
                                         Else
                                             MessageBox.Show(msg)
                                         End If
-                                        SystemData.SoldalixStatusBar.SetMsgText(msg, False)
+                                        SystemData.HisabStatusBar.SetMsgText(msg, False)
                                     End If
                                 End If
                             Case eRangeChkTyp.AboveMinValue
@@ -981,7 +981,7 @@ Namespace VelviVel.Controls
                                         Else
                                             MessageBox.Show(msg)
                                         End If
-                                        SystemData.SoldalixStatusBar.SetMsgText(msg, False)
+                                        SystemData.HisabStatusBar.SetMsgText(msg, False)
                                     End If
                                 End If
 
@@ -998,7 +998,7 @@ Namespace VelviVel.Controls
                                         Else
                                             MessageBox.Show(msg)
                                         End If
-                                        SystemData.SoldalixStatusBar.SetMsgText(msg, False)
+                                        SystemData.HisabStatusBar.SetMsgText(msg, False)
                                     End If
                                 End If
 
@@ -1020,7 +1020,7 @@ Namespace VelviVel.Controls
                                             Else
                                                 MessageBox.Show(msg)
                                             End If
-                                            SystemData.SoldalixStatusBar.SetMsgText(msg, False)
+                                            SystemData.HisabStatusBar.SetMsgText(msg, False)
                                         End If
                                     End If
                                 End If
@@ -1233,12 +1233,12 @@ Namespace VelviVel.Controls
         Private Sub DateTimePicker_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
 
             erpRequired.SetError(Me, "")
-            SystemData.SoldalixStatusBar.SetMsgText("", False)
+            SystemData.HisabStatusBar.SetMsgText("", False)
         End Sub
 
         Private Sub DateTimePicker_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Validated
             erpRequired.SetError(Me, "")
-            SystemData.SoldalixStatusBar.SetMsgText("", False)
+            SystemData.HisabStatusBar.SetMsgText("", False)
 
         End Sub
         ''' <summary>

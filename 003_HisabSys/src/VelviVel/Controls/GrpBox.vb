@@ -3,7 +3,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms
 Imports System.Windows.Forms.VisualStyles
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 
     ''' <summary>
     ''' Group box with two painting paths. When an icon is set, visual styles are on and the size is

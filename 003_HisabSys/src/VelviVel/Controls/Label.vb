@@ -1,14 +1,14 @@
 Imports System.ComponentModel
 Imports System.ComponentModel.Design
 Imports System.Drawing.Drawing2D
-Imports VelviVel.oLIB 'for string function
+Imports HisabSys.oLIB 'for string function
 Imports System.Design
 Imports System.Drawing.Design
 
-Imports VelviVel.ZENVAREX  'for FloatingForm
+Imports HisabSys.ZENVAREX  'for FloatingForm
 Imports System.Runtime.InteropServices
-Imports VelviVel.TheColo
-Namespace VelviVel.Controls
+Imports HisabSys.TheColo
+Namespace HisabSys.Controls
 <ToolboxBitmap(GetType(System.Windows.Forms.Label)), _
     ToolboxItem(True), _
     ToolboxItemFilter("System.Windows.Forms"), _
@@ -1304,7 +1304,7 @@ DesignerSerializationVisibilityAttribute(System.ComponentModel. _
         MyBase.OnMouseLeave(e)
         hover = False
         ' Clears the status-bar message when the mouse leaves.
-        SystemData.SoldalixStatusBar.SetMsgText("", False)
+        SystemData.HisabStatusBar.SetMsgText("", False)
 
         bUnderMouse = False
         If MouseAnimated_v Then
@@ -1326,7 +1326,7 @@ DesignerSerializationVisibilityAttribute(System.ComponentModel. _
                 Msg_v = StatusBarText.StatusBarText
             End If
 
-            SystemData.SoldalixStatusBar.SetMsgText(Msg_v, False)
+            SystemData.HisabStatusBar.SetMsgText(Msg_v, False)
         End If
 
 

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 <ToolboxBitmap(GetType(Label))> <ToolboxItem(True)> <ToolboxItemFilter("System.Windows.Forms")>
 <System.ComponentModel.Description("The Label control used by Soldalix Systems Pvt.")>
 Public Class LabelSp
@@ -418,7 +418,7 @@ Public Class LabelSp
         MyBase.OnMouseLeave(e)
         hover = False
         ' Leaving clears the status-bar message posted during mouse moves.
-        SystemData.SoldalixStatusBar.SetMsgText("", False)
+        SystemData.HisabStatusBar.SetMsgText("", False)
         bUnderMouse = False
         If MouseAnimated_v = True Then Invalidate()
     End Sub
@@ -430,7 +430,7 @@ Public Class LabelSp
         If Not IsEmpty(StatusBarText) Then
             Dim cTxt As String = ""
             cTxt = StatusBarText
-            SystemData.SoldalixStatusBar.SetMsgText(cTxt, False)
+            SystemData.HisabStatusBar.SetMsgText(cTxt, False)
         End If
         bUnderMouse = True
         If MouseAnimated_v = True Then Invalidate()

@@ -2,9 +2,9 @@ Imports System.ComponentModel
 Imports System.ComponentModel.Design
 Imports System.Drawing.Design
 Imports System.Windows.Forms.Design
-Imports VelviVel.ZENVAREX
+Imports HisabSys.ZENVAREX
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 
     ''' <summary>
     ''' DateTimePicker limited to month and year. The constructor forces a custom format with the

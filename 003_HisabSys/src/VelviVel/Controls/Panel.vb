@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 ''' <summary>
 ''' Panel that paints everything itself in one pass: a solid or gradient fill, an optional image, a
 ''' custom border and an opacity overlay. It can also draw overlapping sibling controls as its own

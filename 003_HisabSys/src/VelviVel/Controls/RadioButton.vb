@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 ''' <summary>
 ''' RadioButton whose own Enabled flag changes colours and blocks checking and tabbing, while the
 ''' base control stays enabled.

@@ -6,10 +6,10 @@ Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
 Imports System.Windows.Forms
-Imports VelviVel.ModuleSystem
+Imports HisabSys.ModuleSystem
 Imports System.Drawing.Imaging
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 
     ''' <summary>
     ''' Toggle switch painted entirely by the control. Checked holds the state, ReadOnly blocks

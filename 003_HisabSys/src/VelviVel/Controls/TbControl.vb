@@ -7,7 +7,7 @@ Imports System.ComponentModel
 Imports System.Runtime.InteropServices
 Imports System.Reflection
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 <ToolboxBitmap(GetType(TabControl))> _
 <ToolboxItem(True)> _
 <ToolboxItemFilter("System.Windows.Forms")> _
@@ -501,7 +501,7 @@ Public Class TbControl
 
         ' Unselected tabs get the fill color passed through TheColo.DimTheColor with
         ' TabColorDimmer. The selected tab ignores both values and uses TabSelectdBackColor.
-        Dim br As Brush = New SolidBrush(VelviVel.Controls.TheColo.DimTheColor(fillColor, TabColorDimmer))
+        Dim br As Brush = New SolidBrush(HisabSys.Controls.TheColo.DimTheColor(fillColor, TabColorDimmer))
         If selected Then
             br = New SolidBrush(TabSelectdBackColor)
         End If
@@ -868,7 +868,7 @@ Public Class TbControl
 
             Dim bBack As Bitmap = New Bitmap(Me.Parent.Width, Me.Parent.Height)
 
-            VelviVel.ZENVAREX.Win32.CaptureWindow(Me.Parent, bBack)
+            HisabSys.ZENVAREX.Win32.CaptureWindow(Me.Parent, bBack)
 
             Dim g As Graphics = graphics
             g.SmoothingMode = SmoothingMode.HighQuality

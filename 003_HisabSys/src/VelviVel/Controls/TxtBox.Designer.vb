@@ -1,4 +1,4 @@
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 Partial Class TxtBox
     Inherits System.Windows.Forms.TextBox
 

@@ -1,13 +1,13 @@
 Imports Microsoft.VisualBasic.ControlChars
 Imports System.ComponentModel
-Imports VelviVel
-Imports VelviVel.SystemData
+Imports HisabSys
+Imports HisabSys.SystemData
 Imports System.Drawing.Design
 Imports System.Drawing
 Imports System.Windows.Forms.Design
 Imports System.Drawing.Drawing2D
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 <ToolboxBitmap(GetType(TextBox)), ToolboxItem(True), ToolboxItemFilter("System.Windows.Forms"), _
     Description("The TextBox control used by Soldalix Systems Pvt.")> _
 Public Class TxtBox
@@ -212,21 +212,21 @@ Public Class TxtBox
         End If
 
         ' Handle Main Form Status Bar Label ForeColor
-        If SoldalixStatusBar.LabelSoldalixStatus IsNot Nothing Then
-            SoldalixStatusBar.LabelSoldalixStatus.ForeColor = Color.Black
+        If HisabStatusBar.LabelHisabStatus IsNot Nothing Then
+            HisabStatusBar.LabelHisabStatus.ForeColor = Color.Black
         End If
 
         If StatusBarText IsNot Nothing Then
             ' Display in Main Form Status Bar Label
-            If SoldalixStatusBar.LabelSoldalixStatus IsNot Nothing Then
+            If HisabStatusBar.LabelHisabStatus IsNot Nothing Then
                 Dim prevMsg As String = ""
                 If StatusBarText.StatusBarText IsNot Nothing Then
                     If Not ModuleSystem.IsEmpty(StatusBarText.StatusBarText.ToString) Then
-                        SoldalixStatusBar.LabelSoldalixStatus.Tag = prevMsg
+                        HisabStatusBar.LabelHisabStatus.Tag = prevMsg
                         prevMsg = StatusBarText.StatusBarText.ToString
                     End If
                 End If
-                SoldalixStatusBar.SetMsgText(prevMsg, False)
+                HisabStatusBar.SetMsgText(prevMsg, False)
             End If
         End If
 
@@ -244,7 +244,7 @@ Public Class TxtBox
 
         ' The floating tip is used only when there is no status label at all and ShowTipByFocus is
         ' on. It is added to the parent once and later only shown or hidden.
-        If SoldalixStatusBar.LabelSoldalixStatus Is Nothing And StatusBarText.LocalStatusBar Is Nothing Then
+        If HisabStatusBar.LabelHisabStatus Is Nothing And StatusBarText.LocalStatusBar Is Nothing Then
             If ModuleSystem.IsEmpty(StatusBarText.StatusBarText) = False And StatusBarText.ShowTipByFocus = True Then
                 If Me.Parent IsNot Nothing Then
                     If Not Me.Parent.Controls.Contains(tipLabel) Then
@@ -283,9 +283,9 @@ Public Class TxtBox
         MyBase.OnLostFocus(e)
 
         ' Remove displayed text from Main Form's Status Bar Label
-        If SoldalixStatusBar.LabelSoldalixStatus IsNot Nothing Then
-            SoldalixStatusBar.LabelSoldalixStatus.Tag = Nothing
-            SoldalixStatusBar.SetMsgText("", False)
+        If HisabStatusBar.LabelHisabStatus IsNot Nothing Then
+            HisabStatusBar.LabelHisabStatus.Tag = Nothing
+            HisabStatusBar.SetMsgText("", False)
         End If
 
         ' Remove displayed text from local Form's Status Bar Label
@@ -304,14 +304,14 @@ Public Class TxtBox
     Protected Overrides Sub OnMouseLeave(ByVal e As System.EventArgs)
         MyBase.OnMouseLeave(e)
 
-        If SoldalixStatusBar.LabelSoldalixStatus IsNot Nothing Then
-            If SoldalixStatusBar.LabelSoldalixStatus.Tag IsNot Nothing Then
-                SoldalixStatusBar.LabelSoldalixStatus.ForeColor = StatusBarText.TextColorOnFocus
-                With SoldalixStatusBar.LabelSoldalixStatus
-                    SoldalixStatusBar.SetMsgText(.Tag)
+        If HisabStatusBar.LabelHisabStatus IsNot Nothing Then
+            If HisabStatusBar.LabelHisabStatus.Tag IsNot Nothing Then
+                HisabStatusBar.LabelHisabStatus.ForeColor = StatusBarText.TextColorOnFocus
+                With HisabStatusBar.LabelHisabStatus
+                    HisabStatusBar.SetMsgText(.Tag)
                 End With
             Else
-                SoldalixStatusBar.SetMsgText("", False)
+                HisabStatusBar.SetMsgText("", False)
             End If
         End If
 
@@ -338,29 +338,29 @@ Public Class TxtBox
         End If
 
         ' Display in Main Form Status Bar Label
-        If SoldalixStatusBar.LabelSoldalixStatus IsNot Nothing Then
+        If HisabStatusBar.LabelHisabStatus IsNot Nothing Then
 
         End If
 
         If StatusBarText IsNot Nothing Then
             ' Display in Main Form Status Bar Label
-            If SoldalixStatusBar.LabelSoldalixStatus IsNot Nothing Then
+            If HisabStatusBar.LabelHisabStatus IsNot Nothing Then
                 Dim prevMsg As String = ""
                 If StatusBarText.StatusBarText IsNot Nothing Then
 
                     ' The hint uses the focus colour when this box has focus and the hover colour
                     ' when it is only under the pointer.
                     If Me.Focused = True Then
-                        SoldalixStatusBar.LabelSoldalixStatus.ForeColor = Color.Black
+                        HisabStatusBar.LabelHisabStatus.ForeColor = Color.Black
                     Else
-                        SoldalixStatusBar.LabelSoldalixStatus.ForeColor = StatusBarText.TextColorOnMouse
+                        HisabStatusBar.LabelHisabStatus.ForeColor = StatusBarText.TextColorOnMouse
                     End If
 
                     If Not ModuleSystem.IsEmpty(StatusBarText.StatusBarText.ToString) Then
                         prevMsg = StatusBarText.StatusBarText.ToString
                     End If
                 End If
-                SoldalixStatusBar.SetMsgText(prevMsg, False)
+                HisabStatusBar.SetMsgText(prevMsg, False)
             End If
         End If
 
@@ -601,7 +601,7 @@ Public Class TxtBox
         MyBase.OnValidated(e)
         ' Remove Required Error if no error found
         erpRequired.SetError(Me, "")
-        SoldalixStatusBar.SetMsgText("", False)
+        HisabStatusBar.SetMsgText("", False)
     End Sub
 
     Friend Sub RemoveErrFlag()
@@ -644,7 +644,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.BelowMaxValue
@@ -658,7 +658,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         ' AboveMinValue and AboveMaxValue reject values below the chosen bound.
@@ -673,7 +673,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.AboveMaxValue
@@ -687,7 +687,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.BetweenMinMax
@@ -706,7 +706,7 @@ Public Class TxtBox
                                         Else
                                             MessageBox.Show(ErrStr)
                                         End If
-                                        SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                        HisabStatusBar.SetMsgText(ErrStr, False)
                                     End If
                                 End If
                             End If
@@ -728,7 +728,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.BelowMaxValue
@@ -742,7 +742,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.AboveMinValue
@@ -756,7 +756,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.AboveMaxValue
@@ -770,7 +770,7 @@ Public Class TxtBox
                                     Else
                                         MessageBox.Show(ErrStr)
                                     End If
-                                    SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                    HisabStatusBar.SetMsgText(ErrStr, False)
                                 End If
                             End If
                         Case eRangeChkTyp.BetweenMinMax
@@ -787,7 +787,7 @@ Public Class TxtBox
                                         Else
                                             MessageBox.Show(ErrStr)
                                         End If
-                                        SoldalixStatusBar.SetMsgText(ErrStr, False)
+                                        HisabStatusBar.SetMsgText(ErrStr, False)
                                     End If
                                 End If
                             End If
@@ -806,7 +806,7 @@ Public Class TxtBox
                             Else
                                 MessageBox.Show(ErrStr)
                             End If
-                            SoldalixStatusBar.SetMsgText(ErrStr, False)
+                            HisabStatusBar.SetMsgText(ErrStr, False)
                         End If
                     End If
 
@@ -817,11 +817,11 @@ Public Class TxtBox
                             If EntryRange.ShowErrorIcon Then
                                 erpRequired.SetError(Me, ErrStr)
                             Else
-                                SoldalixStatusBar.SetMsgText("Valid maximum value: " & EntryRange.IntMax.ToString, False)
+                                HisabStatusBar.SetMsgText("Valid maximum value: " & EntryRange.IntMax.ToString, False)
                                 MessageBox.Show(ErrStr)
                             End If
                             Me.SelectionLength = Text.Length
-                            SoldalixStatusBar.SetMsgText(ErrStr, False)
+                            HisabStatusBar.SetMsgText(ErrStr, False)
                         End If
                     End If
             End Select
@@ -846,7 +846,7 @@ Public Class TxtBox
                         Else
                             MessageBox.Show(ErrStr)
                         End If
-                        SoldalixStatusBar.SetMsgText(ErrStr, False)
+                        HisabStatusBar.SetMsgText(ErrStr, False)
                     End If
                 End If
 
@@ -862,7 +862,7 @@ Public Class TxtBox
                         Else
                             MessageBox.Show(ErrStr)
                         End If
-                        SoldalixStatusBar.SetMsgText(ErrStr, False)
+                        HisabStatusBar.SetMsgText(ErrStr, False)
                     End If
                 End If
 
@@ -876,7 +876,7 @@ Public Class TxtBox
                         Else
                             MessageBox.Show(ErrStr)
                         End If
-                        SoldalixStatusBar.SetMsgText(ErrStr, False)
+                        HisabStatusBar.SetMsgText(ErrStr, False)
                     End If
                 End If
         End Select
@@ -898,7 +898,7 @@ Public Class TxtBox
                     If EntryValidity.ShowErrorIcon Then
                         erpError.SetError(Me, "")
                         erpRequired.SetError(Me, "Field value is required!")
-                        SoldalixStatusBar.SetMsgText("Field value is required!", False)
+                        HisabStatusBar.SetMsgText("Field value is required!", False)
                     End If
                 Else
                     Select Case EntryValidity.ValidityTyp
@@ -918,7 +918,7 @@ Public Class TxtBox
                                         If EntryValidity.ShowErrorIcon Then
                                             erpError.SetError(Me, "")
                                             erpRequired.SetError(Me, "Valid date is required!")
-                                            SoldalixStatusBar.SetMsgText("Valid date is required!", False)
+                                            HisabStatusBar.SetMsgText("Valid date is required!", False)
                                         End If
                                         Exit For
                                     End If
@@ -1061,7 +1061,7 @@ Public Class TxtBox
                 ' The hotkey is refused whenever any range check is configured, even if the value
                 ' is in range. OnPaint hides the save icon on the same condition.
                 If EntryRange.CheckTyp <> eRangeChkTyp.NoCheck Then
-                    SoldalixStatusBar.SetMsgText("Save key denied [Entry range applied]", False)
+                    HisabStatusBar.SetMsgText("Save key denied [Entry range applied]", False)
                     Exit Sub
                 End If
                 ' Without an AemRef nothing happens and no message is shown.
@@ -1076,7 +1076,7 @@ Public Class TxtBox
                                         AEM.AemRef.PerformEditedSave()
                                     End If
                                 Else
-                                    SoldalixStatusBar.SetMsgText("Save key denied [Value Required]", False)
+                                    HisabStatusBar.SetMsgText("Save key denied [Value Required]", False)
                                 End If
                             Else
                                 If addmode = True Then
@@ -1090,7 +1090,7 @@ Public Class TxtBox
                                 If IsEmpty = False Then
                                     AEM.AemRef.PerformAddedSave()
                                 Else
-                                    SoldalixStatusBar.SetMsgText("Save key denied [Value Required]", False)
+                                    HisabStatusBar.SetMsgText("Save key denied [Value Required]", False)
                                 End If
                             Else
                                 AEM.AemRef.PerformAddedSave()
@@ -1100,7 +1100,7 @@ Public Class TxtBox
                                 If IsEmpty = False Then
                                     AEM.AemRef.PerformEditedSave()
                                 Else
-                                    SoldalixStatusBar.SetMsgText("Save key denied [Value Required]", False)
+                                    HisabStatusBar.SetMsgText("Save key denied [Value Required]", False)
                                 End If
                             Else
                                 AEM.AemRef.PerformEditedSave()
@@ -1240,7 +1240,7 @@ Public Class TxtBox
         Dim oldP As Point = New Point(Me.Location.X, Me.Location.Y)
 
         ' StatusBar Text show
-        SoldalixStatusBar.SetMsgText("F4 - Show/Hide | Esc - Cancel.", False)
+        HisabStatusBar.SetMsgText("F4 - Show/Hide | Esc - Cancel.", False)
 
         ' Get the calculator's object and copy the text from local cls
         Dim calcForm As New oCalculator
@@ -1295,7 +1295,7 @@ Public Class TxtBox
 
         ' Puts this box's own hint back, replacing the calculator key help shown while the
         ' calculator was open.
-        SoldalixStatusBar.SetMsgText(StatusBarText.StatusBarText, False)
+        HisabStatusBar.SetMsgText(StatusBarText.StatusBarText, False)
     End Sub
 
     Protected Overridable Sub OnAfterCloseCalculator(ByVal e As System.EventArgs)
@@ -1774,11 +1774,11 @@ Public Class TxtBox
         End If
         ' Any earlier required or range message is cleared as soon as the user edits the text.
         erpRequired.SetError(Me, "")
-        SoldalixStatusBar.SetMsgText("", False)
+        HisabStatusBar.SetMsgText("", False)
 
         If EntryValidity.ValidityTyp = eEntryValidity.None Then
             erpError.SetError(Me, "")
-            SoldalixStatusBar.SetMsgText("", False)
+            HisabStatusBar.SetMsgText("", False)
         End If
 
         Dim i As Integer
@@ -1842,12 +1842,12 @@ Public Class TxtBox
                         ' Re-arms the scan for the next user edit once all rewrites from this pass
                         ' are done.
                         firstTime = True
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
 
                     Else
                         ' clear erpError and show details to user
                         erpError.SetError(Me, "")
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
                     End If
                     lastText = Text
                 End If
@@ -1891,13 +1891,13 @@ Public Class TxtBox
                             Me.SelectionStart = Text.Length()
                         Else
                             erpError.SetError(Me, "")
-                            SoldalixStatusBar.SetMsgText("", False)
+                            HisabStatusBar.SetMsgText("", False)
                         End If
                         firstTime = True
                     Else
                         ' clear erpError and show details to user
                         erpError.SetError(Me, "")
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
                     End If
                     lastText = Text
                 End If
@@ -1949,13 +1949,13 @@ Public Class TxtBox
                             Me.SelectionStart = Text.Length()
                         Else
                             erpError.SetError(Me, "")
-                            SoldalixStatusBar.SetMsgText("", False)
+                            HisabStatusBar.SetMsgText("", False)
                         End If
                         firstTime = True
                     Else
                         ' clear erpError and show details to user
                         erpError.SetError(Me, "")
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
                     End If
                     lastText = Text
                 End If
@@ -2003,13 +2003,13 @@ Public Class TxtBox
                             Me.SelectionStart = Text.Length()
                         Else
                             erpError.SetError(Me, "")
-                            SoldalixStatusBar.SetMsgText("", False)
+                            HisabStatusBar.SetMsgText("", False)
                         End If
                         firstTime = True
                     Else
                         ' clear erpError and show details to user
                         erpError.SetError(Me, "")
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
                     End If
                     lastText = Text
                 End If
@@ -2055,13 +2055,13 @@ Public Class TxtBox
                             Me.SelectionStart = Text.Length()
                         Else
                             erpError.SetError(Me, "")
-                            SoldalixStatusBar.SetMsgText("", False)
+                            HisabStatusBar.SetMsgText("", False)
                         End If
                         firstTime = True
                     Else
                         ' clear erpError and show details to user
                         erpError.SetError(Me, "")
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
                     End If
                     lastText = Text
                 End If
@@ -2108,13 +2108,13 @@ Public Class TxtBox
                             Me.SelectionStart = Text.Length()
                         Else
                             erpError.SetError(Me, "")
-                            SoldalixStatusBar.SetMsgText("", False)
+                            HisabStatusBar.SetMsgText("", False)
                         End If
                         firstTime = True
                     Else
                         ' clear erpError and show details to user
                         erpError.SetError(Me, "")
-                        SoldalixStatusBar.SetMsgText("", False)
+                        HisabStatusBar.SetMsgText("", False)
                     End If
                     lastText = Text
                 End If
@@ -2167,17 +2167,17 @@ Public Class TxtBox
             Next
 
             erpError.SetError(Me, "Characters (" & tempVar.Trim.Remove(tempVar.Length - 2, 1) & ") are not allowed!")
-            SoldalixStatusBar.SetMsgText("Characters (" & tempVar.Trim.Remove(tempVar.Length - 2, 1) & ") are not allowed!", False)
+            HisabStatusBar.SetMsgText("Characters (" & tempVar.Trim.Remove(tempVar.Length - 2, 1) & ") are not allowed!", False)
         Else
             erpError.SetError(Me, "Character ('" & pInvalidCharacters(1) & "') is not allowed!")
-            SoldalixStatusBar.SetMsgText("Character ('" & pInvalidCharacters(1) & "') is not allowed!", False)
+            HisabStatusBar.SetMsgText("Character ('" & pInvalidCharacters(1) & "') is not allowed!", False)
         End If
     End Sub
 
     Private Sub mmsRequired()
         erpError.SetError(Me, "")
         erpRequired.SetError(Me, "Field value is Required!")
-        SoldalixStatusBar.SetMsgText("Field value is Required!", False)
+        HisabStatusBar.SetMsgText("Field value is Required!", False)
     End Sub
 
     ''' <summary>

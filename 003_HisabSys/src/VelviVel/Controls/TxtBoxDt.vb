@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.ComponentModel.Design
 Imports System.Windows.Forms.Design
 Imports System.Drawing.Design
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 <Designer(GetType(TxtBoxDtDesigner)), ToolboxBitmap(GetType(DateTimePicker)), ToolboxItem(True), ToolboxItemFilter("System.Windows.Forms"), Description("The DateTimePicker control used by Soldalix Systems Pvt.")> _
 Public Class TxtBoxDt
     Inherits TxtBox

@@ -1,9 +1,9 @@
 Imports System.ComponentModel
 Imports System.Drawing
-Imports VelviVel.Global
+Imports HisabSys.Global
 Imports System.Windows.Forms
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 
     <Designer(GetType(TxtBoxMYrDesigner))>
     <ToolboxBitmap(GetType(MonthCalendar))>

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.ComponentModel.Design
 Imports System.Windows.Forms.Design
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
     ''' <summary>
     ''' Smart-tag list for TxtBoxMYr. Setters go through PropertyDescriptor.SetValue so the designer
     ''' sees and serializes each change.

@@ -2,7 +2,7 @@ Imports System.Windows.Forms.Design
 Imports System.ComponentModel.Design
 
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
     ''' <summary>
     ''' Designer that adds the month-year smart-tag list to the control's standard action lists.
     ''' </summary>

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Imaging
 
-Namespace VelviVel.Controls
+Namespace HisabSys.Controls
 #Region " xButton "
     ''' <summary>
     ''' A button that draws itself completely. With GlassEffect on, the background comes from cached
