@@ -5,9 +5,6 @@ Namespace HisabGST
 Partial Public Class GaldatecGST
     Inherits HisabSys.oFormBase
 
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
-
     Private obs As New BindingSource
     Private obs1 As New BindingSource
     Private obsItemLedger As New BindingSource
@@ -19,8 +16,6 @@ Partial Public Class GaldatecGST
     Private oLookList1 As New oLookList
 
     Private tmpPrevItem As Integer = 0
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
     Private _myCustomerID As Integer = 0
     Private CountDifferentMREP As Integer = 0
     Private StockBeforeEdit As Decimal = 0

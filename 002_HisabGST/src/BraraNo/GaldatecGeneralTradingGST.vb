@@ -16,50 +16,11 @@ Namespace HisabGST
 Partial Public Class GaldatecGeneralTradingGST
     Inherits oFormBase
 
-    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents dtExpDt As HisabSys.Controls.TxtBoxMYr
-    Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txtFree As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents lblBillRate As System.Windows.Forms.Label
-    Friend WithEvents Label30 As System.Windows.Forms.Label
-    Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents lblUnit As HisabSys.Controls.LabelSp
-    Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
-    Friend WithEvents txtCessAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents txtNccdAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txtNccdPercent As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents lblTaxSuff As System.Windows.Forms.Label
-    Friend WithEvents txtTaxSuff As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents txtCessPercent As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label37 As System.Windows.Forms.Label
-    Friend WithEvents txtTotPrate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents btnFillItems As HisabSys.Controls.CButton
-    Friend WithEvents lblBin As HisabSys.Controls.LabelSp
-    Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents TxtNetPurchaseRate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label39 As System.Windows.Forms.Label
-    Friend WithEvents Label40 As System.Windows.Forms.Label
-    Friend WithEvents txtAddlCessAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents Label41 As System.Windows.Forms.Label
-    Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
 
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
     Public Property myJournal_Dt As Date
-    Public Property myCustomerID As Integer
+    Public Property myCustomerID As Integer = 0
 
 
     ''' <summary>

@@ -16,69 +16,18 @@ Namespace HisabGST
 Partial Public Class GaldatecUnsignedDiscount
     Inherits HisabSys.oFormBase
 
-    Private obs As BindingSource
-    Private obs1 As BindingSource
-    Private obsItemLedger As BindingSource
-    Private obsItemTran As BindingSource
-    Private obsTotal As BindingSource
-
-    Private oLookList1 As oLookList
-
-    Private _myHguid As String
-    Private _myJournalID, _myCustomerID As Integer
-    Private IsCashCustomer As Boolean
-
-    Private StockBeforeEdit As Decimal
 
 
-    Private tmpItemID As Integer
-    Private lnTotProfit As Decimal
-    Private lnGrossProfitBeforeEdit As Decimal
-
-    Private lnTotNetAmount As Decimal
-    Private lnTotNetAmountBeforeEdit As Decimal
-
-    Private myTradeDisc As Decimal
-    Private myItemDisc As Decimal
-    Private myED As Decimal
-    Private myBatch As String
-    Private myReferance As String
-
-    Private PurchaseED As Decimal
-
-    Private lnDueLimit, lnAvailableLimit As Decimal
 
 
-    Private lnTempBillRate As Decimal
 
-    Friend WithEvents TxtPrate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtTotProfit As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
-    Friend WithEvents btnAdd As HisabSys.Controls.CButton
-    Friend WithEvents dgvPreviousSales As HisabSys.Controls.DataGridView
-    Friend WithEvents txtTotNet As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents PanelPurchase As System.Windows.Forms.Panel
-    Friend WithEvents txtIdisP As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtMaxPercent As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtLotP As HisabSys.Controls.TxtBox
-    Friend WithEvents txtTdisP As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
-    Friend WithEvents txtRemarks As HisabSys.Controls.TxtBox
-    Friend WithEvents txtMyBatch As HisabSys.Controls.TxtBox
-    Friend WithEvents txtProductName As HisabSys.Controls.TxtBox
-    Friend WithEvents txtTDiscPer As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents dtExpDt As HisabSys.Controls.TxtBoxMYr
-    Friend WithEvents txtQty As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
-    Friend WithEvents txtNccdPercent As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtTaxSuff As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtCessPercent As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
+
+
+
+
+
+
+
 
 
     Private Sub GaldatecUnsignedDiscount_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

@@ -7,26 +7,7 @@ Namespace HisabGST
 Partial Public Class SalesGST
     Inherits HisabSys.oFormBase
 
-    Friend WithEvents txtAdjAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtAdjustment As HisabSys.Controls.TxtBox
-    Friend WithEvents txtVAT As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtLessAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtRoundOffAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtGrossSales As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtDrAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtName As HisabSys.Controls.TxtBox
-    Friend WithEvents btnPrint As HisabSys.Controls.CButton
-    Friend WithEvents txtVouNum As HisabSys.Controls.TxtBox
-    Friend WithEvents txtCess As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txttcs As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddlCess As HisabSys.Controls.TxtBoxNum
 
-    Private obsTotal As BindingSource
-    Dim strhGUID As String
-    Dim lnJournal_hID As Integer
-    Dim lnVoucherNo As Integer
-    Dim lastCreateTime As Date
 
     ''' <summary>
     ''' Opens the detail form for the selected sale after checking rights, the edit period, overdue

@@ -16,15 +16,6 @@ Namespace HisabGST
 Partial Public Class SalesGST
     Inherits HisabSys.oFormBase
 
-    Private obsReportItemLedger As BindingSource
-    Private obsCompany As BindingSource
-    Private nLedgerBal As Decimal
-    Private nPreviousDue As Decimal
-    Private nTodaysPayment As Decimal
-    Private tblCommAgent As DataTable
-    Private lastReceivedDt As Date
-    Private lastReceiveAmt As Decimal
-    Private journalRemarks As String
 
     Private Sub CreatePdfBill()
         ' When the report file is absent, the method returns without any message.

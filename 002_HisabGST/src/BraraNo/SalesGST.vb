@@ -13,10 +13,6 @@ Namespace HisabGST
 Partial Public Class SalesGST
     Inherits oFormBase
 
-    Private obs As BindingSource
-    Private obs1 As BindingSource
-    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
-    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
 
     Private Sub btnPrint_MouseDown(sender As Object, e As MouseEventArgs) Handles btnPrint.MouseDown
         If e.Button = System.Windows.Forms.MouseButtons.Right Then

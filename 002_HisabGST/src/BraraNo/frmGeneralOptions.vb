@@ -11,7 +11,6 @@ Partial Public Class frmGeneralOptions
     Inherits HisabSys.oFormBase
 
     'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
 
     ''' <summary>
     ''' WithEvents lets the form handle this controller's events through Handles clauses. Dropping
@@ -146,37 +145,11 @@ Partial Public Class frmGeneralOptions
     Friend WithEvents ChkUseBarcodeBilling As HisabSys.Controls.ChkBox
     Friend WithEvents ChkPrintIRN As HisabSys.Controls.ChkBox
 
-    ''' <summary>
-    ''' Dim at class level makes this a private field. It is Nothing until assigned, so any use
-    ''' before then fails. It is not WithEvents, so no Handles clause can bind to its events.
-    ''' </summary>
-    Dim obs As BindingSource
 #Region "Variables"
 #End Region
 
 #Region "Routine"
-    ''' <summary>
-    ''' Until assigned, these hold their type defaults. The String fields are Nothing, tmpTxtMaxBill
-    ''' and tmpDosBillModel are 0, and tmpCostCentre is False. A read before assignment sees those
-    ''' values, not what the matching controls show.
-    ''' </summary>
-    Private text1 As String
-    Private text2 As String
-    Private tmpSaleReturnDisc As String
-    Private tmpTxtMaxBill As Integer
-    Private tmpDosBillModel As Integer
-    Private tmpPrinterType As String
-    Private tmpSaleBill As String
-    Private tmpApprovalSlip As String
-    Private tmpCrNote As String
-    Private tmpPurchaseBill As String
-    Private tmpDrNote As String
-    Private tmpCostCentre As Boolean
 
-    ''' <summary>
-    ''' Starts as False until set, so a freshly created form reports no wallpaper.
-    ''' </summary>
-    Private HasWallpaper_v As Boolean
     ''' <summary>
     ''' Holds the default for HisabSys.tWallColor until assigned, so code reading it must allow
     ''' for that unset state.

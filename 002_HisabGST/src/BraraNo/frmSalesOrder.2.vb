@@ -20,8 +20,6 @@ Partial Public Class frmSalesOrder
 #Region "declaration"
 
 
-    Dim strJournalGUID As String
-    Private lastCreateTime As Date
 
 #End Region
     Private Sub oAEM1_OnAddSave(sender As Object, e As CancelEventArgs) Handles oAEM1.OnAddSave

@@ -8,11 +8,7 @@ Namespace HisabGST
 Partial Public Class frmSalesOrder
     Inherits HisabSys.oFormBase
 
-    Private obsPendingCrNote As BindingSource
 
-    Private strhGUID As String
-    Private lnJournal_hID As Integer
-    Private lnVoucherNo As Integer
 
     Private Sub btnOpenDetails_Click(sender As Object, e As EventArgs) Handles btnOpenDetails.Click
         If LocalUsrRole.AddSales = False And LocalUsrRole.EditSales = False Then

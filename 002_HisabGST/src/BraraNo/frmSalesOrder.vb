@@ -10,50 +10,7 @@ Namespace HisabGST
 Partial Public Class frmSalesOrder
     Inherits HisabSys.oFormBase
 
-    Friend WithEvents oAEM1 As HisabSys.AEM.oAddEditModeController
-    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
-    Friend WithEvents btnLedger As HisabSys.Controls.CButton
-    Friend WithEvents txtVAT As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtAddAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtLessAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtRoundOffAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtGrossSales As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtDrAmt As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtName As HisabSys.Controls.TxtBox
-    Friend WithEvents txtLessDescription As HisabSys.Controls.TxtBox
-    Friend WithEvents txtAddress As HisabSys.Controls.TxtBox
-    Friend WithEvents txtAddDescription As HisabSys.Controls.TxtBox
-    Friend WithEvents txtNarration As HisabSys.Controls.TxtBox
-    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
-    Friend WithEvents btnOpenDetails As HisabSys.Controls.xButton
-    Friend WithEvents btnExit As HisabSys.Controls.CButton
-    Friend WithEvents btnDelete As HisabSys.Controls.CButton
-    Friend WithEvents btnEdit As HisabSys.Controls.CButton
-    Friend WithEvents btnAdd As HisabSys.Controls.CButton
-    Friend WithEvents btnPrint As HisabSys.Controls.CButton
-    Friend WithEvents btnFind As HisabSys.Controls.CButton
-    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
-    Friend WithEvents cboRoute As HisabSys.Controls.CboBox
-    Friend WithEvents cboCrAc As HisabSys.Controls.CboBox
-    Friend WithEvents txtVouNum As HisabSys.Controls.TxtBox
-    Friend WithEvents txtCess As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents lblLedger As System.Windows.Forms.Label
-    Friend WithEvents txttcs As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents cboCostCentre As HisabSys.Controls.CboBox
-    Friend WithEvents lblCostCentre As System.Windows.Forms.Label
-    Friend WithEvents DtBuyerOrderDate As HisabSys.Controls.TxtBoxDt
-    Friend WithEvents TxtBuyerOrderNo As HisabSys.Controls.TxtBox
-    Friend WithEvents DtDeliveryDate As HisabSys.Controls.TxtBoxDt
-    Friend WithEvents TxtBuyerRefNo As HisabSys.Controls.TxtBox
-    Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents TxtOurRefNo As HisabSys.Controls.TxtBox
-    Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents CboApprovedBy As HisabSys.Controls.CboBox
-    Friend WithEvents DtApprovedDate As HisabSys.Controls.TxtBoxDt
 
-    Dim obs, obs1 As BindingSource
-    Dim obsTotal As BindingSource
-    Dim oldRoute As Integer
 
     Private Sub frmSalesOrder_DE() Handles Me.DE
         ' Amount fields take their decimal places from the company option, so entry and display
@@ -246,7 +203,6 @@ Partial Public Class frmSalesOrder
         End Try
     End Sub
 
-    Dim lsCrNoteGUID As String
 
     Private Sub oAEM1_BeforeDel(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeDel
         ' The role is checked before any query, so a user without DeleteSales never reaches the
@@ -279,7 +235,6 @@ Partial Public Class frmSalesOrder
         End If
     End Sub
 
-    Private _myjournalguid As String 'Original PRIMARY KEY ID
 
     Public Property myjournalguid() As String
         Get

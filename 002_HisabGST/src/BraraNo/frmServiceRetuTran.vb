@@ -12,31 +12,8 @@ Namespace HisabGST
 Partial Public Class frmServiceRetuTran
     Inherits HisabSys.oFormBase
 
-    Friend WithEvents txtBatch As HisabSys.Controls.TxtBox
-    Friend WithEvents txtTotQty As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtBillRate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtTradeRate As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents DataGridView1 As HisabSys.Controls.DataGridView
-    Friend WithEvents RecNavigator1 As HisabSys.AEM.RecNavigator
-    Friend WithEvents txtMrpAll As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtIDiscPer As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents txtTDiscPer As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents cboTaxPercent As HisabSys.Controls.CboBox
-    Friend WithEvents cboPreGST As HisabSys.Controls.CboBox
-    Friend WithEvents dtJournalDt As HisabSys.Controls.TxtBoxDt
-    Friend WithEvents txtInvoiceNo As HisabSys.Controls.TxtBox
-    Friend WithEvents dtInvoiceDtMatched As HisabSys.Controls.TxtBoxDt
-    Friend WithEvents txtInvoiceMatched As HisabSys.Controls.TxtBox
 
-    Private obs As BindingSource
-    Private obs1 As BindingSource
-    Private obsItemTran As BindingSource
-    Private obsTotal As BindingSource
 
-    Dim _myHguid As String
-    Dim _myJournalID As Integer
-    Dim _myCustomerID As Integer
-    Dim _myJournalDate As Date
 
 
     Private Sub TagValue(ItemType As String)
@@ -78,19 +55,7 @@ Partial Public Class frmServiceRetuTran
             clsCommon.ShowError(ex)
         End Try
     End Sub
-    Private tmpItemID As Integer
-    Private myMfgID As Integer
-    Private lnNetTradeRate As Decimal
 
-    Private lnConversionRatio As Decimal
-    Private TradeDiscBeforeChange As Decimal
-    Private IDiscBeforeChange As Decimal
-    Private EDBeforeChange As Decimal
-    Private myTradeDisc As Decimal
-    Private myItemDisc As Decimal
-    Private myED As Decimal
-    Private myReferance As String
-    Private StockBeforeEdit As Decimal
 
     Private Sub InitializeVariable()
         Try

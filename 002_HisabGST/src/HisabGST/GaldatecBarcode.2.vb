@@ -24,9 +24,6 @@ Partial Public Class GaldatecBarcode
     Dim obsOldrate As New System.Windows.Forms.BindingSource
     Dim oLookList1 As New oLookList
 
-    Dim _myHguid As String = ""
-    Dim _myJournalID As Integer = 0
-    Dim _myCustomerID As Integer = 0
     ''' <summary>
     ''' sets true if cash customer
     ''' </summary>

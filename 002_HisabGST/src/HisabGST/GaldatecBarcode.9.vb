@@ -15,8 +15,6 @@ Partial Public Class GaldatecBarcode
 #End Region
 
 #Region "Form Variables"
-    Private myTradeDisc As Decimal, myItemDisc As Decimal, myED As Decimal, myBatch As String,
-        myReferance As String
 #End Region
 
     ''' <summary>

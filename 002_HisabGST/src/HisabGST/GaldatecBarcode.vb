@@ -58,10 +58,6 @@ Partial Public Class GaldatecBarcode
     Friend WithEvents Label41 As Label
     Friend WithEvents txtBarcode As HisabSys.Controls.TxtBox
 
-    ''' <summary>
-    ''' A Date field holds Date.MinValue until it is assigned.
-    ''' </summary>
-    Private _myJournal_Dt As Date
     Private ItemCount As Integer
 
 End Class

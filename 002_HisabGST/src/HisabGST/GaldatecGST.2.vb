@@ -4,10 +4,8 @@ Namespace HisabGST
 Partial Public Class GaldatecGST
     Inherits HisabSys.oFormBase
 
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
-    Public Property myJournal_Dt As Date
-    Public Property myCustomerID As Integer
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
 
     ''' <summary>
     ''' Sets up the item-entry screen when DE is raised: button modes, decimal places, the tax-rate

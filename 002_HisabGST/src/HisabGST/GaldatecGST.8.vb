@@ -5,7 +5,6 @@ Namespace HisabGST
 Partial Public Class GaldatecGST
     Inherits HisabSys.oFormBase
 
-    Public Property myCustomerID As Integer
 
     ''' <summary>
     ''' Returns the trade discount percent for a customer and item. The most specific match wins:

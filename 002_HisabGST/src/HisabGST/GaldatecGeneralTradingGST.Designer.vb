@@ -31,9 +31,6 @@ Partial Public Class GaldatecGeneralTradingGST
     Private obsOldrate As New BindingSource
     Private oLookList1 As New oLookList
 
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
-    Private _myCustomerID As Integer = 0
     Private IsCashCustomer As Boolean = False
     Private StockBeforeEdit As Decimal
     Private tmpItemID As Integer

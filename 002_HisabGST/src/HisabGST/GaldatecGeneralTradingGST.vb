@@ -49,10 +49,6 @@ Partial Public Class GaldatecGeneralTradingGST
     Friend WithEvents Label41 As Label
     Friend WithEvents txtAddlCessRt As Controls.TxtBoxNum
 
-    ''' <summary>
-    ''' Holds the default Date value, not the current date, until explicitly assigned.
-    ''' </summary>
-    Private _myJournal_Dt As Date
 
     Dim ItemCount As Integer
 

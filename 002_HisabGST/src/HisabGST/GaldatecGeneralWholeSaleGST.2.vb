@@ -2,10 +2,10 @@ Namespace HisabGST
 Partial Public Class GaldatecGeneralWholeSaleGST
     Inherits HisabSys.oFormBase
 
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
     Public Property myJournal_Dt As Date
-    Public Property myCustomerID As Integer
+    Public Property myCustomerID As Integer = 0
 
     ''' <summary>
     ''' Runs all item-entry setup in one Try block, so any failure is reported through ShowError and

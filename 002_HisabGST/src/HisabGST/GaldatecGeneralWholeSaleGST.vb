@@ -27,9 +27,6 @@ Partial Public Class GaldatecGeneralWholeSaleGST
 
     Dim oLookList1 As New oLookList
 
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
-    Private _myCustomerID As Integer = 0
 
     Private IsCashCustomer As Boolean = False
 

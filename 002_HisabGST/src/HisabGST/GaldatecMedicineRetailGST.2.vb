@@ -14,9 +14,6 @@ Partial Public Class GaldatecMedicineRetailGST
     Private oLookList1 As oLookList = New oLookList
 
     Dim tmpPrevItem As Integer = 0
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
-    Private _myCustomerID As Integer = 0
 
     Dim StockBeforeEdit As Decimal = 0
     Dim tmpItemID As Integer = 0

@@ -10,9 +10,6 @@ Partial Public Class GaldatecPositiveDiscount
     ''' </summary>
     Dim obs, obs1, obsItemLedger, obsItemTran, obsTotal, obsJournalDetails, obsPurchaseDetails, obsOldrate As New BindingSource
     Dim oLookList1 As New oLookList
-    Dim _myHguid As String = ""
-    Dim _myJournalID As Integer = 0
-    Dim _myCustomerID As Integer = 0
     Dim IsCashCustomer As Boolean = False
     Dim StockBeforeEdit As Decimal = 0D
     Dim tmpItemID As Integer = 0

@@ -14,13 +14,13 @@ Namespace HisabGST
 Partial Public Class GaldatecPositiveDiscount
     Inherits HisabSys.oFormBase
 
-    Public Property myHguid As String
+    Public Property myHguid As String = ""
 
-    Public Property myJournalID As Integer
+    Public Property myJournalID As Integer = 0
 
     Public Property myJournal_Dt As Date
 
-    Public Property myCustomerID As Integer
+    Public Property myCustomerID As Integer = 0
 
     ''' <summary>
     ''' Sets up the form: edit-mode buttons, profit panel access, tax rate list, field bindings,

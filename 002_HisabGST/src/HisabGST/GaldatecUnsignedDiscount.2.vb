@@ -27,9 +27,6 @@ Partial Public Class GaldatecUnsignedDiscount
     Private obsOldrate As New System.Windows.Forms.BindingSource()
     Private oLookList1 As New oLookList()
 
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
-    Private _myCustomerID As Integer = 0
 
     Private IsCashCustomer As Boolean = False
 

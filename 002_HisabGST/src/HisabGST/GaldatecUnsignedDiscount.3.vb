@@ -7,10 +7,10 @@ Partial Public Class GaldatecUnsignedDiscount
     Inherits HisabSys.oFormBase
 
 #Region "Public Property "
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
     Public Property myJournal_Dt As Date
-    Public Property myCustomerID As Integer
+    Public Property myCustomerID As Integer = 0
 #End Region
 
 ''' <summary>

@@ -8,7 +8,7 @@ Namespace HisabGST
 Partial Public Class SalesGST
     Inherits HisabSys.oFormBase
 
-    Public Property myjournalguid() As String
+    Public Property myjournalguid() As String = ""
 
 
     Private Sub SalesGST_DE() Handles Me.DE

@@ -10,7 +10,6 @@ Partial Public Class SalesGST
     Inherits HisabSys.oFormBase
 #Region "Defination"
 
-    Dim lnVoucherNo As Integer
 
 #End Region
 

@@ -81,7 +81,6 @@ Partial Public Class SalesGST
     Dim obsTran1 As New BindingSource
     Dim oo As New JobPool
 
-    Private _myjournalguid As String = ""
 
     ''' <summary>
     ''' Field initializers run before this body, so the BindingSources and other fields already

@@ -7,7 +7,6 @@ Namespace HisabGST
 Partial Public Class SalesOrderTranGST
     Inherits HisabSys.oFormBase
 
-    Public Property myCustomerID As Int32 'Belongs To Customer
 
     Private Sub showPopUp()
         Try

@@ -22,9 +22,6 @@ Partial Public Class frmMfgInput
     Private oLookList1 As oLookList = New oLookList()
 
     Dim tmpPrevItem As Integer = 0
-    Dim _myHguid As String = ""
-    Dim _myJournalID As Integer = 0
-    Dim _myCustomerID As Integer = 0
 
 #Region "Calculation"
 

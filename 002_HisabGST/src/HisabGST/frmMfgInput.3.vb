@@ -16,10 +16,10 @@ Partial Public Class frmMfgInput
 
 
 
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
     Public Property myJournal_Dt As DateTime
-    Public Property myCustomerID As Integer
+    Public Property myCustomerID As Integer = 0
 
     ''' <summary>
     ''' Sets up the entry screen when the base form raises DE: key handling, decimal places, the tax

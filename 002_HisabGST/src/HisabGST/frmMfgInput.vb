@@ -68,12 +68,6 @@ Partial Public Class frmMfgInput
     Friend WithEvents TxtHiddenDiscount As HisabSys.Controls.TxtBoxNum
     Friend WithEvents lblHiddenDiscount As Label
 
-    Private lnTotNetAmountBeforeEdit As Decimal
-    Private HiddenDiscountBeforeChange As Decimal
-    Private EDBeforeChange As Decimal
-    Private myItemDisc As Decimal
-    Private myED As Decimal
-    Private myReferance As String
     Private ItemCount As Integer
 
 End Class

@@ -30,10 +30,6 @@ Partial Public Class frmMfgOutput
     Dim myTradeDisc As Decimal = 0
     Dim myItemDisc As Decimal = 0
     Dim RemainingTotalExpense As Decimal = 0
-    Dim _myHguid As String = ""
-    Dim _myJournalID As Integer = 0
-    Dim _myVendorID As Integer = 0
-    Dim _myTotalExpense As Decimal = 0
 
     Public Sub New()
         InitializeComponent()

@@ -6,10 +6,10 @@ Partial Public Class frmMfgOutput
 
     Dim WithEvents SplashScreenManager1 As DevExpress.XtraSplashScreen.SplashScreenManager
 
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
-    Public Property myVendorID As Integer
-    Public Property myTotalExpense As Decimal
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
+    Public Property myVendorID As Integer = 0
+    Public Property myTotalExpense As Decimal = 0
 
     Private Sub frmMfgOutput_DE() Handles Me.DE
         Try

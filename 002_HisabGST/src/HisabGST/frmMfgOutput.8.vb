@@ -318,11 +318,6 @@ Namespace HisabGST
 
             End If
         End Sub
-        ''' <summary>
-        ''' The trade and item discount charts are keyed by this vendor. Set it before saving the
-        ''' charts.
-        ''' </summary>
-        Public Property myVendorID As Integer
 
     End Class
 End Namespace

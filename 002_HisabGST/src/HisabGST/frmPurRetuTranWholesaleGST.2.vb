@@ -19,10 +19,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
     Private oLookList1 As New oLookList
     Private dtPurchaseDetails As New BindingSource
 
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
 
-    Private _myVendorID As Integer = 0
 
     ''' <summary>
     ''' Starts at 1, so an unset ratio leaves any product or quotient unchanged.

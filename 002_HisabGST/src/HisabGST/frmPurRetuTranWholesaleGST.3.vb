@@ -15,9 +15,9 @@ Partial Public Class frmPurRetuTranWholesaleGST
     ''' set these before the form loads. The GUID filters the navigator and item list; the ID
     ''' selects the totals row.
     ''' </summary>
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
-    Public Property myVendorID As Integer
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
+    Public Property myVendorID As Integer = 0
 
 #End Region
 

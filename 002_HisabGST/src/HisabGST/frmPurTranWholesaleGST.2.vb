@@ -20,9 +20,6 @@ Partial Public Class frmPurTranWholesaleGST
     Private IDiscBeforeChange As Decimal = 0
     Private myTradeDisc As Decimal = 0
     Private myItemDisc As Decimal = 0
-    Private _myHguid As String = ""
-    Private _myJournalID As Integer = 0
-    Private _myVendorID As Integer = 0
 
     Public Sub New()
         InitializeComponent()

@@ -18,17 +18,8 @@ Partial Public Class frmPurchaseJute
 #Region "Field"
 
 
-    ''' <summary>
-    ''' The sums of SignedAmt and TaxAmt for the current voucher are bound here.
-    ''' </summary>
-    Private obsItemTran As BindingSource
     '************ Object of Class *****
 
-    ''' <summary>
-    ''' These are kept from the voucher being edited so the save and the return navigation use the
-    ''' same voucher.
-    ''' </summary>
-    Private lnJournal_hID As Integer
 
 
 #End Region

@@ -7,15 +7,8 @@ Namespace HisabGST
 Partial Public Class frmPurchaseJute
     Inherits HisabSys.oFormBase
 
-    Dim obs As BindingSource
-    Dim obs1 As BindingSource
 
-    Dim oACC1 As oAccounts
 
-    Dim strhID As String
-    Dim strjournalGUID As String
-    Dim lnVoucherNo As Integer
-    Dim lsCrAccid As String
 
 
 #Region "Page Load/DE"

@@ -28,10 +28,6 @@ Partial Public Class frmSalesRetuTranWholesale
     Private oLookList1 As New oLookList
 
     ' Master Vars
-    Dim _myHguid As String = ""
-    Dim _myJournalID As Integer = 0
-    Dim _myCustomerID As Integer = 0
-    Dim _myJournalDate As Date = Master.Default_dt
 
     Dim tmpItemID As Integer = 0
     Dim myMfgID As Integer = 0

@@ -10,10 +10,10 @@ Partial Public Class frmSalesRetuTranWholesale
     'Footer Side
     'tax
 
-    Public Property myHguid As String
-    Public Property myJournalID As Integer
-    Public Property myCustomerID As Integer
-    Public Property myJournalDate As Date
+    Public Property myHguid As String = ""
+    Public Property myJournalID As Integer = 0
+    Public Property myCustomerID As Integer = 0
+    Public Property myJournalDate As Date = Master.Default_dt
 
     Private Sub frmSalesRetuTranWholesale_DE() Handles Me.DE
         Try

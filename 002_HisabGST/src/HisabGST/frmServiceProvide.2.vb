@@ -9,11 +9,6 @@ Namespace HisabGST
 Partial Public Class frmServiceProvide
     Inherits HisabSys.oFormBase
 
-    Dim obsCompany As BindingSource
-    Dim oACC1 As oAccounts
-    Dim strhGUID As String
-    Dim lnJournal_hID As Integer
-    Dim lnVoucherNo As Integer
 
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         If Not (LocalUsrRole.PrintSales) Then

@@ -7,11 +7,6 @@ Namespace HisabGST
 Partial Public Class frmServiceProvide
     Inherits HisabSys.oFormBase
 
-    ''' <summary>
-    ''' obs holds the voucher being edited, obs1 its journalDetails rows, and obsItemTran the
-    ''' service-line totals.
-    ''' </summary>
-    Private obsItemTran As BindingSource
 
     'Edit Sales
     Private Sub EditSales()

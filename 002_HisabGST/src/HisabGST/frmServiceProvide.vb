@@ -5,7 +5,6 @@ Namespace HisabGST
 Partial Public Class frmServiceProvide
     Inherits HisabSys.oFormBase
 
-    Private obs, obs1, obsTotal As BindingSource
 
     Private Sub frmServiceProvide_DE() Handles Me.DE
         Try

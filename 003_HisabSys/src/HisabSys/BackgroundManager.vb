@@ -9,6 +9,8 @@ Namespace HisabSys
 Public Class LstViewHeaderControl
     Inherits NativeWindow
     Private listView_v As LstView = Nothing
+    Private Const LVM_GETHEADER As Integer = &H1000 + 31
+    Private Const WM_SETCURSOR As Integer = &H20
 
     ''' <summary>
     ''' Reading m.Handle creates the list view's handle if needed. The header handle is fetched only

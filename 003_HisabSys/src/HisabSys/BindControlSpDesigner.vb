@@ -2,8 +2,8 @@ Imports System.ComponentModel
 Imports System.ComponentModel.Design
 Imports System.Windows.Forms.Design
 Imports System.Drawing.Design
-Imports oLIB
-Imports oLIB.Dates
+Imports HisabSys.oLIB
+Imports HisabSys.oLIB.Dates
 Namespace HisabSys
 
 ''' <summary>

@@ -1,7 +1,7 @@
 Imports HisabSys.oExcelStyles
 Imports HisabSys.Reports
 Imports HisabSys.ZENVAREX
-Imports oLIB.Files
+Imports HisabSys.oLIB.Files
 Imports System.IO
 Namespace HisabSys
 Partial Public Class MyExcel

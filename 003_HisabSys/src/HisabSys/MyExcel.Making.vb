@@ -9,9 +9,6 @@ Partial Public Class MyExcel
 
 #Region "Variables"
 
-        Dim SheetName_v As String = ""
-        Dim FileName_v As String = ""
-        Dim Table_v As MyExcel.Making.FillData = New FillData(Me)
 
 #End Region
 

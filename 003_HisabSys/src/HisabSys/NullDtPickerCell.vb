@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Globalization
-Imports oLIB
+Imports HisabSys.oLIB
 Imports HisabSys.SystemData
 
 Namespace HisabSys

@@ -107,7 +107,7 @@ Public Class ThermoForm
     Dim bStartTimer As Boolean = False
     Friend Sub SetTimer(Optional ByVal autoCounter As eShowAutoCounter = eShowAutoCounter.Details)
         ShowAutoCounter_v = autoCounter
-        If ShowAutoCounter = eShowAutoCounter.dontshow Then Exit Sub
+        If ShowAutoCounter = eShowAutoCounter.None Then Exit Sub
 
         Timer1 = New Timer
         Timer1.Enabled = True
@@ -118,7 +118,7 @@ Public Class ThermoForm
         UpdateByAutoCounter()
     End Sub
     Private Sub UpdateByAutoCounter()
-        If ShowAutoCounter = eShowAutoCounter.dontshow Then Exit Sub
+        If ShowAutoCounter = eShowAutoCounter.None Then Exit Sub
 
         If ShowAutoCounter = eShowAutoCounter.Original Then
             Me.lblProgBar1.Text = String.Format("{0}", Me.lblProgBar1.ProgressBar.Value.ToString.Trim)

@@ -7,6 +7,10 @@ Public Class ValidityManages
     ''' changing ShowErrorIcon raises nothing.
     ''' </summary>
     Event ValidityOptionsChanged()
+
+    Protected Sub OnValidityOptionsChanged()
+        RaiseEvent ValidityOptionsChanged()
+    End Sub
     <System.ComponentModel.Description("True - For invalid entry shows error icon.") _
     , DefaultValue(True)> _
     Public Property ShowErrorIcon() As Boolean = True

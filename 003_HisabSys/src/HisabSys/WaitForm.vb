@@ -164,7 +164,7 @@ Friend Class WaitForm
 
     Private Sub BorderChanged()
         With Border
-            .Corners = 15
+            .Corners = New CornersProperty(15)
             .ModeOn = True
             .Color = Color.Tan
             With .FillColor

@@ -11,13 +11,6 @@ Namespace HisabSys
             Partial Public NotInheritable Class Win
 
                 Partial Public NotInheritable Class Versions
-                    ''' <summary>
-                    ''' PRODUCT_ENTERPRISE_SERVER is compared with the code returned by
-                    ''' GetProductInfo. The other two constants are bits tested in wSuiteMask.
-                    ''' </summary>
-                    Const PRODUCT_ENTERPRISE_SERVER As Integer = &HA
-                    Const VER_SUITE_DATACENTER As Integer = &H80
-                    Const VER_SUITE_PERSONAL As Integer = &H200
 
                     ''' <summary>
                     ''' Shared cache for Edition. Any stored string counts as already computed, so

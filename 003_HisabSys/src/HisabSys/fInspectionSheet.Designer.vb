@@ -328,8 +328,8 @@ Partial Class fInspectionSheet
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter1.PreviewZoom = DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter1.PreviewPages = ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = ePreviewZoom.z100
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -395,7 +395,7 @@ Partial Class fInspectionSheet
         '
         'LabelSp5
         '
-        Me.LabelSp5.Appearance = HisabSys.Controls.eLabelTyp.Divider
+        Me.LabelSp5.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp5.Location = New System.Drawing.Point(21, 78)
         Me.LabelSp5.Name = "LabelSp5"
         Me.LabelSp5.Size = New System.Drawing.Size(105, 16)
@@ -512,8 +512,8 @@ Partial Class fInspectionSheet
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter2.PreviewZoom = DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter2.PreviewPages = ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = ePreviewZoom.z100
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -579,7 +579,7 @@ Partial Class fInspectionSheet
         '
         'LabelSp6
         '
-        Me.LabelSp6.Appearance = HisabSys.Controls.eLabelTyp.Divider
+        Me.LabelSp6.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp6.Location = New System.Drawing.Point(19, 127)
         Me.LabelSp6.Name = "LabelSp6"
         Me.LabelSp6.Size = New System.Drawing.Size(105, 16)
@@ -686,8 +686,8 @@ Partial Class fInspectionSheet
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter3.PreviewZoom = DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter3.PreviewPages = ePreviewPages.OnePage
+        DGVPrinter3.PreviewZoom = ePreviewZoom.z100
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -753,7 +753,7 @@ Partial Class fInspectionSheet
         '
         'LabelSp9
         '
-        Me.LabelSp9.Appearance = HisabSys.Controls.eLabelTyp.Divider
+        Me.LabelSp9.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp9.Location = New System.Drawing.Point(156, 127)
         Me.LabelSp9.Name = "LabelSp9"
         Me.LabelSp9.Size = New System.Drawing.Size(65, 16)
@@ -859,8 +859,8 @@ Partial Class fInspectionSheet
         DGVPrinter4.PorportionalColumns = False
         DGVPrinter4.PreviewDialog = Nothing
         DGVPrinter4.PreviewDialogIcon = Nothing
-        DGVPrinter4.PreviewPages = DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter4.PreviewZoom = DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter4.PreviewPages = ePreviewPages.OnePage
+        DGVPrinter4.PreviewZoom = ePreviewZoom.z100
         DGVPrinter4.PrintColumnHeaders = Nothing
         DGVPrinter4.PrinterName = Nothing
         DGVPrinter4.PrintFooter = True
@@ -1022,8 +1022,8 @@ Partial Class fInspectionSheet
         DGVPrinter5.PorportionalColumns = False
         DGVPrinter5.PreviewDialog = Nothing
         DGVPrinter5.PreviewDialogIcon = Nothing
-        DGVPrinter5.PreviewPages = DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter5.PreviewZoom = DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter5.PreviewPages = ePreviewPages.OnePage
+        DGVPrinter5.PreviewZoom = ePreviewZoom.z100
         DGVPrinter5.PrintColumnHeaders = Nothing
         DGVPrinter5.PrinterName = Nothing
         DGVPrinter5.PrintFooter = True
@@ -1089,7 +1089,7 @@ Partial Class fInspectionSheet
         '
         'LabelSp10
         '
-        Me.LabelSp10.Appearance = HisabSys.Controls.eLabelTyp.Divider
+        Me.LabelSp10.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp10.Location = New System.Drawing.Point(156, 145)
         Me.LabelSp10.Name = "LabelSp10"
         Me.LabelSp10.Size = New System.Drawing.Size(65, 16)
@@ -1189,7 +1189,7 @@ Partial Class fInspectionSheet
         '
         'btnLoadDatasourceTable
         '
-        Me.btnLoadDatasourceTable.Border.BorderStyle = HisabSys.Controls.eBorderStyle.Custom
+        Me.btnLoadDatasourceTable.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnLoadDatasourceTable.Border.Color = System.Drawing.Color.DimGray
         Me.btnLoadDatasourceTable.Border.ModeOn = True
         Me.btnLoadDatasourceTable.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Green
@@ -1197,7 +1197,7 @@ Partial Class fInspectionSheet
         Me.btnLoadDatasourceTable.FillColor.FillColorA = System.Drawing.Color.PaleGreen
         Me.btnLoadDatasourceTable.FillColor.FillColorB = System.Drawing.Color.ForestGreen
         Me.btnLoadDatasourceTable.FillColor.FillColorC = System.Drawing.Color.DarkGreen
-        Me.btnLoadDatasourceTable.FillColor.FillType = HisabSys.Controls.eFillType.GradientLinear
+        Me.btnLoadDatasourceTable.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLoadDatasourceTable.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnLoadDatasourceTable.ForeColor = System.Drawing.Color.White
         Me.btnLoadDatasourceTable.ImageIndex = 0
@@ -1265,11 +1265,11 @@ Partial Class fInspectionSheet
         '
         'btnLoadDataTable
         '
-        Me.btnLoadDataTable.Border.BorderStyle = HisabSys.Controls.eBorderStyle.Custom
+        Me.btnLoadDataTable.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnLoadDataTable.Border.Color = System.Drawing.Color.DimGray
         Me.btnLoadDataTable.Border.ModeOn = True
         Me.btnLoadDataTable.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnLoadDataTable.FillColor.FillType = HisabSys.Controls.eFillType.GradientLinear
+        Me.btnLoadDataTable.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLoadDataTable.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnLoadDataTable.ForeColor = System.Drawing.Color.White
         Me.btnLoadDataTable.ImageIndex = 0
@@ -1330,11 +1330,11 @@ Partial Class fInspectionSheet
         '
         'btnLoadCustomerTable
         '
-        Me.btnLoadCustomerTable.Border.BorderStyle = HisabSys.Controls.eBorderStyle.Custom
+        Me.btnLoadCustomerTable.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnLoadCustomerTable.Border.Color = System.Drawing.Color.DimGray
         Me.btnLoadCustomerTable.Border.ModeOn = True
         Me.btnLoadCustomerTable.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnLoadCustomerTable.FillColor.FillType = HisabSys.Controls.eFillType.GradientLinear
+        Me.btnLoadCustomerTable.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLoadCustomerTable.Font = New System.Drawing.Font("Arial Narrow", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnLoadCustomerTable.ForeColor = System.Drawing.Color.White
         Me.btnLoadCustomerTable.ImageIndex = 0
@@ -1357,7 +1357,7 @@ Partial Class fInspectionSheet
         '
         'LabelSp2
         '
-        Me.LabelSp2.Appearance = HisabSys.Controls.eLabelTyp.Divider
+        Me.LabelSp2.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp2.Cursor = System.Windows.Forms.Cursors.Hand
         Me.LabelSp2.ForeColor = System.Drawing.SystemColors.Desktop
         Me.LabelSp2.Location = New System.Drawing.Point(14, 408)
@@ -1462,7 +1462,7 @@ Partial Class fInspectionSheet
         '
         'Label2
         '
-        Me.Label2.Border.BorderStyle = HisabSys.Controls.eBorderStyle.Custom
+        Me.Label2.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.Label2.Corners.All = CType(4, Short)
         Me.Label2.Corners.LowerLeft = CType(4, Short)
         Me.Label2.Corners.LowerRight = CType(4, Short)
@@ -1501,7 +1501,7 @@ Partial Class fInspectionSheet
         '
         Me.LstView2.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader3, Me.ColumnHeader4})
         Me.LstView2.FullRowSelect = True
-        Me.LstView2.GroupCountDisplay = HisabSys.Controls.eListViewGroupCount.Footer
+        Me.LstView2.GroupCountDisplay = HisabSys.eListViewGroupCount.Footer
         ListViewGroup3.Header = "Reports"
         ListViewGroup3.Name = "ListViewGroup1"
         ListViewGroup4.Header = "SystemData"
@@ -1661,7 +1661,7 @@ Partial Class fInspectionSheet
         Me.LstView3.HeaderBackFillColor.FillColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.LstView3.HeaderBackFillColor.FillColorB = System.Drawing.Color.LightSkyBlue
         Me.LstView3.HeaderBackFillColor.FillColorC = System.Drawing.Color.DeepSkyBlue
-        Me.LstView3.HeaderBackFillColor.FillType = HisabSys.Controls.eFillType.GradientLinear
+        Me.LstView3.HeaderBackFillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.LstView3.HeaderClickAction = HisabSys.Controls.LstView.eHeaderClickFunction.Sortable
         Me.LstView3.HeaderFont = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.LstView3.HeaderForeColor = System.Drawing.Color.Green
@@ -1698,7 +1698,7 @@ Partial Class fInspectionSheet
         '
         'Switch1
         '
-        Me.Switch1.AEM.Support = HisabSys.Controls.eAEMSupport.SupportInverse
+        Me.Switch1.AEM.Support = HisabSys.eAEMSupport.SupportInverse
         Me.Switch1.BackColor = System.Drawing.Color.Transparent
         Me.Switch1.BackGradient = True
         Me.Switch1.Font = New System.Drawing.Font("Arial Narrow", 9.0!, System.Drawing.FontStyle.Bold)
@@ -1712,7 +1712,7 @@ Partial Class fInspectionSheet
         Me.Switch1.OnText = "Value (shw)"
         Me.Switch1.OnTextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.Switch1.Size = New System.Drawing.Size(93, 27)
-        Me.Switch1.Style = HisabSys.Controls.eSwitchStyle.Round
+        Me.Switch1.Style = HisabSys.eSwitchStyle.Round
         Me.Switch1.TabIndex = 60
         '
         'LabelSp8
@@ -1782,7 +1782,7 @@ Partial Class fInspectionSheet
         '
         'LabelSp7
         '
-        Me.LabelSp7.Appearance = HisabSys.Controls.eLabelTyp.Divider
+        Me.LabelSp7.Appearance = HisabSys.eLabelTyp.Divider
         Me.LabelSp7.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.LabelSp7.Location = New System.Drawing.Point(6, 38)
         Me.LabelSp7.Name = "LabelSp7"
@@ -1837,7 +1837,7 @@ Partial Class fInspectionSheet
         Me.HisabForm.MaximizeBox = True
         Me.HisabForm.MinimizeBox = True
         Me.HisabForm.ShowInTaskbar = True
-        Me.HisabForm.StartPosition = HisabSys.Controls.eFormPosition.Center
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.MaximizeBox = True
@@ -1847,7 +1847,7 @@ Partial Class fInspectionSheet
         Me.ShowInTaskbar = True
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "PropertySheet"
-        Me.ThemeApply = HisabSys.Controls.eThemeApply.None
+        Me.ThemeApply = HisabSys.eThemeApply.None
         Me.ThemeCustom.FillColor = System.Drawing.Color.Empty
         Me.Controls.SetChildIndex(Me.LabelSp1, 0)
         Me.Controls.SetChildIndex(Me.SplitContainer1, 0)

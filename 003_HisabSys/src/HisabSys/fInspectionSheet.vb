@@ -218,7 +218,7 @@ Partial Public Class fInspectionSheet : Inherits oFormBase
         Process.Start(Inspections.Master.DocumentationPath)
     End Sub
 
-    Private Sub Switch1_Switched(ByVal sender As Object, ByVal e As Controls.SwitchedEventArgs) Handles Switch1.Switched
+    Private Sub Switch1_Switched(ByVal sender As Object, ByVal e As SwitchedEventArgs) Handles Switch1.Switched
         ' This is the same column that OnChangedObject resets on every reload.
         DataGridView1.Columns("Value").Visible = e.IsChecked
     End Sub
@@ -303,7 +303,7 @@ Partial Public Class fInspectionSheet : Inherits oFormBase
         Label1.Text = s
     End Sub
 
-    Private Sub LstView2_GroupExpandingCollapsing(ByVal sender As System.Object, ByVal e As HisabSys.Controls.GroupExpandingCollapsingEventArgs) Handles LstView2.GroupExpandingCollapsing
+    Private Sub LstView2_GroupExpandingCollapsing(ByVal sender As System.Object, ByVal e As GroupExpandingCollapsingEventArgs) Handles LstView2.GroupExpandingCollapsing
         ' Expanding or collapsing the SystemData group is always refused. The label reports the
         ' outcome after the cancel.
         If e.Group.Header = "SystemData" Then
@@ -322,7 +322,7 @@ Partial Public Class fInspectionSheet : Inherits oFormBase
         LstView1.GroupAddingRange("Reports", ar.ToArray)
     End Sub
 
-    Private Sub LstView2_GroupStateChanged(ByVal sender As System.Object, ByVal e As Controls.GroupStateChangedEventArgs) Handles LstView2.GroupStateChanged
+    Private Sub LstView2_GroupStateChanged(ByVal sender As System.Object, ByVal e As GroupStateChangedEventArgs) Handles LstView2.GroupStateChanged
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click

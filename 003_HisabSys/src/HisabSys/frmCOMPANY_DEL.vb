@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports oLIB
+Imports HisabSys.oLIB
 Namespace HisabSys
 Friend Class frmCOMPANY_DEL
 #Region "FORM EVENTS"

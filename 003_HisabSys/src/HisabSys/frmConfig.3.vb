@@ -40,11 +40,11 @@ Partial Class frmConfig
             ' Colours are passed as ARGB integers, so alpha is kept along with red, green and
             ' blue.
             WallcolorsCustom_v = _
-            New tWallColor(lblFillColor.FillColor.FillColor.ToArgb _
+            New tWallColor(fillTyp, linearMode _
+                                , lblFillColor.FillColor.FillColor.ToArgb _
                                 , lblFillColorA.FillColor.FillColor.ToArgb _
                                 , lblFillColorB.FillColor.FillColor.ToArgb _
-                                , lblFillColorC.FillColor.FillColor.ToArgb _
-                                , fillTyp, linearMode)
+                                , lblFillColorC.FillColor.FillColor.ToArgb)
         End If
 
     End Sub

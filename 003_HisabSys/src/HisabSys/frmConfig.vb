@@ -41,7 +41,7 @@ Partial Friend Class frmConfig
 
 #Region " Class data "
 
-    Private WallcolorsCustom_v As tWallColor
+    Private WallcolorsCustom_v As New tWallColor
 
 #End Region
 

@@ -1,6 +1,6 @@
 Imports System.Drawing.Drawing2D
 Imports System.ComponentModel
-Imports oLIB
+Imports HisabSys.oLIB
 
 Namespace HisabSys
 

@@ -1,4 +1,4 @@
-Imports oLIB
+Imports HisabSys.oLIB
 Imports oBASE = HisabSys.oFormBase
 Imports FRM = HisabSys.frmSystemDataView
 

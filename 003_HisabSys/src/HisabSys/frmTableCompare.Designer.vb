@@ -253,8 +253,8 @@ Partial Class frmTableCompare
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter1.PreviewZoom = HisabSys.DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -531,8 +531,8 @@ Partial Class frmTableCompare
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter2.PreviewZoom = HisabSys.DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -974,8 +974,8 @@ Partial Class frmTableCompare
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.DGVPrinterHelper.ePreviewPages.OnePage
-        DGVPrinter3.PreviewZoom = HisabSys.DGVPrinterHelper.ePreviewZoom.z100
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True

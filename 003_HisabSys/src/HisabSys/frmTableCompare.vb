@@ -1,5 +1,5 @@
 Imports HisabSys.DataMaster
-Imports oLIB.Enums
+Imports HisabSys.oLIB.Enums
 Imports HisabSys.ZENVAREX
 
 Namespace HisabSys

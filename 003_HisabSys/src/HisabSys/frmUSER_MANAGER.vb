@@ -1,6 +1,6 @@
 Imports HisabSys.ZENVAREX.Dialogs
-Imports oLIB
-Imports oLIB.Strings
+Imports HisabSys.oLIB
+Imports HisabSys.oLIB.Strings
 
 Namespace HisabSys
 ''' <summary>

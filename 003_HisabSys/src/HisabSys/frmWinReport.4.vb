@@ -96,7 +96,6 @@ Partial Class frmWinReport
     ''' Prefixes for bar names. The number after them comes from nLastSingleTileBar or
     ''' nLastSingleSumryBar plus one.
     ''' </summary>
-    Const C_TITLE As String = "Title", S_TITLE As String = "Summary"
 
     Private Sub btnAddTitleBar2_Click(sender As Object, e As EventArgs) Handles btnAddTitleBar2.Click
         forColumnnarDgv()

@@ -202,7 +202,7 @@ Public Shadows Property ControlBox() As Boolean
         If Me.DesignMode = False Then
             ' Manual keeps the base form Manual, and HisabFormChanged supplies the location. Every
             ' other position is delegated to SetFormPosition.
-            If Me.HisabForm.StartPosition() = Entities.eFormPosition.Manual Then
+            If Me.HisabForm.StartPosition() = eFormPosition.Manual Then
                 If Me.StartPosition() <> FormStartPosition.Manual Then MyBase.StartPosition() = FormStartPosition.Manual
             Else
                 oLIB.Systems.SetFormPosition(Me, Me.HisabForm.StartPosition)
@@ -232,12 +232,12 @@ tail:
     'Skin---------------------------------------------------------------------------------------------------------------
     Dim Theme_v As eTheme = eTheme.System
     <System.ComponentModel.Description("Inbuilt Theme to be used to form's skin.")> _
-    <System.ComponentModel.DefaultValue(GetType(Entities.eTheme), "System")> _
-    Public Property Theme() As Entities.eTheme
+    <System.ComponentModel.DefaultValue(GetType(eTheme), "System")> _
+    Public Property Theme() As eTheme
         Get
             Return Theme_v
         End Get
-        Set(ByVal value As Entities.eTheme)
+        Set(ByVal value As eTheme)
             ' An equal value returns early, so AfterSkinChanged fires only on a real change.
             If Theme_v = value Then Exit Property
             Theme_v = value
@@ -267,7 +267,7 @@ tail:
 
     Dim ThemeApply_v As eThemeApply = eThemeApply.Theme
     <System.ComponentModel.Description("Determines how apply the selected Theme.")> _
-    <System.ComponentModel.DefaultValue(GetType(Entities.eThemeApply), "Theme")> _
+    <System.ComponentModel.DefaultValue(GetType(eThemeApply), "Theme")> _
     Public Property ThemeApply() As eThemeApply
         Get
             Return ThemeApply_v

@@ -135,15 +135,15 @@ Partial Public Class oLIB
     Public Shared Function GetConnStringDbTyp(ByVal conStrngTyp As eConnString) As eDataBaseTyp
         Dim r As eDataBaseTyp = eDataBaseTyp.MDB
         Select Case (conStrngTyp)
-            Case oLIB.eConnString.User
+            Case eConnString.User
                 r = SystemData.Master.SystemDatabaseType
-            Case oLIB.eConnString.Company
+            Case eConnString.Company
                 r = SystemData.Master.SystemDatabaseType
-            Case oLIB.eConnString.MasterOrLogin, oLIB.eConnString.MasterBusiness
+            Case eConnString.MasterOrLogin, eConnString.MasterBusiness
                 r = eDataBaseTyp.SQLServer
-            Case oLIB.eConnString.Bussiness, oLIB.eConnString.BussinessOrData
+            Case eConnString.Bussiness, eConnString.BussinessOrData
                 r = BusinessData.Master.DataBaseType
-            Case oLIB.eConnString.BussinessCatalog
+            Case eConnString.BussinessCatalog
                 r = eDataBaseTyp.SQLServer
         End Select
         Return r
@@ -152,15 +152,15 @@ Partial Public Class oLIB
     Friend Shared Function GetConnString(ByVal conStrngTyp As eConnString) As String
         Dim r As String = ""
         Select Case (conStrngTyp)
-            Case oLIB.eConnString.User
+            Case eConnString.User
                 r = SystemData.Master.UserData.ConnString
-            Case oLIB.eConnString.Company
+            Case eConnString.Company
                 r = SystemData.Master.CompanyData.ConnString
-            Case oLIB.eConnString.MasterOrLogin, oLIB.eConnString.MasterBusiness
+            Case eConnString.MasterOrLogin, eConnString.MasterBusiness
                 r = DataMaster.oSQL.MasterConnString
-            Case oLIB.eConnString.Bussiness, oLIB.eConnString.BussinessOrData
+            Case eConnString.Bussiness, eConnString.BussinessOrData
                 r = BusinessData.Master.ConnString
-            Case oLIB.eConnString.BussinessCatalog
+            Case eConnString.BussinessCatalog
                 r = BusinessData.Master.ConnStringCatalog
         End Select
         Return r

@@ -449,7 +449,7 @@ Partial Public Class oLIB
             Return IsFieldValuePresent(cID, cIdFld, cTbl, connString, eDataType.DateMDB, eDataBaseTyp.MDB)
         End Function
 
-        Public Shared Sub Browse(ByVal bs As BindingSource, Optional ByVal cTitle As String = "", Optional ByVal nWidth As Integer = 0, _
+        Public Overloads Shared Sub Browse(ByVal bs As BindingSource, Optional ByVal cTitle As String = "", Optional ByVal nWidth As Integer = 0, _
                                  Optional ByVal nHeight As Integer = 0, _
                                  Optional ByVal WidthResizable As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.DisplayedCells)
             Dim DGV As New HisabSys.Controls.DataGridView
@@ -501,7 +501,7 @@ Partial Public Class oLIB
             Return frm
         End Function
 
-        Public Shared Sub Browse(ByVal dt As DataTable, Optional ByVal cTitle As String = "", Optional ByVal nWidth As Integer = 0, _
+        Public Overloads Shared Sub Browse(ByVal dt As DataTable, Optional ByVal cTitle As String = "", Optional ByVal nWidth As Integer = 0, _
                                  Optional ByVal nHeight As Integer = 0, _
                                  Optional ByVal WidthResizable As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
             Dim bs As New BindingSource

@@ -251,14 +251,6 @@ Partial Public Class oLIB
             Return ptOld
         End Function
 
-        Public Enum eFormCursor_LOC
-            TopLeft
-            TopRight
-            BottomLeft
-            BottomRight
-            Center
-        End Enum
-
         ''' <summary>
         ''' Returns the cursor position from before the move, for ResetCursorLocation.
         ''' </summary>

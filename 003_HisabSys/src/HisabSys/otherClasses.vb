@@ -517,7 +517,7 @@ Public Class DjOptions
   Public Sub New(ByVal ownr)
     owner = ownr
   End Sub
-  Public Event DjChanged(ByVal sender, ByVal e As EventArgs)
+  Public Event DjChanged(ByVal sender As Object, ByVal e As EventArgs)
   Protected Overridable Sub OnDjChange(ByVal e As EventArgs)
     ' Every setter raises DjChanged, even when the value is unchanged. The sender is the owner
     ' passed to the constructor, not this options object.

@@ -726,7 +726,7 @@ Public Class LineGraph : Inherits UserControl
 
     Private isBsItem As Boolean = False
 
-    Private oTable As Data.DataTable
+    Private oTable As System.Data.DataTable
     Private isTableItem As Boolean = False
 
     Private bRun1 As Boolean = False

@@ -11,10 +11,6 @@ Partial Public Class MyExcel
 
     Partial Public Class Constants
         ''' <summary>
-        ''' Excel access for the fill helpers goes through this owner's sheet and GetRange.
-        ''' </summary>
-        Private owner As MyExcel.Making
-        ''' <summary>
         ''' Write-only indexed property. The assigned value is the fill type, and the parameters
         ''' give the source cell and destination cell as 1-based row and column numbers.
         ''' </summary>

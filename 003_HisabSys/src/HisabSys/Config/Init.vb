@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Imports oLIB.CULTURE
+Imports HisabSys.oLIB.CULTURE
 Imports System.Drawing.Drawing2D
 
 Namespace HisabSys.Config

@@ -706,6 +706,15 @@ Namespace HisabSys.Controls
         Public Event GroupStateChanged As EventHandler(Of GroupStateChangedEventArgs)
 
         ''' <summary>
+        ''' Raised before a group expands or collapses; a handler may cancel it.
+        ''' </summary>
+        Public Event GroupExpandingCollapsing As EventHandler(Of GroupExpandingCollapsingEventArgs)
+
+        Protected Overridable Sub OnGroupExpandingCollapsing(ByVal e As GroupExpandingCollapsingEventArgs)
+            RaiseEvent GroupExpandingCollapsing(Me, e)
+        End Sub
+
+        ''' <summary>
         ''' You call this method to trigger the <see cref="LstView.GroupStateChanged"/> event.
         ''' </summary>
         ''' <param name="e">Provides data for the GroupStateChanged event.</param>

@@ -13,7 +13,6 @@ Namespace HisabSys.Controls
     Public Event VisibleScrollbarsChanged As EventHandler
 
 #End Region
-    Private Const LVM_SETBKIMAGEW As Integer = 4234
 
     <Category("Data"),
     TypeConverter("System.Windows.Forms.Design.DataSourceConverter, System.Design"),

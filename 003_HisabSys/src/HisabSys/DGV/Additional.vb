@@ -134,7 +134,7 @@ Public Class SumColumn
     ''' The dictionary is created on first use. Adding a RowIndex that is already present throws
     ''' ArgumentException, so call RowSumClear before filling it again.
     ''' </summary>
-    Friend WriteOnly Property RowSumAdd(ByVal RowIndex As Integer) As Object
+    Default Friend WriteOnly Property RowSumAdd(ByVal RowIndex As Integer) As Object
         Set(value As Object)
             If _dRowSum Is Nothing Then _dRowSum = New SortedDictionary(Of Integer, Object)
             _dRowSum.Add(RowIndex, value)

@@ -1,4 +1,4 @@
-Imports oLIB
+Imports HisabSys.oLIB
 Namespace HisabSys.DataMaster
 Friend NotInheritable Class FieldListAll
 

@@ -1,4 +1,4 @@
-Imports oLIB.Maintenance
+Imports HisabSys.oLIB.Maintenance
 Namespace HisabSys.DataMaster
 Public NotInheritable Class GUIDs
     Public Shared Function ByDT() As String

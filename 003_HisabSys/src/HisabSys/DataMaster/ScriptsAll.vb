@@ -1,4 +1,4 @@
-Imports oLIB
+Imports HisabSys.oLIB
 Namespace HisabSys.DataMaster
 Public NotInheritable Class ScriptsAll
 

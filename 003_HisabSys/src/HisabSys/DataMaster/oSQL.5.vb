@@ -1,5 +1,5 @@
 Imports HisabSys.ZENVAREX
-Imports oLIB
+Imports HisabSys.oLIB
 Namespace HisabSys.DataMaster
 Partial Public NotInheritable Class oSQL
     '==============================================

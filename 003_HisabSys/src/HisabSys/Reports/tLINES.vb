@@ -1,4 +1,4 @@
-Imports oLib.Win.Ctrl
+Imports HisabSys.oLIB.Win.Ctrl
 Imports System.Drawing.Printing
 
 

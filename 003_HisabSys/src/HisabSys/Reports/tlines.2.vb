@@ -1,5 +1,5 @@
 Imports System.Drawing.Printing
-Imports oLib.Win.Ctrl
+Imports HisabSys.oLIB.Win.Ctrl
 
 Namespace HisabSys.Reports
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
 
-Imports oUi = oLIB.Systems.Widgets.Forms
+Imports oUi = HisabSys.oLIB.Systems.Widgets.Forms
 
 Namespace HisabSys.SystemData
 

@@ -33,8 +33,8 @@ Namespace HisabSys.ZENVAREX
             Dim G As Graphics = e.Graphics
             ' The parent rectangle is offset by -Left and -Top so that the parent's fill, drawn in
             ' c's coordinates, lines up with what the parent paints around c.
-            Dim R As RectangleF = HisabSys.oRect.AdjustRect.Rect(New RectangleF(-c.Left, -c.Top, c.Parent.ClientRectangle.Width, c.Parent.ClientRectangle.Height), New Padding(0))
-            Dim PathProperty As GraphicsPath = HisabSys.oRect.AdjustRect.GetRoundedRectPath(R, New CornersProperty(0))
+            Dim R As RectangleF = HisabSys.AdjustRect.Rect(New RectangleF(-c.Left, -c.Top, c.Parent.ClientRectangle.Width, c.Parent.ClientRectangle.Height), New Padding(0))
+            Dim PathProperty As GraphicsPath = HisabSys.AdjustRect.GetRoundedRectPath(R, New CornersProperty(0))
             filMngr.OnPaint(G, c.Parent.Size, R, PathProperty, c.Parent.BackColor, c.Parent.Enabled)
         End Sub
 

@@ -579,7 +579,7 @@ Public NotInheritable Class Images
         Dim r As Bitmap = Nothing
         ' An invisible or parentless control returns Nothing.
         If c.Visible AndAlso c.Parent IsNot Nothing Then
-            r = GetCropImage(GetParentAsUnscaledBMP(c), c)
+            r = ByParent.GetCropImage(ByParent.GetParentAsUnscaledBMP(c), c)
         End If
         Return r
     End Function
@@ -602,8 +602,8 @@ Public NotInheritable Class Images
         Dim r As Bitmap = Nothing
         ' As in GetMyParent, an invisible or parentless control returns Nothing.
         If c.Visible AndAlso c.Parent IsNot Nothing Then
-            r = GetMyFullBackAsUnscaledBMP(c)
-            r = GetCropImage(r, c)
+            r = ByParent.GetMyFullBackAsUnscaledBMP(c)
+            r = ByParent.GetCropImage(r, c)
         End If
         Return r
     End Function

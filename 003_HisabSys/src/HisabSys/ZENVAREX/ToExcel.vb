@@ -5,7 +5,7 @@ Imports System.ComponentModel.Design
 Imports Microsoft.Office.Interop
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
-Imports oLIB.Msg
+Imports HisabSys.oLIB.Msg
 
 Namespace HisabSys.ZENVAREX
 ''' <summary>

@@ -701,7 +701,7 @@ Namespace HisabSys.AEM
 
             If Not cnt.Visible Then Continue For
 
-            If Not IsThisBsBoundField(cnt, IdField) Then Continue For
+            If Not Libs.IsThisBsBoundField(cnt, IdField) Then Continue For
 
             RecursiveChild_DefaultValuesOnAdd(cnt, KeyVal)
 
@@ -720,7 +720,7 @@ Namespace HisabSys.AEM
 
             If Not cnt.Visible Then Continue For
 
-            If Not IsThisBsBoundField(cnt, IdField) Then Continue For
+            If Not Libs.IsThisBsBoundField(cnt, IdField) Then Continue For
 
             RecursiveChild_DefaultValuesOnAdd(cnt, KeyVal)
 

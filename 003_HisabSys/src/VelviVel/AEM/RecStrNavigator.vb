@@ -476,16 +476,16 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
 
     Private oDataManager As Object = Nothing
 
-    <DefaultValue(GetType(Panel), "Nothing")> _
-    Public Property InfoPanel() As Panel
+    <DefaultValue(GetType(System.Windows.Forms.Panel), "Nothing")> _
+    Public Property InfoPanel() As System.Windows.Forms.Panel
         Get
             Return ShowInfo_v
         End Get
-        Set(ByVal value As Panel)
+        Set(ByVal value As System.Windows.Forms.Panel)
             ShowInfo_v = value
         End Set
     End Property
-    Private ShowInfo_v As Panel = Nothing
+    Private ShowInfo_v As System.Windows.Forms.Panel = Nothing
 
     ''' <summary>
     ''' Adds seven new labels to InfoPanel on every call. The writes through Controls(0) to

@@ -331,7 +331,7 @@ Namespace HisabSys.AEM
                     If TypeOf c Is Label Then
                         'do nothing
                     Else
-                        If IsAEMSupportedControl(c) Then
+                        If Libs.IsAEMSupportedControl(c) Then
                             ' Putting the control in an Object array makes the AEM call
                             ' late-bound, resolved at run time against the control's actual type.
                             Dim ppp() As Object = {c}
@@ -349,7 +349,7 @@ Namespace HisabSys.AEM
                 If TypeOf c Is Label Then
                     'do nothing
                 Else
-                    If IsAEMSupportedControl(c) Then
+                    If Libs.IsAEMSupportedControl(c) Then
                         Dim ppp() As Object = {c}
                         ppp(0).AEM.SetAemRef(Me)
                         'Don't call setMode in it.
@@ -1293,7 +1293,7 @@ Namespace HisabSys.AEM
                         'do nothing
                     Else
                         If c.Visible = False Then Continue For
-                        If IsAEMSupportedControl(c) Then
+                        If Libs.IsAEMSupportedControl(c) Then
                             RecallOldVales(c)
                         Else
                             RecursiveChild_RecallOldVales(c)
@@ -1308,7 +1308,7 @@ Namespace HisabSys.AEM
                     'do nothing
                 Else
                     If c.Visible = False Then Continue For
-                    If IsAEMSupportedControl(c) Then
+                    If Libs.IsAEMSupportedControl(c) Then
                         RecallOldVales(c)
                     Else
                         RecursiveChild_RecallOldVales(c)
@@ -1325,28 +1325,28 @@ Namespace HisabSys.AEM
             Dim ppp() As Object = {p}  'the control who has set a AEM layer on AEM lib
             Try
                 If ppp(0).AEM.Support = eAEMSupport.Support Or ppp(0).AEM.Support = eAEMSupport.AddOnlySupport Then
-                    If ppp(0).GetType Is GetTypeOfAEM(eAEMControl.txtBox) Then
+                    If ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.txtBox) Then
                         ppp(0).Text = ppp(0).oldValue
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.txtBoxHint) Then
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.txtBoxHint) Then
                         ppp(0).Text = ppp(0).oldValue
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.txtBoxMask) Then
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.txtBoxMask) Then
                         ppp(0).Text = ppp(0).oldValue
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.txtBoxNum) Then
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.txtBoxNum) Then
                         ppp(0).Text = ppp(0).oldValue
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.cboBox) Then
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.cboBox) Then
                         ppp(0).SelectedIndex = ppp(0).oldValue
                         CType(ppp(0), CboBox).RestoreOldValue()
                     ElseIf ppp(0).GetType Is GetType(HisabSys.Controls.DateTimePicker) Then
                         ppp(0).Value = ppp(0).oldValue
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.chkBox) Then
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.chkBox) Then
                         ' Check boxes and switches are also written to the data source through
                         ' SetCurValueToDatasource after their value is reset.
                         ppp(0).Checked = ppp(0).oldValue
-                        SetCurValueToDatasource(ppp(0))
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.switch) Then
+                        Libs.SetCurValueToDatasource(ppp(0))
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.switch) Then
                         ppp(0).CheckedState = ppp(0).oldValue
-                        SetCurValueToDatasource(ppp(0))
-                    ElseIf ppp(0).GetType Is GetTypeOfAEM(eAEMControl.cbo) Then
+                        Libs.SetCurValueToDatasource(ppp(0))
+                    ElseIf ppp(0).GetType Is Libs.GetTypeOfAEM(eAEMControl.cbo) Then
                         ppp(0).SelectedIndex = ppp(0).oldValue
                         CType(ppp(0), Cbo).RestoreOldValue()
                     End If
@@ -1368,11 +1368,11 @@ Namespace HisabSys.AEM
                         ' also reaches hidden controls, so their enabled state still follows the
                         ' mode.
                         If c.Visible = False Then Continue For
-                        If IsAEMSupportedControl(c) Then
+                        If Libs.IsAEMSupportedControl(c) Then
                             Dim ppp() As Object = {c}
                             ' Each control's support level is read again on every mode change,
                             ' before the control is told the new mode.
-                            ppp(0).AEM.Support = GetAEMSupport(c)
+                            ppp(0).AEM.Support = Libs.GetAEMSupport(c)
                             SetEnabDisabControls(c)
                         ElseIf Not c.Tag Is Nothing Then
                             SetEnabDisabControls(c)
@@ -1388,9 +1388,9 @@ Namespace HisabSys.AEM
                 If TypeOf c Is Label Then
                     'do nothing
                 Else
-                    If IsAEMSupportedControl(c) Then
+                    If Libs.IsAEMSupportedControl(c) Then
                         Dim ppp() As Object = {c}
-                        ppp(0).AEM.Support = GetAEMSupport(c)
+                        ppp(0).AEM.Support = Libs.GetAEMSupport(c)
                         SetEnabDisabControls(c)
                     ElseIf Not c.Tag Is Nothing Then
                         SetEnabDisabControls(c)
@@ -1404,7 +1404,7 @@ Namespace HisabSys.AEM
         Private Sub SetEnabDisabControls(ByVal p As Control)
 
             If IsDBNull(p) Then Exit Sub
-            If IsAEMSupportedControl(p) Then
+            If Libs.IsAEMSupportedControl(p) Then
                 Dim ppp() As Object = {p}
                 ppp(0).setMode(editmode, addmode)
             ElseIf Not p.Tag Is Nothing Then
@@ -1521,7 +1521,7 @@ Namespace HisabSys.AEM
         Public Sub setTag(ByRef o As Object)
             ' Any existing Tag is replaced by a new Label. AEM-aware controls are left untouched,
             ' because they follow the mode themselves.
-            If IsAEMSupportedControl(CType(o, Control)) = False Then
+            If Libs.IsAEMSupportedControl(CType(o, Control)) = False Then
                 o.Tag = New Label
                 With o.Tag
                     .Name = tagText
@@ -1530,7 +1530,7 @@ Namespace HisabSys.AEM
             End If
         End Sub
         Public Sub setTagInvert(ByRef o As Object)
-            If IsAEMSupportedControl(CType(o, Control)) = False Then
+            If Libs.IsAEMSupportedControl(CType(o, Control)) = False Then
                 o.Tag = New Label
                 With o.Tag
                     .Name = tagTextInvert

@@ -1364,7 +1364,7 @@ Namespace HisabSys.Controls
     End Property
     Private AEM_v As New AemPropertyManagerNosaveKey
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
-    Public Property AEM() As AemPropertyManagerNosaveKey
+    Public Property AEM() As AemPropertyManagerNosaveKey Implements IAEMSupport.AEM
         Get
             Return AEM_v
         End Get
@@ -1387,7 +1387,7 @@ Namespace HisabSys.Controls
     ''' from before editing began. Leaving add or edit mode disables the control. SetHintText then
     ''' shows the hint in add or edit and clears it when viewing.
     ''' </summary>
-    Public Sub setMode(ByVal edtM As Boolean, ByVal addM As Boolean)
+    Public Sub setMode(ByVal edtM As Boolean, ByVal addM As Boolean) Implements IAEMSupport.setMode
         Select Case Me.AEM.Support
             Case eAEMSupport.Support
                 PutValidSelectedIndex()

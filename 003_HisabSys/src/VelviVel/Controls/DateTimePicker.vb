@@ -12,7 +12,7 @@ Namespace HisabSys.Controls
     <System.ComponentModel.Description("The DateTimePicker control used by Soldalix Systems Pvt.")> _
     Public Class DateTimePicker
         Inherits System.Windows.Forms.DateTimePicker
-        Implements Controls_HS.IAEMSupport
+        Implements IAEMSupport
 
 #Region "Variable declaration"
 
@@ -830,11 +830,11 @@ Namespace HisabSys.Controls
 
 
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
-        Public Property AEM() As DAO.AemPropertyManagerNosaveKey Implements Controls_HS.IAEMSupport.AEM
+        Public Property AEM() As AemPropertyManagerNosaveKey Implements IAEMSupport.AEM
             Get
                 Return AEM_v
             End Get
-            Set(ByVal value As DAO.AemPropertyManagerNosaveKey)
+            Set(ByVal value As AemPropertyManagerNosaveKey)
                 AEM_v = value
                 Me.Refresh()
             End Set
@@ -846,7 +846,7 @@ Namespace HisabSys.Controls
         ''' mode. Support and AddOnlySupport also take Value as oldValue, the value Escape restores.
         ''' Any other setting leaves Enabled unchanged.
         ''' </summary>
-        Public Sub setMode(ByVal edtM As Boolean, ByVal addM As Boolean) Implements Controls_HS.IAEMSupport.setMode
+        Public Sub setMode(ByVal edtM As Boolean, ByVal addM As Boolean) Implements IAEMSupport.setMode
             Select Case Me.AEM.Support
                 Case eAEMSupport.Support
                     Dim IsEditMode As Boolean = edtM

@@ -1,4 +1,4 @@
-Imports oLIB
+Imports HisabSys.oLIB
 Imports System.ComponentModel
 Imports System.Drawing.design
 Imports System.ComponentModel.Design

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Drawing
-Imports HisabSys.Global
+Imports HisabSys.SystemData
 Imports System.Windows.Forms
 
 Namespace HisabSys.Controls

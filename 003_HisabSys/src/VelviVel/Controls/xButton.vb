@@ -608,7 +608,7 @@ Namespace HisabSys.Controls
 
         '================================================================== xButton - GetPath
         Private Function GetPath() As GraphicsPath
-            Return GetShapedPath(_Shape, ButtonArea, Corners)
+            Return AdjustRect.GetShapedPath(_Shape, ButtonArea, Corners)
         End Function
 
         '================================================================== xButton - GetMeAsImage
@@ -629,7 +629,7 @@ Namespace HisabSys.Controls
             e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
             ' One pixel smaller than the control so the inset border's right and bottom edges stay
             ' inside. A 90 x 25 button gives 89 x 24 before Padding is removed.
-            ButtonArea = Rect(New RectangleF(0, 0, Me.Size.Width - 1, Me.Size.Height - 1), Me.Padding)
+            ButtonArea = AdjustRect.Rect(New RectangleF(0, 0, Me.Size.Width - 1, Me.Size.Height - 1), Me.Padding)
             '
             Dim mainPath As GraphicsPath = GetPath()
             ' The fill manager needs the shape bounds for its gradients before anything is drawn.
@@ -827,14 +827,14 @@ Namespace HisabSys.Controls
                 ' These relations are all laid out like Overlay: the text sits inside TextMargin
                 ' and the image is aligned on its own within ButtonArea.
                 Case TextImageRelation.Overlay, TextImageRelation.ImageAboveText, TextImageRelation.TextAboveImage
-                    TextArea = Rect(Me.ButtonArea, Me.TextMargin)
+                    TextArea = AdjustRect.Rect(Me.ButtonArea, Me.TextMargin)
                     ImageArea = Me.ButtonArea
                     TextArea.Y += PressedOffset
                     Me.Imagept = StringAlign.GetPointF(Me.ImageAlign, Me.ButtonArea.Size, ImageSizeUse)
                     Me.Imagept.X += Me.ButtonArea.X
                 Case TextImageRelation.ImageBeforeText
                     Dim txtSize As SizeF = g.MeasureString(Me.Text, Me.Font)
-                    TextArea = Rect(Me.ButtonArea, Me.TextMargin)
+                    TextArea = AdjustRect.Rect(Me.ButtonArea, Me.TextMargin)
                     ' The text area shrinks by the image width minus 4, so a 16 px image takes 12
                     ' px from it.
                     TextArea.Width -= ImageSizeUse.Width - 4
@@ -857,7 +857,7 @@ Namespace HisabSys.Controls
                     End Select
                 Case TextImageRelation.TextBeforeImage
                     Dim txtSize As SizeF = g.MeasureString(Me.Text, Me.Font)
-                    TextArea = Rect(Me.ButtonArea, Me.TextMargin)
+                    TextArea = AdjustRect.Rect(Me.ButtonArea, Me.TextMargin)
                     ' Here the text area shrinks by the image width minus 8, so a 16 px image
                     ' takes 8 px.
                     TextArea.Width -= ImageSizeUse.Width - 8
@@ -2050,7 +2050,7 @@ Namespace HisabSys.Controls
             shineRectangle.Height = shineRectangle.Height >> 1
 
             ' Draw background
-            Using path As GraphicsPath = GetShapedPath(Shape, rectangle, Corners)
+            Using path As GraphicsPath = AdjustRect.GetShapedPath(Shape, rectangle, Corners)
                 ' The base colour is drawn half transparent, at alpha 127, or 204 when pressed so
                 ' the base shows more strongly.
                 Dim bgAlpha As Integer = [If](pressed, 127 + 77, 127) ' 77 = 30% of 255
@@ -2061,7 +2061,7 @@ Namespace HisabSys.Controls
 
             ' Draw glow
             If (hovered OrElse animating) AndAlso Not pressed Then
-                Using clipPath As GraphicsPath = GetShapedPath(Shape, rectangle, Corners)
+                Using clipPath As GraphicsPath = AdjustRect.GetShapedPath(Shape, rectangle, Corners)
                     ' The glow ellipse is much larger than its rectangle, so it is clipped to the
                     ' shape to keep it from spilling outside.
                     g.SetClip(clipPath, CombineMode.Intersect)
@@ -2140,11 +2140,11 @@ Namespace HisabSys.Controls
                     path.AddPie(tempRect, 0, 180)
                 Case ZENVAREX.eShape.Rectangle
 
-                    path = GetRoundedRectPath(rect, Corners)
+                    path = AdjustRect.GetRoundedRectPath(rect, Corners)
                 Case ZENVAREX.eShape.TriangleUp
                     rect.X = CInt(rect.X + (rect.X + rect.Width / 4))
                     rect.Width = CInt(rect.Width - rect.Width / 2)
-                    path.AddPolygon(GetPolygonPointsF(Me.Shape, rect))
+                    path.AddPolygon(AdjustRect.GetPolygonPointsF(Me.Shape, rect))
                 Case ZENVAREX.eShape.TriangleDown
 
                     Dim ptsTri() As PointF = { _
@@ -2166,13 +2166,13 @@ Namespace HisabSys.Controls
 
                 Case ZENVAREX.eShape.TriangleBottomLeft
                     rect.Width = CSng(rect.Width / 2)
-                    path.AddPolygon(GetPolygonPointsF(Me.Shape, rect))
+                    path.AddPolygon(AdjustRect.GetPolygonPointsF(Me.Shape, rect))
                 Case ZENVAREX.eShape.TriangleBottomRight
                     rect.X = rect.X + CSng(rect.Width / 2)
-                    path.AddPolygon(GetPolygonPointsF(Me.Shape, rect))
+                    path.AddPolygon(AdjustRect.GetPolygonPointsF(Me.Shape, rect))
 
                 Case Else
-                    path.AddPolygon(GetPolygonPointsF(Me.Shape, rect))
+                    path.AddPolygon(AdjustRect.GetPolygonPointsF(Me.Shape, rect))
             End Select
             Return path
         End Function

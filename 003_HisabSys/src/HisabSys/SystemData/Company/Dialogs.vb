@@ -3,9 +3,9 @@ Option Explicit On
 Imports System.Data.Odbc
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports oLIB.FORMS.CTL
-Imports oLIB.Types_and_Constants
-Imports oLIB.ADOX
+Imports HisabSys.oLIB.FORMS.CTL
+Imports HisabSys.oLIB.Types_and_Constants
+Imports HisabSys.oLIB.ADOX
 
 Namespace HisabSys.SystemData.Company
 Public NotInheritable Class Dialogs

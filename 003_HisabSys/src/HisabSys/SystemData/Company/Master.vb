@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports oLIB.Strings
-Imports oLIB.Dates
+Imports HisabSys.oLIB.Strings
+Imports HisabSys.oLIB.Dates
 Imports HisabSys.ZENVAREX
 Imports HisabSys.SystemData
 Imports HisabSys.BusinessData

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports System.ComponentModel
 Imports System.Collections.Generic
 
-Imports MyLib = oLIB
+Imports MyLib = HisabSys.oLIB
 Imports DT = HisabSys.DataMaster
 Imports HisabSys.DataMaster
 
@@ -102,7 +102,7 @@ Namespace HisabSys.SystemData.Company
             chkPeriodValidity = bResult
         End Function
 
-        Public Shared ReadOnly Property Business As BusinessData.sPeriods
+        Public Shared ReadOnly Property Business As sPeriods
             Get
                 Business = Nothing
                 Business = BusinessData.Period.GetBusinessPeriod

@@ -1,5 +1,5 @@
 Imports HisabSys.SystemData.Master
-Imports oLIB.Dialogs
+Imports HisabSys.oLIB.Dialogs
 
 Namespace HisabSys.SystemData.User
 Public Class Master

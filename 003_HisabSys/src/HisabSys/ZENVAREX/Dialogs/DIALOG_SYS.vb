@@ -858,7 +858,7 @@ Namespace HisabSys.ZENVAREX
  'This class must not be  from All Component Attached
  Public NotInheritable Class DialogTo
 
-   Public Shared Sub Periodx(ByRef dt1 As Date, ByRef dt2 As Date, _
+   Public Overloads Shared Sub Periodx(ByRef dt1 As Date, ByRef dt2 As Date, _
                             ByVal periodSpanType As ePeriodSpan, _
                             ByVal SpanRestriction As eSpanRestrict, _
                             Optional ByVal bSysCentury As Boolean = True,
@@ -894,7 +894,7 @@ Namespace HisabSys.ZENVAREX
 
    End Sub
 
-   Public Shared Function Periodx(ByVal cDtFieldNm As String, ByVal dt1 As Date, ByVal dt2 As Date, _
+   Public Overloads Shared Function Periodx(ByVal cDtFieldNm As String, ByVal dt1 As Date, ByVal dt2 As Date, _
                           ByVal periodSpanType As ePeriodSpan, ByVal SpanRestriction As eSpanRestrict, _
                           Optional ByVal bSysCentury As Boolean = True,
                           Optional ByVal bApplyExitValidity As Boolean = True) As String
@@ -939,7 +939,7 @@ Namespace HisabSys.ZENVAREX
    End Function
 
 
-   Public Shared Sub Period(ByRef dt1 As Date, ByRef dt2 As Date, _
+   Public Overloads Shared Sub Period(ByRef dt1 As Date, ByRef dt2 As Date, _
                             ByVal periodSpanType As ePeriodSpan, _
                             ByVal SpanRestriction As eSpanRestrict)
 
@@ -965,7 +965,7 @@ Namespace HisabSys.ZENVAREX
 
    End Sub
 
-   Public Shared Function Period(ByVal cDtFieldNm As String, ByVal dt1 As Date, ByVal dt2 As Date, _
+   Public Overloads Shared Function Period(ByVal cDtFieldNm As String, ByVal dt1 As Date, ByVal dt2 As Date, _
                           ByVal periodSpanType As ePeriodSpan, ByVal SpanRestriction As eSpanRestrict) As String
 
      Dim retValue As String = ""

@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
-Imports oLIB.Dialogs
+Imports HisabSys.oLIB.Dialogs
 
 Namespace HisabSys.ZENVAREX.Dialogs
 ''' <summary>

@@ -1,6 +1,6 @@
 Imports System
 Imports System.Drawing
-Imports oLIB.Msg
+Imports HisabSys.oLIB.Msg
 
 Namespace HisabSys.ZENVAREX.Dialogs
 

@@ -319,7 +319,7 @@ Public Class Search
     End Function
 
     Private Shared Function GetMULTIAdv( _
-    ByVal DbTyp As oLIB.eDataBaseTyp, _
+    ByVal DbTyp As eDataBaseTyp, _
     ByVal conString As String, _
         ByVal tblNm As String, _
         ByVal idFld As String, _
@@ -355,7 +355,7 @@ Public Class Search
     ''' overloads fill defaults the same way.
     ''' </summary>
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -371,7 +371,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -385,7 +385,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -398,7 +398,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-    ByVal DbTyp As oLIB.eDataBaseTyp, _
+    ByVal DbTyp As eDataBaseTyp, _
     ByVal conString As String, _
     ByVal Table As String, _
     ByVal idFld As String, _
@@ -410,7 +410,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -427,7 +427,7 @@ Public Class Search
     ''' Fourth string after the connection is the filter, not the title.
     ''' </summary>
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -442,7 +442,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal SearchOptions As SearchOpt, _
         Optional ByVal title As String = "", _
@@ -470,8 +470,8 @@ Public Class Search
     ''' follow the same path as the string overloads.
     ''' </summary>
     Public Overloads Shared Function ShowMultiAdv( _
-    ByVal DbTyp As oLIB.eDataBaseTyp, _
-    ByVal eConString As oLIB.eConnString, _
+    ByVal DbTyp As eDataBaseTyp, _
+    ByVal eConString As eConnString, _
     ByVal Table As String, _
     ByVal idFld As String, _
     ByVal displyFld As String, _
@@ -488,8 +488,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -502,8 +502,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -515,8 +515,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-    ByVal DbTyp As oLIB.eDataBaseTyp, _
-    ByVal eConString As oLIB.eConnString, _
+    ByVal DbTyp As eDataBaseTyp, _
+    ByVal eConString As eConnString, _
     ByVal Table As String, _
     ByVal idFld As String, _
     ByVal displyFld As String _
@@ -527,8 +527,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -541,8 +541,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -560,8 +560,8 @@ Public Class Search
     ''' read.
     ''' </summary>
     Public Overloads Shared Function ShowMultiAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal SearchOptions As SearchOpt, _
         Optional ByVal title As String = "", _
         Optional ByVal DisplayAt As Windows.Forms.Control = Nothing, _
@@ -721,7 +721,7 @@ Public Class Search
     End Function
 
     Private Shared Function GetSEAECHAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal tblNm As String, _
         ByVal idFld As String, _
@@ -759,7 +759,7 @@ Public Class Search
     ''' Mirrors Show with a database type and a connection string in front.
     ''' </summary>
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -775,7 +775,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -789,7 +789,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -802,7 +802,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-    ByVal DbTyp As oLIB.eDataBaseTyp, _
+    ByVal DbTyp As eDataBaseTyp, _
     ByVal conString As String, _
     ByVal Table As String, _
     ByVal idFld As String, _
@@ -814,7 +814,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -831,7 +831,7 @@ Public Class Search
     ''' The fourth string after the connection is the filter, not the title.
     ''' </summary>
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal Table As String, _
         ByVal idFld As String, _
@@ -846,7 +846,7 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
+        ByVal DbTyp As eDataBaseTyp, _
         ByVal conString As String, _
         ByVal SearchOptions As SearchOpt, _
         Optional ByVal title As String = "", _
@@ -873,8 +873,8 @@ Public Class Search
     ''' the string overloads.
     ''' </summary>
     Public Overloads Shared Function ShowAdv( _
-     ByVal DbTyp As oLIB.eDataBaseTyp, _
-     ByVal eConString As oLIB.eConnString, _
+     ByVal DbTyp As eDataBaseTyp, _
+     ByVal eConString As eConnString, _
      ByVal Table As String, _
      ByVal idFld As String, _
      ByVal displyFld As String, _
@@ -889,8 +889,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -903,8 +903,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -916,8 +916,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-    ByVal DbTyp As oLIB.eDataBaseTyp, _
-    ByVal eConString As oLIB.eConnString, _
+    ByVal DbTyp As eDataBaseTyp, _
+    ByVal eConString As eConnString, _
     ByVal Table As String, _
     ByVal idFld As String, _
     ByVal displyFld As String _
@@ -929,8 +929,8 @@ Public Class Search
 
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -943,8 +943,8 @@ Public Class Search
     End Function
 
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal Table As String, _
         ByVal idFld As String, _
         ByVal displyFld As String, _
@@ -961,8 +961,8 @@ Public Class Search
     ''' SearchOptions must not be Nothing. Both Table and RestrictedFilter come from it.
     ''' </summary>
     Public Overloads Shared Function ShowAdv( _
-        ByVal DbTyp As oLIB.eDataBaseTyp, _
-        ByVal eConString As oLIB.eConnString, _
+        ByVal DbTyp As eDataBaseTyp, _
+        ByVal eConString As eConnString, _
         ByVal SearchOptions As SearchOpt, _
         Optional ByVal title As String = "", _
         Optional ByVal DisplayAt As Windows.Forms.Control = Nothing, _
