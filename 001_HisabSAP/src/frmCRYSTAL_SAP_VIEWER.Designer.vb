@@ -88,7 +88,7 @@ Partial Class frmCRYSTAL_SAP_VIEWER
         'btnClose
         '
         Me.btnClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnClose.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnClose.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnClose.Border.Color = System.Drawing.Color.DimGray
         Me.btnClose.Border.ModeOn = True
         Me.btnClose.Corners.All = CType(0, Short)
@@ -96,7 +96,7 @@ Partial Class frmCRYSTAL_SAP_VIEWER
         Me.btnClose.Corners.LowerRight = CType(0, Short)
         Me.btnClose.Corners.UpperLeft = CType(0, Short)
         Me.btnClose.Corners.UpperRight = CType(0, Short)
-        Me.btnClose.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.BtnCancel
+        Me.btnClose.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnClose.FillColor.FillColor = System.Drawing.SystemColors.Control
         Me.btnClose.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnClose.Font = New System.Drawing.Font("Arial", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -156,7 +156,7 @@ Partial Class frmCRYSTAL_SAP_VIEWER
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCRYSTAL_SAP_VIEWER"
         Me.Opacity = 1.0R

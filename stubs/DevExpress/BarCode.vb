@@ -176,6 +176,21 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
+        ''' <summary>The bar code as drawn in the control, as an image of the control's size.</summary>
+        Public Function ExportToImage() As Image
+            Dim bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height))
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(BackColor)
+                BarCodePainter.Paint(g, CodeBounds(), _symbology, Text, _autoModule, _showText, Font, ForeColor)
+            End Using
+            Return bmp
+        End Function
+
+        Private Function CodeBounds() As Rectangle
+            Dim r As Rectangle = ClientRectangle
+            Return New Rectangle(r.Left + Padding.Left, r.Top + Padding.Top, Math.Max(1, r.Width - Padding.Horizontal), Math.Max(1, r.Height - Padding.Vertical))
+        End Function
+
         Protected Overrides Sub OnTextChanged(e As EventArgs)
             MyBase.OnTextChanged(e)
             Invalidate()
@@ -183,9 +198,7 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
-            Dim r As Rectangle = ClientRectangle
-            r = New Rectangle(r.Left + Padding.Left, r.Top + Padding.Top, Math.Max(1, r.Width - Padding.Horizontal), Math.Max(1, r.Height - Padding.Vertical))
-            BarCodePainter.Paint(e.Graphics, r, _symbology, Text, _autoModule, _showText, Font, ForeColor)
+            BarCodePainter.Paint(e.Graphics, CodeBounds(), _symbology, Text, _autoModule, _showText, Font, ForeColor)
         End Sub
     End Class
 

@@ -210,6 +210,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private ReadOnly _optionsFind As New ColumnViewOptionsFind
         Private _borderStyle As BorderStyles = BorderStyles.Default
         Private ReadOnly _searcher As New IncrementalSearcher
+        ' Rows ticked in the check column (CheckBoxRowSelect), by their data row, so that moving the focus keeps them.
+        Private ReadOnly _ticked As New HashSet(Of Object)
 
         Public Event RowStyle As RowStyleEventHandler
         Public Event SelectionChanged As SelectionChangedEventHandler
@@ -312,6 +314,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 _columns.AddRange(cols.ToArray())
             End If
             If _grid Is Nothing Then Return
+            _ticked.Clear()
             _grid.DataSource = dataSource
             ColumnsChanged()
         End Sub
@@ -326,9 +329,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _grid.ReadOnly = [readOnly]
             _grid.AllowUserToAddRows = _optionsBehavior.AllowAddRows = DefaultBoolean.True AndAlso Not [readOnly]
             _grid.AllowUserToDeleteRows = _optionsBehavior.AllowDeleteRows = DefaultBoolean.True AndAlso Not [readOnly]
-            _grid.MultiSelect = _optionsSelection.MultiSelect
+            _grid.MultiSelect = _optionsSelection.MultiSelect AndAlso Not CheckBoxMode
             _grid.BorderStyle = ToWinForms(_borderStyle)
-            _grid.AutoSizeColumnsMode = If(_optionsView.ColumnAutoWidth, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
             _appearance.Row.ApplyTo(_grid.DefaultCellStyle)
             _appearance.FocusedRow.ApplyTo(_grid.DefaultCellStyle, True)
             _appearance.SelectedRow.ApplyTo(_grid.DefaultCellStyle, True)
@@ -336,8 +338,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
             Dim fields As PropertyDescriptorCollection = If(ds Is Nothing, Nothing, ListBindingHelper.GetListItemProperties(ds))
             _grid.Columns.Clear()
+            _grid.AutoSizeColumnsMode = If(_optionsView.ColumnAutoWidth, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
             If CheckBoxMode Then
-                _grid.Columns.Add(New DataGridViewCheckBoxColumn With {.Name = SelectColumnName, .HeaderText = "", .Width = 30, .ReadOnly = True, .FillWeight = 30, .Frozen = True})
+                _grid.Columns.Add(New DataGridViewCheckBoxColumn With {.Name = SelectColumnName, .HeaderText = "", .Width = 30, .ReadOnly = True, .FillWeight = 30})
             End If
             Dim shown As List(Of GridColumn) = _columns.Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex).ToList()
             For Each c As GridColumn In shown
@@ -461,11 +464,35 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Set
         End Property
 
+        ''' <summary>What identifies a row's data: its DataRow, its list item, or the grid row itself.</summary>
+        Private Shared Function RowKey(row As DataGridViewRow) As Object
+            Dim drv = TryCast(row.DataBoundItem, DataRowView)
+            If drv IsNot Nothing Then Return drv.Row
+            Return If(row.DataBoundItem, row)
+        End Function
+
+        Private Function IsRowSelected(row As DataGridViewRow) As Boolean
+            If CheckBoxMode Then Return _ticked.Contains(RowKey(row))
+            Return row.Selected
+        End Function
+
+        Private Sub SetRowSelected(row As DataGridViewRow, selected As Boolean, Optional raise As Boolean = True)
+            If Not CheckBoxMode Then
+                row.Selected = selected
+                Return
+            End If
+            Dim changed As Boolean = If(selected, _ticked.Add(RowKey(row)), _ticked.Remove(RowKey(row)))
+            If changed Then
+                _grid.InvalidateRow(row.Index)
+                If raise Then RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs())
+            End If
+        End Sub
+
         Public Function GetSelectedRows() As Integer()
             If _grid Is Nothing Then Return New Integer() {}
             Dim rowHandles As New List(Of Integer)
-            For Each row As DataGridViewRow In _grid.SelectedRows
-                If Not row.IsNewRow Then rowHandles.Add(row.Index)
+            For r As Integer = 0 To RowCount - 1
+                If IsRowSelected(_grid.Rows(r)) Then rowHandles.Add(r)
             Next
             rowHandles.Sort()
             Return rowHandles.ToArray()
@@ -479,7 +506,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Public Sub SelectRow(rowHandle As Integer)
             Dim row As DataGridViewRow = RowOf(rowHandle)
-            If row IsNot Nothing Then row.Selected = True
+            If row IsNot Nothing Then SetRowSelected(row, True)
         End Sub
 
 #End Region
@@ -487,20 +514,15 @@ Namespace DevExpress.XtraGrid.Views.Grid
 #Region "Grid events"
 
         Private Sub GridSelectionChanged(sender As Object, e As EventArgs) Handles _grid.SelectionChanged
-            If CheckBoxMode AndAlso _grid.Columns.Contains(SelectColumnName) Then _grid.InvalidateColumn(_grid.Columns(SelectColumnName).Index)
-            RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs())
-        End Sub
-
-        Private Sub GridBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles _grid.DataBindingComplete
-            ' Rows are ticked by the user: none is ticked when the rows come in.
-            If CheckBoxMode AndAlso e.ListChangedType = ListChangedType.Reset Then _grid.ClearSelection()
+            ' With the check column, the ticks are the selection; the grid's own selection only follows the focus.
+            If Not CheckBoxMode Then RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs())
         End Sub
 
         Private Sub GridCellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles _grid.CellFormatting
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim dc As DataGridViewColumn = _grid.Columns(e.ColumnIndex)
             If dc.Name = SelectColumnName Then
-                e.Value = _grid.Rows(e.RowIndex).Selected
+                e.Value = IsRowSelected(_grid.Rows(e.RowIndex))
                 Return
             End If
             Dim c = TryCast(dc.Tag, GridColumn)
@@ -528,14 +550,15 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If Not CheckBoxMode OrElse hit.ColumnIndex < 0 OrElse _grid.Columns(hit.ColumnIndex).Name <> SelectColumnName Then Return False
             If hit.Type = DataGridViewHitTestType.Cell Then
                 Dim row As DataGridViewRow = _grid.Rows(hit.RowIndex)
-                row.Selected = Not row.Selected
+                SetRowSelected(row, Not IsRowSelected(row))
                 Return True
             End If
             If hit.Type = DataGridViewHitTestType.ColumnHeader Then
                 Dim all As Boolean = SelectedRowsCount = RowCount
                 For r As Integer = 0 To RowCount - 1
-                    _grid.Rows(r).Selected = Not all
+                    SetRowSelected(_grid.Rows(r), Not all, False)
                 Next
+                RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs())
                 Return True
             End If
             Return False

@@ -23,6 +23,7 @@ Namespace Microsoft.Office.Interop.Excel
             book = wb
             Name = sheetName
             charts_v = New ChartObjects(CType(Me, Worksheet))
+            shapes_v.Sheet = Me
         End Sub
 
         Public Property Name As String
@@ -49,26 +50,26 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Cells As Range
             Get
-                Return New Range(CType(Me, Worksheet), 1, 1, MaxRow, MaxCol, Range.Kind.Cells)
+                Return New Range(CType(Me, Worksheet), 1, 1, MaxRow, MaxCol, Excel.Range.Kind.Cells)
             End Get
         End Property
 
         Public ReadOnly Property Rows As Range
             Get
-                Return New Range(CType(Me, Worksheet), 1, 1, MaxRow, MaxCol, Range.Kind.Rows)
+                Return New Range(CType(Me, Worksheet), 1, 1, MaxRow, MaxCol, Excel.Range.Kind.Rows)
             End Get
         End Property
 
         Public ReadOnly Property Columns As Range
             Get
-                Return New Range(CType(Me, Worksheet), 1, 1, MaxRow, MaxCol, Range.Kind.Columns)
+                Return New Range(CType(Me, Worksheet), 1, 1, MaxRow, MaxCol, Excel.Range.Kind.Columns)
             End Get
         End Property
 
         ''' <summary>From A1 to the last cell ever written.</summary>
         Public ReadOnly Property UsedRange As Range
             Get
-                Return New Range(CType(Me, Worksheet), 1, 1, Math.Max(1, UsedRows), Math.Max(1, UsedCols), Range.Kind.Cells)
+                Return New Range(CType(Me, Worksheet), 1, 1, Math.Max(1, UsedRows), Math.Max(1, UsedCols), Excel.Range.Kind.Cells)
             End Get
         End Property
 
@@ -285,13 +286,13 @@ Namespace Microsoft.Office.Interop.Excel
         Default Public ReadOnly Property Item(ByVal RowIndex As Object, Optional ByVal ColumnIndex As Object = Nothing) As Range
             Get
                 If ColumnIndex IsNot Nothing AndAlso Not TypeOf ColumnIndex Is System.Reflection.Missing Then
-                    Dim c As Integer = If(TypeOf ColumnIndex Is String, Address.ColumnNumber(CStr(ColumnIndex)), CInt(ColumnIndex))
+                    Dim c As Integer = If(TypeOf ColumnIndex Is String, Excel.Address.ColumnNumber(CStr(ColumnIndex)), CInt(ColumnIndex))
                     Return New Range(Sheet, R1 + CInt(RowIndex) - 1, C1 + c - 1, R1 + CInt(RowIndex) - 1, C1 + c - 1)
                 End If
                 If TypeOf RowIndex Is String Then
                     Dim s As String = CStr(RowIndex)
                     If kind_v = Kind.Columns AndAlso Not s.Contains(":") Then s = s & ":" & s
-                    Dim r As Range = Address.Parse(Sheet, s)
+                    Dim r As Range = Excel.Address.Parse(Sheet, s)
                     Return r.Offset(R1 - 1, C1 - 1)
                 End If
                 Dim n As Integer = CInt(RowIndex)
@@ -382,7 +383,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return False
         End Function
 
-        Public ReadOnly Property SpecialCells(ByVal Type As XlCellType, Optional ByVal Value As Object = Nothing) As Range
+        Public ReadOnly Property SpecialCells(ByVal Type As XlCellType, Optional ByVal Value_ As Object = Nothing) As Range
             Get
                 ' xlCellTypeLastCell: the last row and column ever written.
                 Return New Range(Sheet, Math.Max(1, Sheet.UsedRows), Math.Max(1, Sheet.UsedCols), Math.Max(1, Sheet.UsedRows), Math.Max(1, Sheet.UsedCols))

@@ -7,7 +7,7 @@ Imports System.Text
 Public Class ColInfo
     Public Name As String
     Public Type As String = "nvarchar"   ' int bigint smallint tinyint bit decimal numeric money smallmoney float real datetime smalldatetime date nvarchar varchar nchar char ntext text uniqueidentifier varbinary binary image timestamp
-    Public Length As Integer = -1       ' chars/bytes; -1 = max
+    Public Length As Integer = -1       ' chars/bs; -1 = max
     Public Prec As Integer = 18
     Public Scale As Integer = 0
     Public Identity As Boolean
@@ -208,10 +208,10 @@ Public Class TdsWriter
                 If isNull OrElse Not Guid.TryParse(v.ToString, g) Then B(0) : Return
                 B(16) : Bytes(g.ToByteArray())
             Case "varbinary", "binary", "image", "timestamp"
-                Dim bytes As Byte() = Nothing
-                If Not isNull Then bytes = If(TypeOf v Is Byte(), DirectCast(v, Byte()), If(c.Type = "timestamp", BitConverter.GetBytes(Conv.ToLong(v)).Reverse().ToArray(), Encoding.UTF8.GetBytes(v.ToString)))
-                If c.Type = "timestamp" AndAlso bytes IsNot Nothing AndAlso bytes.Length <> 8 Then ReDim Preserve bytes(7)
-                VarBytes(c, bytes)
+                Dim bs As Byte() = Nothing
+                If Not isNull Then bs = If(TypeOf v Is Byte(), DirectCast(v, Byte()), If(c.Type = "timestamp", BitConverter.GetBytes(Conv.ToLong(v)).Reverse().ToArray(), Encoding.UTF8.GetBytes(v.ToString)))
+                If c.Type = "timestamp" AndAlso bs IsNot Nothing AndAlso bs.Length <> 8 Then ReDim Preserve bs(7)
+                VarBytes(c, bs)
             Case Else
                 If isNull Then VarBytes(c, Nothing) : Return
                 Dim s = Conv.ToStr(v)
@@ -221,19 +221,19 @@ Public Class TdsWriter
                 VarBytes(c, If(isAnsi, Ansi.GetBytes(s), Encoding.Unicode.GetBytes(s)))
         End Select
     End Sub
-    Private Sub VarBytes(c As ColInfo, bytes As Byte())
+    Private Sub VarBytes(c As ColInfo, bs As Byte())
         If IsPlp(c) Then
-            If bytes Is Nothing Then I64(-1) : Return
-            I64(bytes.Length)
-            If bytes.Length > 0 Then I32(bytes.Length) : Bytes(bytes)
+            If bs Is Nothing Then I64(-1) : Return
+            I64(bs.Length)
+            If bs.Length > 0 Then I32(bs.Length) : Bytes(bs)
             I32(0)
         Else
-            If bytes Is Nothing Then U16(&HFFFF) : Return
+            If bs Is Nothing Then U16(&HFFFF) : Return
             If c.Type <> "timestamp" AndAlso c.Length > 0 Then
                 Dim maxB = If(c.Type.StartsWith("n"), c.Length * 2, c.Length)
-                If bytes.Length > maxB Then ReDim Preserve bytes(maxB - 1)
+                If bs.Length > maxB Then ReDim Preserve bs(maxB - 1)
             End If
-            U16(bytes.Length) : Bytes(bytes)
+            U16(bs.Length) : Bytes(bs)
         End If
     End Sub
 
@@ -303,8 +303,8 @@ Public Class TdsConnection
                 Select Case type
                     Case &H12 : Send(4, PreloginReply())
                     Case &H10 : Send(4, Login(msg))
-                    Case &H1 : Send(4, Batch(msg))
-                    Case &H3 : Send(4, Rpc(msg))
+                    Case &H1 : Send(4, Watched(Function() Batch(msg)))
+                    Case &H3 : Send(4, Watched(Function() Rpc(msg)))
                     Case &H6
                         Dim w As New TdsWriter : w.Done(&H20, 0, 0, &HFD) : Send(4, w.Ms.ToArray())
                     Case &HE
@@ -317,10 +317,35 @@ Public Class TdsConnection
         Catch ex As Exception
             Console.Error.WriteLine("connection: " & ex.ToString)
         Finally
-            If Sess IsNot Nothing Then Sess.Close()
+            If Sess IsNot Nothing Then Sess.CloseSession()
             Client.Close()
         End Try
     End Sub
+
+    ''' <summary>Runs a request while watching the socket: an ATTENTION or a closed connection interrupts it.</summary>
+    Private Function Watched(work As Func(Of Byte())) As Byte()
+        Dim busy = True
+        Dim watcher As New Threading.Thread(
+            Sub()
+                While Threading.Volatile.Read(busy)
+                    Threading.Thread.Sleep(100)
+                    Try
+                        If Client.Client.Poll(0, SelectMode.SelectRead) Then
+                            Dim b(0) As Byte
+                            If Client.Client.Receive(b, SocketFlags.Peek) = 0 OrElse b(0) = 6 Then Sess.Interrupt() : Exit While
+                        End If
+                    Catch
+                        Sess.Interrupt() : Exit While
+                    End Try
+                End While
+            End Sub) With {.IsBackground = True}
+        watcher.Start()
+        Try
+            Return work()
+        Finally
+            Threading.Volatile.Write(busy, False)
+        End Try
+    End Function
 
     Private Function PreloginReply() As Byte()
         ' VERSION, ENCRYPTION (not supported), INSTOPT, THREADID, MARS, terminator
@@ -351,9 +376,8 @@ Public Class TdsConnection
 
     Private Function Login(m As Byte()) As Byte()
         Dim w As New TdsWriter
-        Dim ver = BitConverter.ToUInt32(m, 4)
-        ' the client sends its version little-endian; LOGINACK carries it big-endian
-        Dim cver = (ver >> 24) Or ((ver >> 8) And &HFF00UI) Or ((ver << 8) And &HFF0000UI) Or (ver << 24)
+        ' the client's version (little-endian here); LOGINACK carries it big-endian
+        Dim cver = BitConverter.ToUInt32(m, 4)
         If cver >= &H74000004UI Then TdsVersion = &H74000004UI Else If cver >= &H730B0003UI Then TdsVersion = &H730B0003UI Else TdsVersion = &H72090002UI
         Dim requested = BitConverter.ToInt32(m, 8)
         If requested >= 512 AndAlso requested <= 32767 Then PacketSize = requested
@@ -537,22 +561,22 @@ Public Class RpcReader
                 Dim uni = t = &HE7 OrElse t = &HEF
                 c.Type = Select1(t)
                 c.Length = If(maxLen = &HFFFF, -1, If(uni, maxLen \ 2, maxLen))
-                Dim bytes As Byte()
+                Dim bs As Byte()
                 If maxLen = &HFFFF Then
-                    bytes = Plp()
+                    bs = Plp()
                 Else
                     Dim n = U16()
-                    bytes = If(n = &HFFFF, Nothing, Raw(n))
+                    bs = If(n = &HFFFF, Nothing, Raw(n))
                 End If
-                If bytes IsNot Nothing Then p.Value = If(isChar, CObj(If(uni, Encoding.Unicode.GetString(bytes), TdsWriter.Ansi.GetString(bytes))), CObj(bytes))
+                If bs IsNot Nothing Then p.Value = If(isChar, CObj(If(uni, Encoding.Unicode.GetString(bs), TdsWriter.Ansi.GetString(bs))), CObj(bs))
             Case &H22, &H23, &H63
                 I32()
                 If t <> &H22 Then Pos += 5
                 c.Type = If(t = &H22, "image", If(t = &H23, "text", "ntext"))
                 Dim n = I32()
                 If n >= 0 Then
-                    Dim bytes = Raw(n)
-                    p.Value = If(t = &H22, CObj(bytes), CObj(If(t = &H63, Encoding.Unicode.GetString(bytes), TdsWriter.Ansi.GetString(bytes))))
+                    Dim bs = Raw(n)
+                    p.Value = If(t = &H22, CObj(bs), CObj(If(t = &H63, Encoding.Unicode.GetString(bs), TdsWriter.Ansi.GetString(bs))))
                 End If
             Case Else
                 Throw New SqlError(8009, "Unsupported parameter type 0x" & t.ToString("X2") & " for " & p.Name)

@@ -293,10 +293,11 @@ Public Class Translator
         SelectAssignAlias(x)
         ForXml(x)
         Funcs(x)
-        Plus(x, 0, x.Count - 1)
         Top(x)
+        Plus(x, 0, x.Count - 1)
         UpdateFrom(x)
         Misc(x)
+        LiteralCollation(x)
         Return Join(x)
     End Function
 
@@ -389,7 +390,7 @@ Public Class Translator
                     x(i) = New Tok(TK.Ident, t.Text) : Continue For
                 End If
                 Dim d As DateTime
-                If t.Text.Length >= 8 AndAlso t.Text.Length <= 30 AndAlso Char.IsDigit(t.Text.Trim()(0)) AndAlso ParseDate(t.Text, d) Then
+                If t.Text.Length >= 8 AndAlso t.Text.Length <= 30 AndAlso YearFirst.IsMatch(t.Text) AndAlso ParseDate(t.Text, d) Then
                     x(i) = New Tok(TK.Str, DateText(d))
                 ElseIf t.Text.Equals("True", StringComparison.OrdinalIgnoreCase) AndAlso IsCompare(x, i) Then
                     x(i) = New Tok(TK.Num, "1")
@@ -397,6 +398,13 @@ Public Class Translator
                     x(i) = New Tok(TK.Num, "0")
                 End If
             End If
+        Next
+    End Sub
+    Private Shared ReadOnly YearFirst As New Regex("^\s*\d{4}[-/.]\d")
+    ''' <summary>String literals compare as SQL Server's *_CI_AS collation does (case and trailing spaces ignored).</summary>
+    Private Sub LiteralCollation(x As List(Of Tok))
+        For i = x.Count - 1 To 0 Step -1
+            If x(i).Kind = TK.Str Then x.InsertRange(i + 1, {New Tok(TK.Word, "COLLATE"), New Tok(TK.Word, "CI")})
         Next
     End Sub
     Private Shared Function IsCompare(x As List(Of Tok), i As Integer) As Boolean
@@ -548,6 +556,13 @@ Public Class Translator
                     x(i) = New Tok(TK.Word, "t_" & u.ToLower)
                 Case "IIF"
                     x(i) = New Tok(TK.Word, "iif")
+                Case "OPENROWSET"
+                    ' OPENROWSET(BULK 'file', SINGLE_BLOB) -> a one-row table holding the file's bytes
+                    Dim args = SplitCommas(x, i + 2, e - 1)
+                    Dim f = args(0).FirstOrDefault(Function(z) z.Kind = TK.Str)
+                    If f Is Nothing Then Continue For
+                    Dim repl As New List(Of Tok) From {New Tok(TK.LP, "("), New Tok(TK.Word, "SELECT"), New Tok(TK.Word, "t_readfile"), New Tok(TK.LP, "("), f, New Tok(TK.RP, ")"), New Tok(TK.Word, "AS"), New Tok(TK.Ident, "BulkColumn"), New Tok(TK.RP, ")")}
+                    x.RemoveRange(i, e - i + 1) : x.InsertRange(i, repl)
                 Case Else
                     Dim nn As String = Nothing
                     If Renames.TryGetValue(u, nn) Then x(i) = New Tok(TK.Word, nn)
@@ -599,12 +614,12 @@ Public Class Translator
         dd = 0
         While k <= e
             Dim atEnd = k = e
-            Dim tk = If(atEnd, Nothing, x(k))
+            Dim tt = If(atEnd, Nothing, x(k))
             If Not atEnd Then
-                If tk.Kind = TK.LP Then dd += 1
-                If tk.Kind = TK.RP Then dd -= 1
+                If tt.Kind = TK.LP Then dd += 1
+                If tt.Kind = TK.RP Then dd -= 1
             End If
-            Dim isDelim = atEnd OrElse (dd = 0 AndAlso (tk.Kind = TK.Comma OrElse tk.Kind = TK.Semi OrElse (tk.Kind = TK.Op AndAlso tk.Text <> "+" AndAlso tk.Text <> "-" AndAlso tk.Text <> "*" AndAlso tk.Text <> "/" AndAlso tk.Text <> "%" AndAlso tk.Text <> "||" AndAlso tk.Text <> "&" AndAlso tk.Text <> "|" AndAlso tk.Text <> "^") OrElse (tk.Kind = TK.Word AndAlso StopWords.Contains(tk.Text))))
+            Dim isDelim = atEnd OrElse (dd = 0 AndAlso (tt.Kind = TK.Comma OrElse tt.Kind = TK.Semi OrElse (tt.Kind = TK.Op AndAlso tt.Text <> "+" AndAlso tt.Text <> "-" AndAlso tt.Text <> "*" AndAlso tt.Text <> "/" AndAlso tt.Text <> "%" AndAlso tt.Text <> "||" AndAlso tt.Text <> "&" AndAlso tt.Text <> "|" AndAlso tt.Text <> "^") OrElse (tt.Kind = TK.Word AndAlso StopWords.Contains(tt.Text))))
             If isDelim Then
                 Dim n = RewriteSpan(x, spanStart, k - 1)
                 k += n : e += n
@@ -627,6 +642,11 @@ Public Class Translator
             End If
         Next
         If Not hasPlus Then Return 0
+        ' a trailing column alias (expr + expr alias) stays outside the rewrite
+        Dim tail = 0
+        If e - 1 > s AndAlso x(e).IsName AndAlso Not StopWords.Contains(x(e).Text) AndAlso x(e - 1).Kind <> TK.Dot AndAlso x(e - 1).Kind <> TK.Op AndAlso ops.Count > 0 AndAlso ops.Last() < e - 1 Then
+            tail = 1 : e -= 1
+        End If
         Dim terms As New List(Of List(Of Tok)), prev = s
         For Each o In ops
             terms.Add(x.GetRange(prev, o - prev)) : prev = o + 1
@@ -684,8 +704,9 @@ Public Class Translator
     ''' <summary>UPDATE a SET ... FROM T a JOIN B b ON c WHERE w -> UPDATE T AS a SET ... FROM B b WHERE c AND w.</summary>
     Private Sub UpdateFrom(x As List(Of Tok))
         If x.Count < 4 OrElse Not x(0).Is1("UPDATE") Then Return
-        Dim target = x(1).Text
-        If x.Count > 3 AndAlso x(2).Kind = TK.Dot Then Return
+        Dim tk1 = 1
+        While tk1 + 2 < x.Count AndAlso x(tk1 + 1).Kind = TK.Dot : tk1 += 2 : End While
+        Dim target = x(tk1).Text
         Dim f = -1, d = 0
         For j = 2 To x.Count - 1
             If x(j).Kind = TK.LP Then d += 1
@@ -694,7 +715,6 @@ Public Class Translator
         Next
         If f < 0 Then Return
         ' find the target in the FROM list: a table whose alias or name is target
-        Dim j2 = f + 1
         Dim tStart = -1, tEnd = -1, tableToks As List(Of Tok) = Nothing
         d = 0
         Dim k = f + 1
@@ -750,7 +770,12 @@ Public Class Translator
             Return
         End If
         If onCond IsNot Nothing Then
-            Dim w = x.FindIndex(Function(z) z.Is1("WHERE"))
+            Dim w = -1, dw = 0
+            For q1 = 0 To x.Count - 1
+                If x(q1).Kind = TK.LP Then dw += 1
+                If x(q1).Kind = TK.RP Then dw -= 1
+                If dw = 0 AndAlso x(q1).Is1("WHERE") Then w = q1 : Exit For
+            Next
             If w >= 0 Then
                 Dim rest = x.GetRange(w + 1, x.Count - w - 1)
                 x.RemoveRange(w + 1, x.Count - w - 1)
@@ -763,7 +788,7 @@ Public Class Translator
         ' UPDATE T AS a
         Dim head As New List(Of Tok)(tableToks)
         If Not tableToks.Last().Text.Equals(target, StringComparison.OrdinalIgnoreCase) Then head.Add(New Tok(TK.Word, "AS")) : head.Add(New Tok(TK.Ident, target))
-        x.RemoveAt(1) : x.InsertRange(1, head)
+        x.RemoveRange(1, tk1) : x.InsertRange(1, head)
         ' SET a.col = -> SET col =
         Dim setI = x.FindIndex(Function(z) z.Is1("SET"))
         Dim q = setI + 1 : d = 0
@@ -1071,6 +1096,11 @@ Public Module SqlFuncs
                                    Case Else : Return CLng((d2.Date - d1.Date).TotalDays)
                                End Select
                            End Function)
+        F(c, "t_readfile", Function(a)
+                               Dim p = Server.MapPath(ToStr(a(0)))
+                               If Not IO.File.Exists(p) Then Throw New SqliteException("Cannot bulk load. The file """ & p & """ does not exist or you don't have file access rights.", 1)
+                               Return IO.File.ReadAllBytes(p)
+                           End Function, False)
         F(c, "t_eomonth", Function(a)
                               Dim dt As DateTime
                               If N(a(0)) OrElse Not TryDate(a(0), dt) Then Return Nothing
@@ -1108,10 +1138,20 @@ Public Module SqlFuncs
                                          Case Else : Return Nothing
                                      End Select
                                  End Function)
-        ' user scalar functions stored in the catalog
-        For Each fnName In s.ScalarFunctions()
-            Dim nm = fnName
-            F(c, nm, Function(a) s.CallFunction(nm, a), False)
+        RegisterUserFunctions(c, s, "main")
+    End Sub
+
+    ''' <summary>The scalar functions stored in a database's catalog (needed also to read computed columns that call them).</summary>
+    Public Sub RegisterUserFunctions(c As SqliteConnection, s As Session, schema As String)
+        Dim names As List(Of Object())
+        Try
+            names = Server.Query(c, "SELECT name FROM """ & schema & """.__objects WHERE type='FN'")
+        Catch
+            Return
+        End Try
+        For Each r In names
+            Dim nm = CStr(r(0))
+            F(c, nm, Function(a) s.CallFunction(schema, nm, a), True)
         Next
     End Sub
 End Module

@@ -30,7 +30,7 @@ Partial Class AutoUpdate
         '
         'btnUpdate
         '
-        Me.btnUpdate.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnUpdate.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnUpdate.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnUpdate.Border.ModeOn = True
         Me.btnUpdate.FillColor.FillColor = System.Drawing.Color.Empty
@@ -66,7 +66,7 @@ Partial Class AutoUpdate
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.MoveBorderlessForm = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manually
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manual
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "AutoUpdate"
         Me.Opacity = 1.0R

@@ -114,7 +114,7 @@ Partial Class CustomerGSTN
         Me.dgvPurchaseOrder.Name = "dgvPurchaseOrder"
         DGVPrinter10.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter10.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter10.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataCellsSize
+        DGVPrinter10.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.CellWidth
         DGVPrinter10.DocName = Nothing
         DGVPrinter10.Footer = Nothing
         DGVPrinter10.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -158,8 +158,8 @@ Partial Class CustomerGSTN
         DGVPrinter10.PorportionalColumns = False
         DGVPrinter10.PreviewDialog = Nothing
         DGVPrinter10.PreviewDialogIcon = Nothing
-        DGVPrinter10.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter10.PreviewZoom = HisabSys.ePreviewZoom.ActualSize
+        DGVPrinter10.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter10.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter10.PrintColumnHeaders = Nothing
         DGVPrinter10.PrinterName = Nothing
         DGVPrinter10.PrintFooter = True
@@ -170,7 +170,7 @@ Partial Class CustomerGSTN
         DGVPrinter10.PrintSummary = False
         DGVPrinter10.RowHeaderCellDefaultText = vbTab
         DGVPrinter10.RowHeaderCellStyle = Nothing
-        DGVPrinter10.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataCellsHeight
+        DGVPrinter10.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.CellHeight
         DGVPrinter10.ShowTotalPageNumber = False
         DGVPrinter10.SkipColumns = ""
         DGVPrinter10.SubTitle = Nothing
@@ -188,7 +188,7 @@ Partial Class CustomerGSTN
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter10.SubTitleSpacing = 0!
         DGVPrinter10.SummryPanel = Nothing
-        DGVPrinter10.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter10.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter10.Title = Nothing
         DGVPrinter10.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter10.TitleColor = System.Drawing.Color.Black

@@ -24,7 +24,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             ' W loads rate2 from the price list. Only a positive price replaces the bill rate.
             If e.KeyCode = Keys.W Then
                 ' P R I C E L I S T     B I L L     R A T E     D I S P L A Y
-                Dim v As Object = DataMaster.oSQL.Run.GetValue("SELECT rate2 FROM PriceList WHERE itemID = " & obs1.Current("hID").ToString, eConnString.PCS)
+                Dim v As Object = DataMaster.oSQL.Run.GetValue("SELECT rate2 FROM PriceList WHERE itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                 If v Is Nothing Then Exit Sub
                 If v > 0 Then
                     txtMyBatch.Focus()
@@ -169,7 +169,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     ' When YN1 is true, cess is charged on MRP per unit times billed qty, with
                     ' free qty left out. For example, MRP 120, ratio 12, qty 5 and 10% cess give
                     ' 5. Otherwise cess is charged on the taxable amount.
-                    Dim bnNeettt As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.PCS)
+                    Dim bnNeettt As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If bnNeettt IsNot Nothing AndAlso bnNeettt = True Then
                         Dim bnTTejjjssss As Decimal
                         bnTTejjjssss = 0
@@ -189,7 +189,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     ' When itemcode holds "Per Main Unit" or "Per Alt Unit", the additional cess
                     ' is a fixed amount per billed unit. Any other text makes it a percent of the
                     ' bill amount. A blank itemcode leaves the amount as it was.
-                    Dim bntejaibey As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.PCS)
+                    Dim bntejaibey As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If bntejaibey.ToString.Trim <> "" Then
                         If bntejaibey.ToString.Trim = "Per Main Unit" Or bntejaibey = "Per Alt Unit" Then
                             txtAddlCessAmt.Text = (txtAddlCessRt.Value * txtQty.Value)
@@ -304,7 +304,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     Case 1
                     Case 2
                         'With_Item.TRADE_DISCOUNT
-                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.PCS)
+                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                         If STPTE IsNot Nothing Then
                             If STPTE > 0 Then
                                 Dim oChartREC As New sUpdateSQL
@@ -329,7 +329,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                                 Dim COLUMNc As String = "customerid,itemID,TradeDiscPercent"
                                 Dim VALUEc As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtTDiscPer.Text.ToString
                                 Try
-                                    Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.PCS)
+                                    Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.BussinessOrData)
                                 Catch ex As Exception
                                     System.Windows.Forms.MessageBox.Show(ex.Message)
                                     MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -340,9 +340,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     Case 3
                         'With_Mfg.TRADE_DISCOUNT
                         Dim OIOITEEJKUIKTEJ As Integer = 0
-                        OIOITEEJKUIKTEJ = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.PCS)
+                        OIOITEEJKUIKTEJ = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
-                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & OIOITEEJKUIKTEJ.ToString, eConnString.PCS)
+                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & OIOITEEJKUIKTEJ.ToString, eConnString.BussinessOrData)
                         If STPTE IsNot Nothing Then
                             If STPTE > 0 Then
                                 Dim oChartREC As New sUpdateSQL
@@ -363,7 +363,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                                 Dim COLUMNc As String = "customerid,mfgID,TradeDiscPercent"
                                 Dim VALUEc As String = _myCustomerID.ToString & "," & OIOITEEJKUIKTEJ.ToString & "," & txtTDiscPer.Text.ToString
                                 Try
-                                    Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.PCS)
+                                    Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.BussinessOrData)
                                 Catch ex As Exception
                                     System.Windows.Forms.MessageBox.Show(ex.Message)
                                     MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -373,7 +373,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                         End If
                     Case 4
                         'With_CS_Trade_Disc_PER100.TRADE_DISCOUNT
-                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.PCS)
+                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
                         If STPTE > 0 Then
                             Dim oChartREC As New sUpdateSQL
                             With oChartREC
@@ -393,7 +393,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                             Dim COLUMNc As String = "customerid,TradeDiscPercent"
                             Dim VALUEc As String = _myCustomerID.ToString & "," & txtTDiscPer.Text.ToString
                             Try
-                                Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.PCS)
+                                Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 System.Windows.Forms.MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)

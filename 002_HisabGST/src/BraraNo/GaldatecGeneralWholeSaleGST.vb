@@ -139,7 +139,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             oParam.Add(oP48)
             oParam.Add(oP49)
 
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.eSAP, oParam)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, oParam)
             ' When the first parameter comes back False, the third parameter's value is shown and
             ' the grid, totals and discount charts are left as they were.
             If oParam(0).SqlValue = SqlTypes.SqlBoolean.False Then
@@ -149,7 +149,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             End If
 
             ' Reloading the grid resets its selection, so the saved line is selected again below.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.eSAP)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
 
             obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString)
 
@@ -174,18 +174,18 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             Dim sDeleteTran As String = "ItemTran"
 
             ' Any answer other than Yes cancels the delete.
-            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.def1) = HisabSys.eYesNoANS.eYes Then
+            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = HisabSys.eYesNoANS.Yes Then
 
-                Dim wh As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, HisabSys.eDataType.eInt)
+                Dim wh As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, HisabSys.eDataType.Numeric)
 
-                oSQL.Run.DeleteCommand(sDeleteTran, wh, eConnString.eSAP)
+                oSQL.Run.DeleteCommand(sDeleteTran, wh, eConnString.BussinessOrData)
 
             Else
                 e.Cancel = True
             End If
 
             ' The grid is reloaded whether or not the line was deleted.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.eSAP)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
 
             ' Esc is set to close the form again after a delete.
             Me.CancelButton = Me.btnExit

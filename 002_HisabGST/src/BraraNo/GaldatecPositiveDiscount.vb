@@ -166,7 +166,7 @@ Partial Public Class GaldatecPositiveDiscount
 
                     ' The item's itemcode column decides how additional cess is charged. When it
                     ' is blank, the previous additional cess amount stays.
-                    Dim s = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString(), eConnString.UserDB)
+                    Dim s = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString(), eConnString.BussinessOrData)
 
                     If s.ToString.Trim <> "" Then
 
@@ -306,7 +306,7 @@ Partial Public Class GaldatecPositiveDiscount
                 Case 2
                     'For This Customer and this Item Only
 
-                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.UserDB)
+                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     ' A count above zero updates the existing row, otherwise one row is inserted.
                     If exists IsNot Nothing Then
@@ -321,7 +321,7 @@ Partial Public Class GaldatecPositiveDiscount
                                 ' item_discount rows hold both TradeDiscPercent and idiscPercent
                                 ' for a customer and item, so this chart and the item chart share
                                 ' one row.
-                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.NumberF)
+                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
 
 
                                 .WHEREc = "customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
@@ -349,7 +349,7 @@ Partial Public Class GaldatecPositiveDiscount
 
 
                             Try
-                                oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.UserDB)
+                                oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -363,9 +363,9 @@ Partial Public Class GaldatecPositiveDiscount
                     Dim mfgid As Integer = 0
                     ' The discount is saved against the item's manufacturer, so it covers every
                     ' item from that maker for this customer.
-                    mfgid = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.UserDB)
+                    mfgid = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
-                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & mfgid.ToString, eConnString.UserDB)
+                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & mfgid.ToString, eConnString.BussinessOrData)
 
                     If exists IsNot Nothing Then
 
@@ -376,7 +376,7 @@ Partial Public Class GaldatecPositiveDiscount
 
                             With oUpdate
                                 .TABLEc = "mfg_discount"
-                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.NumberF)
+                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
 
 
                                 .WHEREc = "customerid= " & _myCustomerID.ToString & " AND mfgID = " & mfgid.ToString
@@ -401,7 +401,7 @@ Partial Public Class GaldatecPositiveDiscount
 
 
                             Try
-                                oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.UserDB)
+                                oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -413,7 +413,7 @@ Partial Public Class GaldatecPositiveDiscount
                 Case 4
                     'All Others
 
-                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.UserDB)
+                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
 
                     If exists > 0 Then
                         'update
@@ -422,7 +422,7 @@ Partial Public Class GaldatecPositiveDiscount
 
                         With oUpdate
                             .TABLEc = "trade_discount"
-                            .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.NumberF)
+                            .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
 
                             .WHEREc = "customerid= " & _myCustomerID.ToString
 
@@ -445,7 +445,7 @@ Partial Public Class GaldatecPositiveDiscount
 
 
                         Try
-                            oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.UserDB)
+                            oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -478,7 +478,7 @@ Partial Public Class GaldatecPositiveDiscount
                 Case 2
                     'For This Customer and this Item Only
 
-                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.UserDB)
+                    Dim exists = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If exists IsNot Nothing Then
 
@@ -489,7 +489,7 @@ Partial Public Class GaldatecPositiveDiscount
 
                             With oUpdate
                                 .TABLEc = "item_discount"
-                                .SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.NumberF)
+                                .SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
 
 
                                 .WHEREc = "customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString
@@ -513,7 +513,7 @@ Partial Public Class GaldatecPositiveDiscount
 
 
                             Try
-                                oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.UserDB)
+                                oSQL.Run.InsertCommand(nTable, nCols, nValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)

@@ -87,7 +87,7 @@ Partial Class MatchItemID
         Me.dgvImportBill.Name = "dgvImportBill"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DistributedFill
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.Porportional
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -131,8 +131,8 @@ Partial Class MatchItemID
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.WholePage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -199,13 +199,13 @@ Partial Class MatchItemID
         '
         'btnMatchItem
         '
-        Me.btnMatchItem.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnMatchItem.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnMatchItem.Border.Color = System.Drawing.Color.DimGray
         Me.btnMatchItem.Border.ModeOn = True
         Me.btnMatchItem.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMatchItem.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnMatchItem.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnMatchItem.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnMatchItem.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnMatchItem.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnMatchItem.ForeColor = System.Drawing.Color.Black
         Me.btnMatchItem.ImageIndex = 0
@@ -219,13 +219,13 @@ Partial Class MatchItemID
         '
         'btnSave
         '
-        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnSave.Border.Color = System.Drawing.Color.DimGray
         Me.btnSave.Border.ModeOn = True
         Me.btnSave.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSave.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSave.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSave.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnSave.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSave.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSave.ForeColor = System.Drawing.Color.Black
         Me.btnSave.ImageIndex = 0
@@ -239,13 +239,13 @@ Partial Class MatchItemID
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -279,7 +279,7 @@ Partial Class MatchItemID
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "MatchItemID"
         Me.Opacity = 1R

@@ -30,7 +30,7 @@ Public Class MatchItemID
             If Len(_PreviousCompany.Trim) = 3 Then
                 ' Only rows still lacking a NewItemID are loaded. EbaItemName starts blank and is
                 ' filled in during matching.
-                dt = HisabSys.DataMaster.oSQL.openQuery("SELECT itemnm, '' as EbaItemName, OldItemID, NewItemID,PrevYear from hisab" & _PreviousCompany & ".dbo.ItemIdUnatched where NewItemID is null", eConnString.FirmMst, -100)
+                dt = HisabSys.DataMaster.oSQL.openQuery("SELECT itemnm, '' as EbaItemName, OldItemID, NewItemID,PrevYear from hisab" & _PreviousCompany & ".dbo.ItemIdUnatched where NewItemID is null", eConnString.MasterBusiness, -100)
                 dgvImportBill.DataSource = dt
             Else
                 dt = Nothing
@@ -59,7 +59,7 @@ Public Class MatchItemID
 
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         If dgvImportBill.Rows.Count = 0 Then
-            oLIB.Msg.Show("No rows to import", Me.Text, oLIB.Msg.eMsgBtns.eOK, oLIB.Msg.eMsgIcon.eInformation)
+            oLIB.Msg.Show("No rows to import", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
             Return
         End If
 
@@ -138,11 +138,11 @@ Public Class MatchItemID
                     ' Unmatched rows are not written and stay null in the table.
                     If Len(row("NewItemID").ToString.Trim) > 0 Then
                         fSql.TABLEc = "hisab" + _PreviousCompany + ".dbo.ItemIdUnatched"
-                        fSql.SETc = oLIB.GetExpr("NewItemID", row("NewItemID"), eDataType.eNumber)
+                        fSql.SETc = oLIB.GetExpr("NewItemID", row("NewItemID"), eDataType.Numeric)
 
                         ' OldItemID together with PrevYear identify one row.
                         fSql.WHEREc = "OldItemID=" & row("OldItemID").ToString & " and PrevYear=" & row("PrevYear").ToString
-                        DataMaster.oSQL.Run.UpdateCommand(fSql.GetSql, eConnString.FirmMst)
+                        DataMaster.oSQL.Run.UpdateCommand(fSql.GetSql, eConnString.BussinessOrData)
                     End If
                 Next
             End If

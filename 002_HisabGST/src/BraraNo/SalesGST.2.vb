@@ -23,13 +23,13 @@ Partial Public Class SalesGST
             Exit Sub
         End If
 
-        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" + oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString), eConnString.DMConnString)
+        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
         Dim dayDiff As Integer = 0
         Dim miniDiff As Integer = 0
         dayDiff = DateDiff(DateInterval.Day, lastCreateTime, Now)
         miniDiff = DateDiff(DateInterval.Minute, lastCreateTime, Now)
         If LocalUsrRole.EditSalesDtBound = True Then
-            lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" + oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString), eConnString.DMConnString)
+            lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
             dayDiff = DateDiff(DateInterval.Day, lastCreateTime, Now)
             miniDiff = DateDiff(DateInterval.Minute, lastCreateTime, Now)
             ' DateDiff with DateInterval.Day counts calendar-day boundaries crossed, not 24-hour
@@ -65,8 +65,8 @@ Partial Public Class SalesGST
                         ' CDate of ToLongDateString drops the time of day, so due dates are
                         ' compared by date only. Because the test is strictly less than, a bill
                         ' due on the sale's own date does not block.
-                        Dim CNT As Integer = oSQL.Run.GetCount("BillWiseDue", "DueDate", eConnString.DMConnString,
-                                                                "DrAccID = " + obs.Current("CrAccID").ToString + " AND DueDate < " + oLIB.Dates.get_ToSaveSql(CDate(obs.Current("journal_dt").ToLongDateString)))
+                        Dim CNT As Integer = oSQL.Run.GetCount("BillWiseDue", "DueDate", eConnString.BussinessOrData,
+                                                                "DrAccID = " + obs.Current("CrAccID").ToString + " AND DueDate < " + oLIB.Dates.ToSaveSql(CDate(obs.Current("journal_dt").ToLongDateString)))
                         If CNT > 0 Then
                             MessageBox.Show("Overdue Days Exceed ")
                             Exit Sub
@@ -243,7 +243,7 @@ Partial Public Class SalesGST
                 Me.Opacity = 1
 
 
-                obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString), -100)
+                obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
 
                 If obsTotal.Count > 0 Then
 

@@ -15,9 +15,9 @@ Inherits HisabSys.oFormBase
                 ' Pending return memos are picked by the invoice's customer (CrAccID), not by the
                 ' invoice. Every invoice of the same customer shows the same list.
                 obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT hID,journal_dt,voucher_id,dr_amt FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt<>0 AND is_memo=1 AND CrAccID = " & CInt(obs.Current("CrAccID")).ToString, -100)
-                obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.ToSave(obs.Current("journalGUID").ToString), -100)
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.GSTv2, -100)
-                obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.ToSave(obs.Current("journalGUID").ToString), -100)
+                obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.BussinessOrData, -100)
+                obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
                 If obsTotal.Count > 0 Then
                     ' The credit slip button only shows when gross is above zero. If no total row
                     ' comes back, the button keeps its state from the previous record.
@@ -33,7 +33,7 @@ Inherits HisabSys.oFormBase
                 ' any non-zero amount. The adjust prompt therefore follows the count, not the
                 ' grid.
                 Dim myCount = DataMaster.oSQL.Run.GetValue("SELECT count(hID) FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt>0 AND is_memo=1 AND CrAccID = " & CInt(obs.Current("CrAccID")).ToString)
-                Dim myCrNoteRef = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID = " & oLIB.ToSave(obs.Current("journalGUID").ToString))
+                Dim myCrNoteRef = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
                 ' A non-blank AdjReferance means the invoice is already settled against a credit
                 ' note. Print is offered and adjust is hidden. When the reference is null or
                 ' blank, adjust is offered, with a red label and picture, only if the customer has
@@ -73,7 +73,7 @@ Inherits HisabSys.oFormBase
                 ' columns when no invoice is current.
                 obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journal WHERE 1 = 0", -100)
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.GSTv2, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
                 btnPrintCrNote.Visible = False
                 btnAdj.Visible = False
@@ -89,9 +89,9 @@ Inherits HisabSys.oFormBase
     Private Sub RecNavigator1_AfterCallCancel() Handles RecNavigator1.AfterCallCancel
         Try
             If obs.Count > 0 Then
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.GSTv2, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.BussinessOrData, -100)
                 Dim myCount = DataMaster.oSQL.Run.GetValue("SELECT count(hID) FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt>0 AND is_memo=1 AND CrAccID = " & CInt(obs.Current("CrAccID")).ToString)
-                Dim myCrNoteRef = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID = " & oLIB.ToSave(obs.Current("journalGUID").ToString))
+                Dim myCrNoteRef = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
                 If Not myCrNoteRef Is Nothing Then
                     If Len(myCrNoteRef.ToString.Trim) > 0 Then
                         btnPrintCrNote.Visible = True
@@ -123,7 +123,7 @@ Inherits HisabSys.oFormBase
                     End If
                 End If
             Else
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.GSTv2, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 btnPrintCrNote.Visible = False
                 btnAdj.Visible = False
                 lblAdjust.ForeColor = Color.Black
@@ -180,8 +180,8 @@ Inherits HisabSys.oFormBase
     Private Sub cboCrAc_Validated(sender As Object, e As EventArgs) Handles cboCrAc.Validated
         Try
             If cboCrAc.SelectedIndex > -1 Then
-                txtName.Text = DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & CInt(cboCrAc.SelectedValue).ToString, eConnString.GSTv2)
-                Dim lsAdress = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & CInt(cboCrAc.SelectedValue).ToString, eConnString.GSTv2)
+                txtName.Text = DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & CInt(cboCrAc.SelectedValue).ToString, eConnString.BussinessOrData)
+                Dim lsAdress = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & CInt(cboCrAc.SelectedValue).ToString, eConnString.BussinessOrData)
                 ' The account's identifier is what fills the address box. An empty value clears
                 ' the box so text from another account does not stay.
                 If lsAdress.ToString.Length > 0 Then
@@ -201,7 +201,7 @@ Inherits HisabSys.oFormBase
                 cboRoute.SelectedValue = 77
             End If
             Dim myCrNote = Nothing
-            myCrNote = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID= " & oLIB.ToSave(obs.Current("journalGUID").ToString))
+            myCrNote = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID= " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
             ' An invoice that already carries a credit note reference keeps it. A fresh reference
             ' is only considered when adjustment text was entered. With no adjustment text, the
             ' reference is saved blank.
@@ -312,7 +312,7 @@ Inherits HisabSys.oFormBase
             pJournal.Add(p32)
             pJournal.Add(p33)
             pJournal.Add(p34)
-            DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.GSTv2, pJournal, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, pJournal, -100)
             ' After the call, a SQL false in entry 0 makes entry 2's text appear as a message. No
             ' other outcome is reported to the user here.
             If pJournal(0).SqlValue = SqlTypes.SqlBoolean.False Then
@@ -338,7 +338,7 @@ Inherits HisabSys.oFormBase
             Me.Opacity = 1
             ' Routes are the ListMaster rows under group 2. The list is reloaded after the dialog
             ' so new routes appear, and the old ID is reselected.
-            cboRoute.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.GSTv2, -100)
+            cboRoute.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
             If selectedID = Nothing Then cboRoute.SelectedIndex = -1 Else Me.cboRoute.SelectedValue = selectedID
             Me.cboRoute.SelectedValue = selectedID
             Me.Refresh()

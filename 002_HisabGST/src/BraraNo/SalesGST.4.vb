@@ -33,7 +33,7 @@ Partial Public Class SalesGST
             End If
 
             ' Ordering by hID prints the item lines in the order they were entered.
-            obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & obs.Current!journalGUID.ToString.ToSave & " Order by hID", eConnString.SqlCompanyCon)
+            obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & obs.Current!journalGUID.ToString.ToSave & " Order by hID", eConnString.BussinessOrData)
 
             If oOPTION1.BusinessType = 12 Then
                 Dim tbl As DataTable = Nothing
@@ -116,7 +116,7 @@ Partial Public Class SalesGST
                         arylist.Add(E_Invoice_QR)
 
                         Dim billAmt As Decimal = 0D
-                        billAmt = oSQL.Run.GetValue("Select dr_amt From journal where hID = " & obs.Current!hID.ToString, eConnString.SqlCompanyCon)
+                        billAmt = oSQL.Run.GetValue("Select dr_amt From journal where hID = " & obs.Current!hID.ToString, eConnString.BussinessOrData)
 
                         ' These balances are worked out here for every business type, and they
                         ' replace the values set above.
@@ -146,15 +146,15 @@ Partial Public Class SalesGST
                         arylist.Add(nTodaysPayment)
 
                         Dim user_id As Integer = 0
-                        user_id = oSQL.Run.GetValue("Select create_user From journal where hID = " & obs.Current!hID.ToString, eConnString.SqlCompanyCon)
+                        user_id = oSQL.Run.GetValue("Select create_user From journal where hID = " & obs.Current!hID.ToString, eConnString.BussinessOrData)
                         Dim create_Time As Date
                         create_Time = Now
                         ' The stored creation time replaces the Now default.
-                        create_Time = oSQL.Run.GetValue("Select createTime From journal where hID = " & obs.Current!hID.ToString, eConnString.SqlCompanyCon)
+                        create_Time = oSQL.Run.GetValue("Select createTime From journal where hID = " & obs.Current!hID.ToString, eConnString.BussinessOrData)
 
                         Dim created_by As String
                         created_by = ""
-                        created_by = oSQL.Run.GetValue("Select user_name From usr where user_id = " & user_id.ToString, eConnString.SqlMainCon)
+                        created_by = oSQL.Run.GetValue("Select user_name From usr where user_id = " & user_id.ToString, eConnString.User)
 
                         Dim created_info As String
                         created_info = ""

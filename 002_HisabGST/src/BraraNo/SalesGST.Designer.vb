@@ -128,12 +128,12 @@ Partial Class SalesGST
         Me.txtName.Size = New System.Drawing.Size(489, 29)
         Me.txtName.StatusBarText.StatusBarText = Nothing
         Me.txtName.TabIndex = 5
-        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectWordsClick
+        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'btnDeAdjust
         '
         Me.btnDeAdjust.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnDeAdjust.Border.BorderStyle = HisabSys.eBorderStyle.OnlyCustom
+        Me.btnDeAdjust.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDeAdjust.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnDeAdjust.Corners.All = CType(2, Short)
         Me.btnDeAdjust.Corners.LowerLeft = CType(2, Short)
@@ -151,13 +151,13 @@ Partial Class SalesGST
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -277,8 +277,8 @@ Partial Class SalesGST
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.AllPages
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.WholePage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -307,7 +307,7 @@ Partial Class SalesGST
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.CenterWithinMargins
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Center
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -347,13 +347,13 @@ Partial Class SalesGST
         '
         'btnCrSlip
         '
-        Me.btnCrSlip.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnCrSlip.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnCrSlip.Border.Color = System.Drawing.Color.DimGray
         Me.btnCrSlip.Border.ModeOn = True
         Me.btnCrSlip.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCrSlip.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnCrSlip.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnCrSlip.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnCrSlip.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCrSlip.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnCrSlip.ForeColor = System.Drawing.Color.Black
         Me.btnCrSlip.ImageIndex = 0
@@ -367,13 +367,13 @@ Partial Class SalesGST
         '
         'btnPrintCrNote
         '
-        Me.btnPrintCrNote.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnPrintCrNote.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrintCrNote.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrintCrNote.Border.ModeOn = True
         Me.btnPrintCrNote.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrintCrNote.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnPrintCrNote.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnPrintCrNote.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnPrintCrNote.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrintCrNote.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrintCrNote.ForeColor = System.Drawing.Color.Black
         Me.btnPrintCrNote.ImageIndex = 0
@@ -387,13 +387,13 @@ Partial Class SalesGST
         '
         'btnAdj
         '
-        Me.btnAdj.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnAdj.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAdj.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdj.Border.ModeOn = True
         Me.btnAdj.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdj.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnAdj.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnAdj.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnAdj.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdj.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnAdj.ForeColor = System.Drawing.Color.Black
         Me.btnAdj.ImageIndex = 0
@@ -411,16 +411,16 @@ Partial Class SalesGST
         Me.txtAdjAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAdjAmt.Calculator.SupportOn = True
         Me.txtAdjAmt.EntryNumber.DecimalLength = 2
-        Me.txtAdjAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtAdjAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtAdjAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAdjAmt.Location = New System.Drawing.Point(858, 553)
         Me.txtAdjAmt.Name = "txtAdjAmt"
-        Me.txtAdjAmt.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtAdjAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAdjAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAdjAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAdjAmt.TabIndex = 16
         Me.txtAdjAmt.Text = "0.00"
-        Me.txtAdjAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAdjAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAdjAmt.VfpLike = True
         '
         'txtAdjustment
@@ -450,13 +450,13 @@ Partial Class SalesGST
         '
         'btnCrNote
         '
-        Me.btnCrNote.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnCrNote.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnCrNote.Border.Color = System.Drawing.Color.DimGray
         Me.btnCrNote.Border.ModeOn = True
         Me.btnCrNote.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCrNote.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCrNote.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCrNote.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnCrNote.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCrNote.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCrNote.ForeColor = System.Drawing.Color.Black
         Me.btnCrNote.ImageIndex = 0
@@ -470,13 +470,13 @@ Partial Class SalesGST
         '
         'btnCustomer
         '
-        Me.btnCustomer.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnCustomer.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnCustomer.Border.Color = System.Drawing.Color.DimGray
         Me.btnCustomer.Border.ModeOn = True
         Me.btnCustomer.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCustomer.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnCustomer.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnCustomer.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnCustomer.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCustomer.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnCustomer.ForeColor = System.Drawing.Color.Black
         Me.btnCustomer.ImageIndex = 0
@@ -490,13 +490,13 @@ Partial Class SalesGST
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -510,13 +510,13 @@ Partial Class SalesGST
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -533,17 +533,17 @@ Partial Class SalesGST
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVAT.EntryNumber.DecimalLength = 2
-        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.IsChangedByDesigner = True
         Me.txtVAT.Location = New System.Drawing.Point(897, 424)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Single
         Me.txtVAT.Size = New System.Drawing.Size(97, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 8
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'txtAddAmt
@@ -552,16 +552,16 @@ Partial Class SalesGST
         Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(859, 456)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 10
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtLessAmt
@@ -570,16 +570,16 @@ Partial Class SalesGST
         Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(859, 489)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 12
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtRoundOffAmt
@@ -588,16 +588,16 @@ Partial Class SalesGST
         Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(859, 521)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 14
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'txtGrossSales
@@ -605,17 +605,17 @@ Partial Class SalesGST
         Me.txtGrossSales.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGrossSales.EntryNumber.DecimalLength = 2
-        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtGrossSales.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossSales.IsChangedByDesigner = True
         Me.txtGrossSales.Location = New System.Drawing.Point(858, 585)
         Me.txtGrossSales.Name = "txtGrossSales"
-        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossSales.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossSales.StatusBarText.StatusBarText = Nothing
         Me.txtGrossSales.TabIndex = 17
         Me.txtGrossSales.Text = "0.00"
-        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossSales.VfpLike = True
         '
         'txtDrAmt
@@ -623,17 +623,17 @@ Partial Class SalesGST
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(859, 392)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 6
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'txtLessDescription
@@ -661,7 +661,7 @@ Partial Class SalesGST
         Me.txtAddress.Size = New System.Drawing.Size(311, 29)
         Me.txtAddress.StatusBarText.StatusBarText = Nothing
         Me.txtAddress.TabIndex = 7
-        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtAddDescription
         '
@@ -705,7 +705,7 @@ Partial Class SalesGST
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.OnlyCustom
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -741,14 +741,14 @@ Partial Class SalesGST
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -762,13 +762,13 @@ Partial Class SalesGST
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -782,13 +782,13 @@ Partial Class SalesGST
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -802,13 +802,13 @@ Partial Class SalesGST
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -822,13 +822,13 @@ Partial Class SalesGST
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -842,13 +842,13 @@ Partial Class SalesGST
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.OnlyByMode
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientVerticalUp
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -905,16 +905,16 @@ Partial Class SalesGST
         Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(790, 426)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtCess.Size = New System.Drawing.Size(61, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 105
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'lblApproval
@@ -1126,16 +1126,16 @@ Partial Class SalesGST
         Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txttcs.EntryNumber.DecimalLength = 2
         Me.txttcs.EntryValidity.ShowErrorIcon = False
-        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txttcs.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txttcs.Location = New System.Drawing.Point(635, 589)
         Me.txttcs.Name = "txttcs"
-        Me.txttcs.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txttcs.NextKey = HisabSys.eNextByTab.Single
         Me.txttcs.Size = New System.Drawing.Size(98, 29)
         Me.txttcs.StatusBarText.StatusBarText = Nothing
         Me.txttcs.TabIndex = 110
         Me.txttcs.Text = "0.00"
-        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txttcs.VfpLike = True
         '
         'Label15
@@ -1189,16 +1189,16 @@ Partial Class SalesGST
         Me.txtAddlCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddlCess.EntryNumber.DecimalLength = 2
         Me.txtAddlCess.EntryValidity.ShowErrorIcon = False
-        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowNegative
+        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtAddlCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txtAddlCess.Location = New System.Drawing.Point(656, 427)
         Me.txtAddlCess.Name = "txtAddlCess"
-        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.OnFocus
+        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddlCess.Size = New System.Drawing.Size(77, 26)
         Me.txtAddlCess.StatusBarText.StatusBarText = Nothing
         Me.txtAddlCess.TabIndex = 118
         Me.txtAddlCess.Text = "0.00"
-        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddlCess.VfpLike = True
         '
         'SalesGST
@@ -1273,7 +1273,7 @@ Partial Class SalesGST
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "SalesGST"
         Me.Opacity = 1.0R

@@ -17,7 +17,7 @@ Partial Public Class aMDIParent_SQL
 
             ' Periodx is given dtFrom and dtTo along with a financial-year span and no
             ' restriction. The two dates that follow are passed to the report.
-            Call ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.eFinancial, eSpanRestrict.NoRestriction)
+            Call ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict)
 
             ' The list holds the From date and then the To date, in that order.
             Dim sPeriodParamList As New ArrayList
@@ -92,7 +92,7 @@ Partial Public Class aMDIParent_SQL
             Dim dtFrom As Date
             Dim dtTo As Date
 
-            Call ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.eFinancial, eSpanRestrict.NoRestriction)
+            Call ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict)
 
             Dim sPeriodParamList As New ArrayList
             sPeriodParamList.Add(dtFrom)
@@ -162,7 +162,7 @@ Partial Public Class aMDIParent_SQL
             Dim dt2 As Date
             ' The bill print forms are offered a monthly span, while the report handlers use the
             ' financial year.
-            ZENVAREX.DialogTo.Periodx(Dt1, dt2, ePeriodSpan.eMonthly, eSpanRestrict.NoRestriction)
+            ZENVAREX.DialogTo.Periodx(Dt1, dt2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict)
             ' The dates are sent as dd-MM-yy text with InvariantCulture, so the day-month order
             ' does not depend on the PC's regional settings. SQL Server reads them back with style
             ' 5 (dd-mm-yy) and returns them with style 120 as 19-character text. For example, 5
@@ -251,7 +251,7 @@ Partial Public Class aMDIParent_SQL
             Dim dtFrom As Date
             Dim dtTo As Date
 
-            Call ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.eFinancial, eSpanRestrict.NoRestriction)
+            Call ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict)
 
             Dim sPeriodParamList As New ArrayList
             sPeriodParamList.Add(dtFrom)
@@ -339,7 +339,7 @@ Partial Public Class aMDIParent_SQL
         Try
             Dim Dt1 As Date
             Dim dt2 As Date
-            ZENVAREX.DialogTo.Periodx(Dt1, dt2, ePeriodSpan.eMonthly, eSpanRestrict.NoRestriction)
+            ZENVAREX.DialogTo.Periodx(Dt1, dt2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict)
             ' Same date round trip as the multi bill print handler: dd-MM-yy text goes in and
             ' 'yyyy-mm-dd hh:mi:ss' text comes out, always at midnight.
             Dim sPeriod As DataTable = DataMaster.oSQL.openQuery("SELECT CONVERT(CHAR(19), CONVERT(DATE, '" + Dt1.ToString("dd-MM-yy", System.Globalization.CultureInfo.InvariantCulture) + "', 5), 120) as d1, CONVERT(CHAR(19), CONVERT(DATE, '" + dt2.ToString("dd-MM-yy", System.Globalization.CultureInfo.InvariantCulture) + "', 5), 120) as d2")

@@ -227,7 +227,7 @@ Partial Public Class aMDIParent_SQL
         Dim args As New ArrayList
         ' The user picks a financial year span, but only the end date d2 is passed to the report.
         ' d1 is filled in and then left unused.
-        ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.FinancialYear, eSpanRestrict.NoRestriction, True)
+        ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict, True)
         args.Add(d2)
         ' Previews the trial balance with the single date argument. The group tree is hidden by
         ' the settings above.
@@ -259,7 +259,7 @@ Partial Public Class aMDIParent_SQL
     Private Sub PeriodicSalesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PeriodicSalesToolStripMenuItem.Click
         Dim d1, d2 As Date
         Try
-            ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.MonthOnly, eSpanRestrict.NoRestriction, True)
+            ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True)
             Dim args As New ArrayList
             ' The sales register receives both ends of the chosen month span, start first and then
             ' end.
@@ -284,7 +284,7 @@ Partial Public Class aMDIParent_SQL
     Private Sub PeriodicPurchaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PeriodicPurchaseToolStripMenuItem.Click
         Dim d1, d2 As Date
         Try
-            ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.MonthOnly, eSpanRestrict.NoRestriction, True)
+            ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True)
             Dim args As New ArrayList
             ' The purchase register receives both ends of the chosen month span in the same order
             ' as the sales register.
@@ -517,7 +517,7 @@ Partial Public Class aMDIParent_SQL
             ' The period is asked for only after the password matches. Any other entry shows a
             ' message and exits before a period dialog or form opens.
             If FF.myPassword = "<ADMIN_PASSWORD>" Then
-                ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.MonthOnly, eSpanRestrict.NoRestriction, True)
+                ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True)
             Else
                 MessageBox.Show("Wrong password")
                 Exit Sub
@@ -562,7 +562,7 @@ Partial Public Class aMDIParent_SQL
             ' Same gate as the discount change action, but with a different password. The period
             ' is chosen only after it matches.
             If FF.myPassword = "<SUPPORT_PASSWORD>" Then
-                ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.MonthOnly, eSpanRestrict.NoRestriction, True)
+                ZENVAREX.DialogTo.Periodx(d1, d2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True)
             Else
                 MessageBox.Show("Wrong password")
                 Exit Sub

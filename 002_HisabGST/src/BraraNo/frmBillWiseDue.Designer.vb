@@ -31,7 +31,7 @@ Partial Class frmBillWiseDue
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Squared
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnSubmit.Border,HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = true
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -75,7 +75,7 @@ Partial Class frmBillWiseDue
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"),System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"),System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"),System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterWithParent
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"),System.Drawing.Icon)
         Me.Name = "frmBillWiseDue"
         Me.Opacity = 1R

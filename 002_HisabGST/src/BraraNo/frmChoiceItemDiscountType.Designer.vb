@@ -36,7 +36,7 @@ Partial Class frmChoiceItemDiscountType
         '
         'btnOK
         '
-        Me.btnOK.Border.BorderStyle = HisabSys.eBorderStyle.mOnePoint
+        Me.btnOK.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnOK.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnOK.Border.ModeOn = True
         Me.btnOK.FillColor.FillColor = System.Drawing.Color.Empty

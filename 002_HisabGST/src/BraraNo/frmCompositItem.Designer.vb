@@ -91,13 +91,13 @@ Partial Class frmCompositItem
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Round
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -111,13 +111,13 @@ Partial Class frmCompositItem
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Round
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -131,13 +131,13 @@ Partial Class frmCompositItem
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Round
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -151,13 +151,13 @@ Partial Class frmCompositItem
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Round
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -171,13 +171,13 @@ Partial Class frmCompositItem
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Round
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -245,7 +245,7 @@ Partial Class frmCompositItem
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter3.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter3.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter3.DocName = Nothing
         DGVPrinter3.Footer = Nothing
         DGVPrinter3.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -289,8 +289,8 @@ Partial Class frmCompositItem
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.DesignTime
-        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.WidthDesign
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.Custom
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -391,21 +391,21 @@ Partial Class frmCompositItem
         'txtQtyMaster
         '
         Me.txtQtyMaster.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQtyMaster.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtQtyMaster.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtQtyMaster.DefaultValue = "1"
         Me.txtQtyMaster.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQtyMaster.EntryNumber.AllowNegative = False
         Me.txtQtyMaster.EntryNumber.DecimalLength = 1
-        Me.txtQtyMaster.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numeric
+        Me.txtQtyMaster.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtQtyMaster.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQtyMaster.Location = New System.Drawing.Point(586, 48)
         Me.txtQtyMaster.Name = "txtQtyMaster"
-        Me.txtQtyMaster.NextKey = HisabSys.eNextByTab.Enter
+        Me.txtQtyMaster.NextKey = HisabSys.eNextByTab.Single
         Me.txtQtyMaster.Size = New System.Drawing.Size(110, 29)
         Me.txtQtyMaster.StatusBarText.StatusBarText = Nothing
         Me.txtQtyMaster.TabIndex = 1
         Me.txtQtyMaster.Text = "0.0"
-        Me.txtQtyMaster.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQtyMaster.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtQtyMaster.VfpLike = True
         '
         'Label29
@@ -431,10 +431,10 @@ Partial Class frmCompositItem
         'txtQty
         '
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQty.EntryNumber.DecimalLength = 3
-        Me.txtQty.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Empty Or HisabSys.eEntryValidity.Numeric), HisabSys.eEntryValidity)
+        Me.txtQty.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(586, 130)
@@ -443,7 +443,7 @@ Partial Class frmCompositItem
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 3
         Me.txtQty.Text = "0.000"
-        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtQty.VfpLike = True
         '
         'Label3
@@ -459,7 +459,7 @@ Partial Class frmCompositItem
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -511,7 +511,7 @@ Partial Class frmCompositItem
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCompositItem"
         Me.Opacity = 1R

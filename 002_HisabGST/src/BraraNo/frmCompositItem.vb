@@ -66,7 +66,7 @@ Public Class frmCompositItem
             End With
 
             With cboItem
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm", HisabSys.eConnString.Tran, -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "itemGUID"
                 ' No item is preselected, so BeforeSave makes the user pick one.
@@ -82,12 +82,12 @@ Public Class frmCompositItem
 
             If obs.Count > 0 Then
 
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.BussinessOrData, -100)
             Else
                 ' A WHERE 1 = 0 query returns the columns with no rows. The grid still gets its
                 ' columns, so the captions, widths and Columns(1) format below work even when the
                 ' master has no components.
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE 1 = 0", eConnString.Tran, -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE 1 = 0", eConnString.BussinessOrData, -100)
             End If
 
             With DataGridView1
@@ -246,7 +246,7 @@ Public Class frmCompositItem
             Parameter.Add(m_Param2)
             Parameter.Add(m_Param3)
 
-            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_InsertCompositItem", HisabSys.eConnString.Tran, Parameter, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_InsertCompositItem", HisabSys.eConnString.BussinessOrData, Parameter, -100)
             If CType(Parameter.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(Parameter.Item(2).Value.ToString)
             End If
@@ -254,7 +254,7 @@ Public Class frmCompositItem
             ' Remember the saved master quantity so the next add shows it again.
             tmpQtyMaster = txtQtyMaster.Value
 
-            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.BussinessOrData, -100)
 
             DataGridView1.GoRowBottom()
 
@@ -283,12 +283,12 @@ Public Class frmCompositItem
             Parameter.Add(m_Param1)
             Parameter.Add(m_Param2)
 
-            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCompositItem", HisabSys.eConnString.Tran, Parameter, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCompositItem", HisabSys.eConnString.BussinessOrData, Parameter, -100)
             If CType(Parameter.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(Parameter.Item(2).Value.ToString)
             End If
 
-            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.BussinessOrData, -100)
 
             ' After the reload, select the edited row again by the navigator's current hID.
             DataGridView1.GoRow("hid", Me.RecNavigator1.IdCur)
@@ -312,9 +312,9 @@ Public Class frmCompositItem
             Dim m_expr As String = oLIB.GetExpr("hGUID", obs.Current("hGUID").ToString)
 
 
-            DataMaster.oSQL.Run.DeleteCommand(m_table, m_expr, eConnString.Tran)
+            DataMaster.oSQL.Run.DeleteCommand(m_table, m_expr, eConnString.BussinessOrData)
 
-            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.Tran, -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ItemName, Qty, UnitSymbol,hID from CompositItemDetails WHERE ItemMasterGUID = " & oLIB.Strings.ToSave(_myItemGUID), eConnString.BussinessOrData, -100)
 
             Me.CancelButton = Me.btnExit
             oAEM1.CancelByEsc = True

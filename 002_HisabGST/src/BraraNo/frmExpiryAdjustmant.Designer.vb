@@ -59,13 +59,13 @@ Partial Class frmExpiryAdjustmant
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnSaveDetails.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -79,13 +79,13 @@ Partial Class frmExpiryAdjustmant
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -209,11 +209,11 @@ Partial Class frmExpiryAdjustmant
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnCancel.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -238,13 +238,13 @@ Partial Class frmExpiryAdjustmant
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Flat3D
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnSearch.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -270,7 +270,7 @@ Partial Class frmExpiryAdjustmant
         'txtVoucherID
         '
         Me.txtVoucherID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVoucherID.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtVoucherID.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVoucherID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVoucherID.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVoucherID.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -293,7 +293,7 @@ Partial Class frmExpiryAdjustmant
         'dtExpDt
         '
         Me.dtExpDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtExpDt.CenturyBySystem = False
         Me.dtExpDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtExpDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -337,7 +337,7 @@ Partial Class frmExpiryAdjustmant
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmExpiryAdjustmant"
         Me.Opacity = 1.0R

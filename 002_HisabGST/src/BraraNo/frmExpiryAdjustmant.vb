@@ -222,7 +222,7 @@ Public Class frmExpiryAdjustmant
             params.Add(pAddlCessRt)
             params.Add(pAddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.Live, params, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, params, -100)
             If CType(params(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(params(2).Value.ToString)
             End If
@@ -259,7 +259,7 @@ Public Class frmExpiryAdjustmant
             "                            ON ExpiryStockAll.ItemID=items.hID) WHERE SaleQty > 0 AND ExpDt <= " & oLIB.Strings.ToSave(stDate.ToString(format)) & " ORDER BY items.nm"
             WaitWind.Start()
 
-            Stock = oSQL.openQuery(SQL, eConnString.Live, -100)
+            Stock = oSQL.openQuery(SQL, eConnString.BussinessOrData, -100)
             GridControl1.DataSource = Stock
             GridControl1.Focus()
 

@@ -64,18 +64,18 @@ Partial Class frmFillExpiry
         'txtDays
         '
         Me.txtDays.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDays.Calculator.FillColor.FillType = HisabSys.eFillType.SolidVerticalReflection
+        Me.txtDays.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDays.EntryValidity.ShowErrorIcon = False
-        Me.txtDays.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.acceptZero
+        Me.txtDays.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDays.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDays.IsChangedByDesigner = True
         Me.txtDays.Location = New System.Drawing.Point(138, 11)
         Me.txtDays.Name = "txtDays"
-        Me.txtDays.NextKey = HisabSys.eNextByTab.CR
+        Me.txtDays.NextKey = HisabSys.eNextByTab.Single
         Me.txtDays.Size = New System.Drawing.Size(56, 29)
         Me.txtDays.StatusBarText.StatusBarText = Nothing
         Me.txtDays.TabIndex = 0
-        Me.txtDays.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectOnly
+        Me.txtDays.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDays.VfpLike = True
         '
         'Label5
@@ -170,8 +170,8 @@ Partial Class frmFillExpiry
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.OneFourth
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.z25
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -244,13 +244,13 @@ Partial Class frmFillExpiry
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Get
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.SolidVerticalReflection
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -264,13 +264,13 @@ Partial Class frmFillExpiry
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Get
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillItems.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.SolidVerticalReflection
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFillItems.ForeColor = System.Drawing.Color.Black
         Me.btnFillItems.ImageIndex = 0
@@ -307,7 +307,7 @@ Partial Class frmFillExpiry
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterParent
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmFillExpiry"
         Me.Opacity = 1.0R

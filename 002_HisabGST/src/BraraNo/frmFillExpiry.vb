@@ -179,7 +179,7 @@ Public Class frmFillExpiry
             ' With no rows, nothing is exported, but "Completed" is still shown.
             If dt1 Is Nothing Or dt1.Rows.Count = 0 Then
             Else
-                MyExcel.Exports.Excel("Expiry", "Expiry", dt1, True, True, False, False, MyExcel.Exports.eExcel.Xlsx)
+                MyExcel.Exports.Excel("Expiry", "Expiry", dt1, True, True, False, False, MyExcel.Exports.eExcel.Excel2007)
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)

@@ -67,13 +67,13 @@ Partial Class frmHeadList
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.eLinearGradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -87,13 +87,13 @@ Partial Class frmHeadList
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnDelete.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.eLinearGradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -107,13 +107,13 @@ Partial Class frmHeadList
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnEdit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.eLinearGradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -127,13 +127,13 @@ Partial Class frmHeadList
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnAdd.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.eLinearGradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -147,13 +147,13 @@ Partial Class frmHeadList
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.eLinearGradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -167,13 +167,13 @@ Partial Class frmHeadList
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.eRFlat
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnFind.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.eLinearGradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -188,7 +188,7 @@ Partial Class frmHeadList
         'txtNM
         '
         CType(Me.txtNM.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtNM.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
+        CType(Me.txtNM.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(0L)
         Me.txtNM.EntryRange.DateMin = New Date(0L)
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -265,10 +265,10 @@ Partial Class frmHeadList
         'TxtIdentifier
         '
         CType(Me.TxtIdentifier.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.TxtIdentifier.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
+        CType(Me.TxtIdentifier.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.TxtIdentifier.EntryRange.DateMax = New Date(0L)
         Me.TxtIdentifier.EntryRange.DateMin = New Date(0L)
-        Me.TxtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.eUpper
+        Me.TxtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.TxtIdentifier.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtIdentifier.Location = New System.Drawing.Point(157, 85)
         Me.TxtIdentifier.Name = "TxtIdentifier"
@@ -315,7 +315,7 @@ Partial Class frmHeadList
         'txtAlias
         '
         CType(Me.txtAlias.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtAlias.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
+        CType(Me.txtAlias.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtAlias.EntryRange.DateMax = New Date(0L)
         Me.txtAlias.EntryRange.DateMin = New Date(0L)
         Me.txtAlias.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -338,15 +338,15 @@ Partial Class frmHeadList
         'txtGSTN
         '
         CType(Me.txtGSTN.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtGSTN.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
+        CType(Me.txtGSTN.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtGSTN.EntryRange.DateMax = New Date(0L)
         Me.txtGSTN.EntryRange.DateMin = New Date(0L)
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.eLower
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.LowerCaseOnly
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(156, 123)
         Me.txtGSTN.MaxLength = 15
         Me.txtGSTN.Name = "txtGSTN"
-        Me.txtGSTN.NextKey = HisabSys.eNextByTab.eUp_cDown
+        Me.txtGSTN.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGSTN.Size = New System.Drawing.Size(233, 29)
         Me.txtGSTN.StatusBarText.StatusBarText = Nothing
         Me.txtGSTN.TabIndex = 3
@@ -354,7 +354,7 @@ Partial Class frmHeadList
         'dtJournalDt
         '
         CType(Me.dtJournalDt.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.dtJournalDt.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.eLinearGradient
+        CType(Me.dtJournalDt.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(0L)
@@ -368,7 +368,7 @@ Partial Class frmHeadList
         Me.dtJournalDt.TabIndex = 4
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.eDynamic
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label7
@@ -415,7 +415,7 @@ Partial Class frmHeadList
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.eFormScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmHeadList"
         Me.Opacity = 1.0R

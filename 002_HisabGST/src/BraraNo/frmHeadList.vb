@@ -11,7 +11,7 @@ Public Class frmHeadList
             With cboUnderGroup
                 ' Only active rows with is_ledger above 0 can be chosen as a parent. By the print
                 ' mapping, that excludes "Ledger Only" rows.
-                .DataSource = oSQL.openQuery("SELECT nm,hID FROM acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.eLocal, -100)
+                .DataSource = oSQL.openQuery("SELECT nm,hID FROM acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 ' Start with nothing chosen so the blank-group check in BeforeSave catches an
@@ -66,15 +66,15 @@ Public Class frmHeadList
         Try
             Dim ok As Boolean = False
             If Me.txtNM.Text.ToString = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK_Only, oLIB.Msg.eMsgIcon.eInformation)
+                oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 ok = False
                 txtNM.Focus()
             ElseIf Me.cboUnderGroup.SelectedValue < 1 Then
-                oLIB.Msg.Show("Under Group Blank", Me.Text, oLIB.Msg.eMsgBtns.OK_Only, oLIB.Msg.eMsgIcon.eInformation)
+                oLIB.Msg.Show("Under Group Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 ok = False
                 cboUnderGroup.Focus()
             ElseIf Me.cboIs_ledger.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Group or Ledger Blank", Me.Text, oLIB.Msg.eMsgBtns.OK_Only, oLIB.Msg.eMsgIcon.eInformation)
+                oLIB.Msg.Show("Group or Ledger Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 ok = False
                 cboIs_ledger.Focus()
             Else
@@ -126,7 +126,7 @@ Public Class frmHeadList
             ' An empty date is sent as SQL NULL. Otherwise the value goes as the current culture's
             ' long date text.
             If dtJournalDt.IsEmpty Then
-                p9 = oSQL.Paramertic.MkParam("@GSTNDT", SqlDbType.Date, Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
+                p9 = oSQL.Paramertic.MkParam("@GSTNDT", SqlDbType.Date, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
             Else
                 p9 = oSQL.Paramertic.MkParam("@GSTNDT", SqlDbType.Date, dtJournalDt.Value.ToLongDateString, ParameterDirection.Input)
             End If
@@ -140,9 +140,9 @@ Public Class frmHeadList
             Prams.Add(p8)
             Prams.Add(p9)
 
-            oSQL.Paramertic.RunStored("usp_InsertAcclist", eConnString.eLocal, Prams, -100)
+            oSQL.Paramertic.RunStored("usp_InsertAcclist", eConnString.BussinessOrData, Prams, -100)
             ' A false flag only shows the procedure's message. The add is not cancelled here.
-            If CType(Prams(0).SqlValue, Data.SqlTypes.SqlBoolean) = Data.SqlTypes.SqlBoolean.False Then
+            If CType(Prams(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(Prams(2).Value.ToString)
             End If
         Catch ex As Exception
@@ -222,9 +222,9 @@ Public Class frmHeadList
                 ' The journal check still runs after a reserve refusal. Only debit-side postings
                 ' (DrAccID) are counted.
                 Dim trfr As Integer = 0
-                trfr = oSQL.Run.GetCount("journal", "DrAccID", eConnString.eLocal, "DrAccID =" & obs.Current("hID").ToString)
+                trfr = oSQL.Run.GetCount("journal", "DrAccID", eConnString.BussinessOrData, "DrAccID =" & obs.Current("hID").ToString)
                 If trfr > 0 Then
-                    oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK_Only, oLIB.Msg.eMsgIcon.eInformation)
+                    oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                     e.Cancel = True
                 End If
 
@@ -242,17 +242,17 @@ Public Class frmHeadList
                 oLIB.Msg.FontSize = 12.0!
                 oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
 
-                If oLIB.Msg.Show("Want to delete this record ?" & n_n_n, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.eQuestion, oLIB.Msg.eMsgBtnDefault.eFirstButton) = eYesNoANS.Yes Then
+                If oLIB.Msg.Show("Want to delete this record ?" & n_n_n, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                     ' tmpID holds the id only for this delete and goes back to 0 whichever answer
                     ' is given.
                     tmpID = obs.Current("hID")
-                    oSQL.Run.DeleteCommand("acclist", oLIB.GetExpr("hID", tmpID, eDataType.eNumeric), eConnString.eLocal)
+                    oSQL.Run.DeleteCommand("acclist", oLIB.GetExpr("hID", tmpID, eDataType.Numeric), eConnString.BussinessOrData)
                 Else
                     e.Cancel = True
                 End If
                 tmpID = 0
                 ' Reload the parent list so a deleted group stops being offered as an under-group.
-                cboUnderGroup.DataSource = oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.eLocal, -100)
+                cboUnderGroup.DataSource = oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
             Me.Refresh()
         Catch ex As Exception
@@ -270,24 +270,24 @@ Public Class frmHeadList
                     .TABLEc = "acclist"
                     ' Each assignment ends with a comma except the last, editTime, which closes
                     ' the SET list.
-                    .SETc = oLIB.GetExpr("nm", Me.txtNM.Text.ToString.Trim, eDataType.eString) & ","
-                    .SETc = .SETc & oLIB.GetExpr("accAlias", Me.txtAlias.Text.ToString.Trim, eDataType.eString) & ","
-                    .SETc = .SETc & oLIB.GetExpr("identifier", Me.TxtIdentifier.Text.ToString.Trim, eDataType.eString) & ","
-                    .SETc = .SETc & oLIB.GetExpr("GSTN", Me.txtGSTN.Text.ToString.Trim, eDataType.eString) & ","
+                    .SETc = oLIB.GetExpr("nm", Me.txtNM.Text.ToString.Trim, eDataType.Strings) & ","
+                    .SETc = .SETc & oLIB.GetExpr("accAlias", Me.txtAlias.Text.ToString.Trim, eDataType.Strings) & ","
+                    .SETc = .SETc & oLIB.GetExpr("identifier", Me.TxtIdentifier.Text.ToString.Trim, eDataType.Strings) & ","
+                    .SETc = .SETc & oLIB.GetExpr("GSTN", Me.txtGSTN.Text.ToString.Trim, eDataType.Strings) & ","
                     ' An empty date writes a literal NULL into the SET list.
-                    .SETc = .SETc & If(dtJournalDt.IsEmpty, "GSTNDT = NULL", oLIB.GetExpr("GSTNDT", dtJournalDt.Value.ToLongDateString, eDataType.eDate)) & ","
-                    .SETc = .SETc & oLIB.GetExpr("underGroupID", Me.cboUnderGroup.SelectedValue, eDataType.eNumeric) & ","
-                    .SETc = .SETc & oLIB.GetExpr("is_ledger", Me.cboIs_ledger.SelectedIndex, eDataType.eNumeric) & ","
-                    .SETc = .SETc & oLIB.GetExpr("PrimaryLavelID", LavelID.ToString, eDataType.eNumeric) & ","
-                    .SETc = .SETc & oLIB.GetExpr("edit_user", oLIB.update_by, eDataType.eString) & ",editTime = " & oLIB.get_update_time(eDataBaseTyp.eSqlServer)
+                    .SETc = .SETc & If(dtJournalDt.IsEmpty, "GSTNDT = NULL", oLIB.GetExpr("GSTNDT", dtJournalDt.Value.ToLongDateString, eDataType.DateSQL)) & ","
+                    .SETc = .SETc & oLIB.GetExpr("underGroupID", Me.cboUnderGroup.SelectedValue, eDataType.Numeric) & ","
+                    .SETc = .SETc & oLIB.GetExpr("is_ledger", Me.cboIs_ledger.SelectedIndex, eDataType.Numeric) & ","
+                    .SETc = .SETc & oLIB.GetExpr("PrimaryLavelID", LavelID.ToString, eDataType.Numeric) & ","
+                    .SETc = .SETc & oLIB.GetExpr("edit_user", oLIB.update_by, eDataType.Strings) & ",editTime = " & oLIB.update_time(eDataBaseTyp.SQLServer)
 
                     .WHEREc = "hID=" & tmpID.ToString
 
                     ' The edit duplicate test compares trimmed, upper-cased names and skips the
                     ' row being edited. Unlike add, it does not look at aliases.
-                    Dim CNT1 As Integer = oSQL.Run.GetCount("acclist", "hID", eConnString.eLocal, "UPPER(RTRIM(LTRIM(nm))) =" & oLIB.Strings.ToSave(Me.txtNM.Text.Trim.ToUpper.ToString) & " AND hID != " & tmpID.ToString)
+                    Dim CNT1 As Integer = oSQL.Run.GetCount("acclist", "hID", eConnString.BussinessOrData, "UPPER(RTRIM(LTRIM(nm))) =" & oLIB.Strings.ToSave(Me.txtNM.Text.Trim.ToUpper.ToString) & " AND hID != " & tmpID.ToString)
                     If CNT1 > 0 Then
-                        oLIB.Msg.Show("Name already exist edit cancelled", Me.Text, oLIB.Msg.eMsgBtns.OK_Only, oLIB.Msg.eMsgIcon.eInformation)
+                        oLIB.Msg.Show("Name already exist edit cancelled", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                         Me.txtNM.Focus()
                         ' This skips only the update. The list reload and repositioning below
                         ' still run, and e.Cancel is left unchanged.
@@ -295,13 +295,13 @@ Public Class frmHeadList
 
                     End If
 
-                    oSQL.Run.UpdateCommand(.GetSql, eConnString.eLocal)
+                    oSQL.Run.UpdateCommand(.GetSql, eConnString.BussinessOrData)
 arc:
                 End With
                 tmpID = 0
                 ' Reload the parent list so a renamed group or a changed group/ledger type shows
                 ' up.
-                cboUnderGroup.DataSource = oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.eLocal, -100)
+                cboUnderGroup.DataSource = oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
 
                 With RecNavigator1
                     ' Move the navigator back to the edited record so the form shows it after the
@@ -337,20 +337,20 @@ arc:
             ' their under_nm prints blank.
             SqlStr = "SELECT A.*,B.nm AS under_nm FROM acclist A LEFT JOIN acclist B ON A.underGroupID = B.hID WHERE A.is_inactive = 'False' ORDER BY A.hID "
 
-            Dim oTxt1 As New Reports.tLINES("frmHeadList", Reports.eLinesTyp.eText, Nothing, 0, 0)
+            Dim oTxt1 As New Reports.tLINES("frmHeadList", Reports.eLinesTyp.Table, Nothing, 0, 0)
             Dim objTxt As Reports.tLINES = oTxt1
             Dim Centr, Lefto, Linetext, LinetextB, nm, Identifier, UnderGroup, is_ledger As String
-            Centr = objTxt.Line("Account Ledger List", eHoriAlign.eCenter, eEscPrint.eBold, eStrngCase.eColonCase, 0)
-            objTxt.ToFile(objTxt.Line(BusinessData.Options.Company.Name, eHoriAlign.eCenter, eEscPrint.eNormal, eStrngCase.eNone, 0), False)
+            Centr = objTxt.Line("Account Ledger List", eHoriAlign.Center, eEscPrint.Bold, eStrngCase.Normal, 0)
+            objTxt.ToFile(objTxt.Line(BusinessData.Options.Company.Name, eHoriAlign.Center, eEscPrint.Normal, eStrngCase.Normal, 0), False)
             objTxt.ToFile(Centr, False)
-            objTxt.ToFile(objTxt.Line("Created On: " & objTxt.DateCur, eHoriAlign.eCenter, eEscPrint.eNormal, eStrngCase.eNone, 0), False)
+            objTxt.ToFile(objTxt.Line("Created On: " & objTxt.DateCur, eHoriAlign.Center, eEscPrint.Normal, eStrngCase.Normal, 0), False)
             objTxt.ToFile("", False)
 
             nm = "Name" : Identifier = "Identifier" : UnderGroup = "Under group" : is_ledger = "Group/Ledger"
             Lefto = objTxt.Replicate("-")
             ' Four columns of 20 characters each make an 80-character line. Data rows use the same
             ' widths.
-            LinetextB = objTxt.Col(nm, 20, False, eEscPrint.eNormal, eStrngCase.eNone) & objTxt.Col(Identifier, 20, False, eEscPrint.eNormal, eStrngCase.eNone) & objTxt.Col(UnderGroup, 20, False, eEscPrint.eNormal, eStrngCase.eNone) & objTxt.Col(is_ledger, 20, False, eEscPrint.eNormal, eStrngCase.eNone)
+            LinetextB = objTxt.Col(nm, 20, False, eEscPrint.Normal, eStrngCase.Normal) & objTxt.Col(Identifier, 20, False, eEscPrint.Normal, eStrngCase.Normal) & objTxt.Col(UnderGroup, 20, False, eEscPrint.Normal, eStrngCase.Normal) & objTxt.Col(is_ledger, 20, False, eEscPrint.Normal, eStrngCase.Normal)
             objTxt.ToFile(Lefto, False)
             objTxt.ToFile(LinetextB, False)
             objTxt.ToFile(Lefto, False)
@@ -372,11 +372,11 @@ arc:
                 UnderGroup = r("under_nm").ToString
                 ' Codes other than 0 and 1 all print as Group Only.
                 is_ledger = IIf(r("is_ledger") = 0, "Ledger Only", IIf(r("is_ledger") = 1, "Group and Ledger", "Group Only"))
-                objTxt.ToFile(objTxt.Col(nm, 20, False, eEscPrint.eNormal, eStrngCase.eNone) & objTxt.Col(Identifier, 20, False, eEscPrint.eNormal, eStrngCase.eNone) & objTxt.Col(UnderGroup, 20, False, eEscPrint.eNormal, eStrngCase.eNone) & objTxt.Col(is_ledger, 20, False, eEscPrint.eNormal, eStrngCase.eNone), False)
+                objTxt.ToFile(objTxt.Col(nm, 20, False, eEscPrint.Normal, eStrngCase.Normal) & objTxt.Col(Identifier, 20, False, eEscPrint.Normal, eStrngCase.Normal) & objTxt.Col(UnderGroup, 20, False, eEscPrint.Normal, eStrngCase.Normal) & objTxt.Col(is_ledger, 20, False, eEscPrint.Normal, eStrngCase.Normal), False)
             Next
 
             objTxt.ToFile("", False)
-            objTxt.ToFile(objTxt.LinePad(" End of report ", eHoriAlign.eCenter, "-", eStrngCase.eNone, 0), False)
+            objTxt.ToFile(objTxt.LinePad(" End of report ", eHoriAlign.Center, "-", eStrngCase.Normal, 0), False)
             objTxt.FileStop(False)
             Dim pgset As New Reports.tPgSettings
 

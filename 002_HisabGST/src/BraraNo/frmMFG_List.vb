@@ -31,7 +31,7 @@ Public Class frmMFG_List
         Try
             ' Lets Enter close the dialog even when another control has focus.
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With Me.MFG_list1
                 .DataSource = obs
                 .DisplayMember = "nm"

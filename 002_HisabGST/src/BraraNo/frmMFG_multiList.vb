@@ -51,7 +51,7 @@ Public Class frmMFG_MultiList
     Private Sub frmMFG_MultiList_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from listMaster where underGroupID=3 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With MFGList
                 .DataSource = obs
                 .DisplayMember = "nm"

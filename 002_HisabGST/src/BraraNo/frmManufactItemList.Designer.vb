@@ -51,11 +51,11 @@ Partial Class frmManufactItemList
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Classic
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Uniform
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -70,7 +70,7 @@ Partial Class frmManufactItemList
         'TxtBox2
         '
         Me.TxtBox2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Uniform
+        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -82,7 +82,7 @@ Partial Class frmManufactItemList
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Uniform
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

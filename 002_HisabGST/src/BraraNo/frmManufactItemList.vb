@@ -40,7 +40,7 @@ Public Class frmManufactItemList
             ' KeyPreview routes Enter from any child control to the form's KeyPress, so Enter in a
             ' search box also closes the dialog.
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With Me.ItemList1
                 .DataSource = obs
                 .DisplayMember = "nm"
@@ -79,9 +79,9 @@ Public Class frmManufactItemList
             strQry = ""
         End If
         If Len(strQry) > 0 Then
-            obs.DataSource = oSQL.openQuery("select nm,hID from items " & strQry & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items " & strQry & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         End If
 
         If obs.Count > 0 Then
@@ -94,7 +94,7 @@ Public Class frmManufactItemList
             ' a new search.
             MessageBox.Show("No item having stock available")
             With Me.ItemList1
-                .DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.ConnCurrHisab, -100)
+                .DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             End With
             Me.TxtBox1.Focus()
         End If

@@ -160,7 +160,7 @@ Partial Public Class frmMfgInput
                     ' YN1 set to True makes cess count on MRP per unit times paid quantity,
                     ' leaving out free quantity. Otherwise cess counts on the taxable value. A
                     ' negative cess percent leaves the cess amount unchanged.
-                    Dim oItemIsMass = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
+                    Dim oItemIsMass = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If oItemIsMass IsNot Nothing Then
                         If oItemIsMass = True Then
                             Dim Rtm As Decimal = 0.0
@@ -180,7 +180,7 @@ Partial Public Class frmMfgInput
                     End If
                 End If
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oBase = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
+                    Dim oBase = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If oBase.ToString.Trim <> "" Then
                         ' A flat-rate item is charged the rate per paid unit, for example 2 × 10
                         ' gives 20. Any other value makes the rate a percent of the bill amount.
@@ -294,14 +294,14 @@ Partial Public Class frmMfgInput
                 Case Is = 1
                 Case Is = 2
                     'Update Trade Discount chart
-                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
+                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If oRetVal IsNot Nothing Then
                         If oRetVal > 0 Then 'person found in trade_discount
                             Dim usql As New sUpdateSQL
                             usql.TABLEc = "item_discount"
                             ' Saves the trade discount text as shown. After Koto runs, that text
                             ' is zero or negative.
-                            usql.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.NumberT)
+                            usql.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                             usql.WHEREc = "customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             Try
                                 ' Errors are shown in message boxes and not rethrown, so the outer
@@ -319,7 +319,7 @@ Partial Public Class frmMfgInput
                             Dim Vals As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtTDiscPer.Text.ToString
                             'Insert Trade Discount for the customer and the itemid
                             Try
-                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnHisab_ES)
+                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -335,13 +335,13 @@ Partial Public Class frmMfgInput
                     Dim myMfgID As Integer = 0
                     ' The manufacturer is read from the item so the chart row applies to every
                     ' item of that maker.
-                    myMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.ConnHisab_ES)
-                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString, eConnString.ConnHisab_ES)
+                    myMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString, eConnString.BussinessOrData)
                     If oRetVal IsNot Nothing Then
                         If oRetVal > 0 Then 'person found in trade_discount
                             Dim usql As New sUpdateSQL
                             usql.TABLEc = "mfg_discount"
-                            usql.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.NumberT)
+                            usql.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                             usql.WHEREc = "customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString
                             Try
                                 oSQL.Run.UpdateCommand(usql.GetSql)
@@ -357,7 +357,7 @@ Partial Public Class frmMfgInput
                             Dim Vals As String = _myCustomerID.ToString & "," & myMfgID.ToString & "," & txtTDiscPer.Text.ToString
                             'Insert Trade Discount for the customer and the manufacturer
                             Try
-                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnHisab_ES)
+                                oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -368,11 +368,11 @@ Partial Public Class frmMfgInput
                     End If
                 Case Is = 4
                     'Update Trade Discount chart
-                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.ConnHisab_ES)
+                    Dim oRetVal = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
                     If oRetVal > 0 Then 'person found in trade_discount
                         Dim usql As New sUpdateSQL
                         usql.TABLEc = "trade_discount"
-                        usql.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.NumberT)
+                        usql.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                         usql.WHEREc = "customerid= " & _myCustomerID.ToString
                         Try
                             oSQL.Run.UpdateCommand(usql.GetSql)
@@ -388,7 +388,7 @@ Partial Public Class frmMfgInput
                         Dim Vals As String = _myCustomerID.ToString & "," & txtTDiscPer.Text.ToString
                         'Insert Trade Discount for the customer
                         Try
-                            oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.ConnHisab_ES)
+                            oSQL.Run.InsertCommand(Tbl, Flds, Vals, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)

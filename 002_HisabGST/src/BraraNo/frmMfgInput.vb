@@ -136,7 +136,7 @@ Partial Public Class frmMfgInput
             prmList.Add(prmAddlCessRt)
             prmList.Add(prmAddlCessAmt)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.HisabGSTCN, prmList, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, prmList, -100)
             ' Positions 0 and 2 of this list are read for the outcome and its message, so
             ' inserting or reordering entries above can change what those positions hold.
             If prmList(0).SqlValue = SqlTypes.SqlBoolean.False Then
@@ -147,7 +147,7 @@ Partial Public Class frmMfgInput
             ' The grid is rebuilt before the row is reselected below, because replacing the data
             ' source drops the previous selection. The grid is keyed by journal GUID, while the
             ' totals use the journal ID.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabGSTCN, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
             obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & Me._myJournalID.ToString, -100)
 
@@ -175,15 +175,15 @@ Partial Public Class frmMfgInput
 
             ' The row is deleted only on Yes. Any other answer cancels the event, but the grid is
             ' still reloaded in both cases.
-            If Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNO, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.DefBtn1) = eYesNoANS.Yes Then
+            If Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNO, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                 Dim tbl As String = "ItemTran"
                 Dim Fld As String = GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(tbl, Fld, eConnString.HisabGSTCN)
+                DataMaster.oSQL.Run.DeleteCommand(tbl, Fld, eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
 
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabGSTCN, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
             ' Escape is mapped to Exit again once the delete step ends.
             Me.CancelButton = Me.btnExit

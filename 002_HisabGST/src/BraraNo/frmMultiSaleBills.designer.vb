@@ -59,13 +59,13 @@ Partial Class frmMultiSaleBills
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -189,11 +189,11 @@ Partial Class frmMultiSaleBills
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnCancel.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -232,13 +232,13 @@ Partial Class frmMultiSaleBills
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnFind.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -252,13 +252,13 @@ Partial Class frmMultiSaleBills
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -272,13 +272,13 @@ Partial Class frmMultiSaleBills
         '
         'btnMailPdf
         '
-        Me.btnMailPdf.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        Me.btnMailPdf.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnMailPdf.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnMailPdf.Border.ModeOn = True
         Me.btnMailPdf.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMailPdf.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnMailPdf.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnMailPdf.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
+        Me.btnMailPdf.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnMailPdf.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnMailPdf.ForeColor = System.Drawing.Color.Black
         Me.btnMailPdf.ImageIndex = 0
@@ -292,13 +292,13 @@ Partial Class frmMultiSaleBills
         '
         'btnMailCSV
         '
-        Me.btnMailCSV.Border.BorderStyle = HisabSys.eBorderStyle.FlatBorder
+        Me.btnMailCSV.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnMailCSV.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnMailCSV.Border.ModeOn = True
         Me.btnMailCSV.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnMailCSV.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnMailCSV.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnMailCSV.FillColor.FillType = HisabSys.eFillType.GradientReverseBleedTo
+        Me.btnMailCSV.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnMailCSV.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnMailCSV.ForeColor = System.Drawing.Color.Black
         Me.btnMailCSV.ImageIndex = 0
@@ -354,7 +354,7 @@ Partial Class frmMultiSaleBills
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.None
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmMultiSaleBills"
         Me.Opacity = 1.0R

@@ -75,9 +75,9 @@ Public Class frmMultiSaleBills
             ' With SundryListType on, the list takes accounts from four primary levels. Otherwise
             ' it takes only levels 35 and 27.
             If oOPTION1.SundryListType = True Then
-                .DataSource = HisabSys.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm") 'Customers
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm") 'Customers
             Else
-                .DataSource = HisabSys.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
             End If
             ' Leaves no customer chosen, so the customer filter in cboCrAc_Validated stays off
             ' until a name is entered.
@@ -97,7 +97,7 @@ Public Class frmMultiSaleBills
             Else
                 strQuery = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where journal_dt between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If
-            Bills = HisabSys.oSQL.openQuery(strQuery, HisabSys.eConnString.Acc)
+            Bills = HisabSys.DataMaster.oSQL.openQuery(strQuery, HisabSys.eConnString.BussinessOrData)
             With GridControl1
                 .DataSource = Bills
             End With
@@ -143,7 +143,7 @@ Public Class frmMultiSaleBills
         ' journalGUID links the journal row to its journalDetails rows.
         strGUIDString = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = " & myjournalID.ToString)
 
-        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE JournalID = " & myjournalID.ToString & " Order by hID", eConnString.Acc)
+        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE JournalID = " & myjournalID.ToString & " Order by hID", eConnString.BussinessOrData)
         obs.DataSource = oSQL.openQuery("SELECT * FROM journal WHERE hID = " & myjournalID.ToString)
         obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE JournalGUID = " & oLIB.Strings.ToSave(strGUIDString.ToString))
         obsCompany.DataSource = oSQL.openQuery("SELECT * FROM company")
@@ -207,7 +207,7 @@ Public Class frmMultiSaleBills
                     params.Add(QRIRN1)
                     Dim BillAmount As Decimal = 0D
                     BillAmount = oSQL.Run.GetValue("Select dr_amt From journal where hID = " _
-                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
 
                     'ACCOUNT LEDGER BALANCE
                     tblCommAgent = oSQL.openQuery("select SUM(amount) as amount FROM journal WHERE DrAccID = " & obs.Current("CrAccID").ToString & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(obs.Current("journal_dt").ToLongDateString) & " having sum(amount)>0")
@@ -246,16 +246,16 @@ Public Class frmMultiSaleBills
                     ' The creator's name comes from the Main connection, while the journal fields
                     ' come from Acc.
                     createUserID = oSQL.Run.GetValue("Select create_user From journal where hID = " _
-                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
 
                     Dim CrAt As DateTime = Now
                     CrAt = oSQL.Run.GetValue("Select createTime From journal where hID = " _
-                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
 
 
                     Dim creator_NAME As String = ""
                     creator_NAME = oSQL.Run.GetValue("Select user_name From usr where user_id = " _
-                                                      & createUserID.ToString(), HisabSys.eConnString.Main)
+                                                      & createUserID.ToString(), HisabSys.eConnString.User)
                     Dim the_CrAt As String = ""
                     If String.IsNullOrEmpty(creator_NAME) Or String.IsNullOrEmpty(CrAt.ToString) Then
                         the_CrAt = ""
@@ -319,7 +319,7 @@ Public Class frmMultiSaleBills
     Private Sub BillMailPdf(ByVal myjournalID As Integer)
         Dim strGUIDString As String = ""
         strGUIDString = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = " & myjournalID.ToString)
-        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE JournalID = " & myjournalID.ToString & " Order by hID", eConnString.Acc)
+        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE JournalID = " & myjournalID.ToString & " Order by hID", eConnString.BussinessOrData)
         obs.DataSource = oSQL.openQuery("SELECT * FROM journal WHERE hID = " & myjournalID.ToString)
         obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE JournalGUID = " & oLIB.Strings.ToSave(strGUIDString.ToString))
         obsCompany.DataSource = oSQL.openQuery("SELECT * FROM company")
@@ -377,7 +377,7 @@ Public Class frmMultiSaleBills
                     params.Add(QRIRN1)
                     Dim BillAmount As Decimal = 0D
                     BillAmount = oSQL.Run.GetValue("Select dr_amt From journal where hID = " _
-                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
 
                     'ACCOUNT LEDGER BALANCE
                     tblCommAgent = oSQL.openQuery("select SUM(amount) as amount FROM journal WHERE DrAccID = " & obs.Current("CrAccID").ToString & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(obs.Current("journal_dt").ToLongDateString) & " having sum(amount)>0")
@@ -408,15 +408,15 @@ Public Class frmMultiSaleBills
                     params.Add(nTodaysPayment) 'p18
                     Dim createUserID As Integer = 0
                     createUserID = oSQL.Run.GetValue("Select create_user From journal where hID = " _
-                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
 
                     Dim CrAt As DateTime = Now
                     CrAt = oSQL.Run.GetValue("Select createTime From journal where hID = " _
-                                                & obs.Current("hID").ToString(), HisabSys.eConnString.Acc)
+                                                & obs.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
 
                     Dim creator_NAME As String = ""
                     creator_NAME = oSQL.Run.GetValue("Select user_name From usr where user_id = " _
-                                                      & createUserID.ToString(), HisabSys.eConnString.Main)
+                                                      & createUserID.ToString(), HisabSys.eConnString.User)
                     Dim the_CrAt As String = ""
                     If String.IsNullOrEmpty(creator_NAME) Or String.IsNullOrEmpty(CrAt.ToString) Then
                         the_CrAt = ""
@@ -513,7 +513,7 @@ Public Class frmMultiSaleBills
         Dim strGUIDString As String = ""
         strGUIDString = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = " & myjournalID.ToString)
 
-        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE JournalID = " & myjournalID.ToString & " Order by hID", eConnString.Acc)
+        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE JournalID = " & myjournalID.ToString & " Order by hID", eConnString.BussinessOrData)
         obs.DataSource = oSQL.openQuery("SELECT * FROM journal WHERE hID = " & myjournalID.ToString)
         obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE JournalGUID = " & oLIB.Strings.ToSave(strGUIDString.ToString))
         obsCompany.DataSource = oSQL.openQuery("SELECT * FROM company")
@@ -552,7 +552,7 @@ Public Class frmMultiSaleBills
                 strFilter = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where nm = '" & cboCrAc.Text.Trim.Replace("'", "''") & "' and journal_dt " &
                         "between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If
-            Bills = HisabSys.oSQL.openQuery(strFilter, HisabSys.eConnString.Acc)
+            Bills = HisabSys.DataMaster.oSQL.openQuery(strFilter, HisabSys.eConnString.BussinessOrData)
             With GridControl1
                 .DataSource = Bills
             End With
@@ -583,7 +583,7 @@ Public Class frmMultiSaleBills
             oFrm.Dispose()
             oFrm = Nothing
             ' This reload always uses levels 35 and 27, whatever SundryListType is.
-            cboCrAc.DataSource = HisabSys.oSQL.openQuery("Select nm, hID from accList WHERE is_ledger<2 And is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
+            cboCrAc.DataSource = HisabSys.DataMaster.oSQL.openQuery("Select nm, hID from accList WHERE is_ledger<2 And is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm") 'Customers
             If nID = 0 Then
                 cboCrAc.SelectedIndex = -1
             Else
@@ -609,7 +609,7 @@ Public Class frmMultiSaleBills
             Else
                 strQuery = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where journal_dt between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If
-            Bills = HisabSys.oSQL.openQuery(strQuery, HisabSys.eConnString.Acc)
+            Bills = HisabSys.DataMaster.oSQL.openQuery(strQuery, HisabSys.eConnString.BussinessOrData)
             With GridControl1
                 .DataSource = Bills
             End With

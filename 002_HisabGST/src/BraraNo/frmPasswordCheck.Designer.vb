@@ -43,7 +43,7 @@ Partial Class frmPasswordCheck
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Mode1
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -54,7 +54,7 @@ Partial Class frmPasswordCheck
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.ColorB
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -75,7 +75,7 @@ Partial Class frmPasswordCheck
         'txtPassword
         '
         Me.txtPassword.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPassword.Calculator.FillColor.FillType = HisabSys.eFillType.ColorB
+        Me.txtPassword.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtPassword.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPassword.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPassword.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -84,7 +84,7 @@ Partial Class frmPasswordCheck
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(128, 29)
         Me.txtPassword.TabIndex = 0
-        Me.txtPassword.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtPassword.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'frmPasswordCheck
         '
@@ -107,7 +107,7 @@ Partial Class frmPasswordCheck
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Mode1
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPasswordCheck"
         Me.Opacity = 1.0R

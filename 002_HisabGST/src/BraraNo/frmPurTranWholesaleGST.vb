@@ -55,7 +55,7 @@ Partial Public Class frmPurTranWholesaleGST
             If ModuleMain1.oOPTION1.PurchaseDetailsScreen = 2 Then
                 Me.lblExpDt.Visible = False
                 Me.dtExpDt.Visible = False
-                Me.txtBatch.NextKey = eNextByTab.KeySend
+                Me.txtBatch.NextKey = eNextByTab.Single
             End If
             Me.txtSaleQty.Enabled = False
             ' Product name, HSN and units come from obs1. All the transaction values come from

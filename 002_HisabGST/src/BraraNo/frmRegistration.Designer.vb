@@ -64,13 +64,13 @@ Partial Class frmRegistration
         '
         'btnRegister
         '
-        Me.btnRegister.Border.BorderStyle = HisabSys.eBorderStyle.BS_RoundedTips
+        Me.btnRegister.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnRegister.Border, HisabSys.BorderManager).[Color] = System.Drawing.Color.DimGray
         Me.btnRegister.Border.ModeOn = True
         Me.btnRegister.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnRegister.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnRegister.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnRegister.FillColor.FillType = HisabSys.eFillType.FT_GradientB
+        Me.btnRegister.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnRegister.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnRegister.ForeColor = System.Drawing.Color.Black
         Me.btnRegister.ImageIndex = 0
@@ -128,7 +128,7 @@ Partial Class frmRegistration
         'txtEmail
         '
         CType(Me.txtEmail.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtEmail.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtEmail.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -151,7 +151,7 @@ Partial Class frmRegistration
         'txtPhone
         '
         CType(Me.txtPhone.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtPhone.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtPhone.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtPhone.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPhone.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPhone.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -174,7 +174,7 @@ Partial Class frmRegistration
         'txtAddress
         '
         CType(Me.txtAddress.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtAddress.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtAddress.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -197,7 +197,7 @@ Partial Class frmRegistration
         'txtCompanyName
         '
         CType(Me.txtCompanyName.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtCompanyName.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtCompanyName.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtCompanyName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtCompanyName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtCompanyName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -254,7 +254,7 @@ Partial Class frmRegistration
         'txtHisabHome
         '
         CType(Me.txtHisabHome.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtHisabHome.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtHisabHome.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtHisabHome.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHisabHome.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtHisabHome.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -277,7 +277,7 @@ Partial Class frmRegistration
         'txtWindowsVersion
         '
         CType(Me.txtWindowsVersion.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtWindowsVersion.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtWindowsVersion.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtWindowsVersion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtWindowsVersion.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtWindowsVersion.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -300,7 +300,7 @@ Partial Class frmRegistration
         'txtIpAddress
         '
         CType(Me.txtIpAddress.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtIpAddress.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtIpAddress.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtIpAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIpAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtIpAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -323,7 +323,7 @@ Partial Class frmRegistration
         'txtComputerName
         '
         CType(Me.txtComputerName.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtComputerName.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtComputerName.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtComputerName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtComputerName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtComputerName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -402,7 +402,7 @@ Partial Class frmRegistration
         'txtKey
         '
         CType(Me.txtKey.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtKey.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtKey.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtKey.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtKey.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtKey.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -425,7 +425,7 @@ Partial Class frmRegistration
         'txtSerial
         '
         CType(Me.txtSerial.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.txtSerial.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.FT_GradientB
+        CType(Me.txtSerial.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtSerial.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSerial.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSerial.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)

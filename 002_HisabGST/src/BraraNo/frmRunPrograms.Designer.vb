@@ -33,7 +33,7 @@ Partial Class frmRunPrograms
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FlatShadow
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -44,7 +44,7 @@ Partial Class frmRunPrograms
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.FiveColor
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -58,7 +58,7 @@ Partial Class frmRunPrograms
         '
         'btnRun
         '
-        Me.btnRun.Border.BorderStyle = HisabSys.eBorderStyle.FlatShadow
+        Me.btnRun.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnRun.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnRun.Border.ModeOn = True
         Me.btnRun.Corners.All = CType(3, Short)
@@ -69,7 +69,7 @@ Partial Class frmRunPrograms
         Me.btnRun.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnRun.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnRun.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnRun.FillColor.FillType = HisabSys.eFillType.FiveColor
+        Me.btnRun.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnRun.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnRun.ForeColor = System.Drawing.Color.Black
         Me.btnRun.ImageIndex = 0
@@ -113,7 +113,7 @@ Partial Class frmRunPrograms
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
         Me.Name = "frmRunPrograms"

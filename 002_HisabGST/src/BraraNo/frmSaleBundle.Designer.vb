@@ -59,19 +59,19 @@ Partial Class frmSaleBundle
         Me.txtGrossAmount.Enabled = False
         Me.txtGrossAmount.EntryNumber.DecimalLength = 2
         Me.txtGrossAmount.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossAmount.EntryValidity.ValidityTyp = CType((((HisabSys.eEntryValidity.SyntaxCheck Or HisabSys.eEntryValidity.Empty) _
-            Or HisabSys.eEntryValidity.Negative) _
-            Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.txtGrossAmount.EntryValidity.ValidityTyp = CType((((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.None) _
+            Or HisabSys.eEntryValidity.NegativeNos) _
+            Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtGrossAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossAmount.Location = New System.Drawing.Point(930, 390)
         Me.txtGrossAmount.Name = "txtGrossAmount"
-        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGrossAmount.ReadOnly = True
         Me.txtGrossAmount.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossAmount.StatusBarText.StatusBarText = Nothing
         Me.txtGrossAmount.TabIndex = 11
         Me.txtGrossAmount.Text = "0.00"
-        Me.txtGrossAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtGrossAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossAmount.VfpLike = True
         '
         'OpenFileDialog1
@@ -93,18 +93,18 @@ Partial Class frmSaleBundle
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtQty.EntryValidity.ShowErrorIcon = False
-        Me.txtQty.EntryValidity.ValidityTyp = CType((((HisabSys.eEntryValidity.SyntaxCheck Or HisabSys.eEntryValidity.Empty) _
-            Or HisabSys.eEntryValidity.Negative) _
-            Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.txtQty.EntryValidity.ValidityTyp = CType((((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.None) _
+            Or HisabSys.eEntryValidity.NegativeNos) _
+            Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(653, 10)
         Me.txtQty.Name = "txtQty"
-        Me.txtQty.NextKey = HisabSys.eNextByTab.No
+        Me.txtQty.NextKey = HisabSys.eNextByTab.Auto
         Me.txtQty.Size = New System.Drawing.Size(56, 29)
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 4
-        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtQty.VfpLike = True
         '
         'Label11
@@ -155,7 +155,7 @@ Partial Class frmSaleBundle
         Me.dgvSaleBundle.Name = "dgvSaleBundle"
         DGVPrinter2.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter2.CellFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip)), System.Drawing.StringFormatFlags)
-        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter2.DocName = Nothing
         DGVPrinter2.Footer = Nothing
         DGVPrinter2.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -199,8 +199,8 @@ Partial Class frmSaleBundle
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.Page
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -229,7 +229,7 @@ Partial Class frmSaleBundle
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter2.SubTitleSpacing = 0!
         DGVPrinter2.SummryPanel = Nothing
-        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.[Default]
+        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter2.Title = Nothing
         DGVPrinter2.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter2.TitleColor = System.Drawing.Color.Black
@@ -272,7 +272,7 @@ Partial Class frmSaleBundle
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Curve
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
@@ -292,7 +292,7 @@ Partial Class frmSaleBundle
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Curve
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFillItems.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
@@ -312,7 +312,7 @@ Partial Class frmSaleBundle
         '
         'btnCalculate
         '
-        Me.btnCalculate.Border.BorderStyle = HisabSys.eBorderStyle.Curve
+        Me.btnCalculate.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnCalculate.Border.Color = System.Drawing.Color.DimGray
         Me.btnCalculate.Border.ModeOn = True
         Me.btnCalculate.FillColor.FillColor = System.Drawing.Color.Empty
@@ -355,7 +355,7 @@ Partial Class frmSaleBundle
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Curve
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -407,7 +407,7 @@ Partial Class frmSaleBundle
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.OwnerFormCenterScreenExceptThis
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmSaleBundle"
         Me.Opacity = 1R

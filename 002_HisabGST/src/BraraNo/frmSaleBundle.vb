@@ -149,7 +149,7 @@ Namespace HisabGST
 
                             ' Shows Prate from the latest dr_side = 1 ledger entry for this batch
                             ' reference.
-                            Using dtItemLedger As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & get_ToSave(dtStk.Rows(0)("referance").ToString) & " AND itemID =" & CInt(rr("ChildItemHID")).ToString & " ORDER BY journal_dt DESC", CType(5, eConnString), -100)
+                            Using dtItemLedger As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & ToSave(dtStk.Rows(0)("referance").ToString) & " AND itemID =" & CInt(rr("ChildItemHID")).ToString & " ORDER BY journal_dt DESC", CType(5, eConnString), -100)
                                 If dtItemLedger.Rows.Count > 0 Then
                                     MessageBox.Show(dtItemLedger.Rows(0)("Prate").ToString)
                                 End If
@@ -235,7 +235,7 @@ Namespace HisabGST
 
                 ' Save replaces every detail line of this journal, so saving twice does not
                 ' duplicate lines.
-                oSQL.Run.NonQuery("delete from PurchaseOrderDetails where journalGUID = " & get_ToSave(_myJournalGUID), CType(5, eConnString), -100)
+                oSQL.Run.NonQuery("delete from PurchaseOrderDetails where journalGUID = " & ToSave(_myJournalGUID), CType(5, eConnString), -100)
 
                 If dgvSaleBundle.RowCount > 0 Then
                     For j As Integer = 0 To (dgvSaleBundle.RowCount() - 1)
@@ -255,7 +255,7 @@ Namespace HisabGST
 
                 ' Re-read from the table so the grid shows only what was stored, then disabled so
                 ' it cannot be edited after saving.
-                dgvSaleBundle.DataSource = oSQL.openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & get_ToSave(_myJournalGUID.ToString) & " ORDER BY hID", CType(5, eConnString), -100)
+                dgvSaleBundle.DataSource = oSQL.openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", CType(5, eConnString), -100)
                 dgvSaleBundle.Enabled = False
             Catch ex As Exception
                 HisabError.clsCommon.ShowError(ex)

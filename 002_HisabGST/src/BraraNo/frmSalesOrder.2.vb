@@ -148,7 +148,7 @@ Partial Public Class frmSalesOrder
             colList.Add(prmOurRefNo)
             colList.Add(prmApprovedBy)
             colList.Add(prmApprovedDate)
-            oSQL.Paramertic.RunStored("usp_AddSalesOrder", eConnString.Live, colList, -100)
+            oSQL.Paramertic.RunStored("usp_AddSalesOrder", eConnString.BussinessOrData, colList, -100)
             If colList(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(colList(2).Value.ToString)
             Else
@@ -164,7 +164,7 @@ Partial Public Class frmSalesOrder
 
     Private Sub oAEM1_BeforeEdit(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeEdit
 
-        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM SalesOrder WHERE EntryType='Sales' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.Live)
+        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM SalesOrder WHERE EntryType='Sales' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
         Dim diffDays As Integer = 0
         Dim diffMinutes As Integer = 0
         diffDays = DateDiff(DateInterval.Day, lastCreateTime, Now)
@@ -221,7 +221,7 @@ Partial Public Class frmSalesOrder
 
                 colList.Add(prmedit_user)
                 colList.Add(prmjournalGUID)
-                oSQL.Paramertic.RunStored("usp_DeleteSalesOrder", eConnString.Live, colList, -100)
+                oSQL.Paramertic.RunStored("usp_DeleteSalesOrder", eConnString.BussinessOrData, colList, -100)
                 If colList(0).SqlValue = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(colList(2).Value.ToString)
                 Else

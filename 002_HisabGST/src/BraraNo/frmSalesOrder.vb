@@ -71,14 +71,14 @@ Partial Public Class frmSalesOrder
             With cboRoute
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                CType(cboRoute, ComboBox).DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.HisabGST, -100)
+                CType(cboRoute, ComboBox).DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
 
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                CType(cboCostCentre, ComboBox).DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.HisabGST, -100)
+                CType(cboCostCentre, ComboBox).DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
 
@@ -217,10 +217,10 @@ Partial Public Class frmSalesOrder
                 If obs.Count > 0 Then
                     ' Any row in SalesOrderDetails carrying this order's journalGUID blocks the
                     ' delete. The order is removed only when the count is zero.
-                    Dim lnPRows As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM SalesOrderDetails WHERE journalGUID = " & CType(obs.Current, DataRowView).Item("journalGUID").ToString.ToSave, eConnString.HisabGST)
+                    Dim lnPRows As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM SalesOrderDetails WHERE journalGUID = " & CType(obs.Current, DataRowView).Item("journalGUID").ToString.ToSave, eConnString.BussinessOrData)
 
                     If lnPRows > 0 Then
-                        Dim lessDelete As System.Windows.Forms.DialogResult = Msg.Show("Transaction present purchase delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Warning)
+                        Dim lessDelete As System.Windows.Forms.DialogResult = Msg.Show("Transaction present purchase delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -256,7 +256,7 @@ Partial Public Class frmSalesOrder
                 ' order starts with an empty list.
                 DataGridView1.DataSource = oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free," &
                                                           "totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%'," &
-                                                          "idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.HisabGST, -100)
+                                                          "idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
 
                 ' A default date strictly inside the company year is used as is. One before the
                 ' opening date is moved to the opening date, and one after the closing date is
@@ -318,12 +318,12 @@ Partial Public Class frmSalesOrder
             ' Both ends are inclusive: an order dated exactly on the opening or closing date
             ' passes. Only the first failing check is reported and focused.
             If dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
-                Msg.Show("Date beyond date", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Warning)
+                Msg.Show("Date beyond date", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 OKtoSave = False
                 dtJournalDt.Focus()
 
             ElseIf cboCrAc.SelectedIndex = -1 Then
-                Msg.Show("Cr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Warning)
+                Msg.Show("Cr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 OKtoSave = False
                 cboCrAc.Focus()
 

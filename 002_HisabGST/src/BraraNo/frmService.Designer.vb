@@ -154,7 +154,7 @@ Partial Class frmService
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = true
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -174,7 +174,7 @@ Partial Class frmService
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = true
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
@@ -194,7 +194,7 @@ Partial Class frmService
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = true
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -214,7 +214,7 @@ Partial Class frmService
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = true
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
@@ -234,7 +234,7 @@ Partial Class frmService
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = true
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
@@ -254,7 +254,7 @@ Partial Class frmService
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = true
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
@@ -293,12 +293,12 @@ Partial Class frmService
         Me.txtRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.txtRate.Location = New System.Drawing.Point(199, 81)
         Me.txtRate.Name = "txtRate"
-        Me.txtRate.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.txtRate.NextKey = HisabSys.eNextByTab.Single
         Me.txtRate.Size = New System.Drawing.Size(103, 29)
         Me.txtRate.StatusBarText.StatusBarText = Nothing
         Me.txtRate.TabIndex = 2
         Me.txtRate.Text = "0.0"
-        Me.txtRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Select_All
+        Me.txtRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRate.VfpLike = true
         '
         'lblItemNo
@@ -349,7 +349,7 @@ Partial Class frmService
         Me.txtCessPercent.StatusBarText.StatusBarText = Nothing
         Me.txtCessPercent.TabIndex = 5
         Me.txtCessPercent.Text = "0.0"
-        Me.txtCessPercent.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Select_All
+        Me.txtCessPercent.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCessPercent.VfpLike = true
         '
         'frmService
@@ -384,7 +384,7 @@ Partial Class frmService
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"),System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"),System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"),System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.MySpecified
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manual
         Me.Icon = CType(resources.GetObject("$this.Icon"),System.Drawing.Icon)
         Me.Name = "frmService"
         Me.Opacity = 1R

@@ -362,7 +362,7 @@ Public Class frmService
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' Yes is the default button. Answering No cancels the event so the controller does not
             ' treat the record as deleted.
-            If oLIB.Msg.Show("Want to delete this record ?" & deleteinfo, "items", oLIB.Msg.eMsgBtns.Yes_No_No, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Yes_First) = eYesNoANS.Yes Then
+            If oLIB.Msg.Show("Want to delete this record ?" & deleteinfo, "items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                 Dim tblname As String = "items"
                 Dim where As String = oLIB.GetExpr("hID", obs.Current.Item("hID"), 0)
                 oSQL.Run.DeleteCommand(tblname, where, 5)

@@ -144,7 +144,7 @@ Partial Public Class frmServiceRetuTran
         ' Deletion is refused while another ItemTran row for the same item carries the same
         ' referance. A Nothing count is treated as no such rows.
         Dim ans As Object = oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " & obs.Current.item("hID").ToString & _
-                                              " AND itemID = " & obs1.Current.item("hID").ToString & " AND referance = " & myReferance.ToSave, eConnString.TransConn)
+                                              " AND itemID = " & obs1.Current.item("hID").ToString & " AND referance = " & myReferance.ToSave, eConnString.BussinessOrData)
         If Not ans Is Nothing Then
             If ans > 0 Then
                 MessageBox.Show("Live transaction present") : e.Cancel = True : Return
@@ -153,7 +153,7 @@ Partial Public Class frmServiceRetuTran
     End Sub
 
     Private Sub InsertUpdateItemtranDetails(hID As Integer)
-        Dim ans As Integer = oSQL.Run.GetCount("ItranDetails", "ItranID", eConnString.TransConn, "ItranID = " & hID.ToString)
+        Dim ans As Integer = oSQL.Run.GetCount("ItranDetails", "ItranID", eConnString.BussinessOrData, "ItranID = " & hID.ToString)
 
         ' Only one ItranDetails row is kept per ItranID. It is inserted on first save and updated
         ' after that.
@@ -170,7 +170,7 @@ Partial Public Class frmServiceRetuTran
 
             With oSQL.Run
                 Try
-                    .InsertCommand(tbl, Flds, valu, eConnString.TransConn)
+                    .InsertCommand(tbl, Flds, valu, eConnString.BussinessOrData)
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                     MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -183,17 +183,17 @@ Partial Public Class frmServiceRetuTran
             ' original invoice date keeps no ItranDetails record.
             If Me.dtJournalDt.IsEmpty Then
                 Dim tbl As String = "ItranDetails"
-                Dim expr As String = GetExpr("ItranID", hID, eDataType.NumInt)
-                oSQL.Run.DeleteCommand(tbl, expr, eConnString.TransConn)
+                Dim expr As String = oLIB.GetExpr("ItranID", hID, eDataType.Numeric)
+                oSQL.Run.DeleteCommand(tbl, expr, eConnString.BussinessOrData)
                 Return
             End If
             Dim sqlItran As New sUpdateSQL
             With sqlItran
                 .TABLEc = "ItranDetails"
 
-                .SETc = GetExpr("PurchaseInvoice", Me.txtInvoiceNo.Text.ToString) & "," & _
-                        If(Me.dtJournalDt.IsEmpty, "PurchaseDate = NULL", GetExpr("PurchaseDate", CDate(Me.dtJournalDt.Value).ToLongDateString, eDataType.DateTm3)) & "," & _
-                        GetExpr("brforegst", cboPreGST.SelectedIndex.ToString, eDataType.NumInt)
+                .SETc = oLIB.GetExpr("PurchaseInvoice", Me.txtInvoiceNo.Text.ToString) & "," & _
+                        If(Me.dtJournalDt.IsEmpty, "PurchaseDate = NULL", oLIB.GetExpr("PurchaseDate", CDate(Me.dtJournalDt.Value).ToLongDateString, eDataType.DateSQL)) & "," & _
+                        oLIB.GetExpr("brforegst", cboPreGST.SelectedIndex.ToString, eDataType.Numeric)
 
                 .WHEREc = "ItranID = " & hID.ToString
 
@@ -294,16 +294,16 @@ Partial Public Class frmServiceRetuTran
                 With sqlItran
                     .TABLEc = "ItranDetails"
 
-                    .SETc = GetExpr("PurchaseInvoice", Me.txtInvoiceMatched.Text.ToString.Trim) & "," & _
-                    GetExpr("PurchaseDate", Dates.ToSave(Me.dtInvoiceDtMatched.Value.ToLongDateString), eDataType.DateTm3) & "," & _
-                     GetExpr("brforegst", 0, eDataType.Bool)
+                    .SETc = oLIB.GetExpr("PurchaseInvoice", Me.txtInvoiceMatched.Text.ToString.Trim) & "," & _
+                    oLIB.GetExpr("PurchaseDate", Dates.ToSave(Me.dtInvoiceDtMatched.Value.ToLongDateString), eDataType.DateSQL) & "," & _
+                     oLIB.GetExpr("brforegst", 0, eDataType.TrueFalse)
 
                     ' The match is by journal GUID, so every line of this return gets the same
                     ' matched invoice, not only the current row.
                     .WHEREc = "journalGUID=" & _myHguid.ToSave
 
                 End With
-                oSQL.Run.UpdateCommand(sqlItran.GetSql, eConnString.TransConn)
+                oSQL.Run.UpdateCommand(sqlItran.GetSql, eConnString.BussinessOrData)
                 ' Moving back to the same hID reloads the record, so the form shows the values
                 ' just written.
                 Me.RecNavigator1.GotoID(obs.Current.Item("hID"))

@@ -57,7 +57,7 @@ Partial Class BatchSearchDetails
         'TxtTaxPercent
         '
         Me.TxtTaxPercent.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTaxPercent.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.TxtTaxPercent.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtTaxPercent.DisabledColors.BackColor = System.Drawing.Color.White
         Me.TxtTaxPercent.DisabledColors.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.TxtTaxPercent.Enabled = False
@@ -67,7 +67,7 @@ Partial Class BatchSearchDetails
         Me.TxtTaxPercent.ForeColor = System.Drawing.SystemColors.WindowFrame
         Me.TxtTaxPercent.Location = New System.Drawing.Point(590, 152)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
-        Me.TxtTaxPercent.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.TxtTaxPercent.NextKey = HisabSys.eNextByTab.Single
         Me.TxtTaxPercent.Size = New System.Drawing.Size(103, 29)
         Me.TxtTaxPercent.StatusBarText.StatusBarText = Nothing
         Me.TxtTaxPercent.TabIndex = 50
@@ -76,7 +76,7 @@ Partial Class BatchSearchDetails
         'txtMyBatch
         '
         Me.txtMyBatch.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMyBatch.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtMyBatch.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtMyBatch.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtMyBatch.Enabled = False
         Me.txtMyBatch.EntryRange.DateMax = New Date(CType(0, Long))
@@ -87,7 +87,7 @@ Partial Class BatchSearchDetails
         Me.txtMyBatch.Size = New System.Drawing.Size(122, 29)
         Me.txtMyBatch.StatusBarText.StatusBarText = Nothing
         Me.txtMyBatch.TabIndex = 51
-        Me.txtMyBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtMyBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'lblMyBatch
         '
@@ -113,7 +113,7 @@ Partial Class BatchSearchDetails
         'txtProductName
         '
         Me.txtProductName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProductName.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtProductName.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtProductName.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtProductName.Enabled = False
         Me.txtProductName.EntryRange.DateMax = New Date(CType(0, Long))
@@ -128,7 +128,7 @@ Partial Class BatchSearchDetails
         'TxtExtraDiscount
         '
         Me.TxtExtraDiscount.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtExtraDiscount.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.TxtExtraDiscount.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtExtraDiscount.DisabledColors.BackColor = System.Drawing.Color.White
         Me.TxtExtraDiscount.Enabled = False
         Me.TxtExtraDiscount.EntryNumber.DecimalLength = 3
@@ -136,12 +136,12 @@ Partial Class BatchSearchDetails
         Me.TxtExtraDiscount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(590, 118)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
-        Me.TxtExtraDiscount.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.TxtExtraDiscount.NextKey = HisabSys.eNextByTab.Single
         Me.TxtExtraDiscount.Size = New System.Drawing.Size(103, 29)
         Me.TxtExtraDiscount.StatusBarText.StatusBarText = Nothing
         Me.TxtExtraDiscount.TabIndex = 46
         Me.TxtExtraDiscount.Text = "0.000"
-        Me.TxtExtraDiscount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.TxtExtraDiscount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.TxtExtraDiscount.VfpLike = True
         '
         'Label13
@@ -157,7 +157,7 @@ Partial Class BatchSearchDetails
         'txtTDiscPer
         '
         Me.txtTDiscPer.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTDiscPer.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtTDiscPer.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtTDiscPer.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtTDiscPer.Enabled = False
         Me.txtTDiscPer.EntryNumber.DecimalLength = 3
@@ -165,12 +165,12 @@ Partial Class BatchSearchDetails
         Me.txtTDiscPer.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtTDiscPer.Location = New System.Drawing.Point(367, 118)
         Me.txtTDiscPer.Name = "txtTDiscPer"
-        Me.txtTDiscPer.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.txtTDiscPer.NextKey = HisabSys.eNextByTab.Single
         Me.txtTDiscPer.Size = New System.Drawing.Size(115, 29)
         Me.txtTDiscPer.StatusBarText.StatusBarText = Nothing
         Me.txtTDiscPer.TabIndex = 45
         Me.txtTDiscPer.Text = "0.000"
-        Me.txtTDiscPer.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtTDiscPer.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtTDiscPer.VfpLike = True
         '
         'Label9
@@ -186,7 +186,7 @@ Partial Class BatchSearchDetails
         'txtIDiscPer
         '
         Me.txtIDiscPer.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtIDiscPer.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtIDiscPer.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtIDiscPer.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtIDiscPer.Enabled = False
         Me.txtIDiscPer.EntryNumber.DecimalLength = 3
@@ -194,12 +194,12 @@ Partial Class BatchSearchDetails
         Me.txtIDiscPer.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtIDiscPer.Location = New System.Drawing.Point(132, 118)
         Me.txtIDiscPer.Name = "txtIDiscPer"
-        Me.txtIDiscPer.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.txtIDiscPer.NextKey = HisabSys.eNextByTab.Single
         Me.txtIDiscPer.Size = New System.Drawing.Size(122, 29)
         Me.txtIDiscPer.StatusBarText.StatusBarText = Nothing
         Me.txtIDiscPer.TabIndex = 44
         Me.txtIDiscPer.Text = "0.000"
-        Me.txtIDiscPer.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtIDiscPer.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtIDiscPer.VfpLike = True
         '
         'Label10
@@ -215,7 +215,7 @@ Partial Class BatchSearchDetails
         'txtEDAmt
         '
         Me.txtEDAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEDAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtEDAmt.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtEDAmt.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtEDAmt.Enabled = False
         Me.txtEDAmt.EntryNumber.DecimalLength = 2
@@ -224,12 +224,12 @@ Partial Class BatchSearchDetails
         Me.txtEDAmt.IsChangedByDesigner = True
         Me.txtEDAmt.Location = New System.Drawing.Point(366, 152)
         Me.txtEDAmt.Name = "txtEDAmt"
-        Me.txtEDAmt.NextKey = HisabSys.eNextByTab.Next_Row_Column_1
+        Me.txtEDAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtEDAmt.Size = New System.Drawing.Size(116, 29)
         Me.txtEDAmt.StatusBarText.StatusBarText = Nothing
         Me.txtEDAmt.TabIndex = 49
         Me.txtEDAmt.Text = "0.00"
-        Me.txtEDAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtEDAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtEDAmt.VfpLike = True
         '
         'Label24
@@ -245,7 +245,7 @@ Partial Class BatchSearchDetails
         'dtExpDt
         '
         Me.dtExpDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.dtExpDt.CenturyBySystem = False
         Me.dtExpDt.DefaultValue = New Date(2015, 4, 9, 0, 0, 0, 0)
         Me.dtExpDt.Enabled = False
@@ -260,7 +260,7 @@ Partial Class BatchSearchDetails
         Me.dtExpDt.TabIndex = 52
         Me.dtExpDt.Text = "__/__"
         Me.dtExpDt.TextSelectFull = True
-        Me.dtExpDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.dtExpDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtExpDt.Value = "null"
         '
         'Label8
@@ -276,7 +276,7 @@ Partial Class BatchSearchDetails
         'txtFree
         '
         Me.txtFree.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtFree.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtFree.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtFree.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtFree.Enabled = False
         Me.txtFree.EntryNumber.DecimalLength = 1
@@ -285,12 +285,12 @@ Partial Class BatchSearchDetails
         Me.txtFree.IsChangedByDesigner = True
         Me.txtFree.Location = New System.Drawing.Point(366, 85)
         Me.txtFree.Name = "txtFree"
-        Me.txtFree.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.txtFree.NextKey = HisabSys.eNextByTab.Single
         Me.txtFree.Size = New System.Drawing.Size(116, 29)
         Me.txtFree.StatusBarText.StatusBarText = Nothing
         Me.txtFree.TabIndex = 42
         Me.txtFree.Text = "0.0"
-        Me.txtFree.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtFree.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtFree.VfpLike = True
         '
         'Label7
@@ -306,7 +306,7 @@ Partial Class BatchSearchDetails
         'txtQty
         '
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQty.Enabled = False
         Me.txtQty.EntryNumber.DecimalLength = 1
@@ -315,18 +315,18 @@ Partial Class BatchSearchDetails
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(132, 85)
         Me.txtQty.Name = "txtQty"
-        Me.txtQty.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.txtQty.NextKey = HisabSys.eNextByTab.Single
         Me.txtQty.Size = New System.Drawing.Size(122, 29)
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 41
         Me.txtQty.Text = "0.0"
-        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtQty.VfpLike = True
         '
         'txtMrpAll
         '
         Me.txtMrpAll.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMrpAll.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtMrpAll.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtMrpAll.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtMrpAll.Enabled = False
         Me.txtMrpAll.EntryNumber.DecimalLength = 2
@@ -339,7 +339,7 @@ Partial Class BatchSearchDetails
         Me.txtMrpAll.StatusBarText.StatusBarText = Nothing
         Me.txtMrpAll.TabIndex = 40
         Me.txtMrpAll.Text = "0.00"
-        Me.txtMrpAll.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtMrpAll.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtMrpAll.VfpLike = True
         '
         'Label32
@@ -355,7 +355,7 @@ Partial Class BatchSearchDetails
         'txtBillRate
         '
         Me.txtBillRate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBillRate.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtBillRate.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtBillRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBillRate.Enabled = False
         Me.txtBillRate.EntryNumber.DecimalLength = 2
@@ -364,12 +364,12 @@ Partial Class BatchSearchDetails
         Me.txtBillRate.IsChangedByDesigner = True
         Me.txtBillRate.Location = New System.Drawing.Point(132, 152)
         Me.txtBillRate.Name = "txtBillRate"
-        Me.txtBillRate.NextKey = HisabSys.eNextByTab.Next_Row_Column_1
+        Me.txtBillRate.NextKey = HisabSys.eNextByTab.Single
         Me.txtBillRate.Size = New System.Drawing.Size(123, 29)
         Me.txtBillRate.StatusBarText.StatusBarText = Nothing
         Me.txtBillRate.TabIndex = 47
         Me.txtBillRate.Text = "0.00"
-        Me.txtBillRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtBillRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtBillRate.VfpLike = True
         '
         'Label5
@@ -415,7 +415,7 @@ Partial Class BatchSearchDetails
         'txtBatch
         '
         Me.txtBatch.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtBatch.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBatch.Enabled = False
         Me.txtBatch.EntryRange.DateMax = New Date(CType(0, Long))
@@ -426,12 +426,12 @@ Partial Class BatchSearchDetails
         Me.txtBatch.Size = New System.Drawing.Size(348, 29)
         Me.txtBatch.StatusBarText.StatusBarText = Nothing
         Me.txtBatch.TabIndex = 39
-        Me.txtBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtTotQty
         '
         Me.txtTotQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTotQty.Calculator.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.txtTotQty.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtTotQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtTotQty.Enabled = False
         Me.txtTotQty.EntryNumber.DecimalLength = 1
@@ -440,21 +440,21 @@ Partial Class BatchSearchDetails
         Me.txtTotQty.IsChangedByDesigner = True
         Me.txtTotQty.Location = New System.Drawing.Point(590, 85)
         Me.txtTotQty.Name = "txtTotQty"
-        Me.txtTotQty.NextKey = HisabSys.eNextByTab.Next_Control
+        Me.txtTotQty.NextKey = HisabSys.eNextByTab.Single
         Me.txtTotQty.Size = New System.Drawing.Size(102, 29)
         Me.txtTotQty.StatusBarText.StatusBarText = Nothing
         Me.txtTotQty.TabIndex = 43
         Me.txtTotQty.Text = "0.0"
-        Me.txtTotQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Control_Select
+        Me.txtTotQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtTotQty.VfpLike = True
         '
         'btnOpenBatchDetails
         '
-        Me.btnOpenBatchDetails.Border.BorderStyle = HisabSys.eBorderStyle.Rounded_Rectangle
+        Me.btnOpenBatchDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenBatchDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnOpenBatchDetails.Border.ModeOn = True
         Me.btnOpenBatchDetails.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnOpenBatchDetails.FillColor.FillType = HisabSys.eFillType.Empty
+        Me.btnOpenBatchDetails.FillColor.FillType = HisabSys.eFillType.None
         Me.btnOpenBatchDetails.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnOpenBatchDetails.ForeColor = System.Drawing.Color.White
         Me.btnOpenBatchDetails.ImageIndex = 0

@@ -22,11 +22,11 @@ Public Class BatchSearchDetails
         If myJournalGUID = "olditemtran" Then
             oBS.DataSource = oSQL.openQuery("select * from currentitemtran where hID = " & myHID.ToString, oOPTION1.ConnPreviousYear, Nothing, -100)
         Else
-            oBS.DataSource = oSQL.openQuery("select * from currentitemtran where hID = " & myHID.ToString, eConnString.ConnPurchase, -100)
+            oBS.DataSource = oSQL.openQuery("select * from currentitemtran where hID = " & myHID.ToString, eConnString.BussinessOrData, -100)
         End If
 
         ' Every read below uses oBS.Current, so myHID must match a row.
-        txtProductName.Text = oSQL.Run.GetValue("SELECT nm FROM Items WHERE hID = " & oBS.Current("ItemID").ToString, eConnString.ConnPurchase)
+        txtProductName.Text = oSQL.Run.GetValue("SELECT nm FROM Items WHERE hID = " & oBS.Current("ItemID").ToString, eConnString.BussinessOrData)
 
         txtBatch.Text = oBS.Current("batch").ToString
         txtMrpAll.Text = oBS.Current("mrpall").ToString
@@ -54,7 +54,7 @@ Public Class BatchSearchDetails
             Exit Sub
         End If
 
-        obsJournal.DataSource = oSQL.openQuery("select hID,EntryType,dr_side,voucher_id from journal where (entrytype='Sales' or entrytype='SalesReturn' or entrytype='Purchase' or entrytype='PurchaseReturn') and dr_side=0 and journalGUID = " & oLIB.Strings.ToSave(myJournalGUID.ToString), eConnString.ConnPurchase, -100)
+        obsJournal.DataSource = oSQL.openQuery("select hID,EntryType,dr_side,voucher_id from journal where (entrytype='Sales' or entrytype='SalesReturn' or entrytype='Purchase' or entrytype='PurchaseReturn') and dr_side=0 and journalGUID = " & oLIB.Strings.ToSave(myJournalGUID.ToString), eConnString.BussinessOrData, -100)
 
         Dim mEntryType As String = ""
         Dim mVoucher As String = ""

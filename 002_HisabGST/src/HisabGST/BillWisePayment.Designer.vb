@@ -73,14 +73,14 @@ Partial Class BillWisePayment
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.Calculator.SupportOn = True
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.FillValueForBlank
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(599, 162)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.NextBYTab
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(133, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 1
@@ -103,13 +103,13 @@ Partial Class BillWisePayment
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -123,13 +123,13 @@ Partial Class BillWisePayment
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -143,13 +143,13 @@ Partial Class BillWisePayment
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -163,13 +163,13 @@ Partial Class BillWisePayment
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -183,13 +183,13 @@ Partial Class BillWisePayment
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -203,13 +203,13 @@ Partial Class BillWisePayment
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -322,8 +322,8 @@ Partial Class BillWisePayment
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.FullPage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -350,7 +350,7 @@ Partial Class BillWisePayment
         DGVPrinter1.SubTitleFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.LeftMargin
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -396,14 +396,14 @@ Partial Class BillWisePayment
         'txtVouID
         '
         Me.txtVouID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouID.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.txtVouID.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouID.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVouID.EntryTimeCasing = HisabSys.eEntryCaseMask.Upper
+        Me.txtVouID.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtVouID.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVouID.Location = New System.Drawing.Point(599, 127)
         Me.txtVouID.Name = "txtVouID"
-        Me.txtVouID.NextKey = HisabSys.eNextByTab.NextBYEnter
+        Me.txtVouID.NextKey = HisabSys.eNextByTab.Single
         Me.txtVouID.Size = New System.Drawing.Size(332, 29)
         Me.txtVouID.StatusBarText.StatusBarText = Nothing
         Me.txtVouID.TabIndex = 3
@@ -435,15 +435,15 @@ Partial Class BillWisePayment
         'txtIdentifier
         '
         Me.txtIdentifier.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtIdentifier.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.txtIdentifier.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtIdentifier.Enabled = False
         Me.txtIdentifier.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIdentifier.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.Upper
+        Me.txtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtIdentifier.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtIdentifier.Location = New System.Drawing.Point(599, 91)
         Me.txtIdentifier.Name = "txtIdentifier"
-        Me.txtIdentifier.NextKey = HisabSys.eNextByTab.NextBYEnter
+        Me.txtIdentifier.NextKey = HisabSys.eNextByTab.Single
         Me.txtIdentifier.Size = New System.Drawing.Size(332, 29)
         Me.txtIdentifier.StatusBarText.StatusBarText = Nothing
         Me.txtIdentifier.TabIndex = 13
@@ -451,14 +451,14 @@ Partial Class BillWisePayment
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.TxtBox1.EntryTimeCasing = HisabSys.eEntryCaseMask.Upper
+        Me.TxtBox1.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBox1.Location = New System.Drawing.Point(599, 56)
         Me.TxtBox1.Name = "TxtBox1"
-        Me.TxtBox1.NextKey = HisabSys.eNextByTab.NextBYEnter
+        Me.TxtBox1.NextKey = HisabSys.eNextByTab.Single
         Me.TxtBox1.Size = New System.Drawing.Size(171, 29)
         Me.TxtBox1.StatusBarText.StatusBarText = Nothing
         Me.TxtBox1.TabIndex = 14
@@ -477,7 +477,7 @@ Partial Class BillWisePayment
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -491,7 +491,7 @@ Partial Class BillWisePayment
         Me.dtJournalDt.TabIndex = 16
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Replace
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label5
@@ -519,14 +519,14 @@ Partial Class BillWisePayment
         'TxtBoxNum1
         '
         Me.TxtBoxNum1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxNum1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.TxtBoxNum1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBoxNum1.Calculator.SupportOn = True
         Me.TxtBoxNum1.EntryNumber.DecimalLength = 2
-        Me.TxtBoxNum1.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.FillValueForBlank
+        Me.TxtBoxNum1.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.TxtBoxNum1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.TxtBoxNum1.Location = New System.Drawing.Point(599, 198)
         Me.TxtBoxNum1.Name = "TxtBoxNum1"
-        Me.TxtBoxNum1.NextKey = HisabSys.eNextByTab.NextBYTab
+        Me.TxtBoxNum1.NextKey = HisabSys.eNextByTab.Single
         Me.TxtBoxNum1.Size = New System.Drawing.Size(133, 29)
         Me.TxtBoxNum1.StatusBarText.StatusBarText = Nothing
         Me.TxtBoxNum1.TabIndex = 18
@@ -547,14 +547,14 @@ Partial Class BillWisePayment
         'TxtBoxNum2
         '
         Me.TxtBoxNum2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxNum2.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.TxtBoxNum2.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBoxNum2.Calculator.SupportOn = True
         Me.TxtBoxNum2.EntryNumber.DecimalLength = 2
-        Me.TxtBoxNum2.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.FillValueForBlank
+        Me.TxtBoxNum2.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.TxtBoxNum2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.TxtBoxNum2.Location = New System.Drawing.Point(163, 12)
         Me.TxtBoxNum2.Name = "TxtBoxNum2"
-        Me.TxtBoxNum2.NextKey = HisabSys.eNextByTab.NextBYTab
+        Me.TxtBoxNum2.NextKey = HisabSys.eNextByTab.Single
         Me.TxtBoxNum2.Size = New System.Drawing.Size(133, 29)
         Me.TxtBoxNum2.StatusBarText.StatusBarText = Nothing
         Me.TxtBoxNum2.TabIndex = 20
@@ -575,14 +575,14 @@ Partial Class BillWisePayment
         'TxtBoxNum3
         '
         Me.TxtBoxNum3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxNum3.Calculator.FillColor.FillType = HisabSys.eFillType.GradientForwardDiagonal
+        Me.TxtBoxNum3.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBoxNum3.Calculator.SupportOn = True
         Me.TxtBoxNum3.EntryNumber.DecimalLength = 2
-        Me.TxtBoxNum3.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.FillValueForBlank
+        Me.TxtBoxNum3.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.TxtBoxNum3.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.TxtBoxNum3.Location = New System.Drawing.Point(298, 165)
         Me.TxtBoxNum3.Name = "TxtBoxNum3"
-        Me.TxtBoxNum3.NextKey = HisabSys.eNextByTab.NextBYTab
+        Me.TxtBoxNum3.NextKey = HisabSys.eNextByTab.Single
         Me.TxtBoxNum3.Size = New System.Drawing.Size(133, 29)
         Me.TxtBoxNum3.StatusBarText.StatusBarText = Nothing
         Me.TxtBoxNum3.TabIndex = 22
@@ -627,7 +627,7 @@ Partial Class BillWisePayment
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterParent
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "BillWisePayment"
         Me.Opacity = 1.0R

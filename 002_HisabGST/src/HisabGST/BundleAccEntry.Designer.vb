@@ -88,7 +88,7 @@ Partial Class BundleAccEntry
         Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.Upper
+        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVouNum.Location = New System.Drawing.Point(182, 46)
         Me.txtVouNum.Name = "txtVouNum"
@@ -116,7 +116,7 @@ Partial Class BundleAccEntry
         Me.txtDrAmt.Calculator.SupportOn = True
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.Required = True
-        Me.txtDrAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Value_Greater_Than_Zero Or HisabSys.eEntryValidity.Required), HisabSys.eEntryValidity)
+        Me.txtDrAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(182, 162)
@@ -178,7 +178,7 @@ Partial Class BundleAccEntry
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -198,7 +198,7 @@ Partial Class BundleAccEntry
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
@@ -218,7 +218,7 @@ Partial Class BundleAccEntry
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -238,7 +238,7 @@ Partial Class BundleAccEntry
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
@@ -258,7 +258,7 @@ Partial Class BundleAccEntry
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
@@ -278,7 +278,7 @@ Partial Class BundleAccEntry
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
@@ -343,7 +343,7 @@ Partial Class BundleAccEntry
         Me.dtJournalDt.TabIndex = 0
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.None
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.dtJournalDt.Value = "null"
         '
         'Label5
@@ -422,7 +422,7 @@ Partial Class BundleAccEntry
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
@@ -520,7 +520,7 @@ Partial Class BundleAccEntry
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Central
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "BundleAccEntry"
         Me.Opacity = 1.0R

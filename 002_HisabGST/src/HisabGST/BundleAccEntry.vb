@@ -91,13 +91,13 @@ Public Class BundleAccEntry
     Private Sub oAEM1_OnAddEdit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode = True Then
-                If Master.Default_dt > Options.Company.OpeningDt And
-                    Master.Default_dt < Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Master.Default_dt
-                ElseIf Master.Default_dt < Options.Company.OpeningDt Then
-                    dtJournalDt.Value = Options.Company.OpeningDt
-                ElseIf Master.Default_dt > Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Options.Company.ClosingDt
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And
+                    SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
 
                 cboDrAc.SelectedIndex = -1
@@ -116,31 +116,31 @@ Public Class BundleAccEntry
         Try
             Dim lnVaild As Boolean = False
             If oLIB.isNullDate(CDate(dtJournalDt.Value)) Then
-                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error_)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lnVaild = False
                 dtJournalDt.Focus()
 
-            ElseIf dtJournalDt.Value < Options.Company.OpeningDt Or dtJournalDt.Value > Options.Company.ClosingDt Then
+            ElseIf dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
 
-                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error_)
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lnVaild = False
                 dtJournalDt.Focus()
 
             ElseIf cboDrAc.SelectedIndex = -1 Then
 
-                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error_)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lnVaild = False
                 cboDrAc.Focus()
 
             ElseIf cboCrAc.SelectedIndex = -1 Then
 
-                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error_)
+                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lnVaild = False
                 cboCrAc.Focus()
 
             ElseIf txtDrAmt.Value = 0 Then
 
-                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error_)
+                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lnVaild = False
                 txtDrAmt.Focus()
 
@@ -228,7 +228,7 @@ Public Class BundleAccEntry
             prmc.Add(prm10)
             prmc.Add(prm11)
             prmc.Add(prm12)
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.HisabGSTConnString, prmc, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.BussinessOrData, prmc, -100)
 
             If CType(prmc(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then _
             MessageBox.Show(prmc(2).Value.ToString) Else showBal()
@@ -267,8 +267,8 @@ Public Class BundleAccEntry
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
 
-            If oLIB.Msg.Show(lnMSG & "?", CStr(2), oLIB.Msg.eMsgBtns.YES_NO, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.YES Then
-                DataMaster.oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Character), eConnString.HisabGSTConnString)
+            If oLIB.Msg.Show(lnMSG & "?", CStr(2), oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.YES Then
+                DataMaster.oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Strings), eConnString.BussinessOrData)
 
             Else
                 e.Cancel = True
@@ -542,7 +542,7 @@ Public Class BundleAccEntry
                     prm.Add(parEntrySrceen)
                     prm.Add(prm15)
                     prm.Add(prmEntryType)
-                    DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.HisabGSTConnString, prm, -100)
+                    DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, prm, -100)
 
                     If CType(prm(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                         MessageBox.Show(prm(2).Value.ToString)
@@ -586,7 +586,7 @@ Public Class BundleAccEntry
                     prm.Add(parEntrySrceen)
                     prm.Add(prm15)
                     prm.Add(prmEntryType)
-                    DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.HisabGSTConnString, prm, -100)
+                    DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, prm, -100)
 
                     If CType(prm(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                         MessageBox.Show(prm(2).Value.ToString)

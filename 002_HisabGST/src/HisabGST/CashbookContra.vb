@@ -125,23 +125,23 @@ Public Class CashbookContra
             Dim lvalidate As Boolean = False
 
             If oLIB.isNullDate(Me.dtJournalDt.Value) Then
-                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OKOnly, oLIB.Msg.eMsgIcon.Exclametry)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 lvalidate = False
                 Me.dtJournalDt.Focus()
             ElseIf Me.dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or Me.dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
-                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OKOnly, oLIB.Msg.eMsgIcon.Exclametry)
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 lvalidate = False
                 Me.dtJournalDt.Focus()
             ElseIf Me.cboDrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OKOnly, oLIB.Msg.eMsgIcon.Exclametry)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 lvalidate = False
                 Me.cboDrAc.Focus()
             ElseIf Me.cboCrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OKOnly, oLIB.Msg.eMsgIcon.Exclametry)
+                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 lvalidate = False
                 Me.cboCrAc.Focus()
             ElseIf Me.txtDrAmt.Value = 0 Then
-                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OKOnly, oLIB.Msg.eMsgIcon.Exclametry)
+                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 lvalidate = False
                 Me.txtDrAmt.Focus()
             Else
@@ -161,16 +161,16 @@ Public Class CashbookContra
             Dim oParam As List(Of SqlClient.SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
             ' The date is sent as text from ToLongDateString, so its format follows the current
             ' culture.
-            oParam.Add(oSQL.Paramertic.MkParam("@journal_dt", Data.SqlDbType.NVarChar, Me.dtJournalDt.Value.ToLongDateString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@journal_remarks", Data.SqlDbType.VarChar, Me.txtNarration.Text.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@DrAccID", Data.SqlDbType.Int, Me.cboDrAc.SelectedValue.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@CrAccID", Data.SqlDbType.Int, Me.cboCrAc.SelectedValue.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@dr_amt", Data.SqlDbType.Decimal, Me.txtDrAmt.Value.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@dr_side", Data.SqlDbType.Int, 1, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@entryScreen", Data.SqlDbType.Char, "Contra", Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@create_user", Data.SqlDbType.Int, oLIB.update_by.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@EntryType", Data.SqlDbType.Char, "Contra", Data.ParameterDirection.Input))
-            oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.C_Options_AndThen_Company, oParam, -100)
+            oParam.Add(oSQL.Paramertic.MkParam("@journal_dt", System.Data.SqlDbType.NVarChar, Me.dtJournalDt.Value.ToLongDateString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@journal_remarks", System.Data.SqlDbType.VarChar, Me.txtNarration.Text.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@DrAccID", System.Data.SqlDbType.Int, Me.cboDrAc.SelectedValue.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@CrAccID", System.Data.SqlDbType.Int, Me.cboCrAc.SelectedValue.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@dr_amt", System.Data.SqlDbType.Decimal, Me.txtDrAmt.Value.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@dr_side", System.Data.SqlDbType.Int, 1, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@entryScreen", System.Data.SqlDbType.Char, "Contra", System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@create_user", System.Data.SqlDbType.Int, oLIB.update_by.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@EntryType", System.Data.SqlDbType.Char, "Contra", System.Data.ParameterDirection.Input))
+            oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, oParam, -100)
 
             ' Item 0 is read as the procedure's success flag and item 2 as its message. The values
             ' added below are not at those positions.
@@ -209,15 +209,15 @@ Public Class CashbookContra
             Dim oParam As List(Of SqlClient.SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
             ' The row is identified by journalGUID from the current record, not by the hID the
             ' navigator keys on.
-            oParam.Add(oSQL.Paramertic.MkParam("@journalGUID", Data.SqlDbType.VarChar, obs.Current("journalGUID").ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@DrAccID", Data.SqlDbType.Int, Me.cboDrAc.SelectedValue.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@CrAccID", Data.SqlDbType.Int, Me.cboCrAc.SelectedValue.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@dr_amt", Data.SqlDbType.Decimal, Me.txtDrAmt.Value.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@dr_side", Data.SqlDbType.TinyInt, 1, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@edit_user", Data.SqlDbType.Int, oLIB.update_by.ToString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@journal_dt", Data.SqlDbType.NVarChar, Me.dtJournalDt.Value.ToLongDateString, Data.ParameterDirection.Input))
-            oParam.Add(oSQL.Paramertic.MkParam("@journal_remarks", Data.SqlDbType.VarChar, Me.txtNarration.Text.ToString, Data.ParameterDirection.Input))
-            oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.C_Options_AndThen_Company, oParam, -100)
+            oParam.Add(oSQL.Paramertic.MkParam("@journalGUID", System.Data.SqlDbType.VarChar, obs.Current("journalGUID").ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@DrAccID", System.Data.SqlDbType.Int, Me.cboDrAc.SelectedValue.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@CrAccID", System.Data.SqlDbType.Int, Me.cboCrAc.SelectedValue.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@dr_amt", System.Data.SqlDbType.Decimal, Me.txtDrAmt.Value.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@dr_side", System.Data.SqlDbType.TinyInt, 1, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@edit_user", System.Data.SqlDbType.Int, oLIB.update_by.ToString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@journal_dt", System.Data.SqlDbType.NVarChar, Me.dtJournalDt.Value.ToLongDateString, System.Data.ParameterDirection.Input))
+            oParam.Add(oSQL.Paramertic.MkParam("@journal_remarks", System.Data.SqlDbType.VarChar, Me.txtNarration.Text.ToString, System.Data.ParameterDirection.Input))
+            oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.BussinessOrData, oParam, -100)
             If CType(oParam.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam.Item(2).Value.ToString)
             Else
@@ -260,7 +260,7 @@ Public Class CashbookContra
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             If oLIB.Msg.Show(LocalMsg & "?", Me.Text, oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.Yes Then
                 ' The delete matches on journalGUID, the same key the update uses.
-                oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Char), eConnString.C_Options_AndThen_Company)
+                oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Strings), eConnString.BussinessOrData)
             Else
                 ' Answering No cancels the delete. Balances below are refreshed either way.
                 e.Cancel = True

@@ -93,10 +93,10 @@ Partial Class CashbookPaymentNew
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(0L)
         Me.txtVouNum.EntryRange.DateMin = New Date(0L)
-        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.Upper
+        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.txtVouNum.Location = New System.Drawing.Point(182, 46)
         Me.txtVouNum.Name = "txtVouNum"
@@ -107,7 +107,7 @@ Partial Class CashbookPaymentNew
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.Calculator.SupportOn = true
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.Required = true
@@ -173,13 +173,13 @@ Partial Class CashbookPaymentNew
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = true
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -193,13 +193,13 @@ Partial Class CashbookPaymentNew
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = true
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -213,13 +213,13 @@ Partial Class CashbookPaymentNew
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = true
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -233,13 +233,13 @@ Partial Class CashbookPaymentNew
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = true
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -253,13 +253,13 @@ Partial Class CashbookPaymentNew
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = true
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -273,13 +273,13 @@ Partial Class CashbookPaymentNew
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = true
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -294,7 +294,7 @@ Partial Class CashbookPaymentNew
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(0L)
         Me.txtNarration.EntryRange.DateMin = New Date(0L)
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -324,7 +324,7 @@ Partial Class CashbookPaymentNew
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = false
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(0L)
@@ -338,7 +338,7 @@ Partial Class CashbookPaymentNew
         Me.dtJournalDt.TabIndex = 0
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = true
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label5
@@ -411,13 +411,13 @@ Partial Class CashbookPaymentNew
         '
         'btnAccountList
         '
-        Me.btnAccountList.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnAccountList.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAccountList.Border.Color = System.Drawing.Color.DimGray
         Me.btnAccountList.Border.ModeOn = true
         Me.btnAccountList.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAccountList.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnAccountList.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnAccountList.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnAccountList.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAccountList.Font = New System.Drawing.Font("Arial", 12!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.btnAccountList.ForeColor = System.Drawing.Color.Black
         Me.btnAccountList.ImageIndex = 0
@@ -431,13 +431,13 @@ Partial Class CashbookPaymentNew
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = true
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -451,13 +451,13 @@ Partial Class CashbookPaymentNew
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = true
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -471,12 +471,12 @@ Partial Class CashbookPaymentNew
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = true
         Me.CButton1.Enabled = false
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -490,13 +490,13 @@ Partial Class CashbookPaymentNew
         '
         'btnBillWise
         '
-        Me.btnBillWise.Border.BorderStyle = HisabSys.eBorderStyle.Circle
+        Me.btnBillWise.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnBillWise.Border.Color = System.Drawing.Color.DimGray
         Me.btnBillWise.Border.ModeOn = true
         Me.btnBillWise.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnBillWise.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnBillWise.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnBillWise.FillColor.FillType = HisabSys.eFillType.TwoColors
+        Me.btnBillWise.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnBillWise.Font = New System.Drawing.Font("Arial", 12!)
         Me.btnBillWise.ForeColor = System.Drawing.Color.Black
         Me.btnBillWise.ImageIndex = 0
@@ -694,7 +694,7 @@ Partial Class CashbookPaymentNew
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"),System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"),System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"),System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Col_Right_Skew
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manual
         Me.Icon = CType(resources.GetObject("$this.Icon"),System.Drawing.Icon)
         Me.Name = "CashbookPaymentNew"
         Me.Opacity = 1R

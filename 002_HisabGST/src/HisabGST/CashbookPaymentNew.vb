@@ -181,20 +181,20 @@ Public Class CashbookPaymentNew
         Try
             Dim bSetEntry As Boolean = False
             If oLIB.isNullDate(dtJournalDt.Value) Then
-                oLIB.Msg.Show("Date Blank", Me.Text, eMsgBtns.OK, eMsgIcon.WARNING_EXCLAMATION)
+                oLIB.Msg.Show("Date Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 bSetEntry = False
                 dtJournalDt.Focus()
             ElseIf (dtJournalDt.Value < BusinessData.Options.Company.OpeningDt) Or (dtJournalDt.Value > BusinessData.Options.Company.ClosingDt) Then
-                oLIB.Msg.Show("Date beyond date", Me.Text, eMsgBtns.OK, eMsgIcon.WARNING_EXCLAMATION)
+                oLIB.Msg.Show("Date beyond date", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 bSetEntry = False : dtJournalDt.Focus()
             ElseIf cboDrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Dr A/C Blank", Me.Text, eMsgBtns.OK, eMsgIcon.WARNING_EXCLAMATION)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 bSetEntry = False : cboDrAc.Focus()
             ElseIf cboCrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Cr A/C Blank", Me.Text, eMsgBtns.OK, eMsgIcon.WARNING_EXCLAMATION)
+                oLIB.Msg.Show("Cr A/C Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 bSetEntry = False : cboCrAc.Focus()
             ElseIf txtDrAmt.Value = 0 Then
-                oLIB.Msg.Show("Amount Blank", Me.Text, eMsgBtns.OK, eMsgIcon.WARNING_EXCLAMATION)
+                oLIB.Msg.Show("Amount Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 bSetEntry = False : txtDrAmt.Focus()
             Else
                 bSetEntry = True

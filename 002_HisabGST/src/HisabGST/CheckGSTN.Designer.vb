@@ -129,11 +129,11 @@ Partial Class CheckGSTN
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Rounded
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPrint.ForeColor = System.Drawing.Color.White
         Me.btnPrint.ImageIndex = 0
@@ -147,11 +147,11 @@ Partial Class CheckGSTN
         '
         'btnUpdate
         '
-        Me.btnUpdate.Border.BorderStyle = HisabSys.eBorderStyle.Rounded
+        Me.btnUpdate.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnUpdate.Border.Color = System.Drawing.Color.DimGray
         Me.btnUpdate.Border.ModeOn = True
         Me.btnUpdate.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnUpdate.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnUpdate.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnUpdate.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnUpdate.ForeColor = System.Drawing.Color.White
         Me.btnUpdate.ImageIndex = 0
@@ -175,11 +175,11 @@ Partial Class CheckGSTN
         '
         'btnChkStatus
         '
-        Me.btnChkStatus.Border.BorderStyle = HisabSys.eBorderStyle.Rounded
+        Me.btnChkStatus.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnChkStatus.Border.Color = System.Drawing.Color.DimGray
         Me.btnChkStatus.Border.ModeOn = True
         Me.btnChkStatus.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnChkStatus.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnChkStatus.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnChkStatus.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnChkStatus.ForeColor = System.Drawing.Color.White
         Me.btnChkStatus.ImageIndex = 0

@@ -77,7 +77,7 @@ Partial Class FrmCreateJson
         '
         'BtnSearch
         '
-        Me.BtnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.BtnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.BtnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.BtnSearch.Border.ModeOn = True
         Me.BtnSearch.FillColor.FillColor = System.Drawing.Color.Empty
@@ -96,7 +96,7 @@ Partial Class FrmCreateJson
         '
         'BtnExcel
         '
-        Me.BtnExcel.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.BtnExcel.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.BtnExcel.Border.Color = System.Drawing.Color.DimGray
         Me.BtnExcel.Border.ModeOn = True
         Me.BtnExcel.FillColor.FillColor = System.Drawing.Color.Empty
@@ -244,7 +244,7 @@ Partial Class FrmCreateJson
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.MdiChild
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.BelowHisabMenuBar
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "FrmCreateJson"
         Me.Opacity = 1R

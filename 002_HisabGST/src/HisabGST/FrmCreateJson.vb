@@ -657,7 +657,7 @@ ORDER BY journal.voucher_no"
                 Case 2
                     CommandString = "select distinct journal_dt,voucher_id,GrossTotal as GrossAmt,CrAcNm as nm,journalID from ItemLedgerForPurchaseReturnPrint where journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(CrAcGSTN)=15 ORDER BY journal_dt, voucher_id"
             End Select
-            Bills = DataMaster.oSQL.openQuery(CommandString, eConnString.Stocks, -100)
+            Bills = DataMaster.oSQL.openQuery(CommandString, eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = Bills
             End With
@@ -688,7 +688,7 @@ ORDER BY journal.voucher_no"
                 Case 2
                     CommandString = "select distinct journal_dt,voucher_id,GrossTotal as GrossAmt,CrAcNm as nm,journalID from ItemLedgerForPurchaseReturnPrint where journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(CrAcGSTN)=15 ORDER BY journal_dt, voucher_id"
             End Select
-            Bills = DataMaster.oSQL.openQuery(CommandString, eConnString.Stocks, -100)
+            Bills = DataMaster.oSQL.openQuery(CommandString, eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = Bills
             End With

@@ -114,7 +114,7 @@ Partial Class frmLanGlobal
         '
         'Label4
         '
-        Me.Label4.Appearance = HisabSys.eLabelTyp.LiLa
+        Me.Label4.Appearance = HisabSys.eLabelTyp.Label
         Me.Label4.FillColor.FillColor = System.Drawing.Color.Empty
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.Color.Blue
@@ -174,7 +174,7 @@ Partial Class frmLanGlobal
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.ThinSolid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.Corners.All = CType(3, Short)
@@ -185,7 +185,7 @@ Partial Class frmLanGlobal
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Horizontal
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -199,7 +199,7 @@ Partial Class frmLanGlobal
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.ThinSolid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -210,7 +210,7 @@ Partial Class frmLanGlobal
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Horizontal
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -224,7 +224,7 @@ Partial Class frmLanGlobal
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.ThinSolid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.Corners.All = CType(3, Short)
@@ -235,7 +235,7 @@ Partial Class frmLanGlobal
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Horizontal
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -267,7 +267,7 @@ Partial Class frmLanGlobal
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmLanGlobal"
         Me.Opacity = 1.0R

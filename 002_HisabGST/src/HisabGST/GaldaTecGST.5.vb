@@ -132,7 +132,7 @@ Partial Public Class GaldatecGST
             sParam.Add(p49)
             sParam.Add(p50)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.cnMAIN, sParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, sParam, -100)
             ' The procedure's outcome is read back by list position, index 0 as a SqlBoolean
             ' success flag and index 2 as the message text. Keep the order in which entries go
             ' into sParam, or these reads pick up the wrong parameter.
@@ -144,7 +144,7 @@ Partial Public Class GaldatecGST
 
             ' The grid and the totals are reloaded even when the procedure reported failure, so
             ' the screen always shows what is actually stored.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.cnMAIN, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
 
             ' Rebinding the grid resets its position, so this moves it back to the record that was
@@ -166,13 +166,13 @@ Partial Public Class GaldatecGST
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' The dialog defaults to No, so pressing Enter does not delete. Answering No sets
             ' e.Cancel to stop the delete.
-            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.BtnYesNo, oLIB.Msg.eMsgIcon.Ques, oLIB.Msg.eMsgBtnDefault.BtnNo) = eYesNoANS.onYes Then
-                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.dtString), eConnString.cnMAIN)
+            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
+                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Strings), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
             ' The grid is reloaded on both answers, so it matches the stored lines either way.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.cnMAIN, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             ' These restore Esc so that it closes the form again after the delete prompt.
             CancelButton = btnExit
             oAEM1.CancelByEsc = True

@@ -335,7 +335,7 @@ Partial Public Class GaldatecBarcode
             ' BatchStock lookup below always gets a value.
             If Me.txtBatch.Text.Trim = "" Then Me.txtBatch.Text = "."
             If txtTotQty.Value <= 0 Then
-                Msg.Show("Stock Blank or Negative", Me.Text, Msg.eMsgBtns.btnOKOnly, Msg.eMsgIcon.iconInfo)
+                Msg.Show("Stock Blank or Negative", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                 isValid = False
                 Me.txtQty.Focus()
             Else
@@ -343,19 +343,19 @@ Partial Public Class GaldatecBarcode
                 ' is empty is taken as no stock for this item and referance.
                 Dim tmpStock As Object = DataMaster.oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE itemID = " & tmpItemID.ToString & " AND referance = " & myReferance.ToSave.ToString)
                 If Len(tmpStock.ToString) <= 0 Then
-                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.btnOKOnly, Msg.eMsgIcon.iconInfo)
+                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                     isValid = False
                     Me.txtQty.Focus()
                 ElseIf txtTotQty.Value > tmpStock And oAEM1.addmode Then
-                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.btnOKOnly, Msg.eMsgIcon.iconInfo)
+                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                     isValid = False
                     Me.txtQty.Focus()
                 ElseIf (txtTotQty.Value - StockBeforeEdit) > tmpStock And oAEM1.editmode Then
-                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.btnOKOnly, Msg.eMsgIcon.iconInfo)
+                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                     isValid = False
                     Me.txtQty.Focus()
                 ElseIf lnDueLimit > 0 And txtTotNet.Value > lnAvailableLimit Then
-                    Msg.Show("Credit Limit Exceed", Me.Text, Msg.eMsgBtns.btnOKOnly, Msg.eMsgIcon.iconInfo)
+                    Msg.Show("Credit Limit Exceed", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                     isValid = False
                     oAEM1.PerformCancel()
                 Else

@@ -149,7 +149,7 @@ Partial Public Class GaldatecBarcode
             oParam.Add(paramAddlCessRt)
             oParam.Add(paramAddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.eAC_MainConn, oParam, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, oParam, -100)
 
             ' On a false status, item 2's value is shown as the message. The grid refresh below
             ' runs whether or not the save succeeded, so the grid shows whatever the server holds.
@@ -160,7 +160,7 @@ Partial Public Class GaldatecBarcode
 
             ' Only this invoice's lines are loaded, matched by journal GUID. They are ordered by
             ' hID, so GoRowBottom lands on the row with the highest hID.
-            Me.DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) + " ORDER BY hID", eConnString.eAC_MainConn, -100)
+            Me.DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) + " ORDER BY hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
             InsertUpdateTradeDiscChart()
             InsertUpdateItemDiscChart()

@@ -297,7 +297,7 @@ Partial Public Class GaldatecBarcode
                             Dim mySQL3 As New sUpdateSQL
                             With mySQL3
                                 .TABLEc = "item_discount"
-                                .SETc = oLIB.GetExpr("TradeDiscPercent", myDiscText, eDataType.IsNumeric)
+                                .SETc = oLIB.GetExpr("TradeDiscPercent", myDiscText, eDataType.Numeric)
                                 .WHEREc = "customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             End With
 
@@ -340,7 +340,7 @@ Partial Public Class GaldatecBarcode
                             Dim mySQL3 As New sUpdateSQL
                             With mySQL3
                                 .TABLEc = "mfg_discount"
-                                .SETc = oLIB.GetExpr("TradeDiscPercent", myDiscText, eDataType.IsNumeric)
+                                .SETc = oLIB.GetExpr("TradeDiscPercent", myDiscText, eDataType.Numeric)
                                 .WHEREc = "customerid= " & _myCustomerID.ToString & " AND mfgID = " & itemmfgID.ToString
                             End With
 
@@ -379,7 +379,7 @@ Partial Public Class GaldatecBarcode
                         Dim mySQL3 As New sUpdateSQL
                         With mySQL3
                             .TABLEc = "trade_discount"
-                            .SETc = oLIB.GetExpr("TradeDiscPercent", myDiscText, eDataType.IsNumeric)
+                            .SETc = oLIB.GetExpr("TradeDiscPercent", myDiscText, eDataType.Numeric)
                             .WHEREc = "customerid= " & _myCustomerID.ToString & ""
                         End With
                         Try

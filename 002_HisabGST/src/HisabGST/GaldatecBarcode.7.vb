@@ -19,7 +19,7 @@ Partial Public Class GaldatecBarcode
                     Case 1
 
                     Case 2
-                        Dim count As Object = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString(), eConnString.Current)
+                        Dim count As Object = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString(), eConnString.BussinessOrData)
                         ' When the count query returns nothing, the chart is left unchanged.
                         If count IsNot Nothing Then
                             ' One chart row per customer and item: an existing row is updated,
@@ -42,7 +42,7 @@ Partial Public Class GaldatecBarcode
                                 Dim myFields As String = "customerid,itemID,idiscPercent"
                                 Dim myValues As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtIDiscPer.Text.ToString
                                 Try
-                                    oSQL.Run.InsertCommand(myTable, myFields, myValues, eConnString.Current)
+                                    oSQL.Run.InsertCommand(myTable, myFields, myValues, eConnString.BussinessOrData)
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message)
                                     MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -141,7 +141,7 @@ Partial Public Class GaldatecBarcode
             myCount = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0")
             If myCount > 0 Then
                 ' Only the five most recent sales to this customer are listed, newest first.
-                dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.Current, -100)
+                dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.BussinessOrData, -100)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     myCountPrevious = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
@@ -159,7 +159,7 @@ Partial Public Class GaldatecBarcode
                         dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", oOPTION1.ConnPreviousYear, Nothing, -100)
                     End If
                 Else
-                    dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.Current, -100)
+                    dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
             End If
         Catch ex As Exception
@@ -223,7 +223,7 @@ Partial Public Class GaldatecBarcode
         Dim myPercent As Decimal = 0
         Try
             Dim IsItemDisc As Boolean = False
-            Dim tmpValue As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.Current)
+            Dim tmpValue As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(tmpValue) Then
                 myPercent = 0
                 IsItemDisc = False
@@ -237,7 +237,7 @@ Partial Public Class GaldatecBarcode
             End If
             If IsItemDisc = False Then
                 Dim tmpMfgID As Int32 = 0
-                tmpMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.Current)
+                tmpMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 Using dtTmp = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & tmpMfgID.ToString, -100)
                     If dtTmp.Rows.Count > 0 Then
                         IsItemDisc = True
@@ -337,7 +337,7 @@ Partial Public Class GaldatecBarcode
                     Dim myFromDate As DateTime, myToDate As DateTime
                     Dim myOpeningTradeValue As Decimal
                     Dim myOpeningQty As Decimal
-                    Call ZENVAREX.DialogTo.Periodx(myFromDate, myToDate, ePeriodSpan.Yearly, 0, True, True)
+                    Call ZENVAREX.DialogTo.Periodx(myFromDate, myToDate, ePeriodSpan.OpenToClose, 0, True, True)
                     Dim oProdVal As Object
                     ' Opening value and opening quantity are sums of all ledger rows before the
                     ' from date; earlier rows of +10 and -4 give an opening quantity of 6.

@@ -168,7 +168,7 @@ Partial Public Class GaldatecBarcode
                 obsItemLedger.DataSource =
                     oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " &
                                     myReferance.ToSave & " AND itemID =" & tmpItemID.ToString &
-                                   " ORDER BY journal_dt DESC", eConnString.HisabSAP, -100)
+                                   " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
 
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
@@ -192,7 +192,7 @@ Partial Public Class GaldatecBarcode
                     PurchaseED = obsItemLedger.Current("EDamt")
                     TxtPrate.Text = obsItemLedger.Current("Prate")
                     dtExpDt.Value =
-                        IIf(IsDBNull(obsItemLedger.Current("expdt")), DateNull, obsItemLedger.Current("expdt"))
+                        IIf(IsDBNull(obsItemLedger.Current("expdt")), oLIB.Dates.DateNull, obsItemLedger.Current("expdt"))
                     txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
                     ' The purchase item discount shown is lot percent plus item discount percent.
                     ' For example, 2 + 3 gives 5.

@@ -23,10 +23,10 @@ Partial Public Class GaldatecGST
                 ' With no saved lines, "1 = 0" returns an empty table that still has the grid's
                 ' columns, so the column captions, widths and Columns(1) formatting below still
                 ' find their columns.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.get_ToSave(_myHguid) & " ORDER BY hID", eConnString.BizSys, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             Else
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.BizSys, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
             With DataGridView1
@@ -56,7 +56,7 @@ Partial Public Class GaldatecGST
             ' This only loads the column layout, since "1=0" returns no rows; ShowDgvPreviousSales
             ' fills the rows once an item is chosen. The Columns(4) to Columns(9) formats below
             ' follow this SELECT order (mrpall to LotPercent).
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BizSys, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             With dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True
@@ -148,7 +148,7 @@ Partial Public Class GaldatecGST
             ' Edit only: reloads the latest debit-side ledger row for the current referance and
             ' item, to show the purchase discounts.
             If oAEM1.editmode And Not oAEM1.addmode Then
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & get_ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString & " ORDER BY journal_dt DESC", eConnString.BizSys, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemLedger.Count > 0 Then
                     txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
                     txtIdisP.Text = obsItemLedger.Current("LotPercent") + obsItemLedger.Current("IdiscPercent")
@@ -233,7 +233,7 @@ Partial Public Class GaldatecGST
                         Dim myRemarks As String = ""
                         ' Only the exact result "invalid" asks for confirmation; any other result
                         ' continues with the sale.
-                        myRemarks = oSQL.Run.GetValue("SELECT CASE WHEN ExpDt > " & Dates.get_ToSaveSql(dt.ToLongDateString) & " THEN 'valid' ELSE 'invalid' END AS Remarks,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & tmpItemID.ToString & " AND REFERANCE=" & get_ToSave(myReferance))
+                        myRemarks = oSQL.Run.GetValue("SELECT CASE WHEN ExpDt > " & Dates.ToSaveSql(dt.ToLongDateString) & " THEN 'valid' ELSE 'invalid' END AS Remarks,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & tmpItemID.ToString & " AND REFERANCE=" & ToSave(myReferance))
                         If myRemarks = "invalid" Then
                             ' Button2 (No) is the default, so pressing Enter does not sell expired
                             ' stock.
@@ -265,13 +265,13 @@ Partial Public Class GaldatecGST
 
                 ' This uses the latest purchase (dr_side=1) of the chosen referance as the source
                 ' for batch, rates, MRP, expiry and purchase discounts.
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & get_ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString & " ORDER BY journal_dt DESC", eConnString.BizSys, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
                     txtBatch.Text = myBatch
                     txtMyBatch.Text = myBatch
                     ' Quantity starts at the full saleable stock of the chosen referance.
-                    txtQty.Text = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE referance = " & get_ToSave(myReferance) & " AND itemid =" & tmpItemID.ToString)
+                    txtQty.Text = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE referance = " & ToSave(myReferance) & " AND itemid =" & tmpItemID.ToString)
                     ' lnTempBillRate is reset to 0 on every mode change; a non-zero value replaces
                     ' the purchase trade rate.
                     If lnTempBillRate = 0 Then
@@ -283,7 +283,7 @@ Partial Public Class GaldatecGST
                     PurchaseED = obsItemLedger.Current("EDamt")
                     TxtPrate.Text = obsItemLedger.Current("Prate")
                     ' A null expiry is stored as DateNull instead of DBNull.
-                    dtExpDt.Value = IIf(IsDBNull(obsItemLedger.Current("expdt")), DateNull, obsItemLedger.Current("expdt"))
+                    dtExpDt.Value = IIf(IsDBNull(obsItemLedger.Current("expdt")), oLIB.Dates.DateNull, obsItemLedger.Current("expdt"))
                     txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
                     txtIdisP.Text = obsItemLedger.Current("LotPercent") + obsItemLedger.Current("IdiscPercent")
                     txtLotP.Text = obsItemLedger.Current("LotPercentTxt")

@@ -21,7 +21,7 @@ Partial Public Class GaldatecGST
 
             ' A total of zero or less is refused before stock is looked up.
             If txtTotQty.Value <= 0 Then
-                Msg.Show("Stock Blank or Negative", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Warning)
+                Msg.Show("Stock Blank or Negative", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 txtQty.Focus()
                 GoTo GOTO1
@@ -32,7 +32,7 @@ Partial Public Class GaldatecGST
             ' A stock sum whose string form is empty is treated as no stock at all. The save stops
             ' before any numeric comparison is made with it.
             If Microsoft.VisualBasic.Strings.Len(BatchRec.ToString) <= 0 Then
-                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Warning)
+                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 txtQty.Focus()
                 GoTo GOTO1
@@ -40,7 +40,7 @@ Partial Public Class GaldatecGST
                 ' In add mode the whole total quantity, paid plus free, must fit within the
                 ' batch's remaining sale quantity.
                 If Me.txtTotQty.Value > BatchRec And oAEM1.addmode Then
-                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Warning)
+                    Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                     bSave = False
                     txtQty.Focus()
                     GoTo GOTO1
@@ -51,7 +51,7 @@ Partial Public Class GaldatecGST
             ' needs 5 free, so a stock of 4 blocks the save. Lowering a quantity always passes
             ' this test.
             If (Me.txtTotQty.Value - StockBeforeEdit) > BatchRec And oAEM1.editmode Then
-                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Warning)
+                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 txtQty.Focus()
                 GoTo GOTO1
@@ -60,7 +60,7 @@ Partial Public Class GaldatecGST
             ' A due limit of zero or less means no credit check is done. Going over the available
             ' limit cancels the whole add or edit, not just the save.
             If lnDueLimit > 0 And txtTotNet.Value > lnAvailableLimit Then
-                Msg.Show("Credit Limit Exceed", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Warning)
+                Msg.Show("Credit Limit Exceed", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 oAEM1.PerformCancel()
                 GoTo GOTO1
@@ -214,7 +214,7 @@ GOTO1:
             oprm.Add(AddlCessRt)
             oprm.Add(AddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.GST, oprm, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, oprm, -100)
 
             ' The status is read from position 0 and the message from position 2 of oprm.
             ' Inserting parameters ahead of them would change what is read here.
@@ -225,7 +225,7 @@ GOTO1:
 
             ' The grid is reloaded from the database for this journal only, so it shows what was
             ' actually saved, ordered by hID.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & _myHguid.ToSave & " ORDER BY hID", eConnString.GST, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & _myHguid.ToSave & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
             ' This moves to the last row, the one with the highest hID.
             DataGridView1.GoRowBottom()

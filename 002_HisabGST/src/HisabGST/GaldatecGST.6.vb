@@ -180,7 +180,7 @@ Partial Public Class GaldatecGST
                 If txtCessPercent.Value > 0 Then
 
                     Dim oYN As Object
-                    oYN = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.LiveConnection)
+                    oYN = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If oYN IsNot Nothing Then
                         ' When YN1 is true, cess is charged on the MRP value of the billed
                         ' quantity, with free items excluded, and only when MRP is above zero.
@@ -208,7 +208,7 @@ Partial Public Class GaldatecGST
                 End If
 
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.LiveConnection)
+                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If oCessType.ToString.Trim <> "" Then
                         ' The text read from items.itemcode decides the basis. The two unit forms
@@ -352,7 +352,7 @@ Partial Public Class GaldatecGST
                 Case 2
                     Dim RecCount As Object
                     RecCount = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & _
-                                                                    " AND itemID = " & obs1.Current("hID").ToString, eConnString.LiveConnection)
+                                                                    " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     Dim UpSql As sUpdateSQL
                     If RecCount IsNot Nothing Then
                         ' A count above zero means a row already exists for this key, so it is
@@ -377,7 +377,7 @@ Partial Public Class GaldatecGST
                                               "," & obs1.Current("hID").ToString & _
                                               "," & txtTDiscPer.Text.ToString
                             Try
-                                DataMaster.oSQL.Run.InsertCommand(sTable, sFields, sValues, eConnString.LiveConnection)
+                                DataMaster.oSQL.Run.InsertCommand(sTable, sFields, sValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -389,11 +389,11 @@ Partial Public Class GaldatecGST
                     Dim iMfgID As Integer = 0
                     ' The manufacturer comes from the item's own row, so the rate is shared by all
                     ' items of that maker for this customer.
-                    iMfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.LiveConnection)
+                    iMfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     Dim RecCount As Object
                     RecCount = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & _
-                                                                    " AND mfgID = " & iMfgID.ToString, eConnString.LiveConnection)
+                                                                    " AND mfgID = " & iMfgID.ToString, eConnString.BussinessOrData)
                     Dim UpSql As sUpdateSQL
                     If RecCount IsNot Nothing Then
                         If RecCount > 0 Then
@@ -416,7 +416,7 @@ Partial Public Class GaldatecGST
                                               "," & iMfgID.ToString & _
                                               "," & txtTDiscPer.Text.ToString
                             Try
-                                DataMaster.oSQL.Run.InsertCommand(sTable, sFields, sValues, eConnString.LiveConnection)
+                                DataMaster.oSQL.Run.InsertCommand(sTable, sFields, sValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -429,7 +429,7 @@ Partial Public Class GaldatecGST
                 Case 4
 
                     Dim RecCount As Object
-                    RecCount = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.LiveConnection)
+                    RecCount = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
                     Dim UpSql As sUpdateSQL
                     If RecCount > 0 Then
                         'Modify Existing Record
@@ -450,7 +450,7 @@ Partial Public Class GaldatecGST
                         Dim sValues As String = _myCustomerID.ToString & _
                                           "," & txtTDiscPer.Text.ToString
                         Try
-                            DataMaster.oSQL.Run.InsertCommand(sTable, sFields, sValues, eConnString.LiveConnection)
+                            DataMaster.oSQL.Run.InsertCommand(sTable, sFields, sValues, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)

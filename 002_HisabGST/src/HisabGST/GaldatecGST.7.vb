@@ -39,7 +39,7 @@ Partial Public Class GaldatecGST
                 Case 1  'No effect or from all independent totally 
                 Case 2  'Individual Customer
                     Dim obj = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " &
-                                   _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BillingData)
+                                   _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     ' If the count comes back Nothing, neither an update nor an insert happens.
                     If obj IsNot Nothing Then
                         ' An existing row is updated, otherwise one is inserted, so each customer
@@ -48,7 +48,7 @@ Partial Public Class GaldatecGST
                         If obj > 0 Then
                             Dim sq As New sUpdateSQL
                             sq.TABLEc = "item_discount"
-                            sq.SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType._Number)
+                            sq.SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
                             sq.WHEREc = "customerid= " &
                                    _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString
                             Try
@@ -63,7 +63,7 @@ Partial Public Class GaldatecGST
                             Dim SqlFieldNames As String = "customerid,itemID,idiscPercent"
                             Dim SqlFieldValues As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtIDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BillingData)
+                                oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -93,12 +93,12 @@ Partial Public Class GaldatecGST
 
                 Case 2  'Individual Customer
                     Dim obj = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " &
-                                   _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BillingData)
+                                   _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If obj IsNot Nothing Then
                         If obj > 0 Then
                             Dim sq As New sUpdateSQL
                             sq.TABLEc = "item_discount"
-                            sq.SETc = oLIB.GetExpr("HiddenDiscPercent", TxtHiddenDiscount.Text.ToString, eDataType._Number)
+                            sq.SETc = oLIB.GetExpr("HiddenDiscPercent", TxtHiddenDiscount.Text.ToString, eDataType.Numeric)
                             sq.WHEREc = "customerid= " &
                                    _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             Try
@@ -113,7 +113,7 @@ Partial Public Class GaldatecGST
                             Dim SqlFieldNames As String = "customerid,itemID,HiddenDiscPercent"
                             Dim SqlFieldValues As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & TxtHiddenDiscount.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BillingData)
+                                oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -126,14 +126,14 @@ Partial Public Class GaldatecGST
                     Dim tmpMfgID As Integer = 0
                     ' The manufacturer row is keyed by the item's mfgID, so one saved value
                     ' applies to every item of that manufacturer for this customer.
-                    tmpMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BillingData)
+                    tmpMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     Dim obj = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " &
-                                  _myCustomerID.ToString & " AND mfgID = " & tmpMfgID.ToString, eConnString.BillingData)
+                                  _myCustomerID.ToString & " AND mfgID = " & tmpMfgID.ToString, eConnString.BussinessOrData)
                     If obj IsNot Nothing Then
                         If obj > 0 Then
                             Dim sq As New sUpdateSQL
                             sq.TABLEc = "mfg_discount"
-                            sq.SETc = oLIB.GetExpr("HiddenDiscPercent", TxtHiddenDiscount.Text.ToString, eDataType._Number)
+                            sq.SETc = oLIB.GetExpr("HiddenDiscPercent", TxtHiddenDiscount.Text.ToString, eDataType.Numeric)
                             sq.WHEREc = "customerid= " &
                                    _myCustomerID.ToString & " AND mfgID = " & tmpMfgID.ToString
                             Try
@@ -148,7 +148,7 @@ Partial Public Class GaldatecGST
                             Dim SqlFieldNames As String = "customerid,mfgID,HiddenDiscPercent"
                             Dim SqlFieldValues As String = _myCustomerID.ToString & "," & tmpMfgID.ToString & "," & TxtHiddenDiscount.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BillingData)
+                                oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -162,11 +162,11 @@ Partial Public Class GaldatecGST
                     ' Hidden_discount has no item or manufacturer key, so this one value covers
                     ' the whole customer.
                     Dim obj = oSQL.Run.GetValue("SELECT count(customerid) FROM Hidden_discount WHERE customerid= " &
-                                  _myCustomerID.ToString, eConnString.BillingData)
+                                  _myCustomerID.ToString, eConnString.BussinessOrData)
                     If obj > 0 Then
                         Dim sq As New sUpdateSQL
                         sq.TABLEc = "Hidden_discount"
-                        sq.SETc = oLIB.GetExpr("HiddenDiscPercent", TxtHiddenDiscount.Text.ToString, eDataType._Number)
+                        sq.SETc = oLIB.GetExpr("HiddenDiscPercent", TxtHiddenDiscount.Text.ToString, eDataType.Numeric)
                         sq.WHEREc = "customerid= " &
                                _myCustomerID.ToString
                         Try
@@ -181,7 +181,7 @@ Partial Public Class GaldatecGST
                         Dim SqlFieldNames As String = "customerid,HiddenDiscPercent"
                         Dim SqlFieldValues As String = _myCustomerID.ToString & "," & TxtHiddenDiscount.Text.ToString
                         Try
-                            oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BillingData)
+                            oSQL.Run.InsertCommand(SqlTableName, SqlFieldNames, SqlFieldValues, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -248,7 +248,7 @@ Partial Public Class GaldatecGST
             ' found.
             tmpBatch = oLookList1.lookList_CurrentPurchaseBatch(obs1.Current("hID"), myBatch)
             obsItemLedger.DataSource = oSQL.openQuery(
-                "SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & tmpBatch.ToString, eConnString.BillingData)
+                "SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & tmpBatch.ToString, eConnString.BussinessOrData)
 
 
             'Sale Detail
@@ -372,7 +372,7 @@ line1:
             If tmpCount > 0 Then
                 dgvPreviousSales.DataSource = oSQL.openQuery(
                 "SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" &
-                                    _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.BillingData, -100)
+                                    _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.BussinessOrData, -100)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim()) > 0 Then
                     tmpCountPreviousLink = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " &
@@ -394,7 +394,7 @@ line1:
                     End If
                 Else
                     dgvPreviousSales.DataSource = oSQL.openQuery(
-                "SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.BillingData, -100)
+                "SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
             End If
         Catch ex As Exception

@@ -15,7 +15,7 @@ Partial Public Class GaldatecGST
         Dim lnResult As Decimal = 0
         Try
             Dim lnFlag As Boolean = False
-            Dim strResult As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.CrownCon)
+            Dim strResult As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(strResult) Then
                 lnResult = 0 : lnFlag = False
             Else
@@ -31,7 +31,7 @@ Partial Public Class GaldatecGST
                 Dim lnmfgID As Integer = 0
                 ' The manufacturer is read from the item so the customer's manufacturer discount
                 ' can apply when there is no item rate.
-                lnmfgID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.CrownCon))
+                lnmfgID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData))
                 Using dt As DataTable = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & lnmfgID.ToString, -100)
                     If dt.Rows.Count > 0 Then
                         lnFlag = True
@@ -61,7 +61,7 @@ Partial Public Class GaldatecGST
         Dim lnResult As Decimal = 0
         Try
             Dim lnFlag As Boolean = False
-            Dim strResult As Object = oSQL.Run.GetValue("SELECT HiddenDiscPercent FROM item_discount WHERE HiddenDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.CrownCon)
+            Dim strResult As Object = oSQL.Run.GetValue("SELECT HiddenDiscPercent FROM item_discount WHERE HiddenDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(strResult) Then
                 lnResult = 0 : lnFlag = False
             Else
@@ -73,7 +73,7 @@ Partial Public Class GaldatecGST
 
             If Not lnFlag Then
                 Dim lnmfgID As Integer = 0
-                lnmfgID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.CrownCon))
+                lnmfgID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData))
                 Using dt As DataTable = oSQL.openQuery("SELECT HiddenDiscPercent FROM mfg_discount WHERE HiddenDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & lnmfgID.ToString, -100)
                     If dt.Rows.Count > 0 Then
                         lnFlag = True

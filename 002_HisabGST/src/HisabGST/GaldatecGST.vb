@@ -125,7 +125,7 @@ Partial Public Class GaldatecGST
     Friend WithEvents Label41 As System.Windows.Forms.Label
     Friend WithEvents txtAddlCessRt As HisabSys.Controls.TxtBoxNum
     Friend WithEvents TxtHiddenDiscount As HisabSys.Controls.TxtBoxNum
-    Friend WithEvents lblHiddenDiscount As Label
+    Friend WithEvents lblHiddenDiscount As System.Windows.Forms.Label
 
 #Region "Variables Declaration"
 

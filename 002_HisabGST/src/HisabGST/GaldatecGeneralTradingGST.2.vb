@@ -18,12 +18,12 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
             'getItems
             If obs.Count > 0 Then
                 ' Rows are ordered by hID so GoRowBottom lands on the most recently added line.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Current, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             Else
                 ' WHERE 1 = 0 returns an empty table with the same columns, so captions and widths
                 ' below still apply.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.Current, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
             With DataGridView1
@@ -50,7 +50,7 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
             DataGridView1.Columns(1).DefaultCellStyle.Format = "n2"
             DataGridView1.GoRowBottom()
             'Load Item Tran Grid
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.Current, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             With Me.dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True
@@ -133,7 +133,7 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
 
                 ' Edit mode reloads the latest debit-side ledger row for the same reference and
                 ' item to restore discounts and MaxPercent.
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString() & " ORDER BY journal_dt DESC", eConnString.Current, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemLedger.Count > 0 Then
                     txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
                     ' The item discount field shows LotPercent and IdiscPercent added together,
@@ -237,7 +237,7 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
 
 
                 'start remove dirty data
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString() & " ORDER BY journal_dt DESC", eConnString.Current, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
                     txtBatch.Text = myBatch
@@ -319,7 +319,7 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
         Try
             If txtBatch.Text.Trim = "" Then txtBatch.Text = "." 'Mandatory
             If txtTotQty.Value <= 0 Then
-                oLIB.Msg.Show("Stock Blank or Negative", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Stock Blank or Negative", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsPass = False
                 txtQty.Focus()
             End If
@@ -327,19 +327,19 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
             ' whole item.
             Dim myStock = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE itemID = " & tmpItemID.ToString & " AND referance = " & oLIB.Strings.ToSave(myReferance).ToString)
             If Len(myStock.ToString) <= 0 Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsPass = False
                 txtQty.Focus()
             ElseIf txtTotQty.Value > myStock And oAEM1.addmode Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsPass = False
                 txtQty.Focus()
             ElseIf txtTotQty.Value - StockBeforeEdit > myStock And oAEM1.editmode Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsPass = False
                 txtQty.Focus()
             ElseIf lnDueLimit > 0 And txtTotNet.Value > lnAvailableLimit Then
-                oLIB.Msg.Show("Credit Limit Exceed", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Credit Limit Exceed", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsPass = False
                 oAEM1.PerformCancel()
             Else

@@ -134,7 +134,7 @@ Partial Public Class GaldatecGeneralTradingGST
             prm.Add(prmAddlCessRt)
             prm.Add(prmAddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.MainConnectionString, prm)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, prm)
             ' Status and message are read by position, so the entries MkParam3Collection creates
             ' must stay first in the list. New parameters should only be appended after them.
             If CType(prm(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
@@ -142,7 +142,7 @@ Partial Public Class GaldatecGeneralTradingGST
             End If
             ' Replacing the DataSource loses the grid position. The grid is ordered by hID so the
             ' GoRow call below can find the current line again.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) & " ORDER BY hID", eConnString.MainConnectionString)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
             ' Totals are grouped by journal, so they are reloaded after every line change.
             obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
@@ -162,12 +162,12 @@ Partial Public Class GaldatecGeneralTradingGST
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' Only an answer of YES deletes. Any other answer cancels the delete through e.Cancel.
             If oLIB.Msg.Show("Want to delete this record ?", "Items", 2, 2, 1) = YES Then
-                oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current.Item("hID").ToString), eConnString.MainConnectionString)
+                oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current.Item("hID").ToString), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
             ' The grid is reloaded whether or not the row was deleted.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) & " ORDER BY hID", eConnString.MainConnectionString)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
             ' Restores Esc so it closes the form and cancels the edit.
             CancelButton = btnExit
             oAEM1.CancelByEsc = True

@@ -167,7 +167,7 @@ Partial Public Class GaldatecGeneralTradingGST
 				' quantity, free quantity excluded. Otherwise it is charged on the taxable value.
 				' With YN1 true and a zero MRP, the previous cess amount stays.
 				If txtCessPercent.Value > 0 Then
-					Dim qCess = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " + obs1.Current("hID").ToString, eConnString.PLMASTERS)
+					Dim qCess = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 					If qCess IsNot Nothing Then
 						If qCess = True Then
 							Dim myachar As Decimal = 0
@@ -189,7 +189,7 @@ Partial Public Class GaldatecGeneralTradingGST
                 ' other non-blank basis charges a percent of the bill amount. A blank basis leaves
                 ' the previous amount.
                 If txtAddlCessRt.Value > 0 Then
-                    Dim qocess = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.PLMASTERS)
+                    Dim qocess = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If qocess.ToString.Trim <> "" Then
                         If qocess.ToString.Trim = "Per Main Unit" Or qocess = "Per Alt Unit" Then
@@ -307,13 +307,13 @@ Partial Public Class GaldatecGeneralTradingGST
                 Case 2
                     ' An existing row is updated and a missing one inserted. A Nothing count
                     ' writes nothing.
-                    Dim myCount = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.PLMASTERS)
+                    Dim myCount = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If myCount IsNot Nothing Then
                         If myCount > 0 Then
                             Dim uSQL As New HisabSys.sUpdateSQL
                             With uSQL
                                 .TABLEc = "item_discount"
-                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Number)
+                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "customerid= " + _myCustomerID.ToString + " AND ItemID = " + obs1.Current("hID").ToString
                             End With
                             Try
@@ -331,7 +331,7 @@ Partial Public Class GaldatecGeneralTradingGST
                             Dim myColumn As String = "customerid,itemID,TradeDiscPercent"
                             Dim myValue As String = _myCustomerID.ToString + "," + obs1.Current("hID").ToString + "," + txtTDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(myTable, myColumn, myValue, eConnString.PLMASTERS)
+                                oSQL.Run.InsertCommand(myTable, myColumn, myValue, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " + vbCrLf + ex.StackTrace)
@@ -343,14 +343,14 @@ Partial Public Class GaldatecGeneralTradingGST
                     Dim mfgID As Integer = 0
                     ' The manufacturer chart is keyed by mfgID, so the item's manufacturer is
                     ' looked up first.
-                    mfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " + obs1.Current("hID").ToString, eConnString.PLMASTERS)
-                    Dim myCount = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " + _myCustomerID.ToString + " AND mfgID = " + mfgID.ToString, eConnString.PLMASTERS)
+                    mfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim myCount = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " + _myCustomerID.ToString + " AND mfgID = " + mfgID.ToString, eConnString.BussinessOrData)
                     If myCount IsNot Nothing Then
                         If myCount > 0 Then
                             Dim uSQL As New HisabSys.sUpdateSQL
                             With uSQL
                                 .TABLEc = "mfg_discount"
-                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Number)
+                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "customerid= " + _myCustomerID.ToString + " AND mfgID = " + mfgID.ToString
                             End With
                             Try
@@ -366,7 +366,7 @@ Partial Public Class GaldatecGeneralTradingGST
                             Dim myColumn As String = "customerid,mfgID,TradeDiscPercent"
                             Dim myValue As String = _myCustomerID.ToString + "," + mfgID.ToString + "," + txtTDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(myTable, myColumn, myValue, eConnString.PLMASTERS)
+                                oSQL.Run.InsertCommand(myTable, myColumn, myValue, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " + vbCrLf + ex.StackTrace)
@@ -376,12 +376,12 @@ Partial Public Class GaldatecGeneralTradingGST
                     End If
                 Case 4
                     ' This chart holds one percent per customer, applying to all items.
-                    Dim myCount = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " + _myCustomerID.ToString, eConnString.PLMASTERS)
+                    Dim myCount = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " + _myCustomerID.ToString, eConnString.BussinessOrData)
                     If myCount > 0 Then
                         Dim uSQL As New HisabSys.sUpdateSQL
                         With uSQL
                             .TABLEc = "trade_discount"
-                            .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Number)
+                            .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                             .WHEREc = "customerid= " + _myCustomerID.ToString
                         End With
                         Try
@@ -397,7 +397,7 @@ Partial Public Class GaldatecGeneralTradingGST
                         Dim myColumn As String = "customerid,TradeDiscPercent"
                         Dim myValue As String = _myCustomerID.ToString + "," + txtTDiscPer.Text.ToString
                         Try
-                            oSQL.Run.InsertCommand(myTable, myColumn, myValue, eConnString.PLMASTERS)
+                            oSQL.Run.InsertCommand(myTable, myColumn, myValue, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " + vbCrLf + ex.StackTrace)

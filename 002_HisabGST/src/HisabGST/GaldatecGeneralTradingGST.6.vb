@@ -30,12 +30,12 @@ Partial Public Class GaldatecGeneralTradingGST
                     Dim nRows As Object
                     ' The row count picks update or insert for this customer and item pair. If the
                     ' count comes back as Nothing, nothing is saved.
-                    nRows = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString() & " AND itemID = " & obs1.Current("hID").ToString(), HisabSys.eConnString.xConnString)
+                    nRows = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString() & " AND itemID = " & obs1.Current("hID").ToString(), HisabSys.eConnString.BussinessOrData)
                     If Not nRows Is Nothing Then
                         If nRows > 0 Then
                             Dim UPDSql As New HisabSys.sUpdateSQL
                             UPDSql.TABLEc = "item_discount"
-                            UPDSql.SETc = HisabSys.oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString(), HisabSys.eDataType.xString)
+                            UPDSql.SETc = HisabSys.oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString(), HisabSys.eDataType.Strings)
                             UPDSql.WHEREc = "customerid= " & _myCustomerID.ToString() & " AND itemID = " & obs1.Current("hID").ToString()
                             Try
                                 HisabSys.DataMaster.oSQL.Run.UpdateCommand(UPDSql.GetSql)
@@ -52,7 +52,7 @@ Partial Public Class GaldatecGeneralTradingGST
                             Dim FldCsv As String = "customerid,itemID,idiscPercent"
                             Dim ValCsv As String = _myCustomerID.ToString() & "," & obs1.Current("hID").ToString() & "," & txtIDiscPer.Text.ToString()
                             Try
-                                HisabSys.DataMaster.oSQL.Run.InsertCommand(tblName, FldCsv, ValCsv, HisabSys.eConnString.xConnString)
+                                HisabSys.DataMaster.oSQL.Run.InsertCommand(tblName, FldCsv, ValCsv, HisabSys.eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -168,7 +168,7 @@ Partial Public Class GaldatecGeneralTradingGST
             If nRows > 0 Then
                 Dim Sql As String
                 Sql = "SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString() & "' AND ItemID = " & tmpItemID.ToString() & " ORDER BY journal_dt DESC "
-                dgvPreviousSales.DataSource = oSQL.openQuery(Sql, HisabSys.eConnString.xConnString, -100)
+                dgvPreviousSales.DataSource = oSQL.openQuery(Sql, HisabSys.eConnString.BussinessOrData, -100)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim()) > 0 Then
                     nRowsPreviousYear = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString() & " AND CrAccID = " & _myCustomerID.ToString() & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
@@ -189,7 +189,7 @@ Partial Public Class GaldatecGeneralTradingGST
                     End If
 
                 Else
-                    dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", HisabSys.eConnString.xConnString, -100)
+                    dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", HisabSys.eConnString.BussinessOrData, -100)
                 End If
             End If
         Catch ex As Exception
@@ -264,7 +264,7 @@ Partial Public Class GaldatecGeneralTradingGST
 
             Dim Cnt As Object
             Dim IsFound As Boolean = False
-            Cnt = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString() & " AND customerID= " & myCustomerID.ToString(), eConnString.xConnString)
+            Cnt = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString() & " AND customerID= " & myCustomerID.ToString(), eConnString.BussinessOrData)
             If IsNothing(Cnt) Then
                 myDiscount = 0
                 IsFound = False
@@ -279,7 +279,7 @@ Partial Public Class GaldatecGeneralTradingGST
             If Not IsFound Then
                 Dim Cnt1 As Integer = 0
                 ' The item's mfgID chooses which maker discount row applies.
-                Cnt1 = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString(), eConnString.xConnString)
+                Cnt1 = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString(), eConnString.BussinessOrData)
                 Using DTX As DataTable = (oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString() & " AND mfgID = " & Cnt1.ToString(), -100))
                     If DTX.Rows.Count > 0 Then
                         IsFound = True
@@ -389,7 +389,7 @@ Partial Public Class GaldatecGeneralTradingGST
 
                     ' The user picks a From and To date. The From date also sets the cut-off for
                     ' the opening figures.
-                    ZENVAREX.DialogTo.Periodx(lndate1, lndate2, ePeriodSpan.FromToDate, eSpanRestrict.[Nothing], True, True) 'giving AsOn Date
+                    ZENVAREX.DialogTo.Periodx(lndate1, lndate2, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, True, True) 'giving AsOn Date
 
                     Dim Cnt As Object
 

@@ -33,7 +33,7 @@ Partial Public Class GaldatecGeneralTradingGST
             ' grid is still reloaded below.
             If myNewFrm.myChoice > 0 Then
                 oComposit = oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID
-                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & myNewFrm.myChoice.ToString, eConnString.Outlet_ERP)
+                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & myNewFrm.myChoice.ToString, eConnString.BussinessOrData)
 
             End If
 
@@ -86,7 +86,7 @@ Partial Public Class GaldatecGeneralTradingGST
 
                         ' Purchase rate comes from the latest debit-side (dr_side=1) ledger row
                         ' for this batch reference and item. If there is none, Prate stays DBNull.
-                        Using PurTranTab As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & get_ToSave(BatchStock.Rows(0)("referance").ToString) & " AND itemID =" & ButorNot("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.Outlet_ERP)
+                        Using PurTranTab As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & ToSave(BatchStock.Rows(0)("referance").ToString) & " AND itemID =" & ButorNot("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData)
                             If PurTranTab.Rows.Count > 0 Then
                                 orw("Prate") = PurTranTab.Rows(0)("Prate").ToString
                             End If
@@ -224,7 +224,7 @@ Partial Public Class GaldatecGeneralTradingGST
                 myParams.Add(pMultiMRP)
                 myParams.Add(pAddlCessRt)
                 myParams.Add(pAddlCessAmt)
-                oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.Outlet_ERP, myParams)
+                oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, myParams)
 
 
                 If CType(myParams(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
@@ -239,7 +239,7 @@ Partial Public Class GaldatecGeneralTradingGST
 
         ' Ordering by hID puts the newest lines last, so moving to the bottom shows what was just
         ' added. Focus then returns to Add for the next entry.
-        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & get_ToSave(_myHguid) & " ORDER BY hID", eConnString.Outlet_ERP)
+        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
         RecNavigator1.GotoBottom()
         DataGridView1.GoRowBottom()
         btnAdd.Select()

@@ -416,7 +416,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             End If
 
             If Not Me.txtTotQty.Value > 0 Then
-                Msg.Show("Stock Blank or Negative", Me.Text, Msg.eMsgBtns.vbOKOnly, Msg.eMsgIcon.vbExclamation)
+                Msg.Show("Stock Blank or Negative", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 ValidationOK = False
                 Me.txtQty.Focus()
                 e.Cancel = True
@@ -432,22 +432,22 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             ' A stock value whose text is empty counts as no stock for this item and referance,
             ' and the line is refused.
             If Not Len(lnCurrentBatchStock.ToString) > 0 Then
-                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.vbOKOnly, Msg.eMsgIcon.vbExclamation)
+                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 ValidationOK = False
                 Me.txtQty.Focus()
             ElseIf Me.txtTotQty.Value > lnCurrentBatchStock And oAEM1.addmode Then
 
-                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.vbOKOnly, Msg.eMsgIcon.vbExclamation)
+                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 ValidationOK = False
                 Me.txtQty.Focus()
             ElseIf (Me.txtTotQty.Value - Me.StockBeforeEdit) > lnCurrentBatchStock And oAEM1.editmode Then
 
-                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.vbOKOnly, Msg.eMsgIcon.vbExclamation)
+                Msg.Show("Adequete stock not available", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 ValidationOK = False
                 Me.txtQty.Focus()
 
             ElseIf lnDueLimit > 0 And Me.txtTotNet.Value > lnAvailableLimit Then
-                Msg.Show("Credit Limit Exceed", Me.Text, Msg.eMsgBtns.vbOKOnly, Msg.eMsgIcon.vbExclamation)
+                Msg.Show("Credit Limit Exceed", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 ValidationOK = False
                 oAEM1.PerformCancel()
             Else

@@ -141,13 +141,13 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             list.Add(pAddlCessRt)
             list.Add(pAddlCessAmt)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.HisabSys, list, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, list, -100)
             If CType(list(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(list(2).Value.ToString)
             End If
             ' The grid is reloaded for this journal only and ordered by hID, so the line just
             ' saved is the last row that GoRowBottom moves to.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabSys, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
             ' The discount charts are refreshed only after the insert, so they include the new
             ' line.

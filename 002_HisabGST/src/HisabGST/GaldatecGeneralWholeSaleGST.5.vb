@@ -19,12 +19,12 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Case 2
           ' The count decides between updating the existing customer-item row and inserting a new
           ' one. If the query returns Nothing, neither happens.
-          Dim itemCount As Object = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.Conn)
+          Dim itemCount As Object = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
           If itemCount IsNot Nothing Then
             If itemCount > 0 Then
               Dim sql As New sUpdateSQL
               sql.TABLEc = "item_discount"
-              sql.SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Float)
+              sql.SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
               sql.WHEREc = "customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString
               Try
                 oSQL.Run.UpdateCommand(sql.GetSql)
@@ -37,7 +37,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
               Try
                 ' The discount is formatted with the invariant culture so the SQL text always gets
                 ' a point as decimal separator, whatever the machine's locale.
-                oSQL.Run.InsertCommand("item_discount", "customerid,itemID,idiscPercent", _myCustomerID.ToString + "," + CInt(obs1.Current("hID")).ToString + "," + CDec(txtIDiscPer.Value).ToString(System.Globalization.CultureInfo.InvariantCulture), eConnString.Conn)
+                oSQL.Run.InsertCommand("item_discount", "customerid,itemID,idiscPercent", _myCustomerID.ToString + "," + CInt(obs1.Current("hID")).ToString + "," + CDec(txtIDiscPer.Value).ToString(System.Globalization.CultureInfo.InvariantCulture), eConnString.BussinessOrData)
               Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 MessageBox.Show("Stack Trace: " + vbNewLine + ex.StackTrace)
@@ -124,7 +124,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
       Dim count2 As Integer = 0
       count1 = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND CrAccID = " + _myCustomerID.ToString + " AND dr_side = 0")
       If count1 > 0 Then
-        dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" + _myCustomerID.ToString + "' AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", eConnString.Conn, -100)
+        dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" + _myCustomerID.ToString + "' AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", eConnString.BussinessOrData, -100)
       Else
         If Len(OOPTION1.ConnPreviousYear.Trim) > 0 Then
           count2 = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " + tmpItemID.ToString + " AND CrAccID = " + _myCustomerID.ToString + " AND dr_side = 0", OOPTION1.ConnPreviousYear)
@@ -141,7 +141,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", OOPTION1.ConnPreviousYear, Nothing, -100)
           End If 'If count2 > 0 Then
         Else
-          dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.Conn, -100)
+          dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
         End If
       End If 'If count1 > 0 Then
     Catch ex As Exception
@@ -205,7 +205,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
     TagTradeDiscount = 0
     Try
       Dim found As Boolean = False
-      Dim discValue As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " + myitemID.ToString + " AND customerID= " + myCustomerID.ToString, eConnString.Conn)
+      Dim discValue As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " + myitemID.ToString + " AND customerID= " + myCustomerID.ToString, eConnString.BussinessOrData)
       If IsNothing(discValue) Then
         TagTradeDiscount = 0
         found = False
@@ -220,7 +220,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
 
       If found = False Then
         Dim mymfgID As Integer = 0
-        mymfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " + myitemID.ToString, eConnString.Conn)
+        mymfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " + myitemID.ToString, eConnString.BussinessOrData)
         Using dt As DataTable = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " + myCustomerID.ToString + " AND mfgID = " + mymfgID.ToString, -100)
           If dt.Rows.Count > 0 Then
             found = True
@@ -318,7 +318,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
           Dim date1 As Date
           Dim date2 As Date
           ' The ledger period is chosen monthly, within the financial year.
-          ZENVAREX.DialogTo.Periodx(date1, date2, ePeriodSpan.Monthly, eSpanRestrict.FYear, True, True)
+          ZENVAREX.DialogTo.Periodx(date1, date2, ePeriodSpan.DefaultToDefault, eSpanRestrict.RestrictBothDates, True, True)
           Dim obj As Object
           ' Opening figures are sums of all ledger rows before the start date. A NULL sum, meaning
           ' no earlier rows, leaves them at 0.

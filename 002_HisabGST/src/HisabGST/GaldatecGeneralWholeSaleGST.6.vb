@@ -23,7 +23,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             ' below is still reloaded.
             If c.myChoice > 0 Then
                 dtExpand = oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID
-                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & c.myChoice.ToString, eConnString.HisabReadSQLConString, -100)
+                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & c.myChoice.ToString, eConnString.BussinessOrData, -100)
             End If
 
             myCompositeItems.Columns.Add("ItemName", GetType(String))
@@ -72,7 +72,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                         myRow("TaxAmt") = rstock.Rows(0).Item("TradeRate") * r("qty") * obs1.Current("taxpercent") / 100
                         ' The purchase rate comes from the latest dr_side=1 ledger line for the
                         ' same reference and item. If there is none, Prate stays DBNull.
-                        Using rstock2 As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(rstock.Rows(0).Item("referance").ToString) & " AND itemID =" & r("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.HisabReadSQLConString, -100)
+                        Using rstock2 As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(rstock.Rows(0).Item("referance").ToString) & " AND itemID =" & r("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                             If rstock2.Rows.Count > 0 Then
                                 myRow("Prate") = rstock2.Rows(0).Item("Prate").ToString
                             End If
@@ -219,7 +219,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 pms.Add(AddlCessRtParam)
                 pms.Add(AddlCessAmtParam)
 
-                oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.HisabReadSQLConString, pms, -100)
+                oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, pms, -100)
 
                 ' Status and message are read by position in pms, so no parameter may be inserted
                 ' ahead of the entries at indexes 0 and 2. A false status shows the message and
@@ -233,7 +233,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Next
         ' Reloads every line of this journal ordered by hID, so the lines just added come last and
         ' the bottom row can be selected.
-        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabReadSQLConString, -100)
+        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
         RecNavigator1.GotoBottom()
         DataGridView1.GoRowBottom()
         Me.btnAdd.Select()

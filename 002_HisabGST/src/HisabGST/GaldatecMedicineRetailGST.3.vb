@@ -41,7 +41,7 @@ Partial Public Class GaldatecMedicineRetailGST
                 .ValueMember = "hID"
                 ' Only active entries are listed, sorted by nm. A rate marked inactive cannot be
                 ' shown or selected here.
-                .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", HisabSys.eConnString.ERP, -100)
+                .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
                 ' Setting DataSource selects the first row by default, so the index is cleared
                 ' afterwards to leave no tax rate chosen until a record supplies one.
                 .SelectedIndex = -1

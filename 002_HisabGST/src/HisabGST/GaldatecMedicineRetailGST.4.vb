@@ -21,10 +21,10 @@ Partial Public Class GaldatecMedicineRetailGST
             ' column layout. That lets the column settings and indexed formats further down apply
             ' to an empty grid.
             If obs.Count > 0 Then
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Current, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             Else
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.Current, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
 
@@ -57,7 +57,7 @@ Partial Public Class GaldatecMedicineRetailGST
 
             ' This starts empty with its column layout. It is filled per item once an item is
             ' picked.
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.Current, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
 
             With Me.dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
@@ -252,7 +252,7 @@ Partial Public Class GaldatecMedicineRetailGST
 
                 ' The most recent purchase-side ledger row (dr_side = 1) for the chosen batch
                 ' supplies the batch, MRP, purchase rate, expiry and discounts.
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString & " ORDER BY journal_dt DESC", eConnString.Current, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
 
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
@@ -337,7 +337,7 @@ Partial Public Class GaldatecMedicineRetailGST
             If txtBatch.Text.Trim = "" Then txtBatch.Text = "."
 
             If txtTotQty.Value <= 0 Then
-                oLIB.Msg.Show("Stock Blank or Negative", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Stock Blank or Negative", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 blnValid = False
                 txtQty.Focus()
             End If
@@ -347,19 +347,19 @@ Partial Public Class GaldatecMedicineRetailGST
             Dim strBatchStock As Object = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE itemID = " & tmpItemID.ToString & " AND referance = " & oLIB.Strings.ToSave(myReferance).ToString)
 
             If Len(strBatchStock.ToString) <= 0 Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 blnValid = False
                 txtQty.Focus()
             ElseIf txtTotQty.Value > strBatchStock And oAEM1.addmode = True Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 blnValid = False
                 txtQty.Focus()
             ElseIf (txtTotQty.Value - StockBeforeEdit) > strBatchStock And oAEM1.editmode = True Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 blnValid = False
                 txtQty.Focus()
             ElseIf lnDueLimit > 0 And txtTotNet.Value > lnAvailableLimit Then
-                oLIB.Msg.Show("Credit Limit Exceed", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Credit Limit Exceed", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 blnValid = False
                 oAEM1.PerformCancel()
             ElseIf txtTotQty.Value > 0 Then

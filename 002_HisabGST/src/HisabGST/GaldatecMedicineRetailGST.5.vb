@@ -153,7 +153,7 @@ Partial Public Class GaldatecMedicineRetailGST
             aps.Add(AddlCessRt)
             aps.Add(AddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.tranStringGST, aps, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, aps, -100)
             ' A False status shows the message the procedure returned. Either way, the steps below
             ' still run.
             If (CType(aps(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
@@ -163,7 +163,7 @@ Partial Public Class GaldatecMedicineRetailGST
             End If
             ' The grid is reloaded from the database for this bill's GUID. Ordering by hID puts
             ' the newest line last, which GoRowBottom then shows.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.tranStringGST, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
             ' Both discount charts are refreshed after every save, including one the procedure
             ' reported as failed.

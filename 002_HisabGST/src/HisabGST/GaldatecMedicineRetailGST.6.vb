@@ -91,7 +91,7 @@ Partial Public Class GaldatecMedicineRetailGST
             oPara.Add(DataMaster.oSQL.Paramertic.MkParam("@AddlCessRt", SqlDbType.Decimal, txtAddlCessRt.Value, ParameterDirection.Input))
             oPara.Add(DataMaster.oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, txtAddlCessAmt.Value, ParameterDirection.Input))
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.eServer, oPara)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, oPara)
 
             ' Entries 0 and 2 are read back by position after the call, so new parameters must not
             ' be inserted ahead of them.
@@ -103,8 +103,8 @@ Partial Public Class GaldatecMedicineRetailGST
             End If
             ' The grid and totals are reloaded after every save, so they reflect what the stored
             ' procedure wrote.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.eServer)
-            obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, eConnString.eServer)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
+            obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, eConnString.BussinessOrData)
             ' Reloading the grid resets its position, so the saved line is selected again here.
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
             InsertUpdateTradeDiscChart()
@@ -123,14 +123,14 @@ Partial Public Class GaldatecMedicineRetailGST
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' The delete runs only on Yes. Otherwise e.Cancel stops the delete, while the grid
             ' below is reloaded either way.
-            If oLIB.Msg.Show("Want to delete this record ?", "Items", eMsgBtns.eMbYesNo, eMsgIcon.eMiQuestion) = eYesNoANS.eYA_Yes Then
-                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.eNumeric), eConnString.eServer)
+            If oLIB.Msg.Show("Want to delete this record ?", "Items", eMsgBtns.YesNo, eMsgIcon.Question) = eYesNoANS.Yes Then
+                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
 
 
             End If
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.eServer)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
 
             ' After a delete, Esc again closes the form through btnExit.
             CancelButton = btnExit

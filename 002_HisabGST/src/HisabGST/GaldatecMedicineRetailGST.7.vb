@@ -179,7 +179,7 @@ Partial Public Class GaldatecMedicineRetailGST
                 If txtAddlCessRt.Value > 0 Then
                     ' The additional cess type is read from the item row. A blank result leaves
                     ' the previous cess amount in place.
-                    Dim AddlCessType = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.MAIN)
+                    Dim AddlCessType = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not AddlCessType.ToString.Trim = "" Then
                         ' Per-unit types charge the rate on sold qty, free units excluded, so 2 on
                         ' qty 10 gives 20. Any other type treats the rate as a percent of the
@@ -304,12 +304,12 @@ Partial Public Class GaldatecMedicineRetailGST
                 Case 2 'Apply Only to this Party for this Item
                     ' The row count decides between update and insert, which keeps one row per
                     ' customer and item.
-                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.MAIN)
+                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not docid Is Nothing Then 'Update it
                         If docid > 0 Then
                             Dim sqlq As New sUpdateSQL
                             sqlq.TABLEc = "item_discount"
-                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.iNumber)
+                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.Numeric)
                             sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             Try
 
@@ -330,7 +330,7 @@ Partial Public Class GaldatecMedicineRetailGST
                             Dim _Fields As String = "customerid,itemID,TradeDiscPercent"
                             Dim _Values As String = Me._myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtTDiscPer.Text.ToString
                             Try
-                                DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.MAIN)
+                                DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.BussinessOrData)
 
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
@@ -346,13 +346,13 @@ Partial Public Class GaldatecMedicineRetailGST
                 Case 3 'Apply to thie Party for all Items of this Mfg
                     Dim mfgid As Integer = 0
                     ' The manufacturer discount is keyed by the mfgID of the current item.
-                    mfgid = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.MAIN)
-                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND mfgID = " & mfgid.ToString, eConnString.MAIN)
+                    mfgid = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND mfgID = " & mfgid.ToString, eConnString.BussinessOrData)
                     If Not docid Is Nothing Then
                         If docid > 0 Then
                             Dim sqlq As New sUpdateSQL
                             sqlq.TABLEc = "mfg_discount"
-                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.iNumber)
+                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.Numeric)
                             sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString & " AND mfgID = " & mfgid.ToString
                             Try
 
@@ -370,7 +370,7 @@ Partial Public Class GaldatecMedicineRetailGST
                             Dim _Fields As String = "customerid,mfgID,TradeDiscPercent"
                             Dim _Values As String = Me._myCustomerID.ToString & "," & mfgid.ToString & "," & txtTDiscPer.Text.ToString
                             Try
-                                DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.MAIN)
+                                DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.BussinessOrData)
 
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
@@ -382,11 +382,11 @@ Partial Public Class GaldatecMedicineRetailGST
                         End If
                     End If
                 Case 4 'Apply to this Party for all Items & all mfg
-                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & Me._myCustomerID.ToString, eConnString.MAIN)
+                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & Me._myCustomerID.ToString, eConnString.BussinessOrData)
                     If docid > 0 Then
                         Dim sqlq As New sUpdateSQL
                         sqlq.TABLEc = "trade_discount"
-                        sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.iNumber)
+                        sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.Numeric)
                         sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString
 
                         Try
@@ -405,7 +405,7 @@ Partial Public Class GaldatecMedicineRetailGST
                         Dim _Fields As String = "customerid,TradeDiscPercent"
                         Dim _Values As String = Me._myCustomerID.ToString & "," & txtTDiscPer.Text.ToString
                         Try
-                            DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.MAIN)
+                            DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.BussinessOrData)
 
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
@@ -436,12 +436,12 @@ Partial Public Class GaldatecMedicineRetailGST
                 Case 1
 
                 Case 2 'Apply Only to this Party for this Item
-                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.MAIN)
+                    Dim docid As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not docid Is Nothing Then 'Update it
                         If docid > 0 Then
                             Dim sqlq As New sUpdateSQL
                             sqlq.TABLEc = "item_discount"
-                            sqlq.SETc = oLIB.GetExpr("idiscPercent", CStr(txtIDiscPer.Text.ToString), eDataType.iNumber)
+                            sqlq.SETc = oLIB.GetExpr("idiscPercent", CStr(txtIDiscPer.Text.ToString), eDataType.Numeric)
                             sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString
                             Try
 
@@ -460,7 +460,7 @@ Partial Public Class GaldatecMedicineRetailGST
                             Dim _Fields As String = "customerid,itemID,idiscPercent"
                             Dim _Values As String = Me._myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & txtIDiscPer.Text.ToString
                             Try
-                                DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.MAIN)
+                                DataMaster.oSQL.Run.InsertCommand(_Table, _Fields, _Values, eConnString.BussinessOrData)
 
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)

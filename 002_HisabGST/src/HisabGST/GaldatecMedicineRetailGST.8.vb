@@ -38,7 +38,7 @@ Partial Public Class GaldatecMedicineRetailGST
         Try
             Dim tmpBatchHID As Integer = 0
             tmpBatchHID = oLookList1.lookList_CurrentPurchaseBatch(obs1.Current("hID"), myBatch, 3)
-            obsItemLedger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & tmpBatchHID.ToString, eConnString.connLocal, -100)
+            obsItemLedger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & tmpBatchHID.ToString, eConnString.BussinessOrData, -100)
 
             Dim RecCount As Integer = 0
             Dim RecCount1 As Integer = 0
@@ -48,7 +48,7 @@ Partial Public Class GaldatecMedicineRetailGST
             Dim tmpPrevSaleID As Integer = 0
             If RecCount > 0 Then
                 tmpPrevSaleID = oLookList1.lookList_CurrentSales(_myCustomerID, tmpItemID, 6)
-                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & tmpPrevSaleID.ToString, eConnString.connLocal, -100)
+                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & tmpPrevSaleID.ToString, eConnString.BussinessOrData, -100)
             Else
                 ' The previous year is searched only when a connection for it is configured.
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
@@ -84,7 +84,7 @@ Partial Public Class GaldatecMedicineRetailGST
                 TxtPrate.Text = obsItemLedger.Current("Prate")
                 ' A missing expiry date becomes DateNull so the month-year box always gets a
                 ' value.
-                dtExpDt.Value = IIf(IsDBNull(obsItemLedger.Current("expdt")) = True, DateNull, obsItemLedger.Current("expdt"))
+                dtExpDt.Value = IIf(IsDBNull(obsItemLedger.Current("expdt")) = True, oLIB.Dates.DateNull, obsItemLedger.Current("expdt"))
                 txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
                 txtIdisP.Text = obsItemLedger.Current("IdiscPercent")
                 txtLotP.Text = obsItemLedger.Current("LotPercentTxt")
@@ -151,7 +151,7 @@ Partial Public Class GaldatecMedicineRetailGST
             RecCount = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0")
             If RecCount > 0 Then
                 dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
-                                                             "FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.connLocal, -100)
+                                                             "FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.BussinessOrData, -100)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     RecCount1 = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
@@ -173,7 +173,7 @@ Partial Public Class GaldatecMedicineRetailGST
 
                 Else
                     dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
-                                                         "FROM CurrentItemTran WHERE 1 = 0", eConnString.connLocal, -100)
+                                                         "FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
             End If
         Catch ex As Exception
@@ -249,7 +249,7 @@ Partial Public Class GaldatecMedicineRetailGST
             Dim myFlag As Boolean = False
 
             Dim retValue As Object
-            retValue = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.connLocal)
+            retValue = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             ' A missing or empty value falls through to the manufacturer lookup.
             If IsNothing(retValue) = True Then
                 mydisc = 0
@@ -260,7 +260,7 @@ Partial Public Class GaldatecMedicineRetailGST
             End If
             If myFlag = False Then
                 Dim mfgID As Integer = 0
-                mfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.connLocal)
+                mfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 Using dtTable As DataTable = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & mfgID.ToString, -100)
                     If dtTable.Rows.Count > 0 Then
                         myFlag = True

@@ -152,7 +152,7 @@ Partial Public Class GaldatecPositiveDiscount
             parms.Add(PrmAddlCessRt)
             parms.Add(PrmAddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.PrimaryConn, parms, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, parms, -100)
             ' The result is read back by position, with parms(0) as a boolean success flag and
             ' parms(2) as the message text, so the order of the entries in this list matters.
             If CType(parms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -164,7 +164,7 @@ Partial Public Class GaldatecPositiveDiscount
             ' The grid is reloaded from the database after the insert. Ordering by hID puts the
             ' newest line last, which GoRowBottom relies on.
             DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " _
-                     & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.PrimaryConn, -100)
+                     & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
             DataGridView1.GoRowBottom()
 

@@ -214,7 +214,7 @@ Handles oAEM1.OnEditSave
             pr.Add(p45)
             pr.Add(p46)
             pr.Add(p47)
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.Galdatec, pr)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, pr)
 
             ' A false value in the first parameter shows the third parameter's value to the user.
             ' The grid and totals still reload afterwards.
@@ -227,7 +227,7 @@ Handles oAEM1.OnEditSave
             DataGridView1.DataSource =
             oSQL.openQuery(
               "select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " + ToSave(_myHguid) +
-                " ORDER BY hID", eConnString.Galdatec)
+                " ORDER BY hID", eConnString.BussinessOrData)
             obsTotal.DataSource =
                     oSQL.openQuery(
                         "SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " +
@@ -256,14 +256,14 @@ Handles oAEM1.OnDel
         Try
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If oLIB.Msg.Show("Want to delete this record ?", "Items", Msg.eMsgBtns.eYES_NO, Msg.eMsgIcon.eQst,
-                             Msg.eMsgBtnDefault.Btn1) =
-    eYesNoANS.eYES Then
+            If oLIB.Msg.Show("Want to delete this record ?", "Items", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question,
+                             Msg.eMsgBtnDefault.Button1) =
+    eYesNoANS.Yes Then
 
                 Dim Stable As String = "ItemTran"
 
-                Dim sExpr As String = GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(Stable, sExpr, eConnString.Galdatec)
+                Dim sExpr As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric)
+                DataMaster.oSQL.Run.DeleteCommand(Stable, sExpr, eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -271,7 +271,7 @@ Handles oAEM1.OnDel
             DataGridView1.DataSource =
             oSQL.openQuery(
                         "select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " + ToSave(_myHguid) +
-                " ORDER BY hID", eConnString.Galdatec)
+                " ORDER BY hID", eConnString.BussinessOrData)
 
             Me.CancelButton = Me.btnExit
             oAEM1.CancelByEsc = True

@@ -74,7 +74,7 @@ Partial Public Class GaldatecPositiveDiscount
                                   "FROM CurrentItemTran " &
                                   "WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString &
                                   " ORDER BY journal_dt DESC ",
-                                     eConnString.CurrentCompany,
+                                     eConnString.BussinessOrData,
                                      -100
                                      )
             Else
@@ -116,7 +116,7 @@ Partial Public Class GaldatecPositiveDiscount
                     oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
                                   "FROM CurrentItemTran " &
                                   "WHERE 1 = 0",
-                                     eConnString.CurrentCompany,
+                                     eConnString.BussinessOrData,
                                      -100)
                 End If
             End If
@@ -176,7 +176,7 @@ Partial Public Class GaldatecPositiveDiscount
         Dim lnTradeDisc As Decimal = 0
         Try
             Dim lTradeDiscFoundInItem As Boolean = False
-            Dim obj As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.CurrentCompany)
+            Dim obj As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(obj) Then
                 'Party Does not exist in Item Discount Table
                 lnTradeDisc = 0
@@ -195,7 +195,7 @@ Partial Public Class GaldatecPositiveDiscount
             ' The first level with a value wins.
             If lTradeDiscFoundInItem = False Then
                 Dim intmfgID As Integer = 0
-                intmfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.CurrentCompany)
+                intmfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
 
                 Using dt As DataTable = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & intmfgID.ToString, -100)
                     If dt.Rows.Count > 0 Then

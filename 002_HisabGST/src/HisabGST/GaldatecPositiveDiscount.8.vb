@@ -37,7 +37,7 @@ Partial Public Class GaldatecPositiveDiscount
             If CDbl(f.myChoice) > 0 Then
                 ' qty is the component quantity stored against the master item in CompositeItems.
                 SDT3 = oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID
-                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & f.myChoice.ToString, eConnString.HisabData, -100)
+                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & f.myChoice.ToString, eConnString.BussinessOrData, -100)
             End If
 
             ' The TaxRate column holds the batch's TradeRate. Every rate parameter and the tax
@@ -88,7 +88,7 @@ Partial Public Class GaldatecPositiveDiscount
                         DR1("TaxAmt") = SDT2.Rows(0)("TradeRate") * DR4("qty") * obs1.Current("taxpercent") / 100
                         ' Prate comes from the latest dr_side=1 ledger line for the same reference
                         ' and item. It stays DBNull when there is none.
-                        Using SDT5 As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(SDT2.Rows(0)("referance").ToString) & " AND itemID =" & DR4("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.HisabData, -100)
+                        Using SDT5 As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(SDT2.Rows(0)("referance").ToString) & " AND itemID =" & DR4("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                             If SDT5.Rows.Count > 0 Then
                                 DR1("Prate") = SDT5.Rows(0)("Prate").ToString
                             End If
@@ -223,7 +223,7 @@ Partial Public Class GaldatecPositiveDiscount
                 pam2.Add(param2_43)
                 pam2.Add(param2_45)
 
-                oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.HisabData, pam2, -100)
+                oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, pam2, -100)
 
                 ' A false value in pam2(0) marks a rejected line, and pam2(2) holds the message to
                 ' show.
@@ -240,7 +240,7 @@ Partial Public Class GaldatecPositiveDiscount
         Next
         ' The grid is reloaded by journal GUID and ordered by hID, so the newly added lines come
         ' last, where the navigator and grid are moved.
-        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabData, -100)
+        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
         RecNavigator1.GotoBottom()
         DataGridView1.GoRowBottom()
         ' Focus returns to btnAdd so the next entry can start from there.

@@ -51,7 +51,7 @@ Private Sub GaldatecUnsignedDiscount_DE() Handles Me.DE
                 .ValueMember = "hID"
                 ' Lists only active rates from group 8, ordered by name. Each shows nm and carries
                 ' hID as its value.
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", HisabSys.eConnString.Default, -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
                 ' No rate appears chosen until a bound line supplies one.
                 .SelectedIndex = -1
             End With

@@ -252,7 +252,7 @@ Partial Public Class GaldatecUnsignedDiscount
             ' Inserts the line for the journal in _myJournalID and _myHguid, using tmpItemID and
             ' myReferance as last set.
             oSQL.Paramertic.RunStored(
-             "usp_InsertItemTran", eConnString.MainSql, lsSQL, -100)
+             "usp_InsertItemTran", eConnString.BussinessOrData, lsSQL, -100)
 
             If lsSQL(0).SqlValue = SqlTypes.SqlBoolean.False Then
 
@@ -267,7 +267,7 @@ Partial Public Class GaldatecUnsignedDiscount
             ' line of this journal, including the one just saved.
             DataGridView1.DataSource = oSQL.openQuery(
                     "select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " &
-                    oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.MainSql, -100)
+                    oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
             ' The query orders by hID, so the bottom row is the line with the highest hID.
             DataGridView1.GoRowBottom()

@@ -180,7 +180,7 @@ Partial Public Class GaldatecUnsignedDiscount
             obr.Add(rowtype)
             obr.Add(AddlcessRt)
             obr.Add(AddlcessAmt)
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.Default, obr)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, obr)
             ' The outcome is read by position: entry 0 as a SqlBoolean flag and entry 2 as the
             ' message. The collection must therefore start with those entries, and every parameter
             ' here must be appended after them, never inserted in front.
@@ -188,7 +188,7 @@ Partial Public Class GaldatecUnsignedDiscount
                 MessageBox.Show(obr.Item(2).Value.ToString)
             End If
             ' Ordering by hID keeps the grid in the same order the navigator walks the lines.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Default)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
             obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString)
             ' Rebinding the grid moves its current row, so the navigator's current line is
             ' selected again afterwards.
@@ -207,12 +207,12 @@ Partial Public Class GaldatecUnsignedDiscount
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' No is the default button. The row is deleted only on Yes; any other answer sets
             ' e.Cancel so the delete is dropped.
-            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.No) = eYesNoANS.YES Then
-                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString), eConnString.Default)
+            If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.YES Then
+                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString), eConnString.BussinessOrData)
             Else : e.Cancel = True
             End If
             ' The grid is requeried whether or not the row was deleted.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Default)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
             Me.CancelButton = Me.btnExit
             oAEM1.CancelByEsc = True
             Me.btnDelete.Select()

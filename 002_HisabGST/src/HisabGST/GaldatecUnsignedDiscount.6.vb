@@ -163,7 +163,7 @@ Partial Public Class GaldatecUnsignedDiscount
                     ' The item's itemcode decides the basis. For "Per Main Unit" or "Per Alt Unit"
                     ' the rate is charged per quantity unit. Otherwise it is a percentage of the
                     ' bill amount. An empty value leaves the previous amount unchanged.
-                    aCOde = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.oCon)
+                    aCOde = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If Not aCOde.ToString.Trim = "" Then
                         If aCOde.ToString.Trim = "Per Main Unit" Or aCOde = "Per Alt Unit" Then
@@ -282,7 +282,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
                 Case 2
                     Dim cS As Object
-                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.oCon)
+                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not cS Is Nothing Then
                         ' A count above zero means a row already exists, so it is updated.
                         ' Otherwise a new row is inserted.
@@ -290,7 +290,7 @@ Partial Public Class GaldatecUnsignedDiscount
                             Dim sqlUpd As sUpdateSQL
                             With sqlUpd
                                 .TABLEc = "item_discount"
-                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Double)
+                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "customerid= " + _myCustomerID.ToString + " AND ItemID = " + obs1.Current("hID").ToString
                                 Try
                                     oSQL.Run.UpdateCommand(.GetSql)
@@ -309,7 +309,7 @@ Partial Public Class GaldatecUnsignedDiscount
                             ' gets a '.' decimal point whatever the regional settings.
                             Dim sData As String = _myCustomerID.ToString + "," + obs1.Current("hID").ToString + "," + txtTDiscPer.Value.ToString(CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.oCon)
+                                oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & Chr(13) & Chr(10) & ex.StackTrace)
@@ -321,16 +321,16 @@ Partial Public Class GaldatecUnsignedDiscount
                     Dim ss As Integer = 0
                     ' The item's manufacturer is looked up first, because the chart here is keyed
                     ' by manufacturer rather than by item.
-                    ss = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " + obs1.Current("hID").ToString, eConnString.oCon)
+                    ss = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     Dim cS As Object
-                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " + _myCustomerID.ToString + " AND mfgID = " + ss.ToString, eConnString.oCon)
+                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " + _myCustomerID.ToString + " AND mfgID = " + ss.ToString, eConnString.BussinessOrData)
                     If Not cS Is Nothing Then
                         If cS > 0 Then
                             Dim sqlUpd As sUpdateSQL
                             With sqlUpd
                                 .TABLEc = "mfg_discount"
-                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Double)
+                                .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "customerid= " + _myCustomerID.ToString + " AND mfgID = " + ss.ToString
                                 Try
                                     oSQL.Run.UpdateCommand(.GetSql)
@@ -345,7 +345,7 @@ Partial Public Class GaldatecUnsignedDiscount
                             Dim sField As String = "customerid,mfgID,TradeDiscPercent"
                             Dim sData As String = _myCustomerID.ToString + "," + ss.ToString + "," + txtTDiscPer.Value.ToString(CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.oCon)
+                                oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & Chr(13) & Chr(10) & ex.StackTrace)
@@ -355,12 +355,12 @@ Partial Public Class GaldatecUnsignedDiscount
                     End If
                 Case 4
                     Dim cS As Object
-                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " + _myCustomerID.ToString, eConnString.oCon)
+                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " + _myCustomerID.ToString, eConnString.BussinessOrData)
                     If cS > 0 Then
                         Dim sqlUpd As sUpdateSQL
                         With sqlUpd
                             .TABLEc = "trade_discount"
-                            .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Double)
+                            .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                             .WHEREc = "customerid= " + _myCustomerID.ToString
                             Try
                                 oSQL.Run.UpdateCommand(.GetSql)
@@ -375,7 +375,7 @@ Partial Public Class GaldatecUnsignedDiscount
                         Dim sField As String = "customerid,TradeDiscPercent"
                         Dim sData As String = _myCustomerID.ToString + "," + txtTDiscPer.Value.ToString(CultureInfo.InvariantCulture)
                         Try
-                            oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.oCon)
+                            oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & Chr(13) & Chr(10) & ex.StackTrace)
@@ -402,13 +402,13 @@ Partial Public Class GaldatecUnsignedDiscount
 
                 Case 2
                     Dim cS As Object
-                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.oCon)
+                    cS = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not cS Is Nothing Then
                         If cS > 0 Then
                             Dim sqlUpd As sUpdateSQL
                             With sqlUpd
                                 .TABLEc = "item_discount"
-                                .SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Double)
+                                .SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "customerid= " + _myCustomerID.ToString + " AND itemID = " + obs1.Current("hID").ToString
                                 Try
                                     oSQL.Run.UpdateCommand(.GetSql)
@@ -423,7 +423,7 @@ Partial Public Class GaldatecUnsignedDiscount
                             Dim sField As String = "customerid,itemID,idiscPercent"
                             Dim sData As String = _myCustomerID.ToString + "," + obs1.Current("hID").ToString + "," + txtIDiscPer.Value.ToString(CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.oCon)
+                                oSQL.Run.InsertCommand(sTable, sField, sData, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & Chr(13) & Chr(10) & ex.StackTrace)

@@ -91,7 +91,7 @@ Partial Public Class GaldatecUnsignedDiscount
                 dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate," &
                  "idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran " &
                  "WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ",
-                 eConnString.RunningYear_Connection, -100)
+                 eConnString.BussinessOrData, -100)
             Else
                 ' Previous-year history is used only when the current year has no sales of the
                 ' item and a previous-year connection is set.
@@ -118,7 +118,7 @@ Partial Public Class GaldatecUnsignedDiscount
                 Else
                     dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate," &
                         "idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran " &
-                        "WHERE 1 = 0", eConnString.RunningYear_Connection, -100)
+                        "WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
             End If
         Catch ex As Exception
@@ -182,7 +182,7 @@ Partial Public Class GaldatecUnsignedDiscount
             ' the item-specific rate for this customer, then the rate for the item's manufacturer,
             ' then the customer's general trade rate. An explicit 0 at an earlier step still
             ' counts as found and stops the later lookups.
-            Dim myDis = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.RunningYear_Connection)
+            Dim myDis = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(myDis) Then
                 myDiscount = 0
                 blGo = False
@@ -197,7 +197,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
             If blGo = False Then
                 Dim mMfgid As Integer = 0
-                mMfgid = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.RunningYear_Connection)
+                mMfgid = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 Using dt3 = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " &
                                            myCustomerID.ToString & " AND mfgID = " & mMfgid.ToString, -100)
                     If dt3.Rows.Count > 0 Then

@@ -26,7 +26,7 @@ Partial Public Class GaldatecUnsignedDiscount
             ' is still reloaded.
             If myFrm.myChoice > 0 Then
                 dtCompositeD = DataMaster.oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID
-                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & myFrm.myChoice.ToString, eConnString.HisabCentral, -100)
+                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & myFrm.myChoice.ToString, eConnString.BussinessOrData, -100)
             End If
 
             DtComposit.Columns.Add("ItemName", GetType(String))
@@ -79,7 +79,7 @@ Partial Public Class GaldatecUnsignedDiscount
                         ' Prate comes from the latest purchase row (dr_side=1) for the same
                         ' reference and item. With no such row it stays DBNull.
                         Using dtP As DataTable = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(dt.Rows(0)("referance").ToString) &
-                                                     " AND itemID =" & r("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.HisabCentral, -100)
+                                                     " AND itemID =" & r("ChildItemHID").ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                             If dtP.Rows.Count > 0 Then
                                 dr("Prate") = dtP.Rows(0)("Prate").ToString
                             End If
@@ -171,7 +171,7 @@ Partial Public Class GaldatecUnsignedDiscount
                 mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@Excise", SqlDbType.Decimal, 0, ParameterDirection.Input))
                 mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@EDamt", SqlDbType.Decimal, 0, ParameterDirection.Input))
 
-                DataMaster.oSQL.Paramertic.RunStored(proc, eConnString.HisabCentral, mySaveParam, -100)
+                DataMaster.oSQL.Paramertic.RunStored(proc, eConnString.BussinessOrData, mySaveParam, -100)
                 ' Position 0 must hold a bit value for this cast to work.
                 If CType(mySaveParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(mySaveParam(2).Value.ToString)
@@ -183,7 +183,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
         ' Reloads every line of this journal by GUID, ordered by hID, so the lines just added come
         ' last and GotoBottom lands on them.
-        DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.HisabCentral, -100)
+        DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
         RecNavigator1.GotoBottom()
         DataGridView1.GoRowBottom()

@@ -27,7 +27,7 @@ Public Class HSN
             ' Every open of this screen empties ItemHSN and rebuilds it from the items, so codes
             ' and descriptions entered here last only until the next open.
             SqlStr = "DELETE FROM " & UpdateConString & ".dbo.ItemHSN"
-            DataMaster.oSQL.Run.NonQuery(SqlStr, eConnString.HisabMaster)
+            DataMaster.oSQL.Run.NonQuery(SqlStr, eConnString.MasterBusiness)
             ' The HSN is the first 8 characters of the trimmed item code, so " 1234567890 " gives
             ' "12345678". DISTINCT covers HSN, tax and unit together, so items sharing a prefix
             ' but differing in tax or unit give several rows with the same HSN. The insert sets no
@@ -44,26 +44,26 @@ Public Class HSN
 
 
             With cboUnit
-                .DataSource = DataMaster.oSQL.openQuery("select UnitSymbol,UnitGUID from units ORDER BY UnitSymbol", eConnString.HisabMaster)
+                .DataSource = DataMaster.oSQL.openQuery("select UnitSymbol,UnitGUID from units ORDER BY UnitSymbol", eConnString.BussinessOrData)
                 .DisplayMember = "UnitSymbol"
                 .ValueMember = "UnitGUID"
                 .SelectedIndex = -1
             End With
 
             With cboTaxType
-                .DataSource = DataMaster.oSQL.openQuery("select nm,accGUID from TaxType ORDER BY nm", eConnString.HisabMaster)
+                .DataSource = DataMaster.oSQL.openQuery("select nm,accGUID from TaxType ORDER BY nm", eConnString.BussinessOrData)
                 .DisplayMember = "nm"
                 .ValueMember = "accGUID"
                 .SelectedIndex = -1
             End With
             With CboOldHSN
-                .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.HisabMaster)
+                .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.BussinessOrData)
                 .DisplayMember = "itemcode"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
             End With
             With CboNewHSN
-                .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.HisabMaster)
+                .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.BussinessOrData)
                 .DisplayMember = "itemcode"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
@@ -187,11 +187,11 @@ Public Class HSN
 
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            Dim ans As eYesNoANS = oLIB.Msg.Show("Want to delete this record ?" & AccName, "HSN", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Help, oLIB.Msg.eMsgBtnDefault.No)
+            Dim ans As eYesNoANS = oLIB.Msg.Show("Want to delete this record ?" & AccName, "HSN", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2)
             If ans = eYesNoANS.Yes Then
                 Dim id As Integer = 0
                 id = obs.Current("hID")
-                DataMaster.oSQL.Run.DeleteCommand("ItemHSN", oLIB.GetExpr("hID", id, eDataType.Numeric), eConnString.HisabMaster)
+                DataMaster.oSQL.Run.DeleteCommand("ItemHSN", oLIB.GetExpr("hID", id, eDataType.Numeric), eConnString.BussinessOrData)
 
             Else
                 ' On No, the delete is cancelled, but the list is still reloaded below.
@@ -228,7 +228,7 @@ Public Class HSN
         DataMaster.oSQL.Run.UpdateCommand(ups.GetSql)
         Dim id As Integer = 0
         id = CboOldHSN.SelectedValue
-        DataMaster.oSQL.Run.DeleteCommand("ItemHSN", oLIB.GetExpr("hID", id, eDataType.Numeric), eConnString.HisabMaster)
+        DataMaster.oSQL.Run.DeleteCommand("ItemHSN", oLIB.GetExpr("hID", id, eDataType.Numeric), eConnString.BussinessOrData)
 
         obs.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemHSN ORDER BY HSN")
         ListBox1.DataSource = obs
@@ -240,13 +240,13 @@ Public Class HSN
         With CboOldHSN
             ' The combos are reloaded from items so that the replaced codes show, and the
             ' selection is cleared.
-            .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.HisabMaster)
+            .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.BussinessOrData)
             .DisplayMember = "itemcode"
             .ValueMember = "hID"
             .SelectedIndex = -1
         End With
         With CboNewHSN
-            .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.HisabMaster)
+            .DataSource = DataMaster.oSQL.openQuery("select rtrim(itemcode) as itemcode,hID from items ORDER BY itemcode", eConnString.BussinessOrData)
             .DisplayMember = "itemcode"
             .ValueMember = "hID"
             .SelectedIndex = -1

@@ -93,14 +93,14 @@ Partial Class ItemConsumption
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -114,13 +114,13 @@ Partial Class ItemConsumption
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -134,13 +134,13 @@ Partial Class ItemConsumption
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -154,13 +154,13 @@ Partial Class ItemConsumption
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -186,17 +186,17 @@ Partial Class ItemConsumption
         'txtNetAmt
         '
         Me.txtNetAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNetAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.txtNetAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNetAmt.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtNetAmt.DisabledColors.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.txtNetAmt.EntryNumber.DecimalLength = 2
-        Me.txtNetAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NoCheck
+        Me.txtNetAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtNetAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtNetAmt.ForeColor = System.Drawing.SystemColors.WindowFrame
         Me.txtNetAmt.IsChangedByDesigner = True
         Me.txtNetAmt.Location = New System.Drawing.Point(561, 166)
         Me.txtNetAmt.Name = "txtNetAmt"
-        Me.txtNetAmt.NextKey = HisabSys.eNextByTab.WhenLastCharEntered
+        Me.txtNetAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtNetAmt.Size = New System.Drawing.Size(96, 29)
         Me.txtNetAmt.StatusBarText.StatusBarText = Nothing
         Me.txtNetAmt.TabIndex = 17
@@ -245,7 +245,7 @@ Partial Class ItemConsumption
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType(((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip) _
                     Or CType(System.Drawing.StringFormatFlags.NoClip, System.Drawing.StringFormatFlags)), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.Percentage
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.Porportional
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -290,8 +290,8 @@ Partial Class ItemConsumption
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.FirstPage
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.NaturalAdjusted25
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -356,7 +356,7 @@ Partial Class ItemConsumption
         'btnPurchase
         '
         Me.btnPurchase.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnPurchase.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnPurchase.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPurchase.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnPurchase.Corners.All = CType(2, Short)
         Me.btnPurchase.Corners.LowerLeft = CType(2, Short)
@@ -375,7 +375,7 @@ Partial Class ItemConsumption
         'btnItem
         '
         Me.btnItem.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnItem.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnItem.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnItem.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnItem.Corners.All = CType(2, Short)
         Me.btnItem.Corners.LowerLeft = CType(2, Short)
@@ -394,7 +394,7 @@ Partial Class ItemConsumption
         'txtProductName
         '
         Me.txtProductName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProductName.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.txtProductName.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtProductName.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtProductName.Enabled = False
         Me.txtProductName.EntryRange.DateMax = New Date(CType(0, Long))
@@ -409,10 +409,10 @@ Partial Class ItemConsumption
         'txtQty
         '
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQty.EntryNumber.DecimalLength = 1
-        Me.txtQty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NoCheck
+        Me.txtQty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(561, 96)
@@ -421,16 +421,16 @@ Partial Class ItemConsumption
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 3
         Me.txtQty.Text = "0.0"
-        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtQty.VfpLike = True
         '
         'txtBillRate
         '
         Me.txtBillRate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBillRate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.txtBillRate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtBillRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBillRate.EntryNumber.DecimalLength = 2
-        Me.txtBillRate.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NoCheck
+        Me.txtBillRate.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtBillRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtBillRate.IsChangedByDesigner = True
         Me.txtBillRate.Location = New System.Drawing.Point(561, 131)
@@ -440,13 +440,13 @@ Partial Class ItemConsumption
         Me.txtBillRate.StatusBarText.StatusBarText = Nothing
         Me.txtBillRate.TabIndex = 9
         Me.txtBillRate.Text = "0.00"
-        Me.txtBillRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtBillRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtBillRate.VfpLike = True
         '
         'txtBatch
         '
         Me.txtBatch.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVer
+        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtBatch.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBatch.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBatch.EntryRange.DateMin = New Date(CType(0, Long))
@@ -456,7 +456,7 @@ Partial Class ItemConsumption
         Me.txtBatch.Size = New System.Drawing.Size(350, 29)
         Me.txtBatch.StatusBarText.StatusBarText = Nothing
         Me.txtBatch.TabIndex = 1
-        Me.txtBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'LabelBatch
         '
@@ -560,7 +560,7 @@ Partial Class ItemConsumption
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "ItemConsumption"
         Me.Opacity = 1

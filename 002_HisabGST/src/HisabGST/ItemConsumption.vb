@@ -340,7 +340,7 @@ Public Class ItemConsumption
             If Len(SalableStock.ToString) > 0 Then
                 IsIssueQtyvalid = True
             Else
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 IsIssueQtyvalid = False
                 Me.txtQty.Focus()
             End If
@@ -669,12 +669,12 @@ Public Class ItemConsumption
         Try
             Msg.FontSize = 12.0!
             Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If Msg.Show("Want to delete this record ?", "Items", Msg.eMsgBtns.YesOrNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Btn_No) = eYesNoANS.Yes Then
+            If Msg.Show("Want to delete this record ?", "Items", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
 
 
                 Dim strTable As String = "ItemTran"
 
-                Dim strExpr As String = GetExpr("hID", obs.Current("hID").ToString)
+                Dim strExpr As String = oLIB.GetExpr("hID", obs.Current("hID").ToString)
 
                 oSQL.Run.DeleteCommand(strTable, strExpr)
 
@@ -864,14 +864,14 @@ Public Class ItemConsumption
         Try
             Dim hID As Integer = 0
             hID = oLookList1.lookList_CurrentPurchaseBatch(obs1.Current("hID"), myBatch, 3)
-            obsItemLedger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & hID.ToString, eConnString.HisabRecords)
+            obsItemLedger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & hID.ToString, eConnString.BussinessOrData)
             Dim PcurrCount As Integer = 0
             Dim PprvCount As Integer = 0
             PcurrCount = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0")
             Dim curr_hID As Integer = 0
             If PcurrCount > 0 Then
                 curr_hID = oLookList1.lookList_CurrentSales(_myCustomerID, tmpItemID, 6)
-                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & curr_hID.ToString, eConnString.HisabRecords)
+                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & curr_hID.ToString, eConnString.BussinessOrData)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     PprvCount = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
@@ -1006,7 +1006,7 @@ Public Class ItemConsumption
         Dim tmpIDisc As Decimal = 0.0
         Try
             Dim blnIsDiscFound As Boolean = False
-            Dim myIdisc As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.HisabRecords)
+            Dim myIdisc As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             ' No row means nothing was found. An empty result means a NULL value and is also
             ' treated as not found. A stored 0 counts as found and stops the search.
             If IsNothing(myIdisc) Then
@@ -1021,7 +1021,7 @@ Public Class ItemConsumption
             If Not blnIsDiscFound Then
                 ''mfg discount ''------------------
                 Dim iMfgID As Integer = 0
-                iMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.HisabRecords)
+                iMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 Using dtIDisc As DataTable = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & iMfgID.ToString)
                     If dtIDisc.Rows.Count > 0 Then
                         blnIsDiscFound = True
@@ -1055,7 +1055,7 @@ Public Class ItemConsumption
         Dim tmpIDisc As Decimal = 0.0
         Try
             Dim blnIsDiscFound As Boolean = False
-            Dim myIdisc As Object = oSQL.Run.GetValue("SELECT HiddenDiscPercent FROM item_discount WHERE HiddenDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.HisabRecords)
+            Dim myIdisc As Object = oSQL.Run.GetValue("SELECT HiddenDiscPercent FROM item_discount WHERE HiddenDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(myIdisc) Then
                 tmpIDisc = 0.0
                 blnIsDiscFound = False
@@ -1068,7 +1068,7 @@ Public Class ItemConsumption
             If Not blnIsDiscFound Then
                 ''mfg discount ''------------------
                 Dim iMfgID As Integer = 0
-                iMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.HisabRecords)
+                iMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 Using dtIDisc As DataTable = oSQL.openQuery("SELECT HiddenDiscPercent FROM mfg_discount WHERE HiddenDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & iMfgID.ToString)
                     If dtIDisc.Rows.Count > 0 Then
                         blnIsDiscFound = True

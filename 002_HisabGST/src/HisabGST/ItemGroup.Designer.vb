@@ -51,10 +51,10 @@ Partial Class ItemGroup
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(0L)
         Me.txtNM.EntryRange.DateMin = New Date(0L)
-        Me.txtNM.EntryTimeCasing = HisabSys.eEntryCaseMask.FirstCap
+        Me.txtNM.EntryTimeCasing = HisabSys.eEntryCaseMask.ProperCaseSentence
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtNM.Location = New System.Drawing.Point(418, 10)
         Me.txtNM.Name = "txtNM"
@@ -111,13 +111,13 @@ Partial Class ItemGroup
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -131,13 +131,13 @@ Partial Class ItemGroup
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -151,13 +151,13 @@ Partial Class ItemGroup
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -171,13 +171,13 @@ Partial Class ItemGroup
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -191,13 +191,13 @@ Partial Class ItemGroup
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -211,13 +211,13 @@ Partial Class ItemGroup
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradiant
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -290,7 +290,7 @@ Partial Class ItemGroup
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "ItemGroup"
         Me.Opacity = 1.0R

@@ -62,11 +62,11 @@ Public Class ItemGroup
         Try
             Dim BSflag As Boolean = False
             If (txtNM.Text.ToString() = "") Then
-                Call oLIB.Msg.Show("Name Blank", Me.Text, , oLIB.Msg.eMsgIcon.Error_Render)
+                Call oLIB.Msg.Show("Name Blank", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                 BSflag = False
                 txtNM.Focus()
             ElseIf cboUnderGroup.SelectedValue = "" Then
-                Call oLIB.Msg.Show("Under Group Blank", Me.Text, , oLIB.Msg.eMsgIcon.Error_Render)
+                Call oLIB.Msg.Show("Under Group Blank", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                 BSflag = False
                 cboUnderGroup.Focus()
             Else
@@ -85,7 +85,7 @@ Public Class ItemGroup
             Dim fldList As String = "itemGUID,nm,underGroupGUID,is_ledger,is_item_add,PrimaryLavelID,create_user,CreateTime"
             strhGUID = GUIDs.GUID
             Dim PrimaryLavelID As Integer = oSQL.Run.GetValue("SELECT PrimaryLavelID FROM items WHERE itemGUID = " & oLIB.Strings.ToSave(CStr(cboUnderGroup.SelectedValue)))
-            Dim valList As String = oLIB.Strings.ToSave(strhGUID) & "," & oLIB.Strings.ToSave(txtNM.Text.Trim.ToString) & "," & oLIB.Strings.ToSave(CStr(cboUnderGroup.SelectedValue)) & "," & oLIB.Strings.ToSave("2") & "," & oLIB.Strings.ToSave(CStr(cboYesNo.SelectedIndex)) & "," & PrimaryLavelID.ToString & "," & oLIB.Strings.ToSave(oLIB.update_by) & "," & oLIB.get_update_time(eDataBaseTyp.MSSQL)
+            Dim valList As String = oLIB.Strings.ToSave(strhGUID) & "," & oLIB.Strings.ToSave(txtNM.Text.Trim.ToString) & "," & oLIB.Strings.ToSave(CStr(cboUnderGroup.SelectedValue)) & "," & oLIB.Strings.ToSave("2") & "," & oLIB.Strings.ToSave(CStr(cboYesNo.SelectedIndex)) & "," & PrimaryLavelID.ToString & "," & oLIB.Strings.ToSave(oLIB.update_by) & "," & oLIB.update_time(eDataBaseTyp.SQLServer)
 
             oSQL.Run.InsertCommand(tblName, fldList, valList)
 
@@ -125,7 +125,7 @@ Public Class ItemGroup
 
             With upd
                 .TABLEc = "items"
-                .SETc = oLIB.GetExpr("nm", txtNM.Text.ToString.Trim) & "," & oLIB.GetExpr("underGroupGUID", cboUnderGroup.SelectedValue) & "," & oLIB.GetExpr("is_item_add", cboYesNo.SelectedIndex, eDataType.Numeric) & "," & oLIB.GetExpr("PrimaryLavelID", PrimaryLavelID.ToString, eDataType.Numeric) & "," & oLIB.GetExpr("edit_user", oLIB.update_by, eDataType.Numeric) & ",editTime = " & oLIB.get_update_time(eDataBaseTyp.MSSQL)
+                .SETc = oLIB.GetExpr("nm", txtNM.Text.ToString.Trim) & "," & oLIB.GetExpr("underGroupGUID", cboUnderGroup.SelectedValue) & "," & oLIB.GetExpr("is_item_add", cboYesNo.SelectedIndex, eDataType.Numeric) & "," & oLIB.GetExpr("PrimaryLavelID", PrimaryLavelID.ToString, eDataType.Numeric) & "," & oLIB.GetExpr("edit_user", oLIB.update_by, eDataType.Numeric) & ",editTime = " & oLIB.update_time(eDataBaseTyp.SQLServer)
 
                 .WHEREc = "itemGUID=" & oLIB.Strings.ToSave(strhGUID)
             End With
@@ -146,7 +146,7 @@ Public Class ItemGroup
             strMsg = vbCrLf & vbCrLf & "Name: " & txtNM.Text.ToString
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(250, Byte), Integer))
-            Select Case oLIB.Msg.Show("Want to delete this record ?" & strMsg, "items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question_Render, oLIB.Msg.eMsgBtnDefault.Second_Btn)
+            Select Case oLIB.Msg.Show("Want to delete this record ?" & strMsg, "items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2)
                 Case Is = eYesNoANS.Yes
                     strhGUID = obs.Current("itemGUID").ToString
                     Dim tblName As String = "items"

@@ -111,12 +111,12 @@ Public Class JournalEntry
                 ' The comparisons are strict, so a Default_dt equal to OpeningDt or ClosingDt
                 ' matches no branch and the bound date is left unchanged. For example, with
                 ' OpeningDt 1 Apr and Default_dt 1 Apr, nothing is assigned.
-                If Master.Default_dt > Options.Company.OpeningDt And Master.Default_dt < Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Master.Default_dt
-                ElseIf Master.Default_dt < Options.Company.OpeningDt Then
-                    dtJournalDt.Value = Options.Company.OpeningDt
-                ElseIf Master.Default_dt > Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Options.Company.ClosingDt
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
                 cboDrAc.SelectedIndex = -1
                 cboCrAc.SelectedIndex = -1
@@ -135,23 +135,23 @@ Public Class JournalEntry
         Try
             Dim lb As Boolean = False
             If isNullDate(dtJournalDt.Value) Then
-                Msg.Show("Date Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 lb = False
                 dtJournalDt.Focus()
-            ElseIf dtJournalDt.Value < Options.Company.OpeningDt Or dtJournalDt.Value > Options.Company.ClosingDt Then
-                Msg.Show("Date beyond date", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
+            ElseIf dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 lb = False
                 dtJournalDt.Focus()
             ElseIf cboDrAc.SelectedIndex = -1 Then
-                Msg.Show("Dr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 lb = False
                 cboDrAc.Focus()
             ElseIf cboCrAc.SelectedIndex = -1 Then
-                Msg.Show("Cr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
+                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 lb = False
                 cboCrAc.Focus()
             ElseIf txtDrAmt.Value = 0 Then
-                Msg.Show("Amount Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
+                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 lb = False
                 txtDrAmt.Focus()
             Else
@@ -187,7 +187,7 @@ Public Class JournalEntry
             Params.Add(pscreen)
             Params.Add(Cusr)
             Params.Add(pEType)
-            oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.Default, Params, -100)
+            oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, Params, -100)
             ' Params(0) is read back as a SqlBoolean success flag and Params(2) as the message
             ' text, so those positions must not shift when inputs are added.
             If CType(Params(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
@@ -243,7 +243,7 @@ Public Class JournalEntry
             Params.Add(Cusr)
             Params.Add(pJoDate)
             Params.Add(JoRemark)
-            oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.Default, Params, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.BussinessOrData, Params, -100)
             ' Same positional read as the insert: Params(0) is the success flag and Params(2) is
             ' the message shown when it is false.
             If CType(Params(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
@@ -284,20 +284,20 @@ Public Class JournalEntry
 
         Try
             Dim pTitel As String = "Want to delete this transsaction"
-            Msg.FontSize = 12
-            Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If Msg.Show(pTitel & "?",
+            oLIB.Msg.FontSize = 12
+            oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
+            If oLIB.Msg.Show(pTitel & "?",
                              DialogResult.Cancel,
-                             Msg.eMsgBtns.YesNo,
-                             Msg.eMsgIcon.Question) = eYesNoANS.eYes Then
+                             oLIB.Msg.eMsgBtns.YesNo,
+                             oLIB.Msg.eMsgIcon.Question) = eYesNoANS.Yes Then
 
                 Dim pTable1 As String
                 ' Deletion removes rows from journal directly, matching on the current record's
                 ' journalGUID.
-                Dim pFilter1 As String = oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Character)
+                Dim pFilter1 As String = oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Strings)
                 pTable1 = "journal"
 
-                oSQL.Run.DeleteCommand(pTable1, pFilter1, eConnString.Default)
+                oSQL.Run.DeleteCommand(pTable1, pFilter1, eConnString.BussinessOrData)
             Else
                 ' Answering No cancels the delete; the balances below are refreshed either way.
                 e.Cancel = True

@@ -93,12 +93,12 @@ Public Class ListGroup
 
         Try
             If txtNM.Text.ToString = "" Then
-                Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Exclamation)
+                Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 tmpValid = False
                 txtNM.Focus()
                 GoTo ext1
             ElseIf cboUnderGroup.SelectedValue < 1 Then
-                Msg.Show("Under Group Blank", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Exclamation)
+                Msg.Show("Under Group Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 tmpValid = False
                 cboUnderGroup.Focus()
                 GoTo ext1
@@ -200,12 +200,12 @@ ext1:
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
 
-            If Msg.Show("Want to delete this record ?" + tmpField, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Second) = HisabSys.eYesNoANS.Yes Then
+            If Msg.Show("Want to delete this record ?" + tmpField, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2) = HisabSys.eYesNoANS.Yes Then
 
 
                 tmpID = obs.Current("hID").ToString
                 Dim tmpTable As String = "ListGroup"
-                Dim TmpWhere As String = GetExpr("hID", tmpID, HisabSys.eDataType.Text)
+                Dim TmpWhere As String = oLIB.GetExpr("hID", tmpID, HisabSys.eDataType.Strings)
                 Try
                     oSQL.Run.DeleteCommand(tmpTable, TmpWhere, HisabSys.eConnString.Company)
                 Catch ex As Exception
@@ -247,11 +247,11 @@ ext1:
             tmpPrIMARYID = oSQL.Run.GetValue("SELECT PrimaryLavelID FROM ListGroup WHERE hID = " + CInt(cboUnderGroup.SelectedValue).ToString)
 
             SQLc.TABLEc = "ListGroup"
-            SQLc.SETc = GetExpr("nm", txtNM.Text.ToString.Trim, HisabSys.eDataType.Text) & "," & _
-                        GetExpr("underGroupID", cboUnderGroup.SelectedValue, HisabSys.eDataType.Numeric) & "," & _
-                        GetExpr("PrimaryLavelID", tmpPrIMARYID.ToString, HisabSys.eDataType.Numeric) & "," & _
-                        GetExpr("edit_user", update_by, HisabSys.eDataType.Text) & "," & _
-                        GetExpr("editTime", update_time, HisabSys.eDataType.DateTime)
+            SQLc.SETc = oLIB.GetExpr("nm", txtNM.Text.ToString.Trim, HisabSys.eDataType.Strings) & "," & _
+                        oLIB.GetExpr("underGroupID", cboUnderGroup.SelectedValue, HisabSys.eDataType.Numeric) & "," & _
+                        oLIB.GetExpr("PrimaryLavelID", tmpPrIMARYID.ToString, HisabSys.eDataType.Numeric) & "," & _
+                        oLIB.GetExpr("edit_user", update_by, HisabSys.eDataType.Strings) & "," & _
+                        oLIB.GetExpr("editTime", update_time, HisabSys.eDataType.DateSQL)
 
             strWhere = "hID=" + tmpID.ToString
 

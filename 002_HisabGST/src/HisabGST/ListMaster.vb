@@ -68,7 +68,7 @@ Public Class ListMaster
 
             With cboUnderGroup
                 ' Only active groups with hID above 1 can be chosen.
-                .DataSource = openQuery("select nm,hID from ListGroup WHERE hID>1 AND is_inactive = 'False' ORDER BY nm", eConnString.Company, -100)
+                .DataSource = oSQL.openQuery("select nm,hID from ListGroup WHERE hID>1 AND is_inactive = 'False' ORDER BY nm", eConnString.Company, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 ' Starts with no group selected, so a record must supply one or BeforeSave rejects
@@ -125,11 +125,11 @@ Public Class ListMaster
         Try
             Dim oFLAG As Boolean = False
             If txtNM.Text.ToString = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Warning)
+                oLIB.Msg.Show("Name Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 oFLAG = False
                 txtNM.Focus()
             ElseIf cboUnderGroup.SelectedValue < 1 Then
-                oLIB.Msg.Show("Under Group Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Warning)
+                oLIB.Msg.Show("Under Group Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 oFLAG = False
                 cboUnderGroup.Focus()
             Else
@@ -149,7 +149,7 @@ Public Class ListMaster
             ' Values must stay in the same order as oFIELDs. Text goes through ToSave, while value
             ' and group id are written as plain numbers.
             Dim oVALUEs As String = oLIB.Strings.ToSave(txtNM.Text.Trim.ToString) & "," & txtValue.Value.ToString & "," & cboUnderGroup.SelectedValue.ToString & "," & oLIB.Strings.ToSave(CStr(chkInactive.Checked)) & "," & oLIB.Strings.ToSave(update_by)
-            Run.InsertCommand(oTABLEs, oFIELDs, oVALUEs)
+            oSQL.Run.InsertCommand(oTABLEs, oFIELDs, oVALUEs)
             RefreshList()
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -197,11 +197,11 @@ Public Class ListMaster
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
 
-            If oLIB.Msg.Show("Want to delete this record ?" & strName, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes_ Then
+            If oLIB.Msg.Show("Want to delete this record ?" & strName, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                 ' The id is read from the current row before deleting and reset to 0 afterwards,
                 ' whether or not the delete went ahead.
                 tempID = obs.Current("hID")
-                Run.DeleteCommand("ListMaster", GetExpr("hID", tempID, eDataType.Numeric), eConnString.Company)
+                oSQL.Run.DeleteCommand("ListMaster", GetExpr("hID", tempID, eDataType.Numeric), eConnString.Company)
             Else
                 e.Cancel = True
             End If
@@ -223,10 +223,10 @@ Public Class ListMaster
             With oSQL
                 .TABLEc = "ListMaster"
                 ' An edit stamps edit_user and editTime. create_user is only written on insert.
-                .SETc = (GetExpr("nm", txtNM.Text.ToString.Trim(), eDataType.Text) & "," & GetExpr("listValue", txtValue.Value, eDataType.Numeric) & "," & GetExpr("underGroupID", cboUnderGroup.SelectedValue, eDataType.Numeric) & "," & GetExpr("is_inactive", chkInactive.Checked.ToString, eDataType.Text) & "," & GetExpr("edit_user", update_by, eDataType.Text) & "," & GetExpr("editTime", update_time, eDataType.DateTime))
+                .SETc = (GetExpr("nm", txtNM.Text.ToString.Trim(), eDataType.Strings) & "," & GetExpr("listValue", txtValue.Value, eDataType.Numeric) & "," & GetExpr("underGroupID", cboUnderGroup.SelectedValue, eDataType.Numeric) & "," & GetExpr("is_inactive", chkInactive.Checked.ToString, eDataType.Strings) & "," & GetExpr("edit_user", update_by, eDataType.Strings) & "," & GetExpr("editTime", update_time, eDataType.DateSQL))
                 .WHEREc = "hID=" & tempID.ToString
             End With
-            Run.UpdateCommand(oSQL.GetSql)
+            oSQL.Run.UpdateCommand(oSQL.GetSql)
 
             tempID = 0
             Me.Refresh()
@@ -270,7 +270,7 @@ Public Class ListMaster
     Private Sub RefreshList()
         Try
             ' Rebinds obs to a fresh read of ListMaster, so added or deleted rows show up.
-            obs.DataSource = openQuery("SELECT * FROM ListMaster", eConnString.Company, -100)
+            obs.DataSource = oSQL.openQuery("SELECT * FROM ListMaster", eConnString.Company, -100)
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try

@@ -15,7 +15,7 @@ Namespace HisabGstES
                 .SetAuthentication(eAuthoringMode.HisabKeyGen, "20271231", "<KEY_VALUE>")
                 .SetAppLockData("HisabGSTV1.NET.4.5.2", "PUT-APP-LOCK-PASSWORD-HERE", 56478)
                 .SetSysDatabaseType(eDataBaseTyp.SQLServer)
-                .SetBusinessServer(eDataBaseTyp.SQLServer, "admin", "hisab", "DB_PASSWORD_PLACEHOLDER")
+                .SetBusinessServer(eDataBaseTyp.SQLServer, "hisab")
                 .Submit(True, True, True)
             End With
         End Sub

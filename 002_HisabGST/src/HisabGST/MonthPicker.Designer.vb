@@ -32,7 +32,7 @@ Partial Class MonthPicker
         'dtExpDt
         '
         CType(Me.dtExpDt.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.dtExpDt.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.Color
+        CType(Me.dtExpDt.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.Solid
         Me.dtExpDt.CenturyBySystem = False
         Me.dtExpDt.CenturyOn = True
         Me.dtExpDt.DefaultValue = New Date(2015, 4, 9, 0, 0, 0, 0)
@@ -59,7 +59,7 @@ Partial Class MonthPicker
         'btnExit
         '
         Me.btnExit.BackColorOfGp = System.Drawing.Color.Violet
-        CType(Me.btnExit.Border, HisabSys.BorderCustomOnlyManager).BorderStyle = HisabSys.eBorderStyle.oneLine
+        CType(Me.btnExit.Border, HisabSys.BorderCustomOnlyManager).BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnExit.Corners.All = CType(0S, Short)
         Me.btnExit.Corners.LowerLeft = CType(0S, Short)
@@ -96,7 +96,7 @@ Partial Class MonthPicker
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "MonthPicker"
         Me.Opacity = 1.0R

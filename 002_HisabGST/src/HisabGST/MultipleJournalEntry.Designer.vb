@@ -97,10 +97,10 @@ Partial Class MultipleJournalEntry
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.None
+        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVouNum.Location = New System.Drawing.Point(507, 46)
         Me.txtVouNum.Name = "txtVouNum"
@@ -124,7 +124,7 @@ Partial Class MultipleJournalEntry
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.Calculator.SupportOn = True
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.Required = True
@@ -190,13 +190,13 @@ Partial Class MultipleJournalEntry
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -210,13 +210,13 @@ Partial Class MultipleJournalEntry
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -230,13 +230,13 @@ Partial Class MultipleJournalEntry
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -250,13 +250,13 @@ Partial Class MultipleJournalEntry
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -270,13 +270,13 @@ Partial Class MultipleJournalEntry
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -290,13 +290,13 @@ Partial Class MultipleJournalEntry
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -311,7 +311,7 @@ Partial Class MultipleJournalEntry
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -341,7 +341,7 @@ Partial Class MultipleJournalEntry
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -355,7 +355,7 @@ Partial Class MultipleJournalEntry
         Me.dtJournalDt.TabIndex = 0
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullOnEnterKey
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label5
@@ -407,7 +407,7 @@ Partial Class MultipleJournalEntry
         'txtIdentifier
         '
         Me.txtIdentifier.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtIdentifier.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtIdentifier.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtIdentifier.Enabled = False
         Me.txtIdentifier.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIdentifier.EntryRange.DateMin = New Date(CType(0, Long))
@@ -421,7 +421,7 @@ Partial Class MultipleJournalEntry
         'txtIdentifier1
         '
         Me.txtIdentifier1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtIdentifier1.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtIdentifier1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtIdentifier1.Enabled = False
         Me.txtIdentifier1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIdentifier1.EntryRange.DateMin = New Date(CType(0, Long))
@@ -434,13 +434,13 @@ Partial Class MultipleJournalEntry
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -540,7 +540,7 @@ Partial Class MultipleJournalEntry
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter3.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter3.CellFormatFlags = System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip
-        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter3.DocName = Nothing
         DGVPrinter3.Footer = Nothing
         DGVPrinter3.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -584,8 +584,8 @@ Partial Class MultipleJournalEntry
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.AllPages
-        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.FitPages
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter3.PrintColumnHeaders = New System.Nullable(Of Boolean)()
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -614,7 +614,7 @@ Partial Class MultipleJournalEntry
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter3.SubTitleSpacing = 0.0!
         DGVPrinter3.SummryPanel = Nothing
-        DGVPrinter3.TableAlignment = Global.HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.AllLeft
+        DGVPrinter3.TableAlignment = Global.HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter3.Title = Nothing
         DGVPrinter3.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter3.TitleColor = System.Drawing.Color.Black
@@ -686,7 +686,7 @@ Partial Class MultipleJournalEntry
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "MultipleJournalEntry"
         Me.Opacity = 1R

@@ -105,12 +105,12 @@ Public Class MultipleJournalEntry
 
                 ' In add mode, the default date is kept inside the company's opening and closing
                 ' dates; an out-of-range default moves to the nearer bound.
-                If Master.Default_dt > Options.Company.OpeningDt And Master.Default_dt < Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Master.Default_dt
-                ElseIf Master.Default_dt < Options.Company.OpeningDt Then
-                    dtJournalDt.Value = Options.Company.OpeningDt
-                ElseIf Master.Default_dt > Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Options.Company.ClosingDt
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
                 Me.cboDrAc.SelectedIndex = -1
                 Me.cboCrAc.SelectedIndex = -1
@@ -130,23 +130,23 @@ Public Class MultipleJournalEntry
             ' only the first failure is reported and focused.
             Dim Cancel As Boolean = False
             If oLIB.isNullDate(dtJournalDt.Value) Then
-                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 Cancel = False
                 dtJournalDt.Focus()
-            ElseIf (dtJournalDt.Value < Options.Company.OpeningDt Or dtJournalDt.Value > Options.Company.ClosingDt) Then
-                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error)
+            ElseIf (dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt) Then
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 Cancel = False
                 dtJournalDt.Focus()
             ElseIf cboDrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 Cancel = False
                 cboDrAc.Focus()
             ElseIf cboCrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 Cancel = False
                 cboCrAc.Focus()
             ElseIf txtDrAmt.Value = 0 Then
-                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 Cancel = False
                 txtDrAmt.Focus()
             Else
@@ -188,7 +188,7 @@ Public Class MultipleJournalEntry
             paramC.Add(p6)
             paramC.Add(p7)
             paramC.Add(p8)
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.ReadWriteString, paramC, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, paramC, -100)
 
             ' On failure the procedure's message is shown. Balances are refreshed whatever the
             ' result.
@@ -247,7 +247,7 @@ Public Class MultipleJournalEntry
             paramC.Add(p6)
             paramC.Add(p7)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.ReadWriteString, paramC, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.BussinessOrData, paramC, -100)
 
             ' Here, unlike add, balances refresh only on success.
             If CType(paramC(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -293,8 +293,8 @@ Public Class MultipleJournalEntry
 
             ' Yes deletes by journalGUID. No sets e.Cancel so the controller keeps the record.
             ' showBal runs either way.
-            If oLIB.Msg.Show(msgText + "?", "2", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.YesOK Then
-                DataMaster.oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Character), eConnString.ReadWriteString)
+            If oLIB.Msg.Show(msgText + "?", "2", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.Yes Then
+                DataMaster.oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Strings), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If

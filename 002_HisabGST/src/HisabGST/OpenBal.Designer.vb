@@ -81,14 +81,14 @@ Partial Class OpenBal
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.Calculator.SupportOn = True
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(638, 84)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Y_
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDrAmt.Size = New System.Drawing.Size(133, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 1
@@ -117,7 +117,7 @@ Partial Class OpenBal
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -137,7 +137,7 @@ Partial Class OpenBal
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -157,7 +157,7 @@ Partial Class OpenBal
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -177,7 +177,7 @@ Partial Class OpenBal
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -197,7 +197,7 @@ Partial Class OpenBal
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -217,7 +217,7 @@ Partial Class OpenBal
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -239,7 +239,7 @@ Partial Class OpenBal
         Me.cboDrSide.IsChangedByDesigner = True
         Me.cboDrSide.Location = New System.Drawing.Point(638, 119)
         Me.cboDrSide.Name = "cboDrSide"
-        Me.cboDrSide.NextKey = HisabSys.eNextByTab.X_
+        Me.cboDrSide.NextKey = HisabSys.eNextByTab.Auto
         Me.cboDrSide.Size = New System.Drawing.Size(133, 30)
         Me.cboDrSide.TabIndex = 2
         '
@@ -359,8 +359,8 @@ Partial Class OpenBal
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.AllPages
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.PageWidth
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -448,14 +448,14 @@ Partial Class OpenBal
         'txtVouID
         '
         Me.txtVouID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouID.Calculator.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.txtVouID.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouID.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVouID.EntryTimeCasing = HisabSys.eEntryCaseMask.Mask9
+        Me.txtVouID.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.txtVouID.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVouID.Location = New System.Drawing.Point(638, 156)
         Me.txtVouID.Name = "txtVouID"
-        Me.txtVouID.NextKey = HisabSys.eNextByTab.X_
+        Me.txtVouID.NextKey = HisabSys.eNextByTab.Auto
         Me.txtVouID.Size = New System.Drawing.Size(332, 29)
         Me.txtVouID.StatusBarText.StatusBarText = Nothing
         Me.txtVouID.TabIndex = 3
@@ -487,15 +487,15 @@ Partial Class OpenBal
         'txtIdentifier
         '
         Me.txtIdentifier.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtIdentifier.Calculator.FillColor.FillType = HisabSys.eFillType.Blend
+        Me.txtIdentifier.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtIdentifier.Enabled = False
         Me.txtIdentifier.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIdentifier.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.Mask9
+        Me.txtIdentifier.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.txtIdentifier.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtIdentifier.Location = New System.Drawing.Point(638, 48)
         Me.txtIdentifier.Name = "txtIdentifier"
-        Me.txtIdentifier.NextKey = HisabSys.eNextByTab.X_
+        Me.txtIdentifier.NextKey = HisabSys.eNextByTab.Auto
         Me.txtIdentifier.Size = New System.Drawing.Size(332, 29)
         Me.txtIdentifier.StatusBarText.StatusBarText = Nothing
         Me.txtIdentifier.TabIndex = 13

@@ -106,11 +106,11 @@ Public Class OpenBal
         Try
             Dim V As Boolean = False
             If cboDrAc.SelectedIndex = -1 Then
-                Msg.Show("Dr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 V = False
                 cboDrAc.Focus()
             ElseIf txtDrAmt.Value = 0.00D Then
-                Msg.Show("Amount Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 V = False
                 txtDrAmt.Focus()
             Else
@@ -148,7 +148,7 @@ Public Class OpenBal
             oParam.Add(par_dr_side)
             oParam.Add(par_entryScreen)
             oParam.Add(par_create_user)
-            oSQL.Paramertic.RunStored("usp_AddOpeningBalance", HisabSys.eConnString.Accounts, oParam, -100)
+            oSQL.Paramertic.RunStored("usp_AddOpeningBalance", HisabSys.eConnString.BussinessOrData, oParam, -100)
             ' A SqlBoolean False in the first collection entry means the procedure refused the
             ' save. The third entry's value is then shown as the message and the grid is not
             ' reloaded.
@@ -200,7 +200,7 @@ Public Class OpenBal
             oParam.Add(par_dr_amt)
             oParam.Add(par_dr_side)
             oParam.Add(par_edit_user)
-            oSQL.Paramertic.RunStored("usp_UpdateOpeningBalance", HisabSys.eConnString.Accounts, oParam, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateOpeningBalance", HisabSys.eConnString.BussinessOrData, oParam, -100)
             Dim cmp As Boolean = CBool((CType(oParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False))
             If cmp Then
                 MessageBox.Show(oParam(2).Value.ToString)
@@ -234,13 +234,13 @@ Public Class OpenBal
     Private Sub oAEM1_OnDel(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnDel
         Try
             Dim delstr As String = "Want to delete this transsaction"
-            Msg.FontSize = 12
-            Msg.FillColor = Color.FromArgb(214, 227, 250)
+            oLIB.Msg.FontSize = 12
+            oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' Only Yes deletes. Any other answer cancels the delete.
-            If Msg.Show(delstr & "?", CStr(2), Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question) = eYesNoANS.YES Then
+            If oLIB.Msg.Show(delstr & "?", CStr(2), oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.YES Then
                 strhGUID = obs.Current("journalGUID").ToString
-                oSQL.Run.DeleteCommand("journal", GetExpr("journalGUID", strhGUID, eDataType.Text),
-                    eConnString.Accounts)
+                oSQL.Run.DeleteCommand("journal", GetExpr("journalGUID", strhGUID, eDataType.Strings),
+                    eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -266,10 +266,10 @@ Public Class OpenBal
     End Sub
     Private Sub ShowOpenbal()
         Try
-            DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Accounts Name', DrAmt AS 'Dr. Amount', CrAmt AS 'Cr. Amount',hID from AccOpenBal ORDER BY nm", eConnString.Accounts, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Accounts Name', DrAmt AS 'Dr. Amount', CrAmt AS 'Cr. Amount',hID from AccOpenBal ORDER BY nm", eConnString.BussinessOrData, -100)
             ' An empty table gives DBNull, which becomes 0 and shows "0  Cr.". CInt rounds the sum
             ' to a whole number, so a total of -1500.75 becomes -1501 and shows "1501  Dr.".
-            diffOpenBal = CInt(IIf(IsDBNull(oSQL.Run.GetValue("select sum(amount) from AccOpenBal", eConnString.Accounts)), 0, oSQL.Run.GetValue("select sum(amount) from AccOpenBal", eConnString.Accounts)))
+            diffOpenBal = CInt(IIf(IsDBNull(oSQL.Run.GetValue("select sum(amount) from AccOpenBal", eConnString.BussinessOrData)), 0, oSQL.Run.GetValue("select sum(amount) from AccOpenBal", eConnString.BussinessOrData)))
             ' Columns 1 and 2 are the Dr. and Cr. amounts only while the select keeps this column
             ' order.
             DataGridView1.Columns(1).DefaultCellStyle.Format = "n2"
@@ -348,7 +348,7 @@ Public Class OpenBal
         ' The identifier is looked up only in add or edit mode with an account selected. An empty
         ' identifier clears the box.
         If (oAEM1.addmode Or oAEM1.editmode) AndAlso cboDrAc.SelectedIndex >= 0 Then
-            Dim aID As Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboDrAc.SelectedValue.ToString, eConnString.Accounts)
+            Dim aID As Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboDrAc.SelectedValue.ToString, eConnString.BussinessOrData)
             If aID.ToString.Length > 0 Then
                 txtIdentifier.Text = aID.ToString
             Else
@@ -364,7 +364,7 @@ Public Class OpenBal
         ' box keeps its previous text.
         If obs.Count > 0 Then
             If cboDrAc.SelectedIndex >= 0 Then
-                Dim aID As Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboDrAc.SelectedValue.ToString, eConnString.Accounts)
+                Dim aID As Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboDrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                 If aID.ToString.Length > 0 Then
                     txtIdentifier.Text = aID.ToString
                 Else
@@ -378,7 +378,7 @@ Public Class OpenBal
         ' This fills the identifier once, when the form is first shown, if the bound row already
         ' selects an account.
         If cboDrAc.SelectedIndex >= 0 Then
-            Dim aID As Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboDrAc.SelectedValue.ToString, eConnString.Accounts)
+            Dim aID As Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboDrAc.SelectedValue.ToString, eConnString.BussinessOrData)
             If aID.ToString.Length > 0 Then
                 txtIdentifier.Text = aID.ToString
             Else

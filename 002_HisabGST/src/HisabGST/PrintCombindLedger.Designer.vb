@@ -44,13 +44,13 @@ Partial Class PrintCombindLedger
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Linear
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -64,13 +64,13 @@ Partial Class PrintCombindLedger
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Linear
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -167,11 +167,11 @@ Partial Class PrintCombindLedger
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnSearch.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Linear
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -186,26 +186,26 @@ Partial Class PrintCombindLedger
         'TxtBox2
         '
         CType(Me.TxtBox2.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.TxtBox2.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.Linear
+        CType(Me.TxtBox2.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBox2.Location = New System.Drawing.Point(199, 342)
         Me.TxtBox2.Name = "TxtBox2"
-        Me.TxtBox2.NextKey = HisabSys.eNextByTab.Yes
+        Me.TxtBox2.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtBox2.Size = New System.Drawing.Size(157, 26)
         Me.TxtBox2.TabIndex = 14
         '
         'TxtBox1
         '
         CType(Me.TxtBox1.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.TxtBox1.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.Linear
+        CType(Me.TxtBox1.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBox1.Location = New System.Drawing.Point(5, 342)
         Me.TxtBox1.Name = "TxtBox1"
-        Me.TxtBox1.NextKey = HisabSys.eNextByTab.Yes
+        Me.TxtBox1.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtBox1.Size = New System.Drawing.Size(168, 26)
         Me.TxtBox1.TabIndex = 13
         '

@@ -41,7 +41,7 @@ Public Class PrintCombindLedger
     End Sub
     Private Sub PrintCombindLedger_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Try
-            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList where UnderGroup='Customer' or UnderGroup='Supplier' ORDER BY nm", eConnString.AccConnString, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList where UnderGroup='Customer' or UnderGroup='Supplier' ORDER BY nm", eConnString.BussinessOrData, -100)
             GridControl1.DataSource = obs
             ' Esc closes the form through btnExit.
             Me.CancelButton = btnExit
@@ -66,7 +66,7 @@ Public Class PrintCombindLedger
     Private Sub GridControl1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles GridControl1.DoubleClick, btnPrint.Click
         Try
             Dim dt1, dt2 As Date
-            Call ZENVAREX.DialogTo.Periodx(dt1, dt2, ePeriodSpan.ThisMonth, eSpanRestrict.None, True, True)
+            Call ZENVAREX.DialogTo.Periodx(dt1, dt2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
             Dim opening As Decimal
             Dim drObj As Object
 
@@ -195,9 +195,9 @@ Public Class PrintCombindLedger
         ' A search covers every ledger in AccLedgerList, not only customers and suppliers. Empty
         ' boxes reload the customer and supplier list.
         If Len(search) > 0 Then
-            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList " & search & " ORDER BY nm", eConnString.AccConnString, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList " & search & " ORDER BY nm", eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList where UnderGroup='Customer' or UnderGroup='Supplier' ORDER BY nm", eConnString.AccConnString, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList where UnderGroup='Customer' or UnderGroup='Supplier' ORDER BY nm", eConnString.BussinessOrData, -100)
         End If
 
         ' The boxes are cleared only on a match. On no match they keep their text for editing, and
@@ -208,7 +208,7 @@ Public Class PrintCombindLedger
             GridControl1.Focus()
         Else
             MessageBox.Show("No such accounts available")
-            GridControl1.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.AccConnString, -100)
+            GridControl1.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.BussinessOrData, -100)
             TxtBox1.Focus()
         End If
     End Sub

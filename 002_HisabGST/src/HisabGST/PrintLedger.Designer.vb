@@ -48,13 +48,13 @@ Partial Class PrintLedger
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.GelSimple
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.MidColor
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -68,13 +68,13 @@ Partial Class PrintLedger
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.GelSimple
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.MidColor
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -174,11 +174,11 @@ Partial Class PrintLedger
         '
         'btnBillDue
         '
-        Me.btnBillDue.Border.BorderStyle = HisabSys.eBorderStyle.GelSimple
+        Me.btnBillDue.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnBillDue.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnBillDue.Border.ModeOn = True
         Me.btnBillDue.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnBillDue.FillColor.FillType = HisabSys.eFillType.MidColor
+        Me.btnBillDue.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnBillDue.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnBillDue.ForeColor = System.Drawing.Color.White
         Me.btnBillDue.ImageIndex = 0
@@ -218,11 +218,11 @@ Partial Class PrintLedger
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.GelSimple
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnSearch.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.MidColor
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -237,26 +237,26 @@ Partial Class PrintLedger
         'TxtBox2
         '
         CType(Me.TxtBox2.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.TxtBox2.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.MidColor
+        CType(Me.TxtBox2.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientPath
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBox2.Location = New System.Drawing.Point(199, 402)
         Me.TxtBox2.Name = "TxtBox2"
-        Me.TxtBox2.NextKey = HisabSys.eNextByTab.ByTab
+        Me.TxtBox2.NextKey = HisabSys.eNextByTab.Single
         Me.TxtBox2.Size = New System.Drawing.Size(157, 26)
         Me.TxtBox2.TabIndex = 14
         '
         'TxtBox1
         '
         CType(Me.TxtBox1.Calculator.FillColor, HisabSys.FillColorManager).FillColor = System.Drawing.Color.Empty
-        CType(Me.TxtBox1.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.MidColor
+        CType(Me.TxtBox1.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientPath
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBox1.Location = New System.Drawing.Point(5, 402)
         Me.TxtBox1.Name = "TxtBox1"
-        Me.TxtBox1.NextKey = HisabSys.eNextByTab.ByTab
+        Me.TxtBox1.NextKey = HisabSys.eNextByTab.Single
         Me.TxtBox1.Size = New System.Drawing.Size(168, 26)
         Me.TxtBox1.TabIndex = 13
         '
@@ -302,7 +302,7 @@ Partial Class PrintLedger
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "PrintLedger"
         Me.Opacity = 1.0R

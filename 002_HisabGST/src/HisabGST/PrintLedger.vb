@@ -38,7 +38,7 @@ Public Class PrintLedger
         Try
             ' The print handler reads hID and nm from the current row. The search queries select
             ' hid, which DataRowView lookup matches case-insensitively.
-            obs.DataSource = oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.strConnection, -100)
+            obs.DataSource = oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.BussinessOrData, -100)
             GridControl1.DataSource = obs
             Me.CancelButton = btnExit
             oAEM1.CancelByEsc = True
@@ -64,7 +64,7 @@ Public Class PrintLedger
         Try
             Dim pFromDt As Date = oOPTION1.MyFromDt
             Dim pToDt As Date = oOPTION1.MyToDt
-            DialogTo.Periodx(pFromDt, pToDt, ePeriodSpan.iCustomPeriod, eSpanRestrict.None, True, True)
+            DialogTo.Periodx(pFromDt, pToDt, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, True, True)
             ' The picked period is saved back before any balance query runs.
             oOPTION1.SetMyPeriod(pFromDt, pToDt)
 
@@ -260,10 +260,10 @@ Public Class PrintLedger
         Try
             ' Every BillDueStatus row is cleared first, then rebuilt only for accounts found
             ' below.
-            oSQL.Run.DeleteCommand("BillDueStatus", "1=1", eConnString.strConnection)
+            oSQL.Run.DeleteCommand("BillDueStatus", "1=1", eConnString.BussinessOrData)
             Dim oExeTbl As New DataTable
             Dim AccIDBD As Integer = 0
-            oExeTbl = oSQL.openQuery("SELECT accID FROM AccBal WHERE PrimaryLavelID=35 OR PrimaryLavelID=36", eConnString.strConnection, -100)
+            oExeTbl = oSQL.openQuery("SELECT accID FROM AccBal WHERE PrimaryLavelID=35 OR PrimaryLavelID=36", eConnString.BussinessOrData, -100)
             If oExeTbl.Rows.Count > 0 Then
                 For i = 0 To (oExeTbl.Rows.Count - 1)
                     AccIDBD = CInt(oExeTbl.Rows(i)("accID"))
@@ -303,9 +303,9 @@ Public Class PrintLedger
 
         ' With no search text the full list is reloaded.
         If Len(sAcc) > 0 Then
-            obs.DataSource = oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList " & sAcc & " ORDER BY nm", eConnString.strConnection, -100)
+            obs.DataSource = oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList " & sAcc & " ORDER BY nm", eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.strConnection, -100)
+            obs.DataSource = oSQL.openQuery("SELECT nm,hid,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.BussinessOrData, -100)
         End If
 
         ' On a match the boxes are cleared. With no match the full list comes back and the text
@@ -317,7 +317,7 @@ Public Class PrintLedger
             GridControl1.Focus()
         Else
             MessageBox.Show("No such accounts available")
-            obs.DataSource = oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.strConnection, -100)
+            obs.DataSource = oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.BussinessOrData, -100)
             GridControl1.DataSource = obs
             TxtBox1.Focus()
         End If

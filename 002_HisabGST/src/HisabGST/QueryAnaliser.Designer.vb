@@ -48,11 +48,11 @@ Partial Class QueryAnaliser
         'btnPrint
         '
         Me.btnPrint.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.FillNone
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.None
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPrint.ForeColor = System.Drawing.Color.White
         Me.btnPrint.ImageIndex = 0
@@ -66,13 +66,13 @@ Partial Class QueryAnaliser
         '
         'btnRun
         '
-        Me.btnRun.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnRun.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnRun.Border.Color = System.Drawing.Color.DimGray
         Me.btnRun.Border.ModeOn = True
         Me.btnRun.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnRun.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnRun.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnRun.FillColor.FillType = HisabSys.eFillType.FillNone
+        Me.btnRun.FillColor.FillType = HisabSys.eFillType.None
         Me.btnRun.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnRun.ForeColor = System.Drawing.Color.Black
         Me.btnRun.ImageIndex = 0
@@ -102,11 +102,11 @@ Partial Class QueryAnaliser
         '
         'btnOpenFile
         '
-        Me.btnOpenFile.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnOpenFile.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenFile.Border.Color = System.Drawing.Color.DimGray
         Me.btnOpenFile.Border.ModeOn = True
         Me.btnOpenFile.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnOpenFile.FillColor.FillType = HisabSys.eFillType.FillNone
+        Me.btnOpenFile.FillColor.FillType = HisabSys.eFillType.None
         Me.btnOpenFile.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnOpenFile.ForeColor = System.Drawing.Color.White
         Me.btnOpenFile.ImageIndex = 0

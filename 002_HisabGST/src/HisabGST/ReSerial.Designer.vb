@@ -45,11 +45,11 @@ Partial Class ReSerial
         '
         'BtnReserial
         '
-        Me.BtnReserial.Border.BorderStyle = HisabSys.eBorderStyle.Vs_version
+        Me.BtnReserial.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.BtnReserial.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.BtnReserial.Border.ModeOn = True
         Me.BtnReserial.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.BtnReserial.FillColor.FillType = HisabSys.eFillType.vgGradientVertical
+        Me.BtnReserial.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.BtnReserial.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.BtnReserial.ForeColor = System.Drawing.Color.White
         Me.BtnReserial.ImageIndex = 0
@@ -270,7 +270,7 @@ Partial Class ReSerial
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.MaximizeBox = True
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Window
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = True
         Me.Name = "ReSerial"

@@ -186,7 +186,7 @@ Public Class ReSerial
                     serialno = serialno + 1
                     Dim sObj As sUpdateSQL = Nothing
                     sObj.TABLEc = "journal1"
-                    sObj.SETc = GetExpr("voucher_no", serialno.ToString, eDataType.Numeric)
+                    sObj.SETc = oLIB.GetExpr("voucher_no", serialno.ToString, eDataType.Numeric)
                     sObj.WHEREc = "journalGUID = " + ToSave(strID)
                     Run.UpdateCommand(sObj.GetSql, eConnString.Company)
                 End If

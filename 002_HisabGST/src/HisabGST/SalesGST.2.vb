@@ -67,13 +67,13 @@ Partial Public Class SalesGST
             With cboRoute
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.StockConnection)
+                .DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData)
                 .SelectedIndex = -1
             End With
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.StockConnection)
+                .DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData)
                 .SelectedIndex = -1
             End With
 
@@ -194,9 +194,9 @@ Partial Public Class SalesGST
             If obs.Count > 0 Then
                 ' Any ItemTran row in the stock database with this journalGUID blocks the delete.
                 ' A count of zero lets it go ahead.
-                Dim lsTranID As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.StockConnection)
+                Dim lsTranID As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If lsTranID > 0 Then
-                    HisabSys.oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.Ok, HisabSys.oLIB.Msg.eMsgIcon.Error)
+                    HisabSys.oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.Ok, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                     e.Cancel = True
                 End If
             Else
@@ -219,15 +219,15 @@ Partial Public Class SalesGST
                 ' starts with an empty line list.
                 DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol," & _
                                                           "mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' " & _
-                                                          "from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.StockConnection)
+                                                          "from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData)
                 ' A default date before the opening date is moved to the opening date, and one
                 ' after the closing date to the closing date.
-                If Master.Default_dt > Options.Company.OpeningDt And Master.Default_dt < Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Master.Default_dt
-                ElseIf Master.Default_dt < Options.Company.OpeningDt Then
-                    dtJournalDt.Value = Options.Company.OpeningDt
-                ElseIf Master.Default_dt > Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Options.Company.ClosingDt
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
 
                 cboCrAc.SelectedIndex = -1
@@ -275,15 +275,15 @@ Partial Public Class SalesGST
             Dim lbCancel As Boolean = False
             ' Vouchers dated outside the company's opening–closing range are refused here, so the
             ' add-mode default date below is kept inside that range.
-            If dtJournalDt.Value < Options.Company.OpeningDt Or dtJournalDt.Value > Options.Company.ClosingDt Then
-                HisabSys.oLIB.Msg.Show("Date beyond date", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.Ok, HisabSys.oLIB.Msg.eMsgIcon.Error)
+            If dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
+                HisabSys.oLIB.Msg.Show("Date beyond date", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.Ok, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 lbCancel = False
                 dtJournalDt.Focus()
             Else
                 ' SelectedIndex -1 is the blank state every combo is put in at load and on add, so
                 ' it is read as no account chosen.
                 If cboCrAc.SelectedIndex = -1 Then
-                    HisabSys.oLIB.Msg.Show("Cr A/C Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.Ok, HisabSys.oLIB.Msg.eMsgIcon.Error)
+                    HisabSys.oLIB.Msg.Show("Cr A/C Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.Ok, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                     lbCancel = False
                     cboCrAc.Focus()
                 Else

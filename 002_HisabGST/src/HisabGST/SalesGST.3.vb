@@ -130,7 +130,7 @@ Partial Public Class SalesGST
 
             ' The same procedure serves other entry types. @EntryType and @entryScreen set to
             ' "Sales" mark this journal as a sale.
-            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.eSales, myParam, -100)
+            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, myParam, -100)
             ' The list from MkParam3Collection already holds the entries read back here at index 0
             ' (success flag) and index 2 (message), so every input is appended after them with
             ' Add. Inserting anything ahead of them would shift these indexes.
@@ -157,7 +157,7 @@ Partial Public Class SalesGST
     ''' when the role lacks EditSales, or when there is no record.
     ''' </summary>
     Private Sub oAEM1_BeforeEdit(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.BeforeEdit
-        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & get_ToSave(obs.Current("journalGUID").ToString), eConnString.eSales)
+        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
         Dim DateDiff, TimeDiff As Integer
         ' DateInterval.Day counts calendar-day boundaries crossed, not 24-hour spans. For example,
         ' a sale created Monday 08:00 and opened Tuesday 20:00 gives 1 and can still be edited,
@@ -221,7 +221,7 @@ Partial Public Class SalesGST
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Drawing.Color.FromArgb(214, 227, 250)
             ' Only Yes deletes. No and Cancel both leave the record untouched.
-            If oLIB.Msg.Show(str & "?", 2, eMsgBtns.YesNoCancel, eMsgIcon.Ask) = eYesNoANS.eYes Then
+            If oLIB.Msg.Show(str & "?", 2, eMsgBtns.OkCancel, eMsgIcon.Question) = eYesNoANS.Yes Then
                 Dim myParam As List(Of SqlClient.SqlParameter)
                 myParam = oSQL.Paramertic.MkParam3Collection(100)
                 Dim pr_user = oSQL.Paramertic.MkParam("@edit_user", SqlDbType.Int, update_by.ToString, ParameterDirection.Input)
@@ -230,7 +230,7 @@ Partial Public Class SalesGST
                 Dim pr_GUID = oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, obs.Current("journalGUID").ToString, ParameterDirection.Input)
                 myParam.Add(pr_user)
                 myParam.Add(pr_GUID)
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.eSales, myParam, -100)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, myParam, -100)
                 If CType(myParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(myParam(2).Value.ToString)
                 Else

@@ -65,7 +65,7 @@ Partial Public Class SalesGST
         ' This is the default item order, by hID, for every layout. Some layouts reload the same
         ' rows ordered by mfgID then hID so that items with the same mfgID print together. This
         ' load must stay ahead of the dispatch, because the other layouts use it as it is.
-        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by hID", eConnString.AcctsDB, -100)
+        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by hID", eConnString.BussinessOrData, -100)
 
         ' Only business type 12 loads these three figures. For any other type nPreviousDue,
         ' nLedgerBal and nTodaysPayment are not reset here and keep the values they already held.
@@ -115,7 +115,7 @@ Partial Public Class SalesGST
             oDOS = New oReports.DOS
             ' SaleBill1 reorders items by mfgID before printing. SaleBill7 and SaleBill12 do the
             ' same, as do Laser SaleBill4 and SaleBill12.
-            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.AcctsDB, -100)
+            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.BussinessOrData, -100)
 
             oDOS.SaleBill1(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -153,7 +153,7 @@ Partial Public Class SalesGST
             Dim oDOS As oReports.DOS
             oDOS = New oReports.DOS
 
-            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.AcctsDB, -100)
+            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.BussinessOrData, -100)
 
             oDOS.SaleBill7(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -161,7 +161,7 @@ Partial Public Class SalesGST
             Dim oDOS As oReports.DOS
             oDOS = New oReports.DOS
 
-            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.AcctsDB, -100)
+            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.BussinessOrData, -100)
 
             oDOS.SaleBill8(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -186,7 +186,7 @@ Partial Public Class SalesGST
         ElseIf oOPTION1.PrinterType.Trim = "DMP80" And oOPTION1.SaleBill.Trim = "SaleBill12" Then
             Dim oDOS As oReports.DOS
             oDOS = New oReports.DOS
-            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.AcctsDB, -100)
+            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.BussinessOrData, -100)
 
             oDOS.SaleBill12(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -259,7 +259,7 @@ Partial Public Class SalesGST
         ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.SaleBill.Trim = "SaleBill4" Then
             Dim oWIN As oReports.WIN
             oWIN = New oReports.WIN
-            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.AcctsDB, -100)
+            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.BussinessOrData, -100)
 
             oWIN.SaleBill4(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -290,7 +290,7 @@ Partial Public Class SalesGST
         ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.SaleBill.Trim = "SaleBill12" Then
             Dim oWIN As oReports.WIN
             oWIN = New oReports.WIN
-            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.AcctsDB, -100)
+            obsReportItemLedger.DataSource = oSQL.openQuery("Select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order by mfgID, hID", eConnString.BussinessOrData, -100)
 
             oWIN.SaleBill12(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -370,7 +370,7 @@ Partial Public Class SalesGST
                         obsDs.Add(sQR)
 
                         Dim DRAMT As Decimal = Decimal.Zero
-                        DRAMT = oSQL.Run.GetValue("Select dr_amt From journal where hID = " & obs.Current("hID").ToString, eConnString.AcctsDB)
+                        DRAMT = oSQL.Run.GetValue("Select dr_amt From journal where hID = " & obs.Current("hID").ToString, eConnString.BussinessOrData)
                         ' These three figures are only loaded here when the business type is 12.
                         ' Otherwise they carry whatever values the fields already held.
                         obsDs.Add(nLedgerBal)
@@ -380,11 +380,11 @@ Partial Public Class SalesGST
                         Dim UsrID1 As Integer = 0
                         ' The creator's id and time come from the journal in AcctsDB, and the user
                         ' name from the usr table in LogDB.
-                        UsrID1 = oSQL.Run.GetValue("Select create_user From journal where hID = " & obs.Current("hID").ToString, eConnString.AcctsDB)
+                        UsrID1 = oSQL.Run.GetValue("Select create_user From journal where hID = " & obs.Current("hID").ToString, eConnString.BussinessOrData)
                         Dim Tm1 As Date = Now
-                        Tm1 = oSQL.Run.GetValue("Select createTime From journal where hID = " & obs.Current("hID").ToString, eConnString.AcctsDB)
+                        Tm1 = oSQL.Run.GetValue("Select createTime From journal where hID = " & obs.Current("hID").ToString, eConnString.BussinessOrData)
                         Dim UsrName As String = ""
-                        UsrName = oSQL.Run.GetValue("Select user_name From usr where user_id = " & UsrID1.ToString, eConnString.LogDB)
+                        UsrName = oSQL.Run.GetValue("Select user_name From usr where user_id = " & UsrID1.ToString, eConnString.User)
                         Dim CreateBy As String = ""
                         ' A Date always formats to non-empty text, so CreateBy is blank only when
                         ' no user name is found. Otherwise it reads like "name :: 10:30 AM", in
@@ -463,11 +463,11 @@ Partial Public Class SalesGST
                         obsDs.Add(sPath)
 
                         Dim UsrID1 As Integer = 0
-                        UsrID1 = oSQL.Run.GetValue("Select create_user From journal where hID = " & obs.Current("hID").ToString, eConnString.AcctsDB)
+                        UsrID1 = oSQL.Run.GetValue("Select create_user From journal where hID = " & obs.Current("hID").ToString, eConnString.BussinessOrData)
                         Dim Tm1 As Date = Now
-                        Tm1 = oSQL.Run.GetValue("Select createTime From journal where hID = " & obs.Current("hID").ToString, eConnString.AcctsDB)
+                        Tm1 = oSQL.Run.GetValue("Select createTime From journal where hID = " & obs.Current("hID").ToString, eConnString.BussinessOrData)
                         Dim UsrName As String = ""
-                        UsrName = oSQL.Run.GetValue("Select user_name From usr where user_id = " & UsrID1.ToString, eConnString.LogDB)
+                        UsrName = oSQL.Run.GetValue("Select user_name From usr where user_id = " & UsrID1.ToString, eConnString.User)
                         Dim CreateBy As String = ""
                         If String.IsNullOrEmpty(UsrName) Or String.IsNullOrEmpty(Tm1.ToString) Then
                             CreateBy = ""

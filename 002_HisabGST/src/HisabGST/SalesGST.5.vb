@@ -36,7 +36,7 @@ Partial Public Class SalesGST
                 Me.Opacity = 1
                 ' The routes are reloaded after the ListMaster dialog so routes added there appear
                 ' in the combo.
-                Me.cboRoute.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.CompanyData)
+                Me.cboRoute.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData)
                 If nAcID = 0 Then
                     Me.cboRoute.SelectedIndex = -1
                 Else
@@ -114,8 +114,8 @@ Partial Public Class SalesGST
             If oOPTION1.ShowCustomerListByRoute = True Then
 
                 If Me.cboCrAc.SelectedIndex > -1 Then
-                    Me.txtName.Text = CType(DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.CompanyData), String)
-                    Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.CompanyData)
+                    Me.txtName.Text = CType(DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData), String)
+                    Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                     ' The account's identifier is shown as the address, and an empty identifier
                     ' clears the box.
                     If result.ToString.Length > 0 Then Me.txtAddress.Text = result.ToString Else Me.txtAddress.Text = ""
@@ -238,8 +238,8 @@ Partial Public Class SalesGST
                     End If
 
                     If Me.cboCrAc.SelectedIndex > -1 Then
-                        Me.txtName.Text = CType(DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.CompanyData), String)
-                        Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.CompanyData)
+                        Me.txtName.Text = CType(DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData), String)
+                        Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + Me.cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                         If result.ToString.Length > 0 Then Me.txtAddress.Text = result.ToString Else Me.txtAddress.Text = ""
                     End If
                     Me.btnEdit.Select()
@@ -268,7 +268,7 @@ Partial Public Class SalesGST
             Dim dMyToDt As Date = oOPTION1.MyToDt
             ' The user may change the period, which defaults to the full year; the choice is saved
             ' back to the options for later use.
-            Call ZENVAREX.DialogTo.Periodx(dMyFromDt, dMyToDt, ePeriodSpan.FullYear, , , True)
+            Call ZENVAREX.DialogTo.Periodx(dMyFromDt, dMyToDt, ePeriodSpan.OpenToClose, , , True)
             oOPTION1.SetMyPeriod(dMyFromDt, dMyToDt)
 
             Dim nOpDrAmt As Decimal = 0

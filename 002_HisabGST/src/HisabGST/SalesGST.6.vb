@@ -40,7 +40,7 @@ Partial Public Class SalesGST : Inherits oFormBase
                             ' row, not through obs.
                             obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journal WHERE JournalGUID = " + oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), -100)
 
-                            lsJournalGUID = DataMaster.oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE JournalGUID =" + oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString), eConnString.Master)
+                            lsJournalGUID = DataMaster.oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE JournalGUID =" + oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString), eConnString.BussinessOrData)
                             If Len(lsJournalGUID.ToString) > 0 Then
                                 oBsCrnoteDetails.DataSource = DataMaster.oSQL.openQuery("select * from journalDetails where JournalGUID=" & oLIB.Strings.ToSave(lsJournalGUID.ToString), -100)
                                 ' Only the credit side (dr_side=0) of the SalesReturn journal is
@@ -69,12 +69,12 @@ Partial Public Class SalesGST : Inherits oFormBase
                             Dim ob As New HisabGST.oReports.DOS
                             ' Rows are ordered by hID for the dot-matrix note; the laser queries
                             ' below have no ORDER BY.
-                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString) & " ORDER BY hID", eConnString.Master, -100)
+                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
                             ob.CrNote1(lsJournalGUID.ToString, obs2, oBsCrnoteDetails, obsReportItemLedger, lsBill)
                         ElseIf ModuleMain1.oOPTION1.PrinterType.Trim = "DMP80" And ModuleMain1.oOPTION1.CrNote.Trim = "CrNote2" Then
                             Dim ob As New HisabGST.oReports.DOS
-                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString) & " ORDER BY hID", eConnString.Master, -100)
+                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
                             ob.CrNote2(lsJournalGUID.ToString.ToString, obs2, oBsCrnoteDetails, obsReportItemLedger, lsBill)
                         End If
@@ -94,7 +94,7 @@ Partial Public Class SalesGST : Inherits oFormBase
                             obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("Select * FROM journal WHERE JournalGUID = " + oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), -100)
 
                             Dim lsJournalGUID As Object = Nothing
-                            lsJournalGUID = DataMaster.oSQL.Run.GetValue("Select journalGUID FROM journal WHERE JournalGUID =" + oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString), eConnString.Master)
+                            lsJournalGUID = DataMaster.oSQL.Run.GetValue("Select journalGUID FROM journal WHERE JournalGUID =" + oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString), eConnString.BussinessOrData)
                             If Len(lsJournalGUID.ToString) > 0 Then
                                 oBsCrnoteDetails.DataSource = DataMaster.oSQL.openQuery("Select * from journalDetails where JournalGUID=" & oLIB.Strings.ToSave(lsJournalGUID.ToString), -100)
                             Else
@@ -111,7 +111,7 @@ Partial Public Class SalesGST : Inherits oFormBase
                         ' A CrNote setting other than CrNote1, CrNote2 or CrNote4 prints nothing
                         ' on the laser path.
                         If ModuleMain1.oOPTION1.PrinterType.Trim = "Laser" And ModuleMain1.oOPTION1.CrNote.Trim = "CrNote1" Then
-                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("Select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), eConnString.Master, -100)
+                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("Select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), eConnString.BussinessOrData, -100)
                             ' The laser layouts print only when the return has item lines; with
                             ' none, nothing is printed and no message is shown.
                             If obsReportItemLedger.Count > 0 Then
@@ -119,14 +119,14 @@ Partial Public Class SalesGST : Inherits oFormBase
                             End If
 
                         ElseIf ModuleMain1.oOPTION1.PrinterType.Trim = "Laser" And ModuleMain1.oOPTION1.CrNote.Trim = "CrNote2" Then
-                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("Select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), eConnString.Master, -100)
+                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("Select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), eConnString.BussinessOrData, -100)
                             If obsReportItemLedger.Count > 0 Then
                                 ob.SaleReturn2(obsPendingCrNote.Current.Item("journalGUID").ToString, obsPendingCrNote, oBsCrnoteDetails, obsReportItemLedger)
 
                             End If
 
                         ElseIf ModuleMain1.oOPTION1.PrinterType.Trim = "Laser" And ModuleMain1.oOPTION1.CrNote.Trim = "CrNote4" Then
-                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("Select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), eConnString.Master, -100)
+                            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("Select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current.Item("AdjReferance").ToString), eConnString.BussinessOrData, -100)
                             If obsReportItemLedger.Count > 0 Then
                                 ob.SaleReturn4(obsPendingCrNote.Current.Item("journalGUID").ToString, obsPendingCrNote, oBsCrnoteDetails, obsReportItemLedger)
 
@@ -169,7 +169,7 @@ Partial Public Class SalesGST : Inherits oFormBase
                 ' is shown.
                 dtFromdate = CDate(obs.Current.Item("journal_dt"))
                 dtTodate = CDate(obs.Current.Item("journal_dt"))
-                ZENVAREX.DialogTo.Periodx(dtFromdate, dtTodate, ePeriodSpan.Custom, eSpanRestrict.None, False, True)
+                ZENVAREX.DialogTo.Periodx(dtFromdate, dtTodate, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, False, True)
 
                 liaccId = CInt(cboCrAc.SelectedValue)
                 lsName = txtName.Text
@@ -241,7 +241,7 @@ Partial Public Class SalesGST : Inherits oFormBase
                     Dim liaccId As Integer = 0
                     dtFromdate = CDate(obs.Current.Item("journal_dt"))
                     dtTodate = CDate(obs.Current.Item("journal_dt"))
-                    ZENVAREX.DialogTo.Periodx(dtFromdate, dtTodate, ePeriodSpan.Custom, eSpanRestrict.None, False, True)
+                    ZENVAREX.DialogTo.Periodx(dtFromdate, dtTodate, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, False, True)
                     liaccId = CInt(cboCrAc.SelectedValue)
                     lsName = txtName.Text
                     lsAddress = txtAddress.Text

@@ -43,14 +43,14 @@ Partial Public Class SalesGST
 
                     Dim lu1CMD As New HisabSys.sUpdateSQL
                     lu1CMD.TABLEc = "journal"
-                    lu1CMD.SETc = oLIB.GetExpr("is_memo", 1, eDataType.Number)
+                    lu1CMD.SETc = oLIB.GetExpr("is_memo", 1, eDataType.Numeric)
                     lu1CMD.WHEREc = "journalGUID = " + oLIB.Strings.ToSave(lsPurchaseGUID.ToString)
 
                     DataMaster.oSQL.Run.UpdateCommand(lu1CMD.GetSql)
 
                     Dim luCMD As New HisabSys.sUpdateSQL
                     luCMD.TABLEc = "journalDetails"
-                    luCMD.SETc = oLIB.GetExpr("AdjReferance", "", eDataType.Text)
+                    luCMD.SETc = oLIB.GetExpr("AdjReferance", "", eDataType.Strings)
                     luCMD.WHEREc = "journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString)
 
                     DataMaster.oSQL.Run.UpdateCommand(luCMD.GetSql)
@@ -126,7 +126,7 @@ Partial Public Class SalesGST
             Exit Sub
         End If
 
-        obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) + " Order by hID", eConnString.Default, -100)
+        obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) + " Order by hID", eConnString.BussinessOrData, -100)
         ' ApprovalSlip2 is tested before the SaleBill branches, so a Laser printer with
         ' ApprovalSlip2 always gets the Crystal slip, whatever SaleBill is set to. Any printer
         ' type other than DMP80 or Laser prints nothing.
@@ -179,7 +179,7 @@ Partial Public Class SalesGST
             Dim lo As New oReports.WIN
             ' SaleBill4A reloads the item rows ordered by mfgID, then hID, replacing the hID-only
             ' order loaded above.
-            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) + " Order by mfgID,hID", eConnString.Default, -100)
+            obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) + " Order by mfgID,hID", eConnString.BussinessOrData, -100)
 
             lo.SaleBill4A(obs.Current("hID"), obs, obs1, obsReportItemLedger)
 
@@ -220,7 +220,7 @@ Partial Public Class SalesGST
             Exit Sub
         End If
 
-        obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) + " Order by hID", eConnString.Default, -100)
+        obsReportItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) + " Order by hID", eConnString.BussinessOrData, -100)
         If oOPTION1.PrinterType.Trim = "DMP80" Then
             Dim lo As New oReports.DOS
             lo.SaleBill8(obs.Current("hID"), obs, obs1, obsReportItemLedger)

@@ -135,7 +135,7 @@ Partial Public Class SalesOrderTranGST
                 End If
 
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oCessType As Object = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & Me.obs1.Current("hID").ToString, eConnString.Main_Hisab_Data_DB)
+                    Dim oCessType As Object = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & Me.obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     ' An empty type leaves the additional cess amount unchanged.
                     If oCessType.ToString.Trim <> "" Then
@@ -278,7 +278,7 @@ Partial Public Class SalesOrderTranGST
                     Exit Sub
                 Case 2
                     Dim exeID As Object
-                    exeID = oSQL.Run.GetValue(("SELECT count(customerid) FROM item_discount WHERE customerid= " & (Me._myCustomerID.ToString & " AND itemID = " & Me.obs1.Current("hID").ToString)), eConnString.Main_Hisab_Data_DB)
+                    exeID = oSQL.Run.GetValue(("SELECT count(customerid) FROM item_discount WHERE customerid= " & (Me._myCustomerID.ToString & " AND itemID = " & Me.obs1.Current("hID").ToString)), eConnString.BussinessOrData)
                     If exeID IsNot Nothing Then
                         If exeID > 0 Then
                             Dim cSQL As sUpdateSQL
@@ -288,7 +288,7 @@ Partial Public Class SalesOrderTranGST
                             ' The value is saved with the sign shown on screen, which is negative
                             ' after the line recalculation.
                             cSQL.SETc = GetExpr("TradeDiscPercent", CObj(txtTDiscPer.Text.ToString), _
-                                    eDataType.dbNumeric)
+                                    eDataType.Numeric)
                             cSQL.WHEREc = ("customerid= " & (Me._myCustomerID.ToString & " AND ItemID = " & Me.obs1.Current("hID").ToString))
                             Try
                                 Try
@@ -311,7 +311,7 @@ Partial Public Class SalesOrderTranGST
                             Dim cValList As String = ((Me._myCustomerID.ToString & ("," & (Me.obs1.Current("hID").ToString & ("," & CDec(txtTDiscPer.Value).ToString(System.Globalization.CultureInfo.InvariantCulture))))))
                             Try
                                 Try
-                                    oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.Main_Hisab_Data_DB)
+                                    oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.BussinessOrData)
 
 
                                 Catch ex As Exception
@@ -327,9 +327,9 @@ Partial Public Class SalesOrderTranGST
                     Dim nMfgID As Integer = 0
                     ' The manufacturer is looked up from the item so that the discount applies to
                     ' all of that maker's items.
-                    nMfgID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & Me.obs1.Current("hID").ToString, eConnString.Main_Hisab_Data_DB))
+                    nMfgID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & Me.obs1.Current("hID").ToString, eConnString.BussinessOrData))
                     Dim exeID As Object
-                    exeID = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND mfgID = " & nMfgID.ToString, eConnString.Main_Hisab_Data_DB)
+                    exeID = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & Me._myCustomerID.ToString & " AND mfgID = " & nMfgID.ToString, eConnString.BussinessOrData)
                     If exeID IsNot Nothing Then
                         If exeID > 0 Then
                             Dim cSQL As sUpdateSQL
@@ -337,7 +337,7 @@ Partial Public Class SalesOrderTranGST
 
                             cSQL.TABLEc = "mfg_discount"
                             cSQL.SETc = GetExpr("TradeDiscPercent", CObj(txtTDiscPer.Text.ToString), _
-                                    eDataType.dbNumeric)
+                                    eDataType.Numeric)
                             cSQL.WHEREc = ("customerid= " & (Me._myCustomerID.ToString & " AND mfgID = " & nMfgID.ToString))
                             Try
                                 Try
@@ -356,7 +356,7 @@ Partial Public Class SalesOrderTranGST
                             Dim cValList As String = ((Me._myCustomerID.ToString & ("," & (nMfgID.ToString & ("," & CDec(txtTDiscPer.Value).ToString(System.Globalization.CultureInfo.InvariantCulture))))))
                             Try
                                 Try
-                                    oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.Main_Hisab_Data_DB)
+                                    oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.BussinessOrData)
 
 
                                 Catch ex As Exception
@@ -370,14 +370,14 @@ Partial Public Class SalesOrderTranGST
                     End If
                 Case 4
                     Dim exeID As Object
-                    exeID = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & (Me._myCustomerID.ToString), eConnString.Main_Hisab_Data_DB)
+                    exeID = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & (Me._myCustomerID.ToString), eConnString.BussinessOrData)
                     If exeID > 0 Then
                         Dim cSQL As sUpdateSQL
                         cSQL = New sUpdateSQL
 
                         cSQL.TABLEc = "trade_discount"
                         cSQL.SETc = GetExpr("TradeDiscPercent", CObj(txtTDiscPer.Text.ToString), _
-                                eDataType.dbNumeric)
+                                eDataType.Numeric)
                         cSQL.WHEREc = ("customerid= " & Me._myCustomerID.ToString)
                         Try
                             Try
@@ -396,7 +396,7 @@ Partial Public Class SalesOrderTranGST
                         Dim cValList As String = ((Me._myCustomerID.ToString & ("," & CDec(txtTDiscPer.Value).ToString(System.Globalization.CultureInfo.InvariantCulture))))
                         Try
                             Try
-                                oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.Main_Hisab_Data_DB)
+                                oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.BussinessOrData)
 
 
                             Catch ex As Exception
@@ -430,7 +430,7 @@ Partial Public Class SalesOrderTranGST
                     Exit Sub
                 Case 2
                     Dim exeID As Object
-                    exeID = oSQL.Run.GetValue(("SELECT count(customerid) FROM item_discount WHERE customerid= " & (Me._myCustomerID.ToString & " AND itemID = " & Me.obs1.Current("hID").ToString)), eConnString.Main_Hisab_Data_DB)
+                    exeID = oSQL.Run.GetValue(("SELECT count(customerid) FROM item_discount WHERE customerid= " & (Me._myCustomerID.ToString & " AND itemID = " & Me.obs1.Current("hID").ToString)), eConnString.BussinessOrData)
                     If exeID IsNot Nothing Then
                         If exeID > 0 Then
                             Dim cSQL As sUpdateSQL
@@ -438,7 +438,7 @@ Partial Public Class SalesOrderTranGST
 
                             cSQL.TABLEc = "item_discount"
                             cSQL.SETc = GetExpr("idiscPercent", CObj(txtIDiscPer.Text.ToString), _
-                                    eDataType.dbNumeric)
+                                    eDataType.Numeric)
                             cSQL.WHEREc = ("customerid= " & (Me._myCustomerID.ToString & " AND itemID = " & Me.obs1.Current("hID").ToString))
                             Try
                                 Try
@@ -457,7 +457,7 @@ Partial Public Class SalesOrderTranGST
                             Dim cValList As String = ((Me._myCustomerID.ToString & ("," & (Me.obs1.Current("hID").ToString & ("," & CDec(txtIDiscPer.Value).ToString(System.Globalization.CultureInfo.InvariantCulture))))))
                             Try
                                 Try
-                                    oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.Main_Hisab_Data_DB)
+                                    oSQL.Run.InsertCommand(ctab, cColList, cValList, eConnString.BussinessOrData)
 
 
                                 Catch ex As Exception
@@ -498,21 +498,21 @@ Partial Public Class SalesOrderTranGST
         End Try
 
         If obs.Count > 0 Then
-            obs1.DataSource = oSQL.Run.openQuery(("SELECT * FROM ItemsList WHERE hID = " & Me.obs.Current("itemID").ToString) _
+            obs1.DataSource = oSQL.openQuery(("SELECT * FROM ItemsList WHERE hID = " & Me.obs.Current("itemID").ToString) _
                  , -100)
         Else
             ' A query that matches no rows still returns the columns, so item bindings work while
             ' the order has no lines.
-            obs1.DataSource = oSQL.Run.openQuery("SELECT * FROM ItemsList WHERE 1 = 0", -100)
+            obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE 1 = 0", -100)
         End If
 
         If obs.Count > 0 Then
             ' Only the lines saved under this order's journal GUID are listed, in hID order.
-            DataGridView1.DataSource = oSQL.Run.openQuery(("select ItemNm, totQty, netAmt,hID from SalesOrderItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(Me._myHguid) & " ORDER BY hID") _
-                 , eConnString.Main_Hisab_Data_DB, -100)
+            DataGridView1.DataSource = oSQL.openQuery(("select ItemNm, totQty, netAmt,hID from SalesOrderItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(Me._myHguid) & " ORDER BY hID") _
+                 , eConnString.BussinessOrData, -100)
         Else
-            DataGridView1.DataSource = oSQL.Run.openQuery(("select ItemNm, totQty, netAmt,hID from SalesOrderItemTran WHERE 1 = 0") _
-                 , eConnString.Main_Hisab_Data_DB, -100)
+            DataGridView1.DataSource = oSQL.openQuery(("select ItemNm, totQty, netAmt,hID from SalesOrderItemTran WHERE 1 = 0") _
+                 , eConnString.BussinessOrData, -100)
         End If
 
     End Sub

@@ -68,7 +68,7 @@ Partial Public Class SalesOrderTranGST
                 ' Loads only active entries, sorted by name. The query must keep returning the nm
                 ' and hID columns, because the combo uses them for its DisplayMember and
                 ' ValueMember.
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", HisabSys.eConnString.MainConString, -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
                 ' Clears the first item that binding a DataSource selects, so no tax rate shows as
                 ' picked until a line's taxID sets SelectedValue.
                 .SelectedIndex = -1

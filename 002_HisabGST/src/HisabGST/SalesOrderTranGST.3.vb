@@ -30,7 +30,7 @@ Partial Public Class SalesOrderTranGST
         Try
             ' The edit path runs only in pure edit mode, never while adding.
             If oAEM1.editmode = True And oAEM1.addmode = False Then
-                obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM SalesOrderItemTran WHERE  dr_side=1 AND itemID =" & obs.Current("ItemID").ToString() & " ORDER BY journal_dt DESC", eConnString.SupportSql)
+                obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM SalesOrderItemTran WHERE  dr_side=1 AND itemID =" & obs.Current("ItemID").ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData)
                 ' Stock is grouped per MRP and only MRPs with positive sale quantity are kept, so
                 ' the row count is the number of distinct MRPs the item is still in stock at.
                 Using dt As DataTable = DataMaster.oSQL.openQuery("SELECT SUM(SignedSaleQty) AS SaleQty,ItemID,mrpall
@@ -63,7 +63,7 @@ Partial Public Class SalesOrderTranGST
 
                 ' The latest debit-side ledger row for the batch reference chosen at the lookup
                 ' above supplies the batch, rates, MRP and expiry.
-                obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString() & " ORDER BY journal_dt DESC", eConnString.SupportSql)
+                obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData)
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
                     Me.txtBatch.Text = myBatch
@@ -165,7 +165,7 @@ Partial Public Class SalesOrderTranGST
                 txtQty.Focus()
 
                 ' The first price-list rate becomes the bill rate for a new line.
-                Dim myBillRate As Object = DataMaster.oSQL.Run.GetValue("SELECT rate1 FROM PriceList WHERE itemID = " & obs1.Current("hID").ToString(), eConnString.SupportSql)
+                Dim myBillRate As Object = DataMaster.oSQL.Run.GetValue("SELECT rate1 FROM PriceList WHERE itemID = " & obs1.Current("hID").ToString(), eConnString.BussinessOrData)
                 txtBillRate.Text = myBillRate
 
                 If obsItemTran.Count > 0 Then
@@ -339,7 +339,7 @@ Partial Public Class SalesOrderTranGST
             myParams.Add(pAddlCessRt)
             myParams.Add(pAddlCessAmt)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertSalesOrderTran", eConnString.SupportSql, myParams, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertSalesOrderTran", eConnString.BussinessOrData, myParams, -100)
 
             ' The first and third entries of myParams are read back after the call, so reordering
             ' the Add calls below changes which values are checked and shown.
@@ -351,7 +351,7 @@ Partial Public Class SalesOrderTranGST
             End If
             ' The grid is reloaded for the whole order in hID order, so lines appear in entry
             ' order, and it reloads even when the procedure reports failure.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm, totQty, netAmt,hID from SalesOrderItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.SupportSql)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm, totQty, netAmt,hID from SalesOrderItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
 
             btnAdd.Select()
             btnAdd.Focus()

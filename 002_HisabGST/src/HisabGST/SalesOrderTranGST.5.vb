@@ -19,7 +19,7 @@ Partial Public Class SalesOrderTranGST
                                                                    3)
             'DESCRIBE ITEM LEDGER (ITEM TRAN) AVAILABLE ON THAT PURCHASE
             obsItemLedger.DataSource = oSQL.openQuery(
-                "SELECT * FROM SalesOrderItemTran WHERE hID = " & xPurchaseID.ToString(), eConnString.ConnPrimary)
+                "SELECT * FROM SalesOrderItemTran WHERE hID = " & xPurchaseID.ToString(), eConnString.BussinessOrData)
 
             'DESCRIBE SALES ITEMTRAN
             Dim IsValue As Integer
@@ -36,7 +36,7 @@ Partial Public Class SalesOrderTranGST
                 xSalesID = CInt(oLookList1.lookList_CurrentSales(CInt(_myCustomerID), tmpItemID, 6))
                 '2. ADDED   20 MARCH 2013
                 obsItemTran.DataSource = oSQL.openQuery( _
-                  "SELECT * FROM SalesOrderItemTran WHERE hID =" & xSalesID.ToString(), eConnString.ConnPrimary)
+                  "SELECT * FROM SalesOrderItemTran WHERE hID =" & xSalesID.ToString(), eConnString.BussinessOrData)
             Else
                 ' An empty prior-year connection string means no prior year is set up, so the
                 ' prior-year lookup is skipped.
@@ -190,7 +190,7 @@ Partial Public Class SalesOrderTranGST
                     "SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = ", myitemID.ToString, _
                     " AND customerID= ", myCustomerID.ToString)
 
-            Dim obj As Object = oSQL.Run.GetValue(qry, eConnString.ConnPrimary)
+            Dim obj As Object = oSQL.Run.GetValue(qry, eConnString.BussinessOrData)
 
             If IsNothing(obj) = True Then
                 ltDiscount = 0
@@ -210,7 +210,7 @@ Partial Public Class SalesOrderTranGST
                 Dim mfg_ID As Integer = 0
 
                 mfg_ID = CInt(oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " _
-                                                & myitemID.ToString, eConnString.ConnPrimary))
+                                                & myitemID.ToString, eConnString.BussinessOrData))
 
                 Using dt As DataTable = oSQL.openQuery( _
                   "SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT " _
@@ -325,7 +325,7 @@ Partial Public Class SalesOrderTranGST
                     Dim lnBalanceVal As Decimal
                     Dim obj As Object
 
-                    HisabSys.ZENVAREX.DialogTo.Periodx(ldtFrom, ldtTo, HisabSys.ePeriodSpan.ThisYear, eSpanRestrict.Before)
+                    HisabSys.ZENVAREX.DialogTo.Periodx(ldtFrom, ldtTo, HisabSys.ePeriodSpan.OpenToClose, eSpanRestrict.RestrictDate1)
 
                     'TILL DATE
                     obj = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " _
@@ -420,7 +420,7 @@ Partial Public Class SalesOrderTranGST
                 Dim obj As Object
                 obj =
                     oSQL.Run.GetValue("SELECT rate2 FROM PriceList WHERE itemID = " &
-                                      obs1.Current("hID").ToString, eConnString.ConnPrimary)
+                                      obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                 If obj IsNot Nothing Then
                     ' A missing or non-positive price-list rate leaves the bill rate and discounts

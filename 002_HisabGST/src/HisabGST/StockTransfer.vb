@@ -103,12 +103,12 @@ Public Class StockTransfer
                 ' Keeps the default date inside the company year. The comparisons are strict, so a
                 ' default equal to OpeningDt or ClosingDt matches no branch, and the field keeps
                 ' its previous value.
-                If Master.Default_dt > Options.Company.OpeningDt And Master.Default_dt < Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Master.Default_dt
-                ElseIf Master.Default_dt < Options.Company.OpeningDt Then
-                    dtJournalDt.Value = Options.Company.OpeningDt
-                ElseIf Master.Default_dt > Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Options.Company.ClosingDt
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
             End If
         Catch ex As Exception
@@ -122,16 +122,16 @@ Public Class StockTransfer
             ' Checks run in order and stop at the first failure, which shows a message and focuses
             ' the offending field. From is reported as the Dr account and To as the Cr account.
             If (oLIB.isNullDate(dtJournalDt.Value)) Then
-                Msg.Show("Date Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Warn))
+                Msg.Show("Date Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : dtJournalDt.Focus()
             ElseIf cboTransferFrom.SelectedIndex = -1 Then
-                Msg.Show("Dr A/C Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Warn))
+                Msg.Show("Dr A/C Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : cboTransferFrom.Focus()
             ElseIf cboTransferTo.SelectedIndex = -1 Then
-                Msg.Show("Cr A/C Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Warn))
+                Msg.Show("Cr A/C Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : cboTransferTo.Focus()
-            ElseIf dtJournalDt.Value < Options.Company.OpeningDt Or dtJournalDt.Value > Options.Company.ClosingDt Then
-                Msg.Show("Date beyond limit", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Warn))
+            ElseIf dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
+                Msg.Show("Date beyond limit", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : dtJournalDt.Focus()
             Else
                 OK_Save = True

@@ -63,20 +63,20 @@ Partial Class StockTransferDetails
         Me.oAEM1.CancelByEsc = True
         Me.oAEM1.FocusForEdit = Me.txtTotSaleQty
         Me.txtTotSaleQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTotSaleQty.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtTotSaleQty.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtTotSaleQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtTotSaleQty.EntryNumber.DecimalLength = 1
         Me.txtTotSaleQty.EntryValidity.Required = True
-        Me.txtTotSaleQty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.vRequired
+        Me.txtTotSaleQty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtTotSaleQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtTotSaleQty.Location = New System.Drawing.Point(554, 82)
         Me.txtTotSaleQty.Name = "txtTotSaleQty"
-        Me.txtTotSaleQty.NextKey = HisabSys.eNextByTab.vTAB
+        Me.txtTotSaleQty.NextKey = HisabSys.eNextByTab.Single
         Me.txtTotSaleQty.Size = New System.Drawing.Size(129, 29)
         Me.txtTotSaleQty.StatusBarText.StatusBarText = Nothing
         Me.txtTotSaleQty.TabIndex = 2
         Me.txtTotSaleQty.Text = "0.0"
-        Me.txtTotSaleQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.tsSELECT_ALL
+        Me.txtTotSaleQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtTotSaleQty.VfpLike = True
         '
         'cboItem
@@ -108,14 +108,14 @@ Partial Class StockTransferDetails
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -129,13 +129,13 @@ Partial Class StockTransferDetails
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -149,13 +149,13 @@ Partial Class StockTransferDetails
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -169,13 +169,13 @@ Partial Class StockTransferDetails
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -273,8 +273,8 @@ Partial Class StockTransferDetails
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.x100
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -303,7 +303,7 @@ Partial Class StockTransferDetails
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -356,7 +356,7 @@ Partial Class StockTransferDetails
         'txtMyBatch
         '
         Me.txtMyBatch.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMyBatch.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtMyBatch.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtMyBatch.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtMyBatch.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtMyBatch.EntryRange.DateMin = New Date(CType(0, Long))
@@ -390,7 +390,7 @@ Partial Class StockTransferDetails
         'txtBatch
         '
         Me.txtBatch.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtBatch.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBatch.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBatch.EntryRange.DateMin = New Date(CType(0, Long))
@@ -435,7 +435,7 @@ Partial Class StockTransferDetails
         'txtRemarks
         '
         Me.txtRemarks.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRemarks.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtRemarks.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRemarks.EntryRange.DateMin = New Date(CType(0, Long))
@@ -445,7 +445,7 @@ Partial Class StockTransferDetails
         Me.txtRemarks.Size = New System.Drawing.Size(383, 29)
         Me.txtRemarks.StatusBarText.StatusBarText = Nothing
         Me.txtRemarks.TabIndex = 4
-        Me.txtRemarks.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.tsSELECT_ALL
+        Me.txtRemarks.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label33
         '
@@ -491,7 +491,7 @@ Partial Class StockTransferDetails
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.fp_Head
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manual
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "StockTransferDetails"
         Me.Opacity = 1R

@@ -85,7 +85,7 @@ Public Class StockTransferDetails
             txtRemarks.SetBind(obs, "remarks", False)
 
             If obs.Count > 0 Then
-                DataGridView1.DataSource = oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & Strings.ToSave(myHguid) & " ORDER BY hID")
+                DataGridView1.DataSource = oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(myHguid) & " ORDER BY hID")
             Else
                 DataGridView1.DataSource = oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0")
             End If
@@ -121,7 +121,7 @@ Public Class StockTransferDetails
                 .SetConnString()
                 ' Limits the navigator to ItemTran rows of this journal. myHguid must be set
                 ' before the form loads.
-                .TableParent.Filter = "journalGUID =" & Strings.ToSave(myHguid)
+                .TableParent.Filter = "journalGUID =" & oLIB.Strings.ToSave(myHguid)
                 .SetPARENT(obs, "ItemTran", "hID")
             End With
 
@@ -170,7 +170,7 @@ Public Class StockTransferDetails
 
                 Dim ObatchCount
                 ' Counts only batches with SaleQty > 0. When there are none, the add is cancelled.
-                ObatchCount = oSQL.Run.GetValue("SELECT count(batch) FROM BatchStock WHERE SaleQty>0 AND ItemGUID = " & Strings.ToSave(myitemGUid))
+                ObatchCount = oSQL.Run.GetValue("SELECT count(batch) FROM BatchStock WHERE SaleQty>0 AND ItemGUID = " & oLIB.Strings.ToSave(myitemGUid))
                 If ObatchCount > 0 Then
                     myReferance = oLookList1.lookList_BatchStockRetailDetails(obs1.Current("itemGUID"))
                 Else
@@ -182,14 +182,14 @@ Public Class StockTransferDetails
                 ' Takes the newest dr_side = 1 ledger row for the chosen reference. Its batch
                 ' fills both batch boxes, and the quantity defaults to all remaining stock of that
                 ' reference.
-                obsItemledger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & Strings.ToSave(myReferance) & " ORDER BY journal_dt DESC")
+                obsItemledger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " ORDER BY journal_dt DESC")
                 If obsItemledger.Count > 0 Then
                     mybatch = obsItemledger.Current("batch")
 
                     If Len(mybatch) > 0 Then
                         txtBatch.Text = mybatch
                         txtMyBatch.Text = mybatch
-                        txtTotSaleQty.Text = oSQL.Run.GetValue("SELECT SUM(saleQty) FROM BatchStock WHERE referance = " & Strings.ToSave(myReferance) & " AND itemguid =" & Strings.ToSave(myitemGUid))
+                        txtTotSaleQty.Text = oSQL.Run.GetValue("SELECT SUM(saleQty) FROM BatchStock WHERE referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemguid =" & oLIB.Strings.ToSave(myitemGUid))
                     Else
                         ' A "." is written when the ledger row has an empty batch, so the batch
                         ' box is never blank.
@@ -208,19 +208,19 @@ Public Class StockTransferDetails
         Try
             Dim mysave As Boolean = False
             Dim ObatchCount As Object
-            ObatchCount = oSQL.Run.GetValue("SELECT SUM(saleQty) FROM BatchStock WHERE referance = " & Strings.ToSave(myReferance) & " AND itemguid =" & Strings.ToSave(cboItem.SelectedValue).ToString)
+            ObatchCount = oSQL.Run.GetValue("SELECT SUM(saleQty) FROM BatchStock WHERE referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemguid =" & oLIB.Strings.ToSave(cboItem.SelectedValue).ToString)
             ' In add mode the whole entered quantity must not exceed the summed saleQty of every
             ' BatchStock row for the chosen reference and item.
             If txtTotSaleQty.Value > ObatchCount And oAEM1.addmode Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.msBTN_OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 mysave = False
                 txtTotSaleQty.Focus()
             ElseIf (txtTotSaleQty.Value - StockBeforeEdit) > ObatchCount And oAEM1.editmode Then
-                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.msBTN_OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 mysave = False
                 txtTotSaleQty.Focus()
             ElseIf cboItem.SelectedIndex = -1 Then
-                oLIB.Msg.Show("No item selected", Me.Text, oLIB.Msg.eMsgBtns.msBTN_OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("No item selected", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 mysave = False
                 cboItem.Focus()
             Else
@@ -286,9 +286,9 @@ Public Class StockTransferDetails
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             Dim tname, expr As String
             If oLIB.Msg.Show("Want to delete this record ?", "Items", _
-                              oLIB.Msg.eMsgBtns.msBTNS_YES_NO, _
+                              oLIB.Msg.eMsgBtns.YesNo, _
                               oLIB.Msg.eMsgIcon.Question, _
-                              oLIB.Msg.eMsgBtnDefault.msDEF_BTN1) = eYesNoANS.ansYES Then
+                              oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
 
                 ' Deletes the single ItemTran row matching the current record's hGUID.
                 tname = "ItemTran" : expr = oLIB.GetExpr("hGUID", obs.Current("hGUID").ToString)
@@ -298,7 +298,7 @@ Public Class StockTransferDetails
             End If
 
             ' The grid is reloaded whether or not the delete was confirmed.
-            DataGridView1.DataSource = oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & Strings.ToSave(myHguid) & " ORDER BY hID")
+            DataGridView1.DataSource = oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(myHguid) & " ORDER BY hID")
         Catch ex As Exception
             clsCommon.ShowError(ex)
         End Try
@@ -323,7 +323,7 @@ Public Class StockTransferDetails
     Private Sub RecNavigator1_AfterNavigation_1(e As System.ComponentModel.CancelEventArgs) Handles RecNavigator1.AfterNavigation
         Try
             If obs.Count > 0 Then
-                obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & Strings.ToSave(obs.Current("itemGUID").ToString), -100)
+                obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & oLIB.Strings.ToSave(obs.Current("itemGUID").ToString), -100)
                 lblUnit.Text = obs1.Current("SaleUnit")
                 If oAEM1.editmode = False Then
                     ' While editing, the grid is not moved so the selected row stays on the line
@@ -341,13 +341,13 @@ Public Class StockTransferDetails
     Private Sub cboItem_Validated(sender As Object, e As EventArgs) Handles cboItem.Validated
         Try
             If cboItem.SelectedIndex > -1 Then
-                obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & Strings.ToSave(cboItem.SelectedValue).ToString, -100)
+                obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & oLIB.Strings.ToSave(cboItem.SelectedValue).ToString, -100)
 
                 tagItems()
                 Dim mybatch As String = ""
 
                 mybatch = oLookList1.lookList_Batch(obs1.Current("itemGUID"), "stock")
-                obsItemledger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE dr_side =1 AND BATCH=" & Strings.ToSave(mybatch) & " AND itemGUID = " & Strings.ToSave(cboItem.SelectedValue).ToString & " ORDER BY journal_dt DESC")
+                obsItemledger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE dr_side =1 AND BATCH=" & oLIB.Strings.ToSave(mybatch) & " AND itemGUID = " & oLIB.Strings.ToSave(cboItem.SelectedValue).ToString & " ORDER BY journal_dt DESC")
 
                 If obsItemledger.Count = 0 Then
 
@@ -355,7 +355,7 @@ Public Class StockTransferDetails
                     If Len(mybatch) > 0 Then
                         txtBatch.Text = mybatch
                         txtMyBatch.Text = mybatch
-                        txtTotSaleQty.Text = oSQL.Run.GetValue("SELECT saleQty FROM BatchStock WHERE itemGUID = " & Strings.ToSave(cboItem.SelectedValue).ToString & " AND batch = " & Strings.ToSave(mybatch))
+                        txtTotSaleQty.Text = oSQL.Run.GetValue("SELECT saleQty FROM BatchStock WHERE itemGUID = " & oLIB.Strings.ToSave(cboItem.SelectedValue).ToString & " AND batch = " & oLIB.Strings.ToSave(mybatch))
                     Else
                         txtBatch.Text = "."
                     End If
@@ -481,7 +481,7 @@ Public Class StockTransferDetails
     Private Sub StockTransferDetails_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             If obs.Count > 0 Then
-                obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & Strings.ToSave(obs.Current("itemGUID").ToString), -100)
+                obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE itemGUID = " & oLIB.Strings.ToSave(obs.Current("itemGUID").ToString), -100)
             End If
 
         Catch ex As Exception

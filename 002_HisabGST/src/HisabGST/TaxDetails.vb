@@ -20,7 +20,7 @@ Public Class TaxDetails
 
             txtNM.Text = _myNM
 
-            obs.DataSource = DataMaster.oSQL.openQuery("SELECT accGUID,N1 FROM accDetails WHERE accGUID = " & ToSave(_myHguid), eConnString.OBLconString, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("SELECT accGUID,N1 FROM accDetails WHERE accGUID = " & ToSave(_myHguid), eConnString.BussinessOrData, -100)
 
             TxtValue.SetBind(obs, "N1", False)
 
@@ -37,11 +37,11 @@ Public Class TaxDetails
             Dim myS As New sUpdateSQL
 
             myS.TABLEc = "accDetails"
-            myS.SETc = GetExpr("N1", TxtValue.Text.ToString, eDataType.Numeric) & "," & GetExpr("edit_user", update_by, eDataType.Text) & "," & GetExpr("editTime", update_time, eDataType.DateTime)
+            myS.SETc = oLIB.GetExpr("N1", TxtValue.Text.ToString, eDataType.Numeric) & "," & oLIB.GetExpr("edit_user", update_by, eDataType.Strings) & "," & oLIB.GetExpr("editTime", update_time, eDataType.DateSQL)
             ' Only the row of the account passed in myHguid is updated.
             myS.WHEREc = "accGUID=" & ToSave(_myHguid)
 
-            DataMaster.oSQL.Run.UpdateCommand(myS.GetSql, eConnString.OBLconString)
+            DataMaster.oSQL.Run.UpdateCommand(myS.GetSql, eConnString.BussinessOrData)
 
             Me.Refresh()
 

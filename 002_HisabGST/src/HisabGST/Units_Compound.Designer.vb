@@ -116,10 +116,10 @@ Partial Class Units_Compound
         'txtConversion
         '
         Me.txtConversion.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtConversion.Calculator.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.txtConversion.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtConversion.EntryNumber.DecimalLength = 1
         Me.txtConversion.EntryValidity.Required = True
-        Me.txtConversion.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NotZero_NonNegative
+        Me.txtConversion.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtConversion.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtConversion.Location = New System.Drawing.Point(443, 63)
         Me.txtConversion.Name = "txtConversion"
@@ -141,14 +141,14 @@ Partial Class Units_Compound
         'txtSymbol
         '
         Me.txtSymbol.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSymbol.Calculator.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.txtSymbol.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtSymbol.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSymbol.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtSymbol.EntryTimeCasing = HisabSys.eEntryCaseMask.Capital
+        Me.txtSymbol.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtSymbol.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtSymbol.Location = New System.Drawing.Point(390, 104)
         Me.txtSymbol.Name = "txtSymbol"
-        Me.txtSymbol.NextKey = HisabSys.eNextByTab.UP
+        Me.txtSymbol.NextKey = HisabSys.eNextByTab.Auto
         Me.txtSymbol.Size = New System.Drawing.Size(374, 29)
         Me.txtSymbol.StatusBarText.StatusBarText = Nothing
         Me.txtSymbol.TabIndex = 3
@@ -167,13 +167,13 @@ Partial Class Units_Compound
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.DimGray_3D
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -187,13 +187,13 @@ Partial Class Units_Compound
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.DimGray_3D
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -207,13 +207,13 @@ Partial Class Units_Compound
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.DimGray_3D
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -227,13 +227,13 @@ Partial Class Units_Compound
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.DimGray_3D
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -247,13 +247,13 @@ Partial Class Units_Compound
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.DimGray_3D
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.FillGradientDark
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -323,7 +323,7 @@ Partial Class Units_Compound
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterParent
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Units_Compound"
         Me.Opacity = 1.0R

@@ -209,11 +209,11 @@ Public Class Units_Compound
             sValue = vbCrLf & vbCrLf & "Name: " & txtSymbol.Text.ToString
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If Msg.Show("Want to delete this record ?" & sValue, "Units", Msg.eMsgBtns.YesNo) = eYesNoANS.eYes Then
+            If Msg.Show("Want to delete this record ?" & sValue, "Units", Msg.eMsgBtns.YesNo) = eYesNoANS.Yes Then
                 ' The id is taken from the current row before the delete, and it is reset to 0
                 ' afterwards.
                 tmpID = obs.Current("hID")
-                Run.DeleteCommand("Units", GetExpr("hID", tmpID))
+                Run.DeleteCommand("Units", oLIB.GetExpr("hID", tmpID))
             Else
                 e.Cancel = True
             End If

@@ -75,11 +75,11 @@ Public Class Units_Simple
             ' Name is checked before symbol, so only the first blank field is reported and
             ' focused. Either blank cancels the save.
             If txtNM.Text.ToString = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Name Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 tmpValid = False
                 txtNM.Focus()
             ElseIf txtSymbol.Text.ToString = "" Then
-                oLIB.Msg.Show("'Symbol Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("'Symbol Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 tmpValid = False
                 txtSymbol.Focus()
             Else
@@ -174,8 +174,8 @@ Public Class Units_Simple
             tmpExtMsg = vbCrLf + vbCrLf + "Name: " + txtNM.Text.ToString
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            tmpDecide = HisabSys.oLIB.Msg.Show("Want to delete this record ?" & tmpExtMsg, "Units", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Btn2)
-            If tmpDecide = eYesNoANS.eYes Then
+            tmpDecide = HisabSys.oLIB.Msg.Show("Want to delete this record ?" & tmpExtMsg, "Units", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2)
+            If tmpDecide = eYesNoANS.Yes Then
                 ' The key is read only after the user confirms, and the row is removed by hID.
                 tmpID = obs.Current("hID")
                 DataMaster.oSQL.Run.DeleteCommand("Units", oLIB.GetExpr("hID", tmpID))

@@ -117,7 +117,7 @@ Public Class UserPrivilege
     Private Sub UserPrevelage_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         With RecNavigator1
             .ValidCoSupported = False
-            .SetConnString(eDataBaseTyp.MASTER, "admin", "master", "manager")
+            .SetConnString(eDataBaseTyp.SQLServer, "admin", "master", "manager")
             ' The navigator fills obs from the Privilege table keyed by user_id. All the bindings
             ' in the DE handler read from this source.
             .SetPARENT(obs, "Privilege", "user_id")
@@ -149,7 +149,7 @@ Public Class UserPrivilege
                 Dim usrnm As String = SystemData.User.Master.GetUsrName(RecNavigator1.IdCur)
                 ' The group info is converted to an integer before it is read as an eUsrGROUP
                 ' value.
-                Dim gp As eUsrGROUP = CInt(SystemData.User.Master.GetUsrINFO(usrnm, eUsrInfoTYP.User_Grp))
+                Dim gp As eUsrGROUP = CInt(SystemData.User.Master.GetUsrINFO(usrnm, eUsrInfoTYP.UsrGroup))
                 Label1.Text = usrnm
                 Label5.Text = SystemData.User.Master.GetUserGroupDesc(gp)
             End If

@@ -57,7 +57,7 @@ Partial Class VersionInformation
         'txtHisabHome
         '
         Me.txtHisabHome.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHisabHome.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtHisabHome.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtHisabHome.Enabled = False
         Me.txtHisabHome.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHisabHome.EntryRange.DateMin = New Date(CType(0, Long))
@@ -81,7 +81,7 @@ Partial Class VersionInformation
         'txtWindowsVersion
         '
         Me.txtWindowsVersion.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtWindowsVersion.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtWindowsVersion.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtWindowsVersion.Enabled = False
         Me.txtWindowsVersion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtWindowsVersion.EntryRange.DateMin = New Date(CType(0, Long))
@@ -95,7 +95,7 @@ Partial Class VersionInformation
         'txtHisabEBAversion
         '
         Me.txtHisabEBAversion.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHisabEBAversion.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtHisabEBAversion.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtHisabEBAversion.Enabled = False
         Me.txtHisabEBAversion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHisabEBAversion.EntryRange.DateMin = New Date(CType(0, Long))
@@ -119,7 +119,7 @@ Partial Class VersionInformation
         'txtHisabEBAdate
         '
         Me.txtHisabEBAdate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHisabEBAdate.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtHisabEBAdate.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtHisabEBAdate.Enabled = False
         Me.txtHisabEBAdate.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHisabEBAdate.EntryRange.DateMin = New Date(CType(0, Long))
@@ -143,7 +143,7 @@ Partial Class VersionInformation
         'txtHisabSysDllVersion
         '
         Me.txtHisabSysDllVersion.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHisabSysDllVersion.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtHisabSysDllVersion.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtHisabSysDllVersion.Enabled = False
         Me.txtHisabSysDllVersion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHisabSysDllVersion.EntryRange.DateMin = New Date(CType(0, Long))
@@ -167,7 +167,7 @@ Partial Class VersionInformation
         'txtHisabEBAdllVersion
         '
         Me.txtHisabEBAdllVersion.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHisabEBAdllVersion.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtHisabEBAdllVersion.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtHisabEBAdllVersion.Enabled = False
         Me.txtHisabEBAdllVersion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHisabEBAdllVersion.EntryRange.DateMin = New Date(CType(0, Long))
@@ -191,7 +191,7 @@ Partial Class VersionInformation
         'TxtNetFrameWork
         '
         Me.TxtNetFrameWork.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtNetFrameWork.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.TxtNetFrameWork.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtNetFrameWork.Enabled = False
         Me.TxtNetFrameWork.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtNetFrameWork.EntryRange.DateMin = New Date(CType(0, Long))
@@ -215,7 +215,7 @@ Partial Class VersionInformation
         'txtMsOfficeVersion
         '
         Me.txtMsOfficeVersion.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMsOfficeVersion.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtMsOfficeVersion.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtMsOfficeVersion.Enabled = False
         Me.txtMsOfficeVersion.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtMsOfficeVersion.EntryRange.DateMin = New Date(CType(0, Long))
@@ -249,7 +249,7 @@ Partial Class VersionInformation
         'txtIpAddress
         '
         Me.txtIpAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtIpAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Blank
+        Me.txtIpAddress.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtIpAddress.Enabled = False
         Me.txtIpAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtIpAddress.EntryRange.DateMin = New Date(CType(0, Long))

@@ -220,7 +220,7 @@ Partial Public Class aMDIParent_SQL
             ' FromDt and ToDt are handed to the period dialog with their default values. The
             ' report below uses whatever they hold once the call returns, and the span starts at
             ' ePeriodSpan.Y1.
-            ZENVAREX.DialogTo.Periodx(FromDt, ToDt, ePeriodSpan.Y1, eSpanRestrict.NoRestrict, True, True)
+            ZENVAREX.DialogTo.Periodx(FromDt, ToDt, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict, True, True)
             Dim o As New oReports.WIN
 
             ' Order matters here, because MakeNetProfitReport takes the gross profit table as its
@@ -239,12 +239,12 @@ Partial Public Class aMDIParent_SQL
         Dim dtGp, dtNp As DataTable
         Dim NetProfit As Decimal
         Try
-            ZENVAREX.DialogTo.Periodx(FromDt, ToDt, ePeriodSpan.Y1, eSpanRestrict.No_FY_Only, True, True)
+            ZENVAREX.DialogTo.Periodx(FromDt, ToDt, ePeriodSpan.OpenToClose, eSpanRestrict.RestrictBothDates, True, True)
 
             ' The balance sheet always runs from the company's opening date. Only the end date
             ' picked in the dialog is kept, because the from date chosen there is overwritten
             ' here.
-            FromDt = Options.Company.OpeningDt
+            FromDt = BusinessData.Options.Company.OpeningDt
 
             'Generates common DataTable t which is shared by both Gross Profit & Net Profit Reports
             '               Shift pattern is like ** Gross profit appears on Net Profit
@@ -556,7 +556,7 @@ Partial Public Class aMDIParent_SQL
             ' period is left as it was.
             Dim fromDt As DateTime = oOPTION1.MyFromDt
             Dim ToDt As DateTime = oOPTION1.MyToDt
-            ZENVAREX.DialogTo.Periodx(fromDt, ToDt, ePeriodSpan.Other, eSpanRestrict.NoRestrict, True, True)
+            ZENVAREX.DialogTo.Periodx(fromDt, ToDt, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, True, True)
             oOPTION1.SetMyPeriod(fromDt, ToDt)
 
         Catch ex As Exception

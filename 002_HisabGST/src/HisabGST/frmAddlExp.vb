@@ -119,7 +119,7 @@ Public Class frmAddlExp
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
                         where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & ToSave(_myHguid)
-            obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.CompanyConnString)
+            obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.BussinessOrData)
 
             ' Grid styling is applied only when the group already has entries. An empty group
             ' leaves the grid as the designer set it.
@@ -196,16 +196,16 @@ Public Class frmAddlExp
             ' Checks run in order and stop at the first failure, which shows one message and moves
             ' focus to that field. If an exception is raised, e.Cancel is left untouched.
             If (isNullDate(dtJournalDt.Value)) Then
-                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False : dtJournalDt.Focus()
             ElseIf (dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt) Then
-                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False : dtJournalDt.Focus()
             ElseIf (Me.cboDrAc.SelectedIndex = -1) Then
-                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False : cboDrAc.Focus()
             ElseIf (txtDrAmt.Value = 0) Then
-                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False : txtDrAmt.Focus()
             Else
                 ok = True
@@ -270,7 +270,7 @@ Public Class frmAddlExp
             myparam.Add(param23)
             myparam.Add(param24)
 
-            oSQL.Paramertic.RunStored("usp_AddManufacturingExpense", eConnString.CompanyConnString, myparam)
+            oSQL.Paramertic.RunStored("usp_AddManufacturingExpense", eConnString.BussinessOrData, myparam)
 
             ' The outcome is read by position after the call: index 0 as a SqlBoolean success flag
             ' and index 2 as the message. The parameters built here are appended, so they must not
@@ -288,7 +288,7 @@ Public Class frmAddlExp
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
                         where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & ToSave(_myHguid)
-                obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.CompanyConnString)
+                obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.BussinessOrData)
 
                 If obsJournalAC.Count > 0 Then
                     DataGridView1.DataSource = obsJournalAC
@@ -363,7 +363,7 @@ Public Class frmAddlExp
             myparam.Add(param20)
             myparam.Add(param21)
 
-            oSQL.Paramertic.RunStored("usp_UpdateManufacturingExpense", eConnString.CompanyConnString, myparam)
+            oSQL.Paramertic.RunStored("usp_UpdateManufacturingExpense", eConnString.BussinessOrData, myparam)
 
             If (CType(myparam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
                 MessageBox.Show(myparam(2).Value.ToString)
@@ -374,7 +374,7 @@ Public Class frmAddlExp
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
                         where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & ToSave(_myHguid)
-                obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.CompanyConnString)
+                obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.BussinessOrData)
 
                 If obsJournalAC.Count > 0 Then
                     DataGridView1.DataSource = obsJournalAC
@@ -414,12 +414,12 @@ Public Class frmAddlExp
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' Answering No only cancels the delete. The grid refresh below still runs.
-            If (Msg.Show(msg_s + "?", CStr(2), Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.Yes_) Then
+            If (Msg.Show(msg_s + "?", CStr(2), Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.Yes) Then
                 Dim p1 As String = "journal"
                 ' Deletion matches journalGUID, not hID. Every journal row sharing the current
                 ' record's GUID is removed.
                 Dim p2 As String = GetExpr("journalGUID", CStr(obs.Current("journalGUID").ToString))
-                oSQL.Run.DeleteCommand(p1, p2, eConnString.CompanyConnString)
+                oSQL.Run.DeleteCommand(p1, p2, eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -429,7 +429,7 @@ Public Class frmAddlExp
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
                         where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & ToSave(_myHguid)
-                obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.CompanyConnString)
+                obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.BussinessOrData)
 
                 If obsJournalAC.Count > 0 Then
                     DataGridView1.DataSource = obsJournalAC
@@ -599,7 +599,7 @@ Public Class frmAddlExp
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
                         where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & ToSave(_myHguid)
-            obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.CompanyConnString)
+            obsJournalAC.DataSource = oSQL.openQuery(sqlcommand, eConnString.BussinessOrData)
 
             If obsJournalAC.Count > 0 Then
                 DataGridView1.DataSource = obsJournalAC

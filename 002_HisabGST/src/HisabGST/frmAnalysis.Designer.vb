@@ -64,11 +64,11 @@ Partial Class frmAnalysis
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FullBorder
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.ColorFilling
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPrint.ForeColor = System.Drawing.Color.White
         Me.btnPrint.ImageIndex = 0
@@ -142,13 +142,13 @@ Partial Class frmAnalysis
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FullBorder
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.ColorFilling
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -162,13 +162,13 @@ Partial Class frmAnalysis
         '
         'btnClear
         '
-        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.FullBorder
+        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnClear.Border.Color = System.Drawing.Color.DimGray
         Me.btnClear.Border.ModeOn = True
         Me.btnClear.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnClear.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnClear.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnClear.FillColor.FillType = HisabSys.eFillType.ColorFilling
+        Me.btnClear.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnClear.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnClear.ForeColor = System.Drawing.Color.Black
         Me.btnClear.ImageIndex = 0

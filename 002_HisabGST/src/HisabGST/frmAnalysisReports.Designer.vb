@@ -69,7 +69,7 @@ Partial Class frmAnalysisReports
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -80,7 +80,7 @@ Partial Class frmAnalysisReports
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Horizontal21
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -94,7 +94,7 @@ Partial Class frmAnalysisReports
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.Corners.All = CType(3, Short)
@@ -105,7 +105,7 @@ Partial Class frmAnalysisReports
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Horizontal21
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -130,7 +130,7 @@ Partial Class frmAnalysisReports
         '
         'btnPrint1
         '
-        Me.btnPrint1.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint1.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint1.Border.ModeOn = True
         Me.btnPrint1.Corners.All = CType(3, Short)
@@ -141,7 +141,7 @@ Partial Class frmAnalysisReports
         Me.btnPrint1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint1.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnPrint1.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnPrint1.FillColor.FillType = HisabSys.eFillType.Horizontal21
+        Me.btnPrint1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint1.ForeColor = System.Drawing.Color.Black
         Me.btnPrint1.ImageIndex = 0
@@ -155,7 +155,7 @@ Partial Class frmAnalysisReports
         '
         'BtnExit1
         '
-        Me.BtnExit1.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.BtnExit1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.BtnExit1.Border.Color = System.Drawing.Color.DimGray
         Me.BtnExit1.Border.ModeOn = True
         Me.BtnExit1.Corners.All = CType(3, Short)
@@ -166,7 +166,7 @@ Partial Class frmAnalysisReports
         Me.BtnExit1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.BtnExit1.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.BtnExit1.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.BtnExit1.FillColor.FillType = HisabSys.eFillType.Horizontal21
+        Me.BtnExit1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.BtnExit1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.BtnExit1.ForeColor = System.Drawing.Color.Black
         Me.BtnExit1.ImageIndex = 0
@@ -197,7 +197,7 @@ Partial Class frmAnalysisReports
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
         Me.Name = "frmAnalysisReports"

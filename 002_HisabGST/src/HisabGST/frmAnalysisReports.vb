@@ -90,7 +90,7 @@ Public Class frmAnalysisReports
 
                         ' Fills X1 and X2 with the period the user chooses, spanning the financial
                         ' year.
-                        HisabSys.ZENVAREX.DialogTo.Periodx(X1, X2, HisabSys.ePeriodSpan.FYear, HisabSys.eSpanRestrict.No, True, True)
+                        HisabSys.ZENVAREX.DialogTo.Periodx(X1, X2, HisabSys.ePeriodSpan.OpenToClose, HisabSys.eSpanRestrict.NoRestrict, True, True)
                         Dim frm49 As New frmAnalysisReport
                         frm49.Text = "Manufacturer wise purchase"
                         ' myChoice is appended straight after the view name, so it must begin with

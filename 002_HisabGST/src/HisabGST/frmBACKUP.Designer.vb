@@ -53,7 +53,7 @@ Partial Class frmBACKUP
         Me.lstViewCO1.HeaderBackFillColor.FillColorA = System.Drawing.Color.DarkSeaGreen
         Me.lstViewCO1.HeaderBackFillColor.FillColorB = System.Drawing.Color.LightGreen
         Me.lstViewCO1.HeaderBackFillColor.FillColorC = System.Drawing.Color.DarkSlateGray
-        Me.lstViewCO1.HeaderBackFillColor.FillType = HisabSys.eFillType.S
+        Me.lstViewCO1.HeaderBackFillColor.FillType = HisabSys.eFillType.Solid
         Me.lstViewCO1.HeaderFont = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lstViewCO1.HeaderSeparatorColor = System.Drawing.Color.Empty
         Me.lstViewCO1.HideSelection = False
@@ -111,7 +111,7 @@ Partial Class frmBACKUP
         'btnBackup
         '
         Me.btnBackup.BackColorOfGp = System.Drawing.Color.Lime
-        Me.btnBackup.Border.BorderStyle = HisabSys.eBorderStyle.B
+        Me.btnBackup.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnBackup.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnBackup.Corners.All = CType(2, Short)
         Me.btnBackup.Corners.LowerLeft = CType(2, Short)
@@ -130,7 +130,7 @@ Partial Class frmBACKUP
         '
         'Label1
         '
-        Me.Label1.Appearance = HisabSys.eLabelTyp.S
+        Me.Label1.Appearance = HisabSys.eLabelTyp.Label
         Me.Label1.Location = New System.Drawing.Point(49, 95)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(582, 6)
@@ -139,7 +139,7 @@ Partial Class frmBACKUP
         'btnRestore
         '
         Me.btnRestore.BackColorOfGp = System.Drawing.Color.SpringGreen
-        Me.btnRestore.Border.BorderStyle = HisabSys.eBorderStyle.B
+        Me.btnRestore.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnRestore.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnRestore.Corners.All = CType(2, Short)
         Me.btnRestore.Corners.LowerLeft = CType(2, Short)
@@ -168,7 +168,7 @@ Partial Class frmBACKUP
         'txtTimOut1
         '
         Me.txtTimOut1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTimOut1.Calculator.FillColor.FillType = HisabSys.eFillType.S
+        Me.txtTimOut1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtTimOut1.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
         Me.txtTimOut1.Location = New System.Drawing.Point(246, 32)
         Me.txtTimOut1.Name = "txtTimOut1"
@@ -180,7 +180,7 @@ Partial Class frmBACKUP
         'txtSavePath
         '
         Me.txtSavePath.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSavePath.Calculator.FillColor.FillType = HisabSys.eFillType.S
+        Me.txtSavePath.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtSavePath.Enabled = False
         Me.txtSavePath.EntryRange.DateMax = New Date(0L)
         Me.txtSavePath.EntryRange.DateMin = New Date(0L)
@@ -192,11 +192,11 @@ Partial Class frmBACKUP
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.B
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.S
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -237,7 +237,7 @@ Partial Class frmBACKUP
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.C
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmBACKUP"
         Me.Opacity = 1.0R

@@ -102,7 +102,7 @@ Public Class frmBACKUP
                 Dim str = SelectedFileName & vbCrLf & vbCrLf _
                 & "Want to remove the extended part of name ?" & vbCrLf & RemPart
                 oLIB.Msg.FontSize = 12
-                If Msg.Show(str, Me.Text, oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Btn2) = eYesNoANS.Yes Then
+                If Msg.Show(str, Me.Text, oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                     Dim bakpath = oLIB.Files.DataBackupPath.ToString
                     If bakpath.Length > 0 Then
                         ' Keeps the name up to the first "[", e.g. "CO1[audit].bak" becomes
@@ -131,7 +131,7 @@ Public Class frmBACKUP
         If BakFile.Length > 0 Then
             oLIB.Msg.FontColor = Color.Red
             oLIB.Msg.FontSize = 12
-            If Msg.Show("Want to remove the backup info." & "(" & lstViewCO1.CountText & "):" & vbCrLf & vbCrLf & BakFile, "REMOVE BACKUP", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Btn2) = eYesNoANS.Yes Then
+            If Msg.Show("Want to remove the backup info." & "(" & lstViewCO1.CountText & "):" & vbCrLf & vbCrLf & BakFile, "REMOVE BACKUP", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 ' The list is rebuilt only when DelFile reports success.
                 If oLIB.Files.DelFile(BakPath & BakFile) Then
                     mkListViewData()
@@ -195,7 +195,7 @@ Public Class frmBACKUP
     Private Sub btnRestore_Click(sender As System.Object, e As System.EventArgs) Handles btnRestore.Click
         If BakFile.Length > 0 Then
             oLIB.Msg.FontSize = 12
-            If Msg.Show("Restore data from the backup" & "(" & lstViewCO1.CountText & "):" & vbCrLf & vbCrLf & BakFile, "DATABASE RESTORE", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Btn2) = eYesNoANS.Yes Then
+            If Msg.Show("Restore data from the backup" & "(" & lstViewCO1.CountText & "):" & vbCrLf & vbCrLf & BakFile, "DATABASE RESTORE", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 Me.Enabled = False
 
                 If DataMaster.oSQL.DDL.RestoreDatabase(SystemData.Company.Master.Info.Code, BakFile, CType(txtTimOut1.Value, Integer), True, "") Then

@@ -120,7 +120,7 @@ Partial Class frmBatchSearchNew
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter8.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter8.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter8.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter8.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter8.DocName = Nothing
         DGVPrinter8.Footer = Nothing
         DGVPrinter8.FooterAlignment = System.Drawing.StringAlignment.Center

@@ -59,7 +59,7 @@ Public Class frmBillDueList
             ' Lets the form's KeyPress see Enter and Escape before the grid handles them.
             Me.KeyPreview = True
             ' Only bills with a positive due are listed, oldest first.
-            obs.DataSource = DataMaster.oSQL.openQuery("select due as amount,journal_dt,voucher_id,journalGUID From BillDueList Where DrAccID=" & oLIB.Strings.ToSave(_myCustomerguid) & " and due>0 ORDER BY journal_dt", eConnString.HisabGST, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select due as amount,journal_dt,voucher_id,journalGUID From BillDueList Where DrAccID=" & oLIB.Strings.ToSave(_myCustomerguid) & " and due>0 ORDER BY journal_dt", eConnString.BussinessOrData, -100)
 
             With GridControl1
                 .DataSource = obs
@@ -103,7 +103,7 @@ Public Class frmBillDueList
             params.Add(paramAdjJournalGUId)
             params.Add(ParamAdjAmount)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertBillWisePayment", eConnString.HisabGST, params, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertBillWisePayment", eConnString.BussinessOrData, params, -100)
 
             If CType(params(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(params(2).Value.ToString)
@@ -126,7 +126,7 @@ Public Class frmBillDueList
 
         ' SUM returns DBNull when this payment has no recorded shares yet, so the whole of
         ' myAmount is then available.
-        Dim LdAdjAmount = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " & oLIB.Strings.ToSave(_myjournalGUID.ToString), eConnString.HisabGST)
+        Dim LdAdjAmount = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " & oLIB.Strings.ToSave(_myjournalGUID.ToString), eConnString.BussinessOrData)
         Dim LdAmount = _myAmount
         If IsDBNull(LdAdjAmount) Then
             LdAmount = _myAmount
@@ -171,7 +171,7 @@ Public Class frmBillDueList
         Dim amt() As Object = GetSelectedValues(GridView1, "amount")
 
         ' The unused payment is re-read from the database on every selection change.
-        Dim dd = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " & oLIB.Strings.ToSave(_myjournalGUID.ToString), eConnString.HisabGST)
+        Dim dd = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " & oLIB.Strings.ToSave(_myjournalGUID.ToString), eConnString.BussinessOrData)
         Dim amt1 = _myAmount
         If IsDBNull(dd) Then
             amt1 = _myAmount

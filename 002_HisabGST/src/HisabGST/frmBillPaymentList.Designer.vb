@@ -123,11 +123,11 @@ Partial Class frmBillPaymentList
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.TransparentFill
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.None
         Me.btnExit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnExit.ForeColor = System.Drawing.Color.White
         Me.btnExit.ImageIndex = 0

@@ -54,7 +54,7 @@ Public Class frmBillPaymentList
             Me.KeyPreview = True
 
             ' Only bills with something still due are listed, oldest first.
-            obs.DataSource = DataMaster.oSQL.openQuery("select due as amount,journal_dt,voucher_id,journalGUID From BillPaymentList Where CrAccID=" + _myVendorID.ToString.ToSave + " and due>0 ORDER BY journal_dt", eConnString.Accounting, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select due as amount,journal_dt,voucher_id,journalGUID From BillPaymentList Where CrAccID=" + _myVendorID.ToString.ToSave + " and due>0 ORDER BY journal_dt", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = obs
             End With
@@ -104,7 +104,7 @@ Public Class frmBillPaymentList
             lstParam.Add(LpAdjJournalGUId)
             lstParam.Add(LpAdjAmount)
 
-            Call DataMaster.oSQL.Paramertic.RunStored("usp_InsertBillWisePayment", eConnString.Accounting, lstParam, -100)
+            Call DataMaster.oSQL.Paramertic.RunStored("usp_InsertBillWisePayment", eConnString.BussinessOrData, lstParam, -100)
 
             '' Display the result of the operations to the end-user
             If (CType(lstParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
@@ -124,7 +124,7 @@ Public Class frmBillPaymentList
         ' in each.
         Dim values() As Object = GetSelectedValues(GridView1, "journalGUID")
         Dim amount() As Object = GetSelectedValues(GridView1, "amount")
-        Dim AmtPaid As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " + _myjournalGUID.ToString.ToSave, eConnString.Accounting)
+        Dim AmtPaid As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " + _myjournalGUID.ToString.ToSave, eConnString.BussinessOrData)
 
         Dim Amount_to_paid As Decimal = _myAmount
         If IsDBNull(AmtPaid) Then
@@ -157,7 +157,7 @@ Public Class frmBillPaymentList
 
     Private Sub GridView1_SelectionChanged(sender As Object, e As DevExpress.Data.SelectionChangedEventArgs) Handles GridView1.SelectionChanged
         Dim amount() As Object = GetSelectedValues(GridView1, "amount")
-        Dim AmtPaid As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " + _myjournalGUID.ToString.ToSave, eConnString.Accounting)
+        Dim AmtPaid As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(AdjAmount) FROM BillWisePayments WHERE journalGUID = " + _myjournalGUID.ToString.ToSave, eConnString.BussinessOrData)
 
         Dim Amount_to_paid As Decimal = _myAmount
         If IsDBNull(AmtPaid) Then

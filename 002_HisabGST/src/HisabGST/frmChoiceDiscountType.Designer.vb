@@ -52,7 +52,7 @@ Partial Class frmChoiceDiscountType
         Me.btnOK.Corners.UpperLeft = CType(6, Short)
         Me.btnOK.Corners.UpperRight = CType(6, Short)
         Me.btnOK.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnOK.FillColor.FillType = HisabSys.eFillType.GradientCenter
+        Me.btnOK.FillColor.FillType = HisabSys.eFillType.GradientPath
         FocalPoints1.CenterPtX = 0.5!
         FocalPoints1.CenterPtY = 0.5!
         FocalPoints1.FocusPtX = 0!

@@ -138,12 +138,12 @@ Public Class frmCompositeDetails
             ' The quantity must be greater than zero, and an item must have been picked. A
             ' CurItemID of zero or less cancels the save.
             If txtQty.Value <= 0 Then
-                HisabSys.oLIB.Msg.Show("Stock Blank or Negative", Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Error_)
+                HisabSys.oLIB.Msg.Show("Stock Blank or Negative", Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 bol = False
                 txtQty.Focus()
             Else
                 If CurItemID <= 0 Then
-                    HisabSys.oLIB.Msg.Show("No Selected Item", Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Error_)
+                    HisabSys.oLIB.Msg.Show("No Selected Item", Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                     bol = False
                     txtQty.Focus()
                 Else
@@ -181,12 +181,12 @@ Public Class frmCompositeDetails
             HisabSys.oLIB.Msg.FontSize = 12
             HisabSys.oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
             ans = HisabSys.oLIB.Msg.Show("Want to delete this record ?" & str, "CompositeItems", _
-                              HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Question, HisabSys.oLIB.Msg.eMsgBtnDefault.BtnDef1)
+                              HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Question, HisabSys.oLIB.Msg.eMsgBtnDefault.Button1)
             If ans = eYesNoANS.Yes Then
                 ' Deletes the navigator's current record from obs, not the grid's selected row.
                 ' The grid click and key handlers keep the two in step by moving the navigator to
                 ' the grid row's hID.
-                DataMaster.oSQL.Run.DeleteCommand("CompositeItems", HisabSys.oLIB.GetExpr("hID", obs.Current("hID")), HisabSys.eConnString.SQLRun)
+                DataMaster.oSQL.Run.DeleteCommand("CompositeItems", HisabSys.oLIB.GetExpr("hID", obs.Current("hID")), HisabSys.eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If

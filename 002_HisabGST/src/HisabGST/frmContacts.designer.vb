@@ -81,7 +81,7 @@ Partial Class frmContacts
         'txtDesignation
         '
         Me.txtDesignation.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDesignation.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDesignation.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDesignation.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtDesignation.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtDesignation.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -114,7 +114,7 @@ Partial Class frmContacts
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -127,7 +127,7 @@ Partial Class frmContacts
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -136,7 +136,7 @@ Partial Class frmContacts
         Me.txtNM.Size = New System.Drawing.Size(490, 29)
         Me.txtNM.StatusBarText.StatusBarText = Nothing
         Me.txtNM.TabIndex = 0
-        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Last
+        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Ending
         '
         'Panel1
         '
@@ -154,13 +154,13 @@ Partial Class frmContacts
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Around3D
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -174,13 +174,13 @@ Partial Class frmContacts
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Around3D
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -194,13 +194,13 @@ Partial Class frmContacts
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Around3D
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -214,13 +214,13 @@ Partial Class frmContacts
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Around3D
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -234,13 +234,13 @@ Partial Class frmContacts
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Around3D
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -254,13 +254,13 @@ Partial Class frmContacts
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Around3D
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -305,7 +305,7 @@ Partial Class frmContacts
         'txtOrganization
         '
         Me.txtOrganization.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtOrganization.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtOrganization.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtOrganization.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtOrganization.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtOrganization.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -318,7 +318,7 @@ Partial Class frmContacts
         'txtEmailOffice
         '
         Me.txtEmailOffice.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmailOffice.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtEmailOffice.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtEmailOffice.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmailOffice.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmailOffice.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -331,7 +331,7 @@ Partial Class frmContacts
         'txtMobile
         '
         Me.txtMobile.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMobile.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtMobile.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtMobile.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtMobile.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtMobile.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -354,7 +354,7 @@ Partial Class frmContacts
         'txtNotes
         '
         Me.txtNotes.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNotes.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNotes.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNotes.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNotes.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNotes.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -377,7 +377,7 @@ Partial Class frmContacts
         'txtEmail
         '
         Me.txtEmail.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -410,14 +410,14 @@ Partial Class frmContacts
         'txtMobileOffice
         '
         Me.txtMobileOffice.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMobileOffice.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtMobileOffice.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtMobileOffice.EntryNumber.AllowNegative = False
         Me.txtMobileOffice.EntryValidity.ShowErrorIcon = False
-        Me.txtMobileOffice.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.IsAllowNegative
+        Me.txtMobileOffice.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtMobileOffice.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtMobileOffice.Location = New System.Drawing.Point(204, 178)
         Me.txtMobileOffice.Name = "txtMobileOffice"
-        Me.txtMobileOffice.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtMobileOffice.NextKey = HisabSys.eNextByTab.Auto
         Me.txtMobileOffice.Size = New System.Drawing.Size(125, 29)
         Me.txtMobileOffice.StatusBarText.StatusBarText = Nothing
         Me.txtMobileOffice.TabIndex = 7
@@ -456,10 +456,10 @@ Partial Class frmContacts
         'txtCity
         '
         Me.txtCity.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCity.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCity.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCity.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtCity.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtCity.EntryTimeCasing = HisabSys.eEntryCaseMask.CapFirstWord
+        Me.txtCity.EntryTimeCasing = HisabSys.eEntryCaseMask.ProperCaseSentence
         Me.txtCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtCity.Location = New System.Drawing.Point(204, 249)
         Me.txtCity.MaxLength = 15
@@ -481,7 +481,7 @@ Partial Class frmContacts
         'dtDOB
         '
         Me.dtDOB.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtDOB.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtDOB.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtDOB.CenturyBySystem = False
         Me.dtDOB.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtDOB.EntryRange.DateMax = New Date(CType(0, Long))
@@ -495,20 +495,20 @@ Partial Class frmContacts
         Me.dtDOB.TabIndex = 1
         Me.dtDOB.Text = "__/__/__"
         Me.dtDOB.TextSelectFull = True
-        Me.dtDOB.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.dtDOB.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtDOB.Value = "null"
         '
         'txtDistance
         '
         Me.txtDistance.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDistance.EntryNumber.AllowNegative = False
         Me.txtDistance.EntryValidity.ShowErrorIcon = False
-        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.IsAllowNegative
+        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtDistance.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDistance.Location = New System.Drawing.Point(604, 282)
         Me.txtDistance.Name = "txtDistance"
-        Me.txtDistance.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtDistance.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDistance.Size = New System.Drawing.Size(90, 29)
         Me.txtDistance.StatusBarText.StatusBarText = Nothing
         Me.txtDistance.TabIndex = 12
@@ -527,7 +527,7 @@ Partial Class frmContacts
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -550,10 +550,10 @@ Partial Class frmContacts
         'txtContactSource
         '
         Me.txtContactSource.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContactSource.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtContactSource.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtContactSource.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContactSource.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtContactSource.EntryTimeCasing = HisabSys.eEntryCaseMask.CapFirstWord
+        Me.txtContactSource.EntryTimeCasing = HisabSys.eEntryCaseMask.ProperCaseSentence
         Me.txtContactSource.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContactSource.Location = New System.Drawing.Point(204, 353)
         Me.txtContactSource.Name = "txtContactSource"
@@ -640,7 +640,7 @@ Partial Class frmContacts
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen_
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmContacts"
         Me.Opacity = 1R

@@ -146,7 +146,7 @@ Public Class frmContacts
             ' Only an empty box is rejected. A name of only spaces passes and is saved trimmed to
             ' empty.
             If txtNM.Text.ToString = "" Then
-                HisabSys.oLIB.Msg.Show("Name Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Critical_)
+                HisabSys.oLIB.Msg.Show("Name Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 ret = False
                 txtNM.Focus()
             Else
@@ -207,7 +207,7 @@ Public Class frmContacts
             plist.Add(parmDis)
             plist.Add(parmNt)
             plist.Add(parmConSou)
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddContacts", eConnString.HisabConString, plist, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddContacts", eConnString.BussinessOrData, plist, -100)
             ' A False outcome shows the procedure's message. Success shows nothing.
             If CType(plist.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(plist.Item(2).Value.ToString())
@@ -245,12 +245,12 @@ Public Class frmContacts
             With HisabSys.oLIB.Msg
                 .FontSize = 12
                 .FillColor = Color.FromArgb(214, 227, 250)
-                If .Show("Want to delete this record ?" & s, "Member.", HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Question, HisabSys.oLIB.Msg.eMsgBtnDefault.btn2) = eYesNoANS.Yes Then
+                If .Show("Want to delete this record ?" & s, "Member.", HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Question, HisabSys.oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                     Dim TblChildName As String = "Contacts"
                     ' The where clause matches the current record's hID as a number, so only that
                     ' one Contacts row is deleted.
-                    Dim where As String = oLIB.GetExpr("hID", obs.Current("hID"), eDataType.IsNumber)
-                    HisabSys.DataMaster.oSQL.Run.DeleteCommand(TblChildName, where, eConnString.HisabConString)
+                    Dim where As String = oLIB.GetExpr("hID", obs.Current("hID"), eDataType.Numeric)
+                    HisabSys.DataMaster.oSQL.Run.DeleteCommand(TblChildName, where, eConnString.BussinessOrData)
                 Else
                     ' Answering No cancels the delete, and the record stays current.
                     e.Cancel = True
@@ -307,7 +307,7 @@ Public Class frmContacts
             plist.Add(parmConSou)
             ' hID is appended last, after the same fifteen parameters the add procedure receives.
             plist.Add(parh)
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateContacts", eConnString.HisabConString, plist, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateContacts", eConnString.BussinessOrData, plist, -100)
             If CType(plist.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(plist.Item(2).Value.ToString())
             Else

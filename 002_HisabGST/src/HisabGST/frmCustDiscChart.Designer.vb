@@ -60,7 +60,7 @@ Partial Class frmCustDiscChart
         'txtProprietor
         '
         Me.txtProprietor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtProprietor.Enabled = False
         Me.txtProprietor.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtProprietor.EntryRange.DateMin = New Date(CType(0, Long))
@@ -94,7 +94,7 @@ Partial Class frmCustDiscChart
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtAddress.Enabled = False
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
@@ -108,7 +108,7 @@ Partial Class frmCustDiscChart
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.Enabled = False
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
@@ -122,13 +122,13 @@ Partial Class frmCustDiscChart
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -153,15 +153,15 @@ Partial Class frmCustDiscChart
         'txtCrPeriod
         '
         Me.txtCrPeriod.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCrPeriod.Enabled = False
         Me.txtCrPeriod.EntryNumber.AllowNegative = False
         Me.txtCrPeriod.EntryValidity.ShowErrorIcon = False
-        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Default
+        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtCrPeriod.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCrPeriod.Location = New System.Drawing.Point(206, 144)
         Me.txtCrPeriod.Name = "txtCrPeriod"
-        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.[Default]
+        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCrPeriod.Size = New System.Drawing.Size(54, 29)
         Me.txtCrPeriod.StatusBarText.StatusBarText = Nothing
         Me.txtCrPeriod.TabIndex = 4
@@ -180,14 +180,14 @@ Partial Class frmCustDiscChart
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtContact.Enabled = False
         Me.txtContact.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContact.Location = New System.Drawing.Point(206, 109)
         Me.txtContact.Name = "txtContact"
-        Me.txtContact.NextKey = HisabSys.eNextByTab.TAB_CompleteOpString2
+        Me.txtContact.NextKey = HisabSys.eNextByTab.Double
         Me.txtContact.Size = New System.Drawing.Size(490, 29)
         Me.txtContact.StatusBarText.StatusBarText = Nothing
         Me.txtContact.TabIndex = 3
@@ -215,15 +215,15 @@ Partial Class frmCustDiscChart
         'txtCreditAmt
         '
         Me.txtCreditAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCreditAmt.Enabled = False
         Me.txtCreditAmt.EntryNumber.AllowNegative = False
         Me.txtCreditAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Default
+        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtCreditAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCreditAmt.Location = New System.Drawing.Point(606, 143)
         Me.txtCreditAmt.Name = "txtCreditAmt"
-        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.[Default]
+        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCreditAmt.Size = New System.Drawing.Size(90, 29)
         Me.txtCreditAmt.StatusBarText.StatusBarText = Nothing
         Me.txtCreditAmt.TabIndex = 5
@@ -277,13 +277,13 @@ Partial Class frmCustDiscChart
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -297,13 +297,13 @@ Partial Class frmCustDiscChart
         '
         'btnDiscountChart
         '
-        Me.btnDiscountChart.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnDiscountChart.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDiscountChart.Border.Color = System.Drawing.Color.DimGray
         Me.btnDiscountChart.Border.ModeOn = True
         Me.btnDiscountChart.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDiscountChart.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnDiscountChart.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnDiscountChart.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDiscountChart.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDiscountChart.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnDiscountChart.ForeColor = System.Drawing.Color.Black
         Me.btnDiscountChart.ImageIndex = 0
@@ -352,7 +352,7 @@ Partial Class frmCustDiscChart
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterParentPrevious
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCustDiscChart"
         Me.Opacity = 1.0R

@@ -97,7 +97,7 @@ Partial Class frmCustomer
         'txtProprietor
         '
         Me.txtProprietor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtProprietor.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtProprietor.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtProprietor.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -130,7 +130,7 @@ Partial Class frmCustomer
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -143,7 +143,7 @@ Partial Class frmCustomer
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -152,7 +152,7 @@ Partial Class frmCustomer
         Me.txtNM.Size = New System.Drawing.Size(332, 29)
         Me.txtNM.StatusBarText.StatusBarText = Nothing
         Me.txtNM.TabIndex = 0
-        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Panel1
         '
@@ -170,13 +170,13 @@ Partial Class frmCustomer
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -190,13 +190,13 @@ Partial Class frmCustomer
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -210,13 +210,13 @@ Partial Class frmCustomer
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -230,13 +230,13 @@ Partial Class frmCustomer
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -250,13 +250,13 @@ Partial Class frmCustomer
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -270,13 +270,13 @@ Partial Class frmCustomer
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -331,7 +331,7 @@ Partial Class frmCustomer
         'txtBank
         '
         Me.txtBank.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtBank.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBank.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtBank.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -344,14 +344,14 @@ Partial Class frmCustomer
         'txtCrPeriod
         '
         Me.txtCrPeriod.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCrPeriod.EntryNumber.AllowNegative = False
         Me.txtCrPeriod.EntryValidity.ShowErrorIcon = False
-        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Max_Moderate
+        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCrPeriod.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCrPeriod.Location = New System.Drawing.Point(205, 180)
         Me.txtCrPeriod.Name = "txtCrPeriod"
-        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCrPeriod.Size = New System.Drawing.Size(54, 29)
         Me.txtCrPeriod.StatusBarText.StatusBarText = Nothing
         Me.txtCrPeriod.TabIndex = 12
@@ -370,7 +370,7 @@ Partial Class frmCustomer
         'txtRegNo
         '
         Me.txtRegNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRegNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRegNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRegNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -383,13 +383,13 @@ Partial Class frmCustomer
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtContact.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContact.Location = New System.Drawing.Point(765, 74)
         Me.txtContact.Name = "txtContact"
-        Me.txtContact.NextKey = HisabSys.eNextByTab.Second
+        Me.txtContact.NextKey = HisabSys.eNextByTab.Double
         Me.txtContact.Size = New System.Drawing.Size(146, 29)
         Me.txtContact.StatusBarText.StatusBarText = Nothing
         Me.txtContact.TabIndex = 6
@@ -407,7 +407,7 @@ Partial Class frmCustomer
         'txtSecurity
         '
         Me.txtSecurity.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtSecurity.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSecurity.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSecurity.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -430,7 +430,7 @@ Partial Class frmCustomer
         'txtEmail
         '
         Me.txtEmail.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -463,14 +463,14 @@ Partial Class frmCustomer
         'txtCreditAmt
         '
         Me.txtCreditAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCreditAmt.EntryNumber.AllowNegative = False
         Me.txtCreditAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Max_Moderate
+        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCreditAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCreditAmt.Location = New System.Drawing.Point(596, 179)
         Me.txtCreditAmt.Name = "txtCreditAmt"
-        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCreditAmt.Size = New System.Drawing.Size(116, 29)
         Me.txtCreditAmt.StatusBarText.StatusBarText = Nothing
         Me.txtCreditAmt.TabIndex = 13
@@ -558,10 +558,10 @@ Partial Class frmCustomer
         'txtGSTN
         '
         Me.txtGSTN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGSTN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtGSTN.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.ToUpper
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(205, 145)
         Me.txtGSTN.MaxLength = 15
@@ -583,7 +583,7 @@ Partial Class frmCustomer
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -597,20 +597,20 @@ Partial Class frmCustomer
         Me.dtJournalDt.TabIndex = 10
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day_Only
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'txtDistance
         '
         Me.txtDistance.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtDistance.EntryNumber.AllowNegative = False
         Me.txtDistance.EntryValidity.ShowErrorIcon = False
-        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Max_Moderate
+        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDistance.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDistance.Location = New System.Drawing.Point(831, 284)
         Me.txtDistance.Name = "txtDistance"
-        Me.txtDistance.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtDistance.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDistance.Size = New System.Drawing.Size(80, 29)
         Me.txtDistance.StatusBarText.StatusBarText = Nothing
         Me.txtDistance.TabIndex = 18
@@ -629,7 +629,7 @@ Partial Class frmCustomer
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -652,10 +652,10 @@ Partial Class frmCustomer
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVAT.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVAT.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVAT.EntryTimeCasing = HisabSys.eEntryCaseMask.ToUpper
+        Me.txtVAT.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVAT.Location = New System.Drawing.Point(681, 106)
         Me.txtVAT.Name = "txtVAT"
@@ -701,7 +701,7 @@ Partial Class frmCustomer
         'txtTCS
         '
         Me.txtTCS.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTCS.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtTCS.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtTCS.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtTCS.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtTCS.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -717,11 +717,11 @@ Partial Class frmCustomer
         '
         'btnOpenFile
         '
-        Me.btnOpenFile.Border.BorderStyle = HisabSys.eBorderStyle.Flat_Stretch_Light
+        Me.btnOpenFile.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnOpenFile.Border.Color = System.Drawing.Color.DimGray
         Me.btnOpenFile.Border.ModeOn = True
         Me.btnOpenFile.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnOpenFile.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.btnOpenFile.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnOpenFile.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnOpenFile.ForeColor = System.Drawing.Color.White
         Me.btnOpenFile.ImageIndex = 0
@@ -756,10 +756,10 @@ Partial Class frmCustomer
         'txtCountry
         '
         Me.txtCountry.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCountry.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtCountry.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCountry.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtCountry.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtCountry.EntryTimeCasing = HisabSys.eEntryCaseMask.ToUpper
+        Me.txtCountry.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtCountry.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtCountry.Location = New System.Drawing.Point(485, 74)
         Me.txtCountry.MaxLength = 15
@@ -771,7 +771,7 @@ Partial Class frmCustomer
         'txtContactPerson
         '
         Me.txtContactPerson.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContactPerson.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.txtContactPerson.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtContactPerson.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContactPerson.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContactPerson.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -794,7 +794,7 @@ Partial Class frmCustomer
         'TxtTransporter
         '
         Me.TxtTransporter.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTransporter.Calculator.FillColor.FillType = HisabSys.eFillType.Color_Only
+        Me.TxtTransporter.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtTransporter.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtTransporter.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtTransporter.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -870,7 +870,7 @@ Partial Class frmCustomer
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.TopLeft
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Manual
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCustomer"
         Me.Opacity = 1.0R

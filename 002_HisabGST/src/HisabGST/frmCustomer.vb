@@ -175,13 +175,13 @@ Public Class frmCustomer
             ' Checks run in order and only the first failure is shown. The route is checked only
             ' once the name is present.
             If txtNM.Text.ToString = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                 aflg = False
                 txtNM.Focus()
             Else
 
                 If cboRoute.SelectedIndex = -1 Then
-                    oLIB.Msg.Show("Select Route", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Error)
+                    oLIB.Msg.Show("Select Route", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                     aflg = False
                     cboRoute.Focus()
                 Else
@@ -324,7 +324,7 @@ Public Class frmCustomer
                 ' account also reaches this query, so two messages can appear.
                 Dim k As Integer = oSQL.Run.GetValue("SELECT COUNT(DrAccID) FROM journal WHERE DrAccID = " & obs.Current("hID").ToString)
                 If k > 0 Then
-                    oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Error)
+                    oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                     e.Cancel = True
 
                 End If
@@ -344,15 +344,15 @@ Public Class frmCustomer
             ks = vbCrLf & vbCrLf & "Name: " & txtNM.Text.ToString
             Msg.FontSize = 12.0
             Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If oLIB.Msg.Show("Want to delete this record ?" & ks, "Member.", Msg.eMsgBtns.YESNO, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Second) = eYesNoANS.Yes Then
+            If oLIB.Msg.Show("Want to delete this record ?" & ks, "Member.", Msg.eMsgBtns.YESNO, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 Dim kr As String = "acclist"
                 ' The acclist row is deleted first, then its accDetails row by accID, as two
                 ' separate commands.
                 Dim kv0 As String = oLIB.GetExpr("hID", obs.Current("hID"), eDataType.Numeric)
-                oSQL.Run.DeleteCommand(kr, kv0, eConnString.Main)
+                oSQL.Run.DeleteCommand(kr, kv0, eConnString.BussinessOrData)
                 kr = "accDetails"
                 kv0 = oLIB.GetExpr("accID", obs.Current("hID"), eDataType.Numeric)
-                oSQL.Run.DeleteCommand(kr, kv0, eConnString.Main)
+                oSQL.Run.DeleteCommand(kr, kv0, eConnString.BussinessOrData)
             Else
                 ' Answering No cancels the delete and leaves the record in place.
                 e.Cancel = True

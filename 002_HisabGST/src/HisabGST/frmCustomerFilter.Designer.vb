@@ -79,11 +79,11 @@ Partial Class frmCustomerFilter
         Me.txtNM.Size = New System.Drawing.Size(386, 29)
         Me.txtNM.StatusBarText.StatusBarText = Nothing
         Me.txtNM.TabIndex = 1
-        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'btnNameSearch
         '
-        Me.btnNameSearch.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnNameSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnNameSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnNameSearch.Border.ModeOn = True
         Me.btnNameSearch.FillColor.FillColor = System.Drawing.Color.Empty
@@ -101,7 +101,7 @@ Partial Class frmCustomerFilter
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -143,7 +143,7 @@ Partial Class frmCustomerFilter
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCustomerFilter"
         Me.Opacity = 1.0R

@@ -124,13 +124,13 @@ Partial Class frmDashBoard
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -144,13 +144,13 @@ Partial Class frmDashBoard
         '
         'btnClear
         '
-        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnClear.Border.Color = System.Drawing.Color.DimGray
         Me.btnClear.Border.ModeOn = True
         Me.btnClear.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnClear.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnClear.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnClear.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnClear.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnClear.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnClear.ForeColor = System.Drawing.Color.Black
         Me.btnClear.ImageIndex = 0

@@ -41,7 +41,7 @@ Partial Public Class frmDischarge
             With cboDr
                 ' Doctors come from ListMaster group 7 through the company connection. Only active
                 ' entries are listed, ordered by name.
-                .DisplayMember = "nm" : .ValueMember = "hID" : .DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.CompanyConnString, -100)
+                .DisplayMember = "nm" : .ValueMember = "hID" : .DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
             With cboSex

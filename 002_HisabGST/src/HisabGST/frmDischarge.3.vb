@@ -189,7 +189,7 @@ Partial Public Class frmDischarge
             _Params.Add(_Review)
 
 
-            oSQL.Paramertic.RunStored("usp_AddDischarge", eConnString.HisabGST, _Params, -100)
+            oSQL.Paramertic.RunStored("usp_AddDischarge", eConnString.BussinessOrData, _Params, -100)
             ' A false flag means the procedure refused the record. Its message at index 2 is shown
             ' to the user. A true flag needs no further action here.
             If CType(_Params(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -236,7 +236,7 @@ Partial Public Class frmDischarge
             MyBase.Opacity = 1
             ' Only active entries of that list group are loaded, sorted by name. Replacing
             ' DataSource resets the current doctor selection.
-            cboDr.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.HisabGST, -100)
+            cboDr.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
             Refresh()
         Catch ex As Exception
             clsCommon.ShowError(ex)

@@ -179,7 +179,7 @@ Partial Public Class frmDischarge
             ' The procedure name and every parameter name above must match the stored procedure's
             ' signature. A slot added on the form needs a matching parameter here and in the
             ' procedure.
-            oSQL.Paramertic.RunStored("usp_UpdateDischarge", eConnString.IxterexServer, oParam, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateDischarge", eConnString.BussinessOrData, oParam, -100)
 
             ' A false flag in the first slot means the procedure refused the save, and its message
             ' is read from the third slot. On success nothing is shown.
@@ -209,11 +209,11 @@ Partial Public Class frmDischarge
             ' uses them.
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If oLIB.Msg.Show("Want to delete this record ?" & oMsg, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Default1) = eYesNoANS.Yes Then
+            If oLIB.Msg.Show("Want to delete this record ?" & oMsg, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                 Dim tbl As String = "discharge"
                 ' The delete is limited to the single row whose hID matches the bound record.
-                Dim oFilter As String = GetExpr("hID", obs.Current("hID"), eDataType.ValueType)
-                oSQL.Run.DeleteCommand(tbl, oFilter, eConnString.IxterexServer)
+                Dim oFilter As String = GetExpr("hID", obs.Current("hID"), eDataType.Numeric)
+                oSQL.Run.DeleteCommand(tbl, oFilter, eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -236,9 +236,9 @@ Partial Public Class frmDischarge
             ' A nonzero _myAccID takes priority over the combo selection, so the lookup can stay
             ' tied to a fixed patient.
             If _myAccID = 0 Then
-                dt = oSQL.openQuery("SELECT * from CustomerList where hID = " & tmpMyAccID.ToString, eConnString.IxterexServer, -100)
+                dt = oSQL.openQuery("SELECT * from CustomerList where hID = " & tmpMyAccID.ToString, eConnString.BussinessOrData, -100)
             Else
-                dt = oSQL.openQuery("SELECT * from CustomerList where hID = " & _myAccID.ToString, eConnString.IxterexServer, -100)
+                dt = oSQL.openQuery("SELECT * from CustomerList where hID = " & _myAccID.ToString, eConnString.BussinessOrData, -100)
             End If
 
             ' When no customer row matches, the three fields keep their previous values.

@@ -119,7 +119,7 @@ Partial Class frmDischarge
         'txtCertificateNo
         '
         Me.txtCertificateNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCertificateNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.txtCertificateNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCertificateNo.EntryRange.DateMax = New Date(0L)
         Me.txtCertificateNo.EntryRange.DateMin = New Date(0L)
         Me.txtCertificateNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -152,13 +152,13 @@ Partial Class frmDischarge
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAddress.EntryRange.DateMax = New Date(0L)
         Me.TxtAddress.EntryRange.DateMin = New Date(0L)
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtAddress.Location = New System.Drawing.Point(187, 35)
         Me.TxtAddress.Name = "TxtAddress"
-        Me.TxtAddress.NextKey = HisabSys.eNextByTab.FullyCorrespond
+        Me.TxtAddress.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtAddress.Size = New System.Drawing.Size(788, 26)
         Me.TxtAddress.StatusBarText.StatusBarText = Nothing
         Me.TxtAddress.TabIndex = 3
@@ -179,13 +179,13 @@ Partial Class frmDischarge
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.BorderWide
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -199,13 +199,13 @@ Partial Class frmDischarge
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.BorderWide
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -219,13 +219,13 @@ Partial Class frmDischarge
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.BorderWide
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -239,13 +239,13 @@ Partial Class frmDischarge
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.BorderWide
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -259,13 +259,13 @@ Partial Class frmDischarge
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.BorderWide
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -279,13 +279,13 @@ Partial Class frmDischarge
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.BorderWide
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -320,7 +320,7 @@ Partial Class frmDischarge
         'txtRegNo
         '
         Me.txtRegNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRegNo.EntryRange.DateMax = New Date(0L)
         Me.txtRegNo.EntryRange.DateMin = New Date(0L)
         Me.txtRegNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -373,7 +373,7 @@ Partial Class frmDischarge
         'txtAge
         '
         Me.txtAge.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAge.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.txtAge.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAge.EntryRange.DateMax = New Date(0L)
         Me.txtAge.EntryRange.DateMin = New Date(0L)
         Me.txtAge.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -382,7 +382,7 @@ Partial Class frmDischarge
         Me.txtAge.Size = New System.Drawing.Size(77, 26)
         Me.txtAge.StatusBarText.StatusBarText = Nothing
         Me.txtAge.TabIndex = 1
-        Me.txtAge.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.WholeTextSelected
+        Me.txtAge.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'RecNavigator1
         '
@@ -410,10 +410,10 @@ Partial Class frmDischarge
         'txtBedNo
         '
         Me.txtBedNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBedNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.txtBedNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtBedNo.EntryRange.DateMax = New Date(0L)
         Me.txtBedNo.EntryRange.DateMin = New Date(0L)
-        Me.txtBedNo.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCase
+        Me.txtBedNo.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtBedNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtBedNo.Location = New System.Drawing.Point(571, 64)
         Me.txtBedNo.MaxLength = 15
@@ -460,7 +460,7 @@ Partial Class frmDischarge
         'TxtBoxDt1
         '
         Me.TxtBoxDt1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxDt1.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtBoxDt1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBoxDt1.CenturyBySystem = False
         Me.TxtBoxDt1.CenturyOn = True
         Me.TxtBoxDt1.DefaultValue = New Date(2020, 1, 4, 0, 0, 0, 0)
@@ -479,7 +479,7 @@ Partial Class frmDischarge
         'TxtBoxDt2
         '
         Me.TxtBoxDt2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxDt2.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtBoxDt2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBoxDt2.CenturyBySystem = False
         Me.TxtBoxDt2.CenturyOn = True
         Me.TxtBoxDt2.DefaultValue = New Date(2020, 1, 4, 0, 0, 0, 0)
@@ -518,7 +518,7 @@ Partial Class frmDischarge
         'TxtDiognosis
         '
         Me.TxtDiognosis.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDiognosis.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDiognosis.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDiognosis.EntryRange.DateMax = New Date(0L)
         Me.TxtDiognosis.EntryRange.DateMin = New Date(0L)
         Me.TxtDiognosis.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -550,7 +550,7 @@ Partial Class frmDischarge
         'TxtBoxDt3
         '
         Me.TxtBoxDt3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBoxDt3.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtBoxDt3.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBoxDt3.CenturyBySystem = False
         Me.TxtBoxDt3.CenturyOn = True
         Me.TxtBoxDt3.DefaultValue = New Date(2020, 1, 4, 0, 0, 0, 0)
@@ -579,7 +579,7 @@ Partial Class frmDischarge
         'TxtOperation
         '
         Me.TxtOperation.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtOperation.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtOperation.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtOperation.EntryRange.DateMax = New Date(0L)
         Me.TxtOperation.EntryRange.DateMin = New Date(0L)
         Me.TxtOperation.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -601,14 +601,14 @@ Partial Class frmDischarge
         'TxtCourse
         '
         Me.TxtCourse.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtCourse.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtCourse.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtCourse.EntryRange.DateMax = New Date(0L)
         Me.TxtCourse.EntryRange.DateMin = New Date(0L)
         Me.TxtCourse.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtCourse.Location = New System.Drawing.Point(188, 209)
         Me.TxtCourse.Multiline = True
         Me.TxtCourse.Name = "TxtCourse"
-        Me.TxtCourse.NextKey = HisabSys.eNextByTab.FullyCorrespond
+        Me.TxtCourse.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtCourse.Size = New System.Drawing.Size(788, 39)
         Me.TxtCourse.TabIndex = 15
         '
@@ -625,7 +625,7 @@ Partial Class frmDischarge
         'TxtRestFor
         '
         Me.TxtRestFor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtRestFor.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtRestFor.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtRestFor.EntryRange.DateMax = New Date(0L)
         Me.TxtRestFor.EntryRange.DateMin = New Date(0L)
         Me.TxtRestFor.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -668,7 +668,7 @@ Partial Class frmDischarge
         'TxtMedi1
         '
         Me.TxtMedi1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi1.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi1.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi1.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -681,7 +681,7 @@ Partial Class frmDischarge
         'TxtDose1
         '
         Me.TxtDose1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose1.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose1.EntryRange.DateMax = New Date(0L)
         Me.TxtDose1.EntryRange.DateMin = New Date(0L)
         Me.TxtDose1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -694,7 +694,7 @@ Partial Class frmDischarge
         'TxtAdmi1
         '
         Me.TxtAdmi1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi1.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi1.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi1.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -707,7 +707,7 @@ Partial Class frmDischarge
         'TxtAdmi2
         '
         Me.TxtAdmi2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi2.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi2.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi2.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -720,7 +720,7 @@ Partial Class frmDischarge
         'TxtDose2
         '
         Me.TxtDose2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose2.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose2.EntryRange.DateMax = New Date(0L)
         Me.TxtDose2.EntryRange.DateMin = New Date(0L)
         Me.TxtDose2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -733,7 +733,7 @@ Partial Class frmDischarge
         'TxtMedi2
         '
         Me.TxtMedi2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi2.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi2.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi2.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -746,7 +746,7 @@ Partial Class frmDischarge
         'TxtAdmi3
         '
         Me.TxtAdmi3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi3.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi3.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi3.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi3.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -759,7 +759,7 @@ Partial Class frmDischarge
         'TxtDose3
         '
         Me.TxtDose3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose3.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose3.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose3.EntryRange.DateMax = New Date(0L)
         Me.TxtDose3.EntryRange.DateMin = New Date(0L)
         Me.TxtDose3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -772,7 +772,7 @@ Partial Class frmDischarge
         'TxtMedi3
         '
         Me.TxtMedi3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi3.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi3.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi3.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi3.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -785,7 +785,7 @@ Partial Class frmDischarge
         'TxtAdmi6
         '
         Me.TxtAdmi6.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi6.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi6.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi6.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi6.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi6.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -798,7 +798,7 @@ Partial Class frmDischarge
         'TxtDose6
         '
         Me.TxtDose6.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose6.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose6.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose6.EntryRange.DateMax = New Date(0L)
         Me.TxtDose6.EntryRange.DateMin = New Date(0L)
         Me.TxtDose6.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -811,7 +811,7 @@ Partial Class frmDischarge
         'TxtMedi6
         '
         Me.TxtMedi6.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi6.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi6.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi6.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi6.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi6.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -824,7 +824,7 @@ Partial Class frmDischarge
         'TxtAdmi5
         '
         Me.TxtAdmi5.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi5.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi5.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi5.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi5.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -837,7 +837,7 @@ Partial Class frmDischarge
         'TxtDose5
         '
         Me.TxtDose5.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose5.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose5.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose5.EntryRange.DateMax = New Date(0L)
         Me.TxtDose5.EntryRange.DateMin = New Date(0L)
         Me.TxtDose5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -850,7 +850,7 @@ Partial Class frmDischarge
         'TxtMedi5
         '
         Me.TxtMedi5.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi5.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi5.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi5.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi5.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -863,7 +863,7 @@ Partial Class frmDischarge
         'TxtAdmi4
         '
         Me.TxtAdmi4.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi4.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi4.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi4.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi4.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -876,7 +876,7 @@ Partial Class frmDischarge
         'TxtDose4
         '
         Me.TxtDose4.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose4.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose4.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose4.EntryRange.DateMax = New Date(0L)
         Me.TxtDose4.EntryRange.DateMin = New Date(0L)
         Me.TxtDose4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -889,7 +889,7 @@ Partial Class frmDischarge
         'TxtMedi4
         '
         Me.TxtMedi4.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi4.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi4.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi4.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi4.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -902,7 +902,7 @@ Partial Class frmDischarge
         'TxtAdmi8
         '
         Me.TxtAdmi8.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi8.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi8.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi8.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi8.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi8.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -915,7 +915,7 @@ Partial Class frmDischarge
         'TxtDose8
         '
         Me.TxtDose8.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose8.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose8.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose8.EntryRange.DateMax = New Date(0L)
         Me.TxtDose8.EntryRange.DateMin = New Date(0L)
         Me.TxtDose8.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -928,7 +928,7 @@ Partial Class frmDischarge
         'TxtMedi8
         '
         Me.TxtMedi8.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi8.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi8.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi8.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi8.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi8.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -941,7 +941,7 @@ Partial Class frmDischarge
         'TxtAdmi7
         '
         Me.TxtAdmi7.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi7.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi7.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi7.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi7.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi7.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -954,7 +954,7 @@ Partial Class frmDischarge
         'TxtDose7
         '
         Me.TxtDose7.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose7.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose7.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose7.EntryRange.DateMax = New Date(0L)
         Me.TxtDose7.EntryRange.DateMin = New Date(0L)
         Me.TxtDose7.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -967,7 +967,7 @@ Partial Class frmDischarge
         'TxtMedi7
         '
         Me.TxtMedi7.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi7.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi7.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi7.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi7.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi7.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -990,7 +990,7 @@ Partial Class frmDischarge
         'TxtDays1
         '
         Me.TxtDays1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays1.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays1.EntryRange.DateMax = New Date(0L)
         Me.TxtDays1.EntryRange.DateMin = New Date(0L)
         Me.TxtDays1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1003,7 +1003,7 @@ Partial Class frmDischarge
         'TxtDays2
         '
         Me.TxtDays2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays2.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays2.EntryRange.DateMax = New Date(0L)
         Me.TxtDays2.EntryRange.DateMin = New Date(0L)
         Me.TxtDays2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1016,7 +1016,7 @@ Partial Class frmDischarge
         'TxtDays3
         '
         Me.TxtDays3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays3.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays3.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays3.EntryRange.DateMax = New Date(0L)
         Me.TxtDays3.EntryRange.DateMin = New Date(0L)
         Me.TxtDays3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1029,7 +1029,7 @@ Partial Class frmDischarge
         'TxtDays4
         '
         Me.TxtDays4.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays4.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays4.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays4.EntryRange.DateMax = New Date(0L)
         Me.TxtDays4.EntryRange.DateMin = New Date(0L)
         Me.TxtDays4.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1042,7 +1042,7 @@ Partial Class frmDischarge
         'TxtDays5
         '
         Me.TxtDays5.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays5.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays5.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays5.EntryRange.DateMax = New Date(0L)
         Me.TxtDays5.EntryRange.DateMin = New Date(0L)
         Me.TxtDays5.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1055,7 +1055,7 @@ Partial Class frmDischarge
         'TxtDays6
         '
         Me.TxtDays6.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays6.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays6.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays6.EntryRange.DateMax = New Date(0L)
         Me.TxtDays6.EntryRange.DateMin = New Date(0L)
         Me.TxtDays6.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1068,7 +1068,7 @@ Partial Class frmDischarge
         'TxtDays7
         '
         Me.TxtDays7.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays7.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays7.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays7.EntryRange.DateMax = New Date(0L)
         Me.TxtDays7.EntryRange.DateMin = New Date(0L)
         Me.TxtDays7.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1081,7 +1081,7 @@ Partial Class frmDischarge
         'TxtDays8
         '
         Me.TxtDays8.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays8.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays8.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays8.EntryRange.DateMax = New Date(0L)
         Me.TxtDays8.EntryRange.DateMin = New Date(0L)
         Me.TxtDays8.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1106,7 +1106,7 @@ Partial Class frmDischarge
         'TxtDays9
         '
         Me.TxtDays9.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays9.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays9.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays9.EntryRange.DateMax = New Date(0L)
         Me.TxtDays9.EntryRange.DateMin = New Date(0L)
         Me.TxtDays9.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1119,7 +1119,7 @@ Partial Class frmDischarge
         'TxtAdmi9
         '
         Me.TxtAdmi9.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi9.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi9.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi9.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi9.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi9.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1132,7 +1132,7 @@ Partial Class frmDischarge
         'TxtDose9
         '
         Me.TxtDose9.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose9.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose9.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose9.EntryRange.DateMax = New Date(0L)
         Me.TxtDose9.EntryRange.DateMin = New Date(0L)
         Me.TxtDose9.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1145,7 +1145,7 @@ Partial Class frmDischarge
         'TxtMedi9
         '
         Me.TxtMedi9.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi9.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi9.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi9.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi9.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi9.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1158,7 +1158,7 @@ Partial Class frmDischarge
         'TxtDays10
         '
         Me.TxtDays10.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDays10.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDays10.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDays10.EntryRange.DateMax = New Date(0L)
         Me.TxtDays10.EntryRange.DateMin = New Date(0L)
         Me.TxtDays10.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1171,7 +1171,7 @@ Partial Class frmDischarge
         'TxtAdmi10
         '
         Me.TxtAdmi10.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdmi10.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdmi10.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdmi10.EntryRange.DateMax = New Date(0L)
         Me.TxtAdmi10.EntryRange.DateMin = New Date(0L)
         Me.TxtAdmi10.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1184,7 +1184,7 @@ Partial Class frmDischarge
         'TxtDose10
         '
         Me.TxtDose10.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtDose10.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtDose10.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtDose10.EntryRange.DateMax = New Date(0L)
         Me.TxtDose10.EntryRange.DateMin = New Date(0L)
         Me.TxtDose10.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1197,7 +1197,7 @@ Partial Class frmDischarge
         'TxtMedi10
         '
         Me.TxtMedi10.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtMedi10.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtMedi10.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtMedi10.EntryRange.DateMax = New Date(0L)
         Me.TxtMedi10.EntryRange.DateMin = New Date(0L)
         Me.TxtMedi10.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1286,7 +1286,7 @@ Partial Class frmDischarge
         'TxtAdvice
         '
         Me.TxtAdvice.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAdvice.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtAdvice.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAdvice.EntryRange.DateMax = New Date(0L)
         Me.TxtAdvice.EntryRange.DateMin = New Date(0L)
         Me.TxtAdvice.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1298,7 +1298,7 @@ Partial Class frmDischarge
         'TxtLiqu
         '
         Me.TxtLiqu.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtLiqu.Calculator.FillColor.FillType = HisabSys.eFillType.FillColor
+        Me.TxtLiqu.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtLiqu.EntryRange.DateMax = New Date(0L)
         Me.TxtLiqu.EntryRange.DateMin = New Date(0L)
         Me.TxtLiqu.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1412,7 +1412,7 @@ Partial Class frmDischarge
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.e_CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmDischarge"
         Me.Opacity = 1R

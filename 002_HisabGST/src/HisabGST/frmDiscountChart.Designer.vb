@@ -100,7 +100,7 @@ Partial Class frmDiscountChart
         Me.dgvMFGdiscount.Name = "dgvMFGdiscount"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -140,8 +140,8 @@ Partial Class frmDiscountChart
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages._1inchRows
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom._75PercentConsistent
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.z75
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -168,7 +168,7 @@ Partial Class frmDiscountChart
         DGVPrinter1.SubTitleFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.AllRows
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -237,7 +237,7 @@ Partial Class frmDiscountChart
         Me.dgvItemDiscount.Name = "dgvItemDiscount"
         DGVPrinter2.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter2.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter2.DocName = Nothing
         DGVPrinter2.Footer = Nothing
         DGVPrinter2.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -277,8 +277,8 @@ Partial Class frmDiscountChart
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages._1inchRows
-        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom._75PercentConsistent
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.z75
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -305,7 +305,7 @@ Partial Class frmDiscountChart
         DGVPrinter2.SubTitleFormatFlags = CType(((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit) Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter2.SubTitleSpacing = 0!
         DGVPrinter2.SummryPanel = Nothing
-        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.AllRows
+        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter2.Title = Nothing
         DGVPrinter2.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter2.TitleColor = System.Drawing.Color.Black
@@ -339,9 +339,9 @@ Partial Class frmDiscountChart
         'txtTradeDiscount
         '
         Me.txtTradeDiscount.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTradeDiscount.Calculator.FillColor.FillType = HisabSys.eFillType.Default
+        Me.txtTradeDiscount.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtTradeDiscount.EntryNumber.DecimalLength = 1
-        Me.txtTradeDiscount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowOnlyPositiveValidNumber
+        Me.txtTradeDiscount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtTradeDiscount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtTradeDiscount.IsChangedByDesigner = True
         Me.txtTradeDiscount.Location = New System.Drawing.Point(276, 47)
@@ -364,11 +364,11 @@ Partial Class frmDiscountChart
         '
         'btnReCreateMFGdisc
         '
-        Me.btnReCreateMFGdisc.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnReCreateMFGdisc.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnReCreateMFGdisc.Border.Color = System.Drawing.Color.DimGray
         Me.btnReCreateMFGdisc.Border.ModeOn = True
         Me.btnReCreateMFGdisc.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnReCreateMFGdisc.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnReCreateMFGdisc.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnReCreateMFGdisc.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnReCreateMFGdisc.ForeColor = System.Drawing.Color.White
         Me.btnReCreateMFGdisc.ImageIndex = 0
@@ -392,13 +392,13 @@ Partial Class frmDiscountChart
         '
         'btnSaveMFGdiscount
         '
-        Me.btnSaveMFGdiscount.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnSaveMFGdiscount.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSaveMFGdiscount.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveMFGdiscount.Border.ModeOn = True
         Me.btnSaveMFGdiscount.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveMFGdiscount.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSaveMFGdiscount.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSaveMFGdiscount.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnSaveMFGdiscount.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSaveMFGdiscount.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSaveMFGdiscount.ForeColor = System.Drawing.Color.Black
         Me.btnSaveMFGdiscount.ImageIndex = 0
@@ -423,9 +423,9 @@ Partial Class frmDiscountChart
         'txtReturnDisc
         '
         Me.txtReturnDisc.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtReturnDisc.Calculator.FillColor.FillType = HisabSys.eFillType.Default
+        Me.txtReturnDisc.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtReturnDisc.EntryNumber.DecimalLength = 1
-        Me.txtReturnDisc.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.AllowOnlyPositiveValidNumber
+        Me.txtReturnDisc.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtReturnDisc.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtReturnDisc.IsChangedByDesigner = True
         Me.txtReturnDisc.Location = New System.Drawing.Point(277, 82)
@@ -437,13 +437,13 @@ Partial Class frmDiscountChart
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -457,13 +457,13 @@ Partial Class frmDiscountChart
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -477,13 +477,13 @@ Partial Class frmDiscountChart
         '
         'btnDeleteItemDisc
         '
-        Me.btnDeleteItemDisc.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnDeleteItemDisc.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDeleteItemDisc.Border.Color = System.Drawing.Color.DimGray
         Me.btnDeleteItemDisc.Border.ModeOn = True
         Me.btnDeleteItemDisc.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDeleteItemDisc.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDeleteItemDisc.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDeleteItemDisc.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnDeleteItemDisc.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDeleteItemDisc.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDeleteItemDisc.ForeColor = System.Drawing.Color.Black
         Me.btnDeleteItemDisc.ImageIndex = 0
@@ -497,13 +497,13 @@ Partial Class frmDiscountChart
         '
         'btnSaveItemDisc
         '
-        Me.btnSaveItemDisc.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnSaveItemDisc.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSaveItemDisc.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveItemDisc.Border.ModeOn = True
         Me.btnSaveItemDisc.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveItemDisc.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSaveItemDisc.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSaveItemDisc.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnSaveItemDisc.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSaveItemDisc.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSaveItemDisc.ForeColor = System.Drawing.Color.Black
         Me.btnSaveItemDisc.ImageIndex = 0
@@ -517,11 +517,11 @@ Partial Class frmDiscountChart
         '
         'btnCreateItemDisc
         '
-        Me.btnCreateItemDisc.Border.BorderStyle = HisabSys.eBorderStyle.WithOutline
+        Me.btnCreateItemDisc.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnCreateItemDisc.Border.Color = System.Drawing.Color.DimGray
         Me.btnCreateItemDisc.Border.ModeOn = True
         Me.btnCreateItemDisc.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCreateItemDisc.FillColor.FillType = HisabSys.eFillType.Default
+        Me.btnCreateItemDisc.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnCreateItemDisc.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCreateItemDisc.ForeColor = System.Drawing.Color.White
         Me.btnCreateItemDisc.ImageIndex = 0

@@ -40,7 +40,7 @@ Public Class frmDiscountChart
 
         dgvMFGdiscount.DataSource() =
              oSQL.openQuery("SELECT nm,(-1)*TradeDiscPercent,(-1)*ReturnDiscPercent,mfgID from dbo.mfg_discount INNER JOIN ListMaster ON mfg_discount.mfgID = ListMaster.hID WHERE customerid=" _
-             & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.oDefaultApp, -100)
+             & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.BussinessOrData, -100)
         With dgvMFGdiscount.ColDisplay
             .CaptionList = "MFG, Trade, Return,mfgID"
             ' A width of 0 hides the mfgID column. Saving still reads it by index 3, so the column
@@ -56,7 +56,7 @@ Public Class frmDiscountChart
 
         dgvItemDiscount.DataSource() =
              oSQL.openQuery("SELECT nm,(-1)*TradeDiscPercent,(-1)*IDiscPercent,(-1)*ReturnTradeDiscPercent,(-1)*ReturnIDiscPercent,items.hID from item_discount INNER JOIN items ON item_discount.itemID = items.hID WHERE customerid=" _
-             & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.oDefaultApp, -100)
+             & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.BussinessOrData, -100)
         With dgvItemDiscount.ColDisplay
             .CaptionList = "Item, TDis,IDis,Ret TDis, Ret IDis,hID"
             .WidthList = "200,60,60,100,100,0"
@@ -72,14 +72,14 @@ Public Class frmDiscountChart
         ' Count of rows that hold default discounts. When there is none, the boxes keep their
         ' designer text of 0.0.
         Dim cnt = oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid=" _
-                                    & Me._myCustomerid.ToString, eConnString.oDefaultApp)
+                                    & Me._myCustomerid.ToString, eConnString.BussinessOrData)
         If cnt > 0 Then
             ' The "is not null" filter matters because InsertTradeDiscount leaves a zero default
             ' out of the insert, so that column stays NULL.
             Me.txtTradeDiscount.Text = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM trade_discount WHERE TradeDiscPercent is not null and customerid=" _
-                                    & Me._myCustomerid.ToString, eConnString.oDefaultApp)
+                                    & Me._myCustomerid.ToString, eConnString.BussinessOrData)
             Me.txtReturnDisc.Text = oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM trade_discount WHERE ReturnDiscPercent is not null and customerid=" _
-                                    & Me._myCustomerid.ToString, eConnString.oDefaultApp)
+                                    & Me._myCustomerid.ToString, eConnString.BussinessOrData)
             Label1.Text = ".."
         Else
             Label1.Text = "There is no trade discount for all manufacturers"
@@ -96,7 +96,7 @@ Public Class frmDiscountChart
 
         Dim sqlStr As String = ""
         Dim cnt = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid=" _
-                                & Me._myCustomerid.ToString, eConnString.oDefaultApp)
+                                & Me._myCustomerid.ToString, eConnString.BussinessOrData)
         If cnt > 0 Then
             sqlStr = "select a.nm,b.TradeDiscPercent*(-1),b.ReturnDiscPercent*(-1),a.hID from " _
                    & "(select dbo.ListMaster.nm, ListMaster.hID FROM dbo.ListMaster WHERE  " _
@@ -109,7 +109,7 @@ Public Class frmDiscountChart
             sqlStr = "select dbo.ListMaster.nm, '' AS TradeDiscPercent, '' AS ReturnDiscPercent,ListMaster.hID FROM dbo.ListMaster WHERE dbo.ListMaster.underGroupID=3" _
                      & "ORDER BY dbo.ListMaster.nm"
         End If
-        dgvMFGdiscount.DataSource() = oSQL.openQuery(sqlStr, eConnString.oDefaultApp, -100)
+        dgvMFGdiscount.DataSource() = oSQL.openQuery(sqlStr, eConnString.BussinessOrData, -100)
         With dgvMFGdiscount.ColDisplay
             .CaptionList = "MFG, Trade, Return,mfgID"
             .WidthList = "260,70,70,0"
@@ -149,7 +149,7 @@ Public Class frmDiscountChart
             ' The delete runs before any insert, so an insert that fails partway leaves only part
             ' of the chart saved.
             oSQL.Run.NonQuery("delete from mfg_discount where customerid=" _
-                              & _myCustomerid.ToString, eConnString.oDefaultApp, -100)
+                              & _myCustomerid.ToString, eConnString.BussinessOrData, -100)
 
             If dgvMFGdiscount.RowCount > 0 Then
 
@@ -170,15 +170,15 @@ Public Class frmDiscountChart
             ' 8 they are stored positive, so the reload shows -5. These updates have no customerid
             ' filter, so they bring every customer's rows to the same sign.
             If Not oOPTION1.BusinessType = 8 Then
-                oSQL.Run.NonQuery("update mfg_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent>0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update mfg_discount set ReturnDiscPercent=(-1)*ReturnDiscPercent where ReturnDiscPercent>0", eConnString.oDefaultApp, -100)
+                oSQL.Run.NonQuery("update mfg_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent>0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update mfg_discount set ReturnDiscPercent=(-1)*ReturnDiscPercent where ReturnDiscPercent>0", eConnString.BussinessOrData, -100)
             Else
-                oSQL.Run.NonQuery("update mfg_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent<0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update mfg_discount set ReturnDiscPercent=(-1)*ReturnDiscPercent where ReturnDiscPercent<0", eConnString.oDefaultApp, -100)
+                oSQL.Run.NonQuery("update mfg_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent<0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update mfg_discount set ReturnDiscPercent=(-1)*ReturnDiscPercent where ReturnDiscPercent<0", eConnString.BussinessOrData, -100)
             End If
             dgvMFGdiscount.DataSource() =
                 oSQL.openQuery("SELECT nm,(-1)*TradeDiscPercent,(-1)*ReturnDiscPercent,mfgID from dbo.mfg_discount INNER JOIN ListMaster ON mfg_discount.mfgID = ListMaster.hID WHERE customerid=" _
-                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.oDefaultApp, -100)
+                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.BussinessOrData, -100)
             ' Editing is switched off once the chart is saved.
             dgvMFGdiscount.Enabled = False
 
@@ -186,7 +186,7 @@ Public Class frmDiscountChart
             ' default is nonzero, so both at zero leaves no row and Load shows the "no trade
             ' discount" message.
             oSQL.Run.NonQuery("delete from trade_discount where customerid=" _
-                              & _myCustomerid.ToString, eConnString.oDefaultApp, -100)
+                              & _myCustomerid.ToString, eConnString.BussinessOrData, -100)
             If Me.txtTradeDiscount.Value <> 0 Or Me.txtReturnDisc.Value <> 0 Then
                 InsertTradeDiscount()
             End If
@@ -206,16 +206,16 @@ Public Class frmDiscountChart
 
 
             Dim Paramertic = oSQL.Paramertic.MkParam3Collection()
-            Dim parm_customerid = oSQL.Paramertic.MkParam("@customerid", Data.SqlDbType.Char, customerid)
-            Dim parm_mfgID = oSQL.Paramertic.MkParam("@mfgID", Data.SqlDbType.Char, mfgID)
-            Dim parm_TradeDiscPercent = oSQL.Paramertic.MkParam("@TradeDiscPercent", Data.SqlDbType.Decimal, TradeDiscPercent)
-            Dim parm_ReturnDiscPercent = oSQL.Paramertic.MkParam("@ReturnDiscPercent", Data.SqlDbType.Decimal, ReturnDiscPercent)
+            Dim parm_customerid = oSQL.Paramertic.MkParam("@customerid", System.Data.SqlDbType.Char, customerid)
+            Dim parm_mfgID = oSQL.Paramertic.MkParam("@mfgID", System.Data.SqlDbType.Char, mfgID)
+            Dim parm_TradeDiscPercent = oSQL.Paramertic.MkParam("@TradeDiscPercent", System.Data.SqlDbType.Decimal, TradeDiscPercent)
+            Dim parm_ReturnDiscPercent = oSQL.Paramertic.MkParam("@ReturnDiscPercent", System.Data.SqlDbType.Decimal, ReturnDiscPercent)
 
             Paramertic.Add(parm_customerid)
             Paramertic.Add(parm_mfgID)
             Paramertic.Add(parm_TradeDiscPercent)
             Paramertic.Add(parm_ReturnDiscPercent)
-            oSQL.Paramertic.RunStored("usp_InsertMFG_discount", eConnString.oDefaultApp, Paramertic)
+            oSQL.Paramertic.RunStored("usp_InsertMFG_discount", eConnString.BussinessOrData, Paramertic)
 
             Dim outResult = Paramertic(0).SqlValue
             If outResult = SqlTypes.SqlBoolean.False Then
@@ -252,7 +252,7 @@ Public Class frmDiscountChart
 
         Try
             Try
-                oSQL.Run.InsertCommand(tblStr, ColStr, ValStr, eConnString.oDefaultApp)
+                oSQL.Run.InsertCommand(tblStr, ColStr, ValStr, eConnString.BussinessOrData)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 MessageBox.Show("Stack Trace: " + ControlChars.CrLf + ex.StackTrace)
@@ -272,10 +272,10 @@ Public Class frmDiscountChart
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
 
         oSQL.Run.NonQuery("delete from mfg_discount where customerid = " _
-                          & _myCustomerid.ToString, eConnString.oDefaultApp, -100)
+                          & _myCustomerid.ToString, eConnString.BussinessOrData, -100)
         dgvMFGdiscount.DataSource() =
                 oSQL.openQuery("SELECT nm,(-1)*TradeDiscPercent,(-1)*ReturnDiscPercent,mfgid from dbo.mfg_discount INNER JOIN ListMaster ON mfg_discount.mfgID = ListMaster.hID WHERE customerid = " _
-                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.oDefaultApp, -100)
+                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.BussinessOrData, -100)
 
         With dgvMFGdiscount.ColDisplay
             .CaptionList = "MFG, Trade, Return,mfgid"
@@ -296,10 +296,10 @@ Public Class frmDiscountChart
     Private Sub btnDeleteItemDisc_Click(sender As Object, e As EventArgs) Handles btnDeleteItemDisc.Click
 
         oSQL.Run.NonQuery("delete from item_discount where customerid = " _
-                          & _myCustomerid.ToString, eConnString.oDefaultApp, -100)
+                          & _myCustomerid.ToString, eConnString.BussinessOrData, -100)
         dgvItemDiscount.DataSource() =
                 oSQL.openQuery("SELECT nm,(-1)*TradeDiscPercent,(-1)*IDiscPercent,(-1)*ReturnTradeDiscPercent,(-1)*ReturnIDiscPercent,items.hID from item_discount INNER JOIN items ON item_discount.itemID = items.hID WHERE customerid = " _
-                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.oDefaultApp, -100)
+                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.BussinessOrData, -100)
         With dgvItemDiscount.ColDisplay
             .CaptionList = "Item, TDis,IDis,Ret TDis, Ret IDis,hID"
             .WidthList = "200,60,60,100,100,0"
@@ -324,7 +324,7 @@ Public Class frmDiscountChart
                 & "(SELECT itemID, TradeDiscPercent,IDiscPercent, ReturnTradeDiscPercent,ReturnIDiscPercent FROM dbo.item_discount WHERE customerid = " _
                 & Me._myCustomerid.ToString & ") AS a ON dbo.items.hID = a.itemID ORDER BY dbo.items.nm"
 
-        dgvItemDiscount.DataSource() = oSQL.openQuery(sqlStr, eConnString.oDefaultApp, -100)
+        dgvItemDiscount.DataSource() = oSQL.openQuery(sqlStr, eConnString.BussinessOrData, -100)
         With dgvItemDiscount.ColDisplay
             .CaptionList = "Item, TDis,IDis,Ret TDis, Ret IDis,hID"
             .WidthList = "200,60,60,100,100,0"
@@ -368,7 +368,7 @@ Public Class frmDiscountChart
             dgvItemDiscount.Refresh()
 
             oSQL.Run.NonQuery("delete from item_discount where customerid = " _
-                              & _myCustomerid.ToString, eConnString.oDefaultApp, -100)
+                              & _myCustomerid.ToString, eConnString.BussinessOrData, -100)
 
             If dgvItemDiscount.RowCount > 0 Then
                 Dim tDisc As Decimal
@@ -405,20 +405,20 @@ Public Class frmDiscountChart
             ' Same sign rule as the manufacturer chart, for all four columns: negative except for
             ' BusinessType 8. These updates also run over every customer's rows.
             If Not oOPTION1.BusinessType = 8 Then
-                oSQL.Run.NonQuery("update item_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent>0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update item_discount set IDiscPercent=(-1)*IDiscPercent where IDiscPercent>0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update item_discount set ReturnTradeDiscPercent=(-1)*ReturnTradeDiscPercent where ReturnTradeDiscPercent>0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update item_discount set ReturnIDiscPercent=(-1)*ReturnIDiscPercent where ReturnIDiscPercent>0", eConnString.oDefaultApp, -100)
+                oSQL.Run.NonQuery("update item_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent>0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update item_discount set IDiscPercent=(-1)*IDiscPercent where IDiscPercent>0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update item_discount set ReturnTradeDiscPercent=(-1)*ReturnTradeDiscPercent where ReturnTradeDiscPercent>0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update item_discount set ReturnIDiscPercent=(-1)*ReturnIDiscPercent where ReturnIDiscPercent>0", eConnString.BussinessOrData, -100)
             Else
-                oSQL.Run.NonQuery("update item_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent<0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update item_discount set IDiscPercent=(-1)*IDiscPercent where IDiscPercent<0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update item_discount set ReturnTradeDiscPercent=(-1)*ReturnTradeDiscPercent where ReturnTradeDiscPercent<0", eConnString.oDefaultApp, -100)
-                oSQL.Run.NonQuery("update item_discount set ReturnIDiscPercent=(-1)*ReturnIDiscPercent where ReturnIDiscPercent<0", eConnString.oDefaultApp, -100)
+                oSQL.Run.NonQuery("update item_discount set TradeDiscPercent=(-1)*TradeDiscPercent where TradeDiscPercent<0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update item_discount set IDiscPercent=(-1)*IDiscPercent where IDiscPercent<0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update item_discount set ReturnTradeDiscPercent=(-1)*ReturnTradeDiscPercent where ReturnTradeDiscPercent<0", eConnString.BussinessOrData, -100)
+                oSQL.Run.NonQuery("update item_discount set ReturnIDiscPercent=(-1)*ReturnIDiscPercent where ReturnIDiscPercent<0", eConnString.BussinessOrData, -100)
             End If
 
             dgvItemDiscount.DataSource() =
                 oSQL.openQuery("SELECT nm,(-1)*TradeDiscPercent,(-1)*IDiscPercent,(-1)*ReturnTradeDiscPercent,(-1)*ReturnIDiscPercent,items.hID from item_discount INNER JOIN items ON item_discount.itemID = items.hID WHERE customerid=" _
-                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.oDefaultApp, -100)
+                 & Me._myCustomerid.ToString & " ORDER BY nm", eConnString.BussinessOrData, -100)
             With dgvItemDiscount.ColDisplay
                 .CaptionList = "Item, TDis,IDis,Ret TDis, Ret IDis,hID"
                 .WidthList = "200,60,60,100,100,0"
@@ -446,12 +446,12 @@ Public Class frmDiscountChart
 
 
             Dim Paramertic = oSQL.Paramertic.MkParam3Collection()
-            Dim parm_customerid = oSQL.Paramertic.MkParam("@customerid", Data.SqlDbType.Char, customerid)
-            Dim parm_itemid = oSQL.Paramertic.MkParam("@itemid", Data.SqlDbType.Char, itemid)
-            Dim parm_TradeDiscPercent = oSQL.Paramertic.MkParam("@TradeDiscPercent", Data.SqlDbType.Decimal, TradeDiscPercent)
-            Dim parm_IDiscPercent = oSQL.Paramertic.MkParam("@IDiscPercent", Data.SqlDbType.Decimal, IDiscPercent)
-            Dim parm_ReturnTradeDiscPercent = oSQL.Paramertic.MkParam("@ReturnTradeDiscPercent", Data.SqlDbType.Decimal, ReturnTradeDiscPercent)
-            Dim parm_ReturnIDiscPercent = oSQL.Paramertic.MkParam("@ReturnIDiscPercent", Data.SqlDbType.Decimal, ReturnIDiscPercent)
+            Dim parm_customerid = oSQL.Paramertic.MkParam("@customerid", System.Data.SqlDbType.Char, customerid)
+            Dim parm_itemid = oSQL.Paramertic.MkParam("@itemid", System.Data.SqlDbType.Char, itemid)
+            Dim parm_TradeDiscPercent = oSQL.Paramertic.MkParam("@TradeDiscPercent", System.Data.SqlDbType.Decimal, TradeDiscPercent)
+            Dim parm_IDiscPercent = oSQL.Paramertic.MkParam("@IDiscPercent", System.Data.SqlDbType.Decimal, IDiscPercent)
+            Dim parm_ReturnTradeDiscPercent = oSQL.Paramertic.MkParam("@ReturnTradeDiscPercent", System.Data.SqlDbType.Decimal, ReturnTradeDiscPercent)
+            Dim parm_ReturnIDiscPercent = oSQL.Paramertic.MkParam("@ReturnIDiscPercent", System.Data.SqlDbType.Decimal, ReturnIDiscPercent)
 
             Paramertic.Add(parm_customerid)
             Paramertic.Add(parm_itemid)
@@ -459,7 +459,7 @@ Public Class frmDiscountChart
             Paramertic.Add(parm_IDiscPercent)
             Paramertic.Add(parm_ReturnTradeDiscPercent)
             Paramertic.Add(parm_ReturnIDiscPercent)
-            oSQL.Paramertic.RunStored("usp_InsertItem_discount", eConnString.oDefaultApp, Paramertic)
+            oSQL.Paramertic.RunStored("usp_InsertItem_discount", eConnString.BussinessOrData, Paramertic)
 
             Dim outResult = Paramertic(0).SqlValue
             If outResult = SqlTypes.SqlBoolean.False Then

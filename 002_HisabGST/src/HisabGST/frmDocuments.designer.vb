@@ -63,7 +63,7 @@ Partial Class frmDocuments
         'txtTitle
         '
         Me.txtTitle.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTitle.Calculator.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.txtTitle.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtTitle.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtTitle.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtTitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -87,13 +87,13 @@ Partial Class frmDocuments
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -107,13 +107,13 @@ Partial Class frmDocuments
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -127,13 +127,13 @@ Partial Class frmDocuments
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -147,13 +147,13 @@ Partial Class frmDocuments
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -167,13 +167,13 @@ Partial Class frmDocuments
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -204,11 +204,11 @@ Partial Class frmDocuments
         '
         'btnBrowFile
         '
-        Me.btnBrowFile.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnBrowFile.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnBrowFile.Border.Color = System.Drawing.Color.DimGray
         Me.btnBrowFile.Border.ModeOn = True
         Me.btnBrowFile.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnBrowFile.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnBrowFile.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnBrowFile.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnBrowFile.ForeColor = System.Drawing.Color.White
         Me.btnBrowFile.ImageIndex = 0
@@ -231,13 +231,13 @@ Partial Class frmDocuments
         '
         'btnClear
         '
-        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnClear.Border.Color = System.Drawing.Color.DimGray
         Me.btnClear.Border.ModeOn = True
         Me.btnClear.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnClear.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnClear.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnClear.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnClear.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnClear.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnClear.ForeColor = System.Drawing.Color.Black
         Me.btnClear.ImageIndex = 0
@@ -252,13 +252,13 @@ Partial Class frmDocuments
         '
         'btnDownload
         '
-        Me.btnDownload.Border.BorderStyle = HisabSys.eBorderStyle.Curved
+        Me.btnDownload.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDownload.Border.Color = System.Drawing.Color.DimGray
         Me.btnDownload.Border.ModeOn = True
         Me.btnDownload.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDownload.FillColor.FillColorB = System.Drawing.Color.OliveDrab
         Me.btnDownload.FillColor.FillColorC = System.Drawing.Color.DarkGreen
-        Me.btnDownload.FillColor.FillType = HisabSys.eFillType.Inverse
+        Me.btnDownload.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDownload.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnDownload.ForeColor = System.Drawing.Color.White
         Me.btnDownload.ImageIndex = 0
@@ -297,7 +297,7 @@ Partial Class frmDocuments
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.MdiCentered
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.BelowHisabMenuBar
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmDocuments"
         Me.Opacity = 1.0R

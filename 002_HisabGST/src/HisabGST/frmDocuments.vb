@@ -169,7 +169,7 @@ Public Class frmDocuments
             oUS.TABLEc = "Documents"
             ' An edit writes only the title. The picture is replaced only if a new file was
             ' picked, because update_picture does nothing when strPhoto is empty.
-            oUS.SETc = GetExpr("FileTitle", txtTitle.Text.ToString, eDataType.Text)
+            oUS.SETc = oLIB.GetExpr("FileTitle", txtTitle.Text.ToString, eDataType.Strings)
             oUS.WHEREc = "hGUID=" + ToSave(obs.Current("hGUID").ToString)
             oSQL.Run.UpdateCommand(oUS.GetSql, eConnString.Company)
 
@@ -412,9 +412,9 @@ Public Class frmDocuments
             Dim oUS As New HisabSys.sUpdateSQL
 
             oUS.TABLEc = "journalDocuments"
-            oUS.SETc = GetExpr("fileData", sFileData, eDataType.Numeric) &
-                        "," & GetExpr("FileExtension", extension, eDataType.Text) &
-                        "," & GetExpr("FileSizeC", fileSize, eDataType.Text)
+            oUS.SETc = oLIB.GetExpr("fileData", sFileData, eDataType.Numeric) &
+                        "," & oLIB.GetExpr("FileExtension", extension, eDataType.Strings) &
+                        "," & oLIB.GetExpr("FileSizeC", fileSize, eDataType.Strings)
             oUS.WHEREc = "hGUID=" + ToSave(hGUID)
             oSQL.Run.UpdateCommand(oUS.GetSql, eConnString.Company)
 

@@ -18,7 +18,7 @@ Public Class frmDrugType
     Private Sub frmDrugType_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             dt.Clear()
-            dt = oSQL.openQuery("SELECT nm,TaxPercent,ltrim(rtrim(hsn)) as hsn,ltrim(rtrim(DrugType)) as DrugType,hID from ItemsList ORDER BY nm", eConnString.Default, -100)
+            dt = oSQL.openQuery("SELECT nm,TaxPercent,ltrim(rtrim(hsn)) as hsn,ltrim(rtrim(DrugType)) as DrugType,hID from ItemsList ORDER BY nm", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = dt
             End With
@@ -38,7 +38,7 @@ Public Class frmDrugType
             ' Reloading drops any unsaved grid edits, and the grid must be rebound because dt is
             ' replaced.
             dt.Clear()
-            dt = oSQL.openQuery("SELECT nm,TaxPercent,ltrim(rtrim(hsn)) as hsn,ltrim(rtrim(DrugType)) as DrugType,hID from ItemsList ORDER BY nm", eConnString.Default, -100)
+            dt = oSQL.openQuery("SELECT nm,TaxPercent,ltrim(rtrim(hsn)) as hsn,ltrim(rtrim(DrugType)) as DrugType,hID from ItemsList ORDER BY nm", eConnString.BussinessOrData, -100)
             GridControl1.DataSource = dt
             GridControl1.Select()
         Catch ex As Exception
@@ -54,11 +54,11 @@ Public Class frmDrugType
                     o.TABLEc = "items"
                     ' Every loaded row is written back, edited or not, so a save overwrites HSN
                     ' and DrugType for all items with the grid's values.
-                    o.SETc = oLIB.GetExpr("HSN", d("hsn").ToString.Trim, eDataType.[String]) & "," & oLIB.GetExpr("DrugType", d("DrugType").ToString.Trim, eDataType.[String])
+                    o.SETc = oLIB.GetExpr("HSN", d("hsn").ToString.Trim, eDataType.Strings) & "," & oLIB.GetExpr("DrugType", d("DrugType").ToString.Trim, eDataType.Strings)
                     ' hID, kept in the hidden column, must identify the same item in ItemsList and
                     ' in items.
                     o.WHEREc = "hID=" & d("hID").ToString
-                    oSQL.Run.UpdateCommand(o.GetSql, eConnString.Default)
+                    oSQL.Run.UpdateCommand(o.GetSql, eConnString.BussinessOrData)
                 Next
 
             End If

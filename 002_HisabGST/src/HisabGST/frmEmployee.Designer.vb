@@ -82,7 +82,7 @@ Partial Class frmEmployee
         'txtGardian
         '
         Me.txtGardian.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGardian.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtGardian.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtGardian.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtGardian.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtGardian.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -119,7 +119,7 @@ Partial Class frmEmployee
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -132,7 +132,7 @@ Partial Class frmEmployee
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -141,7 +141,7 @@ Partial Class frmEmployee
         Me.txtNM.Size = New System.Drawing.Size(502, 29)
         Me.txtNM.StatusBarText.StatusBarText = Nothing
         Me.txtNM.TabIndex = 0
-        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Typ2
+        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         '
         'Panel1
         '
@@ -159,13 +159,13 @@ Partial Class frmEmployee
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.ty4
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.FillRectGradient1
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -179,13 +179,13 @@ Partial Class frmEmployee
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.ty4
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.FillRectGradient1
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -199,13 +199,13 @@ Partial Class frmEmployee
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.ty4
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.FillRectGradient1
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -219,13 +219,13 @@ Partial Class frmEmployee
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.ty4
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.FillRectGradient1
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -239,13 +239,13 @@ Partial Class frmEmployee
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.ty4
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.FillRectGradient1
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -259,13 +259,13 @@ Partial Class frmEmployee
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.ty4
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.FillRectGradient1
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -304,7 +304,7 @@ Partial Class frmEmployee
         'txtBank
         '
         Me.txtBank.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtBank.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBank.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtBank.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -317,14 +317,14 @@ Partial Class frmEmployee
         'txtCrPeriod
         '
         Me.txtCrPeriod.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtCrPeriod.EntryNumber.AllowNegative = False
         Me.txtCrPeriod.EntryValidity.ShowErrorIcon = False
-        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.validAllways
+        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCrPeriod.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCrPeriod.Location = New System.Drawing.Point(443, 109)
         Me.txtCrPeriod.Name = "txtCrPeriod"
-        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Disabled
+        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCrPeriod.Size = New System.Drawing.Size(53, 29)
         Me.txtCrPeriod.StatusBarText.StatusBarText = Nothing
         Me.txtCrPeriod.TabIndex = 4
@@ -333,7 +333,7 @@ Partial Class frmEmployee
         'txtDesignation
         '
         Me.txtDesignation.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDesignation.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtDesignation.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtDesignation.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtDesignation.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtDesignation.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -346,13 +346,13 @@ Partial Class frmEmployee
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtContact.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContact.Location = New System.Drawing.Point(204, 109)
         Me.txtContact.Name = "txtContact"
-        Me.txtContact.NextKey = HisabSys.eNextByTab.FocusNextByEnter
+        Me.txtContact.NextKey = HisabSys.eNextByTab.Single
         Me.txtContact.Size = New System.Drawing.Size(175, 29)
         Me.txtContact.StatusBarText.StatusBarText = Nothing
         Me.txtContact.TabIndex = 3
@@ -372,7 +372,7 @@ Partial Class frmEmployee
         'txtRemarks
         '
         Me.txtRemarks.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtRemarks.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRemarks.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRemarks.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -493,14 +493,14 @@ Partial Class frmEmployee
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtPIN.Location = New System.Drawing.Point(551, 146)
         Me.txtPIN.MaxLength = 6
         Me.txtPIN.Name = "txtPIN"
-        Me.txtPIN.NextKey = HisabSys.eNextByTab.FocusNext
+        Me.txtPIN.NextKey = HisabSys.eNextByTab.Single
         Me.txtPIN.Size = New System.Drawing.Size(154, 29)
         Me.txtPIN.StatusBarText.StatusBarText = Nothing
         Me.txtPIN.TabIndex = 7
@@ -543,7 +543,7 @@ Partial Class frmEmployee
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -557,7 +557,7 @@ Partial Class frmEmployee
         Me.dtJournalDt.TabIndex = 11
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Typ1
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'LabelSp2
@@ -573,10 +573,10 @@ Partial Class frmEmployee
         'txtGSTN
         '
         Me.txtGSTN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtGSTN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtGSTN.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.ForceAllUpper
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(204, 216)
         Me.txtGSTN.MaxLength = 15
@@ -598,7 +598,7 @@ Partial Class frmEmployee
         'txtEmail
         '
         Me.txtEmail.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.Transparent
+        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -658,7 +658,7 @@ Partial Class frmEmployee
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.ScreenCenter
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmEmployee"
         Me.Opacity = 1.0R

@@ -45,7 +45,7 @@ Public Class frmEmployee
                 With .cboUnderGroup
                     ' This obs is a DataTable local to the With block. The bindings below use the
                     ' form's BindingSource field of the same name.
-                    Dim obs As DataTable = DataMaster.oSQL.openQuery(str, eConnString.defaultCmp, -100)
+                    Dim obs As DataTable = DataMaster.oSQL.openQuery(str, eConnString.BussinessOrData, -100)
                     .DataSource = obs
                     .DisplayMember = "nm"
                     .ValueMember = "hID"
@@ -187,7 +187,7 @@ Public Class frmEmployee
             ' Only an exactly empty name is rejected. A name made only of spaces gets through here
             ' and is saved trimmed to empty.
             If txtNM.Text.ToString = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Information)
+                oLIB.Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                 bIsReturn = False
                 txtNM.Focus()
             Else
@@ -270,7 +270,7 @@ Public Class frmEmployee
             obsParam.Add(param52)
 
             obsParam.Add(param19)
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.defaultCmp, obsParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.BussinessOrData, obsParam, -100)
             Dim bs As SqlTypes.SqlBoolean = obsParam(0).SqlValue
             ' A false flag means the procedure refused the save. Its message is read from position
             ' 2 of the list.
@@ -331,7 +331,7 @@ Public Class frmEmployee
                 Dim i As Integer = CInt(obv)
 
                 If i > 0 Then
-                    Msg.Show("Transaction present account delete not possible", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Information)
+                    Msg.Show("Transaction present account delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                     e.Cancel = True
                 End If
 
@@ -355,16 +355,16 @@ Public Class frmEmployee
             strMsg = vbCrLf & vbCrLf & "Name: " & txtNM.Text.ToString
             Msg.FontSize = 12
             Msg.FillColor = System.Drawing.Color.FromArgb(214, 227, 250)
-            If (Msg.Show("Want to delete this record ?" & strMsg, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Btn2)) = eYesNoANS.yes Then
+            If (Msg.Show("Want to delete this record ?" & strMsg, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2)) = eYesNoANS.yes Then
 
                 Dim str1 As String = "acclist"
                 Dim str2 As String = GetExpr("hID", obs.Current("hID"), eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(str1, str2, eConnString.defaultCmp)
+                DataMaster.oSQL.Run.DeleteCommand(str1, str2, eConnString.BussinessOrData)
 
                 str1 = "accDetails"
                 str2 = GetExpr("accID", obs.Current("hID"), eDataType.Numeric)
 
-                DataMaster.oSQL.Run.DeleteCommand(str1, str2, eConnString.defaultCmp)
+                DataMaster.oSQL.Run.DeleteCommand(str1, str2, eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -435,7 +435,7 @@ Public Class frmEmployee
             obsParam.Add(param52)
 
             obsParam.Add(param19)
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.defaultCmp, obsParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.BussinessOrData, obsParam, -100)
             Dim bs As SqlTypes.SqlBoolean = obsParam(0).SqlValue
             If bs = False Then
                 MessageBox.Show(obsParam(2).Value.ToString)

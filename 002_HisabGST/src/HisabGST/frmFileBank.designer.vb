@@ -81,13 +81,13 @@ Partial Class frmFileBank
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -101,13 +101,13 @@ Partial Class frmFileBank
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -121,13 +121,13 @@ Partial Class frmFileBank
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -141,13 +141,13 @@ Partial Class frmFileBank
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -161,13 +161,13 @@ Partial Class frmFileBank
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -181,13 +181,13 @@ Partial Class frmFileBank
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -201,13 +201,13 @@ Partial Class frmFileBank
         '
         'btnClear
         '
-        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnClear.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnClear.Border.Color = System.Drawing.Color.DimGray
         Me.btnClear.Border.ModeOn = True
         Me.btnClear.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnClear.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnClear.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnClear.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnClear.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnClear.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnClear.ForeColor = System.Drawing.Color.Black
         Me.btnClear.ImageIndex = 0
@@ -222,11 +222,11 @@ Partial Class frmFileBank
         '
         'btnBrowFile
         '
-        Me.btnBrowFile.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.btnBrowFile.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnBrowFile.Border.Color = System.Drawing.Color.DimGray
         Me.btnBrowFile.Border.ModeOn = True
         Me.btnBrowFile.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnBrowFile.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnBrowFile.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnBrowFile.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnBrowFile.ForeColor = System.Drawing.Color.White
         Me.btnBrowFile.ImageIndex = 0
@@ -252,7 +252,7 @@ Partial Class frmFileBank
         'txtTitle
         '
         Me.txtTitle.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTitle.Calculator.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.txtTitle.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtTitle.EntryRange.DateMax = New Date(0L)
         Me.txtTitle.EntryRange.DateMin = New Date(0L)
         Me.txtTitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -279,7 +279,7 @@ Partial Class frmFileBank
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNM.EntryRange.DateMax = New Date(0L)
         Me.txtNM.EntryRange.DateMin = New Date(0L)
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -299,11 +299,11 @@ Partial Class frmFileBank
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Sunken
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0

@@ -198,10 +198,10 @@ Public Class frmFileBank
             Dim Sql As sUpdateSQL
             With Sql
                 .TABLEc = "FileBank"
-                .SETc = oLIB.GetExpr("FILE_NAME", txtNM.Text.ToString, eDataType.Text)
+                .SETc = oLIB.GetExpr("FILE_NAME", txtNM.Text.ToString, eDataType.Strings)
                 .WHEREc = "hID=" & obs.Current("hID").ToString
             End With
-            DataMaster.oSQL.Run.UpdateCommand(Sql.GetSql, eConnString.HisabGST)
+            DataMaster.oSQL.Run.UpdateCommand(Sql.GetSql, eConnString.BussinessOrData)
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -230,12 +230,12 @@ Public Class frmFileBank
 
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If oLIB.Msg.Show(strSql & "?", "Warning", oLIB.Msg.eMsgBtns.BtnYesNo, oLIB.Msg.eMsgIcon.Stop) = 1 Then
+            If oLIB.Msg.Show(strSql & "?", "Warning", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.StopIcon) = 1 Then
                 Dim Tbl As String
                 Dim FilWhr As String
                 Tbl = "FileBank"
                 FilWhr = oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(Tbl, FilWhr, eConnString.HisabGST)
+                DataMaster.oSQL.Run.DeleteCommand(Tbl, FilWhr, eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If

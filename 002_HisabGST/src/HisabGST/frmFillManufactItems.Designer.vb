@@ -47,13 +47,13 @@ Partial Class frmFillManufactItems
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.DropShadow
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Vertical
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -67,13 +67,13 @@ Partial Class frmFillManufactItems
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.DropShadow
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Vertical
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -153,11 +153,11 @@ Partial Class frmFillManufactItems
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.DropShadow
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Vertical
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -172,7 +172,7 @@ Partial Class frmFillManufactItems
         'TxtBox2
         '
         Me.TxtBox2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Vertical
+        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -184,7 +184,7 @@ Partial Class frmFillManufactItems
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Vertical
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -217,7 +217,7 @@ Partial Class frmFillManufactItems
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.ParentForm
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmFillManufactItems"
         Me.Opacity = 1.0R

@@ -36,7 +36,7 @@ Public Class frmFillManufactItems
             dt.Clear()
             ' Every item starts at quantity 0.00, so only rows the user fills in pass the save
             ' check.
-            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList ORDER BY nm", eConnString.StockHisab, -100)
+            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList ORDER BY nm", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = dt
             End With
@@ -51,7 +51,7 @@ Public Class frmFillManufactItems
         Try
             ' Runs before any insert, so a save with no quantity above zero leaves the item with
             ' no composition. Only rows in the current, possibly filtered, table are written back.
-            DataMaster.oSQL.Run.NonQuery("delete from CompositeItems where MasterItemHID = " + _myItemID.ToString, eConnString.StockHisab, -100)
+            DataMaster.oSQL.Run.NonQuery("delete from CompositeItems where MasterItemHID = " + _myItemID.ToString, eConnString.BussinessOrData, -100)
             Dim xQty As Decimal = 0
             For Each dr As DataRow In dt.Rows
                 ' A blank or non-numeric qty throws here and ends the save after the delete has
@@ -86,9 +86,9 @@ Public Class frmFillManufactItems
         ' Replacing the table drops any quantities typed before filtering.
         dt.Clear()
         If Len(sWhere) > 0 Then
-            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList " + sWhere + " ORDER BY nm", eConnString.StockHisab, -100)
+            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList " + sWhere + " ORDER BY nm", eConnString.BussinessOrData, -100)
         Else
-            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList ORDER BY nm", eConnString.StockHisab, -100)
+            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList ORDER BY nm", eConnString.BussinessOrData, -100)
         End If
         With GridControl1
             .DataSource = dt

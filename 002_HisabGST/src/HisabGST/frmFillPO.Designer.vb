@@ -71,21 +71,21 @@ Partial Class frmFillPO
         'txtGrossAmount
         '
         Me.txtGrossAmount.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossAmount.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtGrossAmount.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossAmount.Enabled = False
         Me.txtGrossAmount.EntryNumber.DecimalLength = 2
         Me.txtGrossAmount.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossAmount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Typed
+        Me.txtGrossAmount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtGrossAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossAmount.Location = New System.Drawing.Point(817, 453)
         Me.txtGrossAmount.Name = "txtGrossAmount"
-        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Specified
+        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGrossAmount.ReadOnly = True
         Me.txtGrossAmount.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossAmount.StatusBarText.StatusBarText = Nothing
         Me.txtGrossAmount.TabIndex = 11
         Me.txtGrossAmount.Text = "0.00"
-        Me.txtGrossAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtGrossAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossAmount.VfpLike = True
         '
         'OpenFileDialog1
@@ -105,18 +105,18 @@ Partial Class frmFillPO
         'txtDays
         '
         Me.txtDays.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDays.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDays.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDays.EntryValidity.ShowErrorIcon = False
-        Me.txtDays.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Typed
+        Me.txtDays.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtDays.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDays.IsChangedByDesigner = True
         Me.txtDays.Location = New System.Drawing.Point(201, 11)
         Me.txtDays.Name = "txtDays"
-        Me.txtDays.NextKey = HisabSys.eNextByTab.Tab
+        Me.txtDays.NextKey = HisabSys.eNextByTab.Single
         Me.txtDays.Size = New System.Drawing.Size(56, 29)
         Me.txtDays.StatusBarText.StatusBarText = Nothing
         Me.txtDays.TabIndex = 4
-        Me.txtDays.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtDays.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDays.VfpLike = True
         '
         'Label5
@@ -177,7 +177,7 @@ Partial Class frmFillPO
         Me.dgvPurchaseOrder.Name = "dgvPurchaseOrder"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataMinimum
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -221,8 +221,8 @@ Partial Class frmFillPO
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.DefaultPreviewPages
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.FullPage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -294,13 +294,13 @@ Partial Class frmFillPO
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.RoundedRectangle
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -314,13 +314,13 @@ Partial Class frmFillPO
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.RoundedRectangle
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillItems.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFillItems.ForeColor = System.Drawing.Color.Black
         Me.btnFillItems.ImageIndex = 0
@@ -334,13 +334,13 @@ Partial Class frmFillPO
         '
         'btnCalculate
         '
-        Me.btnCalculate.Border.BorderStyle = HisabSys.eBorderStyle.RoundedRectangle
+        Me.btnCalculate.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnCalculate.Border.Color = System.Drawing.Color.DimGray
         Me.btnCalculate.Border.ModeOn = True
         Me.btnCalculate.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCalculate.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCalculate.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCalculate.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnCalculate.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCalculate.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCalculate.ForeColor = System.Drawing.Color.Black
         Me.btnCalculate.ImageIndex = 0
@@ -377,13 +377,13 @@ Partial Class frmFillPO
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.RoundedRectangle
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -467,7 +467,7 @@ Partial Class frmFillPO
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter2.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter2.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataMinimum
+        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter2.DocName = Nothing
         DGVPrinter2.Footer = Nothing
         DGVPrinter2.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -511,8 +511,8 @@ Partial Class frmFillPO
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.DefaultPreviewPages
-        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.FullPage
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -609,7 +609,7 @@ Partial Class frmFillPO
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmFillPO"
         Me.Opacity = 1.0R

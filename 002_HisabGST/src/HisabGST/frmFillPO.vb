@@ -79,7 +79,7 @@ Public Class frmFillPO
             Me.CancelButton = btnExit
 
             With cboMFG
-                .DataSource = openQuery("select nm,hID from ListMaster WHERE underGroupID=3 ORDER BY nm", eConnString.HisabSqlClient, -100)
+                .DataSource = openQuery("select nm,hID from ListMaster WHERE underGroupID=3 ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
@@ -97,7 +97,7 @@ Public Class frmFillPO
             ' Shows the lines already saved for this journal GUID. The column order must match the
             ' fill queries, because every later step reads cells by index: 0 name, 1 rate, 2
             ' sales, 3 stock, 4 order, 5 free, 6 GST, 7 amount, 8 remarks, 9 itemID.
-            dgvPurchaseOrder.DataSource = openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", eConnString.HisabSqlClient, -100)
+            dgvPurchaseOrder.DataSource = openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             With dgvPurchaseOrder.ColDisplay
                 .CaptionList = "Item, Rate, Sale, Stock, Order,Free,GST,Amount,Remarks,itemID"
                 ' A width of 0 hides itemID, which is still read from column 9 when saving and
@@ -258,7 +258,7 @@ Public Class frmFillPO
                                 & " WHERE (journal_dt BETWEEN " & ToSaveSql(CDate(edt.ToLongDateString)) & " AND " & ToSaveSql(CDate(dtt.ToLongDateString)) & ") AND (drParty = 'Sales Accounts') " _
                                 & " GROUP BY ItemID) AS SalesLedger ON dbo.PurchaseOrderListCurrent.itemid = SalesLedger.ItemID " _
                                 & " GROUP BY dbo.PurchaseOrderListCurrent.nm, dbo.PurchaseOrderListCurrent.itemid,dbo.ItemsList.TaxPercent,dbo.PurchaseOrderListCurrent.VendorID " _
-                                & " HAVING        (dbo.PurchaseOrderListCurrent.VendorID = " & _myVendorID.ToString & ")ORDER BY dbo.PurchaseOrderListCurrent.nm", eConnString.HisabSqlClient, -100)
+                                & " HAVING        (dbo.PurchaseOrderListCurrent.VendorID = " & _myVendorID.ToString & ")ORDER BY dbo.PurchaseOrderListCurrent.nm", eConnString.BussinessOrData, -100)
                     Else
                         ' Without an eight-character previous-year name this branch binds nothing,
                         ' and the grid keeps its earlier rows.
@@ -492,7 +492,7 @@ Public Class frmFillPO
             ' Saving replaces the whole order. Every stored line for this journal GUID is deleted
             ' first and the grid rows are then inserted again, so a row removed from the grid also
             ' disappears from the table.
-            DataMaster.oSQL.Run.NonQuery("delete from PurchaseOrderDetails where journalGUID = " & ToSave(_myJournalGUID), eConnString.HisabSqlClient, -100)
+            DataMaster.oSQL.Run.NonQuery("delete from PurchaseOrderDetails where journalGUID = " & ToSave(_myJournalGUID), eConnString.BussinessOrData, -100)
             If dgvPurchaseOrder.RowCount > 0 Then
                 For x = 0 To dgvPurchaseOrder.RowCount - 1
                     If Len(dgvPurchaseOrder.Item(4, x).Value) > 0 And Len(dgvPurchaseOrder.Item(1, x).Value) > 0 Then
@@ -509,7 +509,7 @@ Public Class frmFillPO
             End If
             ' Reloads what was stored, in insertion order by hID. Sale and Stock are not stored
             ' and come back blank. The grid stays locked until Fill Items is pressed again.
-            dgvPurchaseOrder.DataSource = openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", eConnString.HisabSqlClient, -100)
+            dgvPurchaseOrder.DataSource = openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             dgvPurchaseOrder.Enabled = False
         Catch ex As Exception
             clsCommon.ShowError(ex)
@@ -539,7 +539,7 @@ Public Class frmFillPO
             myParams.Add(param7)
             myParams.Add(param8)
             myParams.Add(param9)
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertPurchaseOrderDetails", eConnString.HisabSqlClient, myParams, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertPurchaseOrderDetails", eConnString.BussinessOrData, myParams, -100)
             Dim result = myParams(0).SqlValue
             If CType(result, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(myParams(2).Value.ToString)
@@ -559,7 +559,7 @@ Public Class frmFillPO
             ' EntryType count as purchases.
             DataGridView1.DataSource = openQuery("SELECT TOP 6 FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party) as Party,RTRIM(batch) as Batch,FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2') AS MRP,format(prate,'N2') AS PRATE,format(TradeRate,'N2'),format(idiscPercent,'N2') AS IDIS,format(TradeDiscPercent,'N2') AS TDIS,format(TotQty,'N1') AS QTY,format(LotPercent,'N2') AS LOT,LotPercentTxt, hID FROM CurrentItemTran WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1 " _
                                                  & " AND  ItemID = '" & selItem.ToString & "' " _
-                                                 & " ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", eConnString.HisabSqlClient, -100)
+                                                 & " ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", eConnString.BussinessOrData, -100)
         End If
     End Sub
     ''' <summary>
@@ -570,7 +570,7 @@ Public Class frmFillPO
     Private Sub DesignPurchase()
         DataGridView1.DataSource = openQuery("SELECT FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party) as Party,RTRIM(batch) as Batch,FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2') AS MRP,format(prate,'N2') AS PRATE,format(TradeRate,'N2'),format(idiscPercent,'N2') AS IDIS,format(TradeDiscPercent,'N2') AS TDIS,format(TotQty,'N1') AS QTY,format(LotPercent,'N2') AS LOT,LotPercentTxt, hID FROM CurrentItemTran WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1 " _
                                                  & " AND  ItemID = '' " _
-                                                 & " ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", eConnString.HisabSqlClient, -100)
+                                                 & " ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", eConnString.BussinessOrData, -100)
         With DataGridView1.ColDisplay
             .CaptionList = "Date, Bill, Party, Batch, ExpDt,MRP,PRATE,Trade,IDIS,TDIS,QTY,LOT,LotTxt,hID"
             .WidthList = "90,110,260,0,0,70,60,70,60,60,60,60,100,0"
@@ -609,7 +609,7 @@ Public Class frmFillPO
             Dim selItem As Integer = CInt(dgvPurchaseOrder.SelectedRows(0).Cells(9).Value.ToString)
             DataGridView1.DataSource = openQuery("SELECT TOP 6 FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party) as Party,RTRIM(batch) as Batch,FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2') AS MRP,format(prate,'N2') AS PRATE,format(TradeRate,'N2'),format(idiscPercent,'N2') AS IDIS,format(TradeDiscPercent,'N2') AS TDIS,format(TotQty,'N1') AS QTY,format(LotPercent,'N2') AS LOT,LotPercentTxt, hID FROM CurrentItemTran WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1 " _
                                                  & " AND  ItemID = '" & selItem.ToString & "' " _
-                                                 & " ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", eConnString.HisabSqlClient, -100)
+                                                 & " ORDER BY CONVERT(DATE, journal_dt) DESC,BATCH DESC", eConnString.BussinessOrData, -100)
         End If
     End Sub
 End Class

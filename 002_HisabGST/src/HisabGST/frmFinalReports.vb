@@ -235,7 +235,7 @@ Public Class frmFinalReports
             ' Per-account breakdown of the same ledger group (PrimaryLavelID 33) that
             ' DirectExpence totals. These rows fill only SubHead and SubHeadValue, beneath the
             ' total added just above. Accounts whose sum is zero or null are skipped.
-            obsDirectExpense.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=33 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.HisabReport, -100)
+            obsDirectExpense.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=33 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             dtb2 = obsDirectExpense.DataSource
             Dim PurchaseInd As Integer
             If (dtb2.Rows.Count > 0) Then
@@ -290,7 +290,7 @@ Public Class frmFinalReports
 
             ' Same group (31) as DirectIncome. SUM(-1 * amount) flips the sign the same way the
             ' total does, so credit balances show as positive income.
-            obsDirectIncome.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=31 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.HisabReport, -100)
+            obsDirectIncome.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=31 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             dtb3 = obsDirectIncome.DataSource
             Dim SalesInd As Integer
             If (dtb3.Rows.Count > 0) Then
@@ -350,7 +350,7 @@ Public Class frmFinalReports
             End If
 
             ' Same group (32) as InDirectIncomeAmount, with the same sign flip.
-            obsInDirectIncome.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=32 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.HisabReport, -100)
+            obsInDirectIncome.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=32 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             dtb4 = obsInDirectIncome.DataSource
             Dim InDirectIncomeInd As Integer
             If (dtb4.Rows.Count > 0) Then
@@ -378,7 +378,7 @@ Public Class frmFinalReports
 
             ' Same group (34) as InDirectExpenceAmount, summed as stored like the other expense
             ' heads.
-            obsInDirectExpense.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=34 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.HisabReport, -100)
+            obsInDirectExpense.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=34 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(dtFrom.Value.ToLongDateString)) & " AND " & (Dates.ToSaveSql(dtTo.Value.ToLongDateString)) & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             dtb5 = obsInDirectExpense.DataSource
             Dim InDirectExpenseInd As Integer
             If (dtb5.Rows.Count > 0) Then
@@ -564,7 +564,7 @@ Public Class frmFinalReports
             Case 5 ''Service
 
             Case 9 ''GST
-                val1 = oSQL.Run.GetValue("SELECT SUM(TaxableAmt) FROM ItemLedgerForFinalReports WHERE journalGUID = 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d'", eConnString.HisabReport)
+                val1 = oSQL.Run.GetValue("SELECT SUM(TaxableAmt) FROM ItemLedgerForFinalReports WHERE journalGUID = 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d'", eConnString.BussinessOrData)
         End Select
 
         Try
@@ -595,7 +595,7 @@ Public Class frmFinalReports
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
             val1 = oSQL.Run.GetValue("SELECT SUM(SignedTaxableAmt) FROM ItemLedgerForFinalReports WHERE journalGUID <> 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d'" &
-                                                                        " AND ItemLedgerForFinalReports.journal_dt < " & Dates.ToSaveSql(fromDt.ToLongDateString), eConnString.HisabReport)
+                                                                        " AND ItemLedgerForFinalReports.journal_dt < " & Dates.ToSaveSql(fromDt.ToLongDateString), eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -623,7 +623,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 30 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 30 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -647,7 +647,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 42 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 42 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -666,7 +666,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 33 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 33 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -685,7 +685,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 34 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 34 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -704,7 +704,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 32 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 32 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -727,7 +727,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 29 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 29 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -754,7 +754,7 @@ Public Class frmFinalReports
             Dim val1 As Object = 0
             val1 = oSQL.Run.GetValue("select sum(AvgPurchaseRt*STOCK) from PurchaseRates join (select ItemGUID,SUM(SignedSaleQty) AS STOCK" &
                                      " from ItemLedger WHERE journal_dt<=" & (Dates.ToSaveSql(toDate.ToLongDateString)) &
-                                     " GROUP BY ItemGUID)  ClosingLedger ON PurchaseRates.itemGUID=ClosingLedger.ItemGUID and STOCK>0", eConnString.HisabReport)
+                                     " GROUP BY ItemGUID)  ClosingLedger ON PurchaseRates.itemGUID=ClosingLedger.ItemGUID and STOCK>0", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -773,7 +773,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 31 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 31 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -794,7 +794,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 44 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 44 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -816,7 +816,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 43 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 43 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -837,7 +837,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 45 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 45 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then
@@ -857,7 +857,7 @@ Public Class frmFinalReports
         Try
             Dim res1 As Decimal = 0
             Dim val1 As Object = 0
-            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 46 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.HisabReport)
+            val1 = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 46 AND ( journal_dt BETWEEN " & (Dates.ToSaveSql(fromDt.ToLongDateString)) & " AND " & (Dates.ToSaveSql(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
 
             If val1 IsNot Nothing Then
                 If val1.ToString.Length > 0 Then

@@ -83,13 +83,13 @@ Partial Class frmGSTreports
         '
         'btnPreriodicWaybill
         '
-        Me.btnPreriodicWaybill.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnPreriodicWaybill.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnPreriodicWaybill.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPreriodicWaybill.Border.ModeOn = True
         Me.btnPreriodicWaybill.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPreriodicWaybill.FillColor.FillColorB = System.Drawing.Color.DarkViolet
         Me.btnPreriodicWaybill.FillColor.FillColorC = System.Drawing.Color.Crimson
-        Me.btnPreriodicWaybill.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPreriodicWaybill.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPreriodicWaybill.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPreriodicWaybill.ForeColor = System.Drawing.Color.White
         Me.btnPreriodicWaybill.ImageIndex = 0
@@ -103,13 +103,13 @@ Partial Class frmGSTreports
         '
         'btnPeriodicGST
         '
-        Me.btnPeriodicGST.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnPeriodicGST.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnPeriodicGST.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPeriodicGST.Border.ModeOn = True
         Me.btnPeriodicGST.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPeriodicGST.FillColor.FillColorB = System.Drawing.Color.LimeGreen
         Me.btnPeriodicGST.FillColor.FillColorC = System.Drawing.Color.DarkGreen
-        Me.btnPeriodicGST.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPeriodicGST.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPeriodicGST.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPeriodicGST.ForeColor = System.Drawing.Color.White
         Me.btnPeriodicGST.ImageIndex = 0
@@ -131,13 +131,13 @@ Partial Class frmGSTreports
         '
         'btnExportCSV
         '
-        Me.btnExportCSV.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnExportCSV.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnExportCSV.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExportCSV.Border.ModeOn = True
         Me.btnExportCSV.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExportCSV.FillColor.FillColorB = System.Drawing.Color.LimeGreen
         Me.btnExportCSV.FillColor.FillColorC = System.Drawing.Color.DarkGreen
-        Me.btnExportCSV.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExportCSV.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExportCSV.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnExportCSV.ForeColor = System.Drawing.Color.White
         Me.btnExportCSV.ImageIndex = 0
@@ -151,13 +151,13 @@ Partial Class frmGSTreports
         '
         'btnCheck
         '
-        Me.btnCheck.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnCheck.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnCheck.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCheck.Border.ModeOn = True
         Me.btnCheck.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCheck.FillColor.FillColorB = System.Drawing.Color.Maroon
         Me.btnCheck.FillColor.FillColorC = System.Drawing.Color.SaddleBrown
-        Me.btnCheck.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnCheck.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCheck.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCheck.ForeColor = System.Drawing.Color.White
         Me.btnCheck.ImageIndex = 0
@@ -179,7 +179,7 @@ Partial Class frmGSTreports
         Me.cboCrAc.IsChangedByDesigner = True
         Me.cboCrAc.Location = New System.Drawing.Point(738, 12)
         Me.cboCrAc.Name = "cboCrAc"
-        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Tab
+        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Single
         Me.cboCrAc.Size = New System.Drawing.Size(131, 30)
         Me.cboCrAc.TabIndex = 6
         '
@@ -193,7 +193,7 @@ Partial Class frmGSTreports
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -204,7 +204,7 @@ Partial Class frmGSTreports
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -218,7 +218,7 @@ Partial Class frmGSTreports
         '
         'btnPrintGSTR1
         '
-        Me.btnPrintGSTR1.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnPrintGSTR1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnPrintGSTR1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrintGSTR1.Border.ModeOn = True
         Me.btnPrintGSTR1.Corners.All = CType(3, Short)
@@ -229,7 +229,7 @@ Partial Class frmGSTreports
         Me.btnPrintGSTR1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrintGSTR1.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnPrintGSTR1.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnPrintGSTR1.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrintGSTR1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrintGSTR1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrintGSTR1.ForeColor = System.Drawing.Color.Black
         Me.btnPrintGSTR1.ImageIndex = 0
@@ -254,7 +254,7 @@ Partial Class frmGSTreports
         '
         'btnPrint1
         '
-        Me.btnPrint1.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnPrint1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.btnPrint1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint1.Border.ModeOn = True
         Me.btnPrint1.Corners.All = CType(3, Short)
@@ -265,7 +265,7 @@ Partial Class frmGSTreports
         Me.btnPrint1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint1.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnPrint1.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnPrint1.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint1.ForeColor = System.Drawing.Color.Black
         Me.btnPrint1.ImageIndex = 0
@@ -279,7 +279,7 @@ Partial Class frmGSTreports
         '
         'BtnExit1
         '
-        Me.BtnExit1.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.BtnExit1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         DirectCast(Me.BtnExit1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.BtnExit1.Border.ModeOn = True
         Me.BtnExit1.Corners.All = CType(3, Short)
@@ -290,7 +290,7 @@ Partial Class frmGSTreports
         Me.BtnExit1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.BtnExit1.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.BtnExit1.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.BtnExit1.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.BtnExit1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.BtnExit1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.BtnExit1.ForeColor = System.Drawing.Color.Black
         Me.BtnExit1.ImageIndex = 0

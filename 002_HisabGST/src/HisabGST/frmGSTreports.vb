@@ -42,7 +42,7 @@ Public Class frmGSTreports
 
             With cboCrAc
                 .DataSource = oSQL.openQuery("SELECT DISTINCT (left(DATENAME(MONTH,journal_dt),3) +' '+ Str(YEAR(journal_dt),4,0)) AS cMonth," &
-                               "(Str(YEAR(journal_dt),4,0) +REPLACE(STR(month(journal_dt), 2), SPACE(1), '0')) as ym FROM Sales order by ym", eConnString.HisabDta, -100)
+                               "(Str(YEAR(journal_dt),4,0) +REPLACE(STR(month(journal_dt), 2), SPACE(1), '0')) as ym FROM Sales order by ym", eConnString.BussinessOrData, -100)
                 .DisplayMember = "cMonth"
                 .ValueMember = "ym"
                 .SelectedIndex = -1
@@ -119,7 +119,7 @@ Public Class frmGSTreports
                     'HSN wise purchase
                     Dim FromDate As Date = oOPTION1.MyFromDt
                     Dim ToDate As Date = oOPTION1.MyToDt
-                    ZENVAREX.DialogTo.Periodx(FromDate, ToDate, ePeriodSpan.Month, eSpanRestrict.None, True, True)
+                    ZENVAREX.DialogTo.Periodx(FromDate, ToDate, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
                     'delete previous files
                     Dim location1 As String = HisabSys.SystemData.Master.HisabHome & "Reports\EXPORTS\"
                     Dim fileList1 As String() = Directory.GetFiles(location1, "*.*", SearchOption.TopDirectoryOnly)
@@ -128,12 +128,12 @@ Public Class frmGSTreports
                     Next
                     datatableMain = oSQL.openQuery("select hsn, sum(totSaleQty) as Qty, 'UNIT' as Unit,max(TaxPercent) as Taxpercent ,sum(TaxableAmt) as TaxableAmt, 
                                         sum(TaxAmt) as TaxAmt, sum(CGST) as CGST, sum(SGST) as SGST, sum(IGST) IGST, sum(TaxableAmt+TaxAmt) as TotalAmt
-                                        from GSTR2 where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " group by hsn", eConnString.HisabDta, -100)
+                                        from GSTR2 where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " group by hsn", eConnString.BussinessOrData, -100)
                     'export to CSV Reports
                     Me.Focus()
                     If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
                     Else
-                        CSV("HSNwiseb2b", "HSNwiseb2b.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                        CSV("HSNwiseb2b", "HSNwiseb2b.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
                     End If
                     Me.Focus()
 
@@ -290,10 +290,10 @@ Public Class frmGSTreports
     Private Sub ExportB2bToCSV(fileName As String, tmpMonth As String, tmpYear As String)
         Try
 
-            datatableMain = oSQL.openQuery("select gstn as 'GSTIN/UIN of Recipient',nm as 'Receiver Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',grossamt as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','' as 'Applicable % of Tax Rate','Regular B2B' as 'Invoice Type','' as 'E-Commerce GSTIN',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(CessAmt + AddlCessAmt) as 'Cess Amount'  from GSTR1 where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.HisabDta, -100)
+            datatableMain = oSQL.openQuery("select gstn as 'GSTIN/UIN of Recipient',nm as 'Receiver Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',grossamt as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','' as 'Applicable % of Tax Rate','Regular B2B' as 'Invoice Type','' as 'E-Commerce GSTIN',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(CessAmt + AddlCessAmt) as 'Cess Amount'  from GSTR1 where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.BussinessOrData, -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2b", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2b", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -305,10 +305,10 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select gstn as 'GSTIN/UIN of Recipient',nm as 'Receiver Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',ROUND(MAX(A.InvoiceValue),0) as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','' as 'Applicable % of Tax Rate','Regular B2B' as 'Invoice Type','' as 'E-Commerce GSTIN',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(CessAmt + AddlCessAmt) as 'Cess Amount'  from GSTR1  LEFT OUTER JOIN (SELECT SUM(TaxableAmt + TaxableAmt * TaxPercent * 0.01) AS InvoiceValue, JournalID
                                            FROM dbo.GSTR1 AS GSTR1_2
                                            GROUP BY JournalID) AS A ON dbo.GSTR1.JournalID = A.JournalID
-                                            where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.HisabDta, -100)
+                                            where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.BussinessOrData, -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2b1", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2b1", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -321,7 +321,7 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select 'OE' as Type,'19-West Bengal' as 'Place Of Supply',taxpercent as Rate,'' as 'Applicable % of Tax Rate',sum(taxableamt) as 'Taxable Value',sum(CessAmt + AddlCessAmt) as 'Cess Amount','' as 'E-Commerce GSTIN' from GSTR1 where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NULL or len(LTRIM(RTRIM(GSTN)))=0 OR len(LTRIM(RTRIM(GSTN)))<>15 OR GSTNDT IS NULL OR GSTNDT>journal_dt) GROUP BY taxpercent order by taxpercent", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2cs", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2cs", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -332,7 +332,7 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select 'OE' as Type,'19-West Bengal' as 'Place Of Supply',taxpercent as Rate,'' as 'Applicable % of Tax Rate',sum(taxableamt) as 'Taxable Value',sum(CessAmt) as 'Cess Amount','' as 'E-Commerce GSTIN' from (select journal_dt,TaxableAmt,TaxPercent,(CessAmt + AddlCessAmt) AS CessAmt from GSTR1 where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NULL or len(LTRIM(RTRIM(GSTN)))=0 OR len(LTRIM(RTRIM(GSTN)))<>15 OR GSTNDT IS NULL OR GSTNDT>journal_dt) union all Select journal_dt,TaxableAmt,TaxPercent,(CessAmt + AddlCessAmt) as CessAmt from GSTR1Return where year(journal_dt)=" + tmpYear + " And month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NULL or len(LTRIM(RTRIM(GSTN)))=0 OR len(LTRIM(RTRIM(GSTN)))<>15 OR GSTNDT IS NULL OR GSTNDT>journal_dt)) a  GROUP BY taxpercent order by taxpercent", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2cs1", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2cs1", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -344,7 +344,7 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select 'OE' as Type,'19-West Bengal' as 'Place Of Supply',taxpercent as Rate,'' as 'Applicable % of Tax Rate',sum(taxableamt) as 'Taxable Value',sum(CessAmt) as 'Cess Amount','' as 'E-Commerce GSTIN' from (select TaxableAmt,TaxPercent,(CessAmt + AddlCessAmt) as CessAmt from GSTR1 where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " and (GSTN IS NULL or len(LTRIM(RTRIM(GSTN)))=0 OR len(LTRIM(RTRIM(GSTN)))<>15 OR GSTNDT IS NULL OR GSTNDT>journal_dt) union all Select TaxableAmt,TaxPercent, (CessAmt + AddlCessAmt) as CessAmt from GSTR1Return where year(journal_dt)=" + tmpYear + " And month(journal_dt)=" + Val(tmpMonth).ToString + " ) a  GROUP BY taxpercent order by taxpercent", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2csLessAllSalesReturn", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2csLessAllSalesReturn", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -356,7 +356,7 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select GSTR1.HSN,ItemHSN.description as 'Description','UNT-UNITS' as 'UQC',sum(totSaleQty) as 'Total Quantity',round(SUM(TaxableAmt+TaxAmt+CessAmt+AddlCessAmt),2) as 'Total Value', round(sum(taxableamt),2) As 'Taxable Value',round(SUM(IGST),2) as 'Integrated Tax Amount',round(SUM(CGST),2) As 'Central Tax Amount',round(SUM(SGST),2) As 'State/UT Tax Amount','' as 'Cess Amount' from GSTR1 left outer join ItemHSN on gstr1.hsn=ItemHSN.hsn where year(journal_dt)=" + tmpYear + " And month(journal_dt)=" + Val(tmpMonth).ToString + " Group by GSTR1.hsn,TaxPercent,ItemHSN.description order by GSTR1.hsn", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("HSN", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("HSN", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -368,7 +368,7 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select a.HSN,ItemHSN.description as 'Description','UNT-UNITS' as 'UQC',sum(totSaleQty) as 'Total Quantity',SUM(TOTVAL) as 'Total Value', sum(taxableamt) As 'Taxable Value',round(SUM(IGST),2) as 'Integrated Tax Amount',SUM(CGST) As 'Central Tax Amount',SUM(SGST) As 'State/UT Tax Amount','' as 'Cess Amount' from( Select TaxPercent,itemcode As 'HSN',sum(totSaleQty) as totSaleQty,sum(taxableamt)+(sum(taxableamt)*max(TaxPercent)*0.01) as 'TOTVAL', sum(taxableamt) As taxableamt, CASE When sum(taxableamt) * max(TaxPercent) * 0.01 = 0 Then 0 Else (sum(taxableamt)*max(TaxPercent)*0.01)/2 End As CGST, CASE WHEN sum(taxableamt)*max(TaxPercent)*0.01 = 0 THEN 0 ELSE (sum(taxableamt)*max(TaxPercent)*0.01)/2 END AS SGST from GSTR1Return where year(journal_dt)=" + tmpYear + " And month(journal_dt)=" + Val(tmpMonth).ToString + " Group BY itemcode,TaxPercent) as a left outer join ItemHSN on a.hsn=ItemHSN.hsn  group by a.hsn order by a.hsn", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("HSNReturn", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("HSNReturn", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -394,13 +394,13 @@ Public Class frmGSTreports
                 Dim tmp2 As String = ""
                 For A As Integer = 0 To datatableMain.Rows.Count - 1
                     tmp1 = datatableMain.Rows(A).Item("hsn")
-                    tmp2 = oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn=" & oLIB.Strings.ToSave(tmp1.ToString), eConnString.HisabDta)
+                    tmp2 = oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn=" & oLIB.Strings.ToSave(tmp1.ToString), eConnString.BussinessOrData)
                     datatableMain.Rows(A).Item("Description") = tmp2
                 Next
             End If
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("HSNComb", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("HSNComb", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -412,7 +412,7 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("Select TaxPercent,GSTR1.hsn As 'HSN',ItemHSN.description as 'Description','UNT-UNITS' as 'UQC',sum(totSaleQty) as 'Total Quantity',sum(TaxableAmt+(TaxableAmt*0.01*TaxPercent)+CessAmt+AddlCessAmt) as 'Total Value', sum(taxableamt) As 'Taxable Value',sum(IGST) as 'Integrated Tax Amount', SUM(CGST) As 'Central Tax Amount', SUM(SGST) AS 'State/UT Tax Amount',sum(CessAmt+AddlCessAmt) as 'Cess Amount' from GSTR1 left outer join ItemHSN on GSTR1.hsn=ItemHSN.hsn where year(journal_dt)=" + tmpYear + " and month(journal_dt)=" + Val(tmpMonth).ToString + " GROUP BY GSTR1.hsn,ItemHSN.description,TaxPercent ORDER BY GSTR1.hsn,TaxPercent", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("hsnCheck", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("hsnCheck", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -434,7 +434,7 @@ Public Class frmGSTreports
                                                          Order By journal_dt, voucher_no", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("cdnr", fileName, datatableMain, True, True, True, False, eCsv.WithDate)
+                CSV("cdnr", fileName, datatableMain, True, True, True, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -457,7 +457,7 @@ Public Class frmGSTreports
                                                          Order By journal_dt, voucher_no", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("debitnote", fileName, datatableMain, True, True, True, False, eCsv.WithDate)
+                CSV("debitnote", fileName, datatableMain, True, True, True, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -466,8 +466,8 @@ Public Class frmGSTreports
     End Sub
     Private Sub ExportDOCStoCSV(fileName As String, tmpMonth As String, tmpYear As String)
         Try
-            datatableMain = oSQL.openQuery("select 'Invoices for outward supply' as 'Nature of Document','" & oOPTION1.BillPrefix.Trim.Replace("'", "''") & "'+LTRIM(RTRIM(cast(min(voucher_no) as varchar)))+'" & oOPTION1.BillSuffix.Trim.Replace("'", "''") & "' as 'Sr. No. From','" & oOPTION1.BillPrefix.Trim.Replace("'", "''") & "'+LTRIM(RTRIM(cast(max(voucher_no) as varchar)))+'" & oOPTION1.BillSuffix.Trim.Replace("'", "''") & "' as 'Sr. No. To',count(voucher_no) as 'Total Number',max(voucher_no)-min(voucher_no)+1-count(voucher_no) as 'Cancelled' from journal where dr_side=1 and (EntryType='Sales' or EntryType='ServiceOutward') and is_memo=0 and Year(journal_dt) = " + tmpYear + " And Month(journal_dt) = " + Val(tmpMonth).ToString, eConnString.HisabDta, -100)
-            CSV("docs", fileName, datatableMain, True, True, False, False, eCsv.Standard)
+            datatableMain = oSQL.openQuery("select 'Invoices for outward supply' as 'Nature of Document','" & oOPTION1.BillPrefix.Trim.Replace("'", "''") & "'+LTRIM(RTRIM(cast(min(voucher_no) as varchar)))+'" & oOPTION1.BillSuffix.Trim.Replace("'", "''") & "' as 'Sr. No. From','" & oOPTION1.BillPrefix.Trim.Replace("'", "''") & "'+LTRIM(RTRIM(cast(max(voucher_no) as varchar)))+'" & oOPTION1.BillSuffix.Trim.Replace("'", "''") & "' as 'Sr. No. To',count(voucher_no) as 'Total Number',max(voucher_no)-min(voucher_no)+1-count(voucher_no) as 'Cancelled' from journal where dr_side=1 and (EntryType='Sales' or EntryType='ServiceOutward') and is_memo=0 and Year(journal_dt) = " + tmpYear + " And Month(journal_dt) = " + Val(tmpMonth).ToString, eConnString.BussinessOrData, -100)
+            CSV("docs", fileName, datatableMain, True, True, False, False, eCsv.CsvWindow)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
         End Try
@@ -494,7 +494,7 @@ Public Class frmGSTreports
 
         Dim FromDate As Date = oOPTION1.MyFromDt
         Dim ToDate As Date = oOPTION1.MyToDt
-        ZENVAREX.DialogTo.Periodx(FromDate, ToDate, ePeriodSpan.Month, eSpanRestrict.None, True, True)
+        ZENVAREX.DialogTo.Periodx(FromDate, ToDate, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
 
         Try
             Dim oCryAttrib As New sCrystalAttribs
@@ -511,22 +511,22 @@ Public Class frmGSTreports
         End Try
 
 
-        datatableMain = oSQL.openQuery("select gstn as 'GSTIN/UIN of Recipient',nm as 'Receiver Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',grossamt as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','' as 'Applicable % of Tax Rate','Regular B2B' as 'Invoice Type','' as 'E-Commerce GSTIN',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(CessAmt+AddlCessAmt) as 'Cess Amount'  from GSTR1 where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.HisabDta, -100)
+        datatableMain = oSQL.openQuery("select gstn as 'GSTIN/UIN of Recipient',nm as 'Receiver Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',grossamt as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','' as 'Applicable % of Tax Rate','Regular B2B' as 'Invoice Type','' as 'E-Commerce GSTIN',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(CessAmt+AddlCessAmt) as 'Cess Amount'  from GSTR1 where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.BussinessOrData, -100)
         Me.Focus()
         If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
         Else
-            CSV("b2b", "b2b.csv", datatableMain, True, True, False, False, eCsv.Standard)
+            CSV("b2b", "b2b.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
         End If
 
         Try
             datatableMain = oSQL.openQuery("select gstn as 'GSTIN/UIN of Recipient',nm as 'Receiver Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',ROUND(MAX(A.InvoiceValue),0) as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','' as 'Applicable % of Tax Rate','Regular B2B' as 'Invoice Type','' as 'E-Commerce GSTIN',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(CessAmt + AddlCessAmt) as 'Cess Amount'  from GSTR1  LEFT OUTER JOIN (SELECT SUM(TaxableAmt + TaxableAmt * TaxPercent * 0.01) AS InvoiceValue, JournalID
                                            FROM dbo.GSTR1 AS GSTR1_2
                                            GROUP BY JournalID) AS A ON dbo.GSTR1.JournalID = A.JournalID
-                                            where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.HisabDta, -100)
+                                            where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.BussinessOrData, -100)
             Me.Focus()
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2b1", "b2b1.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2b1", "b2b1.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -536,13 +536,13 @@ Public Class frmGSTreports
         Me.Focus()
         If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
         Else
-            CSV("b2cs1", "b2cs1.csv", datatableMain, True, True, False, False, eCsv.Standard)
+            CSV("b2cs1", "b2cs1.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
         End If
 
         datatableMain = oSQL.openQuery("select 'OE' as Type,'19-West Bengal' as 'Place Of Supply',taxpercent as Rate,'' as 'Applicable % of Tax Rate',sum(taxableamt) as 'Taxable Value',sum(CessAmt) as 'Cess Amount','' as 'E-Commerce GSTIN' from (select TaxableAmt,TaxPercent,(CessAmt+AddlCessAmt) as CessAmt from GSTR1 where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " and journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NULL or len(LTRIM(RTRIM(GSTN)))=0 OR len(LTRIM(RTRIM(GSTN)))<>15 OR GSTNDT IS NULL OR GSTNDT>journal_dt) union all Select TaxableAmt,TaxPercent,(CessAmt+AddlCessAmt) as CessAmt from GSTR1Return where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " and journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " ) a  GROUP BY taxpercent order by taxpercent", -100)
         If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
         Else
-            CSV("b2csLessAllSalesReturn", "b2csLessAllSalesReturn.csv", datatableMain, True, True, False, False, eCsv.Standard)
+            CSV("b2csLessAllSalesReturn", "b2csLessAllSalesReturn.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
         End If
         'Update HSN to Description
         Try
@@ -563,14 +563,14 @@ Public Class frmGSTreports
                 Dim tmp2 As String = ""
                 For A As Integer = 0 To datatableMain.Rows.Count - 1
                     tmp1 = datatableMain.Rows(A).Item("hsn")
-                    tmp2 = oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn=" & oLIB.Strings.ToSave(tmp1.ToString), eConnString.HisabDta)
+                    tmp2 = oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn=" & oLIB.Strings.ToSave(tmp1.ToString), eConnString.BussinessOrData)
                     datatableMain.Rows(A).Item("Description") = tmp2
                 Next
             End If
             Me.Focus()
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("HSNComb", "HSNComb.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("HSNComb", "HSNComb.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -590,7 +590,7 @@ Public Class frmGSTreports
                                                          Order By journal_dt, voucher_no", -100)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("cdnr", "cdnr.csv", datatableMain, True, True, True, False, eCsv.WithDate)
+                CSV("cdnr", "cdnr.csv", datatableMain, True, True, True, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -601,11 +601,11 @@ Public Class frmGSTreports
             datatableMain = oSQL.openQuery("select gstn as 'GSTIN of Supplier',nm as 'Supplier Name',ltrim(rtrim(voucher_id)) as 'Invoice Number',CONVERT(NVARCHAR, journal_dt, 106) as 'Invoice date',ROUND(MAX(A.InvoiceValue),0) as 'Invoice Value',StateName as 'Place Of Supply','N' as 'Reverse Charge','Regular B2B' as 'Invoice Type',taxpercent as Rate,sum(taxableamt) as 'Taxable Value',sum(IGST) as 'Integrated Tax Paid',sum(CGST) as 'Central Tax Paid',sum(SGST) as 'State/UT Tax Paid',sum(CessAmt+AddlCessAmt) as 'Cess Amount' ,'Ineligible' as 'Eligibility For ITC'  from GSTR2  LEFT OUTER JOIN (SELECT SUM(TaxableAmt + TaxableAmt * TaxPercent * 0.01) AS InvoiceValue, JournalID
                                            FROM dbo.GSTR2 AS GSTR2_1
                                            GROUP BY JournalID) AS A ON dbo.GSTR2.JournalID = A.JournalID
-                                            where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.HisabDta, -100)
+                                            where journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate) & " and (GSTN IS NOT NULL AND len(LTRIM(RTRIM(GSTN)))=15) and journal_dt>=GSTNDT GROUP BY gstn,nm,voucher_id,journal_dt,grossamt,taxpercent,StateName order by journal_dt,voucher_id", eConnString.BussinessOrData, -100)
             Me.Focus()
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("b2bpurchase", "b2bpurchase.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("b2bpurchase", "b2bpurchase.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -614,11 +614,11 @@ Public Class frmGSTreports
         'Documents Issued DOC
         Try
             datatableMain = oSQL.openQuery("select 'Invoices for outward supply' as 'Nature of Document','" & oOPTION1.BillPrefix.Trim.Replace("'", "''") & "'+LTRIM(RTRIM(cast(min(voucher_no) as varchar)))+'" & oOPTION1.BillSuffix.Trim.Replace("'", "''") & "' as 'Sr. No. From','" & oOPTION1.BillPrefix.Trim.Replace("'", "''") & "'+LTRIM(RTRIM(cast(max(voucher_no) as varchar)))+'" & oOPTION1.BillSuffix.Trim.Replace("'", "''") & "' as 'Sr. No. To',count(voucher_no) as 'Total Number',max(voucher_no)-min(voucher_no)+1-count(voucher_no) as 'Cancelled' from journal where dr_side=1 and (EntryType='Sales' or EntryType='ServiceOutward') and is_memo=0 and
-                            journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate), eConnString.HisabDta, -100)
+                            journal_dt >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND journal_dt <= " & oLIB.Dates.ToSaveSql(ToDate), eConnString.BussinessOrData, -100)
             Me.Focus()
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("docs", "docs.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("docs", "docs.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -651,18 +651,18 @@ Public Class frmGSTreports
         Next
         Dim FromDate As Date = oOPTION1.MyFromDt
         Dim ToDate As Date = oOPTION1.MyToDt
-        ZENVAREX.DialogTo.Periodx(FromDate, ToDate, ePeriodSpan.Month, eSpanRestrict.None, True, True)
+        ZENVAREX.DialogTo.Periodx(FromDate, ToDate, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
         Try
             datatableMain = oSQL.openQuery("select [Supply Type Code],[IGST on Intra],[Document Type],[Document Number],
             CONVERT(NVARCHAR, [Document Date], 103) as 'Document Date',[Buyer GSTIN],[Buyer Legal Name],
             [Buyer Trade Name],[Buyer POS],[Buyer Addr1],[Buyer Addr2],[Buyer Location],[Buyer Pin code],
             [Buyer State],[Buyer Phone Number],[Buyer Email Id],[Total Taxable Value],
             [Sgst Amt],[Cgst Amt],[Igst Amt],[Cess Amount],[State Cess Amt],Discount,[Other Charges],
-            [Round Off],[Total Invoice value] from WayBill_Invoice where [Document Date] >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND [Document Date] <= " & oLIB.Dates.ToSaveSql(ToDate) & " And ([Buyer GSTIN] Is Not Null And Len(LTrim(RTrim([Buyer GSTIN]))) = 15)", eConnString.HisabDta, -100)
+            [Round Off],[Total Invoice value] from WayBill_Invoice where [Document Date] >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND [Document Date] <= " & oLIB.Dates.ToSaveSql(ToDate) & " And ([Buyer GSTIN] Is Not Null And Len(LTrim(RTrim([Buyer GSTIN]))) = 15)", eConnString.BussinessOrData, -100)
             Me.Focus()
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("eInvoice", "eInvoice.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("eInvoice", "eInvoice.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)
@@ -674,11 +674,11 @@ Public Class frmGSTreports
                          [Sgst Amt], [Cgst Amt], [Igst Amt], [Cess Rate], [Cess Amt], 
                          [Non Adval], [State Cess Rate], [State Cess Amt], [State Non Adval], 
                          [Other Charges], [Item Total] from WayBill_Items
-                         where [Document Date] >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND [Document Date] <= " & oLIB.Dates.ToSaveSql(ToDate) & " And ([Buyer GSTIN] Is Not Null And Len(LTrim(RTrim([Buyer GSTIN]))) = 15)", eConnString.HisabDta, -100)
+                         where [Document Date] >= " & oLIB.Dates.ToSaveSql(FromDate) & " AND [Document Date] <= " & oLIB.Dates.ToSaveSql(ToDate) & " And ([Buyer GSTIN] Is Not Null And Len(LTrim(RTrim([Buyer GSTIN]))) = 15)", eConnString.BussinessOrData, -100)
             Me.Focus()
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
-                CSV("eItems", "eItems.csv", datatableMain, True, True, False, False, eCsv.Standard)
+                CSV("eItems", "eItems.csv", datatableMain, True, True, False, False, eCsv.CsvWindow)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Warning", MessageBoxButtons.OK)

@@ -359,7 +359,7 @@ Partial Public Class frmGeneralOptions
     Private Sub btnFillColor_Click(sender As Object, e As EventArgs) Handles btnFillColor.Click
         Try
             If Not oAEM1.editmode Then Exit Sub
-            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.Solid, Me, True)
+            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.FillColor, Me, True)
             onChangeWallColors()
 
         Catch ex As Exception
@@ -375,7 +375,7 @@ Partial Public Class frmGeneralOptions
     Private Sub btnFillColorA_Click(sender As Object, e As EventArgs) Handles btnFillColorA.Click
         Try
             If Not oAEM1.editmode Then Exit Sub
-            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.twotoneUPLEFT, Me, True)
+            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.FillColorA, Me, True)
             onChangeWallColors()
         Catch ex As Exception
             MyError.Show(ex, True)
@@ -389,7 +389,7 @@ Partial Public Class frmGeneralOptions
     Private Sub btnFillColorB_Click(sender As Object, e As EventArgs) Handles btnFillColorB.Click
         Try
             If Not oAEM1.editmode Then Exit Sub
-            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.twotoneLOWRIGHT, Me, True)
+            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.FillColorB, Me, True)
             onChangeWallColors()
         Catch ex As Exception
             MyError.Show(ex, True)
@@ -403,7 +403,7 @@ Partial Public Class frmGeneralOptions
     Private Sub btnFillColorC_Click(sender As Object, e As EventArgs) Handles btnFillColorC.Click
         Try
             If Not oAEM1.editmode Then Exit Sub
-            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.threecolor, Me, True)
+            WallColors.ColorSelectionDialog(WallbackColor, eWallColorSet.FillColorC, Me, True)
             onChangeWallColors()
         Catch ex As Exception
             MyError.Show(ex, True)
@@ -503,7 +503,7 @@ Partial Public Class frmGeneralOptions
             ' Sales rate type is the only required field. The save is cancelled and focus moves to
             ' it so it can be filled in.
             If cboSaleRateType.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Sales rate type blank", Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Sales rate type blank", Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 bAtempt = False
                 cboSaleRateType.Focus()
             Else

@@ -293,11 +293,11 @@ Partial Class frmGeneralOptions
         Me.txtWarnExpiry.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtWarnExpiry.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtWarnExpiry.DisabledColors.BackColor = System.Drawing.Color.White
-        Me.txtWarnExpiry.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Positive_Integral
+        Me.txtWarnExpiry.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Integers
         Me.txtWarnExpiry.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtWarnExpiry.Location = New System.Drawing.Point(198, 297)
         Me.txtWarnExpiry.Name = "txtWarnExpiry"
-        Me.txtWarnExpiry.NextKey = HisabSys.eNextByTab.None
+        Me.txtWarnExpiry.NextKey = HisabSys.eNextByTab.Auto
         Me.txtWarnExpiry.Size = New System.Drawing.Size(65, 29)
         Me.txtWarnExpiry.StatusBarText.StatusBarText = Nothing
         Me.txtWarnExpiry.TabIndex = 106
@@ -372,11 +372,11 @@ Partial Class frmGeneralOptions
         Me.txtWarranty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtWarranty.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtWarranty.DisabledColors.BackColor = System.Drawing.Color.White
-        Me.txtWarranty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Positive_Integral
+        Me.txtWarranty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Integers
         Me.txtWarranty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtWarranty.Location = New System.Drawing.Point(198, 265)
         Me.txtWarranty.Name = "txtWarranty"
-        Me.txtWarranty.NextKey = HisabSys.eNextByTab.None
+        Me.txtWarranty.NextKey = HisabSys.eNextByTab.Auto
         Me.txtWarranty.Size = New System.Drawing.Size(65, 29)
         Me.txtWarranty.StatusBarText.StatusBarText = Nothing
         Me.txtWarranty.TabIndex = 99
@@ -514,12 +514,12 @@ Partial Class frmGeneralOptions
         Me.TxtMaxBill.DefaultValue = "15"
         Me.TxtMaxBill.DisabledColors.BackColor = System.Drawing.Color.White
         Me.TxtMaxBill.EntryNumber.AllowNegative = False
-        Me.TxtMaxBill.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Positive_Integral_Zero
+        Me.TxtMaxBill.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Integers
         Me.TxtMaxBill.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtMaxBill.IsChangedByDesigner = True
         Me.TxtMaxBill.Location = New System.Drawing.Point(979, 106)
         Me.TxtMaxBill.Name = "TxtMaxBill"
-        Me.TxtMaxBill.NextKey = HisabSys.eNextByTab.None
+        Me.TxtMaxBill.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtMaxBill.Size = New System.Drawing.Size(65, 29)
         Me.TxtMaxBill.StatusBarText.StatusBarText = Nothing
         Me.TxtMaxBill.TabIndex = 85
@@ -597,7 +597,7 @@ Partial Class frmGeneralOptions
         '
         'Label20
         '
-        Me.Label20.Appearance = HisabSys.eLabelTyp.Advanced
+        Me.Label20.Appearance = HisabSys.eLabelTyp.Label
         Me.Label20.Location = New System.Drawing.Point(6, 36)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(161, 23)
@@ -670,7 +670,7 @@ Partial Class frmGeneralOptions
         Me.grpBackcolor1.Controls.Add(Me.cboFillType)
         Me.grpBackcolor1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.grpBackcolor1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.grpBackcolor1.GrpOptions.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.grpBackcolor1.GrpOptions.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.grpBackcolor1.GrpOptions.Border.Color = System.Drawing.Color.RoyalBlue
         Me.grpBackcolor1.GrpOptions.CaptionAlign = HisabSys.eGrpBoxCaptionAlign.Left
         Me.grpBackcolor1.GrpOptions.CaptionColor = System.Drawing.Color.Yellow
@@ -753,7 +753,7 @@ Partial Class frmGeneralOptions
         'btnFillColorDefault
         '
         Me.btnFillColorDefault.BackColor = System.Drawing.Color.Transparent
-        Me.btnFillColorDefault.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFillColorDefault.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillColorDefault.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillColorDefault.Border.ModeOn = True
         Me.btnFillColorDefault.Corners.All = CType(0, Short)
@@ -761,7 +761,7 @@ Partial Class frmGeneralOptions
         Me.btnFillColorDefault.Corners.LowerRight = CType(0, Short)
         Me.btnFillColorDefault.Corners.UpperLeft = CType(0, Short)
         Me.btnFillColorDefault.Corners.UpperRight = CType(0, Short)
-        Me.btnFillColorDefault.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnFillColorDefault.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnFillColorDefault.FillColor.FillColor = System.Drawing.Color.LemonChiffon
         Me.btnFillColorDefault.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnFillColorDefault.FillColor.FillColorB = System.Drawing.Color.Red
@@ -780,7 +780,7 @@ Partial Class frmGeneralOptions
         '
         'btnFillColor
         '
-        Me.btnFillColor.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFillColor.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillColor.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillColor.Border.ModeOn = True
         Me.btnFillColor.Corners.All = CType(0, Short)
@@ -788,7 +788,7 @@ Partial Class frmGeneralOptions
         Me.btnFillColor.Corners.LowerRight = CType(0, Short)
         Me.btnFillColor.Corners.UpperLeft = CType(0, Short)
         Me.btnFillColor.Corners.UpperRight = CType(0, Short)
-        Me.btnFillColor.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnFillColor.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnFillColor.FillColor.FillColor = System.Drawing.Color.Gold
         Me.btnFillColor.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnFillColor.FillColor.FillColorB = System.Drawing.Color.Red
@@ -806,7 +806,7 @@ Partial Class frmGeneralOptions
         '
         'btnFillColorRemove
         '
-        Me.btnFillColorRemove.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFillColorRemove.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillColorRemove.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillColorRemove.Border.ModeOn = True
         Me.btnFillColorRemove.Corners.All = CType(0, Short)
@@ -814,7 +814,7 @@ Partial Class frmGeneralOptions
         Me.btnFillColorRemove.Corners.LowerRight = CType(0, Short)
         Me.btnFillColorRemove.Corners.UpperLeft = CType(0, Short)
         Me.btnFillColorRemove.Corners.UpperRight = CType(0, Short)
-        Me.btnFillColorRemove.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnFillColorRemove.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnFillColorRemove.FillColor.FillColor = System.Drawing.Color.LemonChiffon
         Me.btnFillColorRemove.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnFillColorRemove.FillColor.FillColorB = System.Drawing.Color.Red
@@ -832,7 +832,7 @@ Partial Class frmGeneralOptions
         '
         'btnFillColorA
         '
-        Me.btnFillColorA.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFillColorA.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillColorA.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillColorA.Border.ModeOn = True
         Me.btnFillColorA.Corners.All = CType(0, Short)
@@ -840,7 +840,7 @@ Partial Class frmGeneralOptions
         Me.btnFillColorA.Corners.LowerRight = CType(0, Short)
         Me.btnFillColorA.Corners.UpperLeft = CType(0, Short)
         Me.btnFillColorA.Corners.UpperRight = CType(0, Short)
-        Me.btnFillColorA.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnFillColorA.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnFillColorA.FillColor.FillColor = System.Drawing.Color.Yellow
         Me.btnFillColorA.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnFillColorA.FillColor.FillColorB = System.Drawing.Color.Red
@@ -858,7 +858,7 @@ Partial Class frmGeneralOptions
         '
         'btnFillColorB
         '
-        Me.btnFillColorB.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFillColorB.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillColorB.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillColorB.Border.ModeOn = True
         Me.btnFillColorB.Corners.All = CType(0, Short)
@@ -866,7 +866,7 @@ Partial Class frmGeneralOptions
         Me.btnFillColorB.Corners.LowerRight = CType(0, Short)
         Me.btnFillColorB.Corners.UpperLeft = CType(0, Short)
         Me.btnFillColorB.Corners.UpperRight = CType(0, Short)
-        Me.btnFillColorB.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnFillColorB.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnFillColorB.FillColor.FillColor = System.Drawing.Color.Yellow
         Me.btnFillColorB.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnFillColorB.FillColor.FillColorB = System.Drawing.Color.Red
@@ -896,7 +896,7 @@ Partial Class frmGeneralOptions
         '
         'btnFillColorC
         '
-        Me.btnFillColorC.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnFillColorC.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFillColorC.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillColorC.Border.ModeOn = True
         Me.btnFillColorC.Corners.All = CType(0, Short)
@@ -904,7 +904,7 @@ Partial Class frmGeneralOptions
         Me.btnFillColorC.Corners.LowerRight = CType(0, Short)
         Me.btnFillColorC.Corners.UpperLeft = CType(0, Short)
         Me.btnFillColorC.Corners.UpperRight = CType(0, Short)
-        Me.btnFillColorC.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnFillColorC.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnFillColorC.FillColor.FillColor = System.Drawing.Color.Yellow
         Me.btnFillColorC.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnFillColorC.FillColor.FillColorB = System.Drawing.Color.Red
@@ -945,7 +945,7 @@ Partial Class frmGeneralOptions
         Me.grpWallpaper1.Controls.Add(Me.Label12)
         Me.grpWallpaper1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.grpWallpaper1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.grpWallpaper1.GrpOptions.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.grpWallpaper1.GrpOptions.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.grpWallpaper1.GrpOptions.Border.Color = System.Drawing.Color.RoyalBlue
         Me.grpWallpaper1.GrpOptions.CaptionAlign = HisabSys.eGrpBoxCaptionAlign.Left
         Me.grpWallpaper1.GrpOptions.CaptionColor = System.Drawing.Color.Yellow
@@ -1014,7 +1014,7 @@ Partial Class frmGeneralOptions
         '
         'btnWallPaper
         '
-        Me.btnWallPaper.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnWallPaper.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnWallPaper.Border.Color = System.Drawing.Color.DimGray
         Me.btnWallPaper.Border.ModeOn = True
         Me.btnWallPaper.Corners.All = CType(0, Short)
@@ -1036,7 +1036,7 @@ Partial Class frmGeneralOptions
         '
         'btnWallpaperRemove
         '
-        Me.btnWallpaperRemove.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnWallpaperRemove.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnWallpaperRemove.Border.Color = System.Drawing.Color.DimGray
         Me.btnWallpaperRemove.Border.ModeOn = True
         Me.btnWallpaperRemove.Corners.All = CType(0, Short)
@@ -1044,7 +1044,7 @@ Partial Class frmGeneralOptions
         Me.btnWallpaperRemove.Corners.LowerRight = CType(0, Short)
         Me.btnWallpaperRemove.Corners.UpperLeft = CType(0, Short)
         Me.btnWallpaperRemove.Corners.UpperRight = CType(0, Short)
-        Me.btnWallpaperRemove.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blend
+        Me.btnWallpaperRemove.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Custom
         Me.btnWallpaperRemove.FillColor.FillColor = System.Drawing.Color.LemonChiffon
         Me.btnWallpaperRemove.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnWallpaperRemove.FillColor.FillColorB = System.Drawing.Color.Red
@@ -1128,22 +1128,22 @@ Partial Class frmGeneralOptions
         Me.TxtAutomaticDisc.DisabledColors.BackColor = System.Drawing.Color.White
         Me.TxtAutomaticDisc.EntryNumber.AllowNegative = False
         Me.TxtAutomaticDisc.EntryNumber.DecimalLength = 1
-        Me.TxtAutomaticDisc.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Positive_Integral_Zero
+        Me.TxtAutomaticDisc.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Integers
         Me.TxtAutomaticDisc.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtAutomaticDisc.IsChangedByDesigner = True
         Me.TxtAutomaticDisc.Location = New System.Drawing.Point(973, 9)
         Me.TxtAutomaticDisc.Name = "TxtAutomaticDisc"
-        Me.TxtAutomaticDisc.NextKey = HisabSys.eNextByTab.None
+        Me.TxtAutomaticDisc.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtAutomaticDisc.Size = New System.Drawing.Size(65, 29)
         Me.TxtAutomaticDisc.StatusBarText.StatusBarText = Nothing
         Me.TxtAutomaticDisc.TabIndex = 105
         Me.TxtAutomaticDisc.Text = "0.0"
-        Me.TxtAutomaticDisc.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.TxtAutomaticDisc.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.TxtAutomaticDisc.VfpLike = True
         '
         'LabelSp1
         '
-        Me.LabelSp1.Appearance = HisabSys.eLabelTyp.Advanced
+        Me.LabelSp1.Appearance = HisabSys.eLabelTyp.Label
         Me.LabelSp1.Location = New System.Drawing.Point(572, 9)
         Me.LabelSp1.Name = "LabelSp1"
         Me.LabelSp1.Size = New System.Drawing.Size(395, 23)
@@ -1159,12 +1159,12 @@ Partial Class frmGeneralOptions
         Me.txttcs.EntryNumber.AllowNegative = False
         Me.txttcs.EntryNumber.DecimalLength = 3
         Me.txttcs.EntryValidity.ShowErrorIcon = False
-        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Positive_Integral_Zero
+        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Integers
         Me.txttcs.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txttcs.IsChangedByDesigner = True
         Me.txttcs.Location = New System.Drawing.Point(107, 93)
         Me.txttcs.Name = "txttcs"
-        Me.txttcs.NextKey = HisabSys.eNextByTab.None
+        Me.txttcs.NextKey = HisabSys.eNextByTab.Auto
         Me.txttcs.Size = New System.Drawing.Size(65, 29)
         Me.txttcs.StatusBarText.StatusBarText = Nothing
         Me.txttcs.TabIndex = 102
@@ -1173,7 +1173,7 @@ Partial Class frmGeneralOptions
         '
         'lbltcs
         '
-        Me.lbltcs.Appearance = HisabSys.eLabelTyp.Advanced
+        Me.lbltcs.Appearance = HisabSys.eLabelTyp.Label
         Me.lbltcs.Location = New System.Drawing.Point(29, 96)
         Me.lbltcs.Name = "lbltcs"
         Me.lbltcs.Size = New System.Drawing.Size(69, 23)
@@ -1208,7 +1208,7 @@ Partial Class frmGeneralOptions
         '
         'Label1
         '
-        Me.Label1.Appearance = HisabSys.eLabelTyp.Advanced
+        Me.Label1.Appearance = HisabSys.eLabelTyp.Label
         Me.Label1.Location = New System.Drawing.Point(6, 3)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(263, 23)
@@ -1330,7 +1330,7 @@ Partial Class frmGeneralOptions
         '
         'Label3
         '
-        Me.Label3.Appearance = HisabSys.eLabelTyp.Advanced
+        Me.Label3.Appearance = HisabSys.eLabelTyp.Label
         Me.Label3.Location = New System.Drawing.Point(2, 4)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(263, 23)
@@ -1377,7 +1377,7 @@ Partial Class frmGeneralOptions
         '
         'Label2
         '
-        Me.Label2.Appearance = HisabSys.eLabelTyp.Advanced
+        Me.Label2.Appearance = HisabSys.eLabelTyp.Label
         Me.Label2.Location = New System.Drawing.Point(2, 4)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(263, 23)
@@ -1687,7 +1687,7 @@ Partial Class frmGeneralOptions
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.Corners.All = CType(3, Short)
@@ -1712,7 +1712,7 @@ Partial Class frmGeneralOptions
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -1737,7 +1737,7 @@ Partial Class frmGeneralOptions
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Single
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.Corners.All = CType(3, Short)
@@ -1781,7 +1781,7 @@ Partial Class frmGeneralOptions
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmGeneralOptions"
         Me.Opacity = 1R

@@ -152,7 +152,7 @@ Partial Class frmGstInfo
         '
         'btnSave
         '
-        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSave.Border.Color = System.Drawing.Color.DimGray
         Me.btnSave.Border.ModeOn = True
         Me.btnSave.FillColor.FillColor = System.Drawing.Color.Empty
@@ -170,7 +170,7 @@ Partial Class frmGstInfo
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -190,7 +190,7 @@ Partial Class frmGstInfo
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty

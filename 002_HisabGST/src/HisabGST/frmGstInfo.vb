@@ -78,7 +78,7 @@ Public Class frmGstInfo
                             oLIB.Strings.ToSave(TxtPath.Text.Trim)
 
             Try
-                DataMaster.oSQL.Run.InsertCommand(Table, Fields, Values, eConnString.DBname)
+                DataMaster.oSQL.Run.InsertCommand(Table, Fields, Values, eConnString.BussinessOrData)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -105,7 +105,7 @@ Public Class frmGstInfo
                         "," + oLIB.GetExpr("Addr1", TxtAddr1.Text.Trim) +
                         "," + oLIB.GetExpr("Addr2", TxtAddress2.Text.Trim) +
                     "," + oLIB.GetExpr("Loc", TxtLocation.Text.Trim) +
-                    "," + oLIB.GetExpr("Pin", Val(TxtPIN.Text.Trim).ToString(), eDataType.NONQUOTED) +
+                    "," + oLIB.GetExpr("Pin", Val(TxtPIN.Text.Trim).ToString(), eDataType.Numeric) +
                     "," + oLIB.GetExpr("Stcd", CboStateCode.SelectedValue.ToString) +
                     "," + oLIB.GetExpr("Ph", TxtPhone.Text.Trim) +
                     "," + oLIB.GetExpr("Em", TxtEmail.Text.Trim) +
@@ -114,7 +114,7 @@ Public Class frmGstInfo
                     ' with an empty Gstin is not matched.
                     .WHEREc = "len(Gstin)>0"
                 End With
-                DataMaster.oSQL.Run.UpdateCommand(oUpdate.GetSql, eConnString.DBname)
+                DataMaster.oSQL.Run.UpdateCommand(oUpdate.GetSql, eConnString.BussinessOrData)
 
             End If
 

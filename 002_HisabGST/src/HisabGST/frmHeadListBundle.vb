@@ -270,7 +270,7 @@ Public Class frmHeadListBundle
                     ' record is removed.
                     tmpID = obs.Current("hID")
 
-                    HisabSys.DataMaster.oSQL.Run.DeleteCommand("acclist", HisabSys.oLIB.GetExpr("hID", tmpID, HisabSys.eDataType.Number))
+                    HisabSys.DataMaster.oSQL.Run.DeleteCommand("acclist", HisabSys.oLIB.GetExpr("hID", tmpID, HisabSys.eDataType.Numeric))
                 Else
                     e.Cancel = True
                 End If
@@ -295,13 +295,13 @@ Public Class frmHeadListBundle
                 With us
                     .TABLEc = "acclist"
                     ' accAlias is kept equal to nm, and identifier is blanked on every save.
-                    .SETc = HisabSys.oLIB.GetExpr("nm", txtNM.Text.ToString.Trim, HisabSys.eDataType.Text) & "," &
-                            HisabSys.oLIB.GetExpr("accAlias", txtNM.Text.ToString.Trim, HisabSys.eDataType.Text) & "," &
-                            HisabSys.oLIB.GetExpr("identifier", "", HisabSys.eDataType.Text) & "," &
-                            HisabSys.oLIB.GetExpr("underGroupID", cboUnderGroup.SelectedValue, HisabSys.eDataType.Number) & "," &
-                            HisabSys.oLIB.GetExpr("is_ledger", cboIs_ledger.SelectedIndex, HisabSys.eDataType.Number) & "," &
-                            HisabSys.oLIB.GetExpr("PrimaryLavelID", "68", HisabSys.eDataType.Number) & "," &
-                            HisabSys.oLIB.GetExpr("edit_user", HisabSys.oLIB.update_by, HisabSys.eDataType.Text) & ",editTime = " & HisabSys.oLIB.update_time()
+                    .SETc = HisabSys.oLIB.GetExpr("nm", txtNM.Text.ToString.Trim, HisabSys.eDataType.Strings) & "," &
+                            HisabSys.oLIB.GetExpr("accAlias", txtNM.Text.ToString.Trim, HisabSys.eDataType.Strings) & "," &
+                            HisabSys.oLIB.GetExpr("identifier", "", HisabSys.eDataType.Strings) & "," &
+                            HisabSys.oLIB.GetExpr("underGroupID", cboUnderGroup.SelectedValue, HisabSys.eDataType.Numeric) & "," &
+                            HisabSys.oLIB.GetExpr("is_ledger", cboIs_ledger.SelectedIndex, HisabSys.eDataType.Numeric) & "," &
+                            HisabSys.oLIB.GetExpr("PrimaryLavelID", "68", HisabSys.eDataType.Numeric) & "," &
+                            HisabSys.oLIB.GetExpr("edit_user", HisabSys.oLIB.update_by, HisabSys.eDataType.Strings) & ",editTime = " & HisabSys.oLIB.update_time()
                     .WHEREc = "hID=" & tmpID.ToString
 
                     ' Compares the trimmed upper-case name and leaves out the record itself, so
@@ -355,7 +355,7 @@ Public Class frmHeadListBundle
             Dim l As New HisabSys.Reports.tLINES("frmHeadListBundle")
             With l
                 Dim tl As String
-                tl = .Line("Account Ledger List", HisabSys.eHoriAlign.Center, HisabSys.eEscPrint.Underline_Bold, HisabSys.eStrngCase.Upper)
+                tl = .Line("Account Ledger List", HisabSys.eHoriAlign.Center, HisabSys.eEscPrint.Underline, HisabSys.eStrngCase.Upper)
                 .ToFile(.Line(HisabSys.BusinessData.Options.Company.Name, HisabSys.eHoriAlign.Center))
                 .ToFile(tl)
                 .ToFile(.Line("Created On: " & .DateCur, HisabSys.eHoriAlign.Center))

@@ -187,7 +187,7 @@ Partial Class frmIQVIA
         'TxtLoginID
         '
         Me.TxtLoginID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtLoginID.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.TxtLoginID.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtLoginID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtLoginID.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtLoginID.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -199,7 +199,7 @@ Partial Class frmIQVIA
         'TxtPassword
         '
         Me.TxtPassword.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtPassword.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.TxtPassword.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtPassword.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtPassword.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtPassword.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -264,7 +264,7 @@ Partial Class frmIQVIA
         'TxtPath
         '
         Me.TxtPath.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtPath.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.TxtPath.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtPath.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtPath.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtPath.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -286,7 +286,7 @@ Partial Class frmIQVIA
         'TxtURL
         '
         Me.TxtURL.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtURL.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.TxtURL.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtURL.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtURL.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtURL.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -307,11 +307,11 @@ Partial Class frmIQVIA
         '
         'btnSave
         '
-        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.LineAllRound
+        Me.btnSave.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSave.Border.Color = System.Drawing.Color.DimGray
         Me.btnSave.Border.ModeOn = True
         Me.btnSave.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSave.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnSave.FillColor.FillType = HisabSys.eFillType.None
         Me.btnSave.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSave.ForeColor = System.Drawing.Color.White
         Me.btnSave.ImageIndex = 0
@@ -325,13 +325,13 @@ Partial Class frmIQVIA
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.LineAllRound
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.DarkViolet
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Purple
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.None
         Me.btnExit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnExit.ForeColor = System.Drawing.Color.White
         Me.btnExit.ImageIndex = 0
@@ -345,13 +345,13 @@ Partial Class frmIQVIA
         '
         'btnGenerate
         '
-        Me.btnGenerate.Border.BorderStyle = HisabSys.eBorderStyle.LineAllRound
+        Me.btnGenerate.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnGenerate.Border.Color = System.Drawing.Color.DimGray
         Me.btnGenerate.Border.ModeOn = True
         Me.btnGenerate.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnGenerate.FillColor.FillColorB = System.Drawing.Color.OliveDrab
         Me.btnGenerate.FillColor.FillColorC = System.Drawing.Color.SeaGreen
-        Me.btnGenerate.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnGenerate.FillColor.FillType = HisabSys.eFillType.None
         Me.btnGenerate.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnGenerate.ForeColor = System.Drawing.Color.White
         Me.btnGenerate.ImageIndex = 0
@@ -365,11 +365,11 @@ Partial Class frmIQVIA
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.LineAllRound
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.None
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -384,7 +384,7 @@ Partial Class frmIQVIA
         'TxtRetailerID
         '
         Me.TxtRetailerID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtRetailerID.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.TxtRetailerID.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtRetailerID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtRetailerID.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtRetailerID.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -404,11 +404,11 @@ Partial Class frmIQVIA
         '
         'CButton2
         '
-        Me.CButton2.Border.BorderStyle = HisabSys.eBorderStyle.LineAllRound
+        Me.CButton2.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton2.Border.Color = System.Drawing.Color.DimGray
         Me.CButton2.Border.ModeOn = True
         Me.CButton2.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton2.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.CButton2.FillColor.FillType = HisabSys.eFillType.None
         Me.CButton2.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton2.ForeColor = System.Drawing.Color.White
         Me.CButton2.ImageIndex = 0
@@ -466,7 +466,7 @@ Partial Class frmIQVIA
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenteScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmIQVIA"
         Me.Opacity = 1.0R

@@ -136,7 +136,7 @@ Public Class frmIQVIA
                 oLIB.Strings.ToSave(TxtPath.Text.ToString.Trim) & "," & _
                 oLIB.Strings.ToSave(TxtURL.Text.ToString.Trim)
             Try
-                oSQL.Run.InsertCommand(mTable, mFields, mValues, eConnString.MyExcel)
+                oSQL.Run.InsertCommand(mTable, mFields, mValues, eConnString.BussinessOrData)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -155,21 +155,21 @@ Public Class frmIQVIA
                 sc = New sUpdateSQL
                 sc.TABLEc = "ExportOption"
                 sc.SETc = _
-                    oLIB.GetExpr("DataFrequency", CboFrequency.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("SAS", CboSAS.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("Sale", CboSale.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("Purchase", CboPurchase.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("RetailerID", TxtRetailerID.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("LoginID", TxtLoginID.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("Password", TxtPassword.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("FromDate", dtFromDate.Value.ToLongDateString, eDataType.Text) & "," &
-                    oLIB.GetExpr("ToDate", dtToDate.Value.ToLongDateString, eDataType.Text) & "," &
-                    oLIB.GetExpr("ExportPath", TxtPath.Text.Trim, eDataType.Text) & "," &
-                    oLIB.GetExpr("APIurl", TxtURL.Text.Trim, eDataType.Text)
+                    oLIB.GetExpr("DataFrequency", CboFrequency.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("SAS", CboSAS.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("Sale", CboSale.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("Purchase", CboPurchase.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("RetailerID", TxtRetailerID.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("LoginID", TxtLoginID.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("Password", TxtPassword.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("FromDate", dtFromDate.Value.ToLongDateString, eDataType.Strings) & "," &
+                    oLIB.GetExpr("ToDate", dtToDate.Value.ToLongDateString, eDataType.Strings) & "," &
+                    oLIB.GetExpr("ExportPath", TxtPath.Text.Trim, eDataType.Strings) & "," &
+                    oLIB.GetExpr("APIurl", TxtURL.Text.Trim, eDataType.Strings)
                 ' This updates every row with a non-empty DataFrequency rather than one row by
                 ' key, relying on the table holding only one row.
                 sc.WHEREc = "len(DataFrequency)>0"
-                oSQL.Run.UpdateCommand(sc.GetSql, eConnString.MyExcel)
+                oSQL.Run.UpdateCommand(sc.GetSql, eConnString.BussinessOrData)
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -300,7 +300,7 @@ Public Class frmIQVIA
                         ltrim(rtrim(co_nm)) as Name, ltrim(rtrim(add1)) as Address, ltrim(rtrim(add2)) as Address1,ltrim(rtrim(add3)) as Address2, ltrim(rtrim(add4)) as City, ltrim(rtrim(add4)) as State,
                         '' as Zip, '' as Mobile, '' as Email, '' as Telephone, tin as GSTN, ltrim(rtrim(reg_no)) as Dl_DrRG_HL_Id, '1' as Master_Type,
                         '' as Gender, '' as Age, '' as Dr_speciality, '' as Remark FROM company"
-            datatableMain = oSQL.openQuery(mySql, eConnString.MyExcel)
+            datatableMain = oSQL.openQuery(mySql, eConnString.BussinessOrData)
             ' An empty result writes no D file, and no message is shown.
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
@@ -325,7 +325,7 @@ Public Class frmIQVIA
                         ltrim(rtrim(MfgBy)) as COMP_NAME, ltrim(rtrim(nm)) as SALT_NAME, ltrim(rtrim(DrugType)) as DRUG_TYPE,'' as PROD_CODE, '' as BAR_CODE, ltrim(rtrim(nm)) as PROD_NAME,
                         ltrim(rtrim(packing)) as PACK_SIZE, ConversionRatio as CONVERSION, ltrim(rtrim(SaleUnit)) as UOM, '' as PUR_RATE, '' as MRP, hsn as HSNCODE, TaxPercent as GST,
                         '' as REMARK FROM ItemsList"
-            datatableMain = oSQL.openQuery(mySql, eConnString.MyExcel)
+            datatableMain = oSQL.openQuery(mySql, eConnString.BussinessOrData)
             If datatableMain Is Nothing Or datatableMain.Rows.Count = 0 Then
             Else
                 MyExcel.Exports.CSV("P", fName, datatableMain, True, True)

@@ -48,7 +48,7 @@ Partial Class frmImportAnotherByType
         'txtSourceDatabase
         '
         Me.txtSourceDatabase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSourceDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVertical
+        Me.txtSourceDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtSourceDatabase.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSourceDatabase.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSourceDatabase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -79,7 +79,7 @@ Partial Class frmImportAnotherByType
         'txtTargetDatabase
         '
         Me.txtTargetDatabase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTargetDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientVertical
+        Me.txtTargetDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtTargetDatabase.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtTargetDatabase.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtTargetDatabase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -91,11 +91,11 @@ Partial Class frmImportAnotherByType
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.RectangleBorder
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSubmit.Border.Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = True
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.GradientVertical
+        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSubmit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSubmit.ForeColor = System.Drawing.Color.White
         Me.btnSubmit.ImageIndex = 0

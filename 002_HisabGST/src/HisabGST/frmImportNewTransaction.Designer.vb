@@ -87,7 +87,7 @@ Partial Class frmImportNewTransaction
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         CType(Me.btnSubmit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = True
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -136,7 +136,7 @@ Partial Class frmImportNewTransaction
         CType(Me.TxtBoxNumJournal.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.Solid
         Me.TxtBoxNumJournal.EntryNumber.AllowNegative = False
         Me.TxtBoxNumJournal.EntryValidity.ShowErrorIcon = False
-        Me.TxtBoxNumJournal.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Message
+        Me.TxtBoxNumJournal.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.TxtBoxNumJournal.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBoxNumJournal.Location = New System.Drawing.Point(531, 18)
         Me.TxtBoxNumJournal.Name = "TxtBoxNumJournal"
@@ -149,7 +149,7 @@ Partial Class frmImportNewTransaction
         CType(Me.TxtBoxNumItemtran.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.Solid
         Me.TxtBoxNumItemtran.EntryNumber.AllowNegative = False
         Me.TxtBoxNumItemtran.EntryValidity.ShowErrorIcon = False
-        Me.TxtBoxNumItemtran.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Message
+        Me.TxtBoxNumItemtran.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.TxtBoxNumItemtran.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtBoxNumItemtran.Location = New System.Drawing.Point(531, 64)
         Me.TxtBoxNumItemtran.Name = "TxtBoxNumItemtran"
@@ -221,7 +221,7 @@ Partial Class frmImportNewTransaction
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmImportNewTransaction"
         Me.Opacity = 1.0R

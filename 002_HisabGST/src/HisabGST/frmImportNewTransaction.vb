@@ -67,8 +67,8 @@ Public Class frmImportNewTransaction
 
             ' The target's highest IDs before anything is copied. They are shown in the two number
             ' boxes as the point the new transactions start from.
-            Dim JournalID As Int32 = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM " + TargetDb + ".dbo.journal", eConnString.Current)
-            Dim ItemtranID As Int32 = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM " + TargetDb + ".dbo.ItemTran", eConnString.Current)
+            Dim JournalID As Int32 = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM " + TargetDb + ".dbo.journal", eConnString.MasterBusiness)
+            Dim ItemtranID As Int32 = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM " + TargetDb + ".dbo.ItemTran", eConnString.MasterBusiness)
 
             TxtBoxNumJournal.Text = JournalID
             TxtBoxNumItemtran.Text = ItemtranID
@@ -147,7 +147,7 @@ Public Class frmImportNewTransaction
                                              ",N1,N2,N3,N4,N5,D1,D2,D3,D4,D5,YN1,YN2,YN3,YN4,YN5,create_user,createTime,edit_user,editTime) " +
                                     "select accID,T1,T2,T3,T4,T5,T6,T7,T8,T9,T10,T11,T12,T13,T14,T15,ID1,ID2,ID3,ID4,ID5" +
                                              ",N1,N2,N3,N4,N5,D1,D2,D3,D4,D5,YN1,YN2,YN3,YN4,YN5,create_user,createTime,edit_user,editTime from " + SourceDb + ".dbo.accDetails " +
-                                     "where " + SourceDb + ".dbo.accDetails.accID not in (select accID from " + TargetDb + ".dbo.accDetails)", eConnString.Current, -100)
+                                     "where " + SourceDb + ".dbo.accDetails.accID not in (select accID from " + TargetDb + ".dbo.accDetails)", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -156,7 +156,7 @@ Public Class frmImportNewTransaction
                                 "INSERT into " + TargetDb + ".dbo.Units ([hID],[UnitName],[UnitSymbol],[UnitType],[IsCompound],[FirstUnit],[ConversionRatio],[SecondUnit],[is_inactive],[create_user],[CreateTime],[edit_user],[EditTime]) " +
                                     "select [hID],[UnitName],[UnitSymbol],[UnitType],[IsCompound],[FirstUnit],[ConversionRatio],[SecondUnit],[is_inactive],[create_user],[CreateTime],[edit_user],[EditTime] from " + SourceDb + ".dbo.Units " +
                                     "where " + SourceDb + ".dbo.Units.hID not in (select hID from " + TargetDb + ".dbo.Units) " +
-                                    "set identity_insert " + TargetDb + ".dbo.Units off", eConnString.Current, -100)
+                                    "set identity_insert " + TargetDb + ".dbo.Units off", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -165,7 +165,7 @@ Public Class frmImportNewTransaction
                                 "INSERT into " + TargetDb + ".dbo.items ([hID],[itemcode],[nm],[itemAlias],[underGroupID],[unitID],[packing],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[hasComponent],[is_ledger],[sapcode],[nccd],[cess],[PrimaryLavelID],[isReadonly],[is_inactive],[create_user],[createTime],[edit_user],[editTime]) " +
                                     "select [hID],[itemcode],[nm],[itemAlias],[underGroupID],[unitID],[packing],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[hasComponent],[is_ledger],[sapcode],[nccd],[cess],[PrimaryLavelID],[isReadonly],[is_inactive],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.items " +
                                     "where " + SourceDb + ".dbo.items.hID not in (select hID from " + TargetDb + ".dbo.items) " +
-                                    "set identity_insert " + TargetDb + ".dbo.items off", eConnString.Current, -100)
+                                    "set identity_insert " + TargetDb + ".dbo.items off", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -184,7 +184,7 @@ Public Class frmImportNewTransaction
                                                                 "[N1],[N2],[N3],[N4],[N5],[N6],[N7],[N8],[N9],[N10]," +
                                                                 "[id1],[id2],[id3],[id4],[id5],[D1],[D2],[D3],[D4],[D5]," +
                                                                 "[YN1],[YN2],[YN3],[YN4],[YN5] from " + SourceDb + ".dbo.ItemDetails " +
-                                    "where " + SourceDb + ".dbo.ItemDetails.itemID not in (select itemID from " + TargetDb + ".dbo.ItemDetails)", eConnString.Current, -100)
+                                    "where " + SourceDb + ".dbo.ItemDetails.itemID not in (select itemID from " + TargetDb + ".dbo.ItemDetails)", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -214,7 +214,7 @@ Public Class frmImportNewTransaction
                                             "[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo]," +
                                             "[isprinted],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.journal " +
                                                         "WHERE " + SourceDb + ".dbo.journal.hID > (select MAX(hID) from " + TargetDb + ".dbo.journal)" +
-                                            " set identity_insert " + TargetDb + ".dbo.journal off", eConnString.Current, 1000)
+                                            " set identity_insert " + TargetDb + ".dbo.journal off", eConnString.MasterBusiness, 1000)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -245,7 +245,7 @@ Public Class frmImportNewTransaction
                                              "[D1],[D2],[D3],[D4],[D5]," +
                                              "[YN1],[YN2],[YN3],[YN4],[YN5] from " + SourceDb + ".dbo.journalDetails" +
                                             " WHERE " + SourceDb + ".dbo.journalDetails.JournalID > (select MAX(hID) from " + TargetDb + ".dbo.journal)" +
-                                            " AND " + SourceDb + ".dbo.journalDetails.JournalID not in (select JournalID from " + TargetDb + ".dbo.journalDetails)", eConnString.Current, 1000)
+                                            " AND " + SourceDb + ".dbo.journalDetails.JournalID not in (select JournalID from " + TargetDb + ".dbo.journalDetails)", eConnString.MasterBusiness, 1000)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -298,7 +298,7 @@ Public Class frmImportNewTransaction
                                             "[TaxableAmt],[NetAmt],[dr_side],[is_memo],[create_user],[createTime],[edit_user],[editTime],[remarks],[referance],[isvalid]," +
                                             "[binID],[itemtype],[Excise],[EDamt] from " + SourceDb + ".dbo.ItemTran " +
                                                   "WHERE " + SourceDb + ".dbo.ItemTran.hID > (select MAX(hID) from " + TargetDb + ".dbo.ItemTran)" +
-                                            " set identity_insert " + TargetDb + ".dbo.ItemTran off", eConnString.Current, 1000)
+                                            " set identity_insert " + TargetDb + ".dbo.ItemTran off", eConnString.MasterBusiness, 1000)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -311,7 +311,7 @@ Public Class frmImportNewTransaction
                                             "[brforegst]," +
                                             "[vendorid]," +
                                             "[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.ItranDetails " +
-                                                  "WHERE " + SourceDb + ".dbo.ItranDetails.ItranID > (select MAX(hID) from " + TargetDb + ".dbo.ItemTran) and " + SourceDb + ".dbo.ItranDetails.ItranID not in (select ItranID from " + TargetDb + ".dbo.ItranDetails)", eConnString.Current, -100)
+                                                  "WHERE " + SourceDb + ".dbo.ItranDetails.ItranID > (select MAX(hID) from " + TargetDb + ".dbo.ItemTran) and " + SourceDb + ".dbo.ItranDetails.ItranID not in (select ItranID from " + TargetDb + ".dbo.ItranDetails)", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -319,8 +319,8 @@ Public Class frmImportNewTransaction
             ' The target's serials are replaced wholesale by the source's. SELECT * needs both
             ' tables to have the same columns in the same order. The delete and the insert are
             ' separate calls: if the insert fails, the target is left with no serial rows.
-            DataMaster.oSQL.Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.VoucherSerial", eConnString.Current, -100)
-            DataMaster.oSQL.Run.NonQuery("INSERT INTO " + TargetDb + ".dbo.VoucherSerial SELECT * FROM " + SourceDb + ".dbo.VoucherSerial", eConnString.Current, -100)
+            DataMaster.oSQL.Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.VoucherSerial", eConnString.MasterBusiness, -100)
+            DataMaster.oSQL.Run.NonQuery("INSERT INTO " + TargetDb + ".dbo.VoucherSerial SELECT * FROM " + SourceDb + ".dbo.VoucherSerial", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()

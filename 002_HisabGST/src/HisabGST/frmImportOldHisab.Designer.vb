@@ -32,7 +32,7 @@ Partial Class frmImportOldHisab
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Rounded
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         DirectCast(Me.btnSubmit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = True
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty

@@ -25,7 +25,7 @@ Public Class frmImportOldHisab
     Private Sub frmImportOldHisab_DE() Handles Me.DE
         Try
 
-            lnJournalID = CInt(Run.GetValue("SELECT hID FROM journal WHERE dr_side=1 AND journalGUID = '" & JurOpenStockGUID & "'", eConnString.SAP))
+            lnJournalID = CInt(Run.GetValue("SELECT hID FROM journal WHERE dr_side=1 AND journalGUID = '" & JurOpenStockGUID & "'", eConnString.BussinessOrData))
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
@@ -57,7 +57,7 @@ Public Class frmImportOldHisab
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
-            Run.NonQuery("set identity_insert dbo.Units on INSERT into dbo.Units ([hID],[UnitName],[UnitSymbol],[UnitType],[IsCompound],[FirstUnit],[ConversionRatio],[SecondUnit]) select [hID],[UnitName],[UnitSymbol],[UnitType],[IsCompound],[FirstUnit],[ConversionRatio],[SecondUnit] from dbo.Units1 where dbo.Units1.hID not in (select hID from dbo.Units) set identity_insert dbo.Units off", eConnString.SAP)
+            Run.NonQuery("set identity_insert dbo.Units on INSERT into dbo.Units ([hID],[UnitName],[UnitSymbol],[UnitType],[IsCompound],[FirstUnit],[ConversionRatio],[SecondUnit]) select [hID],[UnitName],[UnitSymbol],[UnitType],[IsCompound],[FirstUnit],[ConversionRatio],[SecondUnit] from dbo.Units1 where dbo.Units1.hID not in (select hID from dbo.Units) set identity_insert dbo.Units off", eConnString.BussinessOrData)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
@@ -70,18 +70,18 @@ Public Class frmImportOldHisab
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
-            Run.NonQuery("INSERT into dbo.accDetails (accID,id1,T4,N1,N2) select accID,id1,T4,N1,N2 from dbo.accDetails1 where dbo.accDetails1.accID not in (select accID from dbo.accDetails)", eConnString.SAP)
+            Run.NonQuery("INSERT into dbo.accDetails (accID,id1,T4,N1,N2) select accID,id1,T4,N1,N2 from dbo.accDetails1 where dbo.accDetails1.accID not in (select accID from dbo.accDetails)", eConnString.BussinessOrData)
 
 
             ' This runs after accDetails is copied, so it also covers the accounts just imported.
-            Run.NonQuery("update accDetails SET YN1=0 WHERE accID in (select hID from acclist where is_ledger<2 AND PrimaryLavelID = 35)", eConnString.SAP)
+            Run.NonQuery("update accDetails SET YN1=0 WHERE accID in (select hID from acclist where is_ledger<2 AND PrimaryLavelID = 35)", eConnString.BussinessOrData)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
             ' ANSI_WARNINGS OFF makes SQL Server cut over-long strings to the column size instead
             ' of failing the whole insert; it is switched back on in the same batch.
-            Run.NonQuery("set identity_insert dbo.items on SET ANSI_WARNINGS OFF INSERT into dbo.items ([hID],[nm],[underGroupID],[unitID],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[is_ledger],[PrimaryLavelID]) select [hID],[nm],[underGroupID],[unitID],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[is_ledger],[PrimaryLavelID] from dbo.items1 where dbo.items1.hID not in (select hID from dbo.items) set identity_insert dbo.items off SET ANSI_WARNINGS ON", eConnString.SAP)
+            Run.NonQuery("set identity_insert dbo.items on SET ANSI_WARNINGS OFF INSERT into dbo.items ([hID],[nm],[underGroupID],[unitID],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[is_ledger],[PrimaryLavelID]) select [hID],[nm],[underGroupID],[unitID],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[is_ledger],[PrimaryLavelID] from dbo.items1 where dbo.items1.hID not in (select hID from dbo.items) set identity_insert dbo.items off SET ANSI_WARNINGS ON", eConnString.BussinessOrData)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
@@ -91,18 +91,18 @@ Public Class frmImportOldHisab
 
             ' Every staging item row is pointed at the opening-stock journal before the copy, so
             ' this must stay ahead of the ItemTran insert.
-            Run.NonQuery("update Itemtran1 set journalID=" & lnJournalID.ToString, eConnString.SAP)
+            Run.NonQuery("update Itemtran1 set journalID=" & lnJournalID.ToString, eConnString.BussinessOrData)
 
             Run.NonQuery("set identity_insert dbo.ItemTran on INSERT into dbo.ItemTran ([hID],[JournalID],[journalGUID],[ItemID],[batch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[TradeRate],[NetTradeRate],[NetRate],[TaxableAmt],[NetAmt],[dr_side],[Excise],[EDamt]) SELECT [hID],[JournalID],[journalGUID],[ItemID],[batch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[TradeRate],[NetTradeRate],[NetRate],[TaxableAmt],[NetAmt],[dr_side],[Excise],[EDamt] from dbo.ItemTran1 WHERE dbo.ItemTran1.hID not in (select hID from dbo.ItemTran) set identity_insert dbo.ItemTran off", , 5000)
             ' This update has no WHERE clause and applies to every ItemTran row, including rows
             ' that were there before the import.
-            Run.NonQuery("UPDATE ItemTran SET NetTradeRate=NetRate,TaxRate=NetRate,PrevRate=prate,barcodeID='',gross_amt = TaxableAmt,batch=ltrim(rtrim(batch)), mybatch=ltrim(rtrim(batch)),itemtype=2,binID=78,create_user=1,NCCDPercent=0,NCCDAmt=0,CessPercent=0,CessAmt=0", eConnString.SAP)
+            Run.NonQuery("UPDATE ItemTran SET NetTradeRate=NetRate,TaxRate=NetRate,PrevRate=prate,barcodeID='',gross_amt = TaxableAmt,batch=ltrim(rtrim(batch)), mybatch=ltrim(rtrim(batch)),itemtype=2,binID=78,create_user=1,NCCDPercent=0,NCCDAmt=0,CessPercent=0,CessAmt=0", eConnString.BussinessOrData)
             ' This takes tax out of an inclusive MRP. For example, mrpall 118 with TaxPercent 18
             ' gives 118*100/118 = 100. Rows with an MRP of zero or less are left unchanged.
-            Run.NonQuery("UPDATE ItemTran SET mrpbeforetax=(mrpall*100)/(100+TaxPercent) WHERE mrpall>0", eConnString.SAP)
-            Run.NonQuery("update ItemTran set remarks='' where remarks is null", eConnString.SAP)
+            Run.NonQuery("UPDATE ItemTran SET mrpbeforetax=(mrpall*100)/(100+TaxPercent) WHERE mrpall>0", eConnString.BussinessOrData)
+            Run.NonQuery("update ItemTran set remarks='' where remarks is null", eConnString.BussinessOrData)
 
-            Run.NonQuery("update ItemTran set referance=newid() where referance is null", eConnString.SAP)
+            Run.NonQuery("update ItemTran set referance=newid() where referance is null", eConnString.BussinessOrData)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -125,11 +125,11 @@ Public Class frmImportOldHisab
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
-            Run.NonQuery("update units set is_inactive=0,create_user=1", eConnString.SAP)
-            Run.NonQuery("update acclist set nm=ltrim(rtrim(nm)),identifier=ltrim(rtrim(identifier))", eConnString.SAP)
-            Run.NonQuery("update ListMaster set nm=ltrim(rtrim(nm))", eConnString.SAP)
+            Run.NonQuery("update units set is_inactive=0,create_user=1", eConnString.BussinessOrData)
+            Run.NonQuery("update acclist set nm=ltrim(rtrim(nm)),identifier=ltrim(rtrim(identifier))", eConnString.BussinessOrData)
+            Run.NonQuery("update ListMaster set nm=ltrim(rtrim(nm))", eConnString.BussinessOrData)
             ' Every OldItemTran row gets a new GUID on each run, not only the newly copied rows.
-            Run.NonQuery("UPDATE OldItemTran SET journalGUID=NEWID()", eConnString.SAP)
+            Run.NonQuery("UPDATE OldItemTran SET journalGUID=NEWID()", eConnString.BussinessOrData)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -143,15 +143,15 @@ Public Class frmImportOldHisab
 
             ' Staging tables are dropped only after every step succeeds. Any earlier exception
             ' jumps to the Catch and leaves them in place for a rerun.
-            Run.NonQuery("drop table accdetails1", eConnString.SAP)
-            Run.NonQuery("drop table acclist1", eConnString.SAP)
-            Run.NonQuery("drop table disc_rt1", eConnString.SAP)
-            Run.NonQuery("drop table items1", eConnString.SAP)
-            Run.NonQuery("drop table ItemTran1", eConnString.SAP)
-            Run.NonQuery("drop table ListMaster1", eConnString.SAP)
+            Run.NonQuery("drop table accdetails1", eConnString.BussinessOrData)
+            Run.NonQuery("drop table acclist1", eConnString.BussinessOrData)
+            Run.NonQuery("drop table disc_rt1", eConnString.BussinessOrData)
+            Run.NonQuery("drop table items1", eConnString.BussinessOrData)
+            Run.NonQuery("drop table ItemTran1", eConnString.BussinessOrData)
+            Run.NonQuery("drop table ListMaster1", eConnString.BussinessOrData)
 
-            Run.NonQuery("drop table OldItemTran1", eConnString.SAP)
-            Run.NonQuery("drop table Units1", eConnString.SAP)
+            Run.NonQuery("drop table OldItemTran1", eConnString.BussinessOrData)
+            Run.NonQuery("drop table Units1", eConnString.BussinessOrData)
 
 
             ProgressBarControl1.PerformStep()
@@ -183,7 +183,7 @@ Public Class frmImportOldHisab
 
             Dim VoucherId As String
 
-            VoucherNo = GenID.GetHelpRowID.Int(, "VoucherSerial", "PurchaseBill", eConnString.SAP)
+            VoucherNo = GenID.GetHelpRowID.Int(, "VoucherSerial", "PurchaseBill", eConnString.BussinessOrData)
             VoucherId = "Opening Stock"
 
             ' Passing the date through ToLongDateString and CDate drops any time part of the
@@ -261,11 +261,11 @@ Public Class frmImportOldHisab
 
             ' Both journal rows receive the same gross total.
             upt.TABLEc = "journal"
-            upt.SETc = GetExpr("dr_amt", DrAmt.ToString, eDataType.Mony)
+            upt.SETc = oLIB.GetExpr("dr_amt", DrAmt.ToString, eDataType.Numeric)
             upt.WHEREc = "journalGUID=" & ToSave(JurOpenStockGUID) & " AND dr_side=1"
 
             uptCR.TABLEc = "journal"
-            uptCR.SETc = GetExpr("dr_amt", DrAmt.ToString, eDataType.Mony)
+            uptCR.SETc = oLIB.GetExpr("dr_amt", DrAmt.ToString, eDataType.Numeric)
             uptCR.WHEREc = "journalGUID=" & ToSave(JurOpenStockGUID) & " AND dr_side=0"
 
 

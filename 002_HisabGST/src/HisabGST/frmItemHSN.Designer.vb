@@ -46,13 +46,13 @@ Partial Class frmItemHSN
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnSaveDetails.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.pTwoColor
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -66,13 +66,13 @@ Partial Class frmItemHSN
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnFillItems.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.pTwoColor
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFillItems.ForeColor = System.Drawing.Color.Black
         Me.btnFillItems.ImageIndex = 0
@@ -86,13 +86,13 @@ Partial Class frmItemHSN
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.pTwoColor
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -214,7 +214,7 @@ Partial Class frmItemHSN
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmItemHSN"
         Me.Opacity = 1.0R

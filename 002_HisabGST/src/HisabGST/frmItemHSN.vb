@@ -28,7 +28,7 @@ Public Class frmItemHSN
                                             left outer join
                                             (select listvalue,hID from ListMaster WHERE underGroupID=8) a
                                             on items.taxID=a.hID left outer join ItemHSN on items.hsn=ItemHSN.hsn
-                                            where items.is_ledger<2 order by listValue,hsn", eConnString.Erosss, -100)
+                                            where items.is_ledger<2 order by listValue,hsn", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = dt
 
@@ -51,7 +51,7 @@ Public Class frmItemHSN
                                             left outer join
                                             (select listvalue,hID from ListMaster WHERE underGroupID=8) a
                                             on items.taxID=a.hID 
-                                            where items.is_ledger<2 order by listValue,hsn", eConnString.Erosss, -100)
+                                            where items.is_ledger<2 order by listValue,hsn", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = dt
             End With
@@ -71,18 +71,18 @@ Public Class frmItemHSN
                     ' Matching on TaxID as well means a code used under two rates is renamed
                     ' separately by each row.
                     oSQLu.WHEREc = "ltrim(rtrim(hsn))=" & dr("hsn").ToString.Trim.ToSave & " And TaxID=" & dr("TaxID").ToString
-                    DataMaster.oSQL.Run.UpdateCommand(oSQLu.GetSql, eConnString.Erosss)
+                    DataMaster.oSQL.Run.UpdateCommand(oSQLu.GetSql, eConnString.BussinessOrData)
                     Dim intCnt As Integer = DataMaster.oSQL.Run.GetCount("ItemHSN",
                                                           "hsn",
-                                                          eConnString.Erosss,
+                                                          eConnString.BussinessOrData,
                                                           "hsn= " & CStr(dr("hsn").ToString.Trim.ToSave))
                     If intCnt > 0 Then
                         oSQLu.TABLEc = "ItemHSN"
-                        oSQLu.SETc = GetExpr("description", dr("nm").ToString.Trim) & "," & GetExpr("gstpercent", dr("TaxPercent").ToString.Trim, eDataType.nNumber)
+                        oSQLu.SETc = GetExpr("description", dr("nm").ToString.Trim) & "," & GetExpr("gstpercent", dr("TaxPercent").ToString.Trim, eDataType.Numeric)
                         oSQLu.WHEREc = "ltrim(rtrim(hsn))=" & dr("NewHSN").ToString.Trim.ToSave
-                        DataMaster.oSQL.Run.UpdateCommand(oSQLu.GetSql, eConnString.Erosss)
+                        DataMaster.oSQL.Run.UpdateCommand(oSQLu.GetSql, eConnString.BussinessOrData)
                     Else
-                        DataMaster.oSQL.Run.InsertCommand("ItemHSN", "hsn,description,gstpercent", dr("NewHSN").ToString.Trim.ToSave & "," & dr("nm").ToString.Trim.ToSave & "," & dr("TaxPercent").ToString, eConnString.Erosss)
+                        DataMaster.oSQL.Run.InsertCommand("ItemHSN", "hsn,description,gstpercent", dr("NewHSN").ToString.Trim.ToSave & "," & dr("nm").ToString.Trim.ToSave & "," & dr("TaxPercent").ToString, eConnString.BussinessOrData)
                     End If
                 Next
 
@@ -91,7 +91,7 @@ Public Class frmItemHSN
                 ' this delete working. It runs after all renames so it removes every code left
                 ' unused.
                 Dim strWhere As String = "hsn not in (select distinct hsn from items where hsn is not null)"
-                DataMaster.oSQL.Run.DeleteCommand(strTable, strWhere, eConnString.Erosss)
+                DataMaster.oSQL.Run.DeleteCommand(strTable, strWhere, eConnString.BussinessOrData)
             End If
             MessageBox.Show("Completed Successfully")
         Catch ex As Exception

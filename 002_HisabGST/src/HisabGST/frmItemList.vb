@@ -31,7 +31,7 @@ Public Class frmItemList
             Me.KeyPreview = True
             ' Only active items with is_ledger below 2 are listed, sorted by name for incremental
             ' search.
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.HisabSupport, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With Me.ItemList1
                 .DataSource = obs
                 .DisplayMember = "nm"

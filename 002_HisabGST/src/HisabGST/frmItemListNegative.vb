@@ -32,7 +32,7 @@ Public Class frmItemListNegative
         Try
             ' Lets Enter reach the form's KeyPress handler even while the list has focus.
             Me.KeyPreview = True
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.GST, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With ItemList1
                 .DataSource = obs
                 .DisplayMember = "nm"
@@ -70,9 +70,9 @@ Public Class frmItemListNegative
 
         If Len(strWHERE) > 0 Then
             ' strWHERE already starts with "where", so the fixed filters are joined with AND.
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items " & strWHERE & " AND is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.GST, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items " & strWHERE & " AND is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.GST, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         End If
         If obs.Count > 0 Then
             With ItemList1
@@ -82,7 +82,7 @@ Public Class frmItemListNegative
         Else
             MessageBox.Show("No item having stock available")
             With ItemList1
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.GST, -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             End With
             Me.TxtBox1.Focus()
         End If

@@ -97,11 +97,11 @@ Partial Class frmItemListPacking
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.BottomLine
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -116,7 +116,7 @@ Partial Class frmItemListPacking
         'TxtBox2
         '
         Me.TxtBox2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox2.EntryRange.DateMax = New Date(0L)
         Me.TxtBox2.EntryRange.DateMin = New Date(0L)
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -128,7 +128,7 @@ Partial Class frmItemListPacking
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox1.EntryRange.DateMax = New Date(0L)
         Me.TxtBox1.EntryRange.DateMin = New Date(0L)
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -149,13 +149,13 @@ Partial Class frmItemListPacking
         '
         'btnNotFound
         '
-        Me.btnNotFound.Border.BorderStyle = HisabSys.eBorderStyle.BottomLine
+        Me.btnNotFound.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnNotFound.Border.Color = System.Drawing.Color.DimGray
         Me.btnNotFound.Border.ModeOn = True
         Me.btnNotFound.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnNotFound.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnNotFound.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnNotFound.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnNotFound.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnNotFound.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnNotFound.ForeColor = System.Drawing.Color.Black
         Me.btnNotFound.ImageIndex = 0

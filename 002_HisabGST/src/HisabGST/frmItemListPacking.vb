@@ -92,7 +92,7 @@ Public Class frmItemListPacking
             ' Needed so Enter closes the form even while the grid or a text box has focus.
             Me.KeyPreview = True
 
-            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill order by nm", eConnString.Elvarel, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill order by nm", eConnString.BussinessOrData, -100)
             ' The caller sets myItemFromImport and myItemPacking before showing the form, so they
             ' can be displayed here.
             lblItem.Text = _myItemFromImport & "  ( " & _myItemPacking & " )"
@@ -133,9 +133,9 @@ Public Class frmItemListPacking
         End If
 
         If Len(strQuery) > 0 Then
-            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill " & strQuery & " order by nm", eConnString.Elvarel, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill " & strQuery & " order by nm", eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill order by nm", eConnString.Elvarel, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill order by nm", eConnString.BussinessOrData, -100)
         End If
 
         If obs.Count > 0 Then
@@ -145,7 +145,7 @@ Public Class frmItemListPacking
         Else
             MessageBox.Show("No such item available")
             ' When nothing matches, the full list is reloaded so the grid is never left empty.
-            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill order by nm", eConnString.Elvarel, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select nm,packing,hID from ItemListForImportBill order by nm", eConnString.BussinessOrData, -100)
             TxtBox1.Focus()
         End If
     End Sub

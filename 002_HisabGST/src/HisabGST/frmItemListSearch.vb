@@ -46,11 +46,11 @@ Public Class frmItemListSearch
             ' Mode must match exactly; any other value, empty included, loads the alias list. The
             ' purchase queries return no alias or code, so those columns stay blank.
             If _myEntryMode = "Purchase Return" Then
-                obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", HisabSys.eConnString.pPurchase, -100)
+                obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Purchase" Then
-                obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", HisabSys.eConnString.pPurchase, -100)
+                obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             Else
-                obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,itemalias,itemcode,mfg,SignedSaleQty,hID from ItemStockAlias ORDER BY nm", HisabSys.eConnString.pPurchase, -100)
+                obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,itemalias,itemcode,mfg,SignedSaleQty,hID from ItemStockAlias ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             End If
 
 

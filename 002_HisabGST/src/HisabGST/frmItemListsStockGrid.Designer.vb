@@ -121,11 +121,11 @@ Partial Class frmItemListsStockGrid
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSearch.ForeColor = System.Drawing.Color.White
         Me.btnSearch.ImageIndex = 0
@@ -140,7 +140,7 @@ Partial Class frmItemListsStockGrid
         'TxtBox2
         '
         Me.TxtBox2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtBox2.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox2.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox2.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -152,7 +152,7 @@ Partial Class frmItemListsStockGrid
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

@@ -29,7 +29,7 @@ Public Class frmItemListsStockGrid
             ' KeyPreview lets the form's KeyPress see Enter even while the grid has focus.
             Me.KeyPreview = True
 
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,packing,SignedSaleQty,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.Sys, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,packing,SignedSaleQty,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             Me.GridControl1.DataSource = obs
             Me.GridControl1.Focus()
 
@@ -77,9 +77,9 @@ Public Class frmItemListsStockGrid
         End If
 
         If Len(sWhr) > 0 Then
-            Me.obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,SignedSaleQty,hID from ItemStockForSaleList " & sWhr & " ORDER BY nm", HisabSys.eConnString.Sys, -100)
+            Me.obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,SignedSaleQty,hID from ItemStockForSaleList " & sWhr & " ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         Else
-            Me.obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,SignedSaleQty,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.Sys, -100)
+            Me.obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,SignedSaleQty,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         End If
 
         If obs.Count > 0 Then
@@ -87,7 +87,7 @@ Public Class frmItemListsStockGrid
             Me.GridControl1.Focus()
         Else
             MessageBox.Show("No item having stock available")
-            Me.GridControl1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.Sys, -100)
+            Me.GridControl1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             Me.TxtBox1.Focus()
         End If
 

@@ -101,7 +101,7 @@ Partial Class frmItems1
         Me.txtHSN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtHSN.Location = New System.Drawing.Point(147, 118)
         Me.txtHSN.Name = "txtHSN"
-        Me.txtHSN.NextKey = HisabSys.eNextByTab.Synonyms_by_index
+        Me.txtHSN.NextKey = HisabSys.eNextByTab.Auto
         Me.txtHSN.Size = New System.Drawing.Size(162, 29)
         Me.txtHSN.StatusBarText.StatusBarText = Nothing
         Me.txtHSN.TabIndex = 4
@@ -224,7 +224,7 @@ Partial Class frmItems1
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FlatChange
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -244,7 +244,7 @@ Partial Class frmItems1
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FlatChange
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
@@ -264,7 +264,7 @@ Partial Class frmItems1
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FlatChange
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -284,7 +284,7 @@ Partial Class frmItems1
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FlatChange
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
@@ -304,7 +304,7 @@ Partial Class frmItems1
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FlatChange
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
@@ -324,7 +324,7 @@ Partial Class frmItems1
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FlatChange
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
@@ -393,15 +393,15 @@ Partial Class frmItems1
         '
         Me.txtCessPercent.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtCessPercent.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
-        Me.txtCessPercent.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NUMERIC
+        Me.txtCessPercent.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCessPercent.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCessPercent.Location = New System.Drawing.Point(147, 262)
         Me.txtCessPercent.Name = "txtCessPercent"
-        Me.txtCessPercent.NextKey = HisabSys.eNextByTab.Next_control
+        Me.txtCessPercent.NextKey = HisabSys.eNextByTab.Single
         Me.txtCessPercent.Size = New System.Drawing.Size(66, 29)
         Me.txtCessPercent.StatusBarText.StatusBarText = Nothing
         Me.txtCessPercent.TabIndex = 8
-        Me.txtCessPercent.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtCessPercent.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCessPercent.VfpLike = True
         '
         'chkInactive
@@ -443,17 +443,17 @@ Partial Class frmItems1
         Me.txtNBCC.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtNBCC.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNBCC.EntryNumber.DecimalLength = 2
-        Me.txtNBCC.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NUMERIC
+        Me.txtNBCC.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtNBCC.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtNBCC.IsChangedByDesigner = True
         Me.txtNBCC.Location = New System.Drawing.Point(551, 111)
         Me.txtNBCC.Name = "txtNBCC"
-        Me.txtNBCC.NextKey = HisabSys.eNextByTab.Next_control
+        Me.txtNBCC.NextKey = HisabSys.eNextByTab.Single
         Me.txtNBCC.Size = New System.Drawing.Size(64, 29)
         Me.txtNBCC.StatusBarText.StatusBarText = Nothing
         Me.txtNBCC.TabIndex = 11
         Me.txtNBCC.Text = "0.00"
-        Me.txtNBCC.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtNBCC.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtNBCC.VfpLike = True
         '
         'Label5
@@ -562,16 +562,16 @@ Partial Class frmItems1
         Me.txtAddlCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtAddlCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddlCess.EntryNumber.DecimalLength = 2
-        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NUMERIC
+        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtAddlCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddlCess.Location = New System.Drawing.Point(551, 148)
         Me.txtAddlCess.Name = "txtAddlCess"
-        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.Next_control
+        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddlCess.Size = New System.Drawing.Size(103, 29)
         Me.txtAddlCess.StatusBarText.StatusBarText = Nothing
         Me.txtAddlCess.TabIndex = 12
         Me.txtAddlCess.Text = "0.00"
-        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddlCess.VfpLike = True
         '
         'LabelSp4
@@ -681,7 +681,7 @@ Partial Class frmItems1
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center_Screen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmItems1"
         Me.Opacity = 1.0R

@@ -464,7 +464,7 @@ Public Class frmItems1
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' The second button (No) is the default, so pressing Enter does not delete.
-            If Msg.Show("Want to delete this record ?" & u, "items", eMsgBtns.YesNo, eMsgIcon.Question, eMsgBtnDefault.Btn2) = eYesNoANS.Yes Then
+            If Msg.Show("Want to delete this record ?" & u, "items", eMsgBtns.YesNo, eMsgIcon.Question, eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 Call oSQL.Run.DeleteCommand(TblItem, GetExpr(TblItem_F.hID.Name, obs.Current("hID")))
             Else
                 e.Cancel = True 'abort deleting

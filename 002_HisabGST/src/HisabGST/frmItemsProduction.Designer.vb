@@ -70,48 +70,48 @@ Partial Class frmItemsProduction
         'txtTradeRate
         '
         Me.txtTradeRate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTradeRate.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtTradeRate.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtTradeRate.Calculator.SupportOn = True
         Me.txtTradeRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtTradeRate.EntryNumber.DecimalLength = 2
-        Me.txtTradeRate.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.ValidNum Or HisabSys.eEntryValidity.NoDigitBeforeDecimal) _
-            Or HisabSys.eEntryValidity.NoNegative), HisabSys.eEntryValidity)
+        Me.txtTradeRate.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers) _
+            Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtTradeRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtTradeRate.Location = New System.Drawing.Point(514, 210)
         Me.txtTradeRate.Name = "txtTradeRate"
-        Me.txtTradeRate.NextKey = HisabSys.eNextByTab.[Next]
+        Me.txtTradeRate.NextKey = HisabSys.eNextByTab.Single
         Me.txtTradeRate.Size = New System.Drawing.Size(133, 29)
         Me.txtTradeRate.StatusBarText.StatusBarText = Nothing
         Me.txtTradeRate.TabIndex = 15
         Me.txtTradeRate.Text = "0.00"
-        Me.txtTradeRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Sel0
+        Me.txtTradeRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         Me.txtTradeRate.VfpLike = True
         '
         'txtBillRate
         '
         Me.txtBillRate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBillRate.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtBillRate.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtBillRate.Calculator.SupportOn = True
         Me.txtBillRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBillRate.EntryNumber.DecimalLength = 3
-        Me.txtBillRate.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.ValidNum Or HisabSys.eEntryValidity.NoDigitBeforeDecimal) _
-            Or HisabSys.eEntryValidity.NoNegative), HisabSys.eEntryValidity)
+        Me.txtBillRate.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers) _
+            Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtBillRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtBillRate.IsChangedByDesigner = True
         Me.txtBillRate.Location = New System.Drawing.Point(514, 175)
         Me.txtBillRate.Name = "txtBillRate"
-        Me.txtBillRate.NextKey = HisabSys.eNextByTab.Right
+        Me.txtBillRate.NextKey = HisabSys.eNextByTab.Auto
         Me.txtBillRate.Size = New System.Drawing.Size(133, 29)
         Me.txtBillRate.StatusBarText.StatusBarText = "Press N to Calculate Rate"
         Me.txtBillRate.TabIndex = 7
         Me.txtBillRate.Text = "0.000"
-        Me.txtBillRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Sel0
+        Me.txtBillRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         Me.txtBillRate.VfpLike = True
         '
         'txtBatch
         '
         Me.txtBatch.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtBatch.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtBatch.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBatch.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBatch.EntryRange.DateMin = New Date(CType(0, Long))
@@ -121,7 +121,7 @@ Partial Class frmItemsProduction
         Me.txtBatch.Size = New System.Drawing.Size(242, 29)
         Me.txtBatch.StatusBarText.StatusBarText = Nothing
         Me.txtBatch.TabIndex = 1
-        Me.txtBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Sel0
+        Me.txtBatch.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         '
         'oAEM1
         '
@@ -142,13 +142,13 @@ Partial Class frmItemsProduction
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.SolidLine1pxSolidColor
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -162,13 +162,13 @@ Partial Class frmItemsProduction
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.SolidLine1pxSolidColor
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -182,13 +182,13 @@ Partial Class frmItemsProduction
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.SolidLine1pxSolidColor
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -202,13 +202,13 @@ Partial Class frmItemsProduction
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.SolidLine1pxSolidColor
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -262,7 +262,7 @@ Partial Class frmItemsProduction
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.FitToPage
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.Porportional
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -306,8 +306,8 @@ Partial Class frmItemsProduction
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.ComPrintPreview
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.[Default]
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -336,7 +336,7 @@ Partial Class frmItemsProduction
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.AlignTopLeft
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -385,11 +385,11 @@ Partial Class frmItemsProduction
         'txtMrpAll
         '
         Me.txtMrpAll.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMrpAll.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtMrpAll.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtMrpAll.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtMrpAll.EntryNumber.DecimalLength = 2
-        Me.txtMrpAll.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.ValidNum Or HisabSys.eEntryValidity.NoDigitBeforeDecimal) _
-            Or HisabSys.eEntryValidity.NoNegative), HisabSys.eEntryValidity)
+        Me.txtMrpAll.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers) _
+            Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtMrpAll.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtMrpAll.IsChangedByDesigner = True
         Me.txtMrpAll.Location = New System.Drawing.Point(514, 73)
@@ -398,33 +398,33 @@ Partial Class frmItemsProduction
         Me.txtMrpAll.StatusBarText.StatusBarText = Nothing
         Me.txtMrpAll.TabIndex = 3
         Me.txtMrpAll.Text = "0.00"
-        Me.txtMrpAll.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Sel0
+        Me.txtMrpAll.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         Me.txtMrpAll.VfpLike = True
         '
         'txtQty
         '
         Me.txtQty.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtQty.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtQty.Calculator.SupportOn = True
         Me.txtQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQty.EntryNumber.DecimalLength = 1
-        Me.txtQty.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.ValidNum Or HisabSys.eEntryValidity.NoDigitBeforeDecimal) _
-            Or HisabSys.eEntryValidity.NoNegative), HisabSys.eEntryValidity)
+        Me.txtQty.EntryValidity.ValidityTyp = CType(((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers) _
+            Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQty.Location = New System.Drawing.Point(514, 140)
         Me.txtQty.Name = "txtQty"
-        Me.txtQty.NextKey = HisabSys.eNextByTab.[Next]
+        Me.txtQty.NextKey = HisabSys.eNextByTab.Single
         Me.txtQty.Size = New System.Drawing.Size(112, 29)
         Me.txtQty.StatusBarText.StatusBarText = Nothing
         Me.txtQty.TabIndex = 4
         Me.txtQty.Text = "0.0"
-        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Sel0
+        Me.txtQty.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         Me.txtQty.VfpLike = True
         '
         'dtExpDt
         '
         Me.dtExpDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.dtExpDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtExpDt.CenturyBySystem = False
         Me.dtExpDt.DefaultValue = New Date(2015, 4, 9, 0, 0, 0, 0)
         Me.dtExpDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -442,7 +442,7 @@ Partial Class frmItemsProduction
         'txtProductName
         '
         Me.txtProductName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProductName.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtProductName.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtProductName.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtProductName.Enabled = False
         Me.txtProductName.EntryRange.DateMax = New Date(CType(0, Long))
@@ -457,7 +457,7 @@ Partial Class frmItemsProduction
         'btnItem
         '
         Me.btnItem.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnItem.Border.BorderStyle = HisabSys.eBorderStyle.SolidLine1pxSolidColor
+        Me.btnItem.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnItem.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnItem.Corners.All = CType(2S, Short)
         Me.btnItem.Corners.LowerLeft = CType(2S, Short)
@@ -567,7 +567,7 @@ Partial Class frmItemsProduction
         'txtHSN
         '
         Me.txtHSN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHSN.Calculator.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.txtHSN.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtHSN.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtHSN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHSN.EntryRange.DateMin = New Date(CType(0, Long))
@@ -577,7 +577,7 @@ Partial Class frmItemsProduction
         Me.txtHSN.Size = New System.Drawing.Size(99, 29)
         Me.txtHSN.StatusBarText.StatusBarText = Nothing
         Me.txtHSN.TabIndex = 1
-        Me.txtHSN.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Sel0
+        Me.txtHSN.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         '
         'lblUnit
         '

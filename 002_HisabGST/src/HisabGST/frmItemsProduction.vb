@@ -58,7 +58,7 @@ Public Class frmItemsProduction
             If oOPTION1.PurchaseDetailsScreen = 2 Then
                 lblExpDt.Visible = False
                 dtExpDt.Visible = False
-                txtBatch.NextKey = eNextByTab.NextCustomControl
+                txtBatch.NextKey = eNextByTab.Single
             End If
 
             ' Name, HSN and unit labels bind to obs1, the item row. Line fields bind to obs. obs1
@@ -78,7 +78,7 @@ Public Class frmItemsProduction
 
             ' The grid is filled only when the journal already has lines. Rows come in hID order,
             ' so GoRowBottom lands on the newest.
-            If obs.Count > 0 Then DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.GstConnString, -100)
+            If obs.Count > 0 Then DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
             With DataGridView1
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True
@@ -187,7 +187,7 @@ Public Class frmItemsProduction
             cnt = Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran  WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1  AND ItemID = " & lnItemID.ToString())
             If cnt > 0 Then
                 tmpHID = oLookList1.lookList_CurrentPurchaseItemGUID(lnItemID, 6)
-                obsItemTran.DataSource = openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE hID =" & tmpHID.ToString(), eConnString.GstConnString, -100)
+                obsItemTran.DataSource = openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE hID =" & tmpHID.ToString(), eConnString.BussinessOrData, -100)
                 tmpBatch = obsItemTran.Current("batch")
             Else
                 If Len(ModuleMain1.oOPTION1.ConnPreviousYear.Trim) > 0 Then
@@ -207,7 +207,7 @@ Public Class frmItemsProduction
                         obsItemTran.DataSource = openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE 1 = 0", ModuleMain1.oOPTION1.ConnPreviousYear, Nothing, -100)
                     End If
                 Else
-                    obsItemTran.DataSource = openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE 1 = 0", eConnString.GstConnString, -100)
+                    obsItemTran.DataSource = openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
             End If
             ' With no earlier purchase, only batch is set. Rates and MRP stay at the 0 set above,
@@ -397,7 +397,7 @@ Public Class frmItemsProduction
             sParam.Add(sEDamt)
             sParam.Add(sAddlCessRt)
             sParam.Add(sAddlCessAmt)
-            Paramertic.RunStored("usp_InsertItemTran", eConnString.GstConnString, sParam, -100)
+            Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, sParam, -100)
 
             ' The call's result is read back by position: item 0 as a success flag and item 2 as
             ' the message. The parameters added above must therefore follow whatever
@@ -408,7 +408,7 @@ Public Class frmItemsProduction
             End If
             ' Every grid reload must return nm, totQty, netAmt and hID in this order. The caption
             ' list, width list and column formats set in DE are applied by position.
-            DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.GstConnString, -100)
+            DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
             ' Writes the HSN shown on screen back to the items table for this item.
             UpdateItem(lnItemID)
@@ -529,7 +529,7 @@ Public Class frmItemsProduction
             sParam.Add(sitemtype)
             sParam.Add(sAddlCessRt)
             sParam.Add(sAddlCessAmt)
-            Paramertic.RunStored("usp_UpdateItemTran", eConnString.GstConnString, sParam, -100)
+            Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, sParam, -100)
 
             ' Same positional read as the insert: item 0 is the flag and item 2 the message. This
             ' list starts with @hID and has no @JournalID or Excise parameters, so it must keep
@@ -537,7 +537,7 @@ Public Class frmItemsProduction
             If CType(sParam.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(sParam.Item(2).Value.ToString())
             End If
-            DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.GstConnString, -100)
+            DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
             ' Reselects the edited line by the navigator's current ID after the reload.
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
             UpdateItem(obs.Current("ItemID"))
@@ -560,7 +560,7 @@ Public Class frmItemsProduction
             Dim countRef As Object = Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " _
                                                    & obs.Current("hID").ToString() _
                                                    & " AND itemID = " & obs1.Current("hID").ToString() _
-                                                   & " AND referance = " & oLIB.Strings.ToSave(myReferance), eConnString.GstConnString)
+                                                   & " AND referance = " & oLIB.Strings.ToSave(myReferance), eConnString.BussinessOrData)
             ' A null count skips the check, so the delete goes ahead.
             If countRef IsNot Nothing Then
                 If countRef > 0 Then
@@ -578,15 +578,15 @@ Public Class frmItemsProduction
     Private Sub oAEM1_OnDel(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnDel
         oLIB.Msg.FontSize = 12
         oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-        If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.Yes_No, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
+        If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
             Dim tbl As String = "ItemTran"
             Dim exr As String = oLIB.GetExpr("hID", obs.Current("hID").ToString(), eDataType.Numeric)
-            Run.DeleteCommand(tbl, exr, eConnString.GstConnString)
+            Run.DeleteCommand(tbl, exr, eConnString.BussinessOrData)
         Else
             e.Cancel = True
         End If
         ' The grid is reloaded whether the user confirmed the delete or not.
-        DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.GstConnString, -100)
+        DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
         Me.CancelButton = btnExit
         oAEM1.CancelByEsc = True
         btnDelete.Select()
@@ -795,7 +795,7 @@ Public Class frmItemsProduction
     Private Sub UpdateItem(ByVal tmpItemID As Integer)
         Dim sUp As New sUpdateSQL
         sUp.TABLEc = "items"
-        sUp.SETc = oLIB.GetExpr("hsn", txtHSN.Text.ToString.Trim(), eDataType.Text)
+        sUp.SETc = oLIB.GetExpr("hsn", txtHSN.Text.ToString.Trim(), eDataType.Strings)
         sUp.WHEREc = "hID = " & tmpItemID.ToString()
         Try
             DataMaster.oSQL.Run.UpdateCommand(sUp.GetSql)
@@ -827,11 +827,11 @@ Public Class frmItemsProduction
             Dim discExistCount As Object
             discExistCount = Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " & myVendorID.ToString() _
                                           & " AND itemID = " & myitemID.ToString() _
-                                          & " AND (idiscPercent is not null)", eConnString.GstConnString)
+                                          & " AND (idiscPercent is not null)", eConnString.BussinessOrData)
             If discExistCount IsNot Nothing Then
                 If discExistCount > 0 Then
                     tmpDisc = Run.GetValue("SELECT idiscPercent FROM item_discount WHERE vendorid= " & myVendorID.ToString() _
-                                            & " AND itemID = " & myitemID.ToString(), eConnString.GstConnString)
+                                            & " AND itemID = " & myitemID.ToString(), eConnString.BussinessOrData)
                     returnDisc = tmpDisc
                 End If
             End If
@@ -851,21 +851,21 @@ Public Class frmItemsProduction
             Dim tmpDisc As Decimal = 0.0
             Dim discExistCount As Object
             Dim mymfgid As Integer = 0
-            mymfgid = Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString(), eConnString.GstConnString)
+            mymfgid = Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString(), eConnString.BussinessOrData)
             discExistCount = Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & myVendorID.ToString() _
-                                           & " AND mfgID = " & mymfgid.ToString(), eConnString.GstConnString)
+                                           & " AND mfgID = " & mymfgid.ToString(), eConnString.BussinessOrData)
             If discExistCount IsNot Nothing Then
                 If discExistCount > 0 Then
                     tmpDisc = Run.GetValue("SELECT TradeDiscPercent FROM mfg_discount WHERE vendorid= " & myVendorID.ToString() _
-                                         & " AND mfgID = " & mymfgid.ToString(), eConnString.GstConnString)
+                                         & " AND mfgID = " & mymfgid.ToString(), eConnString.BussinessOrData)
                     returnDisc = tmpDisc
                 Else
                     'mfg discount not set so try to see vendor_discount
                     Dim exvendist As Object
-                    exvendist = Run.GetValue("SELECT count(vendorid) FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.GstConnString)
+                    exvendist = Run.GetValue("SELECT count(vendorid) FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.BussinessOrData)
                     If exvendist IsNot Nothing Then
                         If exvendist > 0 Then
-                            tmpDisc = Run.GetValue("SELECT TradeDiscPercent FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.GstConnString)
+                            tmpDisc = Run.GetValue("SELECT TradeDiscPercent FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.BussinessOrData)
                             returnDisc = tmpDisc
                         End If
                     End If
@@ -888,7 +888,7 @@ Public Class frmItemsProduction
                 If obs.Current("itemID") > 0 Then
                     Dim d1 As Date
                     Dim d2 As Date
-                    DialogTo.Periodx(d1, d2, ePeriodSpan.Month, eSpanRestrict.None, True, True)
+                    DialogTo.Periodx(d1, d2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
                     Dim qtyStk As Decimal = 0.0
                     Dim valStk As Decimal = 0.0
                     ' SUM over no rows comes back as DBNull, whose text is empty, so the length

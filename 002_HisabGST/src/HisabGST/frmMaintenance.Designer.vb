@@ -78,7 +78,7 @@ Partial Class frmMaintenance
         '
         'btnSetExpDt
         '
-        Me.btnSetExpDt.Border.BorderStyle = HisabSys.eBorderStyle.SingleLine
+        Me.btnSetExpDt.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSetExpDt.Border.Color = System.Drawing.Color.DimGray
         Me.btnSetExpDt.Border.ModeOn = True
         Me.btnSetExpDt.FillColor.FillColor = System.Drawing.Color.Empty
@@ -129,7 +129,7 @@ Partial Class frmMaintenance
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Window
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmMaintenance"
         Me.Opacity = 1.0R

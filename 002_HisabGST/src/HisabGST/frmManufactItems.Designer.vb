@@ -74,7 +74,7 @@ Partial Class frmManufactItems
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -169,13 +169,13 @@ Partial Class frmManufactItems
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -189,13 +189,13 @@ Partial Class frmManufactItems
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -209,13 +209,13 @@ Partial Class frmManufactItems
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -229,13 +229,13 @@ Partial Class frmManufactItems
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -249,13 +249,13 @@ Partial Class frmManufactItems
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -269,13 +269,13 @@ Partial Class frmManufactItems
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -300,7 +300,7 @@ Partial Class frmManufactItems
         'txtRate
         '
         Me.txtRate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.txtRate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtRate.EntryNumber.DecimalLength = CType(1, Short)
         Me.txtRate.EntryValidity.ShowErrorIcon = False
@@ -308,12 +308,12 @@ Partial Class frmManufactItems
         Me.txtRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtRate.Location = New System.Drawing.Point(651, 97)
         Me.txtRate.Name = "txtRate"
-        Me.txtRate.NextKey = HisabSys.eNextByTab.YES
+        Me.txtRate.NextKey = HisabSys.eNextByTab.Auto
         Me.txtRate.Size = New System.Drawing.Size(103, 29)
         Me.txtRate.StatusBarText.StatusBarText = Nothing
         Me.txtRate.TabIndex = 2
         Me.txtRate.Text = "0.0"
-        Me.txtRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtRate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRate.VfpLike = True
         '
         'lblItemNo
@@ -329,7 +329,7 @@ Partial Class frmManufactItems
         'txtHSN
         '
         Me.txtHSN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtHSN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.txtHSN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtHSN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtHSN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtHSN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -352,19 +352,19 @@ Partial Class frmManufactItems
         'txtCessPercent
         '
         Me.txtCessPercent.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCessPercent.Calculator.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.txtCessPercent.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCessPercent.EntryNumber.DecimalLength = CType(1, Short)
         Me.txtCessPercent.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
         Me.txtCessPercent.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCessPercent.IsChangedByDesigner = True
         Me.txtCessPercent.Location = New System.Drawing.Point(650, 203)
         Me.txtCessPercent.Name = "txtCessPercent"
-        Me.txtCessPercent.NextKey = HisabSys.eNextByTab.NO
+        Me.txtCessPercent.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCessPercent.Size = New System.Drawing.Size(104, 29)
         Me.txtCessPercent.StatusBarText.StatusBarText = Nothing
         Me.txtCessPercent.TabIndex = 5
         Me.txtCessPercent.Text = "0.0"
-        Me.txtCessPercent.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtCessPercent.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCessPercent.VfpLike = True
         '
         'DataGridView1
@@ -413,7 +413,7 @@ Partial Class frmManufactItems
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter3.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter3.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DisplayColumnWidth
+        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter3.DocName = Nothing
         DGVPrinter3.Footer = Nothing
         DGVPrinter3.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -457,7 +457,7 @@ Partial Class frmManufactItems
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.AllPages
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
         DGVPrinter3.PreviewZoom = CType(4, HisabSys.ePreviewZoom)
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
@@ -487,7 +487,7 @@ Partial Class frmManufactItems
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter3.SubTitleSpacing = 0!
         DGVPrinter3.SummryPanel = Nothing
-        DGVPrinter3.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Default
+        DGVPrinter3.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter3.Title = Nothing
         DGVPrinter3.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter3.TitleColor = System.Drawing.Color.Black
@@ -533,13 +533,13 @@ Partial Class frmManufactItems
         '
         'btnFillItems
         '
-        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnFillItems.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFillItems.Border.Color = System.Drawing.Color.DimGray
         Me.btnFillItems.Border.ModeOn = True
         Me.btnFillItems.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFillItems.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnFillItems.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnFillItems.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFillItems.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFillItems.ForeColor = System.Drawing.Color.Black
         Me.btnFillItems.ImageIndex = 0
@@ -553,13 +553,13 @@ Partial Class frmManufactItems
         '
         'btnDetails
         '
-        Me.btnDetails.Border.BorderStyle = HisabSys.eBorderStyle.SingleRaised
+        Me.btnDetails.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnDetails.Border.ModeOn = True
         Me.btnDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDetails.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnDetails.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnDetails.FillColor.FillType = HisabSys.eFillType.Gradian
+        Me.btnDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDetails.ForeColor = System.Drawing.Color.Black
         Me.btnDetails.ImageIndex = 0
@@ -607,7 +607,7 @@ Partial Class frmManufactItems
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmManufactItems"
         Me.Opacity = 1.0R

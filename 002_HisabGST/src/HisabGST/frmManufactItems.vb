@@ -121,11 +121,11 @@ Public Class frmManufactItems
             Dim bln As Boolean = False
 
             If txtNM.Text.ToString() = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 bln = False
                 txtNM.Focus()
             ElseIf cboTaxType.SelectedValue < 0 Then
-                oLIB.Msg.Show("Taxtype Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Taxtype Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 bln = False
                 cboTaxType.Focus()
             Else
@@ -146,32 +146,32 @@ Public Class frmManufactItems
             ' The code reads pam(0) as the success flag and pam(2) as the message after the run.
             ' The named parameters are appended after whatever this helper puts first, so that
             ' leading part must stay in front.
-            Dim pam As List(Of Data.SqlClient.SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
-            Dim xNM As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nm", SqlDbType.NVarChar, txtNM.Text.Trim.ToString, ParameterDirection.Input)
-            Dim xrate As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemAlias", SqlDbType.NVarChar, txtRate.Text.ToString, ParameterDirection.Input)
-            Dim xpacking As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@packing", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xhsn As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hsn", SqlDbType.NVarChar, txtHSN.Text.Trim.ToString, ParameterDirection.Input)
-            Dim xsapcode As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@sapcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xnccd As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nccd", SqlDbType.Decimal, 0, ParameterDirection.Input)
-            Dim xcess As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@cess", SqlDbType.Decimal, txtCessPercent.Value, ParameterDirection.Input)
+            Dim pam As List(Of System.Data.SqlClient.SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
+            Dim xNM As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nm", SqlDbType.NVarChar, txtNM.Text.Trim.ToString, ParameterDirection.Input)
+            Dim xrate As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemAlias", SqlDbType.NVarChar, txtRate.Text.ToString, ParameterDirection.Input)
+            Dim xpacking As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@packing", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xhsn As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hsn", SqlDbType.NVarChar, txtHSN.Text.Trim.ToString, ParameterDirection.Input)
+            Dim xsapcode As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@sapcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xnccd As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nccd", SqlDbType.Decimal, 0, ParameterDirection.Input)
+            Dim xcess As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@cess", SqlDbType.Decimal, txtCessPercent.Value, ParameterDirection.Input)
             ' With no unit selected, SelectedValue is Nothing and ToString throws. The catch shows
             ' the error, and the procedure is not run.
-            Dim xunitID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@unitID", SqlDbType.Int, cboUnit.SelectedValue.ToString, ParameterDirection.Input)
-            Dim xMFGID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@mfgID", SqlDbType.Int, 79, ParameterDirection.Input)
-            Dim xTaxID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@taxID", SqlDbType.Int, cboTaxType.SelectedValue.ToString, ParameterDirection.Input)
-            Dim xdrugType As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@DrugType", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xinactive As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_inactive", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xitemcode As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xbinID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@BinID", SqlDbType.Int, 78, ParameterDirection.Input)
-            Dim xcreate_user As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, HisabSys.oLIB.update_by.ToString, ParameterDirection.Input)
-            Dim xUnderGrpID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@underGroupID", SqlDbType.Int, 3, ParameterDirection.Input)
-            Dim xPrimaryLavelID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@PrimaryLavelID", SqlDbType.Int, 3, ParameterDirection.Input)
-            Dim xMaintainBatch As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@maintainBatch", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xHasComponent As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hasComponent", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xIsLedger As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_ledger", SqlDbType.TinyInt, 0, ParameterDirection.Input)
-            Dim xIsReadonly As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@isReadonly", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xAddlCess As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCess", SqlDbType.Decimal, 0, ParameterDirection.Input)
-            Dim xAddlCessOn As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCessOn", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xunitID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@unitID", SqlDbType.Int, cboUnit.SelectedValue.ToString, ParameterDirection.Input)
+            Dim xMFGID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@mfgID", SqlDbType.Int, 79, ParameterDirection.Input)
+            Dim xTaxID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@taxID", SqlDbType.Int, cboTaxType.SelectedValue.ToString, ParameterDirection.Input)
+            Dim xdrugType As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@DrugType", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xinactive As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_inactive", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xitemcode As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xbinID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@BinID", SqlDbType.Int, 78, ParameterDirection.Input)
+            Dim xcreate_user As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, HisabSys.oLIB.update_by.ToString, ParameterDirection.Input)
+            Dim xUnderGrpID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@underGroupID", SqlDbType.Int, 3, ParameterDirection.Input)
+            Dim xPrimaryLavelID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@PrimaryLavelID", SqlDbType.Int, 3, ParameterDirection.Input)
+            Dim xMaintainBatch As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@maintainBatch", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xHasComponent As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hasComponent", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xIsLedger As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_ledger", SqlDbType.TinyInt, 0, ParameterDirection.Input)
+            Dim xIsReadonly As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@isReadonly", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xAddlCess As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCess", SqlDbType.Decimal, 0, ParameterDirection.Input)
+            Dim xAddlCessOn As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCessOn", SqlDbType.NVarChar, "", ParameterDirection.Input)
 
 
             pam.Add(xNM)
@@ -237,33 +237,33 @@ Public Class frmManufactItems
 
     Private Sub oAEM1_OnEditSave(sender As Object, e As ComponentModel.CancelEventArgs) Handles oAEM1.OnEditSave
         Try
-            Dim pam As List(Of Data.SqlClient.SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
-            Dim xNM As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nm", SqlDbType.NVarChar, txtNM.Text.Trim.ToString, ParameterDirection.Input)
-            Dim xrate As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemAlias", SqlDbType.NVarChar, txtRate.Text.ToString, ParameterDirection.Input)
-            Dim xpacking As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@packing", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xhsn As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hsn", SqlDbType.NVarChar, txtHSN.Text.Trim.ToString, ParameterDirection.Input)
-            Dim xsapcode As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@sapcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xnccd As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nccd", SqlDbType.Decimal, 0, ParameterDirection.Input)
-            Dim xcess As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@cess", SqlDbType.Decimal, txtCessPercent.Value, ParameterDirection.Input)
-            Dim xunitID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@unitID", SqlDbType.Int, cboUnit.SelectedValue.ToString, ParameterDirection.Input)
-            Dim xMFGID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@mfgID", SqlDbType.Int, 79, ParameterDirection.Input)
-            Dim xTaxID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@taxID", SqlDbType.Int, cboTaxType.SelectedValue.ToString, ParameterDirection.Input)
-            Dim xdrugType As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@DrugType", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xinactive As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_inactive", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xitemcode As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
-            Dim xbinID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@BinID", SqlDbType.Int, 78, ParameterDirection.Input)
-            Dim xedit_user As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@edit_user", SqlDbType.Int, HisabSys.oLIB.update_by.ToString, ParameterDirection.Input)
-            Dim xUnderGrpID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@underGroupID", SqlDbType.Int, 3, ParameterDirection.Input)
-            Dim xPrimaryLavelID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@PrimaryLavelID", SqlDbType.Int, 3, ParameterDirection.Input)
-            Dim xMaintainBatch As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@maintainBatch", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xHasComponent As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hasComponent", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim xIsLedger As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_ledger", SqlDbType.TinyInt, 0, ParameterDirection.Input)
-            Dim xIsReadonly As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@isReadonly", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim pam As List(Of System.Data.SqlClient.SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
+            Dim xNM As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nm", SqlDbType.NVarChar, txtNM.Text.Trim.ToString, ParameterDirection.Input)
+            Dim xrate As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemAlias", SqlDbType.NVarChar, txtRate.Text.ToString, ParameterDirection.Input)
+            Dim xpacking As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@packing", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xhsn As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hsn", SqlDbType.NVarChar, txtHSN.Text.Trim.ToString, ParameterDirection.Input)
+            Dim xsapcode As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@sapcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xnccd As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@nccd", SqlDbType.Decimal, 0, ParameterDirection.Input)
+            Dim xcess As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@cess", SqlDbType.Decimal, txtCessPercent.Value, ParameterDirection.Input)
+            Dim xunitID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@unitID", SqlDbType.Int, cboUnit.SelectedValue.ToString, ParameterDirection.Input)
+            Dim xMFGID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@mfgID", SqlDbType.Int, 79, ParameterDirection.Input)
+            Dim xTaxID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@taxID", SqlDbType.Int, cboTaxType.SelectedValue.ToString, ParameterDirection.Input)
+            Dim xdrugType As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@DrugType", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xinactive As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_inactive", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xitemcode As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@itemcode", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xbinID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@BinID", SqlDbType.Int, 78, ParameterDirection.Input)
+            Dim xedit_user As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@edit_user", SqlDbType.Int, HisabSys.oLIB.update_by.ToString, ParameterDirection.Input)
+            Dim xUnderGrpID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@underGroupID", SqlDbType.Int, 3, ParameterDirection.Input)
+            Dim xPrimaryLavelID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@PrimaryLavelID", SqlDbType.Int, 3, ParameterDirection.Input)
+            Dim xMaintainBatch As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@maintainBatch", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xHasComponent As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hasComponent", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim xIsLedger As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_ledger", SqlDbType.TinyInt, 0, ParameterDirection.Input)
+            Dim xIsReadonly As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@isReadonly", SqlDbType.Bit, 0, ParameterDirection.Input)
             ' The current row's hID decides which record is updated, so the binding source must
             ' still be on the record being edited.
-            Dim xhID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hID", SqlDbType.Int, obs.Current("hID"), ParameterDirection.Input)
-            Dim xAddlCess As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCess", SqlDbType.Decimal, 0, ParameterDirection.Input)
-            Dim xAddlCessOn As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCessOn", SqlDbType.NVarChar, "", ParameterDirection.Input)
+            Dim xhID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@hID", SqlDbType.Int, obs.Current("hID"), ParameterDirection.Input)
+            Dim xAddlCess As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCess", SqlDbType.Decimal, 0, ParameterDirection.Input)
+            Dim xAddlCessOn As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCessOn", SqlDbType.NVarChar, "", ParameterDirection.Input)
 
             pam.Add(xNM)
             pam.Add(xrate)
@@ -314,7 +314,7 @@ Public Class frmManufactItems
                 ' CInt makes the id an integer before it is joined into the SQL text.
                 Dim recount As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE hID = " & CInt(obs.Current("hID")), CType(5, HisabSys.eConnString))
                 If recount > 0 Then
-                    oLIB.Msg.Show("Transaction present delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Warning)
+                    oLIB.Msg.Show("Transaction present delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                     e.Cancel = True
                 End If
             Else

@@ -112,13 +112,13 @@ Partial Class frmManufacturingJournal
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -132,13 +132,13 @@ Partial Class frmManufacturingJournal
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -152,13 +152,13 @@ Partial Class frmManufacturingJournal
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -172,13 +172,13 @@ Partial Class frmManufacturingJournal
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -192,13 +192,13 @@ Partial Class frmManufacturingJournal
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -212,13 +212,13 @@ Partial Class frmManufacturingJournal
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -268,7 +268,7 @@ Partial Class frmManufacturingJournal
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -287,7 +287,7 @@ Partial Class frmManufacturingJournal
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -296,12 +296,12 @@ Partial Class frmManufacturingJournal
         Me.txtVouNum.Size = New System.Drawing.Size(102, 29)
         Me.txtVouNum.StatusBarText.StatusBarText = Nothing
         Me.txtVouNum.TabIndex = 20
-        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.LeaveAsItIs
+        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         '
         'btnConsumption
         '
         Me.btnConsumption.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnConsumption.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnConsumption.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnConsumption.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnConsumption.Corners.All = CType(6, Short)
         Me.btnConsumption.Corners.LowerLeft = CType(6, Short)
@@ -324,7 +324,7 @@ Partial Class frmManufacturingJournal
         'btnCoProduct
         '
         Me.btnCoProduct.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnCoProduct.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnCoProduct.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnCoProduct.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnCoProduct.Corners.All = CType(6, Short)
         Me.btnCoProduct.Corners.LowerLeft = CType(6, Short)
@@ -390,7 +390,7 @@ Partial Class frmManufacturingJournal
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.OverflowAutoEnabled
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -434,8 +434,8 @@ Partial Class frmManufacturingJournal
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom._Winsor
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -446,7 +446,7 @@ Partial Class frmManufacturingJournal
         DGVPrinter1.PrintSummary = False
         DGVPrinter1.RowHeaderCellDefaultText = "	"
         DGVPrinter1.RowHeaderCellStyle = Nothing
-        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.Normal
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter1.ShowTotalPageNumber = False
         DGVPrinter1.SkipColumns = ""
         DGVPrinter1.SubTitle = Nothing
@@ -543,7 +543,7 @@ Partial Class frmManufacturingJournal
         Me.DataGridView2.Name = "DataGridView2"
         DGVPrinter2.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter2.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.OverflowAutoEnabled
+        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter2.DocName = Nothing
         DGVPrinter2.Footer = Nothing
         DGVPrinter2.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -587,8 +587,8 @@ Partial Class frmManufacturingJournal
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom._Winsor
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -599,7 +599,7 @@ Partial Class frmManufacturingJournal
         DGVPrinter2.PrintSummary = False
         DGVPrinter2.RowHeaderCellDefaultText = "	"
         DGVPrinter2.RowHeaderCellStyle = Nothing
-        DGVPrinter2.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.Normal
+        DGVPrinter2.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter2.ShowTotalPageNumber = False
         DGVPrinter2.SkipColumns = ""
         DGVPrinter2.SubTitle = Nothing
@@ -696,7 +696,7 @@ Partial Class frmManufacturingJournal
         Me.DataGridView3.Name = "DataGridView3"
         DGVPrinter3.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter3.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.OverflowAutoEnabled
+        DGVPrinter3.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter3.DocName = Nothing
         DGVPrinter3.Footer = Nothing
         DGVPrinter3.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -740,8 +740,8 @@ Partial Class frmManufacturingJournal
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom._Winsor
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -752,7 +752,7 @@ Partial Class frmManufacturingJournal
         DGVPrinter3.PrintSummary = False
         DGVPrinter3.RowHeaderCellDefaultText = "	"
         DGVPrinter3.RowHeaderCellStyle = Nothing
-        DGVPrinter3.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.Normal
+        DGVPrinter3.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter3.ShowTotalPageNumber = False
         DGVPrinter3.SkipColumns = ""
         DGVPrinter3.SubTitle = Nothing
@@ -806,7 +806,7 @@ Partial Class frmManufacturingJournal
         'btnAdditionalCost
         '
         Me.btnAdditionalCost.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnAdditionalCost.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnAdditionalCost.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdditionalCost.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnAdditionalCost.Corners.All = CType(6, Short)
         Me.btnAdditionalCost.Corners.LowerLeft = CType(6, Short)
@@ -920,19 +920,19 @@ Partial Class frmManufacturingJournal
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtDrAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Positive Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.txtDrAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(712, 9)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Is_
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDrAmt.Size = New System.Drawing.Size(127, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 44
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SetAll
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'LabelSp2
@@ -948,7 +948,7 @@ Partial Class frmManufacturingJournal
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -961,9 +961,9 @@ Partial Class frmManufacturingJournal
         'TxtTotalOutputValue
         '
         Me.TxtTotalOutputValue.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTotalOutputValue.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.TxtTotalOutputValue.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtTotalOutputValue.EntryNumber.DecimalLength = 2
-        Me.TxtTotalOutputValue.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Positive Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.TxtTotalOutputValue.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.TxtTotalOutputValue.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtTotalOutputValue.Location = New System.Drawing.Point(689, 385)
         Me.TxtTotalOutputValue.Name = "TxtTotalOutputValue"
@@ -974,9 +974,9 @@ Partial Class frmManufacturingJournal
         'TxtTotalInputValue
         '
         Me.TxtTotalInputValue.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTotalInputValue.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.TxtTotalInputValue.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtTotalInputValue.EntryNumber.DecimalLength = 2
-        Me.TxtTotalInputValue.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Positive Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.TxtTotalInputValue.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.TxtTotalInputValue.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtTotalInputValue.Location = New System.Drawing.Point(294, 387)
         Me.TxtTotalInputValue.Name = "TxtTotalInputValue"
@@ -987,9 +987,9 @@ Partial Class frmManufacturingJournal
         'TxtTotalExpense
         '
         Me.TxtTotalExpense.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTotalExpense.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.TxtTotalExpense.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtTotalExpense.EntryNumber.DecimalLength = 2
-        Me.TxtTotalExpense.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Positive Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.TxtTotalExpense.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.TxtTotalExpense.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtTotalExpense.Location = New System.Drawing.Point(1033, 385)
         Me.TxtTotalExpense.Name = "TxtTotalExpense"
@@ -1000,9 +1000,9 @@ Partial Class frmManufacturingJournal
         'TxtTotalCostValue
         '
         Me.TxtTotalCostValue.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTotalCostValue.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_SL
+        Me.TxtTotalCostValue.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtTotalCostValue.EntryNumber.DecimalLength = 2
-        Me.TxtTotalCostValue.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Positive Or HisabSys.eEntryValidity.Zero), HisabSys.eEntryValidity)
+        Me.TxtTotalCostValue.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Numbers Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.TxtTotalCostValue.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtTotalCostValue.Location = New System.Drawing.Point(546, 432)
         Me.TxtTotalCostValue.Name = "TxtTotalCostValue"

@@ -78,9 +78,9 @@ Public Class frmManufacturingJournal
             ' Without a current record there is no journalGUID to look up lines, so the grids are
             ' left unset.
             If obs.Count > 0 Then
-                obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " and dr_side = 0 ORDER BY hID", eConnString.HisabSAP, -100)
+                obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " and dr_side = 0 ORDER BY hID", eConnString.BussinessOrData, -100)
                 If obsInputItems.Count > 0 Then
-                    DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " and dr_side = 0 ORDER BY hID", eConnString.HisabSAP, -100)
+                    DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " and dr_side = 0 ORDER BY hID", eConnString.BussinessOrData, -100)
                     With DataGridView1
                         .ScrollBars = ScrollBars.Vertical
                         .ReadOnly = True
@@ -108,9 +108,9 @@ Public Class frmManufacturingJournal
                     ' Moves the selection to the last line.
                     DataGridView1.GoRowBottom()
                 End If
-                obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " and dr_side = 1 Order By hID", eConnString.HisabSAP, -100)
+                obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " and dr_side = 1 Order By hID", eConnString.BussinessOrData, -100)
                 If obsOutputItems.Count > 0 Then
-                    DataGridView2.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " and dr_side = 1 Order By hID", eConnString.HisabSAP, -100)
+                    DataGridView2.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " and dr_side = 1 Order By hID", eConnString.BussinessOrData, -100)
                     With DataGridView2
                         .ScrollBars = ScrollBars.Vertical
                         .ReadOnly = True
@@ -140,8 +140,8 @@ Public Class frmManufacturingJournal
                 strsql = "select rtrim(DebitAC.nm) as DebitAcName,amount,journal.hID 
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
-                        where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID"))
-                obsAddlExpense.DataSource = DataMaster.oSQL.openQuery(strsql, eConnString.HisabSAP, -100)
+                        where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID"))
+                obsAddlExpense.DataSource = DataMaster.oSQL.openQuery(strsql, eConnString.BussinessOrData, -100)
                 If obsAddlExpense.Count > 0 Then
                     DataGridView3.DataSource = obsAddlExpense
                     With DataGridView3
@@ -231,7 +231,7 @@ Public Class frmManufacturingJournal
             pcoll.Add(p13)
             pcoll.Add(p14)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddManufacturing", eConnString.HisabSAP, pcoll, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddManufacturing", eConnString.BussinessOrData, pcoll, -100)
             ' Index 0 is read as the success flag and index 2 as the message text. Those positions
             ' belong to the entries MkParam3Collection put in the list, so p1 onward must stay
             ' appended after them.
@@ -249,13 +249,13 @@ Public Class frmManufacturingJournal
         Try
             Dim saveOk As Boolean = False
             If oLIB.isNullDate(dtJournalDt.Value) Then
-                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 saveOk = False
                 dtJournalDt.Focus()
             Else
                 ' The bounds are inclusive: a date equal to OpeningDt or ClosingDt passes.
                 If (dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt) Then
-                    oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                    oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                     saveOk = False
                     dtJournalDt.Focus()
                 Else
@@ -312,7 +312,7 @@ Public Class frmManufacturingJournal
             pcoll.Add(p16)
 
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_EditManufacturing", eConnString.HisabSAP, pcoll, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_EditManufacturing", eConnString.BussinessOrData, pcoll, -100)
             If pcoll(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(pcoll(2).Value.ToString)
             Else
@@ -343,7 +343,7 @@ Public Class frmManufacturingJournal
                 Me.Activate()
                 Me.Opacity = 1
 
-                obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.HisabSAP, -100)
+                obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.BussinessOrData, -100)
                 If obsOutputItems.Count > 0 Then
                     DataGridView2.DataSource = obsOutputItems
                     With DataGridView2
@@ -372,7 +372,7 @@ Public Class frmManufacturingJournal
                 Else
                     ' An empty result with the same columns clears the grid. Without it, the grid
                     ' would keep the rows it showed before the dialog.
-                    DataGridView2.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.HisabSAP, -100)
+                    DataGridView2.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
                 With RecNavigator1
                     .GotoID(lnJournal_hID)
@@ -406,7 +406,7 @@ Public Class frmManufacturingJournal
                 Me.Activate()
                 Me.Opacity = 1
 
-                obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " ORDER BY hID", eConnString.HisabSAP, -100)
+                obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 If obsInputItems.Count > 0 Then
                     DataGridView1.DataSource = obsInputItems
                     With DataGridView1
@@ -435,7 +435,7 @@ Public Class frmManufacturingJournal
                 Else
                     ' An empty result with the same columns clears the grid when the dialog leaves
                     ' no input lines.
-                    DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.HisabSAP, -100)
+                    DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
 
                 With RecNavigator1
@@ -474,8 +474,8 @@ Public Class frmManufacturingJournal
                     str = "select rtrim(DebitAC.nm) as DebitAcName,amount,journal.hID 
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
-                        where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID"))
-                    obsAddlExpense.DataSource = DataMaster.oSQL.openQuery(str, eConnString.HisabSAP, -100)
+                        where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID"))
+                    obsAddlExpense.DataSource = DataMaster.oSQL.openQuery(str, eConnString.BussinessOrData, -100)
                     If obsAddlExpense.Count > 0 Then
                         DataGridView3.DataSource = obsAddlExpense
                         With DataGridView3.ColDisplay
@@ -504,11 +504,11 @@ Public Class frmManufacturingJournal
     ''' </summary>
     Private Sub RecNavigator1_AfterNavigation(e As CancelEventArgs) Handles RecNavigator1.AfterNavigation
         If obs.Count > 0 Then
-            obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.HisabSAP, -100)
+            obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.BussinessOrData, -100)
             If obsInputItems.Count > 0 Then
                 DataGridView1.DataSource = obsInputItems
             End If
-            obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.HisabSAP, -100)
+            obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.BussinessOrData, -100)
             If obsOutputItems.Count > 0 Then
                 DataGridView2.DataSource = obsOutputItems
             End If
@@ -516,20 +516,20 @@ Public Class frmManufacturingJournal
             strsql = "select rtrim(DebitAC.nm) as DebitAcName,amount,journal.hID 
                         from journal 
                         inner join acclist as DebitAC ON journal.DrAccID = DebitAC.hID
-                        where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID"))
-            obsAddlExpense.DataSource = DataMaster.oSQL.openQuery(strsql, eConnString.HisabSAP, -100)
+                        where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID"))
+            obsAddlExpense.DataSource = DataMaster.oSQL.openQuery(strsql, eConnString.BussinessOrData, -100)
             If obsAddlExpense.Count > 0 Then
                 DataGridView3.DataSource = obsAddlExpense
             End If
             ' Each sum uses Group By, so a journal with no matching lines yields no row at all
             ' rather than a row holding NULL.
-            TotalOutputValue = DataMaster.oSQL.Run.GetValue("select sum(netAmt) from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " Group By journalGUID", eConnString.HisabSAP)
+            TotalOutputValue = DataMaster.oSQL.Run.GetValue("select sum(netAmt) from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Group By journalGUID", eConnString.BussinessOrData)
             ' Input lines are the dr_side 0 rows of the same journalGUID.
-            TotalInputValue = DataMaster.oSQL.Run.GetValue("select sum(netAmt) from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " Group By journalGUID", eConnString.HisabSAP)
+            TotalInputValue = DataMaster.oSQL.Run.GetValue("select sum(netAmt) from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Group By journalGUID", eConnString.BussinessOrData)
             ' Expenses are the dr_side=1 journal rows grouped under this journalGUID. Rows with
             ' DrAccID 56 are left out; 56 is the same debit account this screen saves on its own
             ' row through @DrAccID.
-            TotalExpense = DataMaster.oSQL.Run.GetValue("select sum(amount) as TotalAmt from journal where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")) & " Group By GroupJournalGUID", eConnString.HisabSAP)
+            TotalExpense = DataMaster.oSQL.Run.GetValue("select sum(amount) as TotalAmt from journal where dr_side=1 and DrAccID <> 56 and GroupJournalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Group By GroupJournalGUID", eConnString.BussinessOrData)
             ' Cost is inputs plus additional expenses. Output is kept apart so profit can be taken
             ' from it. Example: inputs 1000.00 and expenses 200.00 give a cost of 1200.00; with
             ' output 1500.00 the profit is 300.00.
@@ -576,7 +576,7 @@ Public Class frmManufacturingJournal
         totalExpense = 0
         ' This counts every dr_side=1 row under the GUID, including DrAccID 56 rows that the
         ' expense grid leaves out.
-        totalExpense = DataMaster.oSQL.Run.GetValue("select count(GroupJournalGUID) from journal WHERE dr_side=1 and GroupJournalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")), eConnString.HisabSAP)
+        totalExpense = DataMaster.oSQL.Run.GetValue("select count(GroupJournalGUID) from journal WHERE dr_side=1 and GroupJournalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")), eConnString.BussinessOrData)
         ' Deletion is refused while any expense, input or output line still belongs to this
         ' journal. The message lists the input, output and expense counts in that order.
         If (totalExpense > 0 Or obsInputItems.Count > 0 Or obsOutputItems.Count > 0) Then
@@ -590,7 +590,7 @@ Public Class frmManufacturingJournal
                 Dim a = oLIB.Msg.Show(s & "?", 2, oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question)
                 If a = eYesNoANS.Yes Then
                     ' Deletes every journal row carrying this journalGUID.
-                    DataMaster.oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.char), eConnString.HisabSAP)
+                    DataMaster.oSQL.Run.DeleteCommand("journal", oLIB.GetExpr("journalGUID", obs.Current("journalGUID").ToString, eDataType.Strings), eConnString.BussinessOrData)
                 Else
                     ' Cancelling tells the add/edit controller the record was not deleted.
                     e.Cancel = True
@@ -606,14 +606,14 @@ Public Class frmManufacturingJournal
         If obs.Count > 0 Then
             ' The report reads ItemLedger, which supplies the unit and rate columns the on-screen
             ' grids do not show.
-            obsConsumption.DataSource = DataMaster.oSQL.openQuery("select nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")), -100)
-            obsProduction.DataSource = DataMaster.oSQL.openQuery("select nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")), -100)
+            obsConsumption.DataSource = DataMaster.oSQL.openQuery("select nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")), -100)
+            obsProduction.DataSource = DataMaster.oSQL.openQuery("select nm,totqty,UnitSymbol,billRate,NetAmt from ItemLedger WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")), -100)
             ' Report expenses are matched on journalGUID and EntryType 'Journal', not on
             ' GroupJournalGUID as in the expense grid.
             obsExpenses.DataSource = DataMaster.oSQL.openQuery("SELECT acclist.nm,journal.dr_amt 
                                 FROM journal 
                                 inner join acclist on journal.DrAccID=acclist.hID
-                                WHERE EntryType='Journal' and dr_side=1 and journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID")), -100)
+                                WHERE EntryType='Journal' and dr_side=1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")), -100)
             Dim oWIN As New oReports.WIN
             ' The report gets the voucher number and date as displayed text, plus the three row
             ' sets loaded above.
@@ -673,7 +673,7 @@ Public Class frmManufacturingJournal
             pcoll.Add(p16)
 
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_EditManufacturing", eConnString.HisabSAP, pcoll, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_EditManufacturing", eConnString.BussinessOrData, pcoll, -100)
             If pcoll(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(pcoll(2).Value.ToString)
             Else

@@ -42,7 +42,7 @@ Partial Class frmMargeCompany
         'txtSourceDatabase
         '
         Me.txtSourceDatabase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSourceDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.SystemType
+        Me.txtSourceDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtSourceDatabase.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSourceDatabase.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSourceDatabase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -73,7 +73,7 @@ Partial Class frmMargeCompany
         'txtTargetDatabase
         '
         Me.txtTargetDatabase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTargetDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.SystemType
+        Me.txtTargetDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtTargetDatabase.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtTargetDatabase.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtTargetDatabase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -85,11 +85,11 @@ Partial Class frmMargeCompany
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.LineHole
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSubmit.Border.Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = True
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.SystemType
+        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSubmit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSubmit.ForeColor = System.Drawing.Color.White
         Me.btnSubmit.ImageIndex = 0
@@ -149,7 +149,7 @@ Partial Class frmMargeCompany
         'TxtBox1
         '
         Me.TxtBox1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.SystemType
+        Me.TxtBox1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtBox1.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBox1.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -188,7 +188,7 @@ Partial Class frmMargeCompany
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.PrimaryScreenCenter
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmMargeCompany"
         Me.Opacity = 1R

@@ -58,7 +58,7 @@ Partial Public Class frmMfgInput
                 ' Only active list entries of group 8 are offered. The combo shows nm but stores
                 ' hID, which is what gets bound to taxID below.
                 .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm",
-                                             HisabSys.eConnString.DataEntry)
+                                             HisabSys.eConnString.BussinessOrData)
                 ' Starts with nothing selected, so the bound record supplies the tax rather than
                 ' the first list entry.
                 .SelectedIndex = -1

@@ -13,12 +13,12 @@ Partial Public Class frmMfgInput
                 .SetPARENT(obs, "ItemTran", "hID")
             End With
             If obs.Count > 0 Then
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.CurrentCompany, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE dr_side = 0 and JournalID = " & _myJournalID.ToString(), -100)
             Else
                 ' WHERE 1 = 0 returns the columns with no rows, so the caption and width lists
                 ' below still match four columns.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.CurrentCompany, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
 
@@ -53,7 +53,7 @@ Partial Public Class frmMfgInput
             DataGridView1.GoRowBottom()
             ' The grid starts empty with its column layout in place. ShowDgvPreviousSales fills it
             ' once an item is chosen.
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.CurrentCompany, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             With dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True
@@ -132,7 +132,7 @@ Partial Public Class frmMfgInput
             If oAEM1.editmode = True And oAEM1.addmode = False Then
                 ' The edit branch reloads the latest dr_side = 0 row for the current batch and
                 ' item. Ordering by journal_dt DESC makes TOP(1) the most recent one.
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString() & " ORDER BY journal_dt DESC", eConnString.CurrentCompany, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemLedger.Count > 0 Then
 
                     txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
@@ -250,7 +250,7 @@ Partial Public Class frmMfgInput
 
                 ' The latest dr_side = 1 ledger row for the chosen batch supplies batch, rate,
                 ' MRP, expiry and discounts.
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString() & " ORDER BY journal_dt DESC", eConnString.CurrentCompany, -100)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
                     txtBatch.Text = myBatch

@@ -24,7 +24,7 @@ Partial Public Class frmMfgInput
                     Dim ssql As Object
                     ' A count above zero updates the existing customer and item row, otherwise a
                     ' row is inserted. If the count comes back as Nothing, neither statement runs.
-                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.GSTConnString)
+                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not ssql Is Nothing Then
                         If ssql > 0 Then
                             Dim oUp As New sUpdateSQL
@@ -47,7 +47,7 @@ Partial Public Class frmMfgInput
                             ' SQL literal, so "12.5" is written as 12.5 and not 12,5.
                             Dim values As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & Val(txtIDiscPer.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(table, fields, values, eConnString.GSTConnString)
+                                oSQL.Run.InsertCommand(table, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -79,7 +79,7 @@ Partial Public Class frmMfgInput
                 Case 2
 
                     Dim ssql As Object
-                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.GSTConnString)
+                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not ssql Is Nothing Then
                         If ssql > 0 Then
                             Dim oUp As New sUpdateSQL
@@ -99,7 +99,7 @@ Partial Public Class frmMfgInput
                             Dim fields As String = "customerid,itemID,HiddenDiscPercent"
                             Dim values As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & Val(TxtHiddenDiscount.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(table, fields, values, eConnString.GSTConnString)
+                                oSQL.Run.InsertCommand(table, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -112,9 +112,9 @@ Partial Public Class frmMfgInput
                     Dim MyitemID As Integer = 0
                     ' The manufacturer discount is keyed by the item's mfgID, so one row covers
                     ' every item of that manufacturer for this customer.
-                    MyitemID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.GSTConnString)
+                    MyitemID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     Dim ssql As Object
-                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & MyitemID.ToString, eConnString.GSTConnString)
+                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & MyitemID.ToString, eConnString.BussinessOrData)
                     If Not ssql Is Nothing Then
                         If ssql > 0 Then
                             Dim oUp As New sUpdateSQL
@@ -134,7 +134,7 @@ Partial Public Class frmMfgInput
                             Dim fields As String = "customerid,mfgID,HiddenDiscPercent"
                             Dim values As String = _myCustomerID.ToString & "," & MyitemID.ToString & "," & Val(TxtHiddenDiscount.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(table, fields, values, eConnString.GSTConnString)
+                                oSQL.Run.InsertCommand(table, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -147,7 +147,7 @@ Partial Public Class frmMfgInput
                     Dim ssql As Object
                     ' The customer-wide hidden discount has only customerid as its key, so one row
                     ' applies per customer.
-                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM Hidden_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.GSTConnString)
+                    ssql = oSQL.Run.GetValue("SELECT count(customerid) FROM Hidden_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
 
                     If ssql > 0 Then
                         Dim oUp As New sUpdateSQL
@@ -167,7 +167,7 @@ Partial Public Class frmMfgInput
                         Dim fields As String = "customerid,HiddenDiscPercent"
                         Dim values As String = _myCustomerID.ToString & "," & Val(TxtHiddenDiscount.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         Try
-                            oSQL.Run.InsertCommand(table, fields, values, eConnString.GSTConnString)
+                            oSQL.Run.InsertCommand(table, fields, values, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -242,7 +242,7 @@ Partial Public Class frmMfgInput
             Dim batchID As Integer = 0
 
             batchID = oLookList1.lookList_CurrentPurchaseBatch(obs1.Current("hID"), myBatch, 3)
-            obsItemLedger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & batchID.ToString, eConnString.GSTConnString)
+            obsItemLedger.DataSource = oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & batchID.ToString, eConnString.BussinessOrData)
 
             Dim tmpCount As Integer = 0
             Dim tmpCount1 As Integer = 0
@@ -254,7 +254,7 @@ Partial Public Class frmMfgInput
             If tmpCount > 0 Then
                 ITranID = oLookList1.lookList_CurrentSales(_myCustomerID, tmpItemID, 6) 'If no available batch than pls dont pass batch to get a ledger according to qty
 
-                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & ITranID.ToString, eConnString.GSTConnString)
+                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & ITranID.ToString, eConnString.BussinessOrData)
             Else
                 ' An empty previous-year connection string skips the previous-year lookup
                 ' entirely.
@@ -358,7 +358,7 @@ Partial Public Class frmMfgInput
             Dim tmpPrevItem As Integer = 0
             PrevItem = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0")
             If PrevItem > 0 Then
-                dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.GSTConnString)
+                dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = '" & _myCustomerID.ToString & "' AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", eConnString.BussinessOrData)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     tmpPrevItem = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
@@ -374,7 +374,7 @@ Partial Public Class frmMfgInput
                         dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", oOPTION1.ConnPreviousYear)
                     End If
                 Else
-                    dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.GSTConnString)
+                    dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData)
                 End If
             End If
 

@@ -54,7 +54,7 @@ Partial Public Class frmMfgOutput
             If oOPTION1.PurchaseDetailsScreen = 2 Then
                 lblExpDt.Visible = False
                 dtExpDt.Visible = False
-                txtBatch.NextKey = HisabSys.eNextByTab.ByNextTextbox
+                txtBatch.NextKey = HisabSys.eNextByTab.Single
 
             End If
 

@@ -91,7 +91,7 @@ Partial Public Class frmMfgOutput
 
                 If rowCount > 0 Then
                     tmpHID = oLookList1.lookList_CurrentPurchaseItemGUID(lnItemID, 6)
-                    obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE hID =" & tmpHID.ToString, HisabSys.eConnString.CurrentYear)
+                    obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE hID =" & tmpHID.ToString, HisabSys.eConnString.BussinessOrData)
                     tmpBatch = obsItemTran.Current("batch")
 
                 Else
@@ -116,7 +116,7 @@ Partial Public Class frmMfgOutput
 
                         End If
                     Else
-                        obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE 1 = 0", HisabSys.eConnString.CurrentYear)
+                        obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE 1 = 0", HisabSys.eConnString.BussinessOrData)
                     End If
                 End If
 

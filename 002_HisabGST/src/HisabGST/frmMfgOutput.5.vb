@@ -158,7 +158,7 @@ Partial Public Class frmMfgOutput
             param.Add(lbAddlCessRt)
             param.Add(lbAddlCessAmt)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.HisabDB, param, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, param, -100)
 
             If CType(param(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param(2).Value.ToString)
@@ -168,7 +168,7 @@ Partial Public Class frmMfgOutput
             ' The grid is reloaded whatever the result check found, because a failed result only
             ' shows the message. Ordering by hID makes GoRowBottom below land on the row with the
             ' highest hID.
-            DataGridView1.DataSource() = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " + oLIB.Strings.get_ToSave(_myHguid) + " Order By hID", eConnString.HisabDB, -100)
+            DataGridView1.DataSource() = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " + oLIB.Strings.ToSave(_myHguid) + " Order By hID", eConnString.BussinessOrData, -100)
 
             ' The totals, charts and item record are refreshed only after the procedure call
             ' returned without throwing. An exception skips all of them.
@@ -325,7 +325,7 @@ Partial Public Class frmMfgOutput
             param.Add(lbAddlCessRt)
             param.Add(lbAddlCessAmt)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.HisabDB, param, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, param, -100)
             If CType(param(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param(2).Value.ToString)
             Else
@@ -333,7 +333,7 @@ Partial Public Class frmMfgOutput
             End If
 
             ' This runs the same reload query as the insert, whatever the result check showed.
-            DataGridView1.DataSource() = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " + oLIB.Strings.get_ToSave(_myHguid) + " Order By hID", eConnString.HisabDB, -100)
+            DataGridView1.DataSource() = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " + oLIB.Strings.ToSave(_myHguid) + " Order By hID", eConnString.BussinessOrData, -100)
 
             fillvalueOnNavigation()
             TagTotal()

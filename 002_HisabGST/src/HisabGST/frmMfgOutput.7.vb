@@ -93,7 +93,7 @@ Partial Public Class frmMfgOutput
                         ' When YN1 is set, cess is charged on the MRP per purchase unit times the
                         ' paid quantity. For example, MRP 120, ratio 12 and quantity 5 give 50. If
                         ' the MRP is zero, the cess amount is not changed.
-                        Dim ob As Object = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " + obs1.Current("hID").ToString, eConnString.oCommon)
+                        Dim ob As Object = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                         If ob IsNot Nothing Then
                             If ob = True Then
@@ -137,7 +137,7 @@ Partial Public Class frmMfgOutput
                 ' charges a percent of the bill amount. A blank value leaves the amount unchanged.
                 If txtAddlCessRt.Value > 0 Then
                     Dim TEMPDATA As Object = Nothing
-                    TEMPDATA = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.oCommon)
+                    TEMPDATA = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If TEMPDATA.ToString.Trim <> "" Then
                         If (TEMPDATA.ToString.Trim = "Per Main Unit" Or TEMPDATA = "Per Alt Unit") Then
                             txtAddlCessAmt.Text = txtAddlCessRt.Value * txtQty.Value
@@ -325,7 +325,7 @@ Partial Public Class frmMfgOutput
         Dim myssql As New sUpdateSQL
         myssql.TABLEc = "items"
         ' The HSN code is trimmed before it is written, and only that column is updated.
-        myssql.SETc = GetExpr("hsn", txtHSN.Text.ToString.Trim, eDataType.eString)
+        myssql.SETc = oLIB.GetExpr("hsn", txtHSN.Text.ToString.Trim, eDataType.Strings)
         myssql.WHEREc = "hID = " + tmpItemID.ToString
         Try
             DataMaster.oSQL.Run.UpdateCommand(myssql.GetSql)
@@ -370,10 +370,10 @@ Partial Public Class frmMfgOutput
             KProductDisc = Decimal.Zero
             ' Rows are counted first so that a missing or null discount returns 0. After an error
             ' is shown, the function also returns 0, because that is the Decimal default.
-            Dim obj As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " + myVendorID.ToString + " AND itemID = " + myitemID.ToString + " AND (idiscPercent is not null)", eConnString.oCommon)
+            Dim obj As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " + myVendorID.ToString + " AND itemID = " + myitemID.ToString + " AND (idiscPercent is not null)", eConnString.BussinessOrData)
             If obj IsNot Nothing Then
                 If obj > 0 Then
-                    KProductDisc = oSQL.Run.GetValue("SELECT idiscPercent FROM item_discount WHERE vendorid= " + myVendorID.ToString + " AND itemID = " + myitemID.ToString, eConnString.oCommon)
+                    KProductDisc = oSQL.Run.GetValue("SELECT idiscPercent FROM item_discount WHERE vendorid= " + myVendorID.ToString + " AND itemID = " + myitemID.ToString, eConnString.BussinessOrData)
                 End If
             End If
             Return KProductDisc

@@ -17,20 +17,20 @@ Namespace HisabGST
             Try
                 Dim newDisc As Decimal = 0D
                 Dim lnMfgID As Integer = 0
-                lnMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.eCompany)
+                lnMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 ' The count is checked first so that a missing row gives 0 rather than a null from
                 ' the rate query.
-                Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString, eConnString.eCompany)
+                Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString, eConnString.BussinessOrData)
                 If myCount IsNot Nothing Then
                     If myCount > 0 Then
-                        newDisc = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString, eConnString.eCompany)
+                        newDisc = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString, eConnString.BussinessOrData)
                     Else
                         ' The party-wide chart is consulted only when no manufacturer row exists
                         ' for this vendor.
-                        Dim myCountParty As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM trade_discount WHERE vendorid= " & myVendorID.ToString, eConnString.eCompany)
+                        Dim myCountParty As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM trade_discount WHERE vendorid= " & myVendorID.ToString, eConnString.BussinessOrData)
                         If myCountParty IsNot Nothing Then
                             If myCountParty > 0 Then
-                                newDisc = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM trade_discount WHERE vendorid= " & myVendorID.ToString, eConnString.eCompany)
+                                newDisc = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM trade_discount WHERE vendorid= " & myVendorID.ToString, eConnString.BussinessOrData)
                             End If
                         End If
                     End If
@@ -54,13 +54,13 @@ Namespace HisabGST
                     Case 2
                         'update or insert 
 
-                        Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " & myVendorID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.eCompany)
+                        Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " & myVendorID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                         If myCount IsNot Nothing Then
                             If myCount > 0 Then
                                 Dim oSu As New sUpdateSQL
                                 With oSu
                                     .TABLEc = "item_discount"
-                                    .SETc = oLib.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.DA_NUM)
+                                    .SETc = oLib.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                     .WHEREc = "vendorid= " & _myVendorID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
 
                                 End With
@@ -81,7 +81,7 @@ Namespace HisabGST
                                 ' the column list.
                                 Dim VALS As String = _myVendorID.ToString & "," & obs1.Current("hID").ToString & "," & Convert.ToDecimal(txtTDiscPer.Value).ToString(Globalization.CultureInfo.InvariantCulture)
                                 Try
-                                    oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.eCompany)
+                                    oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.BussinessOrData)
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message)
                                     MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -98,14 +98,14 @@ Namespace HisabGST
                         Dim lnMfgID As Integer = 0
                         ' The manufacturer comes from the item on obs1's current row, so the whole
                         ' manufacturer shares one rate for this vendor.
-                        lnMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.eCompany)
-                        Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & _myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString, eConnString.eCompany)
+                        lnMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                        Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & _myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString, eConnString.BussinessOrData)
                         If myCount IsNot Nothing Then
                             If myCount > 0 Then
                                 Dim oSu As New sUpdateSQL
                                 With oSu
                                     .TABLEc = "mfg_discount"
-                                    .SETc = oLib.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.DA_NUM)
+                                    .SETc = oLib.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                     .WHEREc = "vendorid= " & _myVendorID.ToString & " AND mfgID = " & lnMfgID.ToString
 
                                 End With
@@ -122,7 +122,7 @@ Namespace HisabGST
                                 Dim COLS As String = "vendorid,mfgID,TradeDiscPercent"
                                 Dim VALS As String = _myVendorID.ToString & "," & lnMfgID.ToString & "," & Convert.ToDecimal(txtTDiscPer.Value).ToString(Globalization.CultureInfo.InvariantCulture)
                                 Try
-                                    oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.eCompany)
+                                    oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.BussinessOrData)
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message)
                                     MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -142,7 +142,7 @@ Namespace HisabGST
                             Dim oSu As New sUpdateSQL
                             With oSu
                                 .TABLEc = "trade_discount"
-                                .SETc = oLib.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.DA_NUM)
+                                .SETc = oLib.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "vendorid= " & _myVendorID.ToString
 
                             End With
@@ -159,7 +159,7 @@ Namespace HisabGST
                             Dim COLS As String = "vendorid,TradeDiscPercent"
                             Dim VALS As String = _myVendorID.ToString & "," & Convert.ToDecimal(txtTDiscPer.Value).ToString(Globalization.CultureInfo.InvariantCulture)
                             Try
-                                oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.eCompany)
+                                oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -187,13 +187,13 @@ Namespace HisabGST
                     Case 2
                         'update or insert 
 
-                        Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " & _myVendorID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.eCompany)
+                        Dim myCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " & _myVendorID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                         If myCount IsNot Nothing Then
                             If myCount > 0 Then
                                 Dim oSu As New sUpdateSQL
                                 With oSu
                                     .TABLEc = "item_discount"
-                                    .SETc = oLib.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.DA_NUM)
+                                    .SETc = oLib.GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
                                     .WHEREc = "vendorid= " & _myVendorID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
 
                                 End With
@@ -209,7 +209,7 @@ Namespace HisabGST
                                 Dim COLS As String = "vendorid,ItemID,idiscPercent"
                                 Dim VALS As String = _myVendorID.ToString & "," & obs1.Current("hID").ToString & "," & Convert.ToDecimal(txtIDiscPer.Value).ToString(Globalization.CultureInfo.InvariantCulture)
                                 Try
-                                    oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.eCompany)
+                                    oSQL.Run.InsertCommand(TABLE, COLS, VALS, eConnString.BussinessOrData)
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message)
                                     MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -236,7 +236,7 @@ Namespace HisabGST
                         Dim myEndDate As Date
                         Dim GTPQty As Decimal
                         Dim myClosingQty As Decimal
-                        Dim bPeriodOK As Boolean = DialogTo.Periodx(myStartdate, myEndDate, ePeriodSpan.eMonthly)
+                        Dim bPeriodOK As Boolean = DialogTo.Periodx(myStartdate, myEndDate, ePeriodSpan.DefaultToDefault)
                         'calculating gtp quantity
                         Dim myClosingGtp = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & oLib.Dates.ToSaveSql(myStartdate))
                         If myClosingGtp IsNot Nothing Then

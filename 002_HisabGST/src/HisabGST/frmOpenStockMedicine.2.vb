@@ -108,7 +108,7 @@ Partial Public Class frmOpenStockMedicine
             Dim lnCount As Integer = 0
             ' The opening-stock journal is created once, before the navigator below is filtered to
             ' JurOpenStockGUID. Otherwise the filter would match nothing.
-            lnCount = oSQL.Run.GetCount("journal", "journalGUID", eConnString.ActiveCompName, "journalGUID =" & oLIB.Strings.ToSave(JurOpenStockGUID))
+            lnCount = oSQL.Run.GetCount("journal", "journalGUID", eConnString.BussinessOrData, "journalGUID =" & oLIB.Strings.ToSave(JurOpenStockGUID))
             If lnCount = 0 Then
                 Call AddToJournal()
             End If
@@ -277,7 +277,7 @@ Partial Public Class frmOpenStockMedicine
             ' This is the only check that sets lnFlag to True, so it must stay first. Every later
             ' check can only clear the flag.
             If txtProductName.Text = "" Then
-                oLIB.Msg.Show("No item selected", Me.Text, , oLIB.Msg.eMsgIcon.stopHand)
+                oLIB.Msg.Show("No item selected", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                 lnFlag = False
             Else
                 lnFlag = True
@@ -287,14 +287,14 @@ Partial Public Class frmOpenStockMedicine
             ' the last Select or Focus call decides which box gets the cursor.
             If txtTotQty.Value = 0 Then
 
-                oLIB.Msg.Show("Quantity blank", Me.Text, , oLIB.Msg.eMsgIcon.stopHand)
+                oLIB.Msg.Show("Quantity blank", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                 lnFlag = False
                 txtQty.Select()
             End If
 
             If txtBillRate.Value = 0 Then
 
-                oLIB.Msg.Show("Rate blank", Me.Text, , oLIB.Msg.eMsgIcon.stopHand)
+                oLIB.Msg.Show("Rate blank", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                 lnFlag = False
                 txtBillRate.Select()
             End If
@@ -309,7 +309,7 @@ Partial Public Class frmOpenStockMedicine
                 If StockBeforeEdit > (txtTotQty.Value * lnConversionRatio) Then
                     If (StockBeforeEdit - (txtTotQty.Value * lnConversionRatio)) > (lnTotSaleQty) Then
 
-                        oLIB.Msg.Show("Adequete stock not available", Me.Text, , oLIB.Msg.eMsgIcon.stopHand)
+                        oLIB.Msg.Show("Adequete stock not available", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                         lnFlag = False
                         txtQty.Focus()
                     End If

@@ -156,7 +156,7 @@ Partial Public Class frmOpenStockMedicine
             aryParam.Add(oAddlCessAmt)
             ' The line is written before the journal update and the grid reload below, because
             ' both read what this call stores.
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.PrimaryConnString, aryParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, aryParam, -100)
 
             ' Slot 0 of the list is read back as a SqlBoolean. When it is False, the text in slot
             ' 2 is shown, and the steps after this still run.
@@ -172,7 +172,7 @@ Partial Public Class frmOpenStockMedicine
             UpdateJournalFromItemTran()
 
             'Refresh the JournalDet.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & [Lib].Strings.ToSave(JurOpenStockGUID), eConnString.PrimaryConnString, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & [Lib].Strings.ToSave(JurOpenStockGUID), eConnString.BussinessOrData, -100)
             ' Moves to the last row, where the list shows the line just added.
             DataGridView1.GoRowBottom()
         Catch ex As Exception
@@ -307,7 +307,7 @@ Partial Public Class frmOpenStockMedicine
             aryParam.Add(oitemtype)
             aryParam.Add(oAddlCessRt)
             aryParam.Add(oAddlCessAmt)
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.PrimaryConnString, aryParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, aryParam, -100)
             ' Same status check as on add: a False in slot 0 shows the text in slot 2 and does not
             ' stop the steps below.
             If CType(aryParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -323,9 +323,9 @@ Partial Public Class frmOpenStockMedicine
             If btnFilter.Text = "Remove Filter" Then
                 ' The item ID goes through CInt before it is joined into the SQL, so only an
                 ' integer's text reaches the query.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & [Lib].Strings.ToSave(JurOpenStockGUID) & " AND itemID = " & CInt(obs.Current("itemID")).ToString, eConnString.PrimaryConnString, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & [Lib].Strings.ToSave(JurOpenStockGUID) & " AND itemID = " & CInt(obs.Current("itemID")).ToString, eConnString.BussinessOrData, -100)
             Else
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & [Lib].Strings.ToSave(JurOpenStockGUID), eConnString.PrimaryConnString, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & [Lib].Strings.ToSave(JurOpenStockGUID), eConnString.BussinessOrData, -100)
             End If
 
             ' Moves back to the row that was being edited, matched by hid, after the data source

@@ -10,9 +10,9 @@ Partial Public Class frmOpenStockMedicine
         Try
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If Msg.Show("Want to delete this record ?", "Items", Msg.eMsgBtns.OkCancel, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Btn1) = eYesNoANS.Yes Then
+            If Msg.Show("Want to delete this record ?", "Items", Msg.eMsgBtns.OkCancel, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                 ' Only the current entry's ItemTran row is removed, matched by its hID.
-                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Int), eConnString.cnString)
+                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -22,9 +22,9 @@ Partial Public Class frmOpenStockMedicine
             ' The button caption records whether the item filter is active. The refresh keeps the
             ' same filter.
             If btnFilter.Text = "Remove Filter" Then
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & JurOpenStockGUID.ToSave & " AND itemID = " & obs.Current("itemID").ToString, eConnString.cnString, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & JurOpenStockGUID.ToSave & " AND itemID = " & obs.Current("itemID").ToString, eConnString.BussinessOrData, -100)
             Else
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & JurOpenStockGUID.ToSave, eConnString.cnString, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & JurOpenStockGUID.ToSave, eConnString.BussinessOrData, -100)
             End If
 
         Catch ex As Exception
@@ -117,7 +117,7 @@ Partial Public Class frmOpenStockMedicine
             End If
             If txtCessPercent.Value > 0 Then
                 Dim p As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " &
-                                                               obs1.Current("hID").ToString, eConnString.cnString)
+                                                               obs1.Current("hID").ToString, eConnString.BussinessOrData)
                 If p IsNot Nothing Then
                     If p = True Then
                         Dim mrpcess As Decimal = 0
@@ -184,7 +184,7 @@ Partial Public Class frmOpenStockMedicine
             ' When the rate is zero, txtAddlCessAmt keeps whatever value it held before.
             If txtAddlCessRt.Value > 0 Then
                 Dim vborNot As String = ""
-                vborNot = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.cnString)
+                vborNot = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                 ' The item code text chooses the mode. "Per Main Unit" and "Per Alt Unit" charge a
                 ' fixed amount per quantity (rate 2, qty 5 gives 10). Anything else is a
                 ' percentage of the bill (2% of 1000 gives 20).
@@ -255,7 +255,7 @@ Partial Public Class frmOpenStockMedicine
                 ' keep their columns and simply show no item.
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT hID,nm,UnitSymbol,SaleUnit,ConversionRatio,TaxID,TaxPercent,nccd,cess,maintainBatch,SaleUnitID,PurchaseUnitID FROM ItemsList WHERE 1 = 0", -100)
                 'Clear the grid when no record is left
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt, hID from ItemLedger WHERE 1 = 0", eConnString.cnString, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt, hID from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 txtBillAmount.Text = 0
             End If
 
@@ -273,7 +273,7 @@ Partial Public Class frmOpenStockMedicine
             sql = "journalGUID,journal_dt,voucher_no,voucher_id,DrAccID,dr_amt,CrAccID,journal_remarks,create_user,entryScreen,dr_side,EntryType,is_memo,isprinted"
 
             ' The voucher number is taken from the PurchaseBill serial.
-            Dim lnvoucherNo As Int32 = DataMaster.GenID.GetHelpRowID.Int(eDataBaseTyp.Access, "VoucherSerial", "PurchaseBill", eConnString.cnString)
+            Dim lnvoucherNo As Int32 = DataMaster.GenID.GetHelpRowID.Int(eDataBaseTyp.MDB, "VoucherSerial", "PurchaseBill", eConnString.BussinessOrData)
             Dim voucherid As String = "Opening Stock"
 
             ' Two mirrored rows share the opening-stock GUID and voucher number. Row one has
@@ -321,15 +321,15 @@ Partial Public Class frmOpenStockMedicine
             ' Both journal rows get the same dr_amt, the summed gross_amt of all entries in this
             ' journal. Only dr_side tells the rows apart.
             DrUpdt.TABLEc = "journal"
-            DrUpdt.SETc = oLIB.GetExpr("dr_amt", DrAmount.ToString, eDataType.Decimal)
+            DrUpdt.SETc = oLIB.GetExpr("dr_amt", DrAmount.ToString, eDataType.Numeric)
             DrUpdt.WHEREc = "journalGUID=" & JurOpenStockGUID.ToSave & " AND dr_side=1"
 
             CrUpdt.TABLEc = "journal"
-            CrUpdt.SETc = oLIB.GetExpr("dr_amt", DrAmount.ToString, eDataType.Decimal)
+            CrUpdt.SETc = oLIB.GetExpr("dr_amt", DrAmount.ToString, eDataType.Numeric)
             CrUpdt.WHEREc = "journalGUID=" & JurOpenStockGUID.ToSave & " AND dr_side=0"
 
-            DataMaster.oSQL.Run.UpdateCommand(DrUpdt.GetSql, eConnString.cnString)
-            DataMaster.oSQL.Run.UpdateCommand(CrUpdt.GetSql, eConnString.cnString)
+            DataMaster.oSQL.Run.UpdateCommand(DrUpdt.GetSql, eConnString.BussinessOrData)
+            DataMaster.oSQL.Run.UpdateCommand(CrUpdt.GetSql, eConnString.BussinessOrData)
         Catch ex As Exception
             clsCommon.ShowError(ex)
         End Try

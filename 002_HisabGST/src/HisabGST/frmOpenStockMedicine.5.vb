@@ -31,7 +31,7 @@ Partial Public Class frmOpenStockMedicine
             ' The zero width hides the ID column while hID is still returned as the key.
             ListBrow.WidthList = "400,200,0"
             ListBrow.CloseSupportForFilteredBlank = True
-            Dim tmpBow = ListBrow.Show("SELECT dbo.items.nm, dbo.ItemTran.batch,dbo.ItemTran.hID FROM dbo.ItemTran INNER JOIN dbo.items ON dbo.ItemTran.ItemID = dbo.items.hID WHERE journalGUID = " + get_ToSave(JurOpenStockGUID), "hID", "nm", "Item List")
+            Dim tmpBow = ListBrow.Show("SELECT dbo.items.nm, dbo.ItemTran.batch,dbo.ItemTran.hID FROM dbo.ItemTran INNER JOIN dbo.items ON dbo.ItemTran.ItemID = dbo.items.hID WHERE journalGUID = " + ToSave(JurOpenStockGUID), "hID", "nm", "Item List")
             ' Nothing means the list was closed without a choice.
             If tmpBow Is Nothing Then
                 Exit Sub
@@ -85,7 +85,7 @@ Partial Public Class frmOpenStockMedicine
             ' example, 5 packs at a ratio of 12 give 60.
             StockBeforeEdit = txtTotQty.Value * lnConversionRatio
             myReferance = oSQL.Run.GetValue("SELECT referance FROM ItemTran WHERE hID = " + obs.Current("hID").ToString)
-            Dim tmpSaleQty = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE itemID = " + tmpItemID.ToString + " AND referance = " + get_ToSave(myReferance).ToString)
+            Dim tmpSaleQty = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStock WHERE itemID = " + tmpItemID.ToString + " AND referance = " + ToSave(myReferance).ToString)
         End If
     End Sub
 
@@ -97,12 +97,12 @@ Partial Public Class frmOpenStockMedicine
         Else
             tmpItemID = obs.Current("ItemID")
             myReferance = oSQL.Run.GetValue("SELECT referance FROM ItemTran WHERE hID = " + obs.Current("hID").ToString)
-            Dim tmpSaleQty = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStockAll WHERE itemID = " + tmpItemID.ToString + " AND referance = " + get_ToSave(myReferance).ToString)
+            Dim tmpSaleQty = oSQL.Run.GetValue("SELECT sum(saleQty) FROM BatchStockAll WHERE itemID = " + tmpItemID.ToString + " AND referance = " + ToSave(myReferance).ToString)
             ' Cancels the delete when this entry's quantity in base units exceeds the summed
             ' saleQty for its item and reference. For example, 10 packs at a ratio of 12 give 120
             ' units, so a sum of 100 blocks the delete.
             If txtTotQty.Value * lnConversionRatio > tmpSaleQty Then
-                Msg.Show("Adequete stock not available", Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Adequete stock not available", Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 txtQty.Focus()
                 e.Cancel = True
             Else
@@ -120,20 +120,20 @@ Partial Public Class frmOpenStockMedicine
             With RecNavigator1
                 ' The journal condition is kept and the item condition added. The navigator is
                 ' rebound after each filter change.
-                .TableParent.Filter = "journalGUID =" + get_ToSave(JurOpenStockGUID) + " AND itemID = " + obs.Current("itemID").ToString
+                .TableParent.Filter = "journalGUID =" + ToSave(JurOpenStockGUID) + " AND itemID = " + obs.Current("itemID").ToString
                 .SetPARENT(obs, "ItemTran", "hID")
             End With
             ' The grid query repeats the navigator's conditions so both list the same rows.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " + get_ToSave(JurOpenStockGUID) + " AND itemID = " + obs.Current("itemID").ToString)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " + ToSave(JurOpenStockGUID) + " AND itemID = " + obs.Current("itemID").ToString)
             ' Keeps the grid on the navigator's current record after the data source is replaced.
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
         Else
             btnFilter.Text = "Filter"
             With RecNavigator1
-                .TableParent.Filter = "journalGUID =" + get_ToSave(JurOpenStockGUID)
+                .TableParent.Filter = "journalGUID =" + ToSave(JurOpenStockGUID)
                 .SetPARENT(obs, "ItemTran", "hID")
             End With
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " + get_ToSave(JurOpenStockGUID))
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " + ToSave(JurOpenStockGUID))
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
         End If
     End Sub

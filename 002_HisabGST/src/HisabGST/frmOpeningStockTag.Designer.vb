@@ -59,13 +59,13 @@ Partial Class frmOpeningStockTag
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnSaveDetails.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -79,13 +79,13 @@ Partial Class frmOpeningStockTag
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -197,11 +197,11 @@ Partial Class frmOpeningStockTag
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnCancel.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -215,13 +215,13 @@ Partial Class frmOpeningStockTag
         '
         'btnSearch
         '
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnSearch.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -247,7 +247,7 @@ Partial Class frmOpeningStockTag
         'txtCompanyID
         '
         Me.txtCompanyID.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCompanyID.Calculator.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.txtCompanyID.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.txtCompanyID.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtCompanyID.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtCompanyID.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -258,13 +258,13 @@ Partial Class frmOpeningStockTag
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnFind.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -288,11 +288,11 @@ Partial Class frmOpeningStockTag
         '
         'btnCreateOpeningItems
         '
-        Me.btnCreateOpeningItems.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnCreateOpeningItems.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         DirectCast(Me.btnCreateOpeningItems.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnCreateOpeningItems.Border.ModeOn = True
         Me.btnCreateOpeningItems.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCreateOpeningItems.FillColor.FillType = HisabSys.eFillType.Linerectangle
+        Me.btnCreateOpeningItems.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnCreateOpeningItems.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCreateOpeningItems.ForeColor = System.Drawing.Color.White
         Me.btnCreateOpeningItems.ImageIndex = 0

@@ -41,7 +41,7 @@ Public Class frmOpeningStockTag
             Dim Count As Integer
             ' The Create button shows only while OpeningItems is empty, because Create deletes
             ' every row and would wipe existing tags.
-            Count = CInt(Run.GetValue("SELECT COUNT(ID) FROM OpeningItems", eConnString.oLocal))
+            Count = CInt(oSQL.Run.GetValue("SELECT COUNT(ID) FROM OpeningItems", eConnString.BussinessOrData))
             If Count > 0 Then
                 btnCreateOpeningItems.Visible = False
             Else
@@ -68,7 +68,7 @@ Public Class frmOpeningStockTag
         ' A null vendor marks an untagged item, so tagged items drop out of the next Search.
         sql = "SELECT ID,hID,nm,batch,mrpall,billno,bill_date,vendor from OpeningItems where vendor is null"
 
-        Stock = oSQL.openQuery(sql, eConnString.oLocal, -100)
+        Stock = oSQL.openQuery(sql, eConnString.BussinessOrData, -100)
 
         GridControl1.DataSource = Stock
         GridControl1.Focus()
@@ -82,7 +82,7 @@ Public Class frmOpeningStockTag
             ' through.
             btnCancel.Enabled = False
             If OpPurchase.Rows.Count = 0 Then
-                Msg.Show("No rows to import", Me.Text, eMsgBtns.OK, eMsgIcon.Info)
+                Msg.Show("No rows to import", Me.Text, eMsgBtns.OK, eMsgIcon.Information)
                 btnCancel.Enabled = True
                 Return
             End If
@@ -100,11 +100,11 @@ Public Class frmOpeningStockTag
 
         Dim up As New sUpdateSQL
         up.TABLEc = "OpeningItems"
-        up.SETc = GetExpr("billno", voucher_id, eDataType.txt) & "," & GetExpr("bill_date", journal_dt, eDataType.dat) & "," & GetExpr("vendor", VendorName, eDataType.txt)
+        up.SETc = GetExpr("billno", voucher_id, eDataType.Strings) & "," & GetExpr("bill_date", journal_dt, eDataType.DateSQL) & "," & GetExpr("vendor", VendorName, eDataType.Strings)
         up.WHEREc = "ID = " & ID.ToString()
         Try
             ' Errors are shown and swallowed here, so the loop goes on with the next row.
-            Run.UpdateCommand(up.GetSql())
+            oSQL.Run.UpdateCommand(up.GetSql())
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             MessageBox.Show("Stack Trace: " + vbNewLine + ex.StackTrace)
@@ -144,12 +144,12 @@ Public Class frmOpeningStockTag
     Private Sub btnCreateOpeningItems_Click(sender As Object, e As EventArgs) Handles btnCreateOpeningItems.Click
         ' The order matters: clear, copy the opening entries (JournalID = 1), then fill names from
         ' items, because Find matches on nm and an item left without a name never matches.
-        Run.NonQuery("delete from OpeningItems", -100)
-        Run.NonQuery("INSERT into OpeningItems (hID, batch, mrpall, referance)
+        oSQL.Run.NonQuery("delete from OpeningItems", -100)
+        oSQL.Run.NonQuery("INSERT into OpeningItems (hID, batch, mrpall, referance)
                                     select ItemID,batch,mrpall,referance 
                                     from ItemTran
                                     where ItemTran.JournalID = 1", -100)
-        Run.NonQuery("UPDATE
+        oSQL.Run.NonQuery("UPDATE
                                         OpeningItems
                                     SET
                                         OpeningItems.nm = items.nm
@@ -160,7 +160,7 @@ Public Class frmOpeningStockTag
                                     ON 
                                         OpeningItems.hID = items.hID", -100)
         Dim Count As Integer
-        Count = CInt(Run.GetValue("SELECT COUNT(ID) FROM OpeningItems", eConnString.oLocal))
+        Count = CInt(oSQL.Run.GetValue("SELECT COUNT(ID) FROM OpeningItems", eConnString.BussinessOrData))
         If Count > 0 Then
             btnCreateOpeningItems.Visible = False
         Else

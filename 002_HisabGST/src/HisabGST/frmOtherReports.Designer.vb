@@ -104,7 +104,7 @@ Partial Class frmOtherReports
         '
         'BtnExit1
         '
-        Me.BtnExit1.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.BtnExit1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.BtnExit1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.BtnExit1.Border.ModeOn = True
         Me.BtnExit1.Corners.All = CType(3, Short)
@@ -129,7 +129,7 @@ Partial Class frmOtherReports
         '
         'btnPrint1
         '
-        Me.btnPrint1.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnPrint1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrint1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint1.Border.ModeOn = True
         Me.btnPrint1.Corners.All = CType(3, Short)
@@ -187,7 +187,7 @@ Partial Class frmOtherReports
         '
         'BtnExit2
         '
-        Me.BtnExit2.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.BtnExit2.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.BtnExit2.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.BtnExit2.Border.ModeOn = True
         Me.BtnExit2.Corners.All = CType(3, Short)
@@ -212,7 +212,7 @@ Partial Class frmOtherReports
         '
         'BtnPrint2
         '
-        Me.BtnPrint2.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.BtnPrint2.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.BtnPrint2.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.BtnPrint2.Border.ModeOn = True
         Me.BtnPrint2.Corners.All = CType(3, Short)
@@ -280,7 +280,7 @@ Partial Class frmOtherReports
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -306,7 +306,7 @@ Partial Class frmOtherReports
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrint.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.Corners.All = CType(3, Short)
@@ -343,7 +343,7 @@ Partial Class frmOtherReports
         '
         'btnExit4
         '
-        Me.btnExit4.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnExit4.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit4.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit4.Border.ModeOn = True
         Me.btnExit4.Corners.All = CType(3, Short)
@@ -368,7 +368,7 @@ Partial Class frmOtherReports
         '
         'btnPrintMisc
         '
-        Me.btnPrintMisc.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnPrintMisc.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrintMisc.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrintMisc.Border.ModeOn = True
         Me.btnPrintMisc.Corners.All = CType(3, Short)
@@ -436,7 +436,7 @@ Partial Class frmOtherReports
         '
         'btnExitStatutory
         '
-        Me.btnExitStatutory.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnExitStatutory.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExitStatutory.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExitStatutory.Border.ModeOn = True
         Me.btnExitStatutory.Corners.All = CType(3, Short)
@@ -461,7 +461,7 @@ Partial Class frmOtherReports
         '
         'btnPrintStatutory
         '
-        Me.btnPrintStatutory.Border.BorderStyle = HisabSys.eBorderStyle.ButtonFace
+        Me.btnPrintStatutory.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnPrintStatutory.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnPrintStatutory.Border.ModeOn = True
         Me.btnPrintStatutory.Corners.All = CType(3, Short)
@@ -503,7 +503,7 @@ Partial Class frmOtherReports
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
         Me.Name = "frmOtherReports"

@@ -325,7 +325,7 @@ Public Class frmOtherReports
                 myAttribs.WinTitle = "Area Wise Item Wise Sales Summary"
 
                 ' The period dialog is opened with a yearly span for this report.
-                DialogTo.Periodx(dt1, dt2, ePeriodSpan.Yearly)
+                DialogTo.Periodx(dt1, dt2, ePeriodSpan.OpenToClose)
                 myParams.Add(dt1)
                 myParams.Add(dt2)
                 Dim myResult As String = ""
@@ -409,7 +409,7 @@ Public Class frmOtherReports
 
             ElseIf ListBox2.SelectedIndex = 6 Then
 
-                DialogTo.Periodx(dt1, dt2, ePeriodSpan.Yearly)
+                DialogTo.Periodx(dt1, dt2, ePeriodSpan.OpenToClose)
                 myParams.Add(dt1)
                 myParams.Add(dt2)
 
@@ -953,7 +953,7 @@ Public Class frmOtherReports
                 Dim dt4 As Date = Nothing
                 ' The period dialog opens with a monthly span here, whereas most other reports use
                 ' the dialog's default span.
-                DialogTo.Periodx(dt3, dt4, ePeriodSpan.Monthly)
+                DialogTo.Periodx(dt3, dt4, ePeriodSpan.DefaultToDefault)
                 myParams.Add(dt3)
                 myParams.Add(dt4)
 
@@ -967,7 +967,7 @@ Public Class frmOtherReports
                 myAttribs.ShowGroupTreeButton = False
                 Dim dt5 As Date = Nothing
                 Dim dt6 As Date = Nothing
-                DialogTo.Periodx(dt5, dt6, ePeriodSpan.Monthly)
+                DialogTo.Periodx(dt5, dt6, ePeriodSpan.DefaultToDefault)
                 myParams.Add(dt5)
                 myParams.Add(dt6)
 

@@ -155,7 +155,7 @@ Partial Class frmPOMedicineWholesale
         Me.cboCrAc.IsChangedByDesigner = True
         Me.cboCrAc.Location = New System.Drawing.Point(620, 8)
         Me.cboCrAc.Name = "cboCrAc"
-        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Next
+        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Single
         Me.cboCrAc.Size = New System.Drawing.Size(444, 30)
         Me.cboCrAc.TabIndex = 2
         '
@@ -194,7 +194,7 @@ Partial Class frmPOMedicineWholesale
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -214,7 +214,7 @@ Partial Class frmPOMedicineWholesale
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
@@ -234,7 +234,7 @@ Partial Class frmPOMedicineWholesale
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -254,7 +254,7 @@ Partial Class frmPOMedicineWholesale
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
@@ -274,7 +274,7 @@ Partial Class frmPOMedicineWholesale
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
@@ -294,7 +294,7 @@ Partial Class frmPOMedicineWholesale
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
@@ -326,7 +326,7 @@ Partial Class frmPOMedicineWholesale
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -369,7 +369,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtGrossAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossAmount.Location = New System.Drawing.Point(929, 48)
         Me.txtGrossAmount.Name = "txtGrossAmount"
-        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Next
+        Me.txtGrossAmount.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossAmount.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossAmount.StatusBarText.StatusBarText = Nothing
         Me.txtGrossAmount.TabIndex = 15
@@ -436,7 +436,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtDays.IsChangedByDesigner = True
         Me.txtDays.Location = New System.Drawing.Point(622, 47)
         Me.txtDays.Name = "txtDays"
-        Me.txtDays.NextKey = HisabSys.eNextByTab.NotSet
+        Me.txtDays.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDays.Size = New System.Drawing.Size(56, 29)
         Me.txtDays.StatusBarText.StatusBarText = Nothing
         Me.txtDays.TabIndex = 4
@@ -485,7 +485,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(931, 382)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Next
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 6
@@ -503,7 +503,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(931, 415)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Next
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 8
@@ -557,7 +557,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 448)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Next
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 10
@@ -585,7 +585,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtNetAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtNetAmount.Location = New System.Drawing.Point(932, 483)
         Me.txtNetAmount.Name = "txtNetAmount"
-        Me.txtNetAmount.NextKey = HisabSys.eNextByTab.Next
+        Me.txtNetAmount.NextKey = HisabSys.eNextByTab.Single
         Me.txtNetAmount.Size = New System.Drawing.Size(135, 29)
         Me.txtNetAmount.StatusBarText.StatusBarText = Nothing
         Me.txtNetAmount.TabIndex = 11
@@ -675,7 +675,7 @@ Partial Class frmPOMedicineWholesale
         DGVPrinter3.PorportionalColumns = False
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
-        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.Default
+        DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
         DGVPrinter3.PreviewZoom = CType(4, HisabSys.ePreviewZoom)
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
@@ -740,7 +740,7 @@ Partial Class frmPOMedicineWholesale
         '
         'BtnFill
         '
-        Me.BtnFill.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.BtnFill.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.BtnFill.Border.Color = System.Drawing.Color.DimGray
         Me.BtnFill.Border.ModeOn = True
         Me.BtnFill.FillColor.FillColor = System.Drawing.Color.Empty

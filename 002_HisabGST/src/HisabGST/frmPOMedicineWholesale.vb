@@ -132,7 +132,7 @@ Public Class frmPOMedicineWholesale
         Try
             If obs.Count > 0 Then
                 ' An order cannot be deleted while any detail lines point to its journalGUID.
-                Dim lnID As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.POSdb)
+                Dim lnID As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If lnID > 0 Then
                     Dim lsmsg As String = "Transaction present purchase delete not possible"
                     Msg.Show(lsmsg, Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Information)
@@ -187,11 +187,11 @@ Public Class frmPOMedicineWholesale
     Private Sub oAEM1_OnAddEdit(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode Then
-                If Master.Default_dt > BusinessData.Options.Company.OpeningDt And Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Master.Default_dt
-                ElseIf Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
-                ElseIf Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
                 ' A new order starts with no supplier, so Validating will ask for one.
@@ -270,7 +270,7 @@ Public Class frmPOMedicineWholesale
             lsp.Add(sqlParamOB)
             lsp.Add(sqlParamSB)
 
-            oSQL.Paramertic.RunStored("usp_InsertPurchaseOrder", eConnString.POSdb, lsp, -100)
+            oSQL.Paramertic.RunStored("usp_InsertPurchaseOrder", eConnString.BussinessOrData, lsp, -100)
             ' The list from MkParam3Collection comes before the added parameters. lsp(0) is read
             ' as the success flag and lsp(2) as the message shown on failure.
             If CType(lsp(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -373,7 +373,7 @@ Public Class frmPOMedicineWholesale
             lsp.Add(sqlParamSB)
             lsp.Add(sqlParamhID)
             Try
-                oSQL.Paramertic.RunStored("usp_EditPurchaseOrder", eConnString.POSdb, lsp, -100)
+                oSQL.Paramertic.RunStored("usp_EditPurchaseOrder", eConnString.BussinessOrData, lsp, -100)
             Catch ex As Exception
 
             End Try
@@ -413,7 +413,7 @@ Public Class frmPOMedicineWholesale
                 sqlParamhID = oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, obs.Current("journalGUID").ToString, ParameterDirection.Input)
                 lsp.Add(sqlParamcu)
                 lsp.Add(sqlParamhID)
-                oSQL.Paramertic.RunStored("usp_DeletePurchaseOrder", eConnString.POSdb, lsp, -100)
+                oSQL.Paramertic.RunStored("usp_DeletePurchaseOrder", eConnString.BussinessOrData, lsp, -100)
                 If CType(lsp(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(lsp(2).Value.ToString)
                 Else
@@ -467,14 +467,14 @@ Public Class frmPOMedicineWholesale
                 ' the gross figure. The columns must stay in the order nm, GST, billRate, qty,
                 ' freeqty, AMOUNT, remarks, itemID, because Load formats and captions them by
                 ' position.
-                dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.POSdb, -100)
+                dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 ' Net is recomputed from the bound amount boxes each time a record is shown, not
                 ' read from the stored netamount.
                 txtNetAmount.Text = txtGrossAmount.Value + txtAddAmt.Value + txtLessAmt.Value + txtRoundOffAmt.Value
             Else
                 ' WHERE 1 = 0 returns no rows but the same columns, so the grid keeps its captions
                 ' and number formats when there is no current order.
-                dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE 1 = 0", eConnString.POSdb, -100)
+                dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 txtNetAmount.Text = 0
             End If
 
@@ -559,17 +559,17 @@ Public Class frmPOMedicineWholesale
 
                 ' Gross is the sum of each line's billRate*qty plus GST as a percent of that. Free
                 ' quantity is not priced. Example: rate 10, qty 5, GST 12 gives 50 + 6 = 56.
-                Dim lsgrossAmount As Object = oSQL.Run.GetValue("SELECT sum((billRate*qty)+(billRate*qty*GST*0.01)) FROM PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.POSdb)
+                Dim lsgrossAmount As Object = oSQL.Run.GetValue("SELECT sum((billRate*qty)+(billRate*qty*GST*0.01)) FROM PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 ' SUM over no detail rows returns no value, so the text is empty and gross is set
                 ' to 0 instead of taking the query result.
                 If Len(lsgrossAmount.ToString) > 0 Then
                     txtGrossAmount.Text = lsgrossAmount
-                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.POSdb, -100)
+                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                     txtNetAmount.Text = txtGrossAmount.Value + txtAddAmt.Value + txtLessAmt.Value + txtRoundOffAmt.Value
                 Else
                     txtGrossAmount.Text = 0
                     txtNetAmount.Text = txtGrossAmount.Value + txtAddAmt.Value + txtLessAmt.Value + txtRoundOffAmt.Value
-                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE 1 = 0", eConnString.POSdb, -100)
+                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
 
                 ' The header is saved again so that the freshly computed gross and net amounts are
@@ -613,7 +613,7 @@ Public Class frmPOMedicineWholesale
             Dim prac As Integer = 0
             ' Printing needs at least one detail line. An order with no lines only shows "No
             ' record".
-            prac = oSQL.Run.GetCount("PurchaseOrderDetails", "hID", eConnString.POSdb, "journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
+            prac = oSQL.Run.GetCount("PurchaseOrderDetails", "hID", eConnString.BussinessOrData, "journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
             If prac > 0 Then
                 Dim str As New ArrayList
@@ -699,15 +699,15 @@ Public Class frmPOMedicineWholesale
                 ofrm.myJournalDate = obs.Current("journal_dt")
                 ofrm.ShowDialog()
                 ofrm.Dispose()
-                Dim lsgrossAmount As Object = oSQL.Run.GetValue("SELECT sum((billRate*qty)+(billRate*qty*gst*0.01)) FROM PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.POSdb)
+                Dim lsgrossAmount As Object = oSQL.Run.GetValue("SELECT sum((billRate*qty)+(billRate*qty*gst*0.01)) FROM PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If Len(lsgrossAmount.ToString) > 0 Then
                     txtGrossAmount.Text = lsgrossAmount
                     txtNetAmount.Text = txtGrossAmount.Value + txtAddAmt.Value + txtLessAmt.Value + txtRoundOffAmt.Value
-                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.POSdb, -100)
+                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 Else
                     txtGrossAmount.Text = 0
                     txtNetAmount.Text = txtGrossAmount.Value + txtAddAmt.Value + txtLessAmt.Value + txtRoundOffAmt.Value
-                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE 1 = 0", eConnString.POSdb, -100)
+                    dgvPurchaseOrder.DataSource = oSQL.openQuery("SELECT nm,GST,billRate,qty,freeqty,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 End If
 
                 ' As with Open Details, the recomputed totals are written back to the order

@@ -89,7 +89,7 @@ Partial Class frmPatient
         'txtProprietor
         '
         Me.txtProprietor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtProprietor.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtProprietor.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtProprietor.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -126,7 +126,7 @@ Partial Class frmPatient
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -139,7 +139,7 @@ Partial Class frmPatient
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -148,7 +148,7 @@ Partial Class frmPatient
         Me.txtNM.Size = New System.Drawing.Size(502, 29)
         Me.txtNM.StatusBarText.StatusBarText = Nothing
         Me.txtNM.TabIndex = 0
-        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Panel1
         '
@@ -166,13 +166,13 @@ Partial Class frmPatient
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -186,13 +186,13 @@ Partial Class frmPatient
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -206,13 +206,13 @@ Partial Class frmPatient
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -226,13 +226,13 @@ Partial Class frmPatient
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -246,13 +246,13 @@ Partial Class frmPatient
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -266,13 +266,13 @@ Partial Class frmPatient
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -311,7 +311,7 @@ Partial Class frmPatient
         'txtBank
         '
         Me.txtBank.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtBank.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBank.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtBank.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -324,14 +324,14 @@ Partial Class frmPatient
         'txtCrPeriod
         '
         Me.txtCrPeriod.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCrPeriod.EntryNumber.AllowNegative = False
         Me.txtCrPeriod.EntryValidity.ShowErrorIcon = False
-        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Range
+        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCrPeriod.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCrPeriod.Location = New System.Drawing.Point(443, 109)
         Me.txtCrPeriod.Name = "txtCrPeriod"
-        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.None
+        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCrPeriod.Size = New System.Drawing.Size(53, 29)
         Me.txtCrPeriod.StatusBarText.StatusBarText = Nothing
         Me.txtCrPeriod.TabIndex = 4
@@ -340,7 +340,7 @@ Partial Class frmPatient
         'txtRegNo
         '
         Me.txtRegNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRegNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRegNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRegNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -353,13 +353,13 @@ Partial Class frmPatient
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtContact.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContact.Location = New System.Drawing.Point(204, 109)
         Me.txtContact.Name = "txtContact"
-        Me.txtContact.NextKey = HisabSys.eNextByTab.TextBox
+        Me.txtContact.NextKey = HisabSys.eNextByTab.Auto
         Me.txtContact.Size = New System.Drawing.Size(175, 29)
         Me.txtContact.StatusBarText.StatusBarText = Nothing
         Me.txtContact.TabIndex = 3
@@ -379,7 +379,7 @@ Partial Class frmPatient
         'txtSecurity
         '
         Me.txtSecurity.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtSecurity.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSecurity.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSecurity.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -404,7 +404,7 @@ Partial Class frmPatient
         'txtRemarks
         '
         Me.txtRemarks.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRemarks.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRemarks.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRemarks.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -441,14 +441,14 @@ Partial Class frmPatient
         'txtCreditAmt
         '
         Me.txtCreditAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCreditAmt.EntryNumber.AllowNegative = False
         Me.txtCreditAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Range
+        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCreditAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCreditAmt.Location = New System.Drawing.Point(204, 360)
         Me.txtCreditAmt.Name = "txtCreditAmt"
-        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.None
+        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCreditAmt.Size = New System.Drawing.Size(101, 29)
         Me.txtCreditAmt.StatusBarText.StatusBarText = Nothing
         Me.txtCreditAmt.TabIndex = 16
@@ -580,14 +580,14 @@ Partial Class frmPatient
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtPIN.Location = New System.Drawing.Point(551, 146)
         Me.txtPIN.MaxLength = 6
         Me.txtPIN.Name = "txtPIN"
-        Me.txtPIN.NextKey = HisabSys.eNextByTab.ComboBox
+        Me.txtPIN.NextKey = HisabSys.eNextByTab.Auto
         Me.txtPIN.Size = New System.Drawing.Size(154, 29)
         Me.txtPIN.StatusBarText.StatusBarText = Nothing
         Me.txtPIN.TabIndex = 7
@@ -630,7 +630,7 @@ Partial Class frmPatient
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -644,7 +644,7 @@ Partial Class frmPatient
         Me.dtJournalDt.TabIndex = 11
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Part
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         Me.dtJournalDt.Value = "null"
         '
         'LabelSp2
@@ -660,10 +660,10 @@ Partial Class frmPatient
         'txtGSTN
         '
         Me.txtGSTN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGSTN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtGSTN.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.Full_upper_case
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(204, 216)
         Me.txtGSTN.MaxLength = 15
@@ -685,7 +685,7 @@ Partial Class frmPatient
         'txtEmail
         '
         Me.txtEmail.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -697,13 +697,13 @@ Partial Class frmPatient
         '
         'CDischarge
         '
-        Me.CDischarge.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.CDischarge.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CDischarge.Border.Color = System.Drawing.Color.DimGray
         Me.CDischarge.Border.ModeOn = True
         Me.CDischarge.FillColor.FillColor = System.Drawing.Color.Empty
         Me.CDischarge.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.CDischarge.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.CDischarge.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.CDischarge.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CDischarge.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CDischarge.ForeColor = System.Drawing.Color.Black
         Me.CDischarge.ImageIndex = 0
@@ -773,7 +773,7 @@ Partial Class frmPatient
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default_Form_PC
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPatient"
         Me.Opacity = 1.0R

@@ -42,7 +42,7 @@ Public Class frmPatient
             With Me.cboUnderGroup
                 ' The group list comes from acclist over the accounts connection. Route and state
                 ' come from ListMaster over the default connection.
-                .DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID FROM acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString._accDataConnStr, -100)
+                .DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID FROM acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
@@ -269,7 +269,7 @@ Public Class frmPatient
             prm.Add(prmSV21)
             prm.Add(prmSV22)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString._accDataConnStr, prm, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.BussinessOrData, prm, -100)
             ' A false flag only shows the returned message. The save is not cancelled here.
             If CType(prm.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prm.Item(2).Value.ToString)
@@ -342,18 +342,18 @@ Public Class frmPatient
             str = vbCrLf & vbCrLf & "Name: " & Me.txtNM.Text.ToString
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
-            Dim dgf As eYesNoANS = Msg.Show("Want to delete this record ?" & str, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Btn2)
+            Dim dgf As eYesNoANS = Msg.Show("Want to delete this record ?" & str, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2)
             If (dgf = eYesNoANS.Yes) Then
 
                 ' Both deletes read the hID from obs.Current, so the current row must not move
                 ' between them. The acclist row goes first, then its accDetails rows.
                 Dim tblname As String = "acclist"
                 Dim tblExp As String = GetExpr("hID", obs.Current("hID"), eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(tblname, tblExp, eConnString._accDataConnStr)
+                DataMaster.oSQL.Run.DeleteCommand(tblname, tblExp, eConnString.BussinessOrData)
 
                 Dim tblnamed As String = "accDetails"
                 tblExp = GetExpr("accID", obs.Current("hID"), eDataType.Numeric)
-                DataMaster.oSQL.Run.DeleteCommand(tblnamed, tblExp, eConnString._accDataConnStr)
+                DataMaster.oSQL.Run.DeleteCommand(tblnamed, tblExp, eConnString.BussinessOrData)
 
 
             Else
@@ -431,7 +431,7 @@ Public Class frmPatient
             prm.Add(prmSV21)
             prm.Add(prmSV22)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString._accDataConnStr, prm, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.BussinessOrData, prm, -100)
             ' Same result check as in the add save. Items 0 and 2 are still the leading items, not
             ' @hID.
             If CType(prm.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then

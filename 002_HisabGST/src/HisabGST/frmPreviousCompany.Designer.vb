@@ -84,7 +84,7 @@ Partial Class frmPreviousCompany
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.Corners.All = CType(3, Short)
@@ -95,7 +95,7 @@ Partial Class frmPreviousCompany
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -109,7 +109,7 @@ Partial Class frmPreviousCompany
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(3, Short)
@@ -120,7 +120,7 @@ Partial Class frmPreviousCompany
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -134,7 +134,7 @@ Partial Class frmPreviousCompany
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.Corners.All = CType(3, Short)
@@ -145,7 +145,7 @@ Partial Class frmPreviousCompany
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.PaleGoldenrod
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.Red
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -166,7 +166,7 @@ Partial Class frmPreviousCompany
         'txtYear1
         '
         Me.txtYear1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtYear1.Calculator.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.txtYear1.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtYear1.EntryRange.DateMax = New Date(0L)
         Me.txtYear1.EntryRange.DateMin = New Date(0L)
         Me.txtYear1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -174,7 +174,7 @@ Partial Class frmPreviousCompany
         Me.txtYear1.Name = "txtYear1"
         Me.txtYear1.Size = New System.Drawing.Size(100, 29)
         Me.txtYear1.TabIndex = 0
-        Me.txtYear1.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtYear1.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label3
         '
@@ -189,7 +189,7 @@ Partial Class frmPreviousCompany
         'txtYear2
         '
         Me.txtYear2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtYear2.Calculator.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.txtYear2.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtYear2.EntryRange.DateMax = New Date(0L)
         Me.txtYear2.EntryRange.DateMin = New Date(0L)
         Me.txtYear2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -197,12 +197,12 @@ Partial Class frmPreviousCompany
         Me.txtYear2.Name = "txtYear2"
         Me.txtYear2.Size = New System.Drawing.Size(100, 29)
         Me.txtYear2.TabIndex = 1
-        Me.txtYear2.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtYear2.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtYear3
         '
         Me.txtYear3.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtYear3.Calculator.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.txtYear3.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtYear3.EntryRange.DateMax = New Date(0L)
         Me.txtYear3.EntryRange.DateMin = New Date(0L)
         Me.txtYear3.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -210,21 +210,21 @@ Partial Class frmPreviousCompany
         Me.txtYear3.Name = "txtYear3"
         Me.txtYear3.Size = New System.Drawing.Size(100, 29)
         Me.txtYear3.TabIndex = 2
-        Me.txtYear3.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtYear3.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtYear4
         '
         Me.txtYear4.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtYear4.Calculator.FillColor.FillType = HisabSys.eFillType.VerticalGradient
+        Me.txtYear4.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtYear4.EntryRange.DateMax = New Date(0L)
         Me.txtYear4.EntryRange.DateMin = New Date(0L)
         Me.txtYear4.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtYear4.Location = New System.Drawing.Point(311, 125)
         Me.txtYear4.Name = "txtYear4"
-        Me.txtYear4.NextKey = HisabSys.eNextByTab.True
+        Me.txtYear4.NextKey = HisabSys.eNextByTab.Auto
         Me.txtYear4.Size = New System.Drawing.Size(100, 29)
         Me.txtYear4.TabIndex = 3
-        Me.txtYear4.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtYear4.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'frmPreviousCompany
         '

@@ -46,7 +46,7 @@ Public Class frmPreviousCompany
 
                 Dim sUpdSql As sUpdateSQL = Nothing
                 sUpdSql.TABLEc = "PreviousCompany"
-                sUpdSql.SETc = oLIB.GetExpr("co_code1", txtYear1.Text.ToString.Trim(), eDataType.String) & "," & oLIB.GetExpr("co_code2", txtYear2.Text.ToString.Trim(), eDataType.String) & "," & oLIB.GetExpr("co_code3", txtYear3.Text.ToString.Trim(), eDataType.String) & "," & oLIB.GetExpr("co_code4", txtYear4.Text.ToString.Trim(), eDataType.String)
+                sUpdSql.SETc = oLIB.GetExpr("co_code1", txtYear1.Text.ToString.Trim(), eDataType.Strings) & "," & oLIB.GetExpr("co_code2", txtYear2.Text.ToString.Trim(), eDataType.Strings) & "," & oLIB.GetExpr("co_code3", txtYear3.Text.ToString.Trim(), eDataType.Strings) & "," & oLIB.GetExpr("co_code4", txtYear4.Text.ToString.Trim(), eDataType.Strings)
 
                 sUpdSql.WHEREc = ""
                 oSQL.Run.UpdateCommand(sUpdSql.GetSql)
@@ -167,7 +167,7 @@ Public Class frmPreviousCompany
             oSQL.Run.NonQuery("USE Master CREATE Database " & targetDb & " CONTAINMENT = NONE On  PRIMARY 
             ( NAME = N'" & targetDb & "_dat', FILENAME = N'" & Application.StartupPath & "\Data\" & targetDb & ".mdf' , SIZE = 5120KB , MAXSIZE = UNLIMITED, FILEGROWTH = 1024KB )
              Log ON 
-            ( NAME = N'" & targetDb & "_log', FILENAME = N'" & Application.StartupPath & "\Data\" & targetDb & "_log.ldf' , SIZE = 26816KB , MAXSIZE = 2048GB , FILEGROWTH = 10%)", eConnString.Master, -100)
+            ( NAME = N'" & targetDb & "_log', FILENAME = N'" & Application.StartupPath & "\Data\" & targetDb & "_log.ldf' , SIZE = 26816KB , MAXSIZE = 2048GB , FILEGROWTH = 10%)", eConnString.MasterBusiness, -100)
             oSQL.Run.NonQuery("CREATE TABLE " & targetDb & ".[dbo].[ItemIdMatching](
 	            [itemnm] [varchar](100) NULL,
 	            [OldItemID] [int] NULL,

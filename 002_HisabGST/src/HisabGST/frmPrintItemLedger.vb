@@ -23,7 +23,7 @@ Public Class frmPrintItemLedger
     Private Sub GridControl1_DoubleClick(sender As Object, e As EventArgs) Handles GridControl1.DoubleClick, btnPrint.Click
         Try
             Dim dtFrom As Date, dtTo As Date
-            HisabSys.ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, HisabSys.ePeriodSpan.Monthly, HisabSys.eSpanRestrict.None, True, True)
+            HisabSys.ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, HisabSys.ePeriodSpan.DefaultToDefault, HisabSys.eSpanRestrict.NoRestrict, True, True)
             Dim shOpeningQty As Decimal
             Dim val As Object = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedgerForValidGoods WHERE itemID = " + obs.Current("hID").ToString + " AND journal_dt < " + oLIB.Dates.ToSaveSql(dtFrom))
             If Not val Is Nothing Then

@@ -6,7 +6,7 @@ Public Class frmPrintItemLedgerFull
     Private Sub frmPrintItemLedgerFull_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             CancelButton = btnExit
-            obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll WHERE SignedSaleQty>0 ORDER BY nm", eConnString.HisabSysMainDB, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = obs
             End With
@@ -24,7 +24,7 @@ Public Class frmPrintItemLedgerFull
             Dim dtFrom As Date, dtTo As Date
             Dim oTotALedger As Object
             Dim oTotALedgerNumQty As Decimal
-            ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.EntryTime, eSpanRestrict.NoRestriction, True, True)
+            ZENVAREX.DialogTo.Periodx(dtFrom, dtTo, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
             ' The opening value is the sum of prodval on ledger rows dated before dtFrom. If the
             ' query yields no value, for example when no rows exist, the value stays 0.
             oTotALedger = DataMaster.oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " + obs.Current("hID").ToString + " AND journal_dt < " & oLIB.Dates.ToSaveSql(dtFrom))
@@ -94,16 +94,16 @@ Public Class frmPrintItemLedgerFull
 
         If Len(Str) > 0 Then
             If ChkBox1.Checked Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll " + Str + " ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll " + Str + " ORDER BY nm", eConnString.BussinessOrData, -100)
             Else
                 ' This appends "and", which relies on Str starting with a where clause.
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll " + Str + " and SignedSaleQty>0 ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll " + Str + " and SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
         Else
             If ChkBox1.Checked Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
             Else
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll WHERE SignedSaleQty>0 ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
         End If
 
@@ -121,7 +121,7 @@ Public Class frmPrintItemLedgerFull
             MessageBox.Show("No item having stock available")
             With GridControl1
                 ' The where 1=0 query returns no rows but keeps the same columns.
-                .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll where 1=0 ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll where 1=0 ORDER BY nm", eConnString.BussinessOrData, -100)
             End With
             TxtBox1.Focus()
         End If
@@ -133,9 +133,9 @@ Public Class frmPrintItemLedgerFull
     Private Sub ChkBox1_CheckedChanged(sender As Object, e As EventArgs) Handles ChkBox1.CheckedChanged
         Try
             If ChkBox1.Checked Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
             Else
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll WHERE SignedSaleQty>0 ORDER BY nm", eConnString.HisabSysMainDB, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStockAll WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
             With GridControl1
                 .DataSource = obs

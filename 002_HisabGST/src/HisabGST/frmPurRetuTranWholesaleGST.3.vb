@@ -39,7 +39,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
             btnAdd.Enabled = LocalUsrRole.AddSales : btnEdit.Enabled = LocalUsrRole.EditSales : btnDelete.Enabled = LocalUsrRole.DeleteSales
             PanelPurchase.Visible = False : TxtConvertion.Enabled = False
             With cboTaxPercent
-                .DisplayMember = "nm" : .ValueMember = "hID" : .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.TranDB, -100) : .SelectedIndex = -1
+                .DisplayMember = "nm" : .ValueMember = "hID" : .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100) : .SelectedIndex = -1
             End With
             With cboPreGST
                 .Items.AddRange(oACC1.aYesNo) : .SelectedIndex = -1
@@ -59,12 +59,12 @@ Partial Public Class frmPurRetuTranWholesaleGST
             If obs.Count > 0 Then
                 ' Ordered by hID, so the last grid row is the line with the highest hID.
                 ' GoRowBottom moves there.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.TranDB, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
                 ' Keyed by JournalID, while the item list uses journalGUID. Both must point to the
                 ' same journal, or the totals will not match the grid.
                 obsTotal.DataSource = oSQL.openQuery("SELECT JournalID,JournalGUID,TotNetTrade,TotMRP,TotTrade,NetAmt,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             Else
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE 1 = 0 ", eConnString.TranDB, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT JournalID,JournalGUID,TotNetTrade,TotMRP,TotTrade,NetAmt,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0", -100)
             End If
 

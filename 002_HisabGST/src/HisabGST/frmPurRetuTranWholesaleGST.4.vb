@@ -107,7 +107,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                 End If
                 ' This takes the latest ledger row by journal_dt for the item and the chosen
                 ' reference.
-                obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedger WHERE ItemID=" & tmpItemID.ToString & " and  referance = " & oLIB.Strings.ToSave(myReferance) & " ORDER BY journal_dt DESC", eConnString.HisabSAPConn)
+                obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedger WHERE ItemID=" & tmpItemID.ToString & " and  referance = " & oLIB.Strings.ToSave(myReferance) & " ORDER BY journal_dt DESC", eConnString.BussinessOrData)
                 If obsItemLedger.Count > 0 Then
                     myBatch = obsItemLedger.Current("batch")
                     txtBatch.Text = myBatch
@@ -136,12 +136,12 @@ Partial Public Class frmPurRetuTranWholesaleGST
                 End If
                 obsItemTran.DataSource = DataMaster.oSQL.openQuery("select TOP(1) * from CurrentItemTran where CrAccID = " & _myVendorID.ToString & _
                                                                    "  and ItemID = " & tmpItemID.ToString & " AND mrpall = " & obsItemLedger.Current("mrpall").ToString & _
-                                                                   " AND batch = " & oLIB.Strings.ToSave(obsItemLedger.Current("batch").ToString) & " AND EntryType='Purchase'", eConnString.HisabSAPConn)
+                                                                   " AND batch = " & oLIB.Strings.ToSave(obsItemLedger.Current("batch").ToString) & " AND EntryType='Purchase'", eConnString.BussinessOrData)
                 ' Opening stock has no purchase entry, so the vendor from OpeningItems is shown as
                 ' a hint. The date text must have at least 8 characters.
                 If obsItemLedger.Current("DrParty") = "Opening Stock" Then
                     Dim sqlstr As String = "select TOP(1) * from OpeningItems where hID = " & tmpItemID.ToString & " and mrpall = " & obsItemLedger.Current("mrpall").ToString
-                    dtPurchaseDetails.DataSource = DataMaster.oSQL.openQuery(sqlstr, eConnString.HisabSAPConn)
+                    dtPurchaseDetails.DataSource = DataMaster.oSQL.openQuery(sqlstr, eConnString.BussinessOrData)
                     If dtPurchaseDetails.Count > 0 Then
                         If dtPurchaseDetails.Current("bill_date").ToString = "" Then
                             MessageBox.Show("The product may purchased from : " + dtPurchaseDetails.Current("vendor"))
@@ -270,19 +270,19 @@ Partial Public Class frmPurRetuTranWholesaleGST
         End If
         ' A bad bill rate cancels at once and skips the refresh below.
         If txtBillRate.Value <= 0 Then
-            oLIB.Msg.Show("Bill Rate Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+            oLIB.Msg.Show("Bill Rate Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
             lvalid = False
             Me.txtBillRate.Focus()
             e.Cancel = True
             Exit Sub
 
         ElseIf txtTotQty.Value > rowcount And oAEM1.addmode = True Then
-            oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+            oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
             lvalid = False
             Me.txtQty.Focus()
 
         ElseIf txtTotQty.Value - StockBeforeEdit > rowcount And oAEM1.editmode = True And oAEM1.addmode = False Then
-            oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+            oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
             lvalid = False
             Me.txtQty.Focus()
         Else

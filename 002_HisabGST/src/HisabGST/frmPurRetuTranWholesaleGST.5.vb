@@ -147,7 +147,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
             myParam.Add(myParamEDamt)
             myParam.Add(myParamACr)
             myParam.Add(myParamACA)
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.ConnString, myParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, myParam, -100)
 
             ' The result is read by position: entry 0 is the success flag, entry 1 the new row id
             ' and entry 2 the message. The Add calls below append after these entries, so nothing
@@ -162,7 +162,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
 
             ' The grid is reloaded whether or not the insert succeeded, so it always shows what is
             ' stored for this journal, ordered by hID.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.ConnString, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
             btnAdd.Select()
             ' Focus goes back to Add, ready for the next line.

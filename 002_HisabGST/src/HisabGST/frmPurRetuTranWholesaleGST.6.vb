@@ -155,7 +155,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
             collection1.Add(prmAddlCessAmt)
 
             ' Run Update StoreProcedures in collection
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.ConnStr, collection1)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, collection1)
 
             'Checking operation
             If CType(collection1.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -189,16 +189,16 @@ Partial Public Class frmPurRetuTranWholesaleGST
     Private Sub oAEM1_OnDel(sender As Object, e As CancelEventArgs) Handles oAEM1.OnDel
         oLIB.Msg.FontSize = 12
         oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-        If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Btn1) = eYesNoANS.Yes Then
+        If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
             'YesClick
             Dim ItemSaleTranTable As String = "ItemTran"
             ' The same hID removes the ItemTran row and its ItranDetails rows, matched on ItranID.
-            Dim ItemSaleTranWhere As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Int)
+            Dim ItemSaleTranWhere As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric)
 
             'Delete ItemTran and ItranDetails
             oSQL.Run.DeleteCommand(ItemSaleTranTable, ItemSaleTranWhere)
             ItemSaleTranTable = "ItranDetails"
-            ItemSaleTranWhere = oLIB.GetExpr("ItranID", obs.Current("hID").ToString, eDataType.Int)
+            ItemSaleTranWhere = oLIB.GetExpr("ItranID", obs.Current("hID").ToString, eDataType.Numeric)
             oSQL.Run.DeleteCommand(ItemSaleTranTable, ItemSaleTranWhere)
 
         Else

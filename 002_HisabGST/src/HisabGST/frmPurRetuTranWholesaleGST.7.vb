@@ -177,7 +177,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                 Case 1
 
                 Case 2
-                    Dim cc As Object = oSQL.Run.GetValue("SELECT count(customerguid) FROM item_discount WHERE customerguid= " & _myVendorID.ToString & " AND ItemGUID = " & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString), eConnString.CompanyDB)
+                    Dim cc As Object = oSQL.Run.GetValue("SELECT count(customerguid) FROM item_discount WHERE customerguid= " & _myVendorID.ToString & " AND ItemGUID = " & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString), eConnString.BussinessOrData)
                     If Not (cc Is Nothing) Then
                         ' When the count lookup returns Nothing, neither an update nor an insert
                         ' happens.
@@ -204,7 +204,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                             Dim mxFields As String = "customerguid,itemGUID,TradeDiscPercent"
                             Dim mxValues As String = _myVendorID.ToString & "," & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString) & "," & txtTDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.CompanyDB)
+                                oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -217,9 +217,9 @@ Partial Public Class frmPurRetuTranWholesaleGST
                     Dim myMFGcode As String = ""
                     ' The manufacturer discount is keyed by the item's mfgGUID, so every item from
                     ' that maker shares one rate.
-                    myMFGcode = oSQL.Run.GetValue("SELECT mfgGUID FROM Items WHERE ItemGUID = " & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString), eConnString.CompanyDB)
+                    myMFGcode = oSQL.Run.GetValue("SELECT mfgGUID FROM Items WHERE ItemGUID = " & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString), eConnString.BussinessOrData)
 
-                    Dim cc As Object = oSQL.Run.GetValue("SELECT count(customerguid) FROM mfg_discount WHERE customerguid= " & _myVendorID.ToString & " AND mfgGUID = " & oLIB.Strings.ToSave(myMFGcode), eConnString.CompanyDB)
+                    Dim cc As Object = oSQL.Run.GetValue("SELECT count(customerguid) FROM mfg_discount WHERE customerguid= " & _myVendorID.ToString & " AND mfgGUID = " & oLIB.Strings.ToSave(myMFGcode), eConnString.BussinessOrData)
                     If Not (cc Is Nothing) Then
                         If cc > 0 Then
                             'update sql
@@ -242,7 +242,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                             Dim mxFields As String = "customerguid,mfgGUID,TradeDiscPercent"
                             Dim mxValues As String = _myVendorID.ToString & "," & oLIB.Strings.ToSave(myMFGcode) & "," & txtTDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.CompanyDB)
+                                oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -275,7 +275,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                         Dim mxFields As String = "customerguid,TradeDiscPercent"
                         Dim mxValues As String = _myVendorID.ToString & "," & txtTDiscPer.Text.ToString
                         Try
-                            oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.CompanyDB)
+                            oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -300,7 +300,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                 Case 1
 
                 Case 2
-                    Dim cc As Object = oSQL.Run.GetValue("SELECT count(customerguid) FROM item_discount WHERE customerguid= " & _myVendorID.ToString & " AND ItemGUID = " & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString), eConnString.CompanyDB)
+                    Dim cc As Object = oSQL.Run.GetValue("SELECT count(customerguid) FROM item_discount WHERE customerguid= " & _myVendorID.ToString & " AND ItemGUID = " & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString), eConnString.BussinessOrData)
                     If Not (cc Is Nothing) Then
                         If cc > 0 Then
                             'update sql
@@ -323,7 +323,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
                             Dim mxFields As String = "customerguid,itemGUID,idiscPercent"
                             Dim mxValues As String = _myVendorID.ToString & "," & oLIB.Strings.ToSave(obs1.Current("ItemGUID").ToString) & "," & txtIDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.CompanyDB)
+                                oSQL.Run.InsertCommand(mxTable, mxFields, mxValues, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)

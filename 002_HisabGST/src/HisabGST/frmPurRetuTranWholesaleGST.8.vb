@@ -12,7 +12,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
     ''' deletes it once the invoice date is cleared, otherwise updates it.
     ''' </summary>
     Private Sub InsertUpdateItemtranDetails(ByVal hID As Int32)
-        Dim exist As Int32 = oSQL.Run.GetCount("ItranDetails", "ItranID", eConnString.GST, "ItranID = " & hID.ToString)
+        Dim exist As Int32 = oSQL.Run.GetCount("ItranDetails", "ItranID", eConnString.BussinessOrData, "ItranID = " & hID.ToString)
 
         If exist = 0 Then
             Dim tblNameh As String = "ItranDetails"
@@ -23,7 +23,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
 
             Try
                 ' Errors are only shown to the user, not rethrown, so the caller carries on.
-                oSQL.Run.InsertCommand(tblNameh, cloumnh, value, eConnString.GST)
+                oSQL.Run.InsertCommand(tblNameh, cloumnh, value, eConnString.BussinessOrData)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -35,11 +35,11 @@ Partial Public Class frmPurRetuTranWholesaleGST
             ' Clearing the date drops the invoice number and pre-GST flag along with it.
             If dtJournalDt.IsEmpty Then
                 oSQL.Run.DeleteCommand("ItranDetails", GetExpr("ItranID", hID, eDataType.Numeric),
-                eConnString.GST)
+                eConnString.BussinessOrData)
             Else
                 Dim u As New sUpdateSQL
                 u.TABLEc = "ItranDetails"
-                u.SETc = GetExpr("PurchaseInvoice", txtInvoiceNo.Text.ToString, eDataType.Text) & "," & If(dtJournalDt.IsEmpty, "PurchaseDate = NULL", GetExpr("PurchaseDate", dtJournalDt.Value.ToLongDateString, eDataType.Date)) & "," & GetExpr("brforegst", cboPreGST.SelectedIndex.ToString, eDataType.Numeric)
+                u.SETc = GetExpr("PurchaseInvoice", txtInvoiceNo.Text.ToString, eDataType.Strings) & "," & If(dtJournalDt.IsEmpty, "PurchaseDate = NULL", GetExpr("PurchaseDate", dtJournalDt.Value.ToLongDateString, eDataType.DateSQL)) & "," & GetExpr("brforegst", cboPreGST.SelectedIndex.ToString, eDataType.Numeric)
                 u.WHEREc = "ItranID = " & hID.ToString
 
                 Try

@@ -101,7 +101,7 @@ Partial Public Class frmPurTranWholesaleGST
                 If lnRowCount > 0 Then
                     tmpHID = oLookList1.lookList_CurrentPurchaseItemGUID(lnItemID, enumItemType.GoodsItem)
                     obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran" _
-                                                            & " WHERE hID =" & tmpHID.ToString, HisabSys.eConnString.ItemTran)
+                                                            & " WHERE hID =" & tmpHID.ToString, HisabSys.eConnString.BussinessOrData)
                     v_currentBatch = obsItemTran.Current("batch")
                 Else
                     ' The previous year is searched only when this year has no purchase of the
@@ -129,7 +129,7 @@ Partial Public Class frmPurTranWholesaleGST
                         End If
                     Else
                         obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran" _
-                                                                & " WHERE 1 = 0", HisabSys.eConnString.ItemTran)
+                                                                & " WHERE 1 = 0", HisabSys.eConnString.BussinessOrData)
                     End If
 
                 End If
@@ -208,7 +208,7 @@ Partial Public Class frmPurTranWholesaleGST
                 ' not exceed what is still available. For example, with StockBeforeEdit 10, a new
                 ' total of 6 and ratio 12, the drop is 120 - 72 = 48 units.
                 If (StockBeforeEdit * lnConversionRatio) - (Me.txtTotQty.Value * lnConversionRatio) > v_stockAvailable Then
-                    oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.ButtonOK, oLIB.Msg.eMsgIcon.Exclamation)
+                    oLIB.Msg.Show("Adequete stock not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                     v_save = False
                     txtQty.Focus()
                 Else

@@ -160,7 +160,7 @@ Partial Public Class frmPurTranWholesaleGST
             prmColl_detail.Add(Prm_AddlCessRt)
             prmColl_detail.Add(Prm_AddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.FibeDB, prmColl_detail, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, prmColl_detail, -100)
 
             ' The procedure reports back through this list: position 0 is read as a success flag
             ' and position 2 as the message text. Adding parameters anywhere but the end would
@@ -172,7 +172,7 @@ Partial Public Class frmPurTranWholesaleGST
 
             ' Rebinds the grid to every line of this journal, ordered by hID. GoRowBottom then
             ' selects the last row in that order.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & get_ToSave(_myHguid) & " Order By hID", eConnString.FibeDB, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
 
             ' The discount charts are refreshed only after the line has been written, so they see
@@ -325,7 +325,7 @@ Partial Public Class frmPurTranWholesaleGST
             prmColl_detail.Add(Prm_AddlCessRt)
             prmColl_detail.Add(Prm_AddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.FibeDB, prmColl_detail, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, prmColl_detail, -100)
 
             ' Same result check as on insert: position 0 is the success flag and position 2 is the
             ' message.
@@ -336,7 +336,7 @@ Partial Public Class frmPurTranWholesaleGST
 
             ' The edit path reloads from ItemLedgerForSalePurchaseGrid, while the insert path
             ' reads ItemLedger.
-            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & get_ToSave(_myHguid) & " Order By hID", eConnString.FibeDB, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
             ' Selects the edited row again by its hID, rather than jumping to the bottom.
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
 

@@ -21,7 +21,7 @@ Partial Public Class frmPurTranWholesaleGST
 
         ' Deletion is refused while any other ItemTran row for the same item carries this line's
         ' referance.
-        Dim objResult As Object = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " & obs.Current("hID").ToString & " AND itemID = " & obs1.Current("hID").ToString & " AND referance = " & HisabSys.oLIB.ToSave(myReferance))
+        Dim objResult As Object = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " & obs.Current("hID").ToString & " AND itemID = " & obs1.Current("hID").ToString & " AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance))
         If Not objResult Is Nothing Then
             If objResult > 0 Then
                 MessageBox.Show("Live transaction present")
@@ -47,7 +47,7 @@ Partial Public Class frmPurTranWholesaleGST
 
         End If
         ' The grid is reloaded whether the delete went ahead or was cancelled.
-        DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & HisabSys.oLIB.ToSave(_myHguid) & " Order By hID")
+        DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(_myHguid) & " Order By hID")
         ' Esc is set back to close the form once the delete step ends.
         Me.CancelButton = btnExit
         oAEM1.CancelByEsc = True

@@ -351,7 +351,7 @@ Partial Public Class frmPurTranWholesaleGST
         Dim so As New sUpdateSQL
         so.TABLEc = "items"
         ' Only the HSN column is written, trimmed of spaces.
-        so.SETc = GetExpr("hsn", txtHSN.Text.ToString.Trim, eDataType.Text)
+        so.SETc = GetExpr("hsn", txtHSN.Text.ToString.Trim, eDataType.Strings)
         so.WHEREc = "hID = " + tmpItemID.ToString
 
         Try

@@ -72,7 +72,7 @@ Partial Public Class frmPurTranWholesaleGST
                             Dim Up As New sUpdateSQL
                             With Up
                                 .TABLEc = "item_discount"
-                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.GR_NumberX)
+                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "vendorid= " & _myVendorID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             End With
                             ' Database errors are reported here and the method carries on. The
@@ -109,7 +109,7 @@ Partial Public Class frmPurTranWholesaleGST
                             Dim Up As New sUpdateSQL
                             With Up
                                 .TABLEc = "mfg_discount"
-                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.GR_NumberX)
+                                .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "vendorid= " & _myVendorID.ToString & " AND mfgID = " & myMfgID.ToString
                             End With
                             Try
@@ -138,7 +138,7 @@ Partial Public Class frmPurTranWholesaleGST
                         Dim Up As New sUpdateSQL
                         With Up
                             .TABLEc = "trade_discount"
-                            .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.GR_NumberX)
+                            .SETc = GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                             .WHEREc = "vendorid= " & _myVendorID.ToString
                         End With
                         Try
@@ -183,7 +183,7 @@ Partial Public Class frmPurTranWholesaleGST
                             Dim Up As New sUpdateSQL
                             With Up
                                 .TABLEc = "item_discount"
-                                .SETc = GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.GR_NumberX)
+                                .SETc = GetExpr("idiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "vendorid= " & _myVendorID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             End With
                             Try
@@ -224,7 +224,7 @@ Partial Public Class frmPurTranWholesaleGST
                     Dim mD2 As Date
                     Dim myOpnVal As Decimal
                     Dim myOpnQty As Decimal
-                    ZENVAREX.DialogTo.Periodx(mD1, mD2, ePeriodSpan.PeriodLimitSingle, eSpanRestrict.None, True, True)
+                    ZENVAREX.DialogTo.Periodx(mD1, mD2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
                     ' Opening figures are sums of ledger rows strictly before the period start.
                     ' With rows of 100 and -30 before mD1, the opening is 70.
                     Dim openQtyX As Object = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & Dates.ToSaveSql(mD1))

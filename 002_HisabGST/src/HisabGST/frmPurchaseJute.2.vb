@@ -198,13 +198,13 @@ Partial Public Class frmPurchaseJute
                                                 " WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
                 Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid" & _
-                                                " WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.ModCon)
+                                                " WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
 
                 '*****************
 
                 Dim obj As Object
 
-                obj = oSQL.Run.GetValue("SELECT SUM(netAmt) FROM ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.ModCon)
+                obj = oSQL.Run.GetValue("SELECT SUM(netAmt) FROM ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
 
                 ' With no grid rows, the totals source is rebound to an empty query so it keeps
                 ' its columns while VAT shows zero.
@@ -238,7 +238,7 @@ Partial Public Class frmPurchaseJute
                 obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails" & _
                                                 " WHERE 1 = 0")
                 Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid" & _
-                                                " WHERE 1 = 0", eConnString.ModCon)
+                                                " WHERE 1 = 0", eConnString.BussinessOrData)
 
                 Me.txtVAT.Text = 0
             End If
@@ -251,7 +251,7 @@ Partial Public Class frmPurchaseJute
     Private Sub DeletejournalDetails(ByVal journalGUID As String)
         Try
 
-            oSQL.Run.DeleteCommand("journalDetails", oLIB.GetExpr("journalGUID", strhID), eConnString.ModCon)
+            oSQL.Run.DeleteCommand("journalDetails", oLIB.GetExpr("journalGUID", strhID), eConnString.BussinessOrData)
 
         Catch ex As Exception
             ShowError(ex)
@@ -452,7 +452,7 @@ Partial Public Class frmPurchaseJute
             spParam.Add(T11)
 
             '' call stored procedure
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.ModCon, spParam)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, spParam)
             ''************
             Dim returnid As SqlBoolean = CType(spParam(0).SqlValue, SqlBoolean)
             ' Status and message are read by position 0 and 2 of spParam, so inserting a parameter

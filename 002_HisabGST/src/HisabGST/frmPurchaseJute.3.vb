@@ -43,7 +43,7 @@ Partial Public Class frmPurchaseJute
                     Dim dt1 As Date = oOPTION1.MyFromDt
                     Dim dt2 As Date = oOPTION1.MyToDt
 
-                    DialogTo.Periodx(dt1, dt2, 7, eSpanRestrict.NOT_RESTRICTED, True, True)
+                    DialogTo.Periodx(dt1, dt2, 7, eSpanRestrict.NoRestrict, True, True)
 
                     oOPTION1.SetMyPeriod(dt1, dt2)
 
@@ -226,21 +226,21 @@ Partial Public Class frmPurchaseJute
 
         With usX
             .TABLEc = "journalDetails"
-            .SETc = GetExpr("T2", txtBroker.Text.ToString.Trim, eDataType.Text) & "," & _
-                              GetExpr("T3", txtExDepo.Text.ToString.Trim, eDataType.Text) & "," & _
-                              GetExpr("T4", txtMRno.Text.ToString.Trim, eDataType.Text) & "," & _
-                              GetExpr("T5", txtChallanNo.Text.Trim.ToString, eDataType.Text) & "," & _
-                              GetExpr("T6", txtRukaNo.Text.Trim.ToString, eDataType.Text) & "," & _
-                              GetExpr("T7", txtLorryNo.Text.Trim.ToString, eDataType.Text) & "," & _
-                              GetExpr("T8", txtWayBillNo.Text.Trim.ToString, eDataType.Text) & "," & _
-                              GetExpr("D1", MyDate, eDataType.Date) & "," & _
-                              GetExpr("D2", MyChallanDate, eDataType.Date) & "," & _
-                              GetExpr("D3", MyRukaDate, eDataType.Date)
+            .SETc = oLIB.GetExpr("T2", txtBroker.Text.ToString.Trim, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("T3", txtExDepo.Text.ToString.Trim, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("T4", txtMRno.Text.ToString.Trim, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("T5", txtChallanNo.Text.Trim.ToString, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("T6", txtRukaNo.Text.Trim.ToString, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("T7", txtLorryNo.Text.Trim.ToString, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("T8", txtWayBillNo.Text.Trim.ToString, eDataType.Strings) & "," & _
+                              oLIB.GetExpr("D1", MyDate, eDataType.DateSQL) & "," & _
+                              oLIB.GetExpr("D2", MyChallanDate, eDataType.DateSQL) & "," & _
+                              oLIB.GetExpr("D3", MyRukaDate, eDataType.DateSQL)
 
             .WHEREc = "journalGUID=" & ToSave(journalGUID)
         End With
 
-        oSQL.Run.UpdateCommand(usX.GetSql, eConnString.CnTrans)
+        oSQL.Run.UpdateCommand(usX.GetSql, eConnString.BussinessOrData)
     End Sub
 
 

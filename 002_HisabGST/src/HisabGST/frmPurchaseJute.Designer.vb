@@ -95,7 +95,7 @@ Partial Class frmPurchaseJute
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.EntryValidity.Required = True
@@ -121,7 +121,7 @@ Partial Class frmPurchaseJute
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -134,19 +134,19 @@ Partial Class frmPurchaseJute
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtDrAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Editable Or HisabSys.eEntryValidity.DisableToEnterManualValue), HisabSys.eEntryValidity)
+        Me.txtDrAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(932, 318)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.All
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 13
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -201,13 +201,13 @@ Partial Class frmPurchaseJute
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -221,13 +221,13 @@ Partial Class frmPurchaseJute
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -241,13 +241,13 @@ Partial Class frmPurchaseJute
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -261,13 +261,13 @@ Partial Class frmPurchaseJute
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -281,13 +281,13 @@ Partial Class frmPurchaseJute
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -301,13 +301,13 @@ Partial Class frmPurchaseJute
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -335,7 +335,7 @@ Partial Class frmPurchaseJute
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -444,7 +444,7 @@ Partial Class frmPurchaseJute
         StringFormat4.Trimming = System.Drawing.StringTrimming.Word
         oDGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         oDGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        oDGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        oDGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         oDGVPrinter1.DocName = Nothing
         oDGVPrinter1.Footer = Nothing
         oDGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -476,8 +476,8 @@ Partial Class frmPurchaseJute
         oDGVPrinter1.PorportionalColumns = False
         oDGVPrinter1.PreviewDialog = Nothing
         oDGVPrinter1.PreviewDialogIcon = Nothing
-        oDGVPrinter1.PreviewPages = HisabSys.ePreviewPages.AllPages
-        oDGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.OneZeroZero
+        oDGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        oDGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.z100
         oDGVPrinter1.PrintColumnHeaders = Nothing
         oDGVPrinter1.PrinterName = Nothing
         oDGVPrinter1.PrintFooter = True
@@ -500,7 +500,7 @@ Partial Class frmPurchaseJute
                     Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         oDGVPrinter1.SubTitleSpacing = 0!
         oDGVPrinter1.SummryPanel = Nothing
-        oDGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.AlignParentLeft
+        oDGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         oDGVPrinter1.Title = Nothing
         oDGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         oDGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -530,19 +530,19 @@ Partial Class frmPurchaseJute
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Editable Or HisabSys.eEntryValidity.DisableToEnterManualValue), HisabSys.eEntryValidity)
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 423)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.All
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 19
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -560,43 +560,43 @@ Partial Class frmPurchaseJute
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Editable Or HisabSys.eEntryValidity.DisableToEnterManualValue), HisabSys.eEntryValidity)
+        Me.txtLessAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 388)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.All
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 17
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Editable Or HisabSys.eEntryValidity.DisableToEnterManualValue), HisabSys.eEntryValidity)
+        Me.txtAddAmt.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 353)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.All
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 15
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -609,7 +609,7 @@ Partial Class frmPurchaseJute
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -646,19 +646,19 @@ Partial Class frmPurchaseJute
         'txtGrossPurchase
         '
         Me.txtGrossPurchase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGrossPurchase.EntryNumber.DecimalLength = 2
         Me.txtGrossPurchase.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossPurchase.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Editable Or HisabSys.eEntryValidity.DisableToEnterManualValue), HisabSys.eEntryValidity)
+        Me.txtGrossPurchase.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 456)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
-        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.All
+        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGrossPurchase.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossPurchase.StatusBarText.StatusBarText = Nothing
         Me.txtGrossPurchase.TabIndex = 20
         Me.txtGrossPurchase.Text = "0.00"
-        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossPurchase.VfpLike = True
         '
         'Label8
@@ -679,13 +679,13 @@ Partial Class frmPurchaseJute
         '
         'cmdDocuments
         '
-        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.cmdDocuments.Border.Color = System.Drawing.Color.DimGray
         Me.cmdDocuments.Border.ModeOn = True
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
         Me.cmdDocuments.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.cmdDocuments.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.Solid
         Me.cmdDocuments.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.cmdDocuments.ForeColor = System.Drawing.Color.Black
         Me.cmdDocuments.ImageIndex = 0
@@ -701,7 +701,7 @@ Partial Class frmPurchaseJute
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -716,7 +716,7 @@ Partial Class frmPurchaseJute
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label4
@@ -735,19 +735,19 @@ Partial Class frmPurchaseJute
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVAT.EntryNumber.DecimalLength = 2
         Me.txtVAT.EntryValidity.ShowErrorIcon = False
-        Me.txtVAT.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.Editable Or HisabSys.eEntryValidity.DisableToEnterManualValue), HisabSys.eEntryValidity)
+        Me.txtVAT.EntryValidity.ValidityTyp = CType((HisabSys.eEntryValidity.None Or HisabSys.eEntryValidity.Numbers), HisabSys.eEntryValidity)
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.Location = New System.Drawing.Point(705, 318)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.All
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Auto
         Me.txtVAT.Size = New System.Drawing.Size(49, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 26
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         Me.txtVAT.Visible = False
         '
@@ -764,13 +764,13 @@ Partial Class frmPurchaseJute
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.CButton1.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.CButton1.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.CButton1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.CButton1.ForeColor = System.Drawing.Color.Black
         Me.CButton1.ImageIndex = 0
@@ -784,13 +784,13 @@ Partial Class frmPurchaseJute
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -804,13 +804,13 @@ Partial Class frmPurchaseJute
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -837,7 +837,7 @@ Partial Class frmPurchaseJute
         'txtMRno
         '
         Me.txtMRno.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtMRno.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtMRno.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtMRno.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtMRno.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtMRno.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -850,23 +850,23 @@ Partial Class frmPurchaseJute
         'dtMrDt
         '
         Me.dtMrDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtMrDt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.dtMrDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtMrDt.CenturyBySystem = False
         Me.dtMrDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
-        Me.dtMrDt.DefaultValueBy = HisabSys.eDefaDateValueBy.SystemDate
+        Me.dtMrDt.DefaultValueBy = HisabSys.eDefaDateValueBy.Now
         Me.dtMrDt.EntryRange.DateMax = New Date(CType(0, Long))
         Me.dtMrDt.EntryRange.DateMin = New Date(CType(0, Long))
         Me.dtMrDt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtMrDt.IsChangedByDesigner = True
         Me.dtMrDt.Location = New System.Drawing.Point(969, 9)
         Me.dtMrDt.Name = "dtMrDt"
-        Me.dtMrDt.NextKey = HisabSys.eNextByTab.All
+        Me.dtMrDt.NextKey = HisabSys.eNextByTab.Auto
         Me.dtMrDt.Size = New System.Drawing.Size(98, 29)
         Me.dtMrDt.StatusBarText.StatusBarText = Nothing
         Me.dtMrDt.TabIndex = 6
         Me.dtMrDt.Text = "__/__/__"
         Me.dtMrDt.TextSelectFull = True
-        Me.dtMrDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.dtMrDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtMrDt.Value = "null"
         '
         'Label10
@@ -884,13 +884,13 @@ Partial Class frmPurchaseJute
         'txtBroker
         '
         Me.txtBroker.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBroker.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtBroker.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtBroker.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBroker.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtBroker.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtBroker.Location = New System.Drawing.Point(130, 80)
         Me.txtBroker.Name = "txtBroker"
-        Me.txtBroker.NextKey = HisabSys.eNextByTab.[New]
+        Me.txtBroker.NextKey = HisabSys.eNextByTab.Auto
         Me.txtBroker.Size = New System.Drawing.Size(248, 29)
         Me.txtBroker.StatusBarText.StatusBarText = Nothing
         Me.txtBroker.TabIndex = 3
@@ -910,23 +910,23 @@ Partial Class frmPurchaseJute
         'dtChallanDt
         '
         Me.dtChallanDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtChallanDt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.dtChallanDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtChallanDt.CenturyBySystem = False
         Me.dtChallanDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
-        Me.dtChallanDt.DefaultValueBy = HisabSys.eDefaDateValueBy.SystemDate
+        Me.dtChallanDt.DefaultValueBy = HisabSys.eDefaDateValueBy.Now
         Me.dtChallanDt.EntryRange.DateMax = New Date(CType(0, Long))
         Me.dtChallanDt.EntryRange.DateMin = New Date(CType(0, Long))
         Me.dtChallanDt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtChallanDt.IsChangedByDesigner = True
         Me.dtChallanDt.Location = New System.Drawing.Point(969, 43)
         Me.dtChallanDt.Name = "dtChallanDt"
-        Me.dtChallanDt.NextKey = HisabSys.eNextByTab.All
+        Me.dtChallanDt.NextKey = HisabSys.eNextByTab.Auto
         Me.dtChallanDt.Size = New System.Drawing.Size(98, 29)
         Me.dtChallanDt.StatusBarText.StatusBarText = Nothing
         Me.dtChallanDt.TabIndex = 8
         Me.dtChallanDt.Text = "__/__/__"
         Me.dtChallanDt.TextSelectFull = True
-        Me.dtChallanDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.dtChallanDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtChallanDt.Value = "null"
         '
         'Label12
@@ -944,7 +944,7 @@ Partial Class frmPurchaseJute
         'txtChallanNo
         '
         Me.txtChallanNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtChallanNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtChallanNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtChallanNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtChallanNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtChallanNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -969,23 +969,23 @@ Partial Class frmPurchaseJute
         'dtRukaDt
         '
         Me.dtRukaDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtRukaDt.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.dtRukaDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtRukaDt.CenturyBySystem = False
         Me.dtRukaDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
-        Me.dtRukaDt.DefaultValueBy = HisabSys.eDefaDateValueBy.SystemDate
+        Me.dtRukaDt.DefaultValueBy = HisabSys.eDefaDateValueBy.Now
         Me.dtRukaDt.EntryRange.DateMax = New Date(CType(0, Long))
         Me.dtRukaDt.EntryRange.DateMin = New Date(CType(0, Long))
         Me.dtRukaDt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtRukaDt.IsChangedByDesigner = True
         Me.dtRukaDt.Location = New System.Drawing.Point(969, 78)
         Me.dtRukaDt.Name = "dtRukaDt"
-        Me.dtRukaDt.NextKey = HisabSys.eNextByTab.All
+        Me.dtRukaDt.NextKey = HisabSys.eNextByTab.Auto
         Me.dtRukaDt.Size = New System.Drawing.Size(98, 29)
         Me.dtRukaDt.StatusBarText.StatusBarText = Nothing
         Me.dtRukaDt.TabIndex = 10
         Me.dtRukaDt.Text = "__/__/__"
         Me.dtRukaDt.TextSelectFull = True
-        Me.dtRukaDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.AllText
+        Me.dtRukaDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtRukaDt.Value = "null"
         '
         'Label15
@@ -1003,7 +1003,7 @@ Partial Class frmPurchaseJute
         'txtRukaNo
         '
         Me.txtRukaNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRukaNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtRukaNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRukaNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRukaNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRukaNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -1028,13 +1028,13 @@ Partial Class frmPurchaseJute
         'txtExDepo
         '
         Me.txtExDepo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtExDepo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtExDepo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtExDepo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtExDepo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtExDepo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtExDepo.Location = New System.Drawing.Point(130, 115)
         Me.txtExDepo.Name = "txtExDepo"
-        Me.txtExDepo.NextKey = HisabSys.eNextByTab.All
+        Me.txtExDepo.NextKey = HisabSys.eNextByTab.Auto
         Me.txtExDepo.Size = New System.Drawing.Size(248, 29)
         Me.txtExDepo.StatusBarText.StatusBarText = Nothing
         Me.txtExDepo.TabIndex = 4
@@ -1054,7 +1054,7 @@ Partial Class frmPurchaseJute
         'txtLorryNo
         '
         Me.txtLorryNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLorryNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtLorryNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLorryNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLorryNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLorryNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -1079,7 +1079,7 @@ Partial Class frmPurchaseJute
         'txtWayBillNo
         '
         Me.txtWayBillNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtWayBillNo.Calculator.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.txtWayBillNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtWayBillNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtWayBillNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtWayBillNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -1103,13 +1103,13 @@ Partial Class frmPurchaseJute
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.FillColorChangeOnFocus
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -1189,7 +1189,7 @@ Partial Class frmPurchaseJute
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.None
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPurchaseJute"
         Me.Opacity = 1.0R

@@ -163,7 +163,7 @@ Partial Public Class frmPurchaseJute
                 Dim isT As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & Me.obs.Current("journalGUID").ToString.ToSave)
 
                 If isT > 0 Then
-                    Msg.Show("Transaction present purchase delete not possible", Me.Text, Msg.eMsgBtns.OKOnly)
+                    Msg.Show("Transaction present purchase delete not possible", Me.Text, Msg.eMsgBtns.OK)
                     e.Cancel = True
                     Exit Sub
                 End If
@@ -187,7 +187,7 @@ Partial Public Class frmPurchaseJute
 
                 ' WHERE 1 = 0 returns no rows but keeps the column layout, so a new bill starts
                 ' with an empty item grid under the usual captions.
-                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", HisabSys.eConnString.Default)
+                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", HisabSys.eConnString.BussinessOrData)
 
 
                 ' The default date is pulled into the company's opening-to-closing range: an
@@ -224,7 +224,7 @@ Partial Public Class frmPurchaseJute
             ' Dates outside the opening-to-closing range block the save; the opening and closing
             ' dates themselves are accepted.
             If (Me.dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or Me.dtJournalDt.Value > BusinessData.Options.Company.ClosingDt) Then
-                Msg.Show("Date beyond date", Me.Text, Msg.eMsgBtns.OKOnly, Msg.eMsgIcon.Exclamation)
+                Msg.Show("Date beyond date", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 DateOK = False
                 Me.dtJournalDt.Focus()
             Else

@@ -162,9 +162,9 @@ Partial Public Class frmPurchaseMedicineWholesale
             If obs.Count > 0 Then
                 ' A purchase cannot be deleted while any ItemTran row still carries its
                 ' journalGUID.
-                ItemCount = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.LocalConnection)
+                ItemCount = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If ItemCount > 0 Then
-                    oLIB.Msg.Show("Transaction present purchase delete not possible", Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                    oLIB.Msg.Show("Transaction present purchase delete not possible", Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                     e.Cancel = True
                     Exit Sub
                 End If
@@ -197,7 +197,7 @@ Partial Public Class frmPurchaseMedicineWholesale
                 Me.cboTransport.SelectedIndex = -1
                 ' WHERE 1 = 0 returns no rows but keeps the twelve-column layout, so a new bill
                 ' starts with an empty grid that still has headers.
-                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.LocalConnection)
+                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData)
                 ' Same clamp for the bill date, so a new bill starts inside the range that
                 ' BeforeSave enforces.
                 If Default_dt >= Options.Company.OpeningDt And Default_dt <= Options.Company.ClosingDt Then
@@ -221,7 +221,7 @@ Partial Public Class frmPurchaseMedicineWholesale
         Try
             ok = False
             If Me.txtVouNum.Text.Length = 0 Then
-                oLIB.Msg.Show("Blank bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("Blank bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 Me.txtVouNum.Focus()
                 e.Cancel = True
@@ -230,7 +230,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             ' Vendor is required before the duplicate query, because that query uses the selected
             ' vendor's id.
             If Me.cboCrAc.SelectedIndex < 0 Then
-                oLIB.Msg.Show("No Vendor Selected", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("No Vendor Selected", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 Me.cboCrAc.Focus()
                 e.Cancel = True
@@ -239,28 +239,28 @@ Partial Public Class frmPurchaseMedicineWholesale
             ' The duplicate check is per vendor. The same bill number under a different CrAccID is
             ' allowed.
             iCount = oSQL.Run.GetCount("journal", "voucher_id",
-                        eConnString.LocalConnection,
+                        eConnString.BussinessOrData,
                          "voucher_id= " & oLIB.Strings.ToSave(Me.txtVouNum.Text) & "AND dr_side=1 AND EntryType='Purchase' AND CrAccID = " & Me.cboCrAc.SelectedValue.ToString)
             ' In add mode, any existing bill with this number for this vendor is a duplicate.
             If Me.oAEM1.addmode = True And iCount > 0 Then
-                oLIB.Msg.Show("Duplicate bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("Duplicate bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 Me.txtVouNum.Focus()
             ElseIf Me.oAEM1.editmode = True And Me.oAEM1.addmode = False And iCount > 1 Then
-                oLIB.Msg.Show("Duplicate bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("Duplicate bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 Me.txtVouNum.Focus()
             ElseIf Me.oAEM1.editmode = True And Me.oAEM1.addmode = False And iCount = 1 _
                     And Me.VendorBeforeEdit <> Me.cboCrAc.SelectedValue Then
-                oLIB.Msg.Show("Duplicate bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("Duplicate bill no", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 Me.txtVouNum.Focus()
             ElseIf dtJournalDt.Value < Options.Company.OpeningDt Or dtJournalDt.Value > Options.Company.ClosingDt Then
-                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 dtJournalDt.Focus()
             ElseIf Me.cboCrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Choose Vendor", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.Err)
+                oLIB.Msg.Show("Choose Vendor", Me.Text, oLIB.Msg.eMsgBtns.Ok, oLIB.Msg.eMsgIcon.StopIcon)
                 ok = False
                 Me.cboCrAc.Focus()
             Else
@@ -279,34 +279,34 @@ Partial Public Class frmPurchaseMedicineWholesale
             ' The list is created with its leading entries already in place. The named parameters
             ' are appended after them.
             paramList = oSQL.Paramertic.MkParam3Collection(100)
-            Dim pJournalDt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.NVarChar, Me.dtJournalDt.Value.ToLongDateString, ParameterDirection.Input)
-            Dim pVoucherId As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@voucher_id", SqlDbType.VarChar, Me.txtVouNum.Text.ToString.Trim, ParameterDirection.Input)
-            Dim pEntryType As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@EntryType", SqlDbType.NVarChar, "Purchase", ParameterDirection.Input)
-            Dim pRemarks As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@journal_remarks", SqlDbType.VarChar, Me.txtNarration.Text.ToString, ParameterDirection.Input)
-            Dim pDrAccID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@DrAccID", SqlDbType.Int, 30, ParameterDirection.Input)
-            Dim pCrAccID As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@CrAccID", SqlDbType.Int, Me.cboCrAc.SelectedValue, ParameterDirection.Input)
-            Dim pDrAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@dr_amt", SqlDbType.Decimal, Me.txtDrAmt.Text, ParameterDirection.Input)
-            Dim pDrSide As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@dr_side", SqlDbType.Int, 1, ParameterDirection.Input)
-            Dim pEntryScreen As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@entryScreen", SqlDbType.Char, "Purchase", ParameterDirection.Input)
-            Dim pIsPrinted As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@isprinted", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim pAddDescription As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddDescription", SqlDbType.Char, Me.txtAddDescription.Text.ToString.Trim, ParameterDirection.Input)
-            Dim pLessDescription As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@LessDescription", SqlDbType.Char, Me.txtLessDescription.Text.ToString.Trim, ParameterDirection.Input)
-            Dim pCreateUser As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, oLIB.update_by.ToString, ParameterDirection.Input)
-            Dim pAddAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddAmt", SqlDbType.Decimal, Me.txtAddAmt.Value.ToString, ParameterDirection.Input)
-            Dim pLessAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@LessAmt", SqlDbType.Decimal, Me.txtLessAmt.Value.ToString, ParameterDirection.Input)
-            Dim pRoundOffAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@RoundOffAmt", SqlDbType.Decimal, Me.txtRoundOffAmt.Value.ToString, ParameterDirection.Input)
-            Dim pTaxAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@tax_amt", SqlDbType.Decimal, Me.txtVAT.Value.ToString, ParameterDirection.Input)
+            Dim pJournalDt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.NVarChar, Me.dtJournalDt.Value.ToLongDateString, ParameterDirection.Input)
+            Dim pVoucherId As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@voucher_id", SqlDbType.VarChar, Me.txtVouNum.Text.ToString.Trim, ParameterDirection.Input)
+            Dim pEntryType As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@EntryType", SqlDbType.NVarChar, "Purchase", ParameterDirection.Input)
+            Dim pRemarks As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@journal_remarks", SqlDbType.VarChar, Me.txtNarration.Text.ToString, ParameterDirection.Input)
+            Dim pDrAccID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@DrAccID", SqlDbType.Int, 30, ParameterDirection.Input)
+            Dim pCrAccID As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@CrAccID", SqlDbType.Int, Me.cboCrAc.SelectedValue, ParameterDirection.Input)
+            Dim pDrAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@dr_amt", SqlDbType.Decimal, Me.txtDrAmt.Text, ParameterDirection.Input)
+            Dim pDrSide As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@dr_side", SqlDbType.Int, 1, ParameterDirection.Input)
+            Dim pEntryScreen As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@entryScreen", SqlDbType.Char, "Purchase", ParameterDirection.Input)
+            Dim pIsPrinted As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@isprinted", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim pAddDescription As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddDescription", SqlDbType.Char, Me.txtAddDescription.Text.ToString.Trim, ParameterDirection.Input)
+            Dim pLessDescription As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@LessDescription", SqlDbType.Char, Me.txtLessDescription.Text.ToString.Trim, ParameterDirection.Input)
+            Dim pCreateUser As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, oLIB.update_by.ToString, ParameterDirection.Input)
+            Dim pAddAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddAmt", SqlDbType.Decimal, Me.txtAddAmt.Value.ToString, ParameterDirection.Input)
+            Dim pLessAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@LessAmt", SqlDbType.Decimal, Me.txtLessAmt.Value.ToString, ParameterDirection.Input)
+            Dim pRoundOffAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@RoundOffAmt", SqlDbType.Decimal, Me.txtRoundOffAmt.Value.ToString, ParameterDirection.Input)
+            Dim pTaxAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@tax_amt", SqlDbType.Decimal, Me.txtVAT.Value.ToString, ParameterDirection.Input)
             ' Fixed values this screen always sends for procedure parameters it does not fill.
-            Dim pID1 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@ID1", SqlDbType.Int, 0, ParameterDirection.Input)
-            Dim pT1 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T1", SqlDbType.VarChar, "", ParameterDirection.Input)
-            Dim pT11 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T11", SqlDbType.VarChar, "", ParameterDirection.Input)
-            Dim pIsMemo As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_memo", SqlDbType.Bit, 0, ParameterDirection.Input)
-            Dim pAdjDescription As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AdjDescription", SqlDbType.VarChar, "", ParameterDirection.Input)
-            Dim pAdjAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AdjAmt", SqlDbType.Decimal, 0, ParameterDirection.Input)
-            Dim pAdjReferance As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AdjReferance", SqlDbType.VarChar, "", ParameterDirection.Input)
-            Dim pCessAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@CessAmt", SqlDbType.Decimal, Me.txtCess.Value.ToString, ParameterDirection.Input)
-            Dim pT2 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T2", SqlDbType.VarChar, Me.txtLRNo.Text, ParameterDirection.Input)
-            Dim pT3 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T3", SqlDbType.VarChar, Me.txtDocThru.Text, ParameterDirection.Input)
+            Dim pID1 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@ID1", SqlDbType.Int, 0, ParameterDirection.Input)
+            Dim pT1 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T1", SqlDbType.VarChar, "", ParameterDirection.Input)
+            Dim pT11 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T11", SqlDbType.VarChar, "", ParameterDirection.Input)
+            Dim pIsMemo As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@is_memo", SqlDbType.Bit, 0, ParameterDirection.Input)
+            Dim pAdjDescription As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AdjDescription", SqlDbType.VarChar, "", ParameterDirection.Input)
+            Dim pAdjAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AdjAmt", SqlDbType.Decimal, 0, ParameterDirection.Input)
+            Dim pAdjReferance As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AdjReferance", SqlDbType.VarChar, "", ParameterDirection.Input)
+            Dim pCessAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@CessAmt", SqlDbType.Decimal, Me.txtCess.Value.ToString, ParameterDirection.Input)
+            Dim pT2 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T2", SqlDbType.VarChar, Me.txtLRNo.Text, ParameterDirection.Input)
+            Dim pT3 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@T3", SqlDbType.VarChar, Me.txtDocThru.Text, ParameterDirection.Input)
 
 
             Dim pD2 As Object
@@ -317,7 +317,7 @@ Partial Public Class frmPurchaseMedicineWholesale
                 pD2 = oSQL.Paramertic.MkParam("@D2", SqlDbType.Date, Me.dtTransportDate.Value.ToLongDateString, ParameterDirection.Input)
             End If
 
-            Dim pN2 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@N2", SqlDbType.Decimal, Me.txtPKG.Value.ToString, ParameterDirection.Input)
+            Dim pN2 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@N2", SqlDbType.Decimal, Me.txtPKG.Value.ToString, ParameterDirection.Input)
             Dim pID2 As Object
             ' No transporter chosen is sent as 0 instead of NULL.
             If Me.cboTransport.SelectedIndex < 0 Then
@@ -326,9 +326,9 @@ Partial Public Class frmPurchaseMedicineWholesale
                 pID2 = oSQL.Paramertic.MkParam("@ID2", SqlDbType.Int, Me.cboTransport.SelectedValue, ParameterDirection.Input)
             End If
 
-            Dim pTCSamount As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@TCSamount", SqlDbType.Decimal, Me.txttcs.Value.ToString, ParameterDirection.Input)
-            Dim pID3 As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@ID3", SqlDbType.Int, 0, ParameterDirection.Input)
-            Dim pAddlCessAmt As Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, Me.txtAddlCess.Value.ToString, ParameterDirection.Input)
+            Dim pTCSamount As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@TCSamount", SqlDbType.Decimal, Me.txttcs.Value.ToString, ParameterDirection.Input)
+            Dim pID3 As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@ID3", SqlDbType.Int, 0, ParameterDirection.Input)
+            Dim pAddlCessAmt As System.Data.SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, Me.txtAddlCess.Value.ToString, ParameterDirection.Input)
 
 
             paramList.Add(pJournalDt)
@@ -365,7 +365,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             paramList.Add(pID3)
             paramList.Add(pAddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.LocalConnection, paramList)
+            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, paramList)
             ' The Adds below append after whatever MkParam3Collection put in the list, so indices
             ' 0 and 2 are those leading entries, not the named parameters. A false SqlBoolean in
             ' the first means the procedure refused the bill, and the third holds its message.

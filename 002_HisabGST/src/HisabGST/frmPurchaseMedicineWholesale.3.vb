@@ -49,7 +49,7 @@ Partial Public Class frmPurchaseMedicineWholesale
                 lsParam.Add(lp1)
                 lsParam.Add(lp2)
 
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.HisabDB, lsParam, -100)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, lsParam, -100)
 
                 ' Entry 0 is read back as the procedure's success flag and entry 2 as the message
                 ' shown when it fails. These entries come from MkParam3Collection, ahead of the
@@ -105,7 +105,7 @@ Partial Public Class frmPurchaseMedicineWholesale
 
                     Dim cBusinessType As String = ""
                     ' When the lookup returns Nothing, "." is passed as the business type instead.
-                    Dim obTemp As Object = oSQL.Run.GetValue("Select T4 from accDetails where accID = " & obs.Current("CrAccID").ToString, eConnString.HisabDB)
+                    Dim obTemp As Object = oSQL.Run.GetValue("Select T4 from accDetails where accID = " & obs.Current("CrAccID").ToString, eConnString.BussinessOrData)
                     If Not obTemp Is Nothing Then
                         cBusinessType = CStr(obTemp)
                     Else
@@ -118,11 +118,11 @@ Partial Public Class frmPurchaseMedicineWholesale
                     Dim cCo_DLno As String = ""
                     Dim cCo_TIN As String = ""
 
-                    cCo_nm = oSQL.Run.GetValue("select co_nm from company", eConnString.HisabDB).ToString
-                    cCo_add1 = oSQL.Run.GetValue("select add1 from company", eConnString.HisabDB).ToString
-                    cCo_add2 = oSQL.Run.GetValue("select add2 from company", eConnString.HisabDB).ToString
-                    cCo_DLno = oSQL.Run.GetValue("select dl_no from company", eConnString.HisabDB).ToString
-                    cCo_TIN = oSQL.Run.GetValue("select tin from company", eConnString.HisabDB).ToString
+                    cCo_nm = oSQL.Run.GetValue("select co_nm from company", eConnString.BussinessOrData).ToString
+                    cCo_add1 = oSQL.Run.GetValue("select add1 from company", eConnString.BussinessOrData).ToString
+                    cCo_add2 = oSQL.Run.GetValue("select add2 from company", eConnString.BussinessOrData).ToString
+                    cCo_DLno = oSQL.Run.GetValue("select dl_no from company", eConnString.BussinessOrData).ToString
+                    cCo_TIN = oSQL.Run.GetValue("select tin from company", eConnString.BussinessOrData).ToString
 
                     ' The order of entries here is the order Reports.Preview receives them.
                     aShow.Add(cBusinessType)
@@ -210,7 +210,7 @@ Partial Public Class frmPurchaseMedicineWholesale
         'added for date permission
         If LocalUsrRole.CurUserIDn > 1 Then
 
-            lastCreateTime = CDate(oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Purchase' and journalGUID=" & ToSave(obs.Current("journalGUID").ToString), eConnString.HisabDB))
+            lastCreateTime = CDate(oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Purchase' and journalGUID=" & ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData))
 
             Dim NumberOfDays As Integer = 0
             ' DateDiff by Day counts calendar-day boundaries, not 24-hour spans. A bill created
@@ -366,13 +366,13 @@ Partial Public Class frmPurchaseMedicineWholesale
                 ' All three queries are keyed by the current bill's journalGUID, so the header,
                 ' grid and totals always show the same bill.
                 obs1.DataSource = oSQL.openQuery("SELECT journalGUID,AddDescription,AddAmt,LessDescription,LessAmt,RoundOffAmt,GrossAmt,T2,T3,D2,N2,ID2,TCSamount FROM journalDetails WHERE journalGUID = " & ToSave(obs.Current("journalGUID").ToString), -100)
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.HisabDB, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & ToSave(obs.Current("journalGUID").ToString), -100)
             Else
                 ' WHERE 1 = 0 returns the columns with no rows, so bound controls clear but keep
                 ' their schema when the list is empty.
                 obs1.DataSource = oSQL.openQuery("SELECT journalGUID,AddDescription,AddAmt,LessDescription,LessAmt,RoundOffAmt,GrossAmt,T2,T3,D2,N2,ID2,TCSamount FROM journalDetails WHERE 1 = 0", -100)
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.HisabDB, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
         Catch ex As Exception

@@ -112,7 +112,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             oPara.Add(oParam31)
             oPara.Add(oParam32)
             oPara.Add(oParam33)
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.sqlConnString, oPara, -100)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, oPara, -100)
             ' The result is read from positions 0 and 2 of oPara, so anything inserted at the
             ' front of the list would change what is checked and shown here.
             If oPara(0).SqlValue = SqlTypes.SqlBoolean.False Then
@@ -294,7 +294,7 @@ Partial Public Class frmPurchaseMedicineWholesale
         Try
             Dim FromDt As Date = oOPTION1.MyFromDt
             Dim ToDt As Date = oOPTION1.MyToDt
-            Periodx(FromDt, ToDt, ePeriodSpan.FinancialYear, eSpanRestrict.None, True, True)
+            Periodx(FromDt, ToDt, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict, True, True)
             ' The period in use is stored back in oOPTION1.
             oOPTION1.SetMyPeriod(FromDt, ToDt)
 

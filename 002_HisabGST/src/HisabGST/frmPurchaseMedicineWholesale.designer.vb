@@ -91,7 +91,7 @@ Partial Class frmPurchaseMedicineWholesale
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -100,12 +100,12 @@ Partial Class frmPurchaseMedicineWholesale
         Me.txtVouNum.Size = New System.Drawing.Size(245, 29)
         Me.txtVouNum.StatusBarText.StatusBarText = Nothing
         Me.txtVouNum.TabIndex = 0
-        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Password
+        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -118,19 +118,19 @@ Partial Class frmPurchaseMedicineWholesale
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txtDrAmt.Location = New System.Drawing.Point(136, 480)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(94, 26)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 32
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -161,13 +161,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -181,13 +181,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -201,13 +201,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -221,13 +221,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -241,13 +241,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -261,13 +261,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -282,7 +282,7 @@ Partial Class frmPurchaseMedicineWholesale
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -360,7 +360,7 @@ Partial Class frmPurchaseMedicineWholesale
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataCell
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.CellWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -400,8 +400,8 @@ Partial Class frmPurchaseMedicineWholesale
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.Auto
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Custom
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = New Boolean?()
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -428,7 +428,7 @@ Partial Class frmPurchaseMedicineWholesale
         DGVPrinter1.SubTitleFormatFlags = CType((System.Drawing.StringFormatFlags.NoWrap Or System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0.0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -464,61 +464,61 @@ Partial Class frmPurchaseMedicineWholesale
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 447)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 12
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 412)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 11
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 377)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 9
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -531,7 +531,7 @@ Partial Class frmPurchaseMedicineWholesale
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -544,19 +544,19 @@ Partial Class frmPurchaseMedicineWholesale
         'txtGrossPurchase
         '
         Me.txtGrossPurchase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGrossPurchase.EntryNumber.DecimalLength = 2
         Me.txtGrossPurchase.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossPurchase.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtGrossPurchase.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 480)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
-        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossPurchase.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossPurchase.StatusBarText.StatusBarText = Nothing
         Me.txtGrossPurchase.TabIndex = 35
         Me.txtGrossPurchase.Text = "0.00"
-        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossPurchase.VfpLike = True
         '
         'OpenFileDialog1
@@ -566,7 +566,7 @@ Partial Class frmPurchaseMedicineWholesale
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -585,19 +585,19 @@ Partial Class frmPurchaseMedicineWholesale
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtVAT.EntryNumber.DecimalLength = 2
         Me.txtVAT.EntryValidity.ShowErrorIcon = False
-        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txtVAT.Location = New System.Drawing.Point(276, 479)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Single
         Me.txtVAT.Size = New System.Drawing.Size(84, 26)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 33
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'Panel3
@@ -614,13 +614,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'CButton2
         '
-        Me.CButton2.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.CButton2.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.CButton2.Border.Color = System.Drawing.Color.DimGray
         Me.CButton2.Border.ModeOn = True
         Me.CButton2.FillColor.FillColor = System.Drawing.Color.Empty
         Me.CButton2.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.CButton2.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.CButton2.FillColor.FillType = HisabSys.eFillType.Color
+        Me.CButton2.FillColor.FillType = HisabSys.eFillType.Solid
         Me.CButton2.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CButton2.ForeColor = System.Drawing.Color.Black
         Me.CButton2.ImageIndex = 0
@@ -634,13 +634,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.CButton1.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.CButton1.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Color
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.CButton1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.CButton1.ForeColor = System.Drawing.Color.Black
         Me.CButton1.ImageIndex = 0
@@ -654,13 +654,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -674,13 +674,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -805,13 +805,13 @@ Partial Class frmPurchaseMedicineWholesale
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Inset
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Color
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -837,19 +837,19 @@ Partial Class frmPurchaseMedicineWholesale
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txtCess.Location = New System.Drawing.Point(415, 478)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtCess.Size = New System.Drawing.Size(77, 26)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 34
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'Label8
@@ -866,7 +866,7 @@ Partial Class frmPurchaseMedicineWholesale
         'dtTransportDate
         '
         Me.dtTransportDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtTransportDate.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.dtTransportDate.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtTransportDate.CenturyBySystem = False
         Me.dtTransportDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtTransportDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -875,7 +875,7 @@ Partial Class frmPurchaseMedicineWholesale
         Me.dtTransportDate.IsChangedByDesigner = True
         Me.dtTransportDate.Location = New System.Drawing.Point(118, 48)
         Me.dtTransportDate.Name = "dtTransportDate"
-        Me.dtTransportDate.NextKey = HisabSys.eNextByTab.ByKeyAction
+        Me.dtTransportDate.NextKey = HisabSys.eNextByTab.Auto
         Me.dtTransportDate.Size = New System.Drawing.Size(90, 29)
         Me.dtTransportDate.StatusBarText.StatusBarText = Nothing
         Me.dtTransportDate.TabIndex = 3
@@ -907,23 +907,23 @@ Partial Class frmPurchaseMedicineWholesale
         'txtPKG
         '
         Me.txtPKG.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPKG.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtPKG.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtPKG.EntryNumber.AllowNegative = False
         Me.txtPKG.EntryValidity.ShowErrorIcon = False
-        Me.txtPKG.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.IntegerOnly
+        Me.txtPKG.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Integers
         Me.txtPKG.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtPKG.Location = New System.Drawing.Point(447, 48)
         Me.txtPKG.Name = "txtPKG"
-        Me.txtPKG.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtPKG.NextKey = HisabSys.eNextByTab.Single
         Me.txtPKG.Size = New System.Drawing.Size(50, 29)
         Me.txtPKG.StatusBarText.StatusBarText = Nothing
         Me.txtPKG.TabIndex = 5
-        Me.txtPKG.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtPKG.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtLRNo
         '
         Me.txtLRNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLRNo.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtLRNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtLRNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLRNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLRNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -947,7 +947,7 @@ Partial Class frmPurchaseMedicineWholesale
         'txtDocThru
         '
         Me.txtDocThru.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDocThru.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtDocThru.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtDocThru.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtDocThru.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtDocThru.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -977,7 +977,7 @@ Partial Class frmPurchaseMedicineWholesale
         Me.cboTransport.IntegralHeight = False
         Me.cboTransport.Location = New System.Drawing.Point(833, 47)
         Me.cboTransport.Name = "cboTransport"
-        Me.cboTransport.NextKey = HisabSys.eNextByTab.ByKeyAction
+        Me.cboTransport.NextKey = HisabSys.eNextByTab.Auto
         Me.cboTransport.Size = New System.Drawing.Size(234, 30)
         Me.cboTransport.TabIndex = 7
         '
@@ -995,19 +995,19 @@ Partial Class frmPurchaseMedicineWholesale
         'txttcs
         '
         Me.txttcs.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txttcs.EntryNumber.DecimalLength = 2
         Me.txttcs.EntryValidity.ShowErrorIcon = False
-        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txttcs.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txttcs.Location = New System.Drawing.Point(713, 479)
         Me.txttcs.Name = "txttcs"
-        Me.txttcs.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txttcs.NextKey = HisabSys.eNextByTab.Single
         Me.txttcs.Size = New System.Drawing.Size(90, 26)
         Me.txttcs.StatusBarText.StatusBarText = Nothing
         Me.txttcs.TabIndex = 64
         Me.txttcs.Text = "0.00"
-        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txttcs.VfpLike = True
         '
         'Label16
@@ -1024,19 +1024,19 @@ Partial Class frmPurchaseMedicineWholesale
         'txtAddlCess
         '
         Me.txtAddlCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddlCess.Calculator.FillColor.FillType = HisabSys.eFillType.Color
+        Me.txtAddlCess.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddlCess.EntryNumber.DecimalLength = 2
         Me.txtAddlCess.EntryValidity.ShowErrorIcon = False
-        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Normal
+        Me.txtAddlCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.None
         Me.txtAddlCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.txtAddlCess.Location = New System.Drawing.Point(588, 477)
         Me.txtAddlCess.Name = "txtAddlCess"
-        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.ByTabKey
+        Me.txtAddlCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddlCess.Size = New System.Drawing.Size(77, 26)
         Me.txtAddlCess.StatusBarText.StatusBarText = Nothing
         Me.txtAddlCess.TabIndex = 66
         Me.txtAddlCess.Text = "0.00"
-        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.FullText
+        Me.txtAddlCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddlCess.VfpLike = True
         '
         'frmPurchaseMedicineWholesale

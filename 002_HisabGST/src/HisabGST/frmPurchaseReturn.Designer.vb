@@ -104,7 +104,7 @@ Partial Class frmPurchaseReturn
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'txtVouNum
@@ -119,7 +119,7 @@ Partial Class frmPurchaseReturn
         Me.txtVouNum.Size = New System.Drawing.Size(422, 29)
         Me.txtVouNum.StatusBarText.StatusBarText = Nothing
         Me.txtVouNum.TabIndex = 0
-        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label6
         '
@@ -154,12 +154,12 @@ Partial Class frmPurchaseReturn
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(938, 8)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(127, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 4
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -211,7 +211,7 @@ Partial Class frmPurchaseReturn
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -231,7 +231,7 @@ Partial Class frmPurchaseReturn
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
@@ -251,7 +251,7 @@ Partial Class frmPurchaseReturn
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
@@ -271,7 +271,7 @@ Partial Class frmPurchaseReturn
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
@@ -291,7 +291,7 @@ Partial Class frmPurchaseReturn
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
@@ -311,7 +311,7 @@ Partial Class frmPurchaseReturn
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
@@ -343,7 +343,7 @@ Partial Class frmPurchaseReturn
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6S, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6S, Short)
@@ -425,7 +425,7 @@ Partial Class frmPurchaseReturn
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter2.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter2.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.[Default]
+        DGVPrinter2.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter2.DocName = Nothing
         DGVPrinter2.Footer = Nothing
         DGVPrinter2.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -469,8 +469,8 @@ Partial Class frmPurchaseReturn
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.eZoom100
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -499,7 +499,7 @@ Partial Class frmPurchaseReturn
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter2.SubTitleSpacing = 0.0!
         DGVPrinter2.SummryPanel = Nothing
-        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Fixed
+        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter2.Title = Nothing
         DGVPrinter2.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter2.TitleColor = System.Drawing.Color.Black
@@ -544,12 +544,12 @@ Partial Class frmPurchaseReturn
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 402)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 10
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -572,12 +572,12 @@ Partial Class frmPurchaseReturn
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 367)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 9
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
@@ -590,12 +590,12 @@ Partial Class frmPurchaseReturn
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 332)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 7
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
@@ -654,12 +654,12 @@ Partial Class frmPurchaseReturn
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 435)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
-        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossPurchase.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossPurchase.StatusBarText.StatusBarText = Nothing
         Me.txtGrossPurchase.TabIndex = 11
         Me.txtGrossPurchase.Text = "0.00"
-        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossPurchase.VfpLike = True
         '
         'Label8
@@ -678,7 +678,7 @@ Partial Class frmPurchaseReturn
         '
         'cmdDocuments
         '
-        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.cmdDocuments.Border.Color = System.Drawing.Color.DimGray
         Me.cmdDocuments.Border.ModeOn = True
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
@@ -716,12 +716,12 @@ Partial Class frmPurchaseReturn
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.Location = New System.Drawing.Point(938, 44)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Single
         Me.txtVAT.Size = New System.Drawing.Size(127, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 5
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'lblFinalised
@@ -752,7 +752,7 @@ Partial Class frmPurchaseReturn
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.LeftLine
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
@@ -791,12 +791,12 @@ Partial Class frmPurchaseReturn
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(598, 402)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtCess.Size = New System.Drawing.Size(109, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 107
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.NormalSelection
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'frmPurchaseReturn
@@ -849,7 +849,7 @@ Partial Class frmPurchaseReturn
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPurchaseReturn"
         Me.Opacity = 1R

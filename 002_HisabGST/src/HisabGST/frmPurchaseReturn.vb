@@ -129,7 +129,7 @@ Public Class frmPurchaseReturn
             If obs.Count > 0 Then
                 ' Deletion is refused while any ItemTran line still references this voucher's
                 ' journalGUID. Those items must be removed first.
-                Dim intCount As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.MainDB)
+                Dim intCount As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If intCount > 0 Then
                     Call oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text)
                     e.Cancel = True
@@ -148,7 +148,7 @@ Public Class frmPurchaseReturn
             If oAEM1.addmode = True Then
                 ' WHERE 1 = 0 returns no rows but the same columns, so the grid keeps its layout
                 ' for a new voucher.
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.MainDB)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
                 ' The default date is kept only when strictly inside the company year. An earlier
                 ' date snaps to OpeningDt and a later one to ClosingDt. A default exactly on
                 ' either bound matches no branch and leaves the date box unchanged.
@@ -331,7 +331,7 @@ Public Class frmPurchaseReturn
             oPara.Add(objPara20)
             oPara.Add(objPara21)
 
-            Call oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.MainDB, oPara)
+            Call oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, oPara)
 
             ' Slot 0 is read as the success flag and slot 2 as the message, so the collection must
             ' hold those result parameters ahead of everything added above. On a false flag the
@@ -383,7 +383,7 @@ Public Class frmPurchaseReturn
                 oPara.Add(pPara21)
                 oPara.Add(pPara1)
 
-                Call oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.MainDB, oPara)
+                Call oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, oPara)
 
                 If CType(oPara(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(oPara(2).Value.ToString)
@@ -598,14 +598,14 @@ Public Class frmPurchaseReturn
             If obs.Count > 0 Then
                 ' All three sources are keyed on the voucher's journalGUID, quoted through ToSave.
                 obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.MainDB)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
             Else
                 ' Empty queries with the same columns for all three sources when there is no
                 ' record, so the bound boxes and grid show nothing from a previous voucher.
                 obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0")
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.MainDB)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ")
             End If
 
@@ -618,7 +618,7 @@ Public Class frmPurchaseReturn
         Try
             Dim strT As String = "journalDetails"
             Dim strC As String = oLIB.GetExpr("journalGUID", strhGUID)
-            oSQL.Run.DeleteCommand(strT, strC, eConnString.MainDB)
+            oSQL.Run.DeleteCommand(strT, strC, eConnString.BussinessOrData)
         Catch ex As Exception
             Call clsCommon.ShowError(ex)
         End Try
@@ -850,7 +850,7 @@ Public Class frmPurchaseReturn
             oPara.Add(objPara20)
             oPara.Add(objPara21)
 
-            Call oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.MainDB, oPara)
+            Call oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, oPara)
 
             If CType(oPara(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oPara(2).Value.ToString)

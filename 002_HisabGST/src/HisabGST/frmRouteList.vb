@@ -40,7 +40,7 @@ Public Class frmRouteList
     Private Sub frmRouteList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.KeyPreview = True
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", HisabSys.eConnString.ConnSAP, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With MFGList
                 .DataSource = obs
                 .DisplayMember = "nm"

@@ -59,11 +59,11 @@ Partial Class frmRouteWiseSaleMfgItem
         'btnPrint
         '
         Me.btnPrint.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.OneColor
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPrint.ForeColor = System.Drawing.Color.White
         Me.btnPrint.ImageIndex = 0
@@ -78,13 +78,13 @@ Partial Class frmRouteWiseSaleMfgItem
         'btnSearch
         '
         Me.btnSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Flat
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.OneColor
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -119,7 +119,7 @@ Partial Class frmRouteWiseSaleMfgItem
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.MaximizeBox = True
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.WindowsDefault
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = True
         Me.Name = "frmRouteWiseSaleMfgItem"

@@ -53,13 +53,13 @@ Partial Class frmSaleBills
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.RoundedFull
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Gradiant_Invert
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -73,13 +73,13 @@ Partial Class frmSaleBills
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.RoundedFull
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradiant_Invert
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -191,11 +191,11 @@ Partial Class frmSaleBills
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.RoundedFull
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnCancel.Border.Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.Gradiant_Invert
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -209,11 +209,11 @@ Partial Class frmSaleBills
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.RoundedFull
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Gradiant_Invert
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -249,7 +249,7 @@ Partial Class frmSaleBills
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmSaleBills"
         Me.Opacity = 1.0R

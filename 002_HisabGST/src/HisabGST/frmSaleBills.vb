@@ -62,7 +62,7 @@ Public Class frmSaleBills
             ' and DateTo must be set before the form loads, or both bounds are empty.
             sQ = "select journal_dt,voucher_id,GrossAmt,nm,journalID from SalesWithJournalID where journal_dt between '" & SqlText(_DateFrom.ToString.Trim) & "' And '" & SqlText(_DateTo.ToString.Trim) & "' ORDER BY journal_dt, voucher_no"
 
-            Bills = oSQL.openQuery(sQ, eConnString.Default, -100)
+            Bills = oSQL.openQuery(sQ, eConnString.BussinessOrData, -100)
             With GridControl1
                 ' The grid binds to the fresh table, and GridView1's columns map to journal_dt,
                 ' voucher_id, GrossAmt and nm. journalID is loaded so the selected rows can be
@@ -153,7 +153,7 @@ Public Class frmSaleBills
             Dim myitemTran = Nothing
             ' Re-reading by hID picks up the TradeDiscPercent just written by the bulk update, not
             ' the value in the caller's older copy of the row.
-            myitemTran = oSQL.openQuery("select * from ItemTran where hID = " & hID.ToString, eConnString.Default)
+            myitemTran = oSQL.openQuery("select * from ItemTran where hID = " & hID.ToString, eConnString.BussinessOrData)
 
             '-----------------------------------------------------------------------------------------------------
             Dim iQty As Decimal = Decimal.Zero
@@ -447,7 +447,7 @@ Public Class frmSaleBills
             ilist.Add(AddlCessRt)
             ilist.Add(AddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.Default, ilist)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, ilist)
             ' The bill totals are read from ItemTranGroupByJournalGUID, so the line must be saved
             ' first or the totals would miss its new amounts. This runs once per line, so a bill
             ' with several lines is rewritten several times and the last run reflects all of them.
@@ -568,7 +568,7 @@ Public Class frmSaleBills
         ilist.Add(TCSamount)
         ilist.Add(ID3)
 
-        oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.Default, ilist)
+        oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, ilist)
 
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

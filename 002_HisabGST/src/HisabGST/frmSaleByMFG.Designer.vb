@@ -60,11 +60,11 @@ Partial Class frmSaleByMFG
         'btnPrint
         '
         Me.btnPrint.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.RoundedCorner
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnPrint.ForeColor = System.Drawing.Color.White
         Me.btnPrint.ImageIndex = 0
@@ -97,13 +97,13 @@ Partial Class frmSaleByMFG
         'btnSearch
         '
         Me.btnSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.RoundedCorner
+        Me.btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnSearch.Border.Color = System.Drawing.Color.DimGray
         Me.btnSearch.Border.ModeOn = True
         Me.btnSearch.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSearch.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnSearch.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.btnSearch.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnSearch.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSearch.ForeColor = System.Drawing.Color.Black
         Me.btnSearch.ImageIndex = 0
@@ -118,7 +118,7 @@ Partial Class frmSaleByMFG
         'dtFrom
         '
         Me.dtFrom.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtFrom.Calculator.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.dtFrom.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtFrom.CenturyBySystem = False
         Me.dtFrom.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtFrom.EntryRange.DateMax = New Date(CType(0, Long))
@@ -137,7 +137,7 @@ Partial Class frmSaleByMFG
         'dtTo
         '
         Me.dtTo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtTo.Calculator.FillColor.FillType = HisabSys.eFillType.Plain
+        Me.dtTo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtTo.CenturyBySystem = False
         Me.dtTo.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtTo.EntryRange.DateMax = New Date(CType(0, Long))
@@ -180,7 +180,7 @@ Partial Class frmSaleByMFG
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.MaximizeBox = True
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = True
         Me.Name = "frmSaleByMFG"

@@ -54,13 +54,13 @@ Partial Class frmSaleOrderList
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.bsNothing
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.None
         Me.btnSaveDetails.Border.Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Chartreuse
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Green
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.ftGradientVertical
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -74,13 +74,13 @@ Partial Class frmSaleOrderList
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.bsNothing
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.None
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.ftGradientVertical
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -203,11 +203,11 @@ Partial Class frmSaleOrderList
         '
         'btnCancel
         '
-        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.bsNothing
+        Me.btnCancel.Border.BorderStyle = HisabSys.eBorderStyle.None
         Me.btnCancel.Border.Color = System.Drawing.Color.DimGray
         Me.btnCancel.Border.ModeOn = True
         Me.btnCancel.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.ftGradientVertical
+        Me.btnCancel.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCancel.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnCancel.ForeColor = System.Drawing.Color.White
         Me.btnCancel.ImageIndex = 0
@@ -221,13 +221,13 @@ Partial Class frmSaleOrderList
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.bsNothing
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.None
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Tomato
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.OrangeRed
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.ftGradientVertical
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnDelete.ForeColor = System.Drawing.Color.White
         Me.btnDelete.ImageIndex = 0
@@ -262,7 +262,7 @@ Partial Class frmSaleOrderList
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.pFormDefault
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmSaleOrderList"
         Me.Opacity = 1.0R

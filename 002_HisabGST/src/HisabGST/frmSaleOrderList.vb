@@ -80,7 +80,7 @@ Public Class frmSaleOrderList
             ' The view has one row per order line. DISTINCT over the header columns collapses
             ' these to one row per order, and is_memo = 0 keeps only orders not yet converted.
             strSQL = "select DISTINCT journal_dt,voucher_no,voucher_id,GrossAmt,T1,Route,journalID from SalesOrderItemTran where is_memo = 0"
-            SalesOrder = oSQL.openQuery(strSQL, eConnString.cs5_HisabPurchase)
+            SalesOrder = oSQL.openQuery(strSQL, eConnString.BussinessOrData)
             GridControl1.DataSource = SalesOrder
             GridControl1.Focus()
         Catch ex As Exception
@@ -129,7 +129,7 @@ Public Class frmSaleOrderList
             SalesOrder.Clear()
             Dim strSQL As String = ""
             strSQL = "select DISTINCT journal_dt,voucher_no,voucher_id,GrossAmt,T1,Route,journalID from SalesOrderItemTran where is_memo = 0"
-            SalesOrder = oSQL.openQuery(strSQL, eConnString.cs5_HisabPurchase)
+            SalesOrder = oSQL.openQuery(strSQL, eConnString.BussinessOrData)
             GridControl1.DataSource = SalesOrder
             GridControl1.Focus()
         Catch ex As Exception
@@ -178,7 +178,7 @@ Public Class frmSaleOrderList
                 alParaList.Add(oSQL.Paramertic.MkParam("@TCSamount", SqlDbType.Decimal, 0, ParameterDirection.Input))
                 alParaList.Add(oSQL.Paramertic.MkParam("@ID3", SqlDbType.Int, 0, ParameterDirection.Input))
                 alParaList.Add(oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, 0, ParameterDirection.Input))
-                oSQL.Paramertic.RunStored("usp_SalesOrderToSales", eConnString.cs5_HisabPurchase, alParaList)
+                oSQL.Paramertic.RunStored("usp_SalesOrderToSales", eConnString.BussinessOrData, alParaList)
                 ' MkParam3Collection's first parameter is read as the success flag. The third
                 ' holds the error text on failure or the new journalGUID on success.
                 If alParaList.Item(0).SqlValue = SqlTypes.SqlBoolean.False Then
@@ -229,7 +229,7 @@ Public Class frmSaleOrderList
                 myReferance = oLookList1.lookList_SalableBatchStockDetailsforSalesOrder(obs1.Current("hID"), myJournal_Dt, obs1.Current("nm"))
                 ' This takes the latest inbound ledger row (dr_side = 1) for the chosen batch
                 ' reference. It supplies batch, expiry, rates, MRP and the available quantity.
-                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE " & " dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & itemID.ToString & " ORDER BY journal_dt DESC", eConnString.cs5_HisabPurchase)
+                obsItemLedger.DataSource = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE " & " dr_side=1 AND referance = " & oLIB.Strings.ToSave(myReferance) & " AND itemID =" & itemID.ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData)
                 ' An order line with no matching ledger row for the chosen batch is left out of
                 ' the invoice without a message.
                 If obsItemLedger.Count > 0 Then
@@ -305,7 +305,7 @@ Public Class frmSaleOrderList
                         alParaList.Add(oSQL.Paramertic.MkParam("@MultiMRP", SqlDbType.Int, 0, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@AddlCessRt", SqlDbType.Decimal, 0D, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, 0D, ParameterDirection.Input))
-                        oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.cs5_HisabPurchase, alParaList)
+                        oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, alParaList)
                         ' Return leaves AddToSaleDetails entirely, so later lines are not
                         ' inserted, the order is not marked is_memo = 1 and EditSales does not run
                         ' for it.
@@ -362,7 +362,7 @@ Public Class frmSaleOrderList
             SalesOrder.Clear()
             Dim strSQL As String = ""
             strSQL = "select DISTINCT journal_dt,voucher_id,GrossAmt,T1,Route,journalID from SalesOrderItemTran where is_memo = 0"
-            SalesOrder = oSQL.openQuery(strSQL, eConnString.cs5_HisabPurchase)
+            SalesOrder = oSQL.openQuery(strSQL, eConnString.BussinessOrData)
             GridControl1.DataSource = SalesOrder
             GridControl1.Refresh()
             GridControl1.Focus()
@@ -418,7 +418,7 @@ Public Class frmSaleOrderList
         Dim myDiscount As Decimal = 0D
         Try
             Dim isfound As Boolean = False
-            Dim AnyValue As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.cs5_HisabPurchase)
+            Dim AnyValue As Object = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM item_discount WHERE TradeDiscPercent IS NOT NULL AND ItemID = " & myitemID.ToString & " AND customerID= " & myCustomerID.ToString, eConnString.BussinessOrData)
             If IsNothing(AnyValue) Then
                 myDiscount = 0D
                 isfound = False
@@ -433,7 +433,7 @@ Public Class frmSaleOrderList
             If Not isfound Then
                 Dim tmpItemType As Integer = 0
                 ' The manufacturer ID is used for the second discount tier.
-                tmpItemType = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.cs5_HisabPurchase)
+                tmpItemType = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
                 Using dt As DataTable = oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & tmpItemType.ToString)
                     If dt.Rows.Count > 0 Then
                         isfound = True
@@ -502,7 +502,7 @@ Public Class frmSaleOrderList
             alParaList.Add(oSQL.Paramertic.MkParam("@TCSamount", SqlDbType.Decimal, TcsAmount, ParameterDirection.Input))
             alParaList.Add(oSQL.Paramertic.MkParam("@ID3", SqlDbType.Int, 0, ParameterDirection.Input))
             alParaList.Add(oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, TotAddlCess, ParameterDirection.Input))
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.cs5_HisabPurchase, alParaList)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, alParaList)
             If alParaList.Item(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(alParaList.Item(2).Value.ToString)
                 Return
@@ -569,7 +569,7 @@ Public Class frmSaleOrderList
             SalesOrder.Clear()
             Dim strSQL As String = ""
             strSQL = "select DISTINCT journal_dt,voucher_no,voucher_id,GrossAmt,T1,Route,journalID from SalesOrderItemTran where is_memo = 0"
-            SalesOrder = oSQL.openQuery(strSQL, eConnString.cs5_HisabPurchase)
+            SalesOrder = oSQL.openQuery(strSQL, eConnString.BussinessOrData)
             GridControl1.DataSource = SalesOrder
             GridControl1.Focus()
         Catch ex As Exception

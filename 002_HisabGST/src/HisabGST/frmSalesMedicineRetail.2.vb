@@ -43,14 +43,14 @@ Partial Public Class frmSalesMedicineRetail
             With cboDoctor
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.HisabMaster)
+                .DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData)
                 .SelectedIndex = -1
             End With
 
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = DataMaster.oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.HisabMaster)
+                .DataSource = DataMaster.oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData)
                 .SelectedIndex = -1
             End With
 
@@ -121,15 +121,15 @@ Partial Public Class frmSalesMedicineRetail
             If obs.Count > 0 Then
                 ' All three queries are keyed on the same journalGUID taken from the current
                 ' journal row.
-                obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString) & "")
+                obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & "")
 
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billRate AS 'Rate',taxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.HisabMaster)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billRate AS 'Rate',taxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.BussinessOrData)
 
-                obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString) & "")
+                obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & "")
 
             Else
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0")
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billRate AS 'Rate',taxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.HisabMaster)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billRate AS 'Rate',taxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ")
             End If
 
@@ -151,7 +151,7 @@ Partial Public Class frmSalesMedicineRetail
             If obs.Count > 0 Then
                 Dim lcCount As Integer
                 ' A bill cannot be deleted while any ItemTran row still refers to its journalGUID.
-                lcCount = DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString), eConnString.HisabMaster)
+                lcCount = DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If lcCount > 0 Then
                     oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text)
                     e.Cancel = True
@@ -198,7 +198,7 @@ Partial Public Class frmSalesMedicineRetail
 
                 ' A new bill has no item lines yet. The empty result only sets up the grid's
                 ' columns.
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',Taxrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.HisabMaster)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',Taxrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData)
 
                 ' The comparisons are strict. A default date equal to OpeningDt or ClosingDt
                 ' matches no branch and leaves the date field as it was. Otherwise the default is
@@ -341,7 +341,7 @@ Partial Public Class frmSalesMedicineRetail
             paramlist.Add(oParam30)
             paramlist.Add(oParam31)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.HisabMaster, paramlist)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, paramlist)
             ' Only a failure is reported. On success nothing further happens here.
             If (CType(paramlist(0).SqlValue, SqlTypes.SqlBoolean) = False) Then
                 MessageBox.Show(paramlist(2).Value.ToString)
@@ -363,7 +363,7 @@ Partial Public Class frmSalesMedicineRetail
             e.Cancel = True
             Exit Sub
         Else
-            oldDate = DataMaster.oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & oLIB.Strings.get_ToSave(obs.Current("journalGUID").ToString), eConnString.HisabMaster)
+            oldDate = DataMaster.oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
             Dim dayGap As Integer
             dayGap = 0
             ' DateDiff with DateInterval.Day counts calendar-day boundaries, not 24-hour spans. A

@@ -31,7 +31,7 @@ Partial Public Class frmSalesMedicineRetail
 
                 ' Success is read from oPre(0) after the call; when it is False, the text in
                 ' oPre(2) is shown. Nothing else happens on success here.
-                DataMaster.oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.SecondCo, oPre, -100)
+                DataMaster.oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, oPre, -100)
                 If CType(oPre(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(oPre(2).Value.ToString)
                 Else
@@ -66,7 +66,7 @@ Partial Public Class frmSalesMedicineRetail
                     If grossSales.ToString.Length > 0 Then
                         ' Bill lines are loaded for this journal, ordered by hID, before any
                         ' layout is chosen. Every layout gets the same obsReportItemLedger.
-                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & ToSave(obs.Current("journalGUID").ToString) & " order by hID", eConnString.SecondCo, -100)
+                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleBillPrint WHERE journalGUID = " & ToSave(obs.Current("journalGUID").ToString) & " order by hID", eConnString.BussinessOrData, -100)
                         ' The layout comes from both PrinterType and SaleBill, trimmed. SaleBill10
                         ' maps to the DOS report on DMP80 and to GSTinvoice.rpt on Laser. Any
                         ' other pair prints nothing and shows no message.
@@ -119,7 +119,7 @@ Partial Public Class frmSalesMedicineRetail
                                         ' MRP is scaled down by ConversionRatio per line. For
                                         ' example, mrpall 120, totqty 10 and ConversionRatio 10
                                         ' give 120.
-                                        Dim TotalMRP As Decimal = CDec(Run.GetValue("Select SUM((mrpall * totqty) / ConversionRatio) From itemtran left outer Join ItemsList On itemtran.ItemID=ItemsList.hID Where journalID = " & CInt(obs.Current("hID")).ToString, eConnString.SecondCo))
+                                        Dim TotalMRP As Decimal = CDec(Run.GetValue("Select SUM((mrpall * totqty) / ConversionRatio) From itemtran left outer Join ItemsList On itemtran.ItemID=ItemsList.hID Where journalID = " & CInt(obs.Current("hID")).ToString, eConnString.BussinessOrData))
                                         oList.Add(CType(TotalMRP, Decimal))
                                         Dim bc As New BarCodeControl()
                                         bc.Size = New System.Drawing.Size(150, 150)
@@ -162,12 +162,12 @@ Partial Public Class frmSalesMedicineRetail
                                         Dim CreateUsr As Integer = 0
                                         Dim CreateTime As Date = Now
 
-                                        CreateUsr = Run.GetValue("Select create_user From journal where hID = " & CInt(obs.Current("hID")).ToString, eConnString.SecondCo)
-                                        CreateTime = Run.GetValue("Select createTime From journal where hID = " & CInt(obs.Current("hID")).ToString, eConnString.SecondCo)
+                                        CreateUsr = Run.GetValue("Select create_user From journal where hID = " & CInt(obs.Current("hID")).ToString, eConnString.BussinessOrData)
+                                        CreateTime = Run.GetValue("Select createTime From journal where hID = " & CInt(obs.Current("hID")).ToString, eConnString.BussinessOrData)
                                         Dim UserName As String = ""
-                                        ' User names are read through eConnString.CompanyRow,
+                                        ' User names are read through eConnString.User,
                                         ' while the journal is read through SecondCo.
-                                        UserName = Run.GetValue("Select user_name From usr where user_id = " & CreateUsr.ToString, eConnString.CompanyRow)
+                                        UserName = Run.GetValue("Select user_name From usr where user_id = " & CreateUsr.ToString, eConnString.User)
                                         Dim strCreateTime As String = UserName.ToString.Trim & " :: " & CreateTime.ToShortTimeString.ToString
 
                                         oList.Add(strCreateTime)

@@ -16,7 +16,7 @@ Partial Public Class frmSalesMedicineRetail
         ' This date limit applies only to roles with EditSalesDtBound. The creation time is read
         ' from the journal row of the current sale.
         If LocalUsrRole.EditSalesDtBound = True Then
-            lastCreateTime = CDate(DataMaster.oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & oLib.Strings.get_ToSave(obs.Current("journalGUID").ToString), eConnString.CompanyDB))
+            lastCreateTime = CDate(DataMaster.oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & oLib.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData))
             Dim days As Integer = 0
             ' A creation time in the future gives a negative count and passes. Only a count above
             ' 1 is refused.
@@ -80,7 +80,7 @@ Partial Public Class frmSalesMedicineRetail
                 Me.Opacity = 1
                 ' No row for this journal means no items, and the else branch then zeroes net,
                 ' tax, cess and round-off.
-                obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLib.Strings.get_ToSave(obs.Current("journalGUID").ToString), -100)
+                obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLib.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
                 If obsTotal.Count > 0 Then
                     Dim mysum As Decimal = 0
                     Dim myfloor As Decimal = 0
@@ -215,8 +215,8 @@ Partial Public Class frmSalesMedicineRetail
             ' The name and address are refilled from the chosen account only when something is
             ' selected. An empty identifier clears the address.
             If cboCrAc.SelectedIndex > -1 Then
-                txtName.Text = CStr(DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & CLng(cboCrAc.SelectedValue).ToString, eConnString.CompanyDB))
-                Dim strAdd As Object = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & CLng(cboCrAc.SelectedValue).ToString, eConnString.CompanyDB)
+                txtName.Text = CStr(DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & CLng(cboCrAc.SelectedValue).ToString, eConnString.BussinessOrData))
+                Dim strAdd As Object = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & CLng(cboCrAc.SelectedValue).ToString, eConnString.BussinessOrData)
 
                 If strAdd.ToString.Length > 0 Then
                     txtAddress.Text = strAdd.ToString
@@ -389,7 +389,7 @@ Partial Public Class frmSalesMedicineRetail
             LisParam.Add(_N2_)
             LisParam.Add(_ID2_)
             LisParam.Add(_ID3_)
-            DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.CompanyDB, LisParam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, LisParam, -100)
             ' The outcome is read back from fixed positions of the parameter list: index 0 as a
             ' SqlBoolean flag and index 2 as the message shown when that flag is False. Anything
             ' added to the front of the list shifts what this check reads.
@@ -415,7 +415,7 @@ Partial Public Class frmSalesMedicineRetail
             Me.Opacity = 1
             ' The doctor list is reloaded after the master window closes so additions and
             ' deactivations show. The previous selection is not restored.
-            cboDoctor.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.CompanyDB, -100)
+            cboDoctor.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
             Me.Refresh()
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -434,7 +434,7 @@ Partial Public Class frmSalesMedicineRetail
                 Me.Opacity = 1
                 ' This does the same reload as the route label double-click, so any change to the
                 ' query has to be made in both places.
-                cboDoctor.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.CompanyDB, -100)
+                cboDoctor.DataSource = DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=7 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 Me.Refresh()
             End If
         Catch ex As Exception

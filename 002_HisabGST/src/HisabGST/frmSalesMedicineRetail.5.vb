@@ -112,7 +112,7 @@ Partial Public Class frmSalesMedicineRetail
             Dim ED As Date
             SD = oOPTION1.MyFromDt
             ED = oOPTION1.MyToDt
-            ZENVAREX.DialogTo.Periodx(SD, ED, ePeriodSpan.Custom, eSpanRestrict.None, True, True)
+            ZENVAREX.DialogTo.Periodx(SD, ED, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, True, True)
             'Now set the period in master class: the period
             oOPTION1.SetMyPeriod(SD, ED)
 

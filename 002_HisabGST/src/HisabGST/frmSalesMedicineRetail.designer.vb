@@ -82,7 +82,7 @@ Partial Class frmSalesMedicineRetail
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -97,13 +97,13 @@ Partial Class frmSalesMedicineRetail
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -112,7 +112,7 @@ Partial Class frmSalesMedicineRetail
         Me.txtVouNum.Size = New System.Drawing.Size(122, 29)
         Me.txtVouNum.StatusBarText.StatusBarText = Nothing
         Me.txtVouNum.TabIndex = 0
-        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label6
         '
@@ -128,34 +128,34 @@ Partial Class frmSalesMedicineRetail
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtNarration.Location = New System.Drawing.Point(757, 4)
         Me.txtNarration.Name = "txtNarration"
-        Me.txtNarration.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtNarration.NextKey = HisabSys.eNextByTab.Auto
         Me.txtNarration.Size = New System.Drawing.Size(306, 29)
         Me.txtNarration.StatusBarText.StatusBarText = Nothing
         Me.txtNarration.TabIndex = 3
-        Me.txtNarration.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtNarration.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(932, 340)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Number
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 7
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -209,13 +209,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -229,13 +229,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -249,13 +249,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -269,13 +269,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -289,13 +289,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -309,13 +309,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -342,7 +342,7 @@ Partial Class frmSalesMedicineRetail
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -409,7 +409,7 @@ Partial Class frmSalesMedicineRetail
         Me.DataGridView1.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
         Me.DataGridView1.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
         Me.DataGridView1.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
-        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DataGridView1.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
         Me.DataGridView1.ColHeades.ForeColor = System.Drawing.Color.Black
         Me.DataGridView1.ColHeades.HeadersHeight = 23
@@ -439,7 +439,7 @@ Partial Class frmSalesMedicineRetail
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DGVSetting
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -495,7 +495,7 @@ Partial Class frmSalesMedicineRetail
         DGVPrinter1.PrintSummary = False
         DGVPrinter1.RowHeaderCellDefaultText = "	"
         DGVPrinter1.RowHeaderCellStyle = Nothing
-        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DefaultSetting
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter1.ShowTotalPageNumber = False
         DGVPrinter1.SkipColumns = ""
         DGVPrinter1.SubTitle = Nothing
@@ -554,19 +554,19 @@ Partial Class frmSalesMedicineRetail
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 469)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Number
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 13
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -583,43 +583,43 @@ Partial Class frmSalesMedicineRetail
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 437)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Number
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 12
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 404)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Number
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 10
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -632,7 +632,7 @@ Partial Class frmSalesMedicineRetail
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -667,19 +667,19 @@ Partial Class frmSalesMedicineRetail
         'txtGrossSales
         '
         Me.txtGrossSales.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossSales.EntryNumber.DecimalLength = 2
-        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtGrossSales.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossSales.IsChangedByDesigner = True
         Me.txtGrossSales.Location = New System.Drawing.Point(931, 502)
         Me.txtGrossSales.Name = "txtGrossSales"
-        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Number
+        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGrossSales.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossSales.StatusBarText.StatusBarText = Nothing
         Me.txtGrossSales.TabIndex = 14
         Me.txtGrossSales.Text = "0.00"
-        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossSales.VfpLike = True
         '
         'Label8
@@ -696,7 +696,7 @@ Partial Class frmSalesMedicineRetail
         'txtAddress
         '
         Me.txtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -705,7 +705,7 @@ Partial Class frmSalesMedicineRetail
         Me.txtAddress.Size = New System.Drawing.Size(215, 29)
         Me.txtAddress.StatusBarText.StatusBarText = Nothing
         Me.txtAddress.TabIndex = 6
-        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label9
         '
@@ -721,17 +721,17 @@ Partial Class frmSalesMedicineRetail
         'txtName
         '
         Me.txtName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtName.Location = New System.Drawing.Point(496, 39)
         Me.txtName.Name = "txtName"
-        Me.txtName.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtName.NextKey = HisabSys.eNextByTab.Auto
         Me.txtName.Size = New System.Drawing.Size(239, 29)
         Me.txtName.StatusBarText.StatusBarText = Nothing
         Me.txtName.TabIndex = 5
-        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label10
         '
@@ -758,19 +758,19 @@ Partial Class frmSalesMedicineRetail
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
-        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.IsChangedByDesigner = True
         Me.txtVAT.Location = New System.Drawing.Point(932, 373)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.Number
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Auto
         Me.txtVAT.Size = New System.Drawing.Size(135, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 8
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'cboDoctor
@@ -811,13 +811,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnCustomer
         '
-        Me.btnCustomer.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnCustomer.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnCustomer.Border.Color = System.Drawing.Color.DimGray
         Me.btnCustomer.Border.ModeOn = True
         Me.btnCustomer.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCustomer.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnCustomer.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnCustomer.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnCustomer.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCustomer.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnCustomer.ForeColor = System.Drawing.Color.Black
         Me.btnCustomer.ImageIndex = 0
@@ -831,13 +831,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -851,13 +851,13 @@ Partial Class frmSalesMedicineRetail
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -883,19 +883,19 @@ Partial Class frmSalesMedicineRetail
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.BackwardDiagonalFill
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberDot
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(709, 376)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.Number
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCess.Size = New System.Drawing.Size(88, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 107
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Day
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'cboCostCentre

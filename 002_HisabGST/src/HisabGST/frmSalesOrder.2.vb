@@ -162,7 +162,7 @@ Partial Public Class frmSalesOrder
             myParams.Add(ApprovedDate)
             myParams.Add(grossAmt)
 
-            oSQL.Paramertic.RunStored("usp_EditSalesOrder", eConnString.Live,
+            oSQL.Paramertic.RunStored("usp_EditSalesOrder", eConnString.BussinessOrData,
                         myParams,
                         -100)
 
@@ -209,7 +209,7 @@ Partial Public Class frmSalesOrder
             OBJ = Nothing
             Me.Opacity = 1
             ' Reloading picks up routes added or renamed in the dialog, ordered by name.
-            cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.Live, -100)
+            cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
             If RouteID = 0 Then
                 cboRoute.SelectedIndex = -1
             Else
@@ -243,7 +243,7 @@ Partial Public Class frmSalesOrder
                 OBJ.Dispose()
                 OBJ = Nothing
                 Me.Opacity = 1
-                cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.Live, -100)
+                cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
                 If RouteID = 0 Then
                     cboRoute.SelectedIndex = -1
                 Else
@@ -277,8 +277,8 @@ Partial Public Class frmSalesOrder
             ' is off, dtJournalDt_Validated does the same work in add mode.
             If (oOPTION1.ShowCustomerListByRoute) Then
                 If cboCrAc.SelectedIndex > -1 Then
-                    txtName.Text = oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.Live)
-                    Dim ojGet As System.Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.Live)
+                    txtName.Text = oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
+                    Dim ojGet As System.Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                     ' An empty identifier blanks the address instead of leaving the previous
                     ' customer's text.
                     If ojGet.ToString.Length > 0 Then
@@ -415,8 +415,8 @@ Partial Public Class frmSalesOrder
                         cboCrAc.SelectedIndex = -1
                     End If
                     If cboCrAc.SelectedIndex > -1 Then
-                        txtName.Text = oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.Live)
-                        Dim ojGet As System.Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.Live)
+                        txtName.Text = oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
+                        Dim ojGet As System.Object = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " + cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                         If ojGet.ToString.Length > 0 Then
                             txtAddress.Text = ojGet.ToString
                         Else

@@ -102,7 +102,7 @@ Partial Public Class frmSalesOrder
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -121,7 +121,7 @@ Partial Public Class frmSalesOrder
         'txtName
         '
         Me.txtName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -130,17 +130,17 @@ Partial Public Class frmSalesOrder
         Me.txtName.Size = New System.Drawing.Size(489, 29)
         Me.txtName.StatusBarText.StatusBarText = Nothing
         Me.txtName.TabIndex = 5
-        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -175,7 +175,7 @@ Partial Public Class frmSalesOrder
         Me.DataGridView1.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
         Me.DataGridView1.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
         Me.DataGridView1.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
-        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DataGridView1.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
         Me.DataGridView1.ColHeades.ForeColor = System.Drawing.Color.Black
         Me.DataGridView1.ColHeades.HeadersHeight = 23
@@ -249,8 +249,8 @@ Partial Public Class frmSalesOrder
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Fit_Page
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -279,7 +279,7 @@ Partial Public Class frmSalesOrder
                     Or System.Drawing.StringFormatFlags.NoWrap), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Custom
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -329,13 +329,13 @@ Partial Public Class frmSalesOrder
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -350,115 +350,115 @@ Partial Public Class frmSalesOrder
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
-        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.IsChangedByDesigner = True
         Me.txtVAT.Location = New System.Drawing.Point(897, 450)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Auto
         Me.txtVAT.Size = New System.Drawing.Size(97, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 8
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(859, 482)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 10
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(859, 515)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 12
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(859, 547)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 14
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'txtGrossSales
         '
         Me.txtGrossSales.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossSales.EntryNumber.DecimalLength = 2
-        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtGrossSales.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossSales.IsChangedByDesigner = True
         Me.txtGrossSales.Location = New System.Drawing.Point(858, 581)
         Me.txtGrossSales.Name = "txtGrossSales"
-        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGrossSales.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossSales.StatusBarText.StatusBarText = Nothing
         Me.txtGrossSales.TabIndex = 17
         Me.txtGrossSales.Text = "0.00"
-        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossSales.VfpLike = True
         '
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(859, 418)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 6
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -471,7 +471,7 @@ Partial Public Class frmSalesOrder
         'txtAddress
         '
         Me.txtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -480,12 +480,12 @@ Partial Public Class frmSalesOrder
         Me.txtAddress.Size = New System.Drawing.Size(311, 29)
         Me.txtAddress.StatusBarText.StatusBarText = Nothing
         Me.txtAddress.TabIndex = 7
-        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -498,7 +498,7 @@ Partial Public Class frmSalesOrder
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -524,7 +524,7 @@ Partial Public Class frmSalesOrder
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -560,14 +560,14 @@ Partial Public Class frmSalesOrder
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -581,13 +581,13 @@ Partial Public Class frmSalesOrder
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -601,13 +601,13 @@ Partial Public Class frmSalesOrder
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -621,13 +621,13 @@ Partial Public Class frmSalesOrder
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -641,13 +641,13 @@ Partial Public Class frmSalesOrder
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -661,13 +661,13 @@ Partial Public Class frmSalesOrder
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.[Single]
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -708,7 +708,7 @@ Partial Public Class frmSalesOrder
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -721,19 +721,19 @@ Partial Public Class frmSalesOrder
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(790, 452)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCess.Size = New System.Drawing.Size(61, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 105
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'lblApproval
@@ -918,19 +918,19 @@ Partial Public Class frmSalesOrder
         'txttcs
         '
         Me.txttcs.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txttcs.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txttcs.EntryNumber.DecimalLength = 2
         Me.txttcs.EntryValidity.ShowErrorIcon = False
-        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Case1_Num_Or_Alphabet
+        Me.txttcs.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txttcs.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txttcs.Location = New System.Drawing.Point(635, 585)
         Me.txttcs.Name = "txttcs"
-        Me.txttcs.NextKey = HisabSys.eNextByTab.Yes
+        Me.txttcs.NextKey = HisabSys.eNextByTab.Auto
         Me.txttcs.Size = New System.Drawing.Size(98, 29)
         Me.txttcs.StatusBarText.StatusBarText = Nothing
         Me.txttcs.TabIndex = 110
         Me.txttcs.Text = "0.00"
-        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Mouse
+        Me.txttcs.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txttcs.VfpLike = True
         '
         'Label15
@@ -992,7 +992,7 @@ Partial Public Class frmSalesOrder
         'DtBuyerOrderDate
         '
         Me.DtBuyerOrderDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.DtBuyerOrderDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DtBuyerOrderDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DtBuyerOrderDate.CenturyBySystem = False
         Me.DtBuyerOrderDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.DtBuyerOrderDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -1010,7 +1010,7 @@ Partial Public Class frmSalesOrder
         'TxtBuyerOrderNo
         '
         Me.TxtBuyerOrderNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBuyerOrderNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtBuyerOrderNo.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBuyerOrderNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBuyerOrderNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBuyerOrderNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1045,7 +1045,7 @@ Partial Public Class frmSalesOrder
         'DtDeliveryDate
         '
         Me.DtDeliveryDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.DtDeliveryDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DtDeliveryDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DtDeliveryDate.CenturyBySystem = False
         Me.DtDeliveryDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.DtDeliveryDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -1063,7 +1063,7 @@ Partial Public Class frmSalesOrder
         'TxtBuyerRefNo
         '
         Me.TxtBuyerRefNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtBuyerRefNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtBuyerRefNo.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtBuyerRefNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtBuyerRefNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtBuyerRefNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1087,7 +1087,7 @@ Partial Public Class frmSalesOrder
         'TxtOurRefNo
         '
         Me.TxtOurRefNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtOurRefNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtOurRefNo.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtOurRefNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtOurRefNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtOurRefNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1125,7 +1125,7 @@ Partial Public Class frmSalesOrder
         'DtApprovedDate
         '
         Me.DtApprovedDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.DtApprovedDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.DtApprovedDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DtApprovedDate.CenturyBySystem = False
         Me.DtApprovedDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.DtApprovedDate.EntryRange.DateMax = New Date(CType(0, Long))

@@ -27,7 +27,7 @@ Partial Public Class frmSalesOrder
             Dim MyToDt As Date
             MyFromDt = oOPTION1.MyFromDt : MyToDt = oOPTION1.MyToDt
             ' The chosen period is stored back in oOPTION1 so later dialogs start from it.
-            ZENVAREX.DialogTo.Periodx(MyFromDt, MyToDt, ePeriodSpan.THISFISCALYEAR, eSpanRestrict.UPTO_TODATE, True, True) : oOPTION1.SetMyPeriod(MyFromDt, MyToDt)
+            ZENVAREX.DialogTo.Periodx(MyFromDt, MyToDt, ePeriodSpan.OpenToClose, eSpanRestrict.RestrictDate2, True, True) : oOPTION1.SetMyPeriod(MyFromDt, MyToDt)
             Dim lnStartingLedAmount As Decimal = 0
             ' The opening balance takes only entries strictly before MyFromDt, so entries dated on
             ' the first day fall inside the period.
@@ -187,7 +187,7 @@ Partial Public Class frmSalesOrder
                         Try
                             obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM SalesOrder WHERE JournalGUID = " & oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString()), -100)
                             Dim obsJournalDtlsId As Object = Nothing
-                            obsJournalDtlsId = DataMaster.oSQL.Run.GetValue("SELECT journalGUID FROM SalesOrder WHERE JournalGUID =" & oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString()), eConnString.PRIMARY)
+                            obsJournalDtlsId = DataMaster.oSQL.Run.GetValue("SELECT journalGUID FROM SalesOrder WHERE JournalGUID =" & oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString()), eConnString.BussinessOrData)
                             ' When nothing matches, "1=0" still returns the journalDetails columns
                             ' with no rows, so the binding keeps its schema.
                             If Len(obsJournalDtlsId.ToString) > 0 Then
@@ -200,7 +200,7 @@ Partial Public Class frmSalesOrder
                         End Try
 
                         Dim o As New oReports.DOS
-                        obsSalesOrderItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString()) & " ORDER BY hID", eConnString.PRIMARY, -100)
+                        obsSalesOrderItemLedger.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs1.Current("AdjReferance").ToString()) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                         Dim strDetails As String = ""
 
                         strDetails = "Bill No : " & txtVouNum.Text & "  Bill Date : " & FormatDateTime(CDate(dtJournalDt.Value), DateFormat.ShortDate)
@@ -384,14 +384,14 @@ Partial Public Class frmSalesOrder
                         Dim objSqlUpdate As New sUpdateSQL
                         With objSqlUpdate
                             .TABLEc = "SalesOrder"
-                            .SETc = oLIB.GetExpr("is_memo", 1, eDataType.NUM)
+                            .SETc = oLIB.GetExpr("is_memo", 1, eDataType.Numeric)
                             .WHEREc = "journalGUID = " & oLIB.Strings.ToSave(obsjournalGUID.ToString)
                         End With
                         DataMaster.oSQL.Run.UpdateCommand(objSqlUpdate.GetSql)
                         Dim objSqlUpdateDetails As New sUpdateSQL
                         With objSqlUpdateDetails
                             .TABLEc = "journalDetails"
-                            .SETc = oLIB.GetExpr("AdjReferance", "", eDataType.STR)
+                            .SETc = oLIB.GetExpr("AdjReferance", "", eDataType.Strings)
                             .WHEREc = "journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString)
                         End With
                         DataMaster.oSQL.Run.UpdateCommand(objSqlUpdateDetails.GetSql)

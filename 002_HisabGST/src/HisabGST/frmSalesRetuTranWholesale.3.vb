@@ -13,7 +13,7 @@ Partial Public Class frmSalesRetuTranWholesale
     Public Property myHguid As String = ""
     Public Property myJournalID As Integer = 0
     Public Property myCustomerID As Integer = 0
-    Public Property myJournalDate As Date = Master.Default_dt
+    Public Property myJournalDate As Date = SystemData.Master.Default_dt
 
     Private Sub frmSalesRetuTranWholesale_DE() Handles Me.DE
         Try

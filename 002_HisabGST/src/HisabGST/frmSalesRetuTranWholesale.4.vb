@@ -91,7 +91,7 @@ Partial Public Class frmSalesRetuTranWholesale
                     ' new quantity 4, the limit is (120 - 48) = 72, so the save is cancelled if
                     ' StockAfterEdit is below 72.
                     If ((StockBeforeEdit * lnConversionRatio) - (txtTotQty.Value * lnConversionRatio)) > StockAfterEdit Then
-                        oLIB.Msg.Show("Adequete stock Not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                        oLIB.Msg.Show("Adequete stock Not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                         SaveResult = False
                         txtQty.Focus()
                     Else
@@ -243,7 +243,7 @@ Partial Public Class frmSalesRetuTranWholesale
             sqlparam.Add(param51)
             sqlparam.Add(param52)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.ServerConn, sqlparam, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, sqlparam, -100)
             ' Entry 0 is read as a boolean success flag. On failure, entry 2 is shown as the
             ' message. On success, entry 1 is passed on for the detail rows.
             If (CType(sqlparam(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = False) Then
@@ -255,7 +255,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
             ' Reloads every item line of this journal in hID order. GoRowBottom then shows the
             ' most recent one.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY HID", eConnString.ServerConn, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY HID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRowBottom()
 
             ' Trade and item discount charts are updated after each line is saved.

@@ -74,7 +74,7 @@ Partial Public Class frmSalesRetuTranWholesale
             prm.Add(DataMaster.oSQL.Paramertic.MkParam("@AddlCessRt", SqlDbType.Decimal, 0, ParameterDirection.Input))
             prm.Add(DataMaster.oSQL.Paramertic.MkParam("@AddlCessAmt", SqlDbType.Decimal, 0, ParameterDirection.Input))
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.DBConstr, prm)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, prm)
 
             If CType(prm(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prm(2).Value.ToString)
@@ -82,7 +82,7 @@ Partial Public Class frmSalesRetuTranWholesale
                 InsertUpdateItemtranDetails(obs.Current("hID"))
             End If
 
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.DBConstr)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData)
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
 
             InsertUpdateTradeDiscChart()
@@ -96,14 +96,14 @@ Partial Public Class frmSalesRetuTranWholesale
         Try
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            Dim ANS As eYesNoANS = oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Two)
+            Dim ANS As eYesNoANS = oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2)
             If ANS = eYesNoANS.Yes Then
-                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString), eConnString.DBConstr)
-                DataMaster.oSQL.Run.DeleteCommand("ItranDetails", oLIB.GetExpr("ItranID", obs.Current("hID").ToString), eConnString.DBConstr)
+                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString), eConnString.BussinessOrData)
+                DataMaster.oSQL.Run.DeleteCommand("ItranDetails", oLIB.GetExpr("ItranID", obs.Current("hID").ToString), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY HID", eConnString.DBConstr)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY HID", eConnString.BussinessOrData)
             Me.CancelButton = btnExit
             oAEM1.CancelByEsc = True
             btnDelete.Select()

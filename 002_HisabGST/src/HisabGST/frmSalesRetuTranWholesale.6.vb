@@ -315,7 +315,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
                     ' Counts rows for this customer and item to decide between update and insert.
                     ' If the count is Nothing, nothing is written.
-                    cnt = DataMaster.oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.hisab)
+                    cnt = DataMaster.oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If Not cnt Is Nothing Then
 
@@ -325,7 +325,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
                             With oUpdSQL
                                 .TABLEc = "item_discount"
-                                .SETc = oLIB.GetExpr("ReturnTradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Number)
+                                .SETc = oLIB.GetExpr("ReturnTradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             End With
 
@@ -342,7 +342,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
                         Else
                             Try
-                                DataMaster.oSQL.Run.InsertCommand("item_discount", "Customerid" + "," + "itemID" + "," + "ReturnTradeDiscPercent", _myCustomerID.ToString + "," + obs1.Current("hID").ToString + "," + txtTDiscPer.Text.ToString, eConnString.hisab)
+                                DataMaster.oSQL.Run.InsertCommand("item_discount", "Customerid" + "," + "itemID" + "," + "ReturnTradeDiscPercent", _myCustomerID.ToString + "," + obs1.Current("hID").ToString + "," + txtTDiscPer.Text.ToString, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -359,9 +359,9 @@ Partial Public Class frmSalesRetuTranWholesale
 
                     ' The manufacturer comes from the current item. The percent is then saved for
                     ' every item of that manufacturer for this customer.
-                    mfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE ItemID = " & obs1.Current("hID").ToString, eConnString.hisab)
+                    mfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
-                    cnt = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & mfgID.ToString, eConnString.hisab)
+                    cnt = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & mfgID.ToString, eConnString.BussinessOrData)
 
                     If Not cnt Is Nothing Then
 
@@ -371,7 +371,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
                             With oUpdSQL
                                 .TABLEc = "mfg_discount"
-                                .SETc = oLIB.GetExpr("ReturnDiscPercent", txtTDiscPer.Text.ToString, eDataType.Number)
+                                .SETc = oLIB.GetExpr("ReturnDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                                 .WHEREc = "customerid= " & _myCustomerID.ToString & " AND mfgID = " & mfgID.ToString
                             End With
 
@@ -386,7 +386,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
                         Else
                             Try
-                                DataMaster.oSQL.Run.InsertCommand("mfg_discount", "Customerid" + "," + "mfgID" + "," + "ReturnDiscPercent", _myCustomerID.ToString + "," + mfgID.ToString + "," + txtTDiscPer.Text.ToString, eConnString.hisab)
+                                DataMaster.oSQL.Run.InsertCommand("mfg_discount", "Customerid" + "," + "mfgID" + "," + "ReturnDiscPercent", _myCustomerID.ToString + "," + mfgID.ToString + "," + txtTDiscPer.Text.ToString, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -404,14 +404,14 @@ Partial Public Class frmSalesRetuTranWholesale
 
                     ' trade_discount is keyed by customer alone, so this case sets one percent for
                     ' all of that customer's items.
-                    Dim tradeCnt As Integer = DataMaster.oSQL.Run.GetCount("trade_discount", "Customerid", eConnString.hisab, "Customerid=" & _myCustomerID.ToString)
+                    Dim tradeCnt As Integer = DataMaster.oSQL.Run.GetCount("trade_discount", "Customerid", eConnString.BussinessOrData, "Customerid=" & _myCustomerID.ToString)
 
                     If (tradeCnt > 0) Then
                         Dim oUpdSQL As New sUpdateSQL
 
                         With oUpdSQL
                             .TABLEc = "trade_discount"
-                            .SETc = oLIB.GetExpr("ReturnDiscPercent", txtTDiscPer.Text.ToString, eDataType.Number)
+                            .SETc = oLIB.GetExpr("ReturnDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
                             .WHEREc = "customerid= " & _myCustomerID.ToString
                         End With
 
@@ -426,7 +426,7 @@ Partial Public Class frmSalesRetuTranWholesale
 
                     Else
                         Try
-                            DataMaster.oSQL.Run.InsertCommand("trade_discount", "Customerid" + "," + "ReturnDiscPercent", _myCustomerID.ToString + "," + txtTDiscPer.Text.ToString, eConnString.hisab)
+                            DataMaster.oSQL.Run.InsertCommand("trade_discount", "Customerid" + "," + "ReturnDiscPercent", _myCustomerID.ToString + "," + txtTDiscPer.Text.ToString, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)

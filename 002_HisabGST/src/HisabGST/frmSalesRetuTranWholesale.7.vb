@@ -31,13 +31,13 @@ Partial Public Class frmSalesRetuTranWholesale
                 Case eItemDisc.itemWiseCustomerWiseDisc
                     Dim tmpCount As Object
                     ' The hID of the current obs1 row is used as the ItemID.
-                    tmpCount = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.DafaultConnString)
+                    tmpCount = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     ' If the count comes back as Nothing, nothing is written for this rate.
                     If Not tmpCount Is Nothing Then
                         If tmpCount > 0 Then
                             Dim up As sUpdateSQL
                             up.TABLEc = "item_discount"
-                            up.SETc = oLIB.GetExpr("ReturnIdiscPercent", txtIDiscPer.Text.ToString, eDataType.sqlNumeric)
+                            up.SETc = oLIB.GetExpr("ReturnIdiscPercent", txtIDiscPer.Text.ToString, eDataType.Numeric)
                             up.WHEREc = "customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             Try
                                 oSQL.Run.UpdateCommand(up.GetSql)
@@ -56,7 +56,7 @@ Partial Public Class frmSalesRetuTranWholesale
                             ' the duty block is skipped.
                             Dim s3 As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & NumSql(txtIDiscPer.Text)
                             Try
-                                oSQL.Run.InsertCommand(s1, s2, s3, eConnString.DafaultConnString)
+                                oSQL.Run.InsertCommand(s1, s2, s3, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -76,12 +76,12 @@ Partial Public Class frmSalesRetuTranWholesale
                     ' This count must run after the discount block: if that block just inserted
                     ' the row, this updates it instead of adding a second row for the same
                     ' customer and item.
-                    Dim tmpCount As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.DafaultConnString)
+                    Dim tmpCount As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not tmpCount Is Nothing Then
                         If tmpCount > 0 Then
                             Dim up As sUpdateSQL
                             up.TABLEc = "item_discount"
-                            up.SETc = oLIB.GetExpr("EDamt", txtTaxSuff.Text.ToString, eDataType.sqlNumeric)
+                            up.SETc = oLIB.GetExpr("EDamt", txtTaxSuff.Text.ToString, eDataType.Numeric)
                             up.WHEREc = "customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             Try
                                 oSQL.Run.UpdateCommand(up.GetSql)
@@ -98,7 +98,7 @@ Partial Public Class frmSalesRetuTranWholesale
                             Dim s2 As String = "customerid,itemID,EDamt"
                             Dim s3 As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & NumSql(txtTaxSuff.Text)
                             Try
-                                oSQL.Run.InsertCommand(s1, s2, s3, eConnString.DafaultConnString)
+                                oSQL.Run.InsertCommand(s1, s2, s3, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -175,11 +175,11 @@ Partial Public Class frmSalesRetuTranWholesale
             If cou_Pre > 0 And txtMrpAll.Value > 0 Then
                 hID_currRec = oLookList1.lookList_CurrentSales_byBatch(_myCustomerID, tmpItemID, txtBatch.Text, txtMrpAll.Value, 100)
                 ' The lookup returns only an hID, so the full row is reloaded by that key.
-                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & hID_currRec.ToString, eConnString.DafaultConnString, -100)
+                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & hID_currRec.ToString, eConnString.BussinessOrData, -100)
             Else
                 If cou_Pre > 0 And txtMrpAll.Value = 0 Then
                     hID_currRec = oLookList1.lookList_CurrentSales_NoMRP(_myCustomerID, tmpItemID, 100)
-                    obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & hID_currRec.ToString, eConnString.DafaultConnString, -100)
+                    obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & hID_currRec.ToString, eConnString.BussinessOrData, -100)
                 Else
                     ' Reached when the current year has no matching sale, or when the MRP is
                     ' negative.

@@ -22,7 +22,7 @@ Partial Public Class frmSalesRetuTranWholesale
     ''' is sent as 12.50.
     ''' </summary>
     Private Function MrpAllSqlValue() As String
-        Return Convert.ToDecimal(txtMrpAll.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Return System.Convert.ToDecimal(txtMrpAll.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>
@@ -38,20 +38,20 @@ Partial Public Class frmSalesRetuTranWholesale
 
             ' The count matches on batch or MRP, but it only picks the source. The grid itself
             ' lists the customer's five latest sales of the item, whatever their batch or MRP.
-            totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND CrAccID = " + _myCustomerID.ToString + " AND dr_side = 0 AND (batch =" & get_ToSave(txtBatch.Text) & " OR mrpall = " + MrpAllSqlValue() + ")")
+            totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND CrAccID = " + _myCustomerID.ToString + " AND dr_side = 0 AND (batch =" & ToSave(txtBatch.Text) & " OR mrpall = " + MrpAllSqlValue() + ")")
             If totRows > 0 Then
-                dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", eConnString.CurrentConn)
+                dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", eConnString.BussinessOrData)
             Else
                 ' The previous year is consulted only when a previous-year connection string is
                 ' configured. Otherwise the grid keeps whatever it showed before.
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
-                    totRows1 = DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND CrAccID = " + _myCustomerID.ToString + " AND dr_side = 0 AND (batch =" & get_ToSave(txtBatch.Text) & " OR mrpall = " + MrpAllSqlValue() + ")", oOPTION1.ConnPreviousYear)
+                    totRows1 = DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND CrAccID = " + _myCustomerID.ToString + " AND dr_side = 0 AND (batch =" & ToSave(txtBatch.Text) & " OR mrpall = " + MrpAllSqlValue() + ")", oOPTION1.ConnPreviousYear)
                     If totRows1 > 0 Then
                         dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", oOPTION1.ConnPreviousYear, Nothing, -100)
                     Else
                         ' This last fallback drops the customer filter and TOP(5), so it lists
                         ' every previous-year sale of the item.
-                        totRows1 = DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND dr_side = 0 AND (batch =" & get_ToSave(txtBatch.Text) & " OR mrpall = " + MrpAllSqlValue() + ")", oOPTION1.ConnPreviousYear)
+                        totRows1 = DataMaster.oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " + tmpItemID.ToString + " AND dr_side = 0 AND (batch =" & ToSave(txtBatch.Text) & " OR mrpall = " + MrpAllSqlValue() + ")", oOPTION1.ConnPreviousYear)
                         dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", oOPTION1.ConnPreviousYear)
                     End If
                 End If
@@ -73,25 +73,25 @@ Partial Public Class frmSalesRetuTranWholesale
             '--------------------------------------------------------------------------------------------------------
             ' ACCOUNT ON ITEMS DISCOUNT
 
-            totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnIdiscPercent is not null", eConnString.CurrentConn)
+            totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnIdiscPercent is not null", eConnString.BussinessOrData)
             If totRows > 0 Then
-                txtIDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnIdiscPercent FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnIdiscPercent is not null", eConnString.CurrentConn)
+                txtIDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnIdiscPercent FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnIdiscPercent is not null", eConnString.BussinessOrData)
             End If
 
             '--------------------------------------------------------------------------------------------------------
             ' ACCOUNT ON ITEMS DISCOUNT
 
-            totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnTradeDiscPercent is not null", eConnString.CurrentConn)
+            totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnTradeDiscPercent is not null", eConnString.BussinessOrData)
             If totRows > 0 Then
-                txtTDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnTradeDiscPercent FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnTradeDiscPercent is not null", eConnString.CurrentConn)
+                txtTDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnTradeDiscPercent FROM item_discount WHERE customerid = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " AND ReturnTradeDiscPercent is not null", eConnString.BussinessOrData)
             Else
-                totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM mfg_discount WHERE customerid = " + _myCustomerID.ToString + " AND mfgID = " + myMfgID.ToString + " AND ReturnDiscPercent is not null", eConnString.CurrentConn)
+                totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM mfg_discount WHERE customerid = " + _myCustomerID.ToString + " AND mfgID = " + myMfgID.ToString + " AND ReturnDiscPercent is not null", eConnString.BussinessOrData)
                 If totRows > 0 Then
-                    txtTDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM mfg_discount WHERE customerid = " + _myCustomerID.ToString + " AND mfgID = " + myMfgID.ToString + " AND ReturnDiscPercent is not null", eConnString.CurrentConn)
+                    txtTDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM mfg_discount WHERE customerid = " + _myCustomerID.ToString + " AND mfgID = " + myMfgID.ToString + " AND ReturnDiscPercent is not null", eConnString.BussinessOrData)
                 Else
-                    totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM trade_discount WHERE customerid = " + _myCustomerID.ToString + " AND ReturnDiscPercent is not null", eConnString.CurrentConn)
+                    totRows = DataMaster.oSQL.Run.GetValue("SELECT COUNT(customerid) FROM trade_discount WHERE customerid = " + _myCustomerID.ToString + " AND ReturnDiscPercent is not null", eConnString.BussinessOrData)
                     If totRows > 0 Then
-                        txtTDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM trade_discount WHERE customerid = " + _myCustomerID.ToString + " AND ReturnDiscPercent is not null", eConnString.CurrentConn)
+                        txtTDiscPer.Text = DataMaster.oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM trade_discount WHERE customerid = " + _myCustomerID.ToString + " AND ReturnDiscPercent is not null", eConnString.BussinessOrData)
                     End If
                 End If
             End If
@@ -288,7 +288,7 @@ Partial Public Class frmSalesRetuTranWholesale
             Dim chkTot As Object
             ' Deletion is refused when another ItemTran row shares this line's referance for that
             ' item. A null count is treated as no such row.
-            chkTot = DataMaster.oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " + obs.Current("hID").ToString + " AND itemID = " + obs1.Current("hID").ToString + " AND referance = " & get_ToSave(myReferance), eConnString.CurrentConn)
+            chkTot = DataMaster.oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " + obs.Current("hID").ToString + " AND itemID = " + obs1.Current("hID").ToString + " AND referance = " & ToSave(myReferance), eConnString.BussinessOrData)
             If Not chkTot Is Nothing Then
                 If chkTot > 0 Then
                     MessageBox.Show("Live transaction present")
@@ -303,19 +303,19 @@ Partial Public Class frmSalesRetuTranWholesale
     ''' when the date is empty. brforegst stores the combo's index, so index 1 is saved as 1.
     ''' </summary>
     Private Sub InsertUpdateItemtranDetails(ByVal hID As Int32)
-        Dim totRows As Int32 = DataMaster.oSQL.Run.GetCount("ItranDetails", "ItranID", eConnString.CurrentConn, "ItranID = " + hID.ToString)
+        Dim totRows As Int32 = DataMaster.oSQL.Run.GetCount("ItranDetails", "ItranID", eConnString.BussinessOrData, "ItranID = " + hID.ToString)
         If totRows = 0 Then
 
             '' Insert in Table
             Dim desTable As String = "ItranDetails"
             Dim desField As String = "ItranID,JournalID,journalGUID,PurchaseInvoice,PurchaseDate,brforegst,create_user"
-            Dim setVal As String = hID.ToString + "," + _myJournalID.ToString + "," + get_ToSave(_myHguid) + "," + get_ToSave(txtInvoiceNo.Text.ToString) + "," + _
-                        If(dtJournalDt.IsEmpty = True, "Null", get_ToSave(dtJournalDt.Value.ToLongDateString)) + "," + cboPreGST.SelectedIndex.ToString + "," + HisabSys.oLIB.update_by.ToString
+            Dim setVal As String = hID.ToString + "," + _myJournalID.ToString + "," + ToSave(_myHguid) + "," + ToSave(txtInvoiceNo.Text.ToString) + "," + _
+                        If(dtJournalDt.IsEmpty = True, "Null", ToSave(dtJournalDt.Value.ToLongDateString)) + "," + cboPreGST.SelectedIndex.ToString + "," + HisabSys.oLIB.update_by.ToString
             Try
                 Try
                     ' Failures are shown in message boxes and swallowed, so the caller carries on
                     ' as if the save succeeded.
-                    DataMaster.oSQL.Run.InsertCommand(desTable, desField, setVal, eConnString.CurrentConn)
+                    DataMaster.oSQL.Run.InsertCommand(desTable, desField, setVal, eConnString.BussinessOrData)
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                     MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
@@ -326,7 +326,7 @@ Partial Public Class frmSalesRetuTranWholesale
         Else
             ' Update Server
             If dtJournalDt.IsEmpty = True Then
-                DataMaster.oSQL.Run.DeleteCommand("ItranDetails", HisabSys.oLIB.GetExpr("ItranID", hID, 1), eConnString.CurrentConn)
+                DataMaster.oSQL.Run.DeleteCommand("ItranDetails", HisabSys.oLIB.GetExpr("ItranID", hID, 1), eConnString.BussinessOrData)
             Else
                 Dim Tmp_SQL As New HisabSys.sUpdateSQL
                 Tmp_SQL.TABLEc = "ItranDetails"
@@ -392,7 +392,7 @@ Partial Public Class frmSalesRetuTranWholesale
             ListBrow.CloseSupportForFilteredBlank = True
             ListBrow.BinarySearch = True
             Dim sqlText As String = "SELECT voucher_id,journal_dt,dr_amt,CrAccNm,CrAccIdentifier,hID FROM AccountsLedger " & _
-                                    "WHERE dr_side=0 AND entryScreen='Sales'  AND EntryType='Sales' AND CrAccID=" + _myCustomerID.ToString + " AND journal_dt<=" & get_ToSaveSql(_myJournalDate) & " AND dr_amt>" + obsTotal.Current("NetAmt").ToString + " ORDER BY journal_dt,voucher_no"
+                                    "WHERE dr_side=0 AND entryScreen='Sales'  AND EntryType='Sales' AND CrAccID=" + _myCustomerID.ToString + " AND journal_dt<=" & ToSaveSql(_myJournalDate) & " AND dr_amt>" + obsTotal.Current("NetAmt").ToString + " ORDER BY journal_dt,voucher_no"
             Dim rv As Object
             rv = ListBrow.Show(sqlText, "hID", "CrAccNm", "Sales List", Nothing, ListSearch.FastLike)
             If Not rv Is Nothing Then

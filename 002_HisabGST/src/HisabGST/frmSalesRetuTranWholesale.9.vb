@@ -9,7 +9,7 @@ Partial Public Class frmSalesRetuTranWholesale
             If obs.Count > 0 Then
                 Dim r As New HisabSys.sUpdateSQL
                 r.TABLEc = "ItranDetails"
-                r.SETc = HisabSys.oLIB.GetExpr("PurchaseInvoice", txtInvoiceMatched.Text.ToString.Trim, HisabSys.eDataType.STRING) & "," & HisabSys.oLIB.GetExpr("PurchaseDate", HisabSys.oLIB.Dates.ToSave(dtInvoiceDtMatched.Value.ToLongDateString), HisabSys.eDataType.DATE) & "," & HisabSys.oLIB.GetExpr("brforegst", 0, HisabSys.eDataType.BOOLEAN)
+                r.SETc = HisabSys.oLIB.GetExpr("PurchaseInvoice", txtInvoiceMatched.Text.ToString.Trim, HisabSys.eDataType.Strings) & "," & HisabSys.oLIB.GetExpr("PurchaseDate", HisabSys.oLIB.Dates.ToSave(dtInvoiceDtMatched.Value.ToLongDateString), HisabSys.eDataType.DateSQL) & "," & HisabSys.oLIB.GetExpr("brforegst", 0, HisabSys.eDataType.TrueFalse)
                 ' Filters on the journal GUID, so every detail line of this journal gets the same
                 ' invoice and date, not only the selected row.
                 r.WHEREc = "journalGUID=" & HisabSys.oLIB.Strings.ToSave(_myHguid)

@@ -405,7 +405,7 @@ Public Class frmSalesReturnMedicineWholeSale
             oMsg.FontSize = 12
             oMsg.FillColor = System.Drawing.Color.FromArgb(214, 227, 250)
 
-            If oMsg.Show(sMsg & "?", CStr(2), HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Quary) = HisabSys.eYesNoANS.YES Then
+            If oMsg.Show(sMsg & "?", CStr(2), HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Question) = HisabSys.eYesNoANS.YES Then
 
                 Dim param As List(Of SqlParameter) = oSQL.Paramertic.MkParam3Collection(100)
 

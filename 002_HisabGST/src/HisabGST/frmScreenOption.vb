@@ -52,7 +52,7 @@ Public Class frmScreenOption
             ' -1 means nothing is selected. Index 0 ("Select One") counts as a choice and passes.
             ' Only cboItem is checked.
             If cboItem.SelectedIndex = -1 Then
-                Msg.Show("Chose Item Screen", Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Warning)
+                Msg.Show("Chose Item Screen", Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Exclamation)
                 bret = False
                 cboItem.Focus()
             Else

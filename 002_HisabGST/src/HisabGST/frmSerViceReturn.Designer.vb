@@ -92,7 +92,7 @@ Partial Class frmSerViceReturn
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -107,7 +107,7 @@ Partial Class frmSerViceReturn
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'cboCrAc
@@ -126,10 +126,10 @@ Partial Class frmSerViceReturn
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCase
+        Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVouNum.Location = New System.Drawing.Point(173, 4)
         Me.txtVouNum.Name = "txtVouNum"
@@ -151,7 +151,7 @@ Partial Class frmSerViceReturn
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -164,19 +164,19 @@ Partial Class frmSerViceReturn
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(932, 340)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 16
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'Label2
@@ -217,13 +217,13 @@ Partial Class frmSerViceReturn
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -237,13 +237,13 @@ Partial Class frmSerViceReturn
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -257,13 +257,13 @@ Partial Class frmSerViceReturn
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -277,13 +277,13 @@ Partial Class frmSerViceReturn
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -297,13 +297,13 @@ Partial Class frmSerViceReturn
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -317,13 +317,13 @@ Partial Class frmSerViceReturn
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -350,7 +350,7 @@ Partial Class frmSerViceReturn
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -417,7 +417,7 @@ Partial Class frmSerViceReturn
         Me.DataGridView1.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
         Me.DataGridView1.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
         Me.DataGridView1.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
-        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DataGridView1.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
         Me.DataGridView1.ColHeades.ForeColor = System.Drawing.Color.Black
         Me.DataGridView1.ColHeades.HeadersHeight = 23
@@ -487,8 +487,8 @@ Partial Class frmSerViceReturn
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.FullPage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -515,7 +515,7 @@ Partial Class frmSerViceReturn
         DGVPrinter1.SubTitleFormatFlags = CType((System.Drawing.StringFormatFlags.NoWrap Or (System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip)), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.TopLeft
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -554,19 +554,19 @@ Partial Class frmSerViceReturn
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 469)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 11
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -583,43 +583,43 @@ Partial Class frmSerViceReturn
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 437)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 9
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 404)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 7
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -632,7 +632,7 @@ Partial Class frmSerViceReturn
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -667,19 +667,19 @@ Partial Class frmSerViceReturn
         'txtGrossSales
         '
         Me.txtGrossSales.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtGrossSales.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossSales.EntryNumber.DecimalLength = 2
-        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtGrossSales.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtGrossSales.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossSales.IsChangedByDesigner = True
         Me.txtGrossSales.Location = New System.Drawing.Point(931, 502)
         Me.txtGrossSales.Name = "txtGrossSales"
-        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtGrossSales.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossSales.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossSales.StatusBarText.StatusBarText = Nothing
         Me.txtGrossSales.TabIndex = 12
         Me.txtGrossSales.Text = "0.00"
-        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtGrossSales.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossSales.VfpLike = True
         '
         'Label8
@@ -696,7 +696,7 @@ Partial Class frmSerViceReturn
         'txtAddress
         '
         Me.txtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -705,7 +705,7 @@ Partial Class frmSerViceReturn
         Me.txtAddress.Size = New System.Drawing.Size(326, 29)
         Me.txtAddress.StatusBarText.StatusBarText = Nothing
         Me.txtAddress.TabIndex = 4
-        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtAddress.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label9
         '
@@ -721,7 +721,7 @@ Partial Class frmSerViceReturn
         'txtName
         '
         Me.txtName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtName.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -730,7 +730,7 @@ Partial Class frmSerViceReturn
         Me.txtName.Size = New System.Drawing.Size(325, 29)
         Me.txtName.StatusBarText.StatusBarText = Nothing
         Me.txtName.TabIndex = 3
-        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnterClear
+        Me.txtName.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label10
         '
@@ -757,19 +757,19 @@ Partial Class frmSerViceReturn
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
-        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.IsChangedByDesigner = True
         Me.txtVAT.Location = New System.Drawing.Point(932, 373)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Single
         Me.txtVAT.Size = New System.Drawing.Size(135, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 17
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'cboMemo
@@ -811,13 +811,13 @@ Partial Class frmSerViceReturn
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.ThinClassic
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -843,19 +843,19 @@ Partial Class frmSerViceReturn
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Darken
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NonZeroPlus
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(738, 373)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.ToNext
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtCess.Size = New System.Drawing.Size(113, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 107
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.OnEnter
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'frmSerViceReturn

@@ -213,7 +213,7 @@ Public Class frmSerViceReturn
             If obs.Count > 0 Then
                 CHK = Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
                 If CHK > 0 Then
-                    Msg.Show("Transaction present purchase delete not possible", Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.ERR)
+                    Msg.Show("Transaction present purchase delete not possible", Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                     e.Cancel = True
                     Exit Sub
                 End If
@@ -241,7 +241,7 @@ Public Class frmSerViceReturn
             If oAEM1.addmode Then
 
                 lblAdjustedBill.Text = ""
-                DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.DefaultConn)
+                DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
 
                 If Master.Default_dt > Company.OpeningDt And Master.Default_dt < Company.ClosingDt Then
                     dtJournalDt.Value = Master.Default_dt
@@ -277,15 +277,15 @@ Public Class frmSerViceReturn
         Try
             Dim y As Boolean = False
             If isNullDate(dtJournalDt.Value) Then
-                Msg.Show("Date Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.ERR)
+                Msg.Show("Date Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                 y = False
                 dtJournalDt.Focus()
             ElseIf cboCrAc.SelectedIndex = -1 Then
-                Msg.Show("Cr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.ERR)
+                Msg.Show("Cr A/C Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                 y = False
                 cboCrAc.Focus()
             ElseIf dtJournalDt.Value < Company.OpeningDt Or dtJournalDt.Value > Company.ClosingDt Then
-                Msg.Show("Date beyond limit", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.ERR)
+                Msg.Show("Date beyond limit", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                 y = False
                 dtJournalDt.Focus()
             Else
@@ -387,7 +387,7 @@ Public Class frmSerViceReturn
             p.Add(p31)
 
             ' 3 Run 
-            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.DefaultConn, p)
+            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, p)
             ' Check return 
             If p(0).SqlValue = System.Data.SqlTypes.SqlBoolean.False Then
                 ' After RunStored, p(0) is read as the success flag and p(2) as the message. The
@@ -454,7 +454,7 @@ Public Class frmSerViceReturn
             Msg.FontSize = 12.0F
             Msg.FillColor = Color.FromArgb(214, 227, 250)
             Dim y As Boolean = (Msg.Show(msg1 + "?",
-                                     Text, Msg.eMsgBtns.YesNo, Msg.eMsgIcon.QES) = eYesNoANS.YES)
+                                     Text, Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question) = eYesNoANS.YES)
             If y Then
 
                 ' 1.0 Create param list 
@@ -468,7 +468,7 @@ Public Class frmSerViceReturn
                 p.Add(p2)
 
                 ' 3 Run 
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.DefaultConn, p)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, p)
                 ' Check return 
                 If p(0).SqlValue = System.Data.SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(p(2).Value.ToString)
@@ -549,16 +549,16 @@ Public Class frmSerViceReturn
                         Dim x As New oReports.DOS
                         ' The item lines are ordered by hID so printed lines follow entry order.
                         ' The DMP80 layouts also receive the adjusted bill text shown on screen.
-                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
                         x.CrNote1(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger, lblAdjustedBill.Text)
                     ElseIf oOPTION1.PrinterType.Trim = "DMP80" And oOPTION1.CrNote.Trim = "CrNote2" Then
                         Dim x As New oReports.DOS
-                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
                         x.CrNote2(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger, lblAdjustedBill.Text)
 
                     ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.CrNote.Trim = "CrNote1" Then
                         Dim x As New oReports.WIN
-                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
 
                         ' Laser layouts print only when the note has item lines, and nothing is
                         ' shown otherwise.
@@ -567,7 +567,7 @@ Public Class frmSerViceReturn
                         End If
                     ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.CrNote.Trim = "CrNote2" Then
                         Dim x As New oReports.WIN
-                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
 
                         If obsReportItemLedger.Count > 0 Then
                             x.SaleReturn2(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger)
@@ -575,7 +575,7 @@ Public Class frmSerViceReturn
 
                     ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.CrNote.Trim = "CrNote4" Then
                         Dim x As New oReports.WIN
-                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+                        obsReportItemLedger.DataSource = openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
 
                         If obsReportItemLedger.Count > 0 Then
                             x.SaleReturn4(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger)
@@ -707,7 +707,7 @@ Public Class frmSerViceReturn
         Try
             If obs.Count > 0 Then
                 obs1.DataSource = openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
-                DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+                DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
                 obsTotal.DataSource = openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
                 If obsTotal.Count > 0 Then
@@ -736,7 +736,7 @@ Public Class frmSerViceReturn
                 End If
             Else
                 obs1.DataSource = openQuery("SELECT * FROM journalDetails WHERE 1 = 0")
-                DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.DefaultConn)
+                DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
                 obsTotal.DataSource = openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ")
 
                 obsAdjustedBillRef.DataSource = openQuery("SELECT '' AS REFERANCE FROM AdjustedReturn WHERE 1=0")
@@ -951,7 +951,7 @@ Public Class frmSerViceReturn
             p.Add(p31)
 
             ' 3 Run 
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.DefaultConn, p)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, p)
 
             ' Check return 
             If p(0).SqlValue = System.Data.SqlTypes.SqlBoolean.False Then
@@ -1137,7 +1137,7 @@ Public Class frmSerViceReturn
     Private Sub frmSerViceReturn_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If obs.Count > 0 Then
             obs1.DataSource = openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
-            DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.DefaultConn)
+            DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
             obsTotal.DataSource = openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
             If obsTotal.Count > 0 Then
@@ -1161,7 +1161,7 @@ Public Class frmSerViceReturn
             End If
         Else
             obs1.DataSource = openQuery("SELECT * FROM journalDetails WHERE 1 = 0")
-            DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.DefaultConn)
+            DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
             obsTotal.DataSource = openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ")
 
             obsAdjustedBillRef.DataSource = openQuery("SELECT '' AS REFERANCE FROM AdjustedReturn WHERE 1=0")

@@ -51,7 +51,7 @@ Partial Class frmServiceList
         ' 
         ' btnSearch
         ' 
-        btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.RoundCorner
+        btnSearch.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         btnSearch.Border.Color = Color.DimGray
         btnSearch.Border.ModeOn = True
         btnSearch.FillColor.FillColor = Color.Empty

@@ -31,7 +31,7 @@ Public Class frmServiceList
         Try
             ' Lets Enter reach the form's KeyPress even while the list box has focus.
             Me.KeyPreview = True
-            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.Gstdb, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.BussinessOrData, -100)
             With ItemList1
                 .DataSource = obs
                 .DisplayMember = "nm"
@@ -69,9 +69,9 @@ Public Class frmServiceList
         If Len(wherec) > 0 Then
             ' wherec already starts with "where", so the fixed filters follow with AND. With two
             ' fragments, both must occur in the name, in any order.
-            obs.DataSource = oSQL.openQuery("select nm,hID from items " & wherec & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.Gstdb, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items " & wherec & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.Gstdb, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.BussinessOrData, -100)
         End If
         If obs.Count > 0 Then
             With ItemList1
@@ -82,7 +82,7 @@ Public Class frmServiceList
             MessageBox.Show("No item having stock available")
             With ItemList1
                 ' Reloads the full list so the list is not left empty.
-                obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.Gstdb, -100)
+                obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DataSource = obs
             End With
             TxtBox1.Focus()

@@ -160,7 +160,7 @@ Partial Public Class frmServiceProvide
             lstParam.Add(prID2)
             lstParam.Add(prID3)
 
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.HisabBook, lstParam, -100)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, lstParam, -100)
 
             ' The outcome is read back by position: index 0 of this list is taken as the success
             ' flag and index 2 as the message to show. Keep the entries ahead of the appended
@@ -197,7 +197,7 @@ Partial Public Class frmServiceProvide
             Me.Opacity = 1
             ' Reloading picks up routes added or renamed in the list editor. Only underGroupID 2
             ' entries are routes here.
-            cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.HisabBook, -100)
+            cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
             If intRouteID = 0 Then
                 cboRoute.SelectedIndex = -1
             Else
@@ -246,9 +246,9 @@ Partial Public Class frmServiceProvide
             If obs.Count > 0 Then
 
                 obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.HisabBook, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData, -100)
 
-                Dim ob As Object = oSQL.Run.GetValue("SELECT SUM(netAmt) FROM ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.HisabBook)
+                Dim ob As Object = oSQL.Run.GetValue("SELECT SUM(netAmt) FROM ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 ' SUM gives NULL when the voucher has no service lines. Its text is empty, which
                 ' leads to the zero-tax branch.
                 If ob.ToString.Length > 0 Then
@@ -300,7 +300,7 @@ Partial Public Class frmServiceProvide
 
             Dim fromDt As Date = oOPTION1.MyFromDt
             Dim toDt As Date = oOPTION1.MyToDt
-            ZENVAREX.DialogTo.Periodx(fromDt, toDt, ePeriodSpan.Month, eSpanRestrict.None, True, True)
+            ZENVAREX.DialogTo.Periodx(fromDt, toDt, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
             ' The chosen period is kept as the working period for later use.
             oOPTION1.SetMyPeriod(fromDt, toDt)
 
@@ -467,8 +467,8 @@ Partial Public Class frmServiceProvide
             Dim ob As Object
             If oOPTION1.ShowCustomerListByRoute = True Then
                 If cboCrAc.SelectedIndex > -1 Then
-                    txtName.Text = oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.HisabBook)
-                    ob = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.HisabBook)
+                    txtName.Text = oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
+                    ob = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                     ' identifier is shown in the address box. An empty or NULL value clears it.
                     If ob.ToString.Length > 0 Then
                         txtAddress.Text = ob.ToString

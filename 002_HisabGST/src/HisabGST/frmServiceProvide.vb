@@ -41,14 +41,14 @@ Partial Public Class frmServiceProvide
             With cboRoute
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = SQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.tranConnectionString)
+                .DataSource = SQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData)
                 .SelectedIndex = -1
             End With
 
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = SQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.tranConnectionString, -100)
+                .DataSource = SQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
             ' obs carries the journal header, obs1 the journalDetails row, and obsTotal the item
@@ -131,13 +131,13 @@ Partial Public Class frmServiceProvide
                 obs1.DataSource = SQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
                 ' Service lines are listed in hID order.
-                DataGridView1.DataSource = SQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.tranConnectionString)
+                DataGridView1.DataSource = SQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " ORDER BY hID", eConnString.BussinessOrData)
                 obsTotal.DataSource = SQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
 
             Else
 
                 obs1.DataSource = SQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0")
-                DataGridView1.DataSource = SQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.tranConnectionString)
+                DataGridView1.DataSource = SQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.BussinessOrData)
                 obsTotal.DataSource = SQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ")
             End If
 
@@ -156,9 +156,9 @@ Partial Public Class frmServiceProvide
 
             If obs.Count > 0 Then
                 Dim sQryChk As String = "SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString)
-                Amount = SQL.Run.GetValue(sQryChk, eConnString.tranConnectionString)
+                Amount = SQL.Run.GetValue(sQryChk, eConnString.BussinessOrData)
                 If Amount > 0 Then
-                    oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Alarm)
+                    oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                     e.Cancel = True
                 End If
             Else
@@ -180,7 +180,7 @@ Partial Public Class frmServiceProvide
             ' loaded values.
             If oAEM1.addmode = True Then
 
-                DataGridView1.DataSource = SQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.tranConnectionString)
+                DataGridView1.DataSource = SQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.BussinessOrData)
 
                 ' The default date is kept inside the financial year. A date before the opening
                 ' date becomes the opening date, and one after the closing date becomes the
@@ -218,13 +218,13 @@ Partial Public Class frmServiceProvide
             ' date. The first failing check shows its message, focuses its field and skips the
             ' rest.
             If oLIB.isNullDate(dtJournalDt.Value) = True Then
-                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Alarm)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsSave = False : dtJournalDt.Focus()
             ElseIf cboCrAc.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Alarm)
+                oLIB.Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsSave = False : cboCrAc.Focus()
             ElseIf dtJournalDt.Value < (BusinessData.Options.Company.OpeningDt) Or dtJournalDt.Value > (BusinessData.Options.Company.ClosingDt) Then
-                oLIB.Msg.Show("Date beyond limit", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Alarm)
+                oLIB.Msg.Show("Date beyond limit", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 IsSave = False : dtJournalDt.Focus()
             Else
                 IsSave = True
@@ -343,7 +343,7 @@ Partial Public Class frmServiceProvide
 
             ' Service vouchers share this procedure with purchases and sales. The entry type and
             ' screen parameters tell them apart.
-            SQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.tranConnectionString, params)
+            SQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, params)
 
             ' Indexes 0 and 2 are read as the outcome flag and the message, so they must stay the
             ' entries made by MkParam3Collection. Everything below goes in through Add, which
@@ -401,7 +401,7 @@ Partial Public Class frmServiceProvide
 
                 params.Add(create_userSQL)
                 params.Add(journalGUIDSQL)
-                SQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.tranConnectionString, params)
+                SQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, params)
                 If CType(params(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(params(2).Value.ToString)
                 End If

@@ -94,7 +94,7 @@ Partial Class frmServiceReceive
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -117,7 +117,7 @@ Partial Class frmServiceReceive
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -130,19 +130,19 @@ Partial Class frmServiceReceive
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
         Me.txtDrAmt.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(938, 8)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(127, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 3
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -155,7 +155,7 @@ Partial Class frmServiceReceive
         Me.cboCrAc.IsChangedByDesigner = True
         Me.cboCrAc.Location = New System.Drawing.Point(130, 44)
         Me.cboCrAc.Name = "cboCrAc"
-        Me.cboCrAc.NextKey = HisabSys.eNextByTab.NextControlOnEnter
+        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Single
         Me.cboCrAc.Size = New System.Drawing.Size(422, 30)
         Me.cboCrAc.TabIndex = 2
         '
@@ -194,13 +194,13 @@ Partial Class frmServiceReceive
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -214,13 +214,13 @@ Partial Class frmServiceReceive
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -234,13 +234,13 @@ Partial Class frmServiceReceive
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -254,13 +254,13 @@ Partial Class frmServiceReceive
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -274,13 +274,13 @@ Partial Class frmServiceReceive
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -294,13 +294,13 @@ Partial Class frmServiceReceive
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -326,7 +326,7 @@ Partial Class frmServiceReceive
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -453,8 +453,8 @@ Partial Class frmServiceReceive
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.AdjustPages
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.FitBest
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -483,7 +483,7 @@ Partial Class frmServiceReceive
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0.0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.[Default]
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.NotSet
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -519,19 +519,19 @@ Partial Class frmServiceReceive
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
         Me.txtRoundOffAmt.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 384)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 9
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -547,43 +547,43 @@ Partial Class frmServiceReceive
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
         Me.txtLessAmt.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 349)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 8
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
         Me.txtAddAmt.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 314)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 6
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -596,7 +596,7 @@ Partial Class frmServiceReceive
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -629,19 +629,19 @@ Partial Class frmServiceReceive
         'txtGrossPurchase
         '
         Me.txtGrossPurchase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossPurchase.EntryNumber.DecimalLength = 2
         Me.txtGrossPurchase.EntryValidity.ShowErrorIcon = False
         Me.txtGrossPurchase.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 417)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
-        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossPurchase.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossPurchase.StatusBarText.StatusBarText = Nothing
         Me.txtGrossPurchase.TabIndex = 10
         Me.txtGrossPurchase.Text = "0.00"
-        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossPurchase.VfpLike = True
         '
         'Label8
@@ -660,13 +660,13 @@ Partial Class frmServiceReceive
         '
         'cmdDocuments
         '
-        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.cmdDocuments.Border.Color = System.Drawing.Color.DimGray
         Me.cmdDocuments.Border.ModeOn = True
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
         Me.cmdDocuments.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.cmdDocuments.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.cmdDocuments.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.cmdDocuments.ForeColor = System.Drawing.Color.Black
         Me.cmdDocuments.ImageIndex = 0
@@ -681,7 +681,7 @@ Partial Class frmServiceReceive
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -696,7 +696,7 @@ Partial Class frmServiceReceive
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label4
@@ -712,19 +712,19 @@ Partial Class frmServiceReceive
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
         Me.txtVAT.EntryValidity.ShowErrorIcon = False
         Me.txtVAT.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.Location = New System.Drawing.Point(938, 44)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Single
         Me.txtVAT.Size = New System.Drawing.Size(127, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 4
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'Panel3
@@ -740,13 +740,13 @@ Partial Class frmServiceReceive
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.CButton1.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.CButton1.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CButton1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.CButton1.ForeColor = System.Drawing.Color.Black
         Me.CButton1.ImageIndex = 0
@@ -760,13 +760,13 @@ Partial Class frmServiceReceive
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -780,13 +780,13 @@ Partial Class frmServiceReceive
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -812,19 +812,19 @@ Partial Class frmServiceReceive
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.Gradation
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
         Me.txtCess.EntryValidity.ValidityTyp = CType(-4, Short)
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(490, 389)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.NextControl
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Single
         Me.txtCess.Size = New System.Drawing.Size(127, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 65
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Full
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'cboCostCentre
@@ -901,7 +901,7 @@ Partial Class frmServiceReceive
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmServiceReceive"
         Me.Opacity = 1.0R

@@ -55,7 +55,7 @@ Public Class frmServiceReceive
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.eCompanyConnectionString, -100)
+                .DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
 
@@ -145,14 +145,14 @@ Public Class frmServiceReceive
                 ' journalDetails row for add, less, round-off, net and cost centre. The grid holds
                 ' the service lines, and obsTotal holds tax and cess from the grouped view.
                 obs1.DataSource() = oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
-                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.eCompanyConnectionString, -100)
+                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData, -100)
                 obsTotal.DataSource() = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
 
             Else
                 ' WHERE 1 = 0 returns no rows but keeps the columns, so the bound controls and the
                 ' grid layout still find their column names when there is no record.
                 obs1.DataSource() = oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.eCompanyConnectionString, -100)
+                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource() = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
 
             End If
@@ -166,9 +166,9 @@ Public Class frmServiceReceive
             If obs.Count > 0 Then
                 ' A bill that still has ItemTran lines for its journalGUID cannot be deleted. Its
                 ' lines must be removed first.
-                Dim I1 As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.eCompanyConnectionString)
+                Dim I1 As Integer = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If I1 > 0 Then
-                    oLIB.Msg.Show("Transaction present ServiceInward delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                    oLIB.Msg.Show("Transaction present ServiceInward delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                     e.Cancel = True
                 End If
             Else
@@ -184,14 +184,14 @@ Public Class frmServiceReceive
     Private Sub oAEM1_OnAddEdit(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode Then
-                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.eCompanyConnectionString, -100)
+                Me.DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Remarks',qty AS 'Quantity',billrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ServiceLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 ' A new bill's date is brought inside the company's year: before the opening date
                 ' it becomes the opening date, after the closing date it becomes the closing date.
-                If Default_dt > Company.OpeningDt And Default_dt < Company.ClosingDt Then
-                    dtJournalDt.Value = Default_dt
-                ElseIf Default_dt < Company.OpeningDt Then
-                    dtJournalDt.Value = Company.OpeningDt
-                ElseIf Default_dt > Company.ClosingDt Then
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = Company.ClosingDt
                 End If
 
@@ -215,7 +215,7 @@ Public Class frmServiceReceive
             ' The bill date must lie within the company's opening and closing dates, inclusive;
             ' otherwise the save is cancelled and focus returns to the date.
             If dtJournalDt.Value < Company.OpeningDt Or dtJournalDt.Value > Company.ClosingDt Then
-                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lb1 = False
                 dtJournalDt.Focus()
             Else
@@ -316,7 +316,7 @@ Public Class frmServiceReceive
             Params.Add(ID2)
             Params.Add(ID3)
 
-            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.eCompanyConnectionString, Params, -100)
+            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, Params, -100)
 
             ' The outcome is read from Params(0) as a SqlBoolean. False means the procedure
             ' refused, and Params(2) holds the text shown to the user.
@@ -359,7 +359,7 @@ Public Class frmServiceReceive
                 Params.Add(usedBy)
                 Params.Add(parGUID)
 
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.eCompanyConnectionString, Params, -100)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, Params, -100)
 
                 ' Same result convention as the add and edit procedures: False in Params(0),
                 ' message in Params(2).
@@ -714,7 +714,7 @@ Public Class frmServiceReceive
             Params.Add(ID3)
             Params.Add(AddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.eCompanyConnectionString, Params, -100)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, Params, -100)
 
             ' Same result convention as the add save: False in Params(0), message in Params(2).
             g1 = CType(Params(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False
@@ -773,7 +773,7 @@ Public Class frmServiceReceive
         Try
             Dim myStartDt As Date = oOption1.MyFromDt
             Dim myEndDt As Date = oOption1.MyToDt
-            ZENVAREX.DialogTo.Periodx(myStartDt, myEndDt, ePeriodSpan.All, eSpanRestrict.None, True, True)
+            ZENVAREX.DialogTo.Periodx(myStartDt, myEndDt, ePeriodSpan.Dt1ToDt2, eSpanRestrict.NoRestrict, True, True)
             oOption1.SetMyPeriod(myStartDt, myEndDt)
             ' The opening balance sums rows strictly before the start date. The closing balance
             ' below includes the end date.

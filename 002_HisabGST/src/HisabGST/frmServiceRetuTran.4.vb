@@ -98,7 +98,7 @@ Partial Public Class frmServiceRetuTran
                 ' ratio = 12 and a new quantity of 4, the check is 120 - 48 = 72 against
                 ' CurrentItemStock.
                 If StockBeforeEdit * lnConversionRatio - (txtTotQty.Value * lnConversionRatio) > CurrentItemStock Then
-                    oLIB.Msg.Show("Adequete stock Not available", Me.Text, oLIB.Msg.eMsgBtns.okonly, oLIB.Msg.eMsgIcon.Error)
+                    oLIB.Msg.Show("Adequete stock Not available", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                     bln = False : txtQty.Focus()
                 Else : bln = True
                 End If
@@ -290,7 +290,7 @@ Partial Public Class frmServiceRetuTran
             parOut.Add(par0d)
             parOut.Add(par0e)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.CurrentConnection, parOut, -100)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, parOut, -100)
 
             ' The three entries that MkParam3Collection(100) put in parOut come before every
             ' parameter added here, so indexes 0, 1 and 2 read them back after the call. Any Add
@@ -306,7 +306,7 @@ Partial Public Class frmServiceRetuTran
             End If
 
             ''---to disbled forner cell after adding records
-            Me.DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY HID", eConnString.CurrentConnection, -100)
+            Me.DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY HID", eConnString.BussinessOrData, -100)
             ' The grid is ordered by HID, so moving to the bottom row selects the line with the
             ' highest hID.
             Me.DataGridView1.GoRowBottom()

@@ -146,7 +146,7 @@ Partial Public Class frmServiceRetuTran
             oPars.Add(p67)
             oPars.Add(p68)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.oConnString, oPars, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, oPars, -100)
 
 
             If CType(oPars(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -159,7 +159,7 @@ Partial Public Class frmServiceRetuTran
             End If
             ' The grid is rebuilt for this journal only and ordered by hID. GoRow then puts the
             ' cursor back on the line the navigator points to.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " + oLIB.Strings.ToSave(_myHguid) + " Order By hID", eConnString.oConnString, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " + oLIB.Strings.ToSave(_myHguid) + " Order By hID", eConnString.BussinessOrData, -100)
             DataGridView1.GoRow("hid", RecNavigator1.IdCur)
             InsertUpdateTradeDiscChart()
             InsertUpdateItemDiscChart()
@@ -185,17 +185,17 @@ Partial Public Class frmServiceRetuTran
 
             If oLIB.Msg.Show("Want to delete this record ?", "Items",
                            oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question,
-                           oLIB.Msg.eMsgBtnDefault.Default1) = eYesNoANS.Yes Then
+                           oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
 
-                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric), eConnString.oConnString)
-                DataMaster.oSQL.Run.DeleteCommand("ItranDetails", oLIB.GetExpr("ItranID", obs.Current("hID").ToString, eDataType.Numeric), eConnString.oConnString)
+                DataMaster.oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", obs.Current("hID").ToString, eDataType.Numeric), eConnString.BussinessOrData)
+                DataMaster.oSQL.Run.DeleteCommand("ItranDetails", oLIB.GetExpr("ItranID", obs.Current("hID").ToString, eDataType.Numeric), eConnString.BussinessOrData)
 
             Else
                 e.Cancel = True
             End If
 
             ' The grid is reloaded whether or not the delete went ahead.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " + oLIB.Strings.ToSave(_myHguid) + " ORDER BY HID", eConnString.oConnString, -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " + oLIB.Strings.ToSave(_myHguid) + " ORDER BY HID", eConnString.BussinessOrData, -100)
             ' Escape closes the form through btnExit again, and it also cancels through the
             ' controller.
             Me.CancelButton = btnExit

@@ -227,7 +227,7 @@ Partial Public Class frmServiceRetuTran
                 Case 1
                 Case 2
                     'Get any Custom discount for this item of that Customer
-                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.db)
+                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     ' The row count picks update or insert, so each customer and item keeps one
                     ' row.
@@ -257,7 +257,7 @@ Partial Public Class frmServiceRetuTran
                             Dim fields As String = "Customerid,itemID,ReturnTradeDiscPercent"
                             Dim values As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & Me.txtTDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.db)
+                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -269,8 +269,8 @@ Partial Public Class frmServiceRetuTran
                 Case 3
                     Dim myMFG As Integer = 0
                     'Get any Custom discount for this MFG
-                    myMFG = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE ItemID = " & obs1.Current("hID").ToString, eConnString.db)
-                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMFG.ToString, eConnString.db)
+                    myMFG = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & myMFG.ToString, eConnString.BussinessOrData)
 
                     If obj IsNot Nothing Then
                         ' record exists for this item.
@@ -294,7 +294,7 @@ Partial Public Class frmServiceRetuTran
                             Dim fields As String = "Customerid,mfgID,ReturnDiscPercent"
                             Dim values As String = _myCustomerID.ToString & "," & myMFG.ToString & "," & Me.txtTDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.db)
+                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -305,7 +305,7 @@ Partial Public Class frmServiceRetuTran
                     End If
                 Case 4
                     ' One trade_discount row per customer holds the discount for all items.
-                    Dim alldisc As Integer = oSQL.Run.GetCount("trade_discount", "Customerid", eConnString.db, "Customerid=" & _myCustomerID.ToString)
+                    Dim alldisc As Integer = oSQL.Run.GetCount("trade_discount", "Customerid", eConnString.BussinessOrData, "Customerid=" & _myCustomerID.ToString)
                     If (alldisc > 0) Then
                         'update discount
                         Dim qq As New sUpdateSQL
@@ -326,7 +326,7 @@ Partial Public Class frmServiceRetuTran
                         Dim fields As String = "Customerid,ReturnDiscPercent"
                         Dim values As String = _myCustomerID.ToString & "," & Me.txtTDiscPer.Text.ToString
                         Try
-                            oSQL.Run.InsertCommand(table_name, fields, values, eConnString.db)
+                            oSQL.Run.InsertCommand(table_name, fields, values, eConnString.BussinessOrData)
                         Catch ex As Exception
                             MessageBox.Show(ex.Message)
                             MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -349,7 +349,7 @@ Partial Public Class frmServiceRetuTran
                 Case 1
                 Case 2
                     'Get any Custom discount for this item of that Customer
-                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.db)
+                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If obj IsNot Nothing Then
                         ' record exists for this item.
@@ -373,7 +373,7 @@ Partial Public Class frmServiceRetuTran
                             Dim fields As String = "Customerid,itemID,ReturnIdiscPercent"
                             Dim values As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & Me.txtIDiscPer.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.db)
+                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)
@@ -389,7 +389,7 @@ Partial Public Class frmServiceRetuTran
                 Case 1
                 Case 2
                     'Get any Custom discount for this item of that Customer
-                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.db)
+                    Dim obj As Object = oSQL.Run.GetValue("SELECT count(Customerid) FROM item_discount WHERE Customerid= " & _myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If obj IsNot Nothing Then
                         ' record exists for this item.
@@ -413,7 +413,7 @@ Partial Public Class frmServiceRetuTran
                             Dim fields As String = "customerid,itemID,EDamt"
                             Dim values As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & Me.txtTaxSuff.Text.ToString
                             Try
-                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.db)
+                                oSQL.Run.InsertCommand(table_name, fields, values, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
                                 MessageBox.Show("Stack Trace: " & vbCrLf & ex.StackTrace)

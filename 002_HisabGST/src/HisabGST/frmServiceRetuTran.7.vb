@@ -243,21 +243,21 @@ Partial Public Class frmServiceRetuTran
     Private Sub FillDiscounts()
         Try
             Dim _rtn As Integer = 0
-            _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnIdiscPercent is not null", eConnString.SourceConn))
+            _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnIdiscPercent is not null", eConnString.BussinessOrData))
             If _rtn > 0 Then
-                txtIDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnIdiscPercent FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnIdiscPercent is not null", eConnString.SourceConn))
+                txtIDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnIdiscPercent FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnIdiscPercent is not null", eConnString.BussinessOrData))
             End If
-            _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnTradeDiscPercent is not null", eConnString.SourceConn))
+            _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnTradeDiscPercent is not null", eConnString.BussinessOrData))
             If _rtn > 0 Then
-                txtTDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnTradeDiscPercent FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnTradeDiscPercent is not null", eConnString.SourceConn))
+                txtTDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnTradeDiscPercent FROM item_discount WHERE customerid = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " AND ReturnTradeDiscPercent is not null", eConnString.BussinessOrData))
             Else
-                _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM mfg_discount WHERE customerid = " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString & " AND ReturnDiscPercent is not null", eConnString.SourceConn))
+                _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM mfg_discount WHERE customerid = " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString & " AND ReturnDiscPercent is not null", eConnString.BussinessOrData))
                 If _rtn > 0 Then
-                    txtTDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM mfg_discount WHERE customerid = " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString & " AND ReturnDiscPercent is not null", eConnString.SourceConn))
+                    txtTDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM mfg_discount WHERE customerid = " & _myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString & " AND ReturnDiscPercent is not null", eConnString.BussinessOrData))
                 Else
-                    _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM trade_discount WHERE customerid = " & _myCustomerID.ToString & " AND ReturnDiscPercent is not null", eConnString.SourceConn))
+                    _rtn = CInt(oSQL.Run.GetValue("SELECT COUNT(customerid) FROM trade_discount WHERE customerid = " & _myCustomerID.ToString & " AND ReturnDiscPercent is not null", eConnString.BussinessOrData))
                     If _rtn > 0 Then
-                        txtTDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM trade_discount WHERE customerid = " & _myCustomerID.ToString & " AND ReturnDiscPercent is not null", eConnString.SourceConn))
+                        txtTDiscPer.Text = CStr(oSQL.Run.GetValue("SELECT ReturnDiscPercent FROM trade_discount WHERE customerid = " & _myCustomerID.ToString & " AND ReturnDiscPercent is not null", eConnString.BussinessOrData))
                     End If
                 End If
             End If

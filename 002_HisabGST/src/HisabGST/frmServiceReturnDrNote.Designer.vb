@@ -89,7 +89,7 @@ Partial Class frmServiceReturnDrNote
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -104,13 +104,13 @@ Partial Class frmServiceReturnDrNote
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -119,7 +119,7 @@ Partial Class frmServiceReturnDrNote
         Me.txtVouNum.Size = New System.Drawing.Size(422, 29)
         Me.txtVouNum.StatusBarText.StatusBarText = Nothing
         Me.txtVouNum.TabIndex = 0
-        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Label6
         '
@@ -134,7 +134,7 @@ Partial Class frmServiceReturnDrNote
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -147,19 +147,19 @@ Partial Class frmServiceReturnDrNote
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
         Me.txtDrAmt.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(938, 8)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDrAmt.Size = New System.Drawing.Size(127, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 4
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -172,7 +172,7 @@ Partial Class frmServiceReturnDrNote
         Me.cboCrAc.IsChangedByDesigner = True
         Me.cboCrAc.Location = New System.Drawing.Point(130, 44)
         Me.cboCrAc.Name = "cboCrAc"
-        Me.cboCrAc.NextKey = HisabSys.eNextByTab.SendKeyTab
+        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Single
         Me.cboCrAc.Size = New System.Drawing.Size(422, 30)
         Me.cboCrAc.TabIndex = 2
         '
@@ -211,13 +211,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -231,13 +231,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -251,13 +251,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -271,13 +271,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -291,13 +291,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -311,13 +311,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -343,7 +343,7 @@ Partial Class frmServiceReturnDrNote
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6S, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6S, Short)
@@ -425,7 +425,7 @@ Partial Class frmServiceReturnDrNote
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -466,7 +466,7 @@ Partial Class frmServiceReturnDrNote
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
         DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Zoom100
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -529,19 +529,19 @@ Partial Class frmServiceReturnDrNote
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
         Me.txtRoundOffAmt.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 402)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 10
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -557,43 +557,43 @@ Partial Class frmServiceReturnDrNote
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
         Me.txtLessAmt.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 367)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 9
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
         Me.txtAddAmt.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 332)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 7
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -606,7 +606,7 @@ Partial Class frmServiceReturnDrNote
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -639,19 +639,19 @@ Partial Class frmServiceReturnDrNote
         'txtGrossPurchase
         '
         Me.txtGrossPurchase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossPurchase.EntryNumber.DecimalLength = 2
         Me.txtGrossPurchase.EntryValidity.ShowErrorIcon = False
         Me.txtGrossPurchase.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 435)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
-        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Auto
         Me.txtGrossPurchase.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossPurchase.StatusBarText.StatusBarText = Nothing
         Me.txtGrossPurchase.TabIndex = 11
         Me.txtGrossPurchase.Text = "0.00"
-        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossPurchase.VfpLike = True
         '
         'Label8
@@ -670,13 +670,13 @@ Partial Class frmServiceReturnDrNote
         '
         'cmdDocuments
         '
-        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.cmdDocuments.Border.Color = System.Drawing.Color.DimGray
         Me.cmdDocuments.Border.ModeOn = True
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
         Me.cmdDocuments.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.cmdDocuments.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.cmdDocuments.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.cmdDocuments.ForeColor = System.Drawing.Color.Black
         Me.cmdDocuments.ImageIndex = 0
@@ -701,19 +701,19 @@ Partial Class frmServiceReturnDrNote
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
         Me.txtVAT.EntryValidity.ShowErrorIcon = False
         Me.txtVAT.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.Location = New System.Drawing.Point(938, 44)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Auto
         Me.txtVAT.Size = New System.Drawing.Size(127, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 5
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'lblFinalised
@@ -744,13 +744,13 @@ Partial Class frmServiceReturnDrNote
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.roundRectangleComplete
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -776,19 +776,19 @@ Partial Class frmServiceReturnDrNote
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.gradientExt
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
         Me.txtCess.EntryValidity.ValidityTyp = CType(&HFFFFFFFC, HisabSys.eEntryValidity)
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(598, 402)
         Me.txtCess.Name = "txtCess"
-        Me.txtCess.NextKey = HisabSys.eNextByTab.Yes
+        Me.txtCess.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCess.Size = New System.Drawing.Size(109, 29)
         Me.txtCess.StatusBarText.StatusBarText = Nothing
         Me.txtCess.TabIndex = 107
         Me.txtCess.Text = "0.00"
-        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.All
+        Me.txtCess.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtCess.VfpLike = True
         '
         'frmServiceReturnDrNote
@@ -841,7 +841,7 @@ Partial Class frmServiceReturnDrNote
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmServiceReturnDrNote"
         Me.Opacity = 1.0R

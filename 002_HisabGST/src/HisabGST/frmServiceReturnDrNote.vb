@@ -140,9 +140,9 @@ Public Class frmServiceReturnDrNote
             If Me.obs.Count > 0 Then
                 ' A return that still has item lines cannot be deleted. The items must be removed
                 ' in the details screen first.
-                Dim rowCnt As Integer = DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(Me.obs.Current("journalGUID").ToString), eConnString.Transaction)
+                Dim rowCnt As Integer = DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(Me.obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If rowCnt > 0 Then
-                    Msg.Show("Transaction present purchase delete not possible", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Warning)
+                    Msg.Show("Transaction present purchase delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
                     e.Cancel = True
                 End If
             Else
@@ -161,7 +161,7 @@ Public Class frmServiceReturnDrNote
             If oAEM1.addmode Then
                 ' WHERE 1 = 0 returns the grid's columns with no rows, so a new record starts with
                 ' an empty item list.
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.Transaction, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 ' Clamps the default date into the company year. If the default date equals the
                 ' opening or closing date exactly, no branch runs and the control keeps its
                 ' current value.
@@ -200,7 +200,7 @@ Public Class frmServiceReturnDrNote
             ' Only dates inside the company year are accepted; both boundary dates pass. Setting
             ' e.Cancel keeps the form in add/edit mode with focus on the date.
             If dtJournalDt.Value < Company.OpeningDt Or dtJournalDt.Value > Company.ClosingDt Then
-                Msg.Show("Date beyond date", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Warning)
+                Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
                 blnOk = False
                 dtJournalDt.Focus()
             Else
@@ -304,7 +304,7 @@ Public Class frmServiceReturnDrNote
             Prms.Add(paramID3)
             ' All inputs are appended after the entries created by MkParam3Collection, which are
             ' read back by position below.
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.Transaction, Prms, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, Prms, -100)
             ' Index 0 is read as a success flag and index 2 as the message text. Nothing may be
             ' inserted ahead of those entries.
             If CType(Prms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -344,13 +344,13 @@ Public Class frmServiceReturnDrNote
         Try
             Dim strText As String = "Want to delete this transsaction"
 
-            Msg.FontSize = 12
-            Msg.FillColor = Color.FromArgb(214, 227, 250)
+            oLIB.Msg.FontSize = 12
+            oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
 
 
             ' The journal is deleted only on OK. BeforeDel has already refused returns that still
             ' have item lines.
-            If Msg.Show(strText & "?", 2, Msg.eMsgBtns.OKCancel, Msg.eMsgIcon.Question) = eYesNoANS.ansOK Then
+            If Msg.Show(strText & "?", 2, oLIB.Msg.eMsgBtns.OKCancel, oLIB.Msg.eMsgIcon.Question) = eYesNoANS.Yes Then
 
 
                 Dim Prms As List(Of SqlClient.SqlParameter) = DataMaster.oSQL.Paramertic.MkParam3Collection(100)
@@ -361,7 +361,7 @@ Public Class frmServiceReturnDrNote
                 'Entry To journal table
                 Prms.Add(paramEditUser)
                 Prms.Add(paramJournalGUID)
-                DataMaster.oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.Transaction, Prms, -100)
+                DataMaster.oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, Prms, -100)
                 If CType(Prms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     Windows.Forms.MessageBox.Show(Prms.Item(2).Value.ToString)
                 End If
@@ -572,14 +572,14 @@ Public Class frmServiceReturnDrNote
 
                 ' The item grid is read through the transaction connection; the details and totals
                 ' use the default connection.
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(Me.obs.Current("journalGUID").ToString), eConnString.Transaction, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(Me.obs.Current("journalGUID").ToString), eConnString.BussinessOrData, -100)
                 Me.obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(Me.obs.Current("journalGUID").ToString), -100)
 
             Else
                 ' With no current record, empty result sets with the same columns keep the
                 ' bindings valid.
                 Me.obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.Transaction, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 Me.obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
         Catch ex As Exception
@@ -591,8 +591,8 @@ Public Class frmServiceReturnDrNote
         Try
 
             Dim strTableName As String = "journalDetails"
-            Dim strFilter As String = GetExpr("journalGUID", strhGUID, eDataType.Text)
-            DataMaster.oSQL.Run.DeleteCommand(strTableName, strFilter, eConnString.Transaction)
+            Dim strFilter As String = GetExpr("journalGUID", strhGUID, eDataType.Strings)
+            DataMaster.oSQL.Run.DeleteCommand(strTableName, strFilter, eConnString.BussinessOrData)
         Catch ex As Exception
             clsCommon.ShowError(ex)
         End Try
@@ -763,7 +763,7 @@ Public Class frmServiceReturnDrNote
             Prms.Add(paramN2)
             Prms.Add(paramID2)
             Prms.Add(paramID3)
-            DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.Transaction, Prms, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, Prms, -100)
             ' Same positional result check as the add: index 0 is the success flag and index 2 the
             ' message.
             If CType(Prms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then

@@ -81,7 +81,7 @@ Partial Class frmStockJournal
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.NullColorB
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(0L)
@@ -119,7 +119,7 @@ Partial Class frmStockJournal
         Me.DataGridView1.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
         Me.DataGridView1.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
         Me.DataGridView1.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
-        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.NullColorB
+        Me.DataGridView1.ColHeades.FillColor.FillType = HisabSys.eFillType.None
         Me.DataGridView1.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
         Me.DataGridView1.ColHeades.ForeColor = System.Drawing.Color.Black
         Me.DataGridView1.ColHeades.HeadersHeight = 23
@@ -193,8 +193,8 @@ Partial Class frmStockJournal
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.WholePage
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -223,7 +223,7 @@ Partial Class frmStockJournal
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -279,7 +279,7 @@ Partial Class frmStockJournal
         Me.btnConsumption.BackColorOfGp = System.Drawing.Color.Empty
         Me.btnConsumption.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnConsumption.ColorBoxColor = System.Drawing.Color.Empty
-        Me.btnConsumption.ColorBoxFill = HisabSys.Controls.xButton.eGlassColor.FullAbove
+        Me.btnConsumption.ColorBoxFill = HisabSys.Controls.xButton.eGlassColor.FillColor
         Me.btnConsumption.Corners.All = CType(6, Short)
         Me.btnConsumption.Corners.LowerLeft = CType(6, Short)
         Me.btnConsumption.Corners.LowerRight = CType(6, Short)
@@ -321,7 +321,7 @@ Partial Class frmStockJournal
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.NullColorA
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.None
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -341,7 +341,7 @@ Partial Class frmStockJournal
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.NullColorA
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.None
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -361,7 +361,7 @@ Partial Class frmStockJournal
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.NullColorA
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.None
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -381,7 +381,7 @@ Partial Class frmStockJournal
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.NullColorA
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.None
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -401,7 +401,7 @@ Partial Class frmStockJournal
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.NullColorA
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.None
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -421,7 +421,7 @@ Partial Class frmStockJournal
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.NullColorA
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.None
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -447,7 +447,7 @@ Partial Class frmStockJournal
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.NullColorB
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtVouNum.EntryRange.DateMax = New Date(0L)
         Me.txtVouNum.EntryRange.DateMin = New Date(0L)
         Me.txtVouNum.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
@@ -503,7 +503,7 @@ Partial Class frmStockJournal
         Me.DataGridView2.ColHeades.FillColor.FillColorA = System.Drawing.Color.DarkGreen
         Me.DataGridView2.ColHeades.FillColor.FillColorB = System.Drawing.Color.Yellow
         Me.DataGridView2.ColHeades.FillColor.FillColorC = System.Drawing.Color.Firebrick
-        Me.DataGridView2.ColHeades.FillColor.FillType = HisabSys.eFillType.NullColorB
+        Me.DataGridView2.ColHeades.FillColor.FillType = HisabSys.eFillType.None
         Me.DataGridView2.ColHeades.Font = New System.Drawing.Font("Tahoma", 12.0!)
         Me.DataGridView2.ColHeades.ForeColor = System.Drawing.Color.Black
         Me.DataGridView2.ColHeades.HeadersHeight = 23
@@ -577,8 +577,8 @@ Partial Class frmStockJournal
         DGVPrinter2.PorportionalColumns = False
         DGVPrinter2.PreviewDialog = Nothing
         DGVPrinter2.PreviewDialogIcon = Nothing
-        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.WholePage
+        DGVPrinter2.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter2.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter2.PrintColumnHeaders = Nothing
         DGVPrinter2.PrinterName = Nothing
         DGVPrinter2.PrintFooter = True
@@ -607,7 +607,7 @@ Partial Class frmStockJournal
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter2.SubTitleSpacing = 0!
         DGVPrinter2.SummryPanel = Nothing
-        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter2.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter2.Title = Nothing
         DGVPrinter2.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter2.TitleColor = System.Drawing.Color.Black
@@ -672,7 +672,7 @@ Partial Class frmStockJournal
         Me.btnProduction.BackColorOfGp = System.Drawing.Color.Empty
         Me.btnProduction.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnProduction.ColorBoxColor = System.Drawing.Color.Empty
-        Me.btnProduction.ColorBoxFill = HisabSys.Controls.xButton.eGlassColor.FullAbove
+        Me.btnProduction.ColorBoxFill = HisabSys.Controls.xButton.eGlassColor.FillColor
         Me.btnProduction.Corners.All = CType(6, Short)
         Me.btnProduction.Corners.LowerLeft = CType(6, Short)
         Me.btnProduction.Corners.LowerRight = CType(6, Short)
@@ -705,7 +705,7 @@ Partial Class frmStockJournal
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.NullColorB
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtNarration.EntryRange.DateMax = New Date(0L)
         Me.txtNarration.EntryRange.DateMin = New Date(0L)
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -749,7 +749,7 @@ Partial Class frmStockJournal
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Default
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmStockJournal"
         Me.Opacity = 1.0R

@@ -72,12 +72,12 @@ Public Class frmStockJournal
             If obs.Count > 0 Then
                 ' dr_side = 0 item lines are the consumption (source) side. DataGridView2 uses
                 ' dr_side = 1 for the production side.
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.AccountConstr, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.BussinessOrData, -100)
 
             Else
                 ' With no current journal, the same select still runs, so the grid gets the four
                 ' columns that the formatting below uses by index.
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = ''", eConnString.AccountConstr, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = ''", eConnString.BussinessOrData, -100)
             End If
 
             With DataGridView1.ColDisplay
@@ -105,10 +105,10 @@ Public Class frmStockJournal
             End With
 
             If obs.Count > 0 Then
-                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.AccountConstr, -100)
+                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.BussinessOrData, -100)
 
             Else
-                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = ''", eConnString.AccountConstr, -100)
+                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = ''", eConnString.BussinessOrData, -100)
             End If
 
             With DataGridView2.ColDisplay
@@ -134,12 +134,12 @@ Public Class frmStockJournal
                 ' A date strictly inside the company period is kept as is; earlier dates become
                 ' the opening date and later ones the closing date. A date exactly equal to either
                 ' bound matches no branch and leaves the field unchanged.
-                If Default_dt > Options.Company.OpeningDt And Default_dt < Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Default_dt
-                ElseIf Default_dt < Options.Company.OpeningDt Then
-                    dtJournalDt.Value = Options.Company.OpeningDt
-                ElseIf Default_dt > Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Options.Company.ClosingDt
+                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = SystemData.Master.Default_dt
+                ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
+                ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
 
                 Me.Refresh()
@@ -157,7 +157,7 @@ Public Class frmStockJournal
             Dim bOK As Boolean = False
             ' The date is the only required field. The narration may be blank.
             If (oLIB.isNullDate(dtJournalDt.Value) = True) Then
-                Msg.Show("Date Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Critical)
+                oLIB.Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 bOK = False
                 dtJournalDt.Focus()
             Else
@@ -196,7 +196,7 @@ Public Class frmStockJournal
             Pcol.Add(pp07)
             Pcol.Add(pp08)
             Pcol.Add(pp09)
-            oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.AccountConstr, Pcol, -100)
+            oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, Pcol, -100)
             ' On failure the procedure's message is shown. On success nothing further happens
             ' here.
             If (CType(Pcol(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
@@ -248,11 +248,11 @@ Public Class frmStockJournal
     Private Sub RecNavigator1_AfterNavigation(ByVal e As System.ComponentModel.CancelEventArgs) Handles RecNavigator1.AfterNavigation
         Try
             If obs.Count > 0 Then
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.AccountConstr, -100)
-                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.AccountConstr, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.BussinessOrData, -100)
+                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString()) & " order by hid", eConnString.BussinessOrData, -100)
             Else
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = ''", eConnString.AccountConstr, -100)
-                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = ''", eConnString.AccountConstr, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = ''", eConnString.BussinessOrData, -100)
+                DataGridView2.DataSource = oSQL.openQuery("select nm AS 'Item',qty AS qty,billRate AS 'Rate',netAmt AS 'Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = ''", eConnString.BussinessOrData, -100)
 
             End If
 

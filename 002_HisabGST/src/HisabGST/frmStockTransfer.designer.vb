@@ -92,7 +92,7 @@ Partial Class frmStockTransfer
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.ShowErrorIcon = False
@@ -116,7 +116,7 @@ Partial Class frmStockTransfer
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -129,19 +129,19 @@ Partial Class frmStockTransfer
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.CheckForNumber
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(478, 426)
         Me.txtDrAmt.Name = "txtDrAmt"
-        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.OnlyTab
+        Me.txtDrAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtDrAmt.Size = New System.Drawing.Size(127, 29)
         Me.txtDrAmt.StatusBarText.StatusBarText = Nothing
         Me.txtDrAmt.TabIndex = 3
         Me.txtDrAmt.Text = "0.00"
-        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.txtDrAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtDrAmt.VfpLike = True
         '
         'cboCrAc
@@ -154,7 +154,7 @@ Partial Class frmStockTransfer
         Me.cboCrAc.IsChangedByDesigner = True
         Me.cboCrAc.Location = New System.Drawing.Point(175, 44)
         Me.cboCrAc.Name = "cboCrAc"
-        Me.cboCrAc.NextKey = HisabSys.eNextByTab.TabAndEnter
+        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Double
         Me.cboCrAc.Size = New System.Drawing.Size(345, 30)
         Me.cboCrAc.TabIndex = 2
         '
@@ -193,13 +193,13 @@ Partial Class frmStockTransfer
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -213,13 +213,13 @@ Partial Class frmStockTransfer
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -233,13 +233,13 @@ Partial Class frmStockTransfer
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -253,13 +253,13 @@ Partial Class frmStockTransfer
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -273,13 +273,13 @@ Partial Class frmStockTransfer
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -293,13 +293,13 @@ Partial Class frmStockTransfer
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -324,7 +324,7 @@ Partial Class frmStockTransfer
         'btnOpenDetails
         '
         Me.btnOpenDetails.BackColorOfGp = System.Drawing.Color.Empty
-        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnOpenDetails.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnOpenDetails.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnOpenDetails.Corners.All = CType(6, Short)
         Me.btnOpenDetails.Corners.LowerLeft = CType(6, Short)
@@ -407,7 +407,7 @@ Partial Class frmStockTransfer
         Me.DataGridView1.Name = "DataGridView1"
         DGVPrinter1.CellAlignment = System.Drawing.StringAlignment.Near
         DGVPrinter1.CellFormatFlags = CType((System.Drawing.StringFormatFlags.LineLimit Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
-        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.DataWidth
+        DGVPrinter1.ColumnWidth = HisabSys.DGVPrinterHelper.DGVPrinter.ColumnWidthSetting.ColumnWidth
         DGVPrinter1.DocName = Nothing
         DGVPrinter1.Footer = Nothing
         DGVPrinter1.FooterAlignment = System.Drawing.StringAlignment.Center
@@ -451,8 +451,8 @@ Partial Class frmStockTransfer
         DGVPrinter1.PorportionalColumns = False
         DGVPrinter1.PreviewDialog = Nothing
         DGVPrinter1.PreviewDialogIcon = Nothing
-        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.All
-        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.PageWidth
+        DGVPrinter1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter1.PreviewZoom = HisabSys.ePreviewZoom.Auto
         DGVPrinter1.PrintColumnHeaders = Nothing
         DGVPrinter1.PrinterName = Nothing
         DGVPrinter1.PrintFooter = True
@@ -463,7 +463,7 @@ Partial Class frmStockTransfer
         DGVPrinter1.PrintSummary = False
         DGVPrinter1.RowHeaderCellDefaultText = ControlChars.Tab
         DGVPrinter1.RowHeaderCellStyle = Nothing
-        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.AutoHeight
+        DGVPrinter1.RowHeight = HisabSys.DGVPrinterHelper.DGVPrinter.RowHeightSetting.DataHeight
         DGVPrinter1.ShowTotalPageNumber = False
         DGVPrinter1.SkipColumns = ""
         DGVPrinter1.SubTitle = Nothing
@@ -481,7 +481,7 @@ Partial Class frmStockTransfer
             Or System.Drawing.StringFormatFlags.NoClip), System.Drawing.StringFormatFlags)
         DGVPrinter1.SubTitleSpacing = 0.0!
         DGVPrinter1.SummryPanel = Nothing
-        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Near
+        DGVPrinter1.TableAlignment = HisabSys.DGVPrinterHelper.DGVPrinter.Alignment.Left
         DGVPrinter1.Title = Nothing
         DGVPrinter1.TitleAlignment = System.Drawing.StringAlignment.Center
         DGVPrinter1.TitleColor = System.Drawing.Color.Black
@@ -517,19 +517,19 @@ Partial Class frmStockTransfer
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.CheckForNumber
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 384)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
-        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.OnlyTab
+        Me.txtRoundOffAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtRoundOffAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 9
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label3
@@ -545,43 +545,43 @@ Partial Class frmStockTransfer
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.CheckForNumber
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 349)
         Me.txtLessAmt.Name = "txtLessAmt"
-        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.OnlyTab
+        Me.txtLessAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtLessAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 8
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtLessAmt.VfpLike = True
         '
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.CheckForNumber
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 314)
         Me.txtAddAmt.Name = "txtAddAmt"
-        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.OnlyTab
+        Me.txtAddAmt.NextKey = HisabSys.eNextByTab.Single
         Me.txtAddAmt.Size = New System.Drawing.Size(135, 29)
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 6
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtAddAmt.VfpLike = True
         '
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -594,7 +594,7 @@ Partial Class frmStockTransfer
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -627,19 +627,19 @@ Partial Class frmStockTransfer
         'txtGrossPurchase
         '
         Me.txtGrossPurchase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossPurchase.EntryNumber.DecimalLength = 2
         Me.txtGrossPurchase.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossPurchase.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.CheckForNumber
+        Me.txtGrossPurchase.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 417)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
-        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.OnlyTab
+        Me.txtGrossPurchase.NextKey = HisabSys.eNextByTab.Single
         Me.txtGrossPurchase.Size = New System.Drawing.Size(135, 29)
         Me.txtGrossPurchase.StatusBarText.StatusBarText = Nothing
         Me.txtGrossPurchase.TabIndex = 10
         Me.txtGrossPurchase.Text = "0.00"
-        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.txtGrossPurchase.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtGrossPurchase.VfpLike = True
         '
         'Label8
@@ -658,13 +658,13 @@ Partial Class frmStockTransfer
         '
         'cmdDocuments
         '
-        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.cmdDocuments.Border.Color = System.Drawing.Color.DimGray
         Me.cmdDocuments.Border.ModeOn = True
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
         Me.cmdDocuments.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.cmdDocuments.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.cmdDocuments.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.cmdDocuments.ForeColor = System.Drawing.Color.Black
         Me.cmdDocuments.ImageIndex = 0
@@ -680,7 +680,7 @@ Partial Class frmStockTransfer
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -694,7 +694,7 @@ Partial Class frmStockTransfer
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label4
@@ -710,19 +710,19 @@ Partial Class frmStockTransfer
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
         Me.txtVAT.EntryValidity.ShowErrorIcon = False
-        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.CheckForNumber
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.Location = New System.Drawing.Point(149, 426)
         Me.txtVAT.Name = "txtVAT"
-        Me.txtVAT.NextKey = HisabSys.eNextByTab.OnlyTab
+        Me.txtVAT.NextKey = HisabSys.eNextByTab.Single
         Me.txtVAT.Size = New System.Drawing.Size(127, 29)
         Me.txtVAT.StatusBarText.StatusBarText = Nothing
         Me.txtVAT.TabIndex = 4
         Me.txtVAT.Text = "0.00"
-        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.TextAll
+        Me.txtVAT.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.txtVAT.VfpLike = True
         '
         'Panel3
@@ -738,13 +738,13 @@ Partial Class frmStockTransfer
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
         Me.CButton1.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.CButton1.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CButton1.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.CButton1.ForeColor = System.Drawing.Color.Black
         Me.CButton1.ImageIndex = 0
@@ -758,13 +758,13 @@ Partial Class frmStockTransfer
         '
         'btnCashbook
         '
-        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnCashbook.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnCashbook.Border.Color = System.Drawing.Color.DimGray
         Me.btnCashbook.Border.ModeOn = True
         Me.btnCashbook.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnCashbook.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnCashbook.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnCashbook.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnCashbook.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCashbook.ForeColor = System.Drawing.Color.Black
         Me.btnCashbook.ImageIndex = 0
@@ -778,13 +778,13 @@ Partial Class frmStockTransfer
         '
         'btnLedger
         '
-        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Etching
+        Me.btnLedger.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnLedger.Border.Color = System.Drawing.Color.DimGray
         Me.btnLedger.Border.ModeOn = True
         Me.btnLedger.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnLedger.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnLedger.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.DiagonalForward
+        Me.btnLedger.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnLedger.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnLedger.ForeColor = System.Drawing.Color.Black
         Me.btnLedger.ImageIndex = 0
@@ -806,7 +806,7 @@ Partial Class frmStockTransfer
         Me.cboDrAc.IsChangedByDesigner = True
         Me.cboDrAc.Location = New System.Drawing.Point(699, 44)
         Me.cboDrAc.Name = "cboDrAc"
-        Me.cboDrAc.NextKey = HisabSys.eNextByTab.TabAndEnter
+        Me.cboDrAc.NextKey = HisabSys.eNextByTab.Double
         Me.cboDrAc.Size = New System.Drawing.Size(366, 30)
         Me.cboDrAc.TabIndex = 62
         '
@@ -869,7 +869,7 @@ Partial Class frmStockTransfer
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.FromTop
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmStockTransfer"
         Me.Opacity = 1.0R

@@ -127,7 +127,7 @@ Public Class frmStockTransfer
             If obs.Count > 0 Then
                 ' A transfer that still has ItemTran rows cannot be deleted, so its item lines
                 ' have to be removed first.
-                Dim lnCount As Integer = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.Data))
+                Dim lnCount As Integer = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData))
                 If lnCount > 0 Then
                     HisabSys.oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Information)
                     e.Cancel = True : Exit Sub
@@ -147,7 +147,7 @@ Public Class frmStockTransfer
             If oAEM1.addmode = True Then
                 ' WHERE 1 = 0 returns no rows but keeps the six grid columns, so a new transfer
                 ' starts with an empty item list.
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.Data, -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 ' The comparisons are strict. A default date inside the company year is used as it
                 ' is, and one before or after the year is moved to the opening or closing date. A
                 ' default equal to either boundary matches no branch, so the date box keeps its
@@ -202,7 +202,7 @@ Public Class frmStockTransfer
             strJournalGUID = GUIDs.GUID
             ' The serial always comes from the "ItemIssue" counter. It is stored as voucher_no
             ' even when the user typed a voucher id.
-            Dim lnVoucherSerial As Integer = HisabSys.DataMaster.GenID.GetHelpRowID.Int(eDataBaseTyp.Config, "VoucherSerial", "ItemIssue", eConnString.Data)
+            Dim lnVoucherSerial As Integer = HisabSys.DataMaster.GenID.GetHelpRowID.Int(eDataBaseTyp.SQLServer, "VoucherSerial", "ItemIssue", eConnString.BussinessOrData)
             Dim asVoucherNo As String
             ' A blank voucher box falls back to the serial number, so voucher_id is never saved
             ' empty.
@@ -265,7 +265,7 @@ Public Class frmStockTransfer
             al.Add(T11)
 
 
-            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_AddStockTransfer", eConnString.Data, al, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_AddStockTransfer", eConnString.BussinessOrData, al, -100)
             ' The code reads position 0 as a boolean success flag and position 2 as the message
             ' text. The entries the collection starts with must therefore stay ahead of the
             ' parameters added above. A False result only shows the message and does not cancel
@@ -335,7 +335,7 @@ Public Class frmStockTransfer
                 Dim TranId As SqlClient.SqlParameter = HisabSys.DataMaster.oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, obs.Current("journalGUID").ToString, ParameterDirection.Input)
                 Param.Add(edit_user)
                 Param.Add(TranId)
-                HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.Data, Param, -100)
+                HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, Param, -100)
                 ' Same result convention as the save: a False flag at position 0 and the message
                 ' at position 2.
                 If CType(Param(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -469,8 +469,8 @@ Public Class frmStockTransfer
                 obs1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
                 ' The grid lists only dr_side=0 item rows. The sum and totals below use every row
                 ' of the journal.
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side=0 AND journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order By hID", eConnString.Data, -100)
-                Dim lnAmtQty As Object = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(netAmt) FROM ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.Data)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE dr_side=0 AND journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " Order By hID", eConnString.BussinessOrData, -100)
+                Dim lnAmtQty As Object = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(netAmt) FROM ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 ' A SUM with no matching rows gives a database null, which turns into an empty
                 ' string. That path clears the totals and sets the tax to 0.
                 If lnAmtQty.ToString.Length > 0 Then
@@ -490,7 +490,7 @@ Public Class frmStockTransfer
                 ' With no record, the detail fields and grid are bound to empty results so nothing
                 ' from the previous record stays on screen.
                 obs1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.Data, -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 txtVAT.Text = 0
             End If
         Catch ex As Exception
@@ -503,8 +503,8 @@ Public Class frmStockTransfer
             Dim lstrTable As String = "journalDetails"
             ' The filter uses the strhGUID field, not the journalguid argument, so strhGUID must
             ' hold the journal GUID before the call.
-            Dim lsExpr As String = HisabSys.oLIB.GetExpr("journalGUID", strhGUID, HisabSys.eDataType.Text)
-            HisabSys.DataMaster.oSQL.Run.DeleteCommand(lstrTable, lsExpr, eConnString.Data)
+            Dim lsExpr As String = HisabSys.oLIB.GetExpr("journalGUID", strhGUID, HisabSys.eDataType.Strings)
+            HisabSys.DataMaster.oSQL.Run.DeleteCommand(lstrTable, lsExpr, eConnString.BussinessOrData)
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try
@@ -668,7 +668,7 @@ Public Class frmStockTransfer
             al.Add(ID1)
             al.Add(T1)
             al.Add(T11)
-            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_EditStockTransfer", eConnString.Data, al, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_EditStockTransfer", eConnString.BussinessOrData, al, -100)
             If CType(al(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(al(2).Value.ToString)
             Else
@@ -733,7 +733,7 @@ Public Class frmStockTransfer
             ' it.
             Dim lsDate1 As Date = oOPTION1.MyFromDt
             Dim lsDate2 As Date = oOPTION1.MyToDt
-            HisabSys.ZENVAREX.DialogTo.Periodx(lsDate1, lsDate2, HisabSys.ePeriodSpan.Custom, HisabSys.eSpanRestrict.None, True, True)
+            HisabSys.ZENVAREX.DialogTo.Periodx(lsDate1, lsDate2, HisabSys.ePeriodSpan.Dt1ToDt2, HisabSys.eSpanRestrict.NoRestrict, True, True)
             oOPTION1.SetMyPeriod(lsDate1, lsDate2)
             Dim lnOpenBal As Decimal = 0
             ' The opening figures count rows dated strictly before the start date. The till-date

@@ -21,20 +21,20 @@ Partial Public Class frmStockTransferDetails
             Me.btnEdit.Enabled = LocalUsrRole.EditSales
             Me.btnDelete.Enabled = LocalUsrRole.DeleteSales
             With Me.cboItem
-                .DataSource = DataMaster.oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm", eConnString.Default, -100)
+                .DataSource = DataMaster.oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "itemGUID"
                 .SelectedIndex = -1
             End With
             With Me.cboTaxPercent
-                .DataSource = DataMaster.oSQL.openQuery("select N1,accGUID from TaxType ORDER BY N1", eConnString.Default, -100)
+                .DataSource = DataMaster.oSQL.openQuery("select N1,accGUID from TaxType ORDER BY N1", eConnString.BussinessOrData, -100)
                 .DisplayMember = "N1"
                 .ValueMember = "accGUID"
                 .SelectedIndex = -1
             End With
             With Me.cboBin
                 ' Bins are the ListMaster entries under one fixed group.
-                .DataSource = DataMaster.oSQL.openQuery("select nm,hGUID from ListMaster where underGroupGUID='55554536-465D-4094-BBBF-C877F2B1E9C0' ORDER BY nm", eConnString.Default, -100)
+                .DataSource = DataMaster.oSQL.openQuery("select nm,hGUID from ListMaster where underGroupGUID='55554536-465D-4094-BBBF-C877F2B1E9C0' ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hGUID"
                 .SelectedIndex = -1
@@ -77,11 +77,11 @@ Partial Public Class frmStockTransferDetails
             If obs.Count > 0 Then
 
                 ' Lists only the dr_side=0 ledger rows of this journal, oldest hID first.
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE dr_side=0 AND journalGUID = " & HisabSys.oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Default, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE dr_side=0 AND journalGUID = " & HisabSys.oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             Else
                 ' Empty result with the same columns keeps the captions, widths and column formats
                 ' below valid.
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.Default, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm as 'Name', totQty as 'Qty', netAmt as 'Amount',hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
             End If
             With Me.DataGridView1
                 .ScrollBars = ScrollBars.Vertical
@@ -100,7 +100,7 @@ Partial Public Class frmStockTransferDetails
 
 
             ' Starts empty; rows are loaded later for the chosen item and batch.
-            obsPreviousPurchase.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,Party,voucher_id,RTRIM(batch) AS Batch,prate,mrpall,TradeRate,journalGUID FROM CurrentItemTran WHERE 1=0", eConnString.Default, -100)
+            obsPreviousPurchase.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,Party,voucher_id,RTRIM(batch) AS Batch,prate,mrpall,TradeRate,journalGUID FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             Me.dgvPreviousPurchase.DataSource = obsPreviousPurchase
             With Me.dgvPreviousPurchase
                 .ScrollBars = ScrollBars.Vertical
@@ -212,7 +212,7 @@ Partial Public Class frmStockTransferDetails
                 End If
                 ' TOP(1) by date descending takes the latest purchase-side (dr_side=1) entry for
                 ' that reference.
-                obsItemledger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " ORDER BY journal_dt DESC", eConnString.Default, -100)
+                obsItemledger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                 If obsItemledger.Count > 0 Then
                     myBatch = obsItemledger.Current("batch")
                     If Len(myBatch) > 0 Then
@@ -237,7 +237,7 @@ Partial Public Class frmStockTransferDetails
                 ' line's hID.
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemsList WHERE ItemGUID = " & HisabSys.oLIB.Strings.ToSave(Me.cboItem.SelectedValue.ToString), -100)
                 tagItems()
-                obsItemledger.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE  hID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("hID").ToString), eConnString.Default, -100)
+                obsItemledger.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE  hID = " & HisabSys.oLIB.Strings.ToSave(obs.Current("hID").ToString), eConnString.BussinessOrData, -100)
             End If
             Me.txtTotSaleQty.Focus()
         Catch ex As Exception

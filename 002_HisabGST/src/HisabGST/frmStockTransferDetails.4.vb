@@ -119,7 +119,7 @@ Partial Public Class frmStockTransferDetails
             myParams.Add(remarks)
             myParams.Add(referance1)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.TxnDatabase, myParams)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, myParams)
             If CType(myParams(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(myParams(2).Value.ToString)
             End If
@@ -231,7 +231,7 @@ Partial Public Class frmStockTransferDetails
             myParams.Add(remarks)
             myParams.Add(referance1)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.TxnDatabase, myParams)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, myParams)
             If CType(myParams(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(myParams(2).Value.ToString)
             End If
@@ -272,9 +272,9 @@ Partial Public Class frmStockTransferDetails
             GetExpr("totqty", txtTotSaleQty.Value.ToString, eDataType.Numeric) & "," &
             GetExpr("totSaleQty", (txtTotSaleQty.Value / lnConversionRatio).ToString, eDataType.Numeric) & "," &
             GetExpr("NetAmt", txtNetAmt.Value.ToString, eDataType.Numeric) & "," &
-            GetExpr("BinGUID", cboBin.SelectedValue.ToString, eDataType.Text) & "," &
-            GetExpr("remarks", txtRemarks.Text, eDataType.Text) & "," &
-            GetExpr("edit_user", update_by, eDataType.Text) & ",editTime = " & oLIB.update_time(eDataBaseTyp.ACCESS)
+            GetExpr("BinGUID", cboBin.SelectedValue.ToString, eDataType.Strings) & "," &
+            GetExpr("remarks", txtRemarks.Text, eDataType.Strings) & "," &
+            GetExpr("edit_user", update_by, eDataType.Strings) & ",editTime = " & oLIB.update_time(eDataBaseTyp.MDB)
 
 
         ssql.WHEREc = "JournalhGUID=" & oLIB.Strings.ToSave(obs.Current("JournalhGUID").ToString)

@@ -15,7 +15,7 @@ Partial Public Class frmStockTransferDetails
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
             If Msg.Show("Want to delete this record ?", "Items", buttons:=Msg.eMsgBtns.YesNo, micon:=Msg.eMsgIcon.Question, _
-                                       defaultButton:=Msg.eMsgBtnDefault.Btn1) = HisabSys.eYesNoANS.yes Then
+                                       defaultButton:=Msg.eMsgBtnDefault.Button1) = HisabSys.eYesNoANS.yes Then
                 ' Deletes every ItemTran row sharing the current record's JournalhGUID, not just a
                 ' single line.
                 oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("JournalhGUID", obs.Current("JournalhGUID").ToString()))

@@ -81,7 +81,7 @@ Partial Class frmStudent
         'txtProprietor
         '
         Me.txtProprietor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtProprietor.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtProprietor.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtProprietor.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -114,7 +114,7 @@ Partial Class frmStudent
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -127,7 +127,7 @@ Partial Class frmStudent
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -136,7 +136,7 @@ Partial Class frmStudent
         Me.txtNM.Size = New System.Drawing.Size(490, 29)
         Me.txtNM.StatusBarText.StatusBarText = Nothing
         Me.txtNM.TabIndex = 0
-        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.txt_All
+        Me.txtNM.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Panel1
         '
@@ -154,13 +154,13 @@ Partial Class frmStudent
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.None
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -174,13 +174,13 @@ Partial Class frmStudent
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.None
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -194,13 +194,13 @@ Partial Class frmStudent
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.None
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -214,13 +214,13 @@ Partial Class frmStudent
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.None
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -234,13 +234,13 @@ Partial Class frmStudent
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.None
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -254,13 +254,13 @@ Partial Class frmStudent
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.None
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -305,7 +305,7 @@ Partial Class frmStudent
         'txtBank
         '
         Me.txtBank.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtBank.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBank.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtBank.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -318,7 +318,7 @@ Partial Class frmStudent
         'txtRegNo
         '
         Me.txtRegNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtRegNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRegNo.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRegNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -331,13 +331,13 @@ Partial Class frmStudent
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtContact.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContact.Location = New System.Drawing.Point(205, 110)
         Me.txtContact.Name = "txtContact"
-        Me.txtContact.NextKey = HisabSys.eNextByTab.ByTab
+        Me.txtContact.NextKey = HisabSys.eNextByTab.Single
         Me.txtContact.Size = New System.Drawing.Size(146, 29)
         Me.txtContact.StatusBarText.StatusBarText = Nothing
         Me.txtContact.TabIndex = 3
@@ -355,7 +355,7 @@ Partial Class frmStudent
         'txtSecurity
         '
         Me.txtSecurity.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtSecurity.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSecurity.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSecurity.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -378,7 +378,7 @@ Partial Class frmStudent
         'txtEmail
         '
         Me.txtEmail.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -470,14 +470,14 @@ Partial Class frmStudent
         'txtDistance
         '
         Me.txtDistance.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtDistance.EntryNumber.AllowNegative = False
         Me.txtDistance.EntryValidity.ShowErrorIcon = False
-        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumericEntry
+        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDistance.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDistance.Location = New System.Drawing.Point(205, 319)
         Me.txtDistance.Name = "txtDistance"
-        Me.txtDistance.NextKey = HisabSys.eNextByTab.ByCharMax
+        Me.txtDistance.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDistance.Size = New System.Drawing.Size(90, 29)
         Me.txtDistance.StatusBarText.StatusBarText = Nothing
         Me.txtDistance.TabIndex = 14
@@ -496,7 +496,7 @@ Partial Class frmStudent
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -519,10 +519,10 @@ Partial Class frmStudent
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.None
         Me.txtVAT.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVAT.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtVAT.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCase
+        Me.txtVAT.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtVAT.Location = New System.Drawing.Point(205, 426)
         Me.txtVAT.Name = "txtVAT"
@@ -561,11 +561,11 @@ Partial Class frmStudent
         '
         'btnOpenFile
         '
-        Me.btnOpenFile.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.btnOpenFile.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnOpenFile.Border.Color = System.Drawing.Color.DimGray
         Me.btnOpenFile.Border.ModeOn = True
         Me.btnOpenFile.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnOpenFile.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.btnOpenFile.FillColor.FillType = HisabSys.eFillType.None
         Me.btnOpenFile.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnOpenFile.ForeColor = System.Drawing.Color.White
         Me.btnOpenFile.ImageIndex = 0
@@ -579,13 +579,13 @@ Partial Class frmStudent
         '
         'cmdDocuments
         '
-        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Etched
+        Me.cmdDocuments.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.cmdDocuments.Border.Color = System.Drawing.Color.DimGray
         Me.cmdDocuments.Border.ModeOn = True
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
         Me.cmdDocuments.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.cmdDocuments.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.NoFill
+        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.None
         Me.cmdDocuments.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.cmdDocuments.ForeColor = System.Drawing.Color.Black
         Me.cmdDocuments.ImageIndex = 0
@@ -647,7 +647,7 @@ Partial Class frmStudent
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmStudent"
         Me.Opacity = 1

@@ -161,11 +161,11 @@ Public Class frmStudent
             Dim NoError As Boolean = False
 
             If Me.txtNM.Text.ToString = "" Then
-                oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK_only, oLIB.Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 NoError = False
                 Me.txtNM.Focus()
             ElseIf Me.cboRoute.SelectedIndex = -1 Then
-                oLIB.Msg.Show("Select Route", Me.Text, oLIB.Msg.eMsgBtns.OK_only, oLIB.Msg.eMsgIcon.Error)
+                oLIB.Msg.Show("Select Route", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 NoError = False
                 Me.cboRoute.Focus()
             Else
@@ -291,7 +291,7 @@ Public Class frmStudent
             VLU.Add(PM23)
             VLU.Add(PM24)
             VLU.Add(PM26)
-            oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.OrgConString, VLU, -100)
+            oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.BussinessOrData, VLU, -100)
 
             If VLU(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(VLU.Item(2).Value.ToString)
@@ -348,7 +348,7 @@ Public Class frmStudent
                     ' Any journal row with this account as DrAccID blocks the delete.
                     IsTrans = oSQL.Run.GetValue("SELECT COUNT(DrAccID) FROM journal WHERE DrAccID = " & obs.Current!hID.ToString)
                     If IsTrans > 0 Then
-                        oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK_only, oLIB.Msg.eMsgIcon.Error)
+                        oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                         e.Cancel = True
                     End If
                 Else
@@ -370,17 +370,17 @@ Public Class frmStudent
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(250, Byte), Integer))
 
-            If oLIB.Msg.Show("Want to delete this record ?" & SS, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Btn1) = eYesNoANS.YES Then
+            If oLIB.Msg.Show("Want to delete this record ?" & SS, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.YES Then
 
                 Dim vitem As String, vName As String
                 vitem = "acclist"
                 ' Both deletes key on obs.Current!hID: acclist by hID, then accDetails by accID.
                 ' The current record must not move between them.
                 vName = oLIB.GetExpr("hID", obs.Current!hID, eDataType.Numeric)
-                oSQL.Run.DeleteCommand(vitem, vName, eConnString.OrgConString)
+                oSQL.Run.DeleteCommand(vitem, vName, eConnString.BussinessOrData)
                 vitem = "accDetails"
                 vName = oLIB.GetExpr("accID", obs.Current!hID, eDataType.Numeric)
-                oSQL.Run.DeleteCommand(vitem, vName, eConnString.OrgConString)
+                oSQL.Run.DeleteCommand(vitem, vName, eConnString.BussinessOrData)
 
             Else
                 ' Answering No cancels, so the controller keeps the record.
@@ -496,7 +496,7 @@ Public Class frmStudent
             VLU.Add(PM23)
             VLU.Add(PM24)
             VLU.Add(PM26)
-            oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.OrgConString, VLU, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.BussinessOrData, VLU, -100)
             If VLU(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(VLU.Item(2).Value.ToString)
             End If

@@ -17,7 +17,7 @@ Public Class frmTaskListGrid
             ' This lets Enter typed in the grid or a filter box reach the form's KeyPress handler,
             ' which closes the form.
             Me.KeyPreview = True
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView order by ProposedStartDate", HisabSys.eConnString.GST, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView order by ProposedStartDate", HisabSys.eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = obs
             End With
@@ -60,9 +60,9 @@ Public Class frmTaskListGrid
         End If
         If Len(sCriteria) > 0 Then
 
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView " & sCriteria & " order by ProposedStartDate", HisabSys.eConnString.GST, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView " & sCriteria & " order by ProposedStartDate", HisabSys.eConnString.BussinessOrData, -100)
         Else
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView order by ProposedStartDate", HisabSys.eConnString.GST, -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView order by ProposedStartDate", HisabSys.eConnString.BussinessOrData, -100)
         End If
 
         If obs.Count > 0 Then
@@ -73,7 +73,7 @@ Public Class frmTaskListGrid
         Else
             MessageBox.Show("No item having stock available")
             With GridControl1
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.GST, -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             End With
             TxtBox1.Focus()
         End If

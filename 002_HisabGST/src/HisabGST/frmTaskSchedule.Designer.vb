@@ -119,13 +119,13 @@ Partial Class frmTaskSchedule
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -139,13 +139,13 @@ Partial Class frmTaskSchedule
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -159,13 +159,13 @@ Partial Class frmTaskSchedule
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -179,13 +179,13 @@ Partial Class frmTaskSchedule
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -199,13 +199,13 @@ Partial Class frmTaskSchedule
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -219,13 +219,13 @@ Partial Class frmTaskSchedule
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -240,7 +240,7 @@ Partial Class frmTaskSchedule
         'TxtPreparation
         '
         Me.TxtPreparation.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtPreparation.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.TxtPreparation.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.TxtPreparation.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtPreparation.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtPreparation.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -269,7 +269,7 @@ Partial Class frmTaskSchedule
         'TxtTaskName
         '
         Me.TxtTaskName.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtTaskName.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.TxtTaskName.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.TxtTaskName.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtTaskName.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtTaskName.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -282,7 +282,7 @@ Partial Class frmTaskSchedule
         'TxtRequirement
         '
         Me.TxtRequirement.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtRequirement.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.TxtRequirement.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.TxtRequirement.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtRequirement.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtRequirement.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -295,7 +295,7 @@ Partial Class frmTaskSchedule
         'dtStartDate
         '
         Me.dtStartDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtStartDate.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.dtStartDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.dtStartDate.CenturyBySystem = False
         Me.dtStartDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtStartDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -309,7 +309,7 @@ Partial Class frmTaskSchedule
         Me.dtStartDate.TabIndex = 7
         Me.dtStartDate.Text = "__/__/__"
         Me.dtStartDate.TextSelectFull = True
-        Me.dtStartDate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Null
+        Me.dtStartDate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.dtStartDate.Value = "null"
         '
         'RecNavigator1
@@ -341,13 +341,13 @@ Partial Class frmTaskSchedule
         '
         'btnFilter
         '
-        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Bevel
+        Me.btnFilter.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFilter.Border.Color = System.Drawing.Color.DimGray
         Me.btnFilter.Border.ModeOn = True
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -384,11 +384,11 @@ Partial Class frmTaskSchedule
         'TxtStartTime
         '
         Me.TxtStartTime.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtStartTime.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.TxtStartTime.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.TxtStartTime.EntryNumber.AllowNegative = False
         Me.TxtStartTime.EntryNumber.DecimalLength = 2
         Me.TxtStartTime.EntryValidity.Required = True
-        Me.TxtStartTime.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.EmpZero_Negative
+        Me.TxtStartTime.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.TxtStartTime.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.TxtStartTime.IsChangedByDesigner = True
         Me.TxtStartTime.Location = New System.Drawing.Point(401, 183)
@@ -402,11 +402,11 @@ Partial Class frmTaskSchedule
         'TxtEndTime
         '
         Me.TxtEndTime.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtEndTime.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.TxtEndTime.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.TxtEndTime.EntryNumber.AllowNegative = False
         Me.TxtEndTime.EntryNumber.DecimalLength = 2
         Me.TxtEndTime.EntryValidity.Required = True
-        Me.TxtEndTime.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.EmpZero_Negative
+        Me.TxtEndTime.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.TxtEndTime.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.TxtEndTime.IsChangedByDesigner = True
         Me.TxtEndTime.Location = New System.Drawing.Point(401, 218)
@@ -431,7 +431,7 @@ Partial Class frmTaskSchedule
         'dtEndDate
         '
         Me.dtEndDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtEndDate.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.dtEndDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.dtEndDate.CenturyBySystem = False
         Me.dtEndDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtEndDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -445,7 +445,7 @@ Partial Class frmTaskSchedule
         Me.dtEndDate.TabIndex = 9
         Me.dtEndDate.Text = "__/__/__"
         Me.dtEndDate.TextSelectFull = True
-        Me.dtEndDate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Null
+        Me.dtEndDate.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.dtEndDate.Value = "null"
         '
         'Label8
@@ -542,7 +542,7 @@ Partial Class frmTaskSchedule
         'TxtRemarks
         '
         Me.TxtRemarks.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.TxtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.TxtRemarks.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtRemarks.EntryRange.DateMin = New Date(CType(0, Long))
         Me.TxtRemarks.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -555,7 +555,7 @@ Partial Class frmTaskSchedule
         'DtProposedStart
         '
         Me.DtProposedStart.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.DtProposedStart.Calculator.FillColor.FillType = HisabSys.eFillType.Sigma
+        Me.DtProposedStart.Calculator.FillColor.FillType = HisabSys.eFillType.GradientPath
         Me.DtProposedStart.CenturyBySystem = False
         Me.DtProposedStart.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.DtProposedStart.EntryRange.DateMax = New Date(CType(0, Long))
@@ -569,7 +569,7 @@ Partial Class frmTaskSchedule
         Me.DtProposedStart.TabIndex = 1
         Me.DtProposedStart.Text = "__/__/__"
         Me.DtProposedStart.TextSelectFull = True
-        Me.DtProposedStart.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Null
+        Me.DtProposedStart.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.DtProposedStart.Value = "null"
         '
         'Label6
@@ -658,7 +658,7 @@ Partial Class frmTaskSchedule
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmTaskSchedule"
         Me.Opacity = 1.0R

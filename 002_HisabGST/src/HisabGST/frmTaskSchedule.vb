@@ -134,29 +134,29 @@ Public Class frmTaskSchedule
         Try
             Dim bSave As Boolean = True
             If TxtTaskName.Text.ToString = "" Then
-                Msg.Show("Task Name Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Warning)
+                Msg.Show("Task Name Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 TxtTaskName.Focus()
             End If
             If DtProposedStart.IsEmpty Then
-                Msg.Show("Proposed Date Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Warning)
+                Msg.Show("Proposed Date Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 DtProposedStart.Focus()
             End If
 
             If CboContact.SelectedIndex = -1 Then
-                Msg.Show("Contact Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Warning)
+                Msg.Show("Contact Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 CboContact.Focus()
             End If
             If cboAssignedBy.SelectedIndex = -1 Then
-                Msg.Show("Assigned by Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Warning)
+                Msg.Show("Assigned by Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 cboAssignedBy.Focus()
             End If
 
             If cboAssignedTo.SelectedIndex = -1 Then
-                Msg.Show("Assigned to Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Warning)
+                Msg.Show("Assigned to Blank", Me.Text, Msg.eMsgBtns.Ok, Msg.eMsgIcon.Exclamation)
                 bSave = False
                 cboAssignedTo.Focus()
             End If
@@ -226,7 +226,7 @@ Public Class frmTaskSchedule
 
             ' The check after this reads fixed positions 0 and 2 in parm. The order of the Add
             ' calls and of what MkParam3Collection returns must stay as is.
-            oSQL.Paramertic.RunStored("usp_AddTasks", eConnString.con_Master, parm, -100)
+            oSQL.Paramertic.RunStored("usp_AddTasks", eConnString.BussinessOrData, parm, -100)
             If CType(parm(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(parm(2).Value.ToString())
             End If
@@ -287,7 +287,7 @@ Public Class frmTaskSchedule
             parm.Add(oPresentStatus)
             parm.Add(oRemarks)
             parm.Add(ohID)
-            oSQL.Paramertic.RunStored("usp_UpdateTasks", eConnString.con_Master, parm, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateTasks", eConnString.BussinessOrData, parm, -100)
             If CType(parm(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(parm(2).Value.ToString())
             End If
@@ -304,10 +304,10 @@ Public Class frmTaskSchedule
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' Default button is No, so pressing Enter keeps the record.
-            If Msg.Show("Want to delete this record ?" + sMsg, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.No) = eYesNoANS.Yes Then
+            If Msg.Show("Want to delete this record ?" + sMsg, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 Dim tbl As String = "Tasks"
-                Dim ID As String = oLIB.GetExpr("hID", obs.Current("hID"), eDataType.NumericOnly)
-                oSQL.Run.DeleteCommand(tbl, ID, eConnString.con_Master)
+                Dim ID As String = oLIB.GetExpr("hID", obs.Current("hID"), eDataType.Numeric)
+                oSQL.Run.DeleteCommand(tbl, ID, eConnString.BussinessOrData)
             Else
                 ' Cancelling tells the controller the record was kept.
                 e.Cancel = True

@@ -65,7 +65,7 @@ Partial Class frmTasks
         'txtSubject
         '
         Me.txtSubject.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSubject.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.txtSubject.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtSubject.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSubject.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtSubject.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -74,7 +74,7 @@ Partial Class frmTasks
         Me.txtSubject.Size = New System.Drawing.Size(794, 29)
         Me.txtSubject.StatusBarText.StatusBarText = Nothing
         Me.txtSubject.TabIndex = 0
-        Me.txtSubject.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.SelectAll
+        Me.txtSubject.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         '
         'Panel1
         '
@@ -92,13 +92,13 @@ Partial Class frmTasks
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -112,13 +112,13 @@ Partial Class frmTasks
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -132,13 +132,13 @@ Partial Class frmTasks
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -152,13 +152,13 @@ Partial Class frmTasks
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -172,13 +172,13 @@ Partial Class frmTasks
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -192,13 +192,13 @@ Partial Class frmTasks
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Raised
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -213,7 +213,7 @@ Partial Class frmTasks
         'txtRemarks
         '
         Me.txtRemarks.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRemarks.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRemarks.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtRemarks.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -257,7 +257,7 @@ Partial Class frmTasks
         'dtStartDate
         '
         Me.dtStartDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtStartDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.dtStartDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtStartDate.CenturyBySystem = False
         Me.dtStartDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtStartDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -286,7 +286,7 @@ Partial Class frmTasks
         'dtEndDate
         '
         Me.dtEndDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtEndDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.dtEndDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtEndDate.CenturyBySystem = False
         Me.dtEndDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtEndDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -344,7 +344,7 @@ Partial Class frmTasks
         'DtReminderDate
         '
         Me.DtReminderDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.DtReminderDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.DtReminderDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.DtReminderDate.CenturyBySystem = False
         Me.DtReminderDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.DtReminderDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -383,7 +383,7 @@ Partial Class frmTasks
         'dtCompletionDate
         '
         Me.dtCompletionDate.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtCompletionDate.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient_Forward_Diagonal
+        Me.dtCompletionDate.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtCompletionDate.CenturyBySystem = False
         Me.dtCompletionDate.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtCompletionDate.EntryRange.DateMax = New Date(CType(0, Long))
@@ -444,7 +444,7 @@ Partial Class frmTasks
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.MDIChildrenMinimizedAnchorBottom
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.BelowHisabMenuBar
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmTasks"
         Me.Opacity = 1.0R

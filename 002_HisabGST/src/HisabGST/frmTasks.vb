@@ -215,7 +215,7 @@ Public Class frmTasks
             lstParam.Add(Param_Status)
             lstParam.Add(Param_Notes)
             lstParam.Add(Param_update_by)
-            oSQL.Paramertic.RunStored("usp_InsertTasks", eConnString.accounts, lstParam, -100)
+            oSQL.Paramertic.RunStored("usp_InsertTasks", eConnString.BussinessOrData, lstParam, -100)
 
 
             ' A False flag at index 0 means the procedure rejected the insert, and its message at
@@ -292,7 +292,7 @@ Public Class frmTasks
                 ' The row is located by hGUID from the current record at the moment of
                 ' confirmation.
                 strhGUID = obs.Current("hGUID").ToString
-                oSQL.Run.DeleteCommand("tasks", oLIB.GetExpr("hGUID", strhGUID, eDataType.Text), eConnString.accounts)
+                oSQL.Run.DeleteCommand("tasks", oLIB.GetExpr("hGUID", strhGUID, eDataType.Strings), eConnString.BussinessOrData)
 
             Else
                 ' Answering No cancels the delete and leaves the record in place.
@@ -380,7 +380,7 @@ Public Class frmTasks
             lstParam.Add(Param_Notes)
             lstParam.Add(Param_update_by)
             lstParam.Add(Param_hguid)
-            oSQL.Paramertic.RunStored("usp_UpdateTasks", eConnString.accounts, lstParam, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateTasks", eConnString.BussinessOrData, lstParam, -100)
 
 
             ' Same result convention as the insert: False at index 0 means the update was
@@ -405,7 +405,7 @@ Public Class frmTasks
 
             Dim uSQL As sUpdateSQL
 
-            oSQL.Run.UpdateCommand(uSQL.GetSql, eConnString.accounts)
+            oSQL.Run.UpdateCommand(uSQL.GetSql, eConnString.BussinessOrData)
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)

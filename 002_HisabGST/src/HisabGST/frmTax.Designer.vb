@@ -28,7 +28,7 @@ Partial Class frmTax
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.btnSaveDetails = New HisabSys.Controls.CButton()
         Me.btnExit = New HisabSys.Controls.CButton()
-        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.WaitForm1), True, True)
+        Me.SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(Global.HisabGST.WaitForm1), True, True)
         Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
         Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.GridColumn1 = New DevExpress.XtraGrid.Columns.GridColumn()
@@ -45,13 +45,13 @@ Partial Class frmTax
         '
         'btnSaveDetails
         '
-        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.Style1
+        Me.btnSaveDetails.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnSaveDetails.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnSaveDetails.Border.ModeOn = True
         Me.btnSaveDetails.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnSaveDetails.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnSaveDetails.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.Style2
+        Me.btnSaveDetails.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSaveDetails.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnSaveDetails.ForeColor = System.Drawing.Color.Black
         Me.btnSaveDetails.ImageIndex = 0
@@ -65,13 +65,13 @@ Partial Class frmTax
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Style1
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         CType(Me.btnExit.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Style2
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -190,7 +190,7 @@ Partial Class frmTax
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmTax"
         Me.Opacity = 1R

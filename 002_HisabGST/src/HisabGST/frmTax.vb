@@ -20,7 +20,7 @@ Public Class frmTax
     Private Sub frmTax_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             dt.Clear()
-            dt = DataMaster.oSQL.openQuery("select nm,listValue,is_inactive,hID from ListMaster WHERE underGroupID=8 ORDER BY nm", eConnString.oGSTDb, -100)
+            dt = DataMaster.oSQL.openQuery("select nm,listValue,is_inactive,hID from ListMaster WHERE underGroupID=8 ORDER BY nm", eConnString.BussinessOrData, -100)
             With GridControl1
                 .DataSource = dt
             End With
@@ -42,9 +42,9 @@ Public Class frmTax
                 For Each row As DataRow In dt.Rows
                     objCom.TABLEc = "ListMaster"
                     ' Stored as text. frmTaxList filters on the text 'False', so both must agree.
-                    objCom.SETc = oLIB.GetExpr("is_inactive", row.Item("is_inactive").ToString, eDataType.Text)
+                    objCom.SETc = oLIB.GetExpr("is_inactive", row.Item("is_inactive").ToString, eDataType.Strings)
                     objCom.WHEREc = "hID=" & row.Item("hID").ToString
-                    DataMaster.oSQL.Run.UpdateCommand(objCom.GetSql, eConnString.oGSTDb)
+                    DataMaster.oSQL.Run.UpdateCommand(objCom.GetSql, eConnString.BussinessOrData)
                 Next
             End If
             MessageBox.Show("Completed Successfully")

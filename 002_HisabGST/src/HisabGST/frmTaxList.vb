@@ -72,7 +72,7 @@ Public Class frmTaxList
             ' Lets Enter close the form from inside the list.
             Me.KeyPreview = True
             ' Rates marked inactive in frmTax are left out.
-            obs.DataSource = DataMaster.oSQL.openQuery("select nm,listValue,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.oGSTDb, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("select nm,listValue,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
             With TaxList
                 .DataSource = obs
                 .DisplayMember = "nm"

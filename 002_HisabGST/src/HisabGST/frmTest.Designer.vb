@@ -48,11 +48,11 @@ Partial Class frmTest
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Lines
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.CButton1.Border.Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.Solid
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -66,11 +66,11 @@ Partial Class frmTest
         '
         'BtnConvertMarg
         '
-        Me.BtnConvertMarg.Border.BorderStyle = HisabSys.eBorderStyle.Lines
+        Me.BtnConvertMarg.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.BtnConvertMarg.Border.Color = System.Drawing.Color.DimGray
         Me.BtnConvertMarg.Border.ModeOn = True
         Me.BtnConvertMarg.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.BtnConvertMarg.FillColor.FillType = HisabSys.eFillType.SolidColor
+        Me.BtnConvertMarg.FillColor.FillType = HisabSys.eFillType.Solid
         Me.BtnConvertMarg.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.BtnConvertMarg.ForeColor = System.Drawing.Color.White
         Me.BtnConvertMarg.ImageIndex = 0

@@ -74,13 +74,13 @@ Partial Class frmTransport
         'txtProprietor
         '
         Me.txtProprietor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtProprietor.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtProprietor.EntryRange.DateMin = New Date(CType(0UL, Long))
         Me.txtProprietor.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtProprietor.Location = New System.Drawing.Point(206, 39)
         Me.txtProprietor.Name = "txtProprietor"
-        Me.txtProprietor.NextKey = HisabSys.eNextByTab.Enable
+        Me.txtProprietor.NextKey = HisabSys.eNextByTab.Auto
         Me.txtProprietor.Size = New System.Drawing.Size(214, 29)
         Me.txtProprietor.StatusBarText.StatusBarText = Nothing
         Me.txtProprietor.TabIndex = 1
@@ -108,14 +108,14 @@ Partial Class frmTransport
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0UL, Long))
-        Me.TxtAddress.EntryTimeCasing = HisabSys.eEntryCaseMask.Latter
+        Me.TxtAddress.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtAddress.Location = New System.Drawing.Point(206, 74)
         Me.TxtAddress.Name = "TxtAddress"
-        Me.TxtAddress.NextKey = HisabSys.eNextByTab.Disable
+        Me.TxtAddress.NextKey = HisabSys.eNextByTab.Auto
         Me.TxtAddress.Size = New System.Drawing.Size(490, 29)
         Me.TxtAddress.StatusBarText.StatusBarText = Nothing
         Me.TxtAddress.TabIndex = 3
@@ -123,7 +123,7 @@ Partial Class frmTransport
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtNM.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0UL, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -149,13 +149,13 @@ Partial Class frmTransport
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -169,13 +169,13 @@ Partial Class frmTransport
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -189,13 +189,13 @@ Partial Class frmTransport
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -209,13 +209,13 @@ Partial Class frmTransport
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -229,13 +229,13 @@ Partial Class frmTransport
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -249,13 +249,13 @@ Partial Class frmTransport
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.Solid
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Solid
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -290,7 +290,7 @@ Partial Class frmTransport
         'txtAddress2
         '
         Me.txtAddress2.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddress2.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtAddress2.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtAddress2.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtAddress2.EntryRange.DateMin = New Date(CType(0UL, Long))
         Me.txtAddress2.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -303,10 +303,10 @@ Partial Class frmTransport
         'txtRegNo
         '
         Me.txtRegNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRegNo.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtRegNo.EntryRange.DateMin = New Date(CType(0UL, Long))
-        Me.txtRegNo.EntryTimeCasing = HisabSys.eEntryCaseMask.Numeric
+        Me.txtRegNo.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.txtRegNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtRegNo.Location = New System.Drawing.Point(206, 251)
         Me.txtRegNo.Name = "txtRegNo"
@@ -317,7 +317,7 @@ Partial Class frmTransport
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtContact.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0UL, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -340,10 +340,10 @@ Partial Class frmTransport
         'txtRemarks
         '
         Me.txtRemarks.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtRemarks.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtRemarks.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtRemarks.EntryRange.DateMin = New Date(CType(0UL, Long))
-        Me.txtRemarks.EntryTimeCasing = HisabSys.eEntryCaseMask.Latter
+        Me.txtRemarks.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.txtRemarks.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtRemarks.Location = New System.Drawing.Point(206, 287)
         Me.txtRemarks.Name = "txtRemarks"
@@ -394,10 +394,10 @@ Partial Class frmTransport
         'txtGSTN
         '
         Me.txtGSTN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtGSTN.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtGSTN.EntryRange.DateMin = New Date(CType(0UL, Long))
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.Numeric
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.Normal
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(206, 214)
         Me.txtGSTN.MaxLength = 15
@@ -419,7 +419,7 @@ Partial Class frmTransport
         'dtGSTNdt
         '
         Me.dtGSTNdt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtGSTNdt.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.dtGSTNdt.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.dtGSTNdt.CenturyBySystem = False
         Me.dtGSTNdt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtGSTNdt.EntryRange.DateMax = New Date(CType(0UL, Long))
@@ -433,7 +433,7 @@ Partial Class frmTransport
         Me.dtGSTNdt.TabIndex = 9
         Me.dtGSTNdt.Text = "__/__/__"
         Me.dtGSTNdt.TextSelectFull = True
-        Me.dtGSTNdt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.UpToDot
+        Me.dtGSTNdt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.CharNos
         Me.dtGSTNdt.Value = "null"
         '
         'Label2
@@ -449,7 +449,7 @@ Partial Class frmTransport
         'txtCity
         '
         Me.txtCity.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCity.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtCity.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCity.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtCity.EntryRange.DateMin = New Date(CType(0UL, Long))
         Me.txtCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -472,7 +472,7 @@ Partial Class frmTransport
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0UL, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0UL, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -547,12 +547,12 @@ Partial Class frmTransport
         Me.Controls.Add(Me.txtNM)
         Me.Controls.Add(Me.Panel1)
         Me.FillColor.FillColor = System.Drawing.SystemColors.Control
-        Me.FillColor.FillType = HisabSys.eFillType.Normal
+        Me.FillColor.FillType = HisabSys.eFillType.Solid
         Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Normal
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmTransport"
         Me.Opacity = 1.0R

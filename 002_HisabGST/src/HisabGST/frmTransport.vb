@@ -26,7 +26,7 @@ Public Class frmTransport
         With cboState
             ' The rows with underGroupID 9 replace the items set in the designer once DataSource
             ' is assigned.
-            .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=9 ORDER BY nm", HisabSys.eConnString.ObjCon3, -100)
+            .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=9 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             .DisplayMember = "nm"
             .ValueMember = "hID"
             ' No state is shown until a bound record supplies one.
@@ -232,7 +232,7 @@ Public Class frmTransport
             ps.Add(p21)
 
 
-            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", HisabSys.eConnString.ObjCon3, ps, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", HisabSys.eConnString.BussinessOrData, ps, -100)
             If CType(ps(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(ps(2).Value.ToString)
             Else
@@ -268,7 +268,7 @@ Public Class frmTransport
 
             ' A record counts as used when any journal row names it in DrAccID. Each failed check
             ' sets e.Cancel on its own.
-            n = DataMaster.oSQL.Run.GetValue("SELECT COUNT(DrAccID) FROM journal WHERE DrAccID = " & CInt(obs.Current("hID")).ToString, HisabSys.eConnString.ObjCon3)
+            n = DataMaster.oSQL.Run.GetValue("SELECT COUNT(DrAccID) FROM journal WHERE DrAccID = " & CInt(obs.Current("hID")).ToString, HisabSys.eConnString.BussinessOrData)
 
             If n > 0 Then
                 oLIB.Msg.Show("Transaction present account delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
@@ -292,14 +292,14 @@ Public Class frmTransport
 
         HisabSys.oLIB.Msg.FontSize = 12
         HisabSys.oLIB.Msg.FillColor = System.Drawing.Color.FromArgb(214, 227, 250)
-        If HisabSys.oLIB.Msg.Show("Want to delete this record ?" & tmp, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Hand, oLIB.Msg.eMsgBtnDefault.Btn2) = HisabSys.eYesNoANS.Yes Then
+        If HisabSys.oLIB.Msg.Show("Want to delete this record ?" & tmp, "Member.", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.StopIcon, oLIB.Msg.eMsgBtnDefault.Button2) = HisabSys.eYesNoANS.Yes Then
 
             ' The id is taken before the delete, while obs.Current still points at the record.
             tmpID = obs.Current("hID").ToString
 
 
             ' Only the acclist row is deleted here.
-            Run.DeleteCommand("acclist", HisabSys.oLIB.GetExpr("hID", tmpID, HisabSys.eDataType.Numeric), HisabSys.eConnString.ObjCon3)
+            Run.DeleteCommand("acclist", HisabSys.oLIB.GetExpr("hID", tmpID, HisabSys.eDataType.Numeric), HisabSys.eConnString.BussinessOrData)
 
 
         Else
@@ -381,7 +381,7 @@ Public Class frmTransport
             ps.Add(p22)
 
 
-            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", HisabSys.eConnString.ObjCon3, ps, -100)
+            HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", HisabSys.eConnString.BussinessOrData, ps, -100)
             ' This reads the same result positions as the add path.
             If CType(ps(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(ps(2).Value.ToString)

@@ -449,7 +449,7 @@ Partial Class frmUserPrivilege
         Me.btnExit.Corners.UpperLeft = CType(0, Short)
         Me.btnExit.Corners.UpperRight = CType(0, Short)
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Hatched
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         CFocalPoints6.CenterPtX = 0.5!
         CFocalPoints6.CenterPtY = 0.5!
         CFocalPoints6.FocusPtX = 0!
@@ -473,7 +473,7 @@ Partial Class frmUserPrivilege
         Me.btnDelete.Corners.UpperLeft = CType(0, Short)
         Me.btnDelete.Corners.UpperRight = CType(0, Short)
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Hatched
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         CFocalPoints7.CenterPtX = 0.5!
         CFocalPoints7.CenterPtY = 0.5!
         CFocalPoints7.FocusPtX = 0!
@@ -498,7 +498,7 @@ Partial Class frmUserPrivilege
         Me.btnEdit.Corners.UpperLeft = CType(0, Short)
         Me.btnEdit.Corners.UpperRight = CType(0, Short)
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Hatched
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         CFocalPoints8.CenterPtX = 0.5!
         CFocalPoints8.CenterPtY = 0.5!
         CFocalPoints8.FocusPtX = 0!
@@ -521,8 +521,8 @@ Partial Class frmUserPrivilege
         CFocalPoints9.FocusPtX = 0!
         CFocalPoints9.FocusPtY = 0!
         Me.pnlSystem.Background.FillColor.FocalPoints = CFocalPoints9
-        Me.pnlSystem.Border.BorderStyle = HisabSys.eBorderStyle.Solid
-        Me.pnlSystem.Border.ClippedBy = HisabSys.eClipBorder.Background
+        Me.pnlSystem.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
+        Me.pnlSystem.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.pnlSystem.Border.Color = System.Drawing.Color.Silver
         Me.pnlSystem.Controls.Add(Me.dtSales2)
         Me.pnlSystem.Controls.Add(Me.Label14)
@@ -700,8 +700,8 @@ Partial Class frmUserPrivilege
         CFocalPoints15.FocusPtX = 0!
         CFocalPoints15.FocusPtY = 0!
         Me.Panel1.Background.FillColor.FocalPoints = CFocalPoints15
-        Me.Panel1.Border.BorderStyle = HisabSys.eBorderStyle.Solid
-        Me.Panel1.Border.ClippedBy = HisabSys.eClipBorder.Background
+        Me.Panel1.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
+        Me.Panel1.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel1.Border.Color = System.Drawing.Color.Silver
         Me.Panel1.Controls.Add(Me.ChkAdjustSalesReturn)
         Me.Panel1.Controls.Add(Me.ChkBoxViewProfit)
@@ -857,8 +857,8 @@ Partial Class frmUserPrivilege
         CFocalPoints18.FocusPtX = 0!
         CFocalPoints18.FocusPtY = 0!
         Me.Panel2.Background.FillColor.FocalPoints = CFocalPoints18
-        Me.Panel2.Border.BorderStyle = HisabSys.eBorderStyle.Solid
-        Me.Panel2.Border.ClippedBy = HisabSys.eClipBorder.Background
+        Me.Panel2.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
+        Me.Panel2.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel2.Border.Color = System.Drawing.Color.Silver
         Me.Panel2.Controls.Add(Me.ChkPrintAnalysis)
         Me.Panel2.Controls.Add(Me.Label20)
@@ -1094,8 +1094,8 @@ Partial Class frmUserPrivilege
         CFocalPoints22.FocusPtX = 0!
         CFocalPoints22.FocusPtY = 0!
         Me.Panel3.Background.FillColor.FocalPoints = CFocalPoints22
-        Me.Panel3.Border.BorderStyle = HisabSys.eBorderStyle.Solid
-        Me.Panel3.Border.ClippedBy = HisabSys.eClipBorder.Background
+        Me.Panel3.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
+        Me.Panel3.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel3.Border.Color = System.Drawing.Color.Silver
         Me.Panel3.Controls.Add(Me.Label6)
         Me.Panel3.Controls.Add(Me.Label10)
@@ -1283,8 +1283,8 @@ Partial Class frmUserPrivilege
         CFocalPoints25.FocusPtX = 0!
         CFocalPoints25.FocusPtY = 0!
         Me.Panel4.Background.FillColor.FocalPoints = CFocalPoints25
-        Me.Panel4.Border.BorderStyle = HisabSys.eBorderStyle.Solid
-        Me.Panel4.Border.ClippedBy = HisabSys.eClipBorder.Background
+        Me.Panel4.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
+        Me.Panel4.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel4.Border.Color = System.Drawing.Color.Silver
         Me.Panel4.Controls.Add(Me.Label18)
         Me.Panel4.Controls.Add(Me.ChkPrintJournal)
@@ -1553,7 +1553,7 @@ Partial Class frmUserPrivilege
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.CenterScreen
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmUserPrivilege"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

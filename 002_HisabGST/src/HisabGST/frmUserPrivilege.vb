@@ -18,7 +18,7 @@ Public Class frmUserPrivilege
                 .ValidCoSupported = False
                 ' The navigator reads through these connection parts, but the save writes through
                 ' conString. Both must point to the same database and table.
-                .SetConnString(eDataBaseTyp.Access, SystemData.Master.SysPath, LocalUsrRole.DatabaseNm, LocalUsrRole.TablePwd)
+                .SetConnString(eDataBaseTyp.MDB, SystemData.Master.SysPath, LocalUsrRole.DatabaseNm, LocalUsrRole.TablePwd)
                 .SetPARENT(obs, LocalUsrRole.TableNm, LocalUsrRole.FieldId)
             End With
 
@@ -132,7 +132,7 @@ Public Class frmUserPrivilege
             ' user's name and group.
             If RecNavigator1.IdCur > 0 Then
                 Dim usrName As String = SystemData.User.Master.GetUsrName(RecNavigator1.IdCur)
-                Dim usrGrp As eUsrGROUP = SystemData.User.Master.GetUsrINFO(usrName, eUsrInfoTYP.GroupName)
+                Dim usrGrp As eUsrGROUP = SystemData.User.Master.GetUsrINFO(usrName, eUsrInfoTYP.UsrGroup)
                 Label1.Text = usrName
                 Label5.Text = SystemData.User.Master.GetUserGroupDesc(usrGrp)
             End If

@@ -86,7 +86,7 @@ Partial Class frmVendor
         'txtProprietor
         '
         Me.txtProprietor.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtProprietor.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtProprietor.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtProprietor.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtProprietor.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -119,10 +119,10 @@ Partial Class frmVendor
         'TxtAddress
         '
         Me.TxtAddress.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.TxtAddress.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.TxtAddress.EntryRange.DateMax = New Date(CType(0, Long))
         Me.TxtAddress.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.TxtAddress.EntryTimeCasing = HisabSys.eEntryCaseMask.PropercaseMask
+        Me.TxtAddress.EntryTimeCasing = HisabSys.eEntryCaseMask.ProperCaseWords
         Me.TxtAddress.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtAddress.Location = New System.Drawing.Point(206, 39)
         Me.TxtAddress.Name = "TxtAddress"
@@ -133,7 +133,7 @@ Partial Class frmVendor
         'txtNM
         '
         Me.txtNM.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtNM.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNM.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNM.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNM.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -159,13 +159,13 @@ Partial Class frmVendor
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnExit.Border.Color = System.Drawing.Color.DimGray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -179,13 +179,13 @@ Partial Class frmVendor
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnDelete.Border.Color = System.Drawing.Color.DimGray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -199,13 +199,13 @@ Partial Class frmVendor
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnEdit.Border.Color = System.Drawing.Color.DimGray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -219,13 +219,13 @@ Partial Class frmVendor
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnAdd.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnAdd.Border.Color = System.Drawing.Color.DimGray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -239,13 +239,13 @@ Partial Class frmVendor
         '
         'btnPrint
         '
-        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnPrint.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnPrint.Border.Color = System.Drawing.Color.DimGray
         Me.btnPrint.Border.ModeOn = True
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -259,13 +259,13 @@ Partial Class frmVendor
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.SingleBorder
+        Me.btnFind.Border.BorderStyle = HisabSys.eBorderStyle.FixedSingle
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -320,7 +320,7 @@ Partial Class frmVendor
         'txtBank
         '
         Me.txtBank.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtBank.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtBank.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtBank.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtBank.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -333,14 +333,14 @@ Partial Class frmVendor
         'txtCrPeriod
         '
         Me.txtCrPeriod.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCrPeriod.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCrPeriod.EntryNumber.AllowNegative = False
         Me.txtCrPeriod.EntryValidity.ShowErrorIcon = False
-        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberValidity
+        Me.txtCrPeriod.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCrPeriod.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCrPeriod.Location = New System.Drawing.Point(206, 179)
         Me.txtCrPeriod.Name = "txtCrPeriod"
-        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Empty
+        Me.txtCrPeriod.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCrPeriod.Size = New System.Drawing.Size(87, 29)
         Me.txtCrPeriod.StatusBarText.StatusBarText = Nothing
         Me.txtCrPeriod.TabIndex = 8
@@ -359,10 +359,10 @@ Partial Class frmVendor
         'txtPAN
         '
         Me.txtPAN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPAN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtPAN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtPAN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPAN.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtPAN.EntryTimeCasing = HisabSys.eEntryCaseMask.CharacterUpperCaseMask
+        Me.txtPAN.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtPAN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtPAN.Location = New System.Drawing.Point(206, 216)
         Me.txtPAN.Name = "txtPAN"
@@ -373,10 +373,10 @@ Partial Class frmVendor
         'txtRegNo
         '
         Me.txtRegNo.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtRegNo.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRegNo.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtRegNo.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtRegNo.EntryTimeCasing = HisabSys.eEntryCaseMask.CharacterUpperCaseMask
+        Me.txtRegNo.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtRegNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtRegNo.Location = New System.Drawing.Point(206, 286)
         Me.txtRegNo.Name = "txtRegNo"
@@ -387,13 +387,13 @@ Partial Class frmVendor
         'txtContact
         '
         Me.txtContact.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtContact.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtContact.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtContact.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtContact.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtContact.Location = New System.Drawing.Point(562, 72)
         Me.txtContact.Name = "txtContact"
-        Me.txtContact.NextKey = HisabSys.eNextByTab.MyControl
+        Me.txtContact.NextKey = HisabSys.eNextByTab.Auto
         Me.txtContact.Size = New System.Drawing.Size(134, 29)
         Me.txtContact.StatusBarText.StatusBarText = Nothing
         Me.txtContact.TabIndex = 3
@@ -411,10 +411,10 @@ Partial Class frmVendor
         'txtSecurity
         '
         Me.txtSecurity.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtSecurity.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtSecurity.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtSecurity.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtSecurity.EntryTimeCasing = HisabSys.eEntryCaseMask.PropercaseMask
+        Me.txtSecurity.EntryTimeCasing = HisabSys.eEntryCaseMask.ProperCaseWords
         Me.txtSecurity.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtSecurity.Location = New System.Drawing.Point(206, 321)
         Me.txtSecurity.Name = "txtSecurity"
@@ -435,7 +435,7 @@ Partial Class frmVendor
         'txtEmail
         '
         Me.txtEmail.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtEmail.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtEmail.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtEmail.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -468,14 +468,14 @@ Partial Class frmVendor
         'txtCreditAmt
         '
         Me.txtCreditAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtCreditAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCreditAmt.EntryNumber.AllowNegative = False
         Me.txtCreditAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberValidity
+        Me.txtCreditAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtCreditAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCreditAmt.Location = New System.Drawing.Point(562, 181)
         Me.txtCreditAmt.Name = "txtCreditAmt"
-        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.Empty
+        Me.txtCreditAmt.NextKey = HisabSys.eNextByTab.Auto
         Me.txtCreditAmt.Size = New System.Drawing.Size(133, 29)
         Me.txtCreditAmt.StatusBarText.StatusBarText = Nothing
         Me.txtCreditAmt.TabIndex = 9
@@ -514,10 +514,10 @@ Partial Class frmVendor
         'txtGSTN
         '
         Me.txtGSTN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtGSTN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGSTN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtGSTN.EntryRange.DateMin = New Date(CType(0, Long))
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.CharacterUpperCaseMask
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(206, 108)
         Me.txtGSTN.MaxLength = 15
@@ -539,7 +539,7 @@ Partial Class frmVendor
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -553,7 +553,7 @@ Partial Class frmVendor
         Me.dtJournalDt.TabIndex = 5
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Custom
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.ExactOrFull
         Me.dtJournalDt.Value = "null"
         '
         'Label17
@@ -569,7 +569,7 @@ Partial Class frmVendor
         'txtPIN
         '
         Me.txtPIN.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtPIN.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtPIN.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtPIN.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtPIN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -582,14 +582,14 @@ Partial Class frmVendor
         'txtDistance
         '
         Me.txtDistance.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtDistance.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDistance.EntryNumber.AllowNegative = False
         Me.txtDistance.EntryValidity.ShowErrorIcon = False
-        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NumberValidity
+        Me.txtDistance.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.Numbers
         Me.txtDistance.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDistance.Location = New System.Drawing.Point(605, 217)
         Me.txtDistance.Name = "txtDistance"
-        Me.txtDistance.NextKey = HisabSys.eNextByTab.Empty
+        Me.txtDistance.NextKey = HisabSys.eNextByTab.Auto
         Me.txtDistance.Size = New System.Drawing.Size(90, 29)
         Me.txtDistance.StatusBarText.StatusBarText = Nothing
         Me.txtDistance.TabIndex = 11
@@ -679,12 +679,12 @@ Partial Class frmVendor
         Me.Controls.Add(Me.txtNM)
         Me.Controls.Add(Me.Panel1)
         Me.FillColor.FillColor = System.Drawing.SystemColors.Control
-        Me.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.UnSet
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmVendor"
         Me.Opacity = 1.0R

@@ -11,7 +11,7 @@ Public Class frmVendor
     ''' </summary>
     Private Sub frmVendor_DE() Handles Me.DE
         With Me.cboState
-            .DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=9 ORDER BY nm", eConnString.OperationConnectionString, -100)
+            .DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=9 ORDER BY nm", eConnString.BussinessOrData, -100)
             .DisplayMember = "nm"
             .ValueMember = "hID"
             ' No state is preselected here. The binding on StateCode sets the value for each
@@ -125,7 +125,7 @@ Public Class frmVendor
         Try
             Dim validFlag As Boolean = False
             If txtNM.Text.ToString = "" Then
-                Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.AbortOnly, Msg.eMsgIcon.Discrepancy)
+                Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Exclamation)
                 validFlag = False
                 txtNM.Focus()
             Else
@@ -205,7 +205,7 @@ Public Class frmVendor
             CollectionA.Add(Paramid1)
 
             'Call stored procedure
-            oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.OperationConnectionString, CollectionA, -100)
+            oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.BussinessOrData, CollectionA, -100)
 
             ' Entries 0 and 2 are read as the procedure's result flag and message. The parameters
             ' above are appended after the entries MkParam3Collection creates, so these indexes do
@@ -248,9 +248,9 @@ Public Class frmVendor
                 e.Cancel = True
             End If
 
-            Dim HasCountTrans As Integer = oSQL.Run.GetValue("SELECT COUNT(DrAccID) FROM journal WHERE DrAccID = " & CInt(obs.Current("hID")).ToString, eConnString.OperationConnectionString)
+            Dim HasCountTrans As Integer = oSQL.Run.GetValue("SELECT COUNT(DrAccID) FROM journal WHERE DrAccID = " & CInt(obs.Current("hID")).ToString, eConnString.BussinessOrData)
             If HasCountTrans > 0 Then
-                Msg.Show("Transaction present account delete not possible", Me.Text, Msg.eMsgBtns.AbortOnly, Msg.eMsgIcon.Discrepancy)
+                Msg.Show("Transaction present account delete not possible", Me.Text, Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Exclamation)
                 e.Cancel = True
             Else
 
@@ -271,12 +271,12 @@ Public Class frmVendor
         msg_str = vbCrLf & vbCrLf & "Name: " & Me.txtNM.Text.ToString
         Msg.FontSize = 12.0!
         Msg.FillColor = Color.FromArgb(214, 227, 250)
-        Select Case Msg.Show("Want to delete this record ?" & msg_str, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Query, Msg.eMsgBtnDefault.Btn2)
+        Select Case Msg.Show("Want to delete this record ?" & msg_str, "Member.", Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2)
             Case eYesNoANS.Yes
                 ' The hID text is converted to the Integer field. tmpID is reset to 0 after either
                 ' branch.
                 tmpID = obs.Current("hID").ToString
-                oSQL.Run.DeleteCommand("acclist", GetExpr("hID", tmpID, eDataType.Numeric), eConnString.OperationConnectionString)
+                oSQL.Run.DeleteCommand("acclist", GetExpr("hID", tmpID, eDataType.Numeric), eConnString.BussinessOrData)
             Case Else
                 e.Cancel = True
         End Select
@@ -341,7 +341,7 @@ Public Class frmVendor
             CollectionE.Add(Paramid1)
 
             'Call stored procedure
-            oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.OperationConnectionString, CollectionE, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.BussinessOrData, CollectionE, -100)
 
             ' The same result-flag and message indexes as in the add save apply here.
             If CollectionE(0).SqlValue = SqlBoolean.False Then

@@ -104,7 +104,7 @@ Partial Class frmWaitWind
     Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
     Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
     Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-    Me.HisabForm.StartPosition = HisabSys.eFormPosition.Centered
+    Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
     Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
     Me.Name = "frmWaitWind"
     Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -45,7 +45,7 @@ Partial Class frmYearEnding
         'txtSourceDatabase
         '
         Me.txtSourceDatabase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtSourceDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtSourceDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtSourceDatabase.EntryRange.DateMax = New Date(0L)
         Me.txtSourceDatabase.EntryRange.DateMin = New Date(0L)
         Me.txtSourceDatabase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -76,7 +76,7 @@ Partial Class frmYearEnding
         'txtTargetDatabase
         '
         Me.txtTargetDatabase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtTargetDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.txtTargetDatabase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtTargetDatabase.EntryRange.DateMax = New Date(0L)
         Me.txtTargetDatabase.EntryRange.DateMin = New Date(0L)
         Me.txtTargetDatabase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -88,11 +88,11 @@ Partial Class frmYearEnding
         '
         'btnSubmit
         '
-        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Outset
+        Me.btnSubmit.Border.BorderStyle = HisabSys.eBorderStyle.Fixed3D
         Me.btnSubmit.Border.Color = System.Drawing.Color.DimGray
         Me.btnSubmit.Border.ModeOn = True
         Me.btnSubmit.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.btnSubmit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnSubmit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnSubmit.ForeColor = System.Drawing.Color.White
         Me.btnSubmit.ImageIndex = 0
@@ -160,7 +160,7 @@ Partial Class frmYearEnding
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.Gradient
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(0L)
@@ -241,7 +241,7 @@ Partial Class frmYearEnding
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center_Screen_WorkingArea
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmYearEnding"
         Me.Opacity = 1.0R

@@ -59,7 +59,7 @@ Public Class frmYearEnding
             Return
         End If
 
-        HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal", HisabSys.eConnString.CompanyDB, -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal", HisabSys.eConnString.MasterBusiness, -100)
         ' The opening-stock journal pair is written even in list-only mode. Its amount starts at 0
         ' and is filled only by UpdateJournalFromItemTran in Import All.
         AddToJournalForOpenStock()
@@ -80,10 +80,10 @@ Public Class frmYearEnding
         ' entryscreen 'OpenBal' matches every row that AddToJournalForOpeningBalances writes, so
         ' the carried-forward ledger balances are removed.
         If ChkBox1.Checked = True Then
-            HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal where entryscreen='OpenBal'", HisabSys.eConnString.CompanyDB, -100)
+            HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal where entryscreen='OpenBal'", HisabSys.eConnString.MasterBusiness, -100)
         End If
         If ChkBox2.Checked = True Then
-            HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal where entryscreen='OpenBal'", HisabSys.eConnString.CompanyDB, -100)
+            HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal where entryscreen='OpenBal'", HisabSys.eConnString.MasterBusiness, -100)
         End If
 
         Me.Enabled = True
@@ -164,7 +164,7 @@ Public Class frmYearEnding
         ProgressBarControl1.Update()
         HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.mfg_discount")
         ' This copy is given a larger timeout argument than the other copies.
-        HisabSys.DataMaster.oSQL.Run.NonQuery(" INSERT INTO " & TargetDb & ".dbo.mfg_discount SELECT * FROM " & SourceDb & ".dbo.mfg_discount", HisabSys.eConnString.CompanyDB, 10000)
+        HisabSys.DataMaster.oSQL.Run.NonQuery(" INSERT INTO " & TargetDb & ".dbo.mfg_discount SELECT * FROM " & SourceDb & ".dbo.mfg_discount", HisabSys.eConnString.MasterBusiness, 10000)
         ProgressBarControl1.PerformStep()
         ProgressBarControl1.Update()
         HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.trade_discount")
@@ -212,7 +212,7 @@ Public Class frmYearEnding
         If IsNothing(ls) Then
         Else
             If ls.ToString().Length > 0 Then
-                HisabSys.DataMaster.oSQL.Run.NonQuery("drop table " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.CompanyDB, -100)
+                HisabSys.DataMaster.oSQL.Run.NonQuery("drop table " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.MasterBusiness, -100)
             End If
         End If
 
@@ -278,45 +278,45 @@ Public Class frmYearEnding
 	        [itemtype] [int] NULL,
 	        [Excise] [decimal](18, 4) NULL,
 	        [EDamt] [decimal](18, 4) NULL
-            ) ON [PRIMARY]", HisabSys.eConnString.CompanyDB, -100)
+            ) ON [PRIMARY]", HisabSys.eConnString.BussinessOrData, -100)
 
-        HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.CompanyDB, -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.MasterBusiness, -100)
         ' Stock is netted per item and referance. A net of zero or a null itemid gives no row.
         ' prate is the average across the grouped rows. Batch is set to '.' only as a placeholder
         ' for the update below.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("INSERT INTO " & SourceDb & ".dbo.ItemTranForYearEnding (itemid,qty,prate,referance,batch) SELECT itemid,SaleQty,prate,referance,'.' as batch FROM (select itemid,sum(SignedSaleQty) as SaleQty,avg(prate) as prate,referance from " & SourceDb & ".dbo.ItemStockByReferance group by itemid,referance having sum(SignedSaleQty)<>0 And (itemid Is Not null)) a", HisabSys.eConnString.CompanyDB, 5000)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("INSERT INTO " & SourceDb & ".dbo.ItemTranForYearEnding (itemid,qty,prate,referance,batch) SELECT itemid,SaleQty,prate,referance,'.' as batch FROM (select itemid,sum(SignedSaleQty) as SaleQty,avg(prate) as prate,referance from " & SourceDb & ".dbo.ItemStockByReferance group by itemid,referance having sum(SignedSaleQty)<>0 And (itemid Is Not null)) a", HisabSys.eConnString.MasterBusiness, 5000)
 
         ' This copies rate, tax and batch data from the source ItemTran dr_side=1 row with the
         ' same item and referance. Rows with no such match keep batch '.' and null rates. If
         ' several rows match, SQL Server takes the values from any one of them. A zero item
         ' discount is replaced by the lot percentage when there is one.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("update a  set a.SaleUnitID = b.SaleUnitID,a.billRate=b.billRate,a.billUnitID=b.billUnitID,a.TaxRate=b.TaxRate, a.batch=b.batch,a.ExpDt=b.ExpDt,a.mrpall=b.mrpall,a.TradeDiscPercent=b.TradeDiscPercent,a.SplDiscAmt=b.SplDiscAmt,a.TaxID=b.TaxID,a.TaxAfterDisc=b.TaxAfterDisc, a.TaxonFree=b.TaxonFree,a.TaxPercent=b.TaxPercent,a.NCCDPercent=b.NCCDPercent,a.CessPercent=b.CessPercent,a.cst_rt=b.cst_rt,a.Excise=b.Excise,a.EDamt=b.EDamt, a.TradeRate=b.TradeRate,a.NetTradeRate=b.NetTradeRate,a.NetRate=b.NetRate,a.PrevRate=b.PrevRate, a.binid=b.binid,a.dr_side=1,a.itemtype=b.itemtype,a.isvalid=b.isvalid,a.journalGUID='bfa6b923-4e67-4b0c-9e3d-da592ddfca7d', a.idiscPercent = Case WHEN b.idiscPercent = 0 And b.LotPercent<>0 THEN b.LotPercent ELSE b.idiscPercent END from " & SourceDb & ".dbo.ItemTranForYearEnding a inner join (select * FROM " & SourceDb & ".dbo.ItemTran) b on b.ItemID=a.ItemID AND b.referance=a.referance AND b.dr_side=1", HisabSys.eConnString.CompanyDB, 5000)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("update a  set a.SaleUnitID = b.SaleUnitID,a.billRate=b.billRate,a.billUnitID=b.billUnitID,a.TaxRate=b.TaxRate, a.batch=b.batch,a.ExpDt=b.ExpDt,a.mrpall=b.mrpall,a.TradeDiscPercent=b.TradeDiscPercent,a.SplDiscAmt=b.SplDiscAmt,a.TaxID=b.TaxID,a.TaxAfterDisc=b.TaxAfterDisc, a.TaxonFree=b.TaxonFree,a.TaxPercent=b.TaxPercent,a.NCCDPercent=b.NCCDPercent,a.CessPercent=b.CessPercent,a.cst_rt=b.cst_rt,a.Excise=b.Excise,a.EDamt=b.EDamt, a.TradeRate=b.TradeRate,a.NetTradeRate=b.NetTradeRate,a.NetRate=b.NetRate,a.PrevRate=b.PrevRate, a.binid=b.binid,a.dr_side=1,a.itemtype=b.itemtype,a.isvalid=b.isvalid,a.journalGUID='bfa6b923-4e67-4b0c-9e3d-da592ddfca7d', a.idiscPercent = Case WHEN b.idiscPercent = 0 And b.LotPercent<>0 THEN b.LotPercent ELSE b.idiscPercent END from " & SourceDb & ".dbo.ItemTranForYearEnding a inner join (select * FROM " & SourceDb & ".dbo.ItemTran) b on b.ItemID=a.ItemID AND b.referance=a.referance AND b.dr_side=1", HisabSys.eConnString.MasterBusiness, 5000)
 
         ' Free quantity is zeroed, so all carried stock counts as billed quantity.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("update " & SourceDb & ".dbo.ItemTranForYearEnding set freeqty=0, totqty=qty,billqty=qty", HisabSys.eConnString.CompanyDB, -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("update " & SourceDb & ".dbo.ItemTranForYearEnding set freeqty=0, totqty=qty,billqty=qty", HisabSys.eConnString.MasterBusiness, -100)
         ' Amounts come from quantity times rate. For example, 10 units at a prate of 25 give a
         ' gross_amt and TaxableAmt of 250. NetAmt uses NetTradeRate and stays null where that rate
         ' is null.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("update " & SourceDb & ".dbo.ItemTranForYearEnding set batch=ltrim(rtrim(batch)), mybatch=ltrim(rtrim(batch)), totsaleqty = totqty,gross_amt=prate*totqty,NetAmt=NetTradeRate*totqty,TaxableAmt=prate*totqty", HisabSys.eConnString.CompanyDB, -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("update " & SourceDb & ".dbo.ItemTranForYearEnding set batch=ltrim(rtrim(batch)), mybatch=ltrim(rtrim(batch)), totsaleqty = totqty,gross_amt=prate*totqty,NetAmt=NetTradeRate*totqty,TaxableAmt=prate*totqty", HisabSys.eConnString.MasterBusiness, -100)
 
 
         Dim howManyPurchase = 0
 
         ' This reads the hID of the dr_side=1 opening-stock journal row, so it relies on
         ' AddToJournalForOpenStock having run first.
-        howManyPurchase = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT hID FROM " & TargetDb & ".dbo.journal WHERE dr_side=1 AND journalGUID = 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d'", HisabSys.eConnString.CompanyDB))
+        howManyPurchase = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT hID FROM " & TargetDb & ".dbo.journal WHERE dr_side=1 AND journalGUID = 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d'", HisabSys.eConnString.MasterBusiness))
         ' The target itemtran is emptied entirely, so the rows inserted below are the only stock
         ' in the new year.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.itemtran", HisabSys.eConnString.CompanyDB, 5000)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.itemtran", HisabSys.eConnString.MasterBusiness, 5000)
         ' With identity_insert off, the target assigns new hIDs. hID is left out of the insert
         ' list.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("set identity_insert " & TargetDb & ".dbo.itemtran OFF", HisabSys.eConnString.CompanyDB, -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("set identity_insert " & TargetDb & ".dbo.itemtran OFF", HisabSys.eConnString.MasterBusiness, -100)
         ' Tax, NCCD and cess are recomputed as TaxableAmt × percent × 0.01. For example, 1000 at
         ' 18% gives 180.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("INSERT INTO " & TargetDb & ".dbo.itemtran ([JournalID],[journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitid],[billqty],[billUnitid],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[gross_amt],[Excise],[EDamt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[BinID],[dr_side],[is_memo],[create_user],[createTime],[remarks],[referance],[isvalid],[NCCDPercent],[NCCDAmt],[CessPercent],[CessAmt]) " + " SELECT " & howManyPurchase.ToString & " as [JournalID],'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d' as [journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitid],[billqty],[billUnitid],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxableAmt]*[TaxPercent]*0.01,[cst_rt],[gross_amt],[Excise],[EDamt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[BinID],[dr_side],0 as [is_memo],[create_user],[createTime],'',[referance],[isvalid],[NCCDPercent],([TaxableAmt]*0.01*[NCCDPercent]) as [NCCDAmt],[CessPercent],([TaxableAmt]*0.01*[CessPercent]) as [CessAmt]  FROM " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.CompanyDB, 5000)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("INSERT INTO " & TargetDb & ".dbo.itemtran ([JournalID],[journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitid],[billqty],[billUnitid],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[gross_amt],[Excise],[EDamt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[BinID],[dr_side],[is_memo],[create_user],[createTime],[remarks],[referance],[isvalid],[NCCDPercent],[NCCDAmt],[CessPercent],[CessAmt]) " + " SELECT " & howManyPurchase.ToString & " as [JournalID],'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d' as [journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitid],[billqty],[billUnitid],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxableAmt]*[TaxPercent]*0.01,[cst_rt],[gross_amt],[Excise],[EDamt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[BinID],[dr_side],0 as [is_memo],[create_user],[createTime],'',[referance],[isvalid],[NCCDPercent],([TaxableAmt]*0.01*[NCCDPercent]) as [NCCDAmt],[CessPercent],([TaxableAmt]*0.01*[CessPercent]) as [CessAmt]  FROM " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.MasterBusiness, 5000)
         ' The work table is dropped once the copy is done. The check at the start also clears one
         ' left from an interrupted run.
-        HisabSys.DataMaster.oSQL.Run.NonQuery("drop table " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.CompanyDB, -100)
+        HisabSys.DataMaster.oSQL.Run.NonQuery("drop table " & SourceDb & ".dbo.ItemTranForYearEnding", HisabSys.eConnString.MasterBusiness, -100)
         HisabSys.ZENVAREX.Memory.Clear()
 
         ProgressBarControl1.PerformStep()
@@ -336,7 +336,7 @@ Public Class frmYearEnding
             Dim fldValJurnlCr As String
 
             ' The voucher number comes from the PurchaseBill serial in the admin database.
-            Dim myVoucherId = HisabSys.DataMaster.GenID.GetHelpRowID.Int(HisabSys.eDataBaseTyp.sqlServer, "VoucherSerial", "PurchaseBill", HisabSys.eConnString.AdminDB)
+            Dim myVoucherId = HisabSys.DataMaster.GenID.GetHelpRowID.Int(HisabSys.eDataBaseTyp.sqlServer, "VoucherSerial", "PurchaseBill", HisabSys.eConnString.BussinessOrData)
             Dim VoucherNo As String = "Opening Stock"
 
             fldValJurnlDr = HisabSys.oLIB.Strings.ToSave(JurOpenStockGUID) + "," + HisabSys.oLIB.Dates.ToSaveSql(CDate(dtJournalDt.Value.ToLongDateString)) + "," + myVoucherId.ToString() + "," + HisabSys.oLIB.Strings.ToSave(VoucherNo) + ",60,0,6," + HisabSys.oLIB.Strings.ToSave("Opening Stock") + "," + HisabSys.oLIB.Strings.ToSave(HisabSys.oLIB.update_by) + "," + HisabSys.oLIB.Strings.ToSave("OpenStock") + ",1," + HisabSys.oLIB.Strings.ToSave("Opening Stock") + ",0,0"

@@ -165,7 +165,7 @@ Partial Public Class oAccounts
             ' These are per-account detail lines for ledger group 33, shown under the left-side
             ' heads. SUM is taken as stored, and BETWEEN includes both end dates. Detail lines are
             ' for display only and never enter totInc or totExp.
-            bsp2.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=33 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.AccountsConnection, -100)
+            bsp2.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=33 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
 
             dtAmtL = CType(bsp2.DataSource, DataTable)
             If dtAmtL.Rows.Count > 0 Then
@@ -233,7 +233,7 @@ Partial Public Class oAccounts
 
             ' Group 31 detail lines go on the income side. The query negates the amounts so that
             ' stored negative values show as positive figures.
-            bsp.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=31 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.AccountsConnection, -100)
+            bsp.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=31 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
 
             dtPrim = CType(bsp.DataSource, DataTable)
             If dtPrim.Rows.Count > 0 Then
@@ -303,7 +303,7 @@ Partial Public Class oAccounts
             End If
 
             ' Group 32 detail lines are negated like group 31 and also shown on the income side.
-            bsp3.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=32 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.AccountsConnection, -100)
+            bsp3.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=32 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             dtAmtR = CType(bsp3.DataSource, DataTable)
             If dtAmtR.Rows.Count > 0 Then
                 For pi As Integer = 0 To dtAmtR.Rows.Count - 1
@@ -332,7 +332,7 @@ Partial Public Class oAccounts
                 End With
             End If
             'indirect exp from different ledger
-            bsp4.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=34 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.AccountsConnection, -100)
+            bsp4.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=34 AND ( journal_dt BETWEEN " + oLIB.Dates.ToSaveSql(DtFrom.ToLongDateString()) + " AND " + oLIB.Dates.ToSaveSql(DtTo.ToLongDateString()) + ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
 
             dtPrim2 = CType(bsp4.DataSource, DataTable)
             If dtPrim2.Rows.Count > 0 Then

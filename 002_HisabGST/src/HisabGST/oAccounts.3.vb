@@ -53,7 +53,7 @@ Partial Public Class oAccounts
                 SqlPrms.Add(SqlPrmOpeningStock)
                 SqlPrms.Add(SqlPrmClosingStock)
 
-                oSQL.Paramertic.RunStored("usp_Opening_N_Closing_Stock", HisabSys.eConnString.AccountsConn, SqlPrms, -100)
+                oSQL.Paramertic.RunStored("usp_Opening_N_Closing_Stock", HisabSys.eConnString.BussinessOrData, SqlPrms, -100)
                 ' If the procedure reports failure, its message is shown and both stock amounts
                 ' stay 0. The report still builds, just without stock rows.
                 If CType(SqlPrms(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
@@ -169,7 +169,7 @@ Partial Public Class oAccounts
             ' includes both end dates. These ledger rows fill only SubHead and SubHeadValue.
             AmountBindingSource.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger " &
                                                             "WHERE PrimaryLavelID=33 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(DtFrom.ToLongDateString)) & _
-                                                            " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString)) & ") GROUP BY DrAccNm", HisabSys.eConnString.AccountsConn, -100)
+                                                            " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString)) & ") GROUP BY DrAccNm", HisabSys.eConnString.BussinessOrData, -100)
             Tmptmp = AmountBindingSource.DataSource
             If Tmptmp.Rows.Count > 0 Then
                 For i As Integer = 0 To Tmptmp.Rows.Count - 1
@@ -212,7 +212,7 @@ Partial Public Class oAccounts
             ' the income side.
             PurchBindingSource.DataSource = oSQL.openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger " &
                                                            "WHERE PrimaryLavelID=31 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(DtFrom.ToLongDateString)) & _
-                                                           " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString)) & ") GROUP BY DrAccNm", HisabSys.eConnString.AccountsConn, -100)
+                                                           " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString)) & ") GROUP BY DrAccNm", HisabSys.eConnString.BussinessOrData, -100)
             TableRight = PurchBindingSource.DataSource
             If TableRight.Rows.Count > 0 Then
                 For i As Integer = 0 To TableRight.Rows.Count - 1

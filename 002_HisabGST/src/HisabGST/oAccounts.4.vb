@@ -129,7 +129,7 @@ Partial Public Class oAccounts
             ' Uses the same PrimaryLavelID and the same negation as InDirectIncomeAmount, so the
             ' account rows add up to the Indirect Income total. Converting through
             ' ToLongDateString drops the time of day, and BETWEEN includes both end dates.
-            dtSubHeadINsale.DataSource = openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=32 AND ( journal_dt BETWEEN " & (CDate(DtFrom.ToLongDateString)).ToSaveSql & " AND " & (CDate(DtTo.ToLongDateString)).ToSaveSql & ") GROUP BY DrAccNm", eConnString.MainCompany, -100)
+            dtSubHeadINsale.DataSource = openQuery("SELECT DrAccNm as nm,SUM(-1 * amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=32 AND ( journal_dt BETWEEN " & (CDate(DtFrom.ToLongDateString)).ToSaveSql & " AND " & (CDate(DtTo.ToLongDateString)).ToSaveSql & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             tblIndirectIncome = dtSubHeadINsale.DataSource
             If tblIndirectIncome.Rows.Count > 0 Then
                 For index As Integer = 0 To (tblIndirectIncome.Rows.Count - 1)
@@ -175,7 +175,7 @@ Partial Public Class oAccounts
 
             End If
 
-            dtSubHeadInPurchase.DataSource = openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=34 AND ( journal_dt BETWEEN " & (CDate(DtFrom.ToLongDateString)).ToSaveSql & " AND " & (CDate(DtTo.ToLongDateString)).ToSaveSql & ") GROUP BY DrAccNm", eConnString.MainCompany, -100)
+            dtSubHeadInPurchase.DataSource = openQuery("SELECT DrAccNm as nm,SUM(amount) AS amount FROM AccountsLedger WHERE PrimaryLavelID=34 AND ( journal_dt BETWEEN " & (CDate(DtFrom.ToLongDateString)).ToSaveSql & " AND " & (CDate(DtTo.ToLongDateString)).ToSaveSql & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             tblIndirectExpense = dtSubHeadInPurchase.DataSource
 
             If tblIndirectExpense.Rows.Count > 0 Then
@@ -396,7 +396,7 @@ Partial Public Class oAccounts
         Dim SOrate As Decimal = 0
         Try
             Dim bType As Integer = CInt(oOPTION1.BusinessType)
-            Sodata = oSQL.Run.GetValue("select sum(AvgPurchaseRt*STOCK) from PurchaseRates join (select ItemID,SUM(SignedSaleQty) AS STOCK from ItemLedger WHERE journalGUID = 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d' GROUP BY ItemID)  ClosingLedger ON PurchaseRates.itemID=ClosingLedger.ItemID and STOCK>0", eConnString.MainCompany)
+            Sodata = oSQL.Run.GetValue("select sum(AvgPurchaseRt*STOCK) from PurchaseRates join (select ItemID,SUM(SignedSaleQty) AS STOCK from ItemLedger WHERE journalGUID = 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d' GROUP BY ItemID)  ClosingLedger ON PurchaseRates.itemID=ClosingLedger.ItemID and STOCK>0", eConnString.BussinessOrData)
 
             If Not Sodata Is Nothing Then
                 If Sodata.ToString.Length > 0 Then
@@ -421,7 +421,7 @@ Partial Public Class oAccounts
         Dim Sodata As Object = 0
         Dim SOrate As Decimal = 0
         Try
-            Sodata = oSQL.Run.GetValue("select sum(AvgPurchaseRt*STOCK) from PurchaseRates join (select ItemID,SUM(SignedSaleQty) AS STOCK from ItemLedger WHERE journal_dt<" & (CDate(fromDt.ToLongDateString)).ToSaveSql & " GROUP BY ItemID)  ClosingLedger ON PurchaseRates.itemID=ClosingLedger.ItemID and STOCK>0", eConnString.MainCompany)
+            Sodata = oSQL.Run.GetValue("select sum(AvgPurchaseRt*STOCK) from PurchaseRates join (select ItemID,SUM(SignedSaleQty) AS STOCK from ItemLedger WHERE journal_dt<" & (CDate(fromDt.ToLongDateString)).ToSaveSql & " GROUP BY ItemID)  ClosingLedger ON PurchaseRates.itemID=ClosingLedger.ItemID and STOCK>0", eConnString.BussinessOrData)
 
             If Not Sodata Is Nothing Then
                 If Sodata.ToString.Length > 0 Then
@@ -442,7 +442,7 @@ Partial Public Class oAccounts
             Dim rwSqRlts As Object
             ' The result is positive for net debit balances. An empty range gives DBNull, which is
             ' returned as 0. An error is shown and 0 is returned.
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 30 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 30 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     PurchaseAmt = CDec(rwSqRlts)
@@ -462,7 +462,7 @@ Partial Public Class oAccounts
             Dim rwSqRlts As Object
             ' Only entries from the three purchase-side screens are summed, so other postings to
             ' this level are not counted here.
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 20 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ") AND (entryScreen='Purchase' OR entryScreen='PurchaseReturn'  OR  entryScreen='ServiceInward')", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 20 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ") AND (entryScreen='Purchase' OR entryScreen='PurchaseReturn'  OR  entryScreen='ServiceInward')", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     PurchaseAmt = CDec(rwSqRlts)
@@ -480,7 +480,7 @@ Partial Public Class oAccounts
         Dim PurchaseAmt As Decimal = 0
         Try
             Dim rwSqRlts As Object
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 42 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 42 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     PurchaseAmt = CDec(rwSqRlts)
@@ -498,7 +498,7 @@ Partial Public Class oAccounts
         Dim amount As Decimal = 0
         Try
             Dim rwSqRlts As Object
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 33 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 33 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     amount = CDec(rwSqRlts)
@@ -520,7 +520,7 @@ Partial Public Class oAccounts
         Dim amount As Decimal = 0
         Try
             Dim rwSqRlts As Object
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 34 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 34 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     amount = CDec(rwSqRlts)
@@ -539,7 +539,7 @@ Partial Public Class oAccounts
         Try
             Dim rwSqRlts As Object
             ' Negated so that a credit balance on this one account comes out positive.
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE DrAccGUID='39C760AE-0C46-C7B3-4F28-BDC5864D87C7' AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE DrAccGUID='39C760AE-0C46-C7B3-4F28-BDC5864D87C7' AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     amount = CDec(rwSqRlts)
@@ -561,7 +561,7 @@ Partial Public Class oAccounts
         Dim amount As Decimal = 0
         Try
             Dim rwSqRlts As Object
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 32 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 32 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     amount = CDec(rwSqRlts)
@@ -580,7 +580,7 @@ Partial Public Class oAccounts
         Try
             Dim rwSqRlts As Object
             ' Negated so that sales, held as credit (negative) amounts, come out positive.
-            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 29 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.MainCompany)
+            rwSqRlts = oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 29 AND ( journal_dt BETWEEN " & (CDate(fromDt.ToLongDateString)).ToSaveSql & " AND " & (CDate(toDate.ToLongDateString)).ToSaveSql & ")", eConnString.BussinessOrData)
             If Not rwSqRlts Is Nothing Then
                 If rwSqRlts.ToString.Length > 0 Then
                     SalesAMt = CDec(rwSqRlts)

@@ -14,7 +14,7 @@ Partial Public Class oAccounts
             Dim Ret As Decimal = 0
             ' The sum is negated, so entries stored as negatives come out positive. BETWEEN
             ' includes both end dates, and only the date part of each bound is passed.
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 20 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ") and (entryScreen='PurchaseReturn' or entryScreen='Sales' or entryScreen='Purchase' or entryScreen='SalesReturn')", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 20 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ") and (entryScreen='PurchaseReturn' or entryScreen='Sales' or entryScreen='Purchase' or entryScreen='SalesReturn')", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 ' SUM returns NULL when no row matches. DBNull.ToString() is empty, so that case
                 ' yields 0 instead of reaching CDec.
@@ -34,7 +34,7 @@ Partial Public Class oAccounts
     Private Function OutputGSTAmount(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 20 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ") AND (entryScreen='Sales' OR entryScreen='SalesReturn'  OR  entryScreen='ServiceOutward')", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 20 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ") AND (entryScreen='Sales' OR entryScreen='SalesReturn'  OR  entryScreen='ServiceOutward')", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 ' The negation is applied after the sum here, with the same result as negating
                 ' inside SUM.
@@ -53,7 +53,7 @@ Partial Public Class oAccounts
     Private Function DirectIncome(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 31 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 31 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -65,7 +65,7 @@ Partial Public Class oAccounts
     Private Function DiscountReceived(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 44 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 44 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -77,7 +77,7 @@ Partial Public Class oAccounts
     Private Function OtherOperatingIncome(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 43 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 43 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -89,7 +89,7 @@ Partial Public Class oAccounts
     Private Function DiscountAllowed(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 45 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 45 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -101,7 +101,7 @@ Partial Public Class oAccounts
     Private Function OtherOperatingExpense(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 46 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 46 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -121,13 +121,13 @@ Partial Public Class oAccounts
             Dim myhID As Integer = 0
             ' Existing rows go first so that a repeated call rebuilds the list instead of
             ' appending duplicates.
-            DataMaster.oSQL.Run.DeleteCommand("BillDueStatus", "DrAccID = " & myAccID.ToString(), HisabSys.eConnString.Hisab)
+            DataMaster.oSQL.Run.DeleteCommand("BillDueStatus", "DrAccID = " & myAccID.ToString(), HisabSys.eConnString.BussinessOrData)
             BalAmount = DataMaster.oSQL.Run.GetValue("SELECT NetBalance FROM Accbal WHERE accID = " & myAccID.ToString())
             If BalAmount = 0 Then ' Do Nothing Because No Balance
             End If
             If BalAmount > 0 Then
                 ' Newest first, so the older entries are the ones left out or marked part paid.
-                dt = DataMaster.oSQL.openQuery("SELECT hID,DrAccID,dr_amt FROM journal WHERE DrAccID = " & myAccID.ToString() & " AND dr_side=1 AND is_memo=0 AND dr_amt<>0 order by journal_dt DESC", HisabSys.eConnString.Hisab, -100)
+                dt = DataMaster.oSQL.openQuery("SELECT hID,DrAccID,dr_amt FROM journal WHERE DrAccID = " & myAccID.ToString() & " AND dr_side=1 AND is_memo=0 AND dr_amt<>0 order by journal_dt DESC", HisabSys.eConnString.BussinessOrData, -100)
                 If dt.Rows.Count > 0 Then
                     Dim WantDelete As Decimal = 0
                     Dim DeletAmt As Decimal = 0
@@ -141,7 +141,7 @@ Partial Public Class oAccounts
                         oSQL.Run.NonQuery("INSERT INTO BillDueStatus (hID,DrAccID,CrAccID,journal_dt,voucher_id,dr_amt,dr_side,Remarks,PartPaidAmt) " & _
                 "SELECT hID,DrAccID,CrAccID,journal_dt,voucher_id,dr_amt,dr_side," & _
                 "CASE WHEN dbo.journal.is_memo = 0 THEN 'BillDue' ELSE 'BillDue' END AS BillDue," & _
-                "0 as PartPaidAmt FROM journal WHERE journal.hID = " & myhID.ToString(), HisabSys.eConnString.Hisab, -100)
+                "0 as PartPaidAmt FROM journal WHERE journal.hID = " & myhID.ToString(), HisabSys.eConnString.BussinessOrData, -100)
                         DeletAmt = DeletAmt + WantDelete
                         ' An exact match ends the list with no part-paid amount.
                         If BalAmount = DeletAmt Then Exit For
@@ -156,7 +156,7 @@ Partial Public Class oAccounts
                             ' hID selects the row inserted in this pass, since the table was
                             ' cleared for this account above.
                             cB.WHEREc = "hID = " & myhID.ToString()
-                            oSQL.Run.UpdateCommand(cB.GetSql, HisabSys.eConnString.Hisab)
+                            oSQL.Run.UpdateCommand(cB.GetSql, HisabSys.eConnString.BussinessOrData)
                             Exit For
                         End If
                     Next
@@ -164,7 +164,7 @@ Partial Public Class oAccounts
             End If
             If BalAmount < 0 Then
                 ' Same walk as the positive case, over dr_side=0 entries with amounts negated.
-                dt = DataMaster.oSQL.openQuery("SELECT hID,DrAccID,dr_amt FROM journal WHERE DrAccID = " & myAccID.ToString() & " AND dr_side=0 AND is_memo=0 AND dr_amt<>0 order by journal_dt DESC", HisabSys.eConnString.Hisab, -100)
+                dt = DataMaster.oSQL.openQuery("SELECT hID,DrAccID,dr_amt FROM journal WHERE DrAccID = " & myAccID.ToString() & " AND dr_side=0 AND is_memo=0 AND dr_amt<>0 order by journal_dt DESC", HisabSys.eConnString.BussinessOrData, -100)
                 If dt.Rows.Count > 0 Then
                     Dim WantDelete As Decimal = 0
                     Dim WantDeleted As Decimal = 0
@@ -174,7 +174,7 @@ Partial Public Class oAccounts
                         oSQL.Run.NonQuery("INSERT INTO BillDueStatus (hID,DrAccID,CrAccID,journal_dt,voucher_id,dr_amt,dr_side,Remarks,PartPaidAmt) " & _
                 "SELECT hID,DrAccID,CrAccID,journal_dt,voucher_id,dr_amt,dr_side," & _
                 "CASE WHEN dbo.journal.is_memo = 0 THEN 'BillDue' ELSE 'BillDue' END AS BillDue," & _
-                "0 as PartPaidAmt FROM journal WHERE journal.hID = " & myhID.ToString(), HisabSys.eConnString.Hisab, -100)
+                "0 as PartPaidAmt FROM journal WHERE journal.hID = " & myhID.ToString(), HisabSys.eConnString.BussinessOrData, -100)
                         WantDeleted = WantDeleted + WantDelete
                         If BalAmount = WantDeleted Then Exit For
                         ' Credit amounts are summed as negatives, so passing the balance means
@@ -186,7 +186,7 @@ Partial Public Class oAccounts
                             cB.TABLEc = "BillDueStatus"
                             cB.SETc = oLIB.GetExpr("PartPaidAmt", mAmt.ToString(), HisabSys.eDataType.Numeric)
                             cB.WHEREc = "hID = " & myhID.ToString()
-                            oSQL.Run.UpdateCommand(cB.GetSql, HisabSys.eConnString.Hisab)
+                            oSQL.Run.UpdateCommand(cB.GetSql, HisabSys.eConnString.BussinessOrData)
                             Exit For
                         End If
                     Next
@@ -203,7 +203,7 @@ Partial Public Class oAccounts
     Private Function Liabilities(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 2 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 2 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -215,7 +215,7 @@ Partial Public Class oAccounts
     Private Function Assets(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 3 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 3 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -227,7 +227,7 @@ Partial Public Class oAccounts
     Private Function FixedAssets(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 10 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 10 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -239,7 +239,7 @@ Partial Public Class oAccounts
     Private Function InvestmentsAmount(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 11 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 11 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -251,7 +251,7 @@ Partial Public Class oAccounts
     Private Function BranchDevision(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 13 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 13 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -263,7 +263,7 @@ Partial Public Class oAccounts
     Private Function CurrentAssets(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 12 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 12 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -284,7 +284,7 @@ Partial Public Class oAccounts
             ParamCol.Add(DateTo)
             ParamCol.Add(OpeningStock)
             ParamCol.Add(ClosingStk)
-            oSQL.Paramertic.RunStored("usp_Opening_N_Closing_Stock", HisabSys.eConnString.Hisab, ParamCol, -100)
+            oSQL.Paramertic.RunStored("usp_Opening_N_Closing_Stock", HisabSys.eConnString.BussinessOrData, ParamCol, -100)
             ' The success flag is read from position 0 and the message from position 2 of the
             ' collection built by MkParam3Collection, not from the four parameters added here.
             If CType(ParamCol(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
@@ -303,7 +303,7 @@ Partial Public Class oAccounts
     Private Function Deposits(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 24 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 24 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -315,7 +315,7 @@ Partial Public Class oAccounts
     Private Function Advancess(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 25 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 25 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If
@@ -327,7 +327,7 @@ Partial Public Class oAccounts
     Private Function SuspenseAccount(ByVal fromDt As Date, ByVal toDate As Date) As Decimal
         Try
             Dim Ret As Decimal = 0
-            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 15 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.Hisab)
+            Dim aobjVal = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 15 AND ( journal_dt BETWEEN " & oLIB.Dates.ToSaveSql(fromDt.ToLongDateString()) & " AND " & oLIB.Dates.ToSaveSql(toDate.ToLongDateString()) & ")", HisabSys.eConnString.BussinessOrData)
             If aobjVal IsNot Nothing Then
                 If aobjVal.ToString().Length > 0 Then Ret = CDec(aobjVal) Else Ret = 0
             End If

@@ -24,7 +24,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 ' SUM over no matching rows yields NULL. A value whose text form is empty is kept
                 ' as zero, so a period with no postings returns 0 rather than failing in CDec.
@@ -59,7 +59,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -89,7 +89,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -119,7 +119,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -149,7 +149,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -179,7 +179,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -209,7 +209,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -240,7 +240,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -269,7 +269,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -302,7 +302,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -332,7 +332,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -362,7 +362,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -392,7 +392,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -422,7 +422,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -452,7 +452,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -482,7 +482,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -516,7 +516,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -550,7 +550,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -580,7 +580,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -610,7 +610,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)
@@ -640,7 +640,7 @@ Partial Public Class oAccounts
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 
-            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, enConnString.HisabGST)
+            v = HisabSys.DataMaster.oSQL.Run.GetValue(sSQL, eConnString.BussinessOrData)
             If Not v Is Nothing Then
                 If v.ToString.Length > 0 Then
                     sTmp = CDec(v)

@@ -27,7 +27,7 @@ Partial Public Class oAccounts
             ' Both bounds are cut to midnight by the round trip through ToLongDateString, and
             ' BETWEEN includes both ends, so only rows stamped exactly midnight on toDate count
             ' for that day.
-            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 40 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.Direct)
+            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 40 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
             ' A Nothing result leaves retVal at 0, and a result whose text is empty also gives 0,
             ' so a range with no matching rows totals 0.
             If result IsNot Nothing Then
@@ -48,7 +48,7 @@ Partial Public Class oAccounts
         Try
             Dim retVal As Decimal
             retVal = 0
-            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 67 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.Direct)
+            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 67 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
             If result IsNot Nothing Then
                 If result.ToString.Length > 0 Then
                     retVal = CDec(result)
@@ -65,7 +65,7 @@ Partial Public Class oAccounts
         Try
             Dim retVal As Decimal
             retVal = 0
-            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 41 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.Direct)
+            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 41 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
             If result IsNot Nothing Then
                 If result.ToString.Length > 0 Then
                     retVal = CDec(result)
@@ -82,7 +82,7 @@ Partial Public Class oAccounts
         Try
             Dim retVal As Decimal
             retVal = 0
-            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 53 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.Direct)
+            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(amount) FROM AccountsLedger WHERE PrimaryLavelID = 53 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
             If result IsNot Nothing Then
                 If result.ToString.Length > 0 Then
                     retVal = CDec(result)
@@ -99,7 +99,7 @@ Partial Public Class oAccounts
         Try
             Dim retVal As Decimal
             retVal = 0
-            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 54 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.Direct)
+            Dim result As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(-1 * amount) FROM AccountsLedger WHERE PrimaryLavelID = 54 AND ( journal_dt BETWEEN " & HisabSys.oLIB.Dates.ToSaveSql(CDate(fromDt.ToLongDateString)) & " AND " & HisabSys.oLIB.Dates.ToSaveSql(CDate(toDate.ToLongDateString)) & ")", eConnString.BussinessOrData)
             If result IsNot Nothing Then
                 If result.ToString.Length > 0 Then
                     retVal = CDec(result)

@@ -228,7 +228,7 @@ Partial Public Class oAccounts
                                                       & "WHERE PrimaryLavelID=" & 10 & " AND ( journal_dt BETWEEN " _
                                                       & oLIB.Dates.ToSaveSql(CDate(DtFrom.ToLongDateString())) _
                                                       & " AND " & oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString())) _
-                                                      & ") GROUP BY DrAccNm", eConnString.sConnString, -100)
+                                                      & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             ' Assigning DataSource to a DataTable casts it; a result of any other type throws
             ' InvalidCastException, which the Catch below reports.
             tblFixed1 = BS1.DataSource
@@ -321,7 +321,7 @@ Partial Public Class oAccounts
                                                       & "WHERE PrimaryLavelID=" & 12 & " AND ( journal_dt BETWEEN " _
                                                       & oLIB.Dates.ToSaveSql(CDate(DtFrom.ToLongDateString())) _
                                                       & " AND " & oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString())) _
-                                                      & ") GROUP BY DrAccNm", eConnString.sConnString, -100)
+                                                      & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             tblCurrentAssets = BS2.DataSource
             If tblCurrentAssets.Rows.Count > 0 Then
                 For i As Integer = 0 To tblCurrentAssets.Rows.Count - 1
@@ -394,7 +394,7 @@ Partial Public Class oAccounts
                                                       & "WHERE PrimaryLavelID=" & 7 & " AND ( journal_dt BETWEEN " _
                                                       & oLIB.Dates.ToSaveSql(CDate(DtFrom.ToLongDateString())) _
                                                       & " AND " & oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString())) _
-                                                      & ") GROUP BY DrAccNm", eConnString.sConnString, -100)
+                                                      & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             tblCapital = BS4.DataSource
             If tblCapital.Rows.Count > 0 Then
                 For i As Integer = 0 To tblCapital.Rows.Count - 1
@@ -467,7 +467,7 @@ Partial Public Class oAccounts
                                                       & "WHERE PrimaryLavelID=" & 9 & " AND ( journal_dt BETWEEN " _
                                                       & oLIB.Dates.ToSaveSql(CDate(DtFrom.ToLongDateString())) _
                                                       & " AND " & oLIB.Dates.ToSaveSql(CDate(DtTo.ToLongDateString())) _
-                                                      & ") GROUP BY DrAccNm", eConnString.sConnString, -100)
+                                                      & ") GROUP BY DrAccNm", eConnString.BussinessOrData, -100)
             tblCurrentLiabilities = BS3.DataSource
 
             If tblCurrentLiabilities.Rows.Count > 0 Then

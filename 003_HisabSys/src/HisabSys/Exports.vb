@@ -10,6 +10,7 @@ Partial Public Class MyExcel
         Public Enum eExcel
             Excel2007 = 1
             Excel97_2003 = 2
+            Using_NoHeader = 3
         End Enum
 
         Public Enum eText

@@ -1,5 +1,6 @@
 Imports System.Drawing
 Imports System.Globalization
+Imports System.Runtime.CompilerServices
 
 Namespace HisabSys
 ''' <summary>
@@ -23,6 +24,11 @@ Public Module ModuleSystem
         Return False
     End Function
 
+    <Extension()>
+    Public Function IsEmpty(ByVal txt As String) As Boolean
+        Return txt Is Nothing OrElse txt.Trim.Length = 0
+    End Function
+
     Public Function Between(ByVal value As Object, ByVal lowest As Object, ByVal highest As Object) As Boolean
         Return value >= lowest AndAlso value <= highest
     End Function
@@ -31,8 +37,27 @@ Public Module ModuleSystem
         Return oLIB.AddBs(cPath)
     End Function
 
+    <Extension()>
     Public Function ToSave(ByVal txt As String) As String
         Return oLIB.Strings.ToSave(txt)
+    End Function
+
+    ''' <summary>
+    ''' The date as a literal of the database type's SQL (see oLIB.Dates.ToSave).
+    ''' </summary>
+    <Extension()>
+    Public Function ToSave(ByVal dt As Date, Optional ByVal dbTyp As eDataBaseTyp = eDataBaseTyp.MDB) As String
+        Return oLIB.Dates.ToSave(dt, dbTyp)
+    End Function
+
+    <Extension()>
+    Public Function ToSaveSql(ByVal dt As Date) As String
+        Return oLIB.Dates.ToSaveSql(dt)
+    End Function
+
+    <Extension()>
+    Public Function IsNullDate(ByVal dt As Date) As Boolean
+        Return oLIB.Dates.IsNullDate(dt)
     End Function
 
     ''' <summary>
@@ -69,9 +94,26 @@ Public Module ModuleSystem
     ''' The number in Indian grouping with deciPlace decimals: 1234567.5 gives 12,34,567.50.
     ''' </summary>
     Public Function Indian(ByVal no As Decimal, Optional ByVal deciPlace As Integer = 2) As String
-        Return oLIB.Numbers.FormatToIndianNotation(Math.Round(no, deciPlace, MidpointRounding.AwayFromZero).ToString("F" & deciPlace.ToString, CultureInfo.InvariantCulture))
+        Dim fixedText As String = Math.Round(no, deciPlace, MidpointRounding.AwayFromZero).ToString("F" & deciPlace.ToString, CultureInfo.InvariantCulture)
+        ' Parsed back so the Decimal keeps exactly deciPlace decimals (2.5 becomes 2.50).
+        Return oLIB.Numbers.FormatToIndianNotation(Decimal.Parse(fixedText, CultureInfo.InvariantCulture))
     End Function
 
+    ''' <summary>
+    ''' The colour with its alpha (opacity) replaced.
+    ''' </summary>
+    Public Function Alpha(ByVal colo As Color, ByVal a As Byte) As Color
+        Return Color.FromArgb(a, colo)
+    End Function
+
+    ''' <summary>
+    ''' A colour that is set: not Color.Empty.
+    ''' </summary>
+    Public Function IsValidColor(ByVal colo As Color) As Boolean
+        Return Not colo.IsEmpty
+    End Function
+
+    <Extension()>
     Public Function ToRectangle(ByVal rect As RectangleF) As Rectangle
         Return Rectangle.Round(rect)
     End Function

@@ -162,7 +162,7 @@ Partial Public Class MyExcel
         ''' Set Decimal Places
         ''' </summary>
         ''' <param name="value">Number of decimal palces</param>
-        Default Private WriteOnly Property DecimalPlace(ByVal cel As Excel.Range) As Integer
+        Default Friend WriteOnly Property DecimalPlace(ByVal cel As Excel.Range) As Integer
             Set(ByVal value As Integer)
                 ' The format is set only when the cell holds a numeric value. Text and other
                 ' non-numeric contents keep their current format.

@@ -6,11 +6,6 @@ Imports System.Data.OleDb
 Namespace HisabSys
 Partial Public Class MyExcel
 
-    ''' <summary>
-    ''' Shared by all instances. It holds the path of the last file saved by saveFile, whatever its
-    ''' type.
-    ''' </summary>
-    Private Shared LastCreatedFile_v As String
 
     ''' <summary>
     ''' Returns either a Valid file name for Excel (e.g. containing reserved charcaters like : etc.)

@@ -3,6 +3,7 @@ Public Enum eFillType
     Solid = 0
     GradientLinear
     GradientPath
+    None
 End Enum
 
 ''' <summary>

@@ -8,6 +8,7 @@ Imports HisabSys.DataMaster
 Namespace HisabSys
 Friend Class frmCREATECO
 	Inherits HisabSys.oFormBase
+    Private Delegate Sub d()
 
     ''' <summary>
     ''' Read by the caller after the dialog closes. It stays empty until a code is generated.
@@ -102,7 +103,7 @@ Friend Class frmCREATECO
         btnExit.Text = "Exit"
 
         If Me.IsLastCreateSucess = False Then
-            Select Case DataBaseType()
+            Select Case HisabSys.BusinessData.Master.DataBaseType()
                 Case eDataBaseTyp.MDB : 
                 ' A failed run can still leave the master row that GetInsertedID wrote for the new
                 ' code. On SQL Server that row is deleted here. NewCoCode is only set once a code
@@ -261,7 +262,7 @@ Friend Class frmCREATECO
             ' DataBaseType decides where business data lives (data file or server database).
             ' SystemData.Master.SystemDatabaseType decides where the company master table lives.
             ' The two are switched on independently, so each pairing has its own branch.
-            Select Case DataBaseType
+            Select Case HisabSys.BusinessData.Master.DataBaseType
                 Case eDataBaseTyp.MDB :
                     e.Window.Message = "Creating business data folder ..."
                     CreateNewMDB(sender, e)
@@ -308,7 +309,7 @@ Friend Class frmCREATECO
     End Sub
 
     Private Sub ServerPresentRestoreIt_SQLS(ByVal sender As Object, ByVal e As ThermoEventArgs)
-        If DataBaseType() = eDataBaseTyp.SQLServer Then
+        If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.SQLServer Then
             Dim CoCode As String = Me.NewCoCode
 
             e.Window.Message = "Restoring company info. from existing database ..."
@@ -390,7 +391,7 @@ Friend Class frmCREATECO
     End Sub
 
     Private Sub ServerAbsentCreateNew_SQLS(ByVal sender As Object, ByVal e As ThermoEventArgs)
-        If DataBaseType() = eDataBaseTyp.SQLServer Then
+        If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.SQLServer Then
             Dim CoCode As String = Me.NewCoCode
             Dim CoDbName As String = ""
             CoDbName = SystemData.Company.Server.GetNewServerDatabaseNameForNewCo(CoCode)
@@ -407,8 +408,8 @@ Friend Class frmCREATECO
                 Select Case SystemData.Master.SystemDatabaseType
                     Case eDataBaseTyp.MDB :
 
-                        Dim BusinessData As String = oLIB.AddBs(SystemData.Master.MyServer) & oLIB.AddBs(SystemData.Master.FolderRootData) & CoCode & "\" & DataFile()
-                        Dim ConnString As String = DataMaster.oMDB.MkConnString(BusinessData, DataFilePwd())
+                        Dim BusinessData As String = oLIB.AddBs(SystemData.Master.MyServer) & oLIB.AddBs(SystemData.Master.FolderRootData) & CoCode & "\" & HisabSys.BusinessData.Master.DataFile()
+                        Dim ConnString As String = DataMaster.oMDB.MkConnString(BusinessData, HisabSys.BusinessData.Master.DataFilePwd())
                         Dim TableName As String = SystemData.Master.CompanyData.TableName
                         If DataMaster.oMDB.IsTableExist(TableName, SystemData.Master.CompanyData.ConnString) Then
                             e.Window.MessageAppend = "From System MDB to Sql Server."
@@ -459,7 +460,7 @@ Friend Class frmCREATECO
     End Sub
 
     Private Sub CreateNewMDB(ByVal sender As Object, ByVal e As ThermoEventArgs)
-        If DataBaseType() = eDataBaseTyp.MDB Then
+        If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.MDB Then
             Dim NewCode As String = Me.NewCoCode
             e.Window.Message = "Creating data folder ..."
 
@@ -476,11 +477,11 @@ Friend Class frmCREATECO
 
             Try
 
-                Select Case DataBaseType()
+                Select Case HisabSys.BusinessData.Master.DataBaseType()
 
                     Case eDataBaseTyp.MDB :
-                        Dim BusinessData As String = oLIB.AddBs(SystemData.Master.MyServer) & oLIB.AddBs(SystemData.Master.FolderRootData) & NewCode & "\" & DataFile()
-                        Dim ConnString As String = DataMaster.oMDB.MkConnString(BusinessData, DataFilePwd())
+                        Dim BusinessData As String = oLIB.AddBs(SystemData.Master.MyServer) & oLIB.AddBs(SystemData.Master.FolderRootData) & NewCode & "\" & HisabSys.BusinessData.Master.DataFile()
+                        Dim ConnString As String = DataMaster.oMDB.MkConnString(BusinessData, HisabSys.BusinessData.Master.DataFilePwd())
                         Dim TableName As String = SystemData.Master.CompanyData.TableName
                         If DataMaster.oMDB.IsTableExist(TableName, SystemData.Master.CompanyData.ConnString) Then
 
@@ -523,7 +524,7 @@ Friend Class frmCREATECO
     ''' </summary>
     Private Function NewFolder() As Boolean
         Dim xRet As Boolean = False
-        Select Case DataBaseType
+        Select Case HisabSys.BusinessData.Master.DataBaseType
             Case eDataBaseTyp.SQLServer, eDataBaseTyp.MySQL : xRet = True : Return xRet
             Case eDataBaseTyp.MDB : 
             Case Else : GoTo FoxRet
@@ -552,19 +553,19 @@ FoxRet:
     Private Function CopyDataFile() As Boolean
         Dim xRet As Boolean = False
 
-        Select Case DataBaseType
+        Select Case HisabSys.BusinessData.Master.DataBaseType
             Case eDataBaseTyp.SQLServer, eDataBaseTyp.MySQL : GoTo ServerDb
             Case eDataBaseTyp.MDB : 
             Case Else : GoTo FuncEnd
         End Select
 
         Try
-            If DataBaseType() = eDataBaseTyp.MDB Then
+            If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.MDB Then
                 Dim MyRoot As String = oLIB.AddBs(SystemData.Master.MyServer) & oLIB.AddBs(SystemData.Master.FolderRootData)
                 Dim FolderName As String = MyRoot & oLIB.AddBs(Me.NewCoCode) 'Never use constant always use class for connections, becoz later it may variable.
-                Dim SrcFile As String = MyRoot & DataFile()
+                Dim SrcFile As String = MyRoot & HisabSys.BusinessData.Master.DataFile()
                 If My.Computer.FileSystem.DirectoryExists(FolderName) Then
-                    My.Computer.FileSystem.CopyFile(SrcFile, FolderName & DataFile(), True)
+                    My.Computer.FileSystem.CopyFile(SrcFile, FolderName & HisabSys.BusinessData.Master.DataFile(), True)
                     xRet = True
                 End If
             Else
@@ -579,7 +580,7 @@ ServerDb:
             Dim coName As String = ""
             coName = SystemData.Company.Server.GetNewServerDatabaseNameForNewCo(Me.NewCoCode)
 
-            Select Case DataBaseType
+            Select Case HisabSys.BusinessData.Master.DataBaseType
                 Case eDataBaseTyp.SQLServer
                     System.Windows.Forms.MessageBox.Show("Pls, create dataBase in Sql Server: " & coName)
                     System.Windows.Forms.MessageBox.Show("Pls, creates new Tables and data.")
@@ -659,8 +660,8 @@ FuncEnd:
 
                 ' On SQL Server, restoring from an existing database is tried first, and the
                 ' database is created from the backup only if that fails.
-                If DataBaseType() = eDataBaseTyp.MDB Then xCopied = SystemData.Company.Master.CopyBusinessMDB(xCoCode, e)
-                If DataBaseType() = eDataBaseTyp.SQLServer Then
+                If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.MDB Then xCopied = SystemData.Company.Master.CopyBusinessMDB(xCoCode, e)
+                If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.SQLServer Then
                     If SystemData.Company.Master.RestoreServerToCompanyTable(xCoCode, e) Then
                         xCopied = True
                     Else
@@ -670,7 +671,7 @@ FuncEnd:
                 End If
 
                 If xCopied Then
-                    If DataBaseType() = eDataBaseTyp.SQLServer Then
+                    If HisabSys.BusinessData.Master.DataBaseType() = eDataBaseTyp.SQLServer Then
                         Dim xNewCoSQLDbName As String = ""
                         xNewCoSQLDbName = SystemData.Company.Server.GetNewServerDatabaseNameForNewCo(xCoCode)
                         e.Message = "Upgrading business database structure..." & xNewCoSQLDbName

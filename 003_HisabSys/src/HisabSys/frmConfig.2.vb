@@ -16,15 +16,15 @@ Partial Class frmConfig
     Private Sub btnReset1_Click(sender As System.Object, e As System.EventArgs) Handles btnReset1.Click
         ' String.Clone returns the same immutable instance, so editing the box cannot change the
         ' master value.
-        TxtBoxHint1.Text = Master.DevMediaLOC.Clone
-        TxtBoxHint2.Text = Master.ProductName.Clone
+        TxtBoxHint1.Text = SystemData.Master.DevMediaLOC.Clone
+        TxtBoxHint2.Text = SystemData.Master.ProductName.Clone
 
         TxtBoxHint3.Text = Authentication.Master.cKeyValue.Clone
         ' The enum value is used directly as the list index. This holds only while the enum values
         ' run 0, 1, 2… in the order Enum.GetValues returns them, which is sorted by value.
-        Cbo5.SelectedIndex = Master.SystemDatabaseType
-        TxtBoxHint6.Text = Master.UserData.DbFileName.Clone
-        PwdEye1.Text = Master.UserData.Pwd.Clone
+        Cbo5.SelectedIndex = SystemData.Master.SystemDatabaseType
+        TxtBoxHint6.Text = SystemData.Master.UserData.DbFileName.Clone
+        PwdEye1.Text = SystemData.Master.UserData.Pwd.Clone
         Cbo6.SelectedIndex = BusinessData.Master.DataBaseType
 
         ' A file-based MDB database has no user id or catalog, so both boxes show the data file
@@ -39,9 +39,9 @@ Partial Class frmConfig
 
         PwdEye2.Text = BusinessData.Master.DataFilePwd.Clone
 
-        LabelSp21.Text = WallPaper.PicFileNmDefa.Clone
+        LabelSp21.Text = SystemData.WallPaper.PicFileNmDefa.Clone
         With GuiWallPaper2
-            .SetImage(LabelSp21.Text.Trim, WallPaper.Position)
+            .SetImage(LabelSp21.Text.Trim, SystemData.WallPaper.Position)
         End With
         ' Edits to colours go into this form's own field and are exposed through WallcolorsCustom.
         ' The labels, lists and preview below all read from it, so it must be loaded first.
@@ -55,18 +55,18 @@ Partial Class frmConfig
         ' The preview is drawn only after all custom colours and fill settings are in place.
         SystemData.WallColors.PreviewCustom(PictureBox4)
 
-        SupportLogin.Checked = Options.SupportLogin
-        SupportCompanyOpen.Checked = Options.SupportCompanyOpen
+        SupportLogin.Checked = SystemData.Options.SupportLogin
+        SupportCompanyOpen.Checked = SystemData.Options.SupportCompanyOpen
         ' Index 1 is the same skin that Load picks, so a reset returns to the initial choice.
         Cbo3.SelectedIndex = 1
         Cbo5.SelectedIndex = 0
         SetThemeCustom.Checked = False
-        SupportFormClose.Checked = Options.SupprotCloseDialog
+        SupportFormClose.Checked = SystemData.Options.SupprotCloseDialog
     End Sub
 
     Private Sub frmConfig_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        PictureBox1.Image = Master.Logo
-        Label2.Text = Master.ProductName & ", v " & My.Application.Info.Version.ToString
+        PictureBox1.Image = SystemData.Master.Logo
+        Label2.Text = SystemData.Master.ProductName & ", v " & My.Application.Info.Version.ToString
 
         Label2.Text &= " | " & oLIB.Versions.FrameworkDesc.ToString
         Label2.Text &= " | .NET Framework v " & oLIB.Versions.NetDesc.ToString
@@ -97,9 +97,9 @@ Partial Class frmConfig
         Cbo8.DataSource = [Enum].GetValues(GetType(Drawing2D.LinearGradientMode))
 
         ' Load always shows the default wallpaper file, not a previously chosen one.
-        LabelSp21.Text = WallPaper.PicFileNmDefa.Clone
+        LabelSp21.Text = SystemData.WallPaper.PicFileNmDefa.Clone
         With GuiWallPaper2
-            .SetImage(WallPaper.PicFileNmDefa, WallPaper.Position)
+            .SetImage(SystemData.WallPaper.PicFileNmDefa, SystemData.WallPaper.Position)
         End With
 
     End Sub

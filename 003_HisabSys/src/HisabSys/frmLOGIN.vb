@@ -46,14 +46,14 @@ Friend Class frmLOGIN : Inherits oFormBase
     If SystemData.Master.IsServerUsr Then
       Select Case SystemData.Master.SystemDatabaseType
         Case eDataBaseTyp.SQLServer
-          If Not SystemData.User.Master.IsAdminUserPresent Then SystemData.User.Master.SetValidLogin(SystemData.Master.z_code, False) : oLIB.Msg.Show(strMsg:="Unable to create the valid admin user." + vbNewLine + _
-                           "Closing the application...", strTitle:=Me.Text, eBtns:=oLIB.Msg.eMsgBtns.OK, eIcon:=oLIB.Msg.eMsgIcon.StopIcon) : Application.Exit()
+          If Not SystemData.User.Master.IsAdminUserPresent Then SystemData.User.Master.SetValidLogin(SystemData.Master.z_code, False) : oLIB.Msg.Show(MsgText:="Unable to create the valid admin user." + vbNewLine + _
+                           "Closing the application...", title:=Me.Text, btn:=oLIB.Msg.eMsgBtns.OK, icon:=oLIB.Msg.eMsgIcon.StopIcon) : Application.Exit()
         Case eDataBaseTyp.MySQL
       End Select
     Else
       'check admin user on using default admin setting.
-      If Not SystemData.User.Master.IsAdminUserPresent Then SystemData.User.Master.SetValidLogin(SystemData.Master.z_code, False) : oLIB.Msg.Show(strMsg:="Unable to create the valid admin user." + vbNewLine + _
-                           "Closing the application...", strTitle:=Me.Text, eBtns:=oLIB.Msg.eMsgBtns.OK, eIcon:=oLIB.Msg.eMsgIcon.StopIcon) : Application.Exit()
+      If Not SystemData.User.Master.IsAdminUserPresent Then SystemData.User.Master.SetValidLogin(SystemData.Master.z_code, False) : oLIB.Msg.Show(MsgText:="Unable to create the valid admin user." + vbNewLine + _
+                           "Closing the application...", title:=Me.Text, btn:=oLIB.Msg.eMsgBtns.OK, icon:=oLIB.Msg.eMsgIcon.StopIcon) : Application.Exit()
     End If
     'load usr group 
     With Me.cboGRP1.Items : .AddRange(SystemData.User.Master.aUsrGroup) : End With : Me.cboGRP1.SelectedIndex = 0

@@ -27,7 +27,7 @@ Friend Class frmSqlServerMaintain
 
         ' Setting these texts raises the TextChanged handlers, which fill both lists and the
         ' collation labels.
-        txtSourceDb.Text = BusinessData.DataCatalog
+        txtSourceDb.Text = BusinessData.Master.DataCatalog
         txtTargetDb.Text = "hisab001"
 
 
@@ -36,9 +36,9 @@ Friend Class frmSqlServerMaintain
         txtOperation.Text = OperationMsg
 
         ' Only a z_user may switch the lists to views.
-        chkViewList.Visible = SystemData.z_user
+        chkViewList.Visible = SystemData.Master.z_user
         '============================================= Info Panel
-        Dim xDataCatg As String = BusinessData.DataCatalog
+        Dim xDataCatg As String = BusinessData.Master.DataCatalog
         Label8.Text = xDataCatg
         Label9.Text = ""
         Label11.Text = ""
@@ -64,7 +64,7 @@ Friend Class frmSqlServerMaintain
                 xPresent = True
             End If
 
-            If (IO.File.Exists(SystemData.RootDataPath + Label10.Text)) Then
+            If (IO.File.Exists(SystemData.Master.RootDataPath + Label10.Text)) Then
                 Label11.Text = "Present."
                 If xPresent = True Then
                     xPresent = True
@@ -487,12 +487,12 @@ Friend Class frmSqlServerMaintain
     End Sub
 
     Private Sub btnAccess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccess.Click
-        Label2.Text = SystemData.ZUser("z_code")
-        Label3.Text = SystemData.ZUser("z_PowerCode")
+        Label2.Text = SystemData.Master.ZUser("z_code")
+        Label3.Text = SystemData.Master.ZUser("z_PowerCode")
 
-        Label4.Text = SystemData.ZUser("cKeyValue")
-        Label5.Text = SystemData.ZUser("Permit_Dt")
-        Label6.Text = SystemData.MyServer
+        Label4.Text = SystemData.Master.ZUser("cKeyValue")
+        Label5.Text = SystemData.Master.ZUser("Permit_Dt")
+        Label6.Text = SystemData.Master.MyServer
 
     End Sub
 
@@ -500,7 +500,7 @@ Friend Class frmSqlServerMaintain
         Me.Enabled = False
         ' The button is hidden again only once the catalog database is confirmed to exist.
         oSQL.DDL.CreateDataCatalogFromBak(True, 900)
-        Dim xDataCatg As String = BusinessData.DataCatalog
+        Dim xDataCatg As String = BusinessData.Master.DataCatalog
         If oSQL.IsDatabaseExist5(xDataCatg) Then
             btnCreateCat.Visible = False
             Label9.Text = "Present."
@@ -1204,7 +1204,7 @@ Friend Class frmSqlServerMaintain
     ''' The compare dialog is modal and is disposed as soon as it closes.
     ''' </summary>
     Private Sub btnTablesCompare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTablesCompare.Click
-        Dim frm As New frmTableListbox()
+        Dim frm As New frmTableCompare()
         frm.cSourceDb = txtSourceDb.Text
         frm.cTargetDb = txtTargetDb.Text
         frm.ShowDialog()

@@ -24,13 +24,13 @@ Partial Class frmUSER_MANAGER
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim CFocalPoints1 As Controls.cFocalPoints = New Controls.cFocalPoints()
-        Dim CFocalPoints2 As Controls.cFocalPoints = New Controls.cFocalPoints()
-        Dim CFocalPoints3 As Controls.cFocalPoints = New Controls.cFocalPoints()
-        Dim CFocalPoints4 As Controls.cFocalPoints = New Controls.cFocalPoints()
-        Dim CFocalPoints5 As Controls.cFocalPoints = New Controls.cFocalPoints()
-        Dim CFocalPoints6 As Controls.cFocalPoints = New Controls.cFocalPoints()
-        Dim CFocalPoints7 As Controls.cFocalPoints = New Controls.cFocalPoints()
+        Dim CFocalPoints1 As cFocalPoints = New cFocalPoints()
+        Dim CFocalPoints2 As cFocalPoints = New cFocalPoints()
+        Dim CFocalPoints3 As cFocalPoints = New cFocalPoints()
+        Dim CFocalPoints4 As cFocalPoints = New cFocalPoints()
+        Dim CFocalPoints5 As cFocalPoints = New cFocalPoints()
+        Dim CFocalPoints6 As cFocalPoints = New cFocalPoints()
+        Dim CFocalPoints7 As cFocalPoints = New cFocalPoints()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUSER_MANAGER))
         Me.XPanel2 = New HisabSys.Controls.Panel()
         Me.lblCOUNT1 = New HisabSys.Controls.LabelSp()
@@ -70,7 +70,7 @@ Partial Class frmUSER_MANAGER
         CFocalPoints1.CenterPtX = 0!
         CFocalPoints1.CenterPtY = 0!
         Me.XPanel2.Background.FillColor.FocalPoints = CFocalPoints1
-        Me.XPanel2.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.XPanel2.Border.BorderStyle = eBorderStyle.Custom
         Me.XPanel2.Controls.Add(Me.lblCOUNT1)
         Me.XPanel2.Controls.Add(Me.XPanel3)
         Me.XPanel2.Controls.Add(Me.pnlCO_PWD1)
@@ -108,9 +108,9 @@ Partial Class frmUSER_MANAGER
         Me.XPanel3.Background.FillColor.FillColor = System.Drawing.Color.Empty
         Me.XPanel3.Background.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.XPanel3.Background.FillColor.FillColorC = System.Drawing.Color.ForestGreen
-        Me.XPanel3.Background.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.XPanel3.Background.FillColor.FillType = eFillType.GradientLinear
         Me.XPanel3.Background.FillColor.FillTypeLinear = System.Drawing.Drawing2D.LinearGradientMode.BackwardDiagonal
-        Me.XPanel3.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.XPanel3.Border.BorderStyle = eBorderStyle.Custom
         Me.XPanel3.Controls.Add(Me.lblCHAR_ID1)
         Me.XPanel3.Controls.Add(Me.lblUSER_ID1)
         Me.XPanel3.Controls.Add(Me.LblAdv1)
@@ -128,7 +128,7 @@ Partial Class frmUSER_MANAGER
         '
         'lblCHAR_ID1
         '
-        Me.lblCHAR_ID1.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.lblCHAR_ID1.Border.BorderStyle = eBorderStyle.Custom
         Me.lblCHAR_ID1.FillColor.FillColor = System.Drawing.Color.Empty
         CFocalPoints2.CenterPtX = 0!
         CFocalPoints2.CenterPtY = 0!
@@ -144,7 +144,7 @@ Partial Class frmUSER_MANAGER
         '
         'lblUSER_ID1
         '
-        Me.lblUSER_ID1.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.lblUSER_ID1.Border.BorderStyle = eBorderStyle.Custom
         Me.lblUSER_ID1.Border.Color = System.Drawing.Color.Gainsboro
         Me.lblUSER_ID1.FillColor.FillColor = System.Drawing.Color.Empty
         CFocalPoints3.CenterPtX = 0!
@@ -248,9 +248,9 @@ Partial Class frmUSER_MANAGER
         '
         'txtPASS1
         '
-        Me.txtPASS1.AEM.Support = Controls.eAEMSupport.NoSupport
+        Me.txtPASS1.AEM.Support = eAEMSupport.NoSupport
         Me.txtPASS1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtPASS1.Calculator.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.txtPASS1.Calculator.FillColor.FillType = eFillType.GradientLinear
         CFocalPoints4.CenterPtX = 0!
         CFocalPoints4.CenterPtY = 0!
         Me.txtPASS1.Calculator.FillColor.FocalPoints = CFocalPoints4
@@ -280,7 +280,7 @@ Partial Class frmUSER_MANAGER
         'txtUSER_NAME1
         '
         Me.txtUSER_NAME1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtUSER_NAME1.Calculator.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.txtUSER_NAME1.Calculator.FillColor.FillType = eFillType.GradientLinear
         CFocalPoints5.CenterPtX = 0!
         CFocalPoints5.CenterPtY = 0!
         Me.txtUSER_NAME1.Calculator.FillColor.FocalPoints = CFocalPoints5
@@ -347,7 +347,7 @@ Partial Class frmUSER_MANAGER
         '
         'btnFind
         '
-        Me.btnFind.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.btnFind.Border.BorderStyle = eBorderStyle.Custom
         Me.btnFind.Border.Color = System.Drawing.Color.DimGray
         Me.btnFind.Border.ModeOn = True
         Me.btnFind.Corners.All = CType(0, Short)
@@ -358,7 +358,7 @@ Partial Class frmUSER_MANAGER
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.Goldenrod
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.Maroon
-        Me.btnFind.FillColor.FillType = Controls.eFillType.GradientPath
+        Me.btnFind.FillColor.FillType = eFillType.GradientPath
         Me.btnFind.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnFind.ForeColor = System.Drawing.Color.Wheat
         Me.btnFind.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -378,7 +378,7 @@ Partial Class frmUSER_MANAGER
         Me.XPanel1.Background.FillColor.FillColor = System.Drawing.Color.Empty
         Me.XPanel1.Background.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.XPanel1.Background.FillColor.FillColorC = System.Drawing.Color.ForestGreen
-        Me.XPanel1.Background.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.XPanel1.Background.FillColor.FillType = eFillType.GradientLinear
         Me.XPanel1.Background.FillColor.FillTypeLinear = System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal
         Me.XPanel1.Controls.Add(Me.btnExit)
         Me.XPanel1.Controls.Add(Me.btnDelete)
@@ -397,7 +397,7 @@ Partial Class frmUSER_MANAGER
         '
         'btnExit
         '
-        Me.btnExit.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.btnExit.Border.BorderStyle = eBorderStyle.Custom
         Me.btnExit.Border.Color = System.Drawing.Color.Gray
         Me.btnExit.Border.ModeOn = True
         Me.btnExit.Corners.All = CType(0, Short)
@@ -406,7 +406,7 @@ Partial Class frmUSER_MANAGER
         Me.btnExit.Corners.UpperLeft = CType(0, Short)
         Me.btnExit.Corners.UpperRight = CType(0, Short)
         Me.btnExit.FillColor.FillColor = System.Drawing.SystemColors.Control
-        Me.btnExit.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.btnExit.FillColor.FillType = eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnExit.ForeColor = System.Drawing.Color.White
         Me.btnExit.ImageIndex = 0
@@ -419,7 +419,7 @@ Partial Class frmUSER_MANAGER
         '
         'btnDelete
         '
-        Me.btnDelete.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.btnDelete.Border.BorderStyle = eBorderStyle.Custom
         Me.btnDelete.Border.Color = System.Drawing.Color.Gray
         Me.btnDelete.Border.ModeOn = True
         Me.btnDelete.Corners.All = CType(0, Short)
@@ -427,12 +427,12 @@ Partial Class frmUSER_MANAGER
         Me.btnDelete.Corners.LowerRight = CType(0, Short)
         Me.btnDelete.Corners.UpperLeft = CType(0, Short)
         Me.btnDelete.Corners.UpperRight = CType(0, Short)
-        Me.btnDelete.FillByCustom = Controls.CButton.eHisabBlandColor.Red
+        Me.btnDelete.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Red
         Me.btnDelete.FillColor.FillColor = System.Drawing.SystemColors.Control
         Me.btnDelete.FillColor.FillColorA = System.Drawing.Color.BlanchedAlmond
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Red
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Maroon
-        Me.btnDelete.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.btnDelete.FillColor.FillType = eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnDelete.ForeColor = System.Drawing.Color.White
         Me.btnDelete.ImageIndex = 0
@@ -445,7 +445,7 @@ Partial Class frmUSER_MANAGER
         '
         'btnEdit
         '
-        Me.btnEdit.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.btnEdit.Border.BorderStyle = eBorderStyle.Custom
         Me.btnEdit.Border.Color = System.Drawing.Color.Gray
         Me.btnEdit.Border.ModeOn = True
         Me.btnEdit.Corners.All = CType(0, Short)
@@ -453,9 +453,9 @@ Partial Class frmUSER_MANAGER
         Me.btnEdit.Corners.LowerRight = CType(0, Short)
         Me.btnEdit.Corners.UpperLeft = CType(0, Short)
         Me.btnEdit.Corners.UpperRight = CType(0, Short)
-        Me.btnEdit.FillByCustom = Controls.CButton.eHisabBlandColor.Blue
+        Me.btnEdit.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Blue
         Me.btnEdit.FillColor.FillColor = System.Drawing.SystemColors.Control
-        Me.btnEdit.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.btnEdit.FillColor.FillType = eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnEdit.ForeColor = System.Drawing.Color.White
         Me.btnEdit.ImageIndex = 0
@@ -468,7 +468,7 @@ Partial Class frmUSER_MANAGER
         '
         'btnAdd
         '
-        Me.btnAdd.Border.BorderStyle = Controls.eBorderStyle.Custom
+        Me.btnAdd.Border.BorderStyle = eBorderStyle.Custom
         Me.btnAdd.Border.Color = System.Drawing.Color.Gray
         Me.btnAdd.Border.ModeOn = True
         Me.btnAdd.Corners.All = CType(0, Short)
@@ -476,12 +476,12 @@ Partial Class frmUSER_MANAGER
         Me.btnAdd.Corners.LowerRight = CType(0, Short)
         Me.btnAdd.Corners.UpperLeft = CType(0, Short)
         Me.btnAdd.Corners.UpperRight = CType(0, Short)
-        Me.btnAdd.FillByCustom = Controls.CButton.eHisabBlandColor.Green
+        Me.btnAdd.FillByCustom = HisabSys.Controls.CButton.eHisabBlandColor.Green
         Me.btnAdd.FillColor.FillColor = System.Drawing.SystemColors.Control
         Me.btnAdd.FillColor.FillColorA = System.Drawing.Color.PaleGreen
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.ForestGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.DarkGreen
-        Me.btnAdd.FillColor.FillType = Controls.eFillType.GradientLinear
+        Me.btnAdd.FillColor.FillType = eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.btnAdd.ForeColor = System.Drawing.Color.White
         Me.btnAdd.ImageIndex = 0
@@ -522,7 +522,7 @@ Partial Class frmUSER_MANAGER
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
         Me.HisabForm.ShowWait = False
-        Me.HisabForm.StartPosition = Controls.eFormPosition.Center
+        Me.HisabForm.StartPosition = eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmUSER_MANAGER"
         Me.Opacity = 1.0R

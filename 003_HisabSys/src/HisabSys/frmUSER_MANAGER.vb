@@ -1,5 +1,5 @@
 Imports HisabSys.ZENVAREX.Dialogs
-Imports HisabSys.oLIB
+Imports oLIB
 Imports HisabSys.oLIB.Strings
 
 Namespace HisabSys
@@ -68,7 +68,7 @@ Friend Class frmUSER_MANAGER
 
 
         ' Linking MOVE FORM 
-        XPanel3.MoveFormByThisControl(Me)
+        oLIB.Systems.MoveFormByThisControl(XPanel3, Me)
 
     End Sub
 
@@ -351,12 +351,12 @@ Friend Class frmUSER_MANAGER
         Dim myIsValid As Boolean = False
 
         If cboUsrGroup.SelectedIndex = 0 Then
-            Msg.Show("You select an invalid user group !", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
+            oLIB.Msg.Show("You select an invalid user group !", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
             myIsValid = False
             cboUsrGroup.Focus()
 
         ElseIf txtUSER_NAME1.Text.ToString.Trim.Length <= 0 Then
-            Msg.Show("User name Blank !", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
+            oLIB.Msg.Show("User name Blank !", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
             myIsValid = False
 
 
@@ -370,7 +370,7 @@ Friend Class frmUSER_MANAGER
                 ' char_id is passed along with the name.
                 myIsValid = Not SystemData.User.Master.IsDuplicateUser(txtUSER_NAME1.Text.ToString.Trim, lblCHAR_ID1.Text.ToString.Trim)
                 If Not myIsValid Then
-                    Msg.Show(vbNewLine & "Already exists this user name :" & txtUSER_NAME1.Text.ToString, Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
+                    oLIB.Msg.Show(vbNewLine & "Already exists this user name :" & txtUSER_NAME1.Text.ToString, Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                     txtUSER_NAME1.Focus()
 
                 End If
@@ -490,12 +490,12 @@ Friend Class frmUSER_MANAGER
             vbNewLine & "User Name: " & txtUSER_NAME1.Text.ToString & _
              vbNewLine & "Group: " & SystemData.User.Master.GetUserGroupDesc(Val(cboUsrGroup.SelectedIndex.ToString))
 
-        Msg.FontColor = Color.Red
-        Msg.FontSize = 12.0F
-        Msg.FontStyle = Drawing.FontStyle.Bold
+        oLIB.Msg.FontColor = Color.Red
+        oLIB.Msg.FontSize = 12.0F
+        oLIB.Msg.FontStyle = Drawing.FontStyle.Bold
 
         ' Button2 of a Yes/No box is No, so pressing Enter does not delete.
-        If Msg.Show("Want to delete this user ?" & myLine, Me.Text, Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Question, Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
+        If oLIB.Msg.Show("Want to delete this user ?" & myLine, Me.Text, oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
 
             ' Every row with this user name is deleted. This relies on the uniqueness checked in
             ' BeforeSave.

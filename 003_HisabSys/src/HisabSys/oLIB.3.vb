@@ -8,7 +8,6 @@ Imports System.IO
 Imports System.Management
 Imports System.Net
 Imports System.Net.Sockets
-Imports Microsoft.VisualBasic.CallType
 
 
 Namespace HisabSys
@@ -817,7 +816,7 @@ Partial Public Class oLIB
         Public Shared ReadOnly Property ToSave(dt As Date, Optional ByVal dbTyp As eDataBaseTyp = eDataBaseTyp.MDB) As String
             Get
                 ' Returns the unquoted word null for SQL. MDB and any other type get #…#, while
-                ' VFOXPRO and SQLServer get single quotes.
+                ' SQLServer gets single quotes.
                 Dim b As Boolean = IsNullDate(dt)
 
                 If IsDBNull(dt) OrElse dt = DateNull Then b = True
@@ -828,7 +827,7 @@ Partial Public Class oLIB
                 sStr = "#" & Format(dt.ToString(Formats.yyyyMMdd), "") & "#"
 
                 Select Case dbTyp
-                    Case eDataBaseTyp.VFOXPRO, eDataBaseTyp.SQLServer
+                    Case eDataBaseTyp.SQLServer
                         sStr = "'" & Format(dt, Formats.yyyyMMdd) & "'"
                 End Select
 
@@ -876,7 +875,7 @@ Partial Public Class oLIB
                         ' In a custom format ":" is the culture's time separator and tt its AM/PM
                         ' designator. For example, 14:05:09 on an en-US thread gives 2:05:09 PM.
                         Return "#" & Format(dt.ToString("yyyy-MM-dd h:mm:ss tt"), "") & "#"
-                    Case eDataBaseTyp.VFOXPRO, eDataBaseTyp.SQLServer
+                    Case eDataBaseTyp.SQLServer
                         Return "'" & Format(dt.ToString("yyyy-MM-dd h:mm:ss tt"), "") & "'"
                     Case Else
                         Return "#" & Format(dt.ToString("yyyy-MM-dd h:mm:ss tt"), "") & "#"

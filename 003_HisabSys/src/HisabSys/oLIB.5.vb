@@ -39,7 +39,7 @@ Partial Public Class oLIB
                     dataSource.DataSource = DataMaster.oMySQL.openQuery(sql, connTyp)
             End Select
 
-            Dim brwDGV As New Controls.DataGridView() With { _
+            Dim brwDGV As New HisabSys.Controls.DataGridView() With { _
                                                         ._RayDefaultState = True, _
                                                         .Dock = DockStyle.Fill, _
                                                         .DataSource = dataSource}

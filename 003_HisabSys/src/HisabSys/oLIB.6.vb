@@ -217,6 +217,8 @@ Partial Public Class oLIB
     ''' </summary>
     Public NotInheritable Class Strings
 
+        Public Const EmptyString As String = ""
+
         ''' <summary>
         ''' Array.IndexOf compares with Equals, so boxed values must share a type: an Integer 1 does
         ''' not match a Long 1.

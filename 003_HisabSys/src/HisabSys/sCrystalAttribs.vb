@@ -64,10 +64,10 @@ Public Structure sCrystalAttribs
             Title4 = ""
         Else
             ' The header carries the company name, then three address lines.
-            Title1 = Options.Company.Name
-            Title2 = Options.Company.Address1
-            Title3 = Options.Company.Address2
-            Title4 = Options.Company.Address3
+            Title1 = BusinessData.Options.Company.Name
+            Title2 = BusinessData.Options.Company.Address1
+            Title3 = BusinessData.Options.Company.Address2
+            Title4 = BusinessData.Options.Company.Address3
         End If
         DisplayStatusBar = True
         DisplayToolbar = True

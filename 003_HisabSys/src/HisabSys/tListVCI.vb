@@ -332,15 +332,15 @@ Class tListVCI
                         If sTmp.Length > 0 Then
                             Select Case i
                                 Case 0
-                                    oLIB.DataManage.SetBIND(.Label2, .oBS, sFlds(i).ToString.ToLower.Trim, False)
+                                    oLIB.DataManage.SetBIND(CType(.Label2, Control), .oBS, sFlds(i).ToString.ToLower.Trim, False)
                                 Case 1
-                                    oLIB.DataManage.SetBIND(.Label4, .oBS, sFlds(i).ToString.ToLower.Trim, False)
+                                    oLIB.DataManage.SetBIND(CType(.Label4, Control), .oBS, sFlds(i).ToString.ToLower.Trim, False)
                                 Case 2
-                                    oLIB.DataManage.SetBIND(.Label6, .oBS, sFlds(i).ToString.ToLower.Trim, False)
+                                    oLIB.DataManage.SetBIND(CType(.Label6, Control), .oBS, sFlds(i).ToString.ToLower.Trim, False)
                                 Case 3
-                                    oLIB.DataManage.SetBIND(.Label8, .oBS, sFlds(i).ToString.ToLower.Trim, False)
+                                    oLIB.DataManage.SetBIND(CType(.Label8, Control), .oBS, sFlds(i).ToString.ToLower.Trim, False)
                                 Case 4
-                                    oLIB.DataManage.SetBIND(.Label10, .oBS, sFlds(i).ToString.ToLower.Trim, False)
+                                    oLIB.DataManage.SetBIND(CType(.Label10, Control), .oBS, sFlds(i).ToString.ToLower.Trim, False)
                             End Select
 
                         End If

@@ -47,7 +47,7 @@ Public Class clsMailToClient
             ' Company part, date part and voucher number are joined with underscores. This name is
             ' used for the CSV, the attachment path and the subject.
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.BussinessOrData)
             Dim address As MailAddress
             ' A blank or malformed T8 value makes MailAddress throw, and a missing one makes
             ' ToString throw. Either way the method returns without sending and without reporting
@@ -288,7 +288,7 @@ Public Class clsMailToClient
             invDate = invDate & "_" & VB.Year(BsMaster.Current("journal_dt"))
             Dim VoucherNO = BsMaster.Current("voucher_id").ToString().Trim()
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.BussinessOrData)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -501,7 +501,7 @@ Public Class clsMailToClient
             Dim VoucherNO = BsMaster.Current("voucher_id").ToString().Trim()
             ' Here the file name is only used as the subject; the attachment has a fixed name.
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID"), HisabSys.eConnString.BussinessOrData)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -613,7 +613,7 @@ Public Class clsMailToClient
             invDate = invDate & "_" & VB.Year(MasterBs.Current("journal_dt"))
             Dim VoucherNO = MasterBs.Current("voucher_id").ToString().Trim()
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), HisabSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), HisabSys.eConnString.BussinessOrData)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())
@@ -780,7 +780,7 @@ Public Class clsMailToClient
             invDate = invDate & "_" & VB.Year(MasterBs.Current("journal_dt"))
             Dim VoucherNO = MasterBs.Current("voucher_id").ToString().Trim()
             Dim filename = Party & "_" & invDate & "_" & VoucherNO
-            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), HisabSys.eConnString.oLocal)
+            Dim MailToOrders As String = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT T8 FROM accDetails WHERE accID = " & MasterBs.Current("CrAccID"), HisabSys.eConnString.BussinessOrData)
             Dim address As MailAddress
             Try
                 address = New MailAddress(MailToOrders.ToString().Trim())

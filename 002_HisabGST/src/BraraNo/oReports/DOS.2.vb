@@ -20,13 +20,13 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.Right
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
 
             ' The table is keyed by the journal ID and printed at 12 characters per inch. Most
             ' rows below add up to 95 characters, so new rows should stay within that width.
-            Dim Tbl As New Reports.DosTable(journalID.ToString, doc, eDotPitch.Cp12, 0, 0)
+            Dim Tbl As New Reports.DosTable(journalID.ToString, doc, eDotPitch.CPI12, 0, 0)
             With Tbl
                 .ShowMarginBoundsInPreview = True
                 'define columns for rows or table templates
@@ -197,8 +197,8 @@ Partial Public Class DOS
                         .Add(RightTop)
                         ' The two columns total 90 characters: company name on the left, memo
                         ' number and date on the right.
-                        .Item(0).SetColumnAttribs(45, False, eRowLevel.All)
-                        .Item(1).SetColumnAttribs(45, False, eRowLevel.All)
+                        .Item(0).SetColumnAttribs(45, False, 1)
+                        .Item(1).SetColumnAttribs(45, False, 1)
                         .Item(0).EscCode = eEscPrint.Bold + eEscPrint.Underline
                         .Item(1).EscCode = eEscPrint.Bold + eEscPrint.Underline
                         .Item(0).Align = eHoriAlign.Left
@@ -216,8 +216,8 @@ Partial Public Class DOS
                     With .Cols
                         .Add(LeftTop3)
                         .Add(RightTop3)
-                        .Item(0).SetColumnAttribs(45, False, eRowLevel.All)
-                        .Item(1).SetColumnAttribs(50, False, eRowLevel.All)
+                        .Item(0).SetColumnAttribs(45, False, 1)
+                        .Item(1).SetColumnAttribs(50, False, 1)
                         .Item(0).EscCode = eEscPrint.Normal
                         .Item(1).EscCode = eEscPrint.Normal
                         .Item(1).Align = eHoriAlign.Left
@@ -299,17 +299,17 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(28, False, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(7, True, eRowLevel.All)
-                    .Cols(2).SetColumnAttribs(7, True, eRowLevel.All)
-                    .Cols(3).SetColumnAttribs(5, True, eRowLevel.All)
-                    .Cols(4).SetColumnAttribs(5, False, eRowLevel.All)
-                    .Cols(5).SetColumnAttribs(8, True, eRowLevel.All)
-                    .Cols(6).SetColumnAttribs(6, True, eRowLevel.All)
-                    .Cols(7).SetColumnAttribs(7, True, eRowLevel.All)
-                    .Cols(8).SetColumnAttribs(5, True, eRowLevel.All)
-                    .Cols(9).SetColumnAttribs(7, True, eRowLevel.All)
-                    .Cols(10).SetColumnAttribs(8, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(28, False, 1)
+                    .Cols(1).SetColumnAttribs(7, True, 1)
+                    .Cols(2).SetColumnAttribs(7, True, 1)
+                    .Cols(3).SetColumnAttribs(5, True, 1)
+                    .Cols(4).SetColumnAttribs(5, False, 1)
+                    .Cols(5).SetColumnAttribs(8, True, 1)
+                    .Cols(6).SetColumnAttribs(6, True, 1)
+                    .Cols(7).SetColumnAttribs(7, True, 1)
+                    .Cols(8).SetColumnAttribs(5, True, 1)
+                    .Cols(9).SetColumnAttribs(7, True, 1)
+                    .Cols(10).SetColumnAttribs(8, True, 1)
                     .Cols(0).EscCode = eEscPrint.Bold
                     .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(2).EscCode = eEscPrint.Bold
@@ -466,13 +466,13 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
 
-                    .Cols(0).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(2).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(3).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(4).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(5).SetColumnAttribs(35, True, eRowLevel.All)
-                    .Cols(6).SetColumnAttribs(10, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(10, True, 1)
+                    .Cols(1).SetColumnAttribs(10, True, 1)
+                    .Cols(2).SetColumnAttribs(10, True, 1)
+                    .Cols(3).SetColumnAttribs(10, True, 1)
+                    .Cols(4).SetColumnAttribs(10, True, 1)
+                    .Cols(5).SetColumnAttribs(35, True, 1)
+                    .Cols(6).SetColumnAttribs(10, True, 1)
 
                     ' First pass of this template gives the caption row; its last column already
                     ' carries the summed item amount.
@@ -524,12 +524,12 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
 
                     ' The six columns total 95 characters.
-                    .Cols(0).SetColumnAttribs(20, True, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(2).SetColumnAttribs(20, True, eRowLevel.All)
-                    .Cols(3).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(4).SetColumnAttribs(25, True, eRowLevel.All)
-                    .Cols(5).SetColumnAttribs(10, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(20, True, 1)
+                    .Cols(1).SetColumnAttribs(10, True, 1)
+                    .Cols(2).SetColumnAttribs(20, True, 1)
+                    .Cols(3).SetColumnAttribs(10, True, 1)
+                    .Cols(4).SetColumnAttribs(25, True, 1)
+                    .Cols(5).SetColumnAttribs(10, True, 1)
 
                     .Cols(0).Text = "Discount"
                     .Cols(1).Text = .FormatDec((totaladdicdiscpercent) * -1, 2)
@@ -549,10 +549,10 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
 
-                    .Cols(0).SetColumnAttribs(50, True, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(10, True, eRowLevel.All)
-                    .Cols(2).SetColumnAttribs(25, True, eRowLevel.All)
-                    .Cols(3).SetColumnAttribs(10, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(50, True, 1)
+                    .Cols(1).SetColumnAttribs(10, True, 1)
+                    .Cols(2).SetColumnAttribs(25, True, 1)
+                    .Cols(3).SetColumnAttribs(10, True, 1)
 
                     .Cols(0).Text = AdjCaption
                     .Cols(1).Text = .FormatDec(Adjustment, 2)
@@ -569,9 +569,9 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(58, False, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(27, True, eRowLevel.All)
-                    .Cols(2).SetColumnAttribs(10, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(58, False, 1)
+                    .Cols(1).SetColumnAttribs(27, True, 1)
+                    .Cols(2).SetColumnAttribs(10, True, 1)
 
                     ' Both the NET figure and its words come from GrossAmt of the tran record, not
                     ' from the itemtran totals.
@@ -629,8 +629,8 @@ Partial Public Class DOS
 
                     ' The two columns total 95 characters: remarks on the left, signature caption
                     ' on the right.
-                    .Cols(0).SetColumnAttribs(60, True, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(35, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(60, True, 1)
+                    .Cols(1).SetColumnAttribs(35, True, 1)
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = "Remarks: " & Remarks
                     ' A non-empty billRemarks option takes precedence over the last-payment line.
@@ -658,8 +658,8 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
 
-                    .Cols(0).SetColumnAttribs(55, True, eRowLevel.All)
-                    .Cols(1).SetColumnAttribs(40, True, eRowLevel.All)
+                    .Cols(0).SetColumnAttribs(55, True, 1)
+                    .Cols(1).SetColumnAttribs(40, True, 1)
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = ""
                     .Cols(1).Text = ""

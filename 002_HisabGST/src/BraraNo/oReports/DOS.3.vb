@@ -15,7 +15,7 @@ Partial Public Class DOS
                     ' but not used while SwithOn is False.
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.Right
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
 
@@ -28,7 +28,7 @@ Partial Public Class DOS
 
                 Dim tTitle1 As Reports.tDosTbl = .GetClone(tmp, "   APPROVAL SLIP") : With tTitle1
                     .Align = eHoriAlign.Center
-                    .EscCode = eEscPrint.Boldtrue
+                    .EscCode = eEscPrint.Bold
                     .SkipFullCompress = True
                 End With
 
@@ -492,11 +492,11 @@ Partial Public Class DOS
                         ' Otherwise only the journal remark is printed.
                         If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                             Balance = 0.0
-                            Balance = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Current)
+                            Balance = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                             If IsDBNull(Balance) Then
                             Else
                                 If Balance <> 0 Then
-                                    Balance = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Current)
+                                    Balance = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                                 Else
                                     Balance = 0.0
                                 End If

@@ -22,10 +22,10 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.RightLwrCorner
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
-            With New Reports.DosTable(journalID.ToString(), setts, eDotPitch.normal, MarginLeft:=0, MarginTop:=0)
+            With New Reports.DosTable(journalID.ToString(), setts, eDotPitch.CPI10, MarginLeft:=0, MarginTop:=0)
                 .ShowMarginBoundsInPreview = True
                 '---------------------------------------------------------------------
                 '...Definition
@@ -112,7 +112,7 @@ Partial Public Class DOS
                 ' "TotalItem" total prints the number of item lines, not the summed quantity. Free
                 ' value is mrpall*freeqty.
                 qryTotal = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using rdrTotal = DataMaster.oSQL.Run.Reader(qryTotal, eConnString.OLTP)
+                Using rdrTotal = DataMaster.oSQL.Run.Reader(qryTotal, eConnString.BussinessOrData)
                     If rdrTotal.HasRows Then
                         While rdrTotal.Read()
                             TotalQty = rdrTotal("totCount")
@@ -195,8 +195,8 @@ Partial Public Class DOS
                     .Cols.Add(rowDateDue)
                     .Cols(0).SetColumnAttribs(35)
                     .Cols(1).SetColumnAttribs(60)
-                    .Cols(0).EscCode = eEscPrint.BoldCondense
-                    .Cols(1).EscCode = eEscPrint.BoldCondense
+                    .Cols(0).EscCode = eEscPrint.Bold
+                    .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Right
                     .Cols(0).Text = HisabSys.BusinessData.Options.Company.Name
@@ -336,8 +336,8 @@ Partial Public Class DOS
                     ' Lines carrying remarks print the description and MRP in bold condensed.
                     ' Other lines reset both to normal.
                     If Len(ln("remarks").ToString().Trim()) > 0 Then
-                        rows9.Cols(3).EscCode = eEscPrint.BoldCondense
-                        rows9.Cols(7).EscCode = eEscPrint.BoldCondense
+                        rows9.Cols(3).EscCode = eEscPrint.Bold
+                        rows9.Cols(7).EscCode = eEscPrint.Bold
                     Else
                         rows9.Cols(3).EscCode = eEscPrint.Normal
                         rows9.Cols(7).EscCode = eEscPrint.Normal
@@ -516,9 +516,9 @@ Partial Public Class DOS
                     .Cols(1).SetColumnAttribs(10, True)
                     .Cols(2).SetColumnAttribs(25, True)
                     .Cols(3).SetColumnAttribs(10, True)
-                    .Cols(0).EscCode = eEscPrint.BoldCondense
+                    .Cols(0).EscCode = eEscPrint.Bold
                     .Cols(0).Text = titleAdjustment
-                    .Cols(1).EscCode = eEscPrint.BoldCondense
+                    .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(1).Text = .FormatDec(AdjAmt, 2)
 
                     .Cols(2).Text = "Rounded"
@@ -554,11 +554,11 @@ Partial Public Class DOS
                 With rowTotal
                     If oOPTION1.PrintBalanceOnBill Then
                         Dim balance1 As Decimal = 0
-                        balance1 = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString())), eConnString.OLTP)
+                        balance1 = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString())), eConnString.BussinessOrData)
                         If IsDBNull(balance1) = True Then
                         Else
                             If balance1 <> 0 Then
-                                balance1 = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString())), eConnString.OLTP)
+                                balance1 = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString())), eConnString.BussinessOrData)
                             Else
                                 balance1 = 0
                             End If

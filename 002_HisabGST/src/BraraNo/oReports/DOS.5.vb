@@ -22,11 +22,11 @@ Namespace HisabGST.oReports
                     With .AutoPgNo
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = eAutoPgnoAlign.Right
+                        .Align = eAutoPgnoAlign.BottomRight
                     End With
                 End With
 
-                Dim oTab As New HisabSys.Reports.DosTable(journalID.ToString(), oPg, eDotPitch.Letter12CPI)
+                Dim oTab As New HisabSys.Reports.DosTable(journalID.ToString(), oPg, eDotPitch.CPI12)
                 With oTab
                     .ShowMarginBoundsInPreview = True
 
@@ -38,7 +38,7 @@ Namespace HisabGST.oReports
                     Dim BillTitle = .GetClone(rowTemplate, "   TAX INVOICE")
                     With BillTitle
                         .Align = eHoriAlign.Center
-                        .EscCode = eEscPrint.Italic
+                        .EscCode = eEscPrint.Italics
                         .SkipFullCompress = True
                     End With
 
@@ -88,7 +88,7 @@ Namespace HisabGST.oReports
                     ' Catch takes over.
                     Dim query As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString()
 
-                    Using ordrDth As SqlDataReader = oSQL.Run.Reader(query, eConnString.Crm)
+                    Using ordrDth As SqlDataReader = oSQL.Run.Reader(query, eConnString.BussinessOrData)
                         If ordrDth.HasRows Then
                             While ordrDth.Read()
                                 TotItems = CInt(ordrDth("totCount"))
@@ -187,8 +187,8 @@ Namespace HisabGST.oReports
                         .Cols(0).SetColumnAttribs(35, , 1)
                         .Cols(1).SetColumnAttribs(55, , 1)
 
-                        .Cols(0).EscCode = eEscPrint.E3Bold
-                        .Cols(1).EscCode = eEscPrint.E3Bold
+                        .Cols(0).EscCode = eEscPrint.Bold
+                        .Cols(1).EscCode = eEscPrint.Bold
 
                         .Cols(0).Align = eHoriAlign.Left
                         .Cols(1).Align = eHoriAlign.Left
@@ -209,8 +209,8 @@ Namespace HisabGST.oReports
                         .Cols(0).SetColumnAttribs(45, , 1)
                         .Cols(1).SetColumnAttribs(50, , 1)
 
-                        .Cols(0).EscCode = eEscPrint.E0Bold
-                        .Cols(1).EscCode = eEscPrint.E0Bold
+                        .Cols(0).EscCode = eEscPrint.Bold
+                        .Cols(1).EscCode = eEscPrint.Bold
 
                         .Cols(1).Align = eHoriAlign.Left
 
@@ -335,8 +335,8 @@ Namespace HisabGST.oReports
 
                         ' An item that has remarks prints its description and MRP in bold.
                         If Len(row("remarks").ToString().Trim()) > 0 Then
-                            dRowGrid.Cols(2).EscCode = eEscPrint.E3Bold
-                            dRowGrid.Cols(7).EscCode = eEscPrint.E3Bold
+                            dRowGrid.Cols(2).EscCode = eEscPrint.Bold
+                            dRowGrid.Cols(7).EscCode = eEscPrint.Bold
                         Else
                             dRowGrid.Cols(2).EscCode = eEscPrint.Normal
                             dRowGrid.Cols(7).EscCode = eEscPrint.Normal
@@ -578,7 +578,7 @@ Namespace HisabGST.oReports
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
 
                         Dim lastbalnc As Decimal = 0
-                        lastbalnc = CType(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString(), eConnString.Crm), Decimal)
+                        lastbalnc = CType(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString(), eConnString.BussinessOrData), Decimal)
 
                         If IsDBNull(lastbalnc) Then
 
@@ -586,7 +586,7 @@ Namespace HisabGST.oReports
                         Else
 
                             If lastbalnc <> 0 Then
-                                lastbalnc = CType(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString(), eConnString.Crm), Decimal)
+                                lastbalnc = CType(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString(), eConnString.BussinessOrData), Decimal)
                             Else
                                 lastbalnc = 0
                             End If

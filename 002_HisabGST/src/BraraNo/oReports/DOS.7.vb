@@ -25,7 +25,7 @@ Namespace HisabGST.oReports
                         ' matter if this is switched on.
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = HisabSys.eAutoPgnoAlign.RIGHT
+                        .Align = HisabSys.eAutoPgnoAlign.BottomRight
                     End With
                 End With
 
@@ -40,7 +40,7 @@ Namespace HisabGST.oReports
                     Dim t1head As HisabSys.Reports.tDosTbl = .GetClone(rowTemplate, " TAX INVOICE ")
                     With t1head
                         .Align = HisabSys.eHoriAlign.CENTER
-                        .EscCode = HisabSys.eEscPrint.BOLD_ON
+                        .EscCode = HisabSys.eEscPrint.Bold
                         .SkipFullCompress = True
                     End With
 
@@ -108,7 +108,7 @@ Namespace HisabGST.oReports
                     Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP," +
                         "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED," +
                         "SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " + journalID.ToString
-                    Using dr As Data.SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, HisabSys.eConnString.HisabData)
+                    Using dr As System.Data.SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, HisabSys.eConnString.BussinessOrData)
                         ' The aggregate query yields at most one row, so the loop assigns the
                         ' totals once.
                         If dr.HasRows Then
@@ -346,7 +346,7 @@ Namespace HisabGST.oReports
                             htCol04 = dr("MFG").ToString
                         End If
                         ' The last 8 characters of the batch fit the 9 wide batch column.
-                        htCol06 = Right(dr("mybatch").ToString, 8)
+                        htCol06 = Microsoft.VisualBasic.Strings.Right(dr("mybatch").ToString, 8)
                         ' Rows with an empty expiry print a blank Exp cell instead of a date.
                         If dr("expdt").ToString <> "" Then
                             htCol05 = CDate(dr("expdt")).ToString("MM/yy")
@@ -550,12 +550,12 @@ Namespace HisabGST.oReports
                         ' is shown, with the narration when there is one.
                         If oOPTION1.PrintBalanceOnBill Then
                             tBalance = 0
-                            tBalance = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, HisabSys.eConnString.HisabData))
+                            tBalance = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, HisabSys.eConnString.BussinessOrData))
 
                             If IsDBNull(tBalance) Then
                             Else
                                 If tBalance <> 0 Then
-                                    tBalance = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, HisabSys.eConnString.HisabData))
+                                    tBalance = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, HisabSys.eConnString.BussinessOrData))
                                 Else
                                     tBalance = 0
                                 End If

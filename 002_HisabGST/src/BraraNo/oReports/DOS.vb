@@ -18,7 +18,7 @@ Namespace HisabGST.oReports
                     With .AutoPgNo
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = eAutoPgnoAlign.Right
+                        .Align = eAutoPgnoAlign.BottomRight
                     End With
                 End With
 
@@ -48,10 +48,10 @@ Namespace HisabGST.oReports
                         .Text = "Row Template"
                     End With
 
-                    Dim titleCr As Reports.tDosTbl = .GetClone(tRowTemplate, "Memo No:" & DueDT & " " & "TAX INVOICE Date:" & BillDT, eHoriAlign.Left, eEscPrint.NotSpecified, eStrngCase.Normal, 0)
+                    Dim titleCr As Reports.tDosTbl = .GetClone(tRowTemplate, "Memo No:" & DueDT & " " & "TAX INVOICE Date:" & BillDT, eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With titleCr
                         .Align = eHoriAlign.Center
-                        .EscCode = eEscPrint.DoubleWidth
+                        .EscCode = eEscPrint.Enlarged
                         .SkipFullCompress = True
                     End With
 
@@ -84,7 +84,7 @@ Namespace HisabGST.oReports
 
                     Dim strGetItemCount As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
 
-                    Using readerItemTotals As SqlClient.SqlDataReader = oSQL.Run.Reader(strGetItemCount, eConnString.PostingStock)
+                    Using readerItemTotals As SqlClient.SqlDataReader = oSQL.Run.Reader(strGetItemCount, eConnString.BussinessOrData)
                         ' The aggregate query returns a single row. If the loop ever saw more than
                         ' one row, the last row's values would win.
                         If readerItemTotals.HasRows Then
@@ -177,7 +177,7 @@ Namespace HisabGST.oReports
                     Dim gstn As String = ""
 
                     gstn = BsItemLedger.Current("CrAcGSTN").ToString
-                    Dim titleCr2 As Reports.tDosTbl = .GetClone(tRowTemplate, "TITLE2", eHoriAlign.Left, eEscPrint.NotSpecified, eStrngCase.Normal, 0)
+                    Dim titleCr2 As Reports.tDosTbl = .GetClone(tRowTemplate, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     Dim ColTitleCr21 As Reports.tDosTbl = .GetClone(tRowTemplate)
                     Dim ColTitleCr22 As Reports.tDosTbl = .GetClone(tRowTemplate)
                     With titleCr2
@@ -189,15 +189,15 @@ Namespace HisabGST.oReports
                         ' stop lining up.
                         .Cols(0).SetColumnAttribs(45, False, 1)
                         .Cols(1).SetColumnAttribs(50, False, 1)
-                        .Cols(0).EscCode = eEscPrint.BoldStart
-                        .Cols(1).EscCode = eEscPrint.BoldStart
+                        .Cols(0).EscCode = eEscPrint.Bold
+                        .Cols(1).EscCode = eEscPrint.Bold
                         .Cols(0).Align = eHoriAlign.Left
                         .Cols(1).Align = eHoriAlign.Right
                         .Cols(0).Text = BusinessData.Options.Company.Name
                         .Cols(1).Text = "Customer: " & CompAddress & " [" & delBoy & "]"
                     End With
 
-                    Dim titleCr3 As Reports.tDosTbl = .GetClone(tRowTemplate, "TITLE3", eHoriAlign.Left, eEscPrint.NotSpecified, eStrngCase.Normal, 0)
+                    Dim titleCr3 As Reports.tDosTbl = .GetClone(tRowTemplate, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     Dim ColTitleCr31 As Reports.tDosTbl = .GetClone(tRowTemplate)
                     Dim ColTitleCr32 As Reports.tDosTbl = .GetClone(tRowTemplate)
                     With titleCr3
@@ -205,14 +205,14 @@ Namespace HisabGST.oReports
                         .Cols.Add(ColTitleCr32)
                         .Cols(0).SetColumnAttribs(45, False, 1)
                         .Cols(1).SetColumnAttribs(50, False, 1)
-                        .Cols(0).EscCode = eEscPrint.NotSpecified
-                        .Cols(1).EscCode = eEscPrint.NotSpecified
+                        .Cols(0).EscCode = eEscPrint.Normal
+                        .Cols(1).EscCode = eEscPrint.Normal
                         .Cols(1).Align = eHoriAlign.Left
                         .Cols(0).Text = BusinessData.Options.Company.Address1
                         .Cols(1).Text = "Address : " & CrCompAddress
                     End With
 
-                    Dim titleCr4 As Reports.tDosTbl = .GetClone(titleCr3, "TITLE4", eHoriAlign.Left, eEscPrint.NotSpecified, eStrngCase.Normal, 0)
+                    Dim titleCr4 As Reports.tDosTbl = .GetClone(titleCr3, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With titleCr4
                         .Cols(0).Text = BusinessData.Options.Company.Address2
                         ' The length of the trimmed tax id decides the label. Fifteen characters
@@ -226,14 +226,14 @@ Namespace HisabGST.oReports
                         End If
                     End With
 
-                    Dim titleCr5 As Reports.tDosTbl = .GetClone(titleCr3, "TITLE5", eHoriAlign.Left, eEscPrint.NotSpecified, eStrngCase.Normal, 0)
+                    Dim titleCr5 As Reports.tDosTbl = .GetClone(titleCr3, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
 
                     With titleCr5
                         .Cols(0).Text = BusinessData.Options.Company.tin
                         .Cols(1).Text = "DL : " & RegNo
                     End With
 
-                    Dim titleCr6 As Reports.tDosTbl = .GetClone(titleCr3, "TITLE5", eHoriAlign.Left, eEscPrint.NotSpecified, eStrngCase.Normal, 0)
+                    Dim titleCr6 As Reports.tDosTbl = .GetClone(titleCr3, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
 
                     With titleCr6
                         .Cols(0).Text = "DL : " & BusinessData.Options.Company.dl_no
@@ -329,11 +329,11 @@ Namespace HisabGST.oReports
                         ' The bold codes are set for every row, so bold from a line with remarks
                         ' never carries over to the next item.
                         If Len(drTran("remarks").ToString.Trim) > 0 Then
-                            tRowTotalsHeader.Cols(3).EscCode = eEscPrint.BoldStart
-                            tRowTotalsHeader.Cols(7).EscCode = eEscPrint.BoldStart
+                            tRowTotalsHeader.Cols(3).EscCode = eEscPrint.Bold
+                            tRowTotalsHeader.Cols(7).EscCode = eEscPrint.Bold
                         Else
-                            tRowTotalsHeader.Cols(3).EscCode = eEscPrint.NotSpecified
-                            tRowTotalsHeader.Cols(7).EscCode = eEscPrint.NotSpecified
+                            tRowTotalsHeader.Cols(3).EscCode = eEscPrint.Normal
+                            tRowTotalsHeader.Cols(7).EscCode = eEscPrint.Normal
                         End If
                         ' Codes longer than four characters print as their first three. Codes of
                         ' four characters or fewer print whole.
@@ -437,7 +437,7 @@ Namespace HisabGST.oReports
 
                         .Cols(4).Text = "MRP"
                         .Cols(5).Text = "Free"
-                        .Cols(6).EscCode = eEscPrint.BoldStart
+                        .Cols(6).EscCode = eEscPrint.Bold
                         .Cols(6).Text = "TCS"
                         .Cols(7).Text = "Gross"
                         ' The last cell of the "Gross" row is the voucher amount less total
@@ -483,7 +483,7 @@ Namespace HisabGST.oReports
 
                         .Cols(4).Text = .FormatDec(totMRP, 2)
                         .Cols(5).Text = .FormatDec(totFree, 2)
-                        .Cols(6).EscCode = eEscPrint.BoldStart
+                        .Cols(6).EscCode = eEscPrint.Bold
                         .Cols(6).Text = .FormatDec(TCSAmt, 2)
                         .Cols(7).Text = "Discount"
                         .Cols(8).Text = .FormatDec(TotDiscount * -1, 2)
@@ -563,11 +563,11 @@ Namespace HisabGST.oReports
                     With tRowNetSummary
                         If oOPTION1.PrintBalanceOnBill = True Then
                             Dim LastballedgerBalance As Decimal = 0
-                            LastballedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.PostingStock)
+                            LastballedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.BussinessOrData)
                             If IsDBNull(LastballedgerBalance) Then
                             Else
                                 If LastballedgerBalance <> 0 Then
-                                    LastballedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.PostingStock)
+                                    LastballedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.BussinessOrData)
                                 Else
                                     LastballedgerBalance = 0
                                 End If

@@ -23,14 +23,14 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.centerL
+                    .Align = eAutoPgnoAlign.TopCenter
 
                 End With
 
             End With
 
 
-            Dim _oRpt As New DosTable(journalID.ToString, gRepoPgSetting, eDotPitch.Pt1012, 0, 0)
+            Dim _oRpt As New DosTable(journalID.ToString, gRepoPgSetting, eDotPitch.CPI12, 0, 0)
 
 
             With _oRpt
@@ -38,12 +38,12 @@ Partial Public Class DOS
                 Dim oTblRowTemplate As tDosTbl = .GetNew
                 oTblRowTemplate.Text = "Row Template"
                 '-------------------------------
-                Dim oTitle As tDosTbl = .GetClone(oTblRowTemplate, "    TAX INVOICE", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
+                Dim oTitle As tDosTbl = .GetClone(oTblRowTemplate, "    TAX INVOICE", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
 
                 With oTitle
                     ' Center overrides the Left passed to GetClone above.
                     .Align = eHoriAlign.Center
-                    .EscCode = eEscPrint.IBMBold
+                    .EscCode = eEscPrint.Bold
                     .SkipFullCompress = True
                 End With
 
@@ -107,7 +107,7 @@ Partial Public Class DOS
                 Dim vz As String = "SELECT COUNT(ItemTran.ItemID) as totCount,SUM((mrpall*totqty)/ConversionRatio) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax " &
                                     "FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID WHERE journalID = " & journalID.ToString
 
-                Using odtr As SqlDataReader = DataMaster.oSQL.Run.Reader(vz, eConnString.ItemMaster)
+                Using odtr As SqlDataReader = DataMaster.oSQL.Run.Reader(vz, eConnString.BussinessOrData)
                     If odtr.HasRows Then
                         Do While odtr.Read()
 
@@ -192,7 +192,7 @@ Partial Public Class DOS
                 Dim gstn As String = ""
                 gstn = BsItemLedger.Current!CrAcGSTN.ToString
 
-                Dim oTitle2 As tDosTbl = .GetClone(oTblRowTemplate, "TITLE2", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
+                Dim oTitle2 As tDosTbl = .GetClone(oTblRowTemplate, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 Dim oTitle22 As tDosTbl = .GetClone(oTblRowTemplate)
                 Dim oTitle23 As tDosTbl = .GetClone(oTblRowTemplate)
 
@@ -205,15 +205,15 @@ Partial Public Class DOS
                     ' the first totals row. Keep that total when widening or adding a column.
                     .Cols(0).SetColumnAttribs(45, False, 1)
                     .Cols(1).SetColumnAttribs(50, False, 1)
-                    .Cols(0).EscCode = eEscPrint.PrtBold
-                    .Cols(1).EscCode = eEscPrint.PrtBold
+                    .Cols(0).EscCode = eEscPrint.Bold
+                    .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Left
                     .Cols(0).Text = HisabSys.BusinessData.Options.Company.Name
                     .Cols(1).Text = "Memo No: " & vInvNo & " Date:" & vInvDt
                 End With
 
-                Dim oTitle3 As tDosTbl = .GetClone(oTblRowTemplate, "TITLE3", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
+                Dim oTitle3 As tDosTbl = .GetClone(oTblRowTemplate, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 Dim oTitle32 As tDosTbl = .GetClone(oTblRowTemplate)
                 Dim oTitle33 As tDosTbl = .GetClone(oTblRowTemplate)
 
@@ -223,8 +223,8 @@ Partial Public Class DOS
 
                     .Cols(0).SetColumnAttribs(45, False, 1)
                     .Cols(1).SetColumnAttribs(50, False, 1)
-                    .Cols(0).EscCode = eEscPrint.PrtNormal
-                    .Cols(1).EscCode = eEscPrint.PrtNormal
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
                     .Cols(1).Align = eHoriAlign.Left
                     .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Patient : " & vPatName
@@ -232,7 +232,7 @@ Partial Public Class DOS
 
                 ' oTitle4 adds no columns of its own. Its two cells come from cloning oTitle3, and
                 ' only their texts are replaced.
-                Dim oTitle4 As tDosTbl = .GetClone(oTitle3, "TITLE4", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
+                Dim oTitle4 As tDosTbl = .GetClone(oTitle3, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With oTitle4
                     .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address2
 
@@ -240,7 +240,7 @@ Partial Public Class DOS
                 End With
 
 
-                Dim oTitle5 As tDosTbl = .GetClone(oTitle3, "TITLE5", eHoriAlign.Left, eEscPrint.PrtNormal, eStrngCase.Normal, 0)
+                Dim oTitle5 As tDosTbl = .GetClone(oTitle3, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 If Len(HisabSys.BusinessData.Options.Company.tin) > 0 Then
                     oTitle5.Cols(0).Text = "GSTN-" & HisabSys.BusinessData.Options.Company.tin.Trim & "  DL-" & HisabSys.BusinessData.Options.Company.dl_no
                 Else
@@ -354,7 +354,7 @@ Partial Public Class DOS
                         pMFG = dr!MFG.ToString
                     End If
 
-                    pBatch = Right(dr!mybatch.ToString, 11)
+                    pBatch = Microsoft.VisualBasic.Strings.Right(dr!mybatch.ToString, 11)
 
                     ' A null expdt converts to an empty string, so a missing expiry prints blank
                     ' instead of reaching CDate.
@@ -383,11 +383,11 @@ Partial Public Class DOS
                     ' Both branches set the bold codes because oTblItem is refilled for every row.
                     ' Without the Else, a row with remarks would leave the following rows bold.
                     If Len(dr!remarks.ToString.Trim) > 0 Then
-                        oTblItem.Cols(1).EscCode = eEscPrint.PrtBold
-                        oTblItem.Cols(6).EscCode = eEscPrint.PrtBold
+                        oTblItem.Cols(1).EscCode = eEscPrint.Bold
+                        oTblItem.Cols(6).EscCode = eEscPrint.Bold
                     Else
-                        oTblItem.Cols(1).EscCode = eEscPrint.PrtNormal
-                        oTblItem.Cols(6).EscCode = eEscPrint.PrtNormal
+                        oTblItem.Cols(1).EscCode = eEscPrint.Normal
+                        oTblItem.Cols(6).EscCode = eEscPrint.Normal
                     End If
 
                     With oTblItem

@@ -27,7 +27,7 @@ Namespace HisabGST.oReports
                 .AutoPgNo.AdjustY = 20
                 .ClosePreviewAfterPrint = True
             End With
-            Dim p As New WinTable(t, 0, WinTable.eWaitWindType.Show)
+            Dim p As New WinTable(t, 0, WinTable.eWaitWindType.WaitWind)
 
             Dim TotalAmt As Decimal = 0
             Dim TrNo As String = ""
@@ -142,7 +142,7 @@ Namespace HisabGST.oReports
                     ' Most recent Receive or Journal entry for the same credit account. It feeds
                     ' the last-payment text in the footer. If no row is found, lastPay stays 0 and
                     ' that text is skipped.
-                    Using dt As Data.DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
+                    Using dt As System.Data.DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If dt.Rows.Count > 0 Then
                             ' Relies on implicit String to Date conversion, which parses in the
                             ' current culture.
@@ -289,7 +289,7 @@ Namespace HisabGST.oReports
             Dim QuotaMemoTinNumber As tDocuTbl = p.GetNew
             Dim QuotaMemoDlNumber As tDocuTbl = p.GetNew
 
-            QuotaMemoCompany.Text = Company.Name
+            QuotaMemoCompany.Text = BusinessData.Options.Company.Name
             QuotaMemoCompany.Font = New Font("Arial", 12, FontStyle.Bold)
             QuotaMemoCompany.Color = Color.Black
             QuotaMemoCompany.Align = eHoriAlign.Left
@@ -305,7 +305,7 @@ Namespace HisabGST.oReports
                 .Cols.Add(QuotaMemoCompany)
                 .Cols.Add(QuotaMemo)
             End With
-            QuotaMemoAddress.Text = Company.Address1
+            QuotaMemoAddress.Text = BusinessData.Options.Company.Address1
             QuotaMemoAddress.Font = FontReg
             QuotaMemoAddress.Color = Color.Black
             QuotaMemoAddress.Align = eHoriAlign.Left
@@ -321,7 +321,7 @@ Namespace HisabGST.oReports
                 .Cols.Add(QuotaMemoAddress)
                 .Cols.Add(QuotaMemoCustomerSupplier)
             End With
-            QuotaMemoAddress1.Text = Company.Address2
+            QuotaMemoAddress1.Text = BusinessData.Options.Company.Address2
             QuotaMemoAddress1.Font = FontReg
             QuotaMemoAddress1.Color = Color.Black
             QuotaMemoAddress1.Align = eHoriAlign.Left
@@ -337,7 +337,7 @@ Namespace HisabGST.oReports
                 .Cols.Add(QuotaMemoAddress1)
                 .Cols.Add(QuotaMemoConsignee)
             End With
-            QuotaMemoTinNumber.Text = "GSTN : " + Company.tin + " " + " DL : " + Company.dl_no
+            QuotaMemoTinNumber.Text = "GSTN : " + BusinessData.Options.Company.tin + " " + " DL : " + BusinessData.Options.Company.dl_no
             QuotaMemoTinNumber.Font = FontReg
             QuotaMemoTinNumber.Color = Color.Black
             QuotaMemoTinNumber.Align = eHoriAlign.Left
@@ -389,18 +389,18 @@ Namespace HisabGST.oReports
                 .Cols(11).Font = Font1
             End With
             With ItemHead01
-                .Cols(0).CellBorder = eCellBorder.Around
-                .Cols(1).CellBorder = eCellBorder.Around
-                .Cols(2).CellBorder = eCellBorder.Around
-                .Cols(3).CellBorder = eCellBorder.Around
-                .Cols(4).CellBorder = eCellBorder.Around
-                .Cols(5).CellBorder = eCellBorder.Around
-                .Cols(6).CellBorder = eCellBorder.Around
-                .Cols(7).CellBorder = eCellBorder.Around
-                .Cols(8).CellBorder = eCellBorder.Around
-                .Cols(9).CellBorder = eCellBorder.Around
-                .Cols(10).CellBorder = eCellBorder.Around
-                .Cols(11).CellBorder = eCellBorder.Around
+                .Cols(0).CellBorder = eCellBorder.Grid
+                .Cols(1).CellBorder = eCellBorder.Grid
+                .Cols(2).CellBorder = eCellBorder.Grid
+                .Cols(3).CellBorder = eCellBorder.Grid
+                .Cols(4).CellBorder = eCellBorder.Grid
+                .Cols(5).CellBorder = eCellBorder.Grid
+                .Cols(6).CellBorder = eCellBorder.Grid
+                .Cols(7).CellBorder = eCellBorder.Grid
+                .Cols(8).CellBorder = eCellBorder.Grid
+                .Cols(9).CellBorder = eCellBorder.Grid
+                .Cols(10).CellBorder = eCellBorder.Grid
+                .Cols(11).CellBorder = eCellBorder.Grid
             End With
             p.ToTable(ItemHead01, 0)
             p.ToRepeat(TaxInvoice)
@@ -583,20 +583,20 @@ Namespace HisabGST.oReports
                 .Cols.Add(CoGrossTotAmt)
             End With
             With TotitemHead
-                .Cols(0).CellBorder = eCellBorder.RightSide
-                .Cols(1).CellBorder = eCellBorder.RightSide
-                .Cols(2).CellBorder = eCellBorder.RightSide
-                .Cols(3).CellBorder = eCellBorder.RightSide
-                .Cols(4).CellBorder = eCellBorder.RightSide
-                .Cols(5).CellBorder = eCellBorder.RightSide
-                .Cols(6).CellBorder = eCellBorder.RightSide
-                .Cols(7).CellBorder = eCellBorder.RightSide
+                .Cols(0).CellBorder = eCellBorder.Right
+                .Cols(1).CellBorder = eCellBorder.Right
+                .Cols(2).CellBorder = eCellBorder.Right
+                .Cols(3).CellBorder = eCellBorder.Right
+                .Cols(4).CellBorder = eCellBorder.Right
+                .Cols(5).CellBorder = eCellBorder.Right
+                .Cols(6).CellBorder = eCellBorder.Right
+                .Cols(7).CellBorder = eCellBorder.Right
             End With
 
             ' The same column objects are reused for the value row: their texts hold labels here
             ' and are replaced by values before TotitemRow is sent.
-            CoTotItem.Text = p.GetCasing("Tot Items", eStrngCase.TitleCase)
-            CoTotTaxableAMt.Text = p.GetCasing("Taxable AMT", eStrngCase.TitleCase)
+            CoTotItem.Text = p.GetCasing("Tot Items", eStrngCase.ProperWords)
+            CoTotTaxableAMt.Text = p.GetCasing("Taxable AMT", eStrngCase.ProperWords)
             ' IGST uses only the first tax column and blanks the second.
             If CRGSTapplicable = False Then
                 CoTotCGST.Text = "Tot CGST"
@@ -606,7 +606,7 @@ Namespace HisabGST.oReports
                 CoTotSGST.Text = ""
             End If
             CoTotGST.Text = "Tot GST"
-            CoGrossTot.Text = p.GetCasing("Gross Total", eStrngCase.TitleCase)
+            CoGrossTot.Text = p.GetCasing("Gross Total", eStrngCase.ProperWords)
             CoGrossTotAmt.Text = p.FormatDec(totAmount, 2)
 
             p.ToSummary(TotitemHead)
@@ -648,7 +648,7 @@ Namespace HisabGST.oReports
             End If
             CoTotGST.Text = p.FormatDec(totTAx, 2)
 
-            CoGrossTot.Text = p.GetCasing(AddDescription, eStrngCase.TitleCase)
+            CoGrossTot.Text = p.GetCasing(AddDescription, eStrngCase.ProperWords)
             CoGrossTotAmt.Text = p.FormatDec(AddOnDiscAmt, 2)
 
             p.ToSummary(TotitemRow)
@@ -694,7 +694,7 @@ Namespace HisabGST.oReports
             CoTCS.Width = 80
             CoTCS.Bold = True
 
-            CoTCSAmount.Text = CoTCSAmount.GetCasing(LessDescription, eStrngCase.TitleCase)
+            CoTCSAmount.Text = CoTCSAmount.GetCasing(LessDescription, eStrngCase.ProperWords)
             CoTCSAmount.Font = FontReg
             CoTCSAmount.Color = Color.Black
             CoTCSAmount.Align = eHoriAlign.Right
@@ -771,7 +771,7 @@ Namespace HisabGST.oReports
                 .Cols.Add(CoRoundOff)
             End With
 
-            CoAdj.Text = p.GetCasing(AdjDescription, eStrngCase.TitleCase)
+            CoAdj.Text = p.GetCasing(AdjDescription, eStrngCase.ProperWords)
             ' The adjustment amount shown is AdjAmt.
             CoAdjAmount.Text = p.FormatDec(AdjAmt, 2)
             CoRnd.Text = p.FormatDec(CessAmt, 2)
@@ -860,7 +860,7 @@ Namespace HisabGST.oReports
             CoExcl.Width = 65
 
             ' Right-aligned, so the five trailing spaces keep the name clear of the right edge.
-            CoCoName.Text = "For " + Company.Name + Space(5)
+            CoCoName.Text = "For " + BusinessData.Options.Company.Name + Space(5)
             CoCoName.Font = New Font("Arial", 10, FontStyle.Bold)
             CoCoName.Color = Color.Black
             CoCoName.Align = eHoriAlign.Right

@@ -27,7 +27,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 
-        Dim oT As New WinTable(oPG, 0, WinTable.eWaitWindType.Normal)
+        Dim oT As New WinTable(oPG, 0, WinTable.eWaitWindType.WaitWind)
         Dim bi As WinTable = oT
         Dim sBillAmount As Decimal = 0
         Dim sBillNo As String = ""
@@ -104,7 +104,7 @@ Partial Public Class WIN
                 ' runs once. The journal needs at least one itemtran row, because the SUM columns
                 ' are assigned straight to Decimal.
                 Dim Qry As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using dr As SqlDataReader = oSQL.Run.Reader(Qry, eConnString.Main)
+                Using dr As SqlDataReader = oSQL.Run.Reader(Qry, eConnString.BussinessOrData)
                     If dr.HasRows Then
                         While dr.Read
                             iItemCount = dr.Item("totCount")
@@ -649,19 +649,19 @@ Partial Public Class WIN
         End With
 
         With oDocuRowSumLabel
-            .Cols(0).CellBorder = eCellBorder.TopLeft
-            .Cols(1).CellBorder = eCellBorder.TopLeft
-            .Cols(2).CellBorder = eCellBorder.TopLeft
-            .Cols(3).CellBorder = eCellBorder.TopLeft
-            .Cols(4).CellBorder = eCellBorder.TopLeft
-            .Cols(5).CellBorder = eCellBorder.TopLeft
-            .Cols(6).CellBorder = eCellBorder.TopLeft
-            .Cols(7).CellBorder = eCellBorder.TopLeft
+            .Cols(0).CellBorder = eCellBorder.LeftTop
+            .Cols(1).CellBorder = eCellBorder.LeftTop
+            .Cols(2).CellBorder = eCellBorder.LeftTop
+            .Cols(3).CellBorder = eCellBorder.LeftTop
+            .Cols(4).CellBorder = eCellBorder.LeftTop
+            .Cols(5).CellBorder = eCellBorder.LeftTop
+            .Cols(6).CellBorder = eCellBorder.LeftTop
+            .Cols(7).CellBorder = eCellBorder.LeftTop
         End With
         ' The label row and the value row below share the same column objects, so the labels must
         ' be set and sent to ToSummary before the values overwrite these texts.
-        oDocuColT1.Text = bi.GetCasing("Tot Items", eStrngCase.Propercase)
-        oDocuColT2.Text = bi.GetCasing("Taxable AMT", eStrngCase.Propercase)
+        oDocuColT1.Text = bi.GetCasing("Tot Items", eStrngCase.Proper)
+        oDocuColT2.Text = bi.GetCasing("Taxable AMT", eStrngCase.Proper)
         ' The tax labels follow the same OtherState switch as the tax values below.
         If sOtherState = False Then
             oDocuColT9.Text = "Tot CGST"
@@ -671,7 +671,7 @@ Partial Public Class WIN
             oDocuColT92.Text = ""
         End If
         oDocuColT11.Text = "Tot GST"
-        oDocuColT16.Text = bi.GetCasing("Gross Total", eStrngCase.Propercase)
+        oDocuColT16.Text = bi.GetCasing("Gross Total", eStrngCase.Proper)
         oDocuColT22.Text = oT.FormatDec(sTotAmount, 2)
         bi.ToSummary(oDocuRowSumLabel)
 
@@ -716,7 +716,7 @@ Partial Public Class WIN
         End If
 
         oDocuColT11.Text = bi.FormatDec(sTotTax, 2)
-        oDocuColT16.Text = bi.GetCasing(sAddNarration, eStrngCase.Propercase)
+        oDocuColT16.Text = bi.GetCasing(sAddNarration, eStrngCase.Proper)
         oDocuColT22.Text = bi.FormatDec(sAddAmt, 2)
         bi.ToSummary(oDocuRowSumLabel1)
 
@@ -760,7 +760,7 @@ Partial Public Class WIN
             .Width = 90
         End With
         With oDocuColTB4
-            .Text = oDocuColTB4.GetCasing(sLessNarration, eStrngCase.Propercase)
+            .Text = oDocuColTB4.GetCasing(sLessNarration, eStrngCase.Proper)
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Right
@@ -804,7 +804,7 @@ Partial Public Class WIN
             .Width = 90
         End With
         With oDocuColAdj3
-            .Text = oDocuColAdj3.GetCasing(sLessNarration, eStrngCase.Propercase)
+            .Text = oDocuColAdj3.GetCasing(sLessNarration, eStrngCase.Proper)
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Right
@@ -839,13 +839,13 @@ Partial Public Class WIN
             Dim sLastBillBalance As Decimal = 0
             ' This also reads BsMaster.Current without a check, so the balance option needs a
             ' current master row.
-            sLastBillBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main)
+            sLastBillBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
 
             If IsDBNull(sLastBillBalance) Then
                 'do nothing
             Else
                 If sLastBillBalance <> 0 Then
-                    sLastBillBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main)
+                    sLastBillBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                 Else
                     sLastBillBalance = 0
                 End If

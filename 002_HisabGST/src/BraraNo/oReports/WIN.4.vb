@@ -24,7 +24,7 @@ Namespace HisabGST.oReports
                 .ClosePreviewAfterPrint = True
             End With
 
-            Dim oT As New WinTable(setp, 0, WinTable.eWaitWindType.Show) 'Library Class 
+            Dim oT As New WinTable(setp, 0, WinTable.eWaitWindType.WaitWind) 'Library Class 
             With oT
                 Dim nettamt As Decimal = 0
 
@@ -97,7 +97,7 @@ Namespace HisabGST.oReports
                             & "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED," _
                             & "SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
                         ' The aggregate query returns a single row, so the loop body runs once.
-                        Using dr As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, eConnString.Main)
+                        Using dr As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                             If dr.HasRows Then
                                 Do While dr.Read
                                     totCount = dr("totCount")
@@ -418,21 +418,21 @@ Namespace HisabGST.oReports
                     .Cols(12).Font = fntBold
                 End With
 
-                dtHead.Cols(0).CellBorder = eCellBorder.All
+                dtHead.Cols(0).CellBorder = eCellBorder.Grid
 
-                dtHead.Cols(1).CellBorder = eCellBorder.All
-                dtHead.Cols(2).CellBorder = eCellBorder.All
-                dtHead.Cols(3).CellBorder = eCellBorder.All
+                dtHead.Cols(1).CellBorder = eCellBorder.Grid
+                dtHead.Cols(2).CellBorder = eCellBorder.Grid
+                dtHead.Cols(3).CellBorder = eCellBorder.Grid
 
-                dtHead.Cols(4).CellBorder = eCellBorder.All
-                dtHead.Cols(5).CellBorder = eCellBorder.All
-                dtHead.Cols(6).CellBorder = eCellBorder.All
-                dtHead.Cols(7).CellBorder = eCellBorder.All
-                dtHead.Cols(8).CellBorder = eCellBorder.All
-                dtHead.Cols(9).CellBorder = eCellBorder.All
-                dtHead.Cols(10).CellBorder = eCellBorder.All
-                dtHead.Cols(11).CellBorder = eCellBorder.All
-                dtHead.Cols(12).CellBorder = eCellBorder.All
+                dtHead.Cols(4).CellBorder = eCellBorder.Grid
+                dtHead.Cols(5).CellBorder = eCellBorder.Grid
+                dtHead.Cols(6).CellBorder = eCellBorder.Grid
+                dtHead.Cols(7).CellBorder = eCellBorder.Grid
+                dtHead.Cols(8).CellBorder = eCellBorder.Grid
+                dtHead.Cols(9).CellBorder = eCellBorder.Grid
+                dtHead.Cols(10).CellBorder = eCellBorder.Grid
+                dtHead.Cols(11).CellBorder = eCellBorder.Grid
+                dtHead.Cols(12).CellBorder = eCellBorder.Grid
 
                 .ToTable(dtHead, 0)
 
@@ -646,8 +646,8 @@ Namespace HisabGST.oReports
 
                 ' dc11 to dcGrossAmt are shared by dc21 and dc211. Their text holds labels when
                 ' dc21 is passed to ToSummary and values when dc211 is.
-                dc11.Text = .GetCasing("Tot Items", eStrngCase.AsIs)
-                dc12.Text = .GetCasing("Taxable AMT", eStrngCase.AsIs)
+                dc11.Text = .GetCasing("Tot Items", eStrngCase.Normal)
+                dc12.Text = .GetCasing("Taxable AMT", eStrngCase.Normal)
                 ' A same-state sale shows CGST and SGST. An other-state sale shows IGST alone,
                 ' with the SGST cell blank.
                 If OTherState = False Then
@@ -658,7 +658,7 @@ Namespace HisabGST.oReports
                     dc14.Text = ""
                 End If
                 dc15.Text = "Tot GST"
-                dcGross.Text = .GetCasing("Gross Total", eStrngCase.AsIs)
+                dcGross.Text = .GetCasing("Gross Total", eStrngCase.Normal)
                 dcGrossAmt.Text = oT.FormatDec(totAmount, 2)
                 .ToSummary(dc21)
                 Dim dc211 As tDocuTbl = .GetNew
@@ -698,7 +698,7 @@ Namespace HisabGST.oReports
                 End If
 
                 dc15.Text = .FormatDec(totTax, 2)
-                dcGross.Text = .GetCasing(aDD, eStrngCase.AsIs)
+                dcGross.Text = .GetCasing(aDD, eStrngCase.Normal)
 
                 dcGrossAmt.Text = .FormatDec(AddAmt, 2)
                 .ToSummary(dc211)
@@ -749,7 +749,7 @@ Namespace HisabGST.oReports
                     .Width = 90
                 End With
                 With dc83
-                    .Text = .GetCasing(LESS, eStrngCase.AsIs)
+                    .Text = .GetCasing(LESS, eStrngCase.Normal)
                     .Font = FontNor1
                     .Color = Color.Black
                     .Align = eHoriAlign.Center
@@ -802,7 +802,7 @@ Namespace HisabGST.oReports
                     .Width = 90
                 End With
                 With dc83Tap3
-                    .Text = .GetCasing(LESS, eStrngCase.AsIs)
+                    .Text = .GetCasing(LESS, eStrngCase.Normal)
                     .Font = FontNor1
                     .Color = Color.Black
                     .Align = eHoriAlign.Center
@@ -826,7 +826,7 @@ Namespace HisabGST.oReports
                     .Cols.Add(dc83Tap3)
                     .Cols.Add(dc84Tap3)
                 End With
-                dc7Tap3.Text = .GetCasing(Adj, eStrngCase.AsIs)
+                dc7Tap3.Text = .GetCasing(Adj, eStrngCase.Normal)
                 dc81Tap3.Text = .FormatDec(AdjAmt, 2)
                 dc82Tap3.Text = .FormatDec(totMRP, 2)
                 dc83Tap3.Text = "Round Off"
@@ -847,11 +847,11 @@ Namespace HisabGST.oReports
                     Dim ttlLedgerAmt As Decimal = 0
                     ' BsMaster must have a current row here, because CrAccID is read without a
                     ' check.
-                    ttlLedgerAmt = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main)
+                    ttlLedgerAmt = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                     If IsDBNull(ttlLedgerAmt) Then
                     Else
                         If ttlLedgerAmt <> 0 Then
-                            ttlLedgerAmt = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main)
+                            ttlLedgerAmt = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         Else
                             ttlLedgerAmt = 0
                         End If

@@ -26,7 +26,7 @@ Namespace HisabGST.oReports
                 .AutoPgNo.AdjustY = 20
                 .ClosePreviewAfterPrint = True
             End With
-            Dim tbl As WinTable = New WinTable(pgsettings, 0, WinTable.eWaitWindType.Wait)
+            Dim tbl As WinTable = New WinTable(pgsettings, 0, WinTable.eWaitWindType.WaitWind)
             With tbl
 
                 Dim NetReceivable As Decimal = 0
@@ -309,7 +309,7 @@ Namespace HisabGST.oReports
                 Dim GSTIN As tDocuTbl = .GetNew
                 Dim GSTIN1 As tDocuTbl = .GetNew
                 With pageHead
-                    .Text = Company.Name
+                    .Text = BusinessData.Options.Company.Name
                     .Font = New Font("Arial", 12, FontStyle.Bold)
                     .Color = Color.Black
                     .Align = eHoriAlign.Left
@@ -327,7 +327,7 @@ Namespace HisabGST.oReports
                     .Cols.Add(VoucherIDNo)
                 End With
                 With pageHead1
-                    .Text = Company.Address1
+                    .Text = BusinessData.Options.Company.Address1
                     .Font = xFont
                     .Color = Color.Black
                     .Align = eHoriAlign.Left
@@ -345,7 +345,7 @@ Namespace HisabGST.oReports
                     .Cols.Add(WinDlg)
                 End With
                 With pageHead2
-                    .Text = Company.Address2
+                    .Text = BusinessData.Options.Company.Address2
                     .Font = xFont
                     .Color = Color.Black
                     .Align = eHoriAlign.Left
@@ -363,7 +363,7 @@ Namespace HisabGST.oReports
                     .Cols.Add(pageHead2_1)
                 End With
                 With GSTIN
-                    .Text = "GSTN : " & Company.tin & "  DL : " & Company.dl_no
+                    .Text = "GSTN : " & BusinessData.Options.Company.tin & "  DL : " & BusinessData.Options.Company.dl_no
                     .Font = xFont
                     .Color = Color.Black
                     .Align = eHoriAlign.Left
@@ -420,19 +420,19 @@ Namespace HisabGST.oReports
                     .Cols(12).Font = xFontBold
                 End With
                 With tblHeadClone
-                    .Cols(0).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(1).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(2).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(3).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(4).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(5).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(6).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(7).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(8).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(9).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(10).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(11).CellBorder = eCellBorder.AllExceLastBottom
-                    .Cols(12).CellBorder = eCellBorder.AllExceLastBottom
+                    .Cols(0).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(1).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(2).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(3).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(4).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(5).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(6).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(7).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(8).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(9).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(10).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(11).CellBorder = eCellBorder.LeftTopRight
+                    .Cols(12).CellBorder = eCellBorder.LeftTopRight
                 End With
                 .ToTable(tblHeadClone, 0)
                 ' This repeat list mirrors the ToTable calls above in the same order. Add or
@@ -624,18 +624,18 @@ Namespace HisabGST.oReports
                 End With
 
                 With totalTax
-                    .Cols(0).CellBorder = eCellBorder.LeftOnly
-                    .Cols(1).CellBorder = eCellBorder.LeftOnly
-                    .Cols(2).CellBorder = eCellBorder.LeftOnly
-                    .Cols(3).CellBorder = eCellBorder.LeftOnly
-                    .Cols(4).CellBorder = eCellBorder.LeftOnly
-                    .Cols(5).CellBorder = eCellBorder.LeftOnly
-                    .Cols(6).CellBorder = eCellBorder.LeftOnly
-                    .Cols(7).CellBorder = eCellBorder.LeftOnly
+                    .Cols(0).CellBorder = eCellBorder.Left
+                    .Cols(1).CellBorder = eCellBorder.Left
+                    .Cols(2).CellBorder = eCellBorder.Left
+                    .Cols(3).CellBorder = eCellBorder.Left
+                    .Cols(4).CellBorder = eCellBorder.Left
+                    .Cols(5).CellBorder = eCellBorder.Left
+                    .Cols(6).CellBorder = eCellBorder.Left
+                    .Cols(7).CellBorder = eCellBorder.Left
                 End With
 
-                Nettamount.Text = .GetCasing("Tot Items", eStrngCase.ProperCase)
-                TotalTaxableAmount.Text = .GetCasing("Taxable AMT", eStrngCase.ProperCase)
+                Nettamount.Text = .GetCasing("Tot Items", eStrngCase.Proper)
+                TotalTaxableAmount.Text = .GetCasing("Taxable AMT", eStrngCase.Proper)
                 ' Within the state, tax is split in half. For example, TotTax 180 gives CGST 90
                 ' and SGST 90. For another state, the whole 180 appears once as IGST and the
                 ' second cell is left blank.
@@ -647,7 +647,7 @@ Namespace HisabGST.oReports
                     TotalSGST.Text = ""
                 End If
                 TotalIGST.Text = "Tot GST"
-                Netamt.Text = .GetCasing("Gross Total", eStrngCase.ProperCase)
+                Netamt.Text = .GetCasing("Gross Total", eStrngCase.Proper)
                 ' The caption row puts TotAmount, the sum of NetAmt, beside "Gross Total". The
                 ' value row below puts AddAmt in that same cell.
                 TotalInvoiceValue.Text = tbl.FormatDec(TotAmount, 2)
@@ -696,7 +696,7 @@ Namespace HisabGST.oReports
 
                 TotalIGST.Text = .FormatDec(TotTax, 2)
 
-                Netamt.Text = .GetCasing(ChargeName, eStrngCase.ProperCase)
+                Netamt.Text = .GetCasing(ChargeName, eStrngCase.Proper)
 
                 TotalInvoiceValue.Text = .FormatDec(AddAmt, 2)
 
@@ -747,7 +747,7 @@ Namespace HisabGST.oReports
                     .Width = 90
                 End With
                 With eLess
-                    .Text = .GetCasing(LessName, eStrngCase.ProperCase)
+                    .Text = .GetCasing(LessName, eStrngCase.Proper)
                     .Font = xFont
                     .Color = Color.Black
                     .Align = eHoriAlign.Right
@@ -801,7 +801,7 @@ Namespace HisabGST.oReports
                     .Width = 90
                 End With
                 With EmtyNothing
-                    .Text = .GetCasing(LessName, eStrngCase.ProperCase)
+                    .Text = .GetCasing(LessName, eStrngCase.Proper)
                     .Font = xFont
                     .Color = Color.Black
                     .Align = eHoriAlign.Right
@@ -824,7 +824,7 @@ Namespace HisabGST.oReports
                 End With
                 ' These texts replace the placeholder values set in the With blocks above before
                 ' eTotalless1 is summarised. AdjValue ends up showing AdjAmt, not the discount.
-                AdjCaption.Text = .GetCasing(otherRemark, eStrngCase.ProperCase)
+                AdjCaption.Text = .GetCasing(otherRemark, eStrngCase.Proper)
 
                 AdjValue.Text = .FormatDec(AdjAmt, 2) 'Adjustment Value
 
@@ -915,7 +915,7 @@ Namespace HisabGST.oReports
                     .Width = 65
                 End With
                 With footSpace
-                    .Text = "For " & Company.Name & Space(5)
+                    .Text = "For " & BusinessData.Options.Company.Name & Space(5)
                     .Font = New Font("Arial", 10, FontStyle.Bold)
                     .Color = Color.Black
                     .Align = eHoriAlign.Right

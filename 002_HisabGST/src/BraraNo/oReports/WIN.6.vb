@@ -20,7 +20,7 @@ Namespace HisabGST.oReports
                 .ClosePreviewAfterPrint = True
             End With
 
-            Dim SMS As New Reports.WinTable(tbl, 0, Reports.WinTable.eWaitWindType.Printing)
+            Dim SMS As New Reports.WinTable(tbl, 0, Reports.WinTable.eWaitWindType.WaitWind)
             With SMS
 
                 Dim TotalAmt As Decimal = 0, VouNo As String = "", VouDt As String = ""
@@ -110,7 +110,7 @@ Namespace HisabGST.oReports
                         AddDesc = IIf(AddDesc.Length > 0, AddDesc, "Add")
                         LessDesc = IIf(LessDesc.Length > 0, LessDesc, "Less")
                         AdjDesc1 = IIf(AdjDesc1.Length > 0, AdjDesc1, "Adjustment")
-                        AdjDesc = DataMaster.oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hGUID = " & oLIB.Strings.ToSave(BsTran.Current("ID1").ToString), eConnString.ConnString_TDS)
+                        AdjDesc = DataMaster.oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hGUID = " & oLIB.Strings.ToSave(BsTran.Current("ID1").ToString), eConnString.BussinessOrData)
                     End If
                 End If
                 '=============================================== HEADER ==========================================================================
@@ -123,7 +123,7 @@ Namespace HisabGST.oReports
                     .Font = FontBOLD
                     .Color = Color.Black
                     .Width = 80
-                    .Align = eHoriAlign.haCenter
+                    .Align = eHoriAlign.Center
                 End With
                 Dim r00 As Reports.tDocuTbl = .GetNew
                 Dim r1 As Reports.tDocuTbl = .GetNew
@@ -139,7 +139,7 @@ Namespace HisabGST.oReports
                 Dim r11 As Reports.tDocuTbl = .GetNew
                 With r00
                     .Font = FontNORM
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Color = Color.Black
                     .Text = "Qty."
                     .Width = 45
@@ -148,7 +148,7 @@ Namespace HisabGST.oReports
                 With r1
                     .Font = FontNORM
                     .Color = Color.Black
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Text = "Fr."
                     .Width = 45
 
@@ -180,7 +180,7 @@ Namespace HisabGST.oReports
                 With r6
                     .Font = FontNORM
                     .Color = Color.Black
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Text = "MRP"
                     .Width = 75
                 End With
@@ -188,14 +188,14 @@ Namespace HisabGST.oReports
                 With r7
                     .Font = FontNORM
                     .Color = Color.Black
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Text = "P. Rate"
                     .Width = 100
                 End With
                 With r8
                     .Font = New Font("Arial", 8, FontStyle.Regular)
                     .Color = Color.Black
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Text = "Nett Amount"
                     .Width = 100
                 End With
@@ -245,7 +245,7 @@ Namespace HisabGST.oReports
                     .Color = Color.Black
                     .Text = "DR Note No. " & VouNo & "  Date : " & VouDt
                     .Width = 100
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
 
                 End With
 
@@ -262,14 +262,14 @@ Namespace HisabGST.oReports
                     .Color = Color.Black
                     .Text = BusinessData.Options.Company.Address1
                     .Width = 400
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
                 With r19
                     .Font = New Font("Arial", 11, FontStyle.Bold)
                     .Color = Color.Black
                     .Text = AccountNM
                     .Width = 100
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
                 With r15
                     .Cols.Add(r18)
@@ -280,14 +280,14 @@ Namespace HisabGST.oReports
                     .Color = Color.Black
                     .Text = BusinessData.Options.Company.Address2
                     .Width = 400
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
                 With r22
                     .Font = FontNORM
                     .Color = Color.Black
                     .Text = AccountIdentifier
                     .Width = 100
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
                 With r20
                     .Cols.Add(r21)
@@ -299,7 +299,7 @@ Namespace HisabGST.oReports
                     .Color = Color.Black
                     .Text = BusinessData.Options.Company.dl_no
                     .Width = 400
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
 
                 With r24
@@ -307,7 +307,7 @@ Namespace HisabGST.oReports
                     .Color = Color.Black
                     .Text = CrSAccount
                     .Width = 100
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
 
                 With r14
@@ -322,7 +322,7 @@ Namespace HisabGST.oReports
                 .ToTable(r15, 0)
                 .ToTable(r20, 0)
                 .ToTable(r14, 0)
-                .ToTable(.Line(92, eHoriAlign.haLeft), 0)
+                .ToTable(.Line(92, eHoriAlign.Left), 0)
 
                 ' r206 is taken from r13 while r13 still holds the column captions. The loop below
                 ' overwrites r13's text for every item, so this copy has to be made before that
@@ -344,7 +344,7 @@ Namespace HisabGST.oReports
                 End With
                 .ToTable(r206, 0)
 
-                .ToTable(.Line(92, eHoriAlign.haLeft), 0)
+                .ToTable(.Line(92, eHoriAlign.Left), 0)
 
                 ' These are the header rows already written above, registered again so they
                 ' repeat. The ruling lines emitted between them are not in this list.
@@ -360,7 +360,7 @@ Namespace HisabGST.oReports
                 ' Item rows are read from ItemLedger on the TDS connection, not from the
                 ' BsItemLedger argument. Print order follows hid. An empty result prints no item
                 ' lines, but the header and footer are still produced.
-                BSItem.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID) & " order by hid", eConnString.ConnString_TDS, -100)
+                BSItem.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID) & " order by hid", eConnString.BussinessOrData, -100)
 
                 Dim aQTY As String
                 Dim aFREEQTY As String
@@ -421,7 +421,7 @@ Namespace HisabGST.oReports
                 Next
 
                 '=============================================== PET BILL SUMMARY  ==========================================================================
-                .ToSummary(.Line(92, eHoriAlign.haLeft))
+                .ToSummary(.Line(92, eHoriAlign.Left))
 
                 Dim t2c1 = .GetNew
                 Dim t2c2 = .GetNew
@@ -432,7 +432,7 @@ Namespace HisabGST.oReports
                     .Font = FontNORM
                     .Color = Color.Black
                     .Text = ""
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Width = 300
 
                 End With
@@ -440,7 +440,7 @@ Namespace HisabGST.oReports
                     .Font = FontNORM
                     .Color = Color.Black
                     .Text = ""
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Width = 80
 
                 End With
@@ -448,7 +448,7 @@ Namespace HisabGST.oReports
                     .Font = FontNORM
                     .Color = Color.Black
                     .Text = ""
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Width = 320
 
                 End With
@@ -456,7 +456,7 @@ Namespace HisabGST.oReports
                     .Font = FontNORM
                     .Color = Color.Black
                     .Text = ""
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
                     .Width = 80
 
                 End With
@@ -483,7 +483,7 @@ Namespace HisabGST.oReports
 
 
                 .ToSummary(t22)
-                .ToSummary(.Line(92, eHoriAlign.haLeft))
+                .ToSummary(.Line(92, eHoriAlign.Left))
 
                 '=============================================== PET BILL SUMMARY SIGNATURE==========================================================================
                 Dim t5c1 = .GetNew
@@ -496,7 +496,7 @@ Namespace HisabGST.oReports
                     .Text = .NumSpell(Val(NetAmt))
                     .Font = FontNORM
                     .Color = Color.Black
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                     .Width = 445
                 End With
 
@@ -506,7 +506,7 @@ Namespace HisabGST.oReports
                     .Width = 65
                     .Font = FontNORM
                     .Color = Color.Black
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                 End With
 
                 With t5c3
@@ -515,7 +515,7 @@ Namespace HisabGST.oReports
                     .Text = "For " & BusinessData.Options.Company.Name & Space(5)
                     .Font = New Font("Arial", 10, FontStyle.Bold)
                     .Color = Color.Black
-                    .Align = eHoriAlign.haRight
+                    .Align = eHoriAlign.Right
 
                 End With
 
@@ -536,7 +536,7 @@ Namespace HisabGST.oReports
                     .Text = "Remarks : " & Narration
                     .Font = FontNORM
                     .Color = Color.Black
-                    .Align = eHoriAlign.haLeft
+                    .Align = eHoriAlign.Left
                     .Width = 700
                 End With
 

@@ -24,7 +24,7 @@ Partial Public Class WIN
             .AutoPgNo.AdjustY = 20
             .ClosePreviewAfterPrint = True
         End With
-        Dim WT As New HisabSys.Reports.WinTable(Page, 0, HisabSys.Reports.WinTable.eWaitWindType.PercentageWindow)
+        Dim WT As New HisabSys.Reports.WinTable(Page, 0, HisabSys.Reports.WinTable.eWaitWindType.WaitThermo)
         With WT
 
             Dim NET As Decimal = 0

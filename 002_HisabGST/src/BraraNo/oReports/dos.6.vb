@@ -22,10 +22,10 @@ Namespace HisabGST.oReports
                     With .AutoPgNo
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = HisabSys.eAutoPgnoAlign.HeadCentre
+                        .Align = HisabSys.eAutoPgnoAlign.TopCenter
                     End With
                 End With
-                Dim oRepo As New DosTable(journalID.ToString, oPgSettings, eDotPitch.Normal, 0, 0)
+                Dim oRepo As New DosTable(journalID.ToString, oPgSettings, eDotPitch.CPI10, 0, 0)
                 With oRepo
                     .ShowMarginBoundsInPreview = True
                     Dim IsOtherState As Boolean = False
@@ -56,10 +56,10 @@ Namespace HisabGST.oReports
                     End With
                     ' This is a single expanded-print cell holding the memo number and date.
                     ' SkipFullCompress is set on it.
-                    Dim tblHead1 As tDosTbl = .GetClone(Dosbook, "Memo No:" + vno + " TAX INVOICE Date:" + dt, eHoriAlign.Left, eEscPrint.None, eStrngCase.None, 0)
+                    Dim tblHead1 As tDosTbl = .GetClone(Dosbook, "Memo No:" + vno + " TAX INVOICE Date:" + dt, eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With tblHead1
-                        .Align = eHoriAlign.Centre
-                        .EscCode = eEscPrint.Expand
+                        .Align = eHoriAlign.Center
+                        .EscCode = eEscPrint.Enlarged
                         .SkipFullCompress = True
 
                     End With
@@ -94,7 +94,7 @@ Namespace HisabGST.oReports
                     ' lines and not the quantity. totMRP uses totqty, and totFree is the MRP value
                     ' of the free quantity.
                     str2 = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " + journalID.ToString
-                    Using dr As SqlDataReader = oSQL.Run.Reader(str2, eConnString.Current)
+                    Using dr As SqlDataReader = oSQL.Run.Reader(str2, eConnString.BussinessOrData)
                         If dr.HasRows Then
                             While dr.Read
                                 _total_pcs = dr("totCount")
@@ -181,7 +181,7 @@ Namespace HisabGST.oReports
                     Dim gstN As String = ""
                     gstN = BsItemLedger.Current("CrAcGSTN").ToString
                     'Titles
-                    Dim title1 As tDosTbl = .GetClone(Dosbook, "TITLE2", eHoriAlign.Left, eEscPrint.None, eStrngCase.None, 0)
+                    Dim title1 As tDosTbl = .GetClone(Dosbook, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
 
                     Dim title11 As tDosTbl = .GetClone(Dosbook)
                     Dim title12 As tDosTbl = .GetClone(Dosbook)
@@ -199,7 +199,7 @@ Namespace HisabGST.oReports
                         .Cols(1).Text = "Customer: " + Input1 + " [" + Input2 + "]"
                     End With
 
-                    Dim title2 As tDosTbl = .GetClone(Dosbook, "TITLE3", eHoriAlign.Left, eEscPrint.None, eStrngCase.None, 0)
+                    Dim title2 As tDosTbl = .GetClone(Dosbook, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     Dim title21 As tDosTbl = .GetClone(Dosbook)
                     Dim title22 As tDosTbl = .GetClone(Dosbook)
                     With title2
@@ -207,8 +207,8 @@ Namespace HisabGST.oReports
                         .Cols.Add(title22)
                         .Cols(0).SetColumnAttribs(45, False, eRepoStatus.NA)
                         .Cols(1).SetColumnAttribs(50, False, eRepoStatus.NA)
-                        .Cols(0).EscCode = eEscPrint.None
-                        .Cols(1).EscCode = eEscPrint.None
+                        .Cols(0).EscCode = eEscPrint.Normal
+                        .Cols(1).EscCode = eEscPrint.Normal
                         .Cols(1).Align = eHoriAlign.Left
                         .Cols(0).Text = BusinessData.Options.Company.Address1
                         .Cols(1).Text = "Address : " + custAddress
@@ -216,7 +216,7 @@ Namespace HisabGST.oReports
 
                     ' title3, title4 and title5 are cloned from title2, so they inherit its 45/50
                     ' column widths and alignment. Only their texts are set here.
-                    Dim title3 As tDosTbl = .GetClone(title2, "TITLE4", eHoriAlign.Left, eEscPrint.None, eStrngCase.None, 0)
+                    Dim title3 As tDosTbl = .GetClone(title2, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With title3
                         .Cols(0).Text = BusinessData.Options.Company.Address2
                         ' The length is checked on the trimmed value, but the untrimmed value is
@@ -233,13 +233,13 @@ Namespace HisabGST.oReports
                         End If
                     End With
 
-                    Dim title4 As tDosTbl = .GetClone(title2, "TITLE5", eHoriAlign.Left, eEscPrint.None, eStrngCase.None, 0)
+                    Dim title4 As tDosTbl = .GetClone(title2, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With title4
                         .Cols(0).Text = BusinessData.Options.Company.tin
                         .Cols(1).Text = "DL : " + Drug_DL
                     End With
 
-                    Dim title5 As tDosTbl = .GetClone(title2, "TITLE5", eHoriAlign.Left, eEscPrint.None, eStrngCase.None, 0)
+                    Dim title5 As tDosTbl = .GetClone(title2, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With title5
                         .Cols(0).Text = "DL : " + BusinessData.Options.Company.dl_no
                         .Cols(1).Text = "Contact No- " + custPhone + " State- " + custState
@@ -302,19 +302,19 @@ Namespace HisabGST.oReports
                         .Cols(11).SetColumnAttribs(3, True, eRepoStatus.NA) 'GST%
                         .Cols(12).SetColumnAttribs(8, True, eRepoStatus.NA) 'Amount
 
-                        .Cols(0).EscCode = eEscPrint.regular
-                        .Cols(1).EscCode = eEscPrint.regular
-                        .Cols(2).EscCode = eEscPrint.regular
-                        .Cols(3).EscCode = eEscPrint.regular
-                        .Cols(4).EscCode = eEscPrint.regular
-                        .Cols(5).EscCode = eEscPrint.regular
-                        .Cols(6).EscCode = eEscPrint.regular
-                        .Cols(7).EscCode = eEscPrint.regular
-                        .Cols(8).EscCode = eEscPrint.regular
-                        .Cols(9).EscCode = eEscPrint.regular
-                        .Cols(10).EscCode = eEscPrint.regular
-                        .Cols(11).EscCode = eEscPrint.regular
-                        .Cols(12).EscCode = eEscPrint.regular
+                        .Cols(0).EscCode = eEscPrint.Normal
+                        .Cols(1).EscCode = eEscPrint.Normal
+                        .Cols(2).EscCode = eEscPrint.Normal
+                        .Cols(3).EscCode = eEscPrint.Normal
+                        .Cols(4).EscCode = eEscPrint.Normal
+                        .Cols(5).EscCode = eEscPrint.Normal
+                        .Cols(6).EscCode = eEscPrint.Normal
+                        .Cols(7).EscCode = eEscPrint.Normal
+                        .Cols(8).EscCode = eEscPrint.Normal
+                        .Cols(9).EscCode = eEscPrint.Normal
+                        .Cols(10).EscCode = eEscPrint.Normal
+                        .Cols(11).EscCode = eEscPrint.Normal
+                        .Cols(12).EscCode = eEscPrint.Normal
 
                         .Cols(0).Text = Mfg
                         .Cols(1).Text = batch
@@ -470,27 +470,27 @@ Namespace HisabGST.oReports
                         _amount = .Tools.FormatDec(row("NetAmt"), 2)
 
                         With title6
-                            .Cols(0).EscCode = eEscPrint.regular
-                            .Cols(1).EscCode = eEscPrint.regular
-                            .Cols(2).EscCode = eEscPrint.regular
-                            .Cols(3).EscCode = eEscPrint.regular
-                            .Cols(4).EscCode = eEscPrint.regular
-                            .Cols(5).EscCode = eEscPrint.regular
-                            .Cols(6).EscCode = eEscPrint.regular
-                            .Cols(7).EscCode = eEscPrint.regular
-                            .Cols(8).EscCode = eEscPrint.regular
-                            .Cols(9).EscCode = eEscPrint.regular
-                            .Cols(10).EscCode = eEscPrint.regular
-                            .Cols(11).EscCode = eEscPrint.regular
-                            .Cols(12).EscCode = eEscPrint.regular
+                            .Cols(0).EscCode = eEscPrint.Normal
+                            .Cols(1).EscCode = eEscPrint.Normal
+                            .Cols(2).EscCode = eEscPrint.Normal
+                            .Cols(3).EscCode = eEscPrint.Normal
+                            .Cols(4).EscCode = eEscPrint.Normal
+                            .Cols(5).EscCode = eEscPrint.Normal
+                            .Cols(6).EscCode = eEscPrint.Normal
+                            .Cols(7).EscCode = eEscPrint.Normal
+                            .Cols(8).EscCode = eEscPrint.Normal
+                            .Cols(9).EscCode = eEscPrint.Normal
+                            .Cols(10).EscCode = eEscPrint.Normal
+                            .Cols(11).EscCode = eEscPrint.Normal
+                            .Cols(12).EscCode = eEscPrint.Normal
 
                             ' Lines that carry remarks print their description and MRP in bold.
                             If Len(row("remarks").ToString.Trim) > 0 Then
                                 title6.Cols(3).EscCode = eEscPrint.Bold
                                 title6.Cols(7).EscCode = eEscPrint.Bold
                             Else
-                                title6.Cols(3).EscCode = eEscPrint.regular
-                                title6.Cols(7).EscCode = eEscPrint.regular
+                                title6.Cols(3).EscCode = eEscPrint.Normal
+                                title6.Cols(7).EscCode = eEscPrint.Normal
                             End If
                             .Cols(0).Text = _mfg
                             .Cols(1).Text = _batch
@@ -693,11 +693,11 @@ Namespace HisabGST.oReports
                             _bal = 0
                             ' The balance is read from AccLedgerList for the credit account only
                             ' when PrintBalanceOnBill is on.
-                            _bal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Current)
+                            _bal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                             If IsDBNull(_bal) Then
                             Else
                                 If _bal <> 0 Then
-                                    _bal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Current)
+                                    _bal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                                 Else
                                     _bal = 0
                                 End If

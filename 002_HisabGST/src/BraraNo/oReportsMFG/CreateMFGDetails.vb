@@ -170,7 +170,7 @@ Public Class CreateMFGdetails
                         params.Add(ParamRemarks)
 
                         'using stored procedure here
-                        oSQL.Paramertic.RunStored("usp_AddManufacturingDetails", HisabSys.eConnString._DataConnection, params, -100)
+                        oSQL.Paramertic.RunStored("usp_AddManufacturingDetails", HisabSys.eConnString.BussinessOrData, params, -100)
                         ' A False in the first parameter after the call shows the third
                         ' parameter's value. The loop carries on either way.
                         If params(0).SqlValue = SqlTypes.SqlBoolean.False Then MessageBox.Show(params(2).Value.ToString)

@@ -20,12 +20,12 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.RIGHT
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
             ' journalID is passed as text to name the table. The pitch of 16.8 cpi is what the
             ' 95-character rows are laid out for.
-            Dim orpt As New DosTable(journalID.ToString, oPaper, eDotPitch.DOT_16_8_cpi, 0, 0)
+            Dim orpt As New DosTable(journalID.ToString, oPaper, eDotPitch.CPI10, 0, 0)
             Dim dl As DosTable = orpt
             dl.ShowMarginBoundsInPreview = True
             'col attributes
@@ -33,7 +33,7 @@ Partial Public Class DOS
             With c_t
                 .Text = "Row Template"
             End With
-            Dim taxinvoice As tDosTbl = dl.GetClone(c_t, "    TAX INVOICE", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.NONE, 0)
+            Dim taxinvoice As tDosTbl = dl.GetClone(c_t, "    TAX INVOICE", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.Normal, 0)
             With taxinvoice
                 .Align = eHoriAlign.CENTER
                 .EscCode = eEscPrint.BOLD
@@ -87,7 +87,7 @@ Partial Public Class DOS
             ' once. MRP is totalled on totqty, trade value on qty, and free value at MRP on
             ' freeqty.
             Dim sSQL As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-            Using Reader As SqlDataReader = DataMaster.oSQL.Run.Reader(sSQL, eConnString.AppDB)
+            Using Reader As SqlDataReader = DataMaster.oSQL.Run.Reader(sSQL, eConnString.BussinessOrData)
                 If Reader.HasRows Then
                     While Reader.Read
                         totalItem = Reader("totCount")
@@ -153,7 +153,7 @@ Partial Public Class DOS
             Dim regNo As String = ""
             regNo = BsItemLedger.Current("CrAcGSTN").ToString
 
-            Dim title2 As tDosTbl = dl.GetClone(c_t, "TITLE2", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.NONE, 0)
+            Dim title2 As tDosTbl = dl.GetClone(c_t, "TITLE2", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.Normal, 0)
             Dim ptname1 As tDosTbl = dl.GetClone(c_t)
             Dim memoNo1 As tDosTbl = dl.GetClone(c_t)
             With title2
@@ -173,7 +173,7 @@ Partial Public Class DOS
 
             End With
 
-            Dim title3 As tDosTbl = dl.GetClone(c_t, "TITLE3", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.NONE, 0)
+            Dim title3 As tDosTbl = dl.GetClone(c_t, "TITLE3", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.Normal, 0)
             Dim coladdress1 As tDosTbl = dl.GetClone(c_t)
             Dim ptname As tDosTbl = dl.GetClone(c_t)
             With title3
@@ -189,13 +189,13 @@ Partial Public Class DOS
             End With
 
             ' Cloned from title3, so the row keeps the 45/50 column widths. Only the text changes.
-            Dim title4 As tDosTbl = dl.GetClone(title3, "TITLE4", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.NONE, 0)
+            Dim title4 As tDosTbl = dl.GetClone(title3, "TITLE4", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.Normal, 0)
             With title4
                 .Cols(0).Text = BusinessData.Options.Company.Address2
                 .Cols(1).Text = "Address : " & PtAddress2
             End With
 
-            Dim title5 As tDosTbl = dl.GetClone(title3, "TITLE5", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.NONE, 0)
+            Dim title5 As tDosTbl = dl.GetClone(title3, "TITLE5", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.Normal, 0)
             With title5
                 .Cols(0).Text = BusinessData.Options.Company.tin
                 ' A 15-character value is treated as a GSTN and a 10-character value as a PAN. Any
@@ -210,7 +210,7 @@ Partial Public Class DOS
                 End If
             End With
 
-            Dim title6 As tDosTbl = dl.GetClone(title3, "TITLE5", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.NONE, 0)
+            Dim title6 As tDosTbl = dl.GetClone(title3, "TITLE5", eHoriAlign.LEFT, eEscPrint.NORMAL, eStrngCase.Normal, 0)
             With title6
                 .Cols(0).Text = "DL : " & BusinessData.Options.Company.dl_no
                 .Cols(1).Text = "Contact No- " & PhoneNo & " State- " & state
@@ -517,10 +517,10 @@ Partial Public Class DOS
                 Dim lastLedNetBal As Decimal
                 If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                     lastLedNetBal = 0
-                    lastLedNetBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.AppDB)
+                    lastLedNetBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                     If Not IsDBNull(lastLedNetBal) Then
                         If lastLedNetBal <> 0 Then
-                            lastLedNetBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.AppDB)
+                            lastLedNetBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         Else
                             lastLedNetBal = 0
                         End If

@@ -16,7 +16,7 @@ Partial Public Class DOS
             Dim rptStatus As eRepoStatus = eRepoStatus.NA : Dim page As New Reports.tPgSettings : With page
                 .SetPaper(.Papers.HisabBill)
                 .SetMargins(0, 20, 20, 20)
-                With .AutoPgNo : .SwithOn = False : .Prefix = "Page - " : .Align = eAutoPgnoAlign.Right : End With
+                With .AutoPgNo : .SwithOn = False : .Prefix = "Page - " : .Align = eAutoPgnoAlign.BottomRight : End With
             End With : Dim report As New DosTable(journalID.ToString, page, eDotPitch.Cpi12) : With report
                 .ShowMarginBoundsInPreview = True
                 Dim tblPrintSettings As tDosTbl = .GetNew : With tblPrintSettings
@@ -51,7 +51,7 @@ Partial Public Class DOS
                 ' SUMs come back NULL, the Decimal assignments below throw, and the catch reports
                 ' the error.
                 Dim strSQL As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using rdr As SqlDataReader = oSQL.Run.Reader(strSQL, eConnString.Accounts)
+                Using rdr As SqlDataReader = oSQL.Run.Reader(strSQL, eConnString.BussinessOrData)
                     If rdr.HasRows Then
                         While rdr.Read()
                             TotalCount = rdr("totCount") : totalMRP = rdr("totMRP") : pblAmt = rdr("totAmount") : totalTrade = rdr("totTrade")
@@ -97,7 +97,7 @@ Partial Public Class DOS
                 Dim tblTitle1_2 As tDosTbl = .GetClone(tblPrintSettings, "TITLE2", eHoriAlign.Left) : Dim tbltitle1_3 As tDosTbl = .GetClone(tblPrintSettings) : Dim tbltitle1_3Right As tDosTbl = .GetClone(tblPrintSettings)
                 With tblTitle1_2 : .Cols.Add(tbltitle1_3) : .Cols.Add(tbltitle1_3Right)
                     .Cols(0).SetColumnAttribs(35) : .Cols(1).SetColumnAttribs(60)
-                    .Cols(0).EscCode = eEscPrint.Condensed : .Cols(1).EscCode = eEscPrint.Condensed : .Cols(0).Align = eHoriAlign.Left : .Cols(1).Align = eHoriAlign.Right
+                    .Cols(0).EscCode = eEscPrint.Compressed : .Cols(1).EscCode = eEscPrint.Compressed : .Cols(0).Align = eHoriAlign.Left : .Cols(1).Align = eHoriAlign.Right
                     .Cols(0).Text = BusinessData.Options.Company.Name : .Cols(1).Text = "Memo No: " + v_id + " Date:" + v_dt + " [Due:" + due_dt + "]"
                 End With : Dim tbltitle1_4 As tDosTbl = .GetClone(tblPrintSettings, "TITLE3", eHoriAlign.Left) : Dim tbltitle1_4Left As tDosTbl = .GetClone(tblPrintSettings)
                 Dim tbltitle1_4Right As tDosTbl = .GetClone(tblPrintSettings) : With tbltitle1_4 : .Cols.Add(tbltitle1_4Left) : .Cols.Add(tbltitle1_4Right)
@@ -142,8 +142,8 @@ Partial Public Class DOS
                     ' Both branches set the style because tblContColums is reused for every row.
                     ' Otherwise a condensed row would carry its style into the next one.
                     If Len(rw("remarks").ToString().Trim()) > 0 Then
-                        tblContColums.Cols(2).EscCode = eEscPrint.Condensed
-                        tblContColums.Cols(7).EscCode = eEscPrint.Condensed
+                        tblContColums.Cols(2).EscCode = eEscPrint.Compressed
+                        tblContColums.Cols(7).EscCode = eEscPrint.Compressed
                     Else
                         tblContColums.Cols(2).EscCode = eEscPrint.Normal
                         tblContColums.Cols(7).EscCode = eEscPrint.Normal
@@ -268,10 +268,10 @@ Partial Public Class DOS
                 With TotalCalc_table3
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                         Dim lastLedger As Decimal = 0.0
-                        lastLedger = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Accounts)
+                        lastLedger = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         If IsDBNull(lastLedger) Then
                         Else
-                            If Not lastLedger = 0 Then lastLedger = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Accounts) Else lastLedger = 0
+                            If Not lastLedger = 0 Then lastLedger = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData) Else lastLedger = 0
                         End If
                         ' A zero balance with a remark prints the remark alone. A balance without
                         ' a remark prints the balance alone. When both are present they are joined

@@ -20,7 +20,7 @@ Namespace HisabGST.oReports
                     With .AutoPgNo
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = eAutoPgnoAlign.PageOf
+                        .Align = eAutoPgnoAlign.BottomCenter
                     End With
                 End With
                 Dim oT As New DosTable(journalID.ToString, oPage)

@@ -32,7 +32,7 @@ Namespace HisabGST.oReports
 
                 ' The table is keyed by the journal number and printed at Pica17 pitch. The column
                 ' widths below count characters at that pitch.
-                Dim DosTable As New HisabSys.Reports.DosTable(journalID.ToString, pgStyle, eDotPitch.Pica17)
+                Dim DosTable As New HisabSys.Reports.DosTable(journalID.ToString, pgStyle, eDotPitch.CPI17)
 
                 With DosTable
 
@@ -72,7 +72,7 @@ Namespace HisabGST.oReports
                     Dim TITLE1 As tDosTbl
                     TITLE1 = .GetClone(RowTmpl, "Memo No:" & voucherID & " TAX INVOICE Date:" & DateBill)
                     With TITLE1
-                        .Align = eHoriAlign.CenterAlign
+                        .Align = eHoriAlign.Center
                         .EscCode = eEscPrint.Bold
                         .SkipFullCompress = True
                     End With
@@ -111,7 +111,7 @@ Namespace HisabGST.oReports
                     ' and free goods are valued at mrpall.
                     strData = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
 
-                    Using dr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(strData, eConnString.HisabData)
+                    Using dr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(strData, eConnString.BussinessOrData)
                         If dr.HasRows Then
                             While dr.Read
                                 ItemCount = dr("totCount")
@@ -202,11 +202,11 @@ Namespace HisabGST.oReports
                         .Cols(1).SetColumnAttribs(55, False, 1)
 
 
-                        .Cols(0).EscCode = eEscPrint.Bold_BigF_M
-                        .Cols(1).EscCode = eEscPrint.Bold_BigF_M
+                        .Cols(0).EscCode = eEscPrint.Bold
+                        .Cols(1).EscCode = eEscPrint.Bold
 
-                        .Cols(0).Align = eHoriAlign.LeftAlign
-                        .Cols(1).Align = eHoriAlign.LeftAlign
+                        .Cols(0).Align = eHoriAlign.Left
+                        .Cols(1).Align = eHoriAlign.Left
 
                         .Cols(0).Text = HisabSys.BusinessData.Options.Company.Name
 
@@ -229,7 +229,7 @@ Namespace HisabGST.oReports
                         .Cols(0).EscCode = eEscPrint.Compressed
                         .Cols(1).EscCode = eEscPrint.Compressed
 
-                        .Cols(1).Align = eHoriAlign.LeftAlign
+                        .Cols(1).Align = eHoriAlign.Left
 
                         .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address1
                         .Cols(1).Text = "Address : " & adres1
@@ -287,7 +287,7 @@ Namespace HisabGST.oReports
 
                     'declare table heading and header columns
 
-                    Dim LINE1 As tDosTbl = .GetLine(0, eHoriAlign.LeftAlign)
+                    Dim LINE1 As tDosTbl = .GetLine(0, eHoriAlign.Left)
 
                     ' The twelve item columns are 4+10+6+23+7+6+5+8+8+6+4+8 = 95 characters wide.
                     ' Most other two-column and footer rows also total 95, so widening one column
@@ -361,8 +361,8 @@ Namespace HisabGST.oReports
                         ' Rows that carry remarks print the product name and MRP in bold, big
                         ' font. All other rows print those two columns compressed.
                         If Len(dr("remarks").ToString.Trim) > 0 Then
-                            tblHead.Cols(3).EscCode = eEscPrint.Bold_BigF_M
-                            tblHead.Cols(7).EscCode = eEscPrint.Bold_BigF_M
+                            tblHead.Cols(3).EscCode = eEscPrint.Bold
+                            tblHead.Cols(7).EscCode = eEscPrint.Bold
                         Else
                             tblHead.Cols(3).EscCode = eEscPrint.Compressed
                             tblHead.Cols(7).EscCode = eEscPrint.Compressed
@@ -592,11 +592,11 @@ Namespace HisabGST.oReports
                         If oOPTION1.PrintBalanceOnBill Then
                             Dim ledgerBalance As Decimal = 0.0
 
-                            ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.HisabData)
+                            ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                             If IsDBNull(ledgerBalance) Then
                             Else
                                 If ledgerBalance <> 0 Then
-                                    ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.HisabData)
+                                    ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                                 Else
                                     ledgerBalance = 0
                                 End If
@@ -641,7 +641,7 @@ Namespace HisabGST.oReports
                         .Cols(0).SetColumnAttribs(60, True, 1)
                         .Cols(1).SetColumnAttribs(35, True, 1)
 
-                        .Cols(0).Align = eHoriAlign.LeftAlign
+                        .Cols(0).Align = eHoriAlign.Left
 
                         .Cols(0).Text = "Remarks: " & remarks
 
@@ -674,7 +674,7 @@ Namespace HisabGST.oReports
                         .Cols(0).SetColumnAttribs(55, True, 1)
                         .Cols(1).SetColumnAttribs(40, True, 1)
 
-                        .Cols(0).Align = eHoriAlign.LeftAlign
+                        .Cols(0).Align = eHoriAlign.Left
                         .Cols(0).Text = ""
                         .Cols(1).Text = ""
 

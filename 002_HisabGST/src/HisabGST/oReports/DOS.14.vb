@@ -37,8 +37,8 @@ Partial Public Class DOS
 
                 Dim thdr0 As Reports.tDosTbl = .GetClone(thdr, " TAX INVOICE")
                 With thdr0
-                    .Align = eHoriAlign.beCenter
-                    .EscCode = eEscPrint.BoldD
+                    .Align = eHoriAlign.Center
+                    .EscCode = eEscPrint.Bold
                     .SkipFullCompress = True
                 End With
 
@@ -100,7 +100,7 @@ Partial Public Class DOS
                 ' All the item totals come from one aggregate row. totFree values free goods at
                 ' MRP, so mrpall 50 with freeqty 2 adds 100. totMRP uses totqty rather than qty.
                 Dim query As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString()
-                Using reader_i As SqlDataReader = oSQL.Run.Reader(query, eConnString.Acnt)
+                Using reader_i As SqlDataReader = oSQL.Run.Reader(query, eConnString.BussinessOrData)
                     If reader_i.HasRows Then
                         While reader_i.Read
                             totPacks = reader_i("totCount")
@@ -194,11 +194,11 @@ Partial Public Class DOS
                     .Cols(0).SetColumnAttribs(35)
                     .Cols(1).SetColumnAttribs(60)
 
-                    .Cols(0).EscCode = eEscPrint.ItalicD
-                    .Cols(1).EscCode = eEscPrint.ItalicD
+                    .Cols(0).EscCode = eEscPrint.Italics
+                    .Cols(1).EscCode = eEscPrint.Italics
 
-                    .Cols(0).Align = eHoriAlign.beLeft
-                    .Cols(1).Align = eHoriAlign.beRight
+                    .Cols(0).Align = eHoriAlign.Left
+                    .Cols(1).Align = eHoriAlign.Right
                     .Cols(0).Text = Company.Name
                     .Cols(1).Text = "Memo No: " & oldMemoNo & " Date:" & oldMemoDate & " [Due:" & memoDueDate & "]"
                 End With
@@ -214,10 +214,10 @@ Partial Public Class DOS
                     .Cols(0).SetColumnAttribs(45)
                     .Cols(1).SetColumnAttribs(50)
 
-                    .Cols(0).EscCode = eEscPrint.rRegular
-                    .Cols(1).EscCode = eEscPrint.rRegular
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
 
-                    .Cols(1).Align = eHoriAlign.beLeft
+                    .Cols(1).Align = eHoriAlign.Left
                     .Cols(0).Text = Company.Address1
                     .Cols(1).Text = "Customer: " & suppName & " [" & Route & "]"
                 End With
@@ -333,11 +333,11 @@ Partial Public Class DOS
                     ' item. Otherwise italics from a row with remarks would carry into the next
                     ' row.
                     If Len(item("remarks").ToString.Trim()) > 0 Then
-                        thdrHead.Cols(3).EscCode = eEscPrint.ItalicD
-                        thdrHead.Cols(7).EscCode = eEscPrint.ItalicD
+                        thdrHead.Cols(3).EscCode = eEscPrint.Italics
+                        thdrHead.Cols(7).EscCode = eEscPrint.Italics
                     Else
-                        thdrHead.Cols(3).EscCode = eEscPrint.rRegular
-                        thdrHead.Cols(7).EscCode = eEscPrint.rRegular
+                        thdrHead.Cols(3).EscCode = eEscPrint.Normal
+                        thdrHead.Cols(7).EscCode = eEscPrint.Normal
                     End If
 
                     ' A maker code longer than 4 characters is cut to its first 3, so "ABCDE"
@@ -543,11 +543,11 @@ Partial Public Class DOS
                     ' Otherwise only the journal remarks can appear on this row.
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                         Dim LedgerBalance As Decimal = 0
-                        LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current.Item("CrAccID")).ToString, eConnString.Acnt)
+                        LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current.Item("CrAccID")).ToString, eConnString.BussinessOrData)
                         If IsDBNull(LedgerBalance) Then
                         Else
                             If LedgerBalance <> 0 Then
-                                LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current.Item("CrAccID")).ToString, eConnString.Acnt)
+                                LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current.Item("CrAccID")).ToString, eConnString.BussinessOrData)
                             Else
                                 LedgerBalance = 0
                             End If
@@ -582,7 +582,7 @@ Partial Public Class DOS
 
                     .Cols(0).SetColumnAttribs(60, True)
                     .Cols(1).SetColumnAttribs(35, True)
-                    .Cols(0).Align = eHoriAlign.beLeft
+                    .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = "Remarks: " & Remarks
                     ' A non-empty billRemarks option replaces both the Remarks text and the
                     ' last-payment note. It is appended to the fixed prefix with no separator.
@@ -607,7 +607,7 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols(0).SetColumnAttribs(55, True)
                     .Cols(1).SetColumnAttribs(40, True)
-                    .Cols(0).Align = eHoriAlign.beLeft
+                    .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = ""
                     .Cols(1).Text = ""
                 End With

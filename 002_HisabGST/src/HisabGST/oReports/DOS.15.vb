@@ -26,7 +26,7 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.Right
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
             Dim oBillReport As New Reports.DosTable(journalID.ToString, oPgSettings)
@@ -43,8 +43,8 @@ Partial Public Class DOS
                 End With
                 obVoucherTitle = .GetClone(obTitle, " TAX INVOICE")
                 With obVoucherTitle
-                    .Align = eHoriAlign.Centre
-                    .EscCode = eEscPrint.Expanded
+                    .Align = eHoriAlign.Center
+                    .EscCode = eEscPrint.Enlarged
                     .SkipFullCompress = True
                 End With
 
@@ -215,8 +215,8 @@ Partial Public Class DOS
                     .Cols(0).SetColumnAttribs(45, False)
                     .Cols(1).SetColumnAttribs(50, False)
 
-                    .Cols(0).EscCode = eEscPrint.nc
-                    .Cols(1).EscCode = eEscPrint.nc
+                    .Cols(0).EscCode = eEscPrint.Compressed
+                    .Cols(1).EscCode = eEscPrint.Compressed
 
                     .Cols(1).Align = eHoriAlign.Left
 
@@ -326,8 +326,8 @@ Partial Public Class DOS
                         obColes.Cols(1).EscCode = eEscPrint.Bold
                         obColes.Cols(7).EscCode = eEscPrint.Bold
                     Else
-                        obColes.Cols(1).EscCode = eEscPrint.nc
-                        obColes.Cols(7).EscCode = eEscPrint.nc
+                        obColes.Cols(1).EscCode = eEscPrint.Compressed
+                        obColes.Cols(7).EscCode = eEscPrint.Compressed
                     End If
                     ' MFG longer than 4 characters keeps only its first 3, e.g. "ABCDE" becomes
                     ' "ABC". Exactly 4 characters print whole in the 4-wide column.

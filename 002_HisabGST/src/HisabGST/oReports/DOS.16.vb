@@ -36,13 +36,13 @@ Partial Public Class DOS
                 RowTemp.Text = "Row Template"
                 ' The title is centred and expanded, and SkipFullCompress keeps it out of full
                 ' compression.
-                Dim TITLE1 As tDosTbl = .GetClone(RowTemp, " NON GST INVOICE ", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TITLE1 As tDosTbl = .GetClone(RowTemp, " NON GST INVOICE ", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 With TITLE1
                     .Align = eHoriAlign.Center
-                    .EscCode = eEscPrint.Expand
+                    .EscCode = eEscPrint.Enlarged
                     .SkipFullCompress = True
                 End With
-                Dim TITLE11 As tDosTbl = .GetClone(RowTemp, "", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TITLE11 As tDosTbl = .GetClone(RowTemp, "", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 With TITLE11
                     .Align = eHoriAlign.Center
                     .SkipFullCompress = True
@@ -93,7 +93,7 @@ Partial Public Class DOS
                 ' come back as DBNull and the CDec conversions throw, which ends in the Catch
                 ' below.
                 Dim sqlItem As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using Rs As SqlClient.SqlDataReader = oSQL.Run.Reader(sqlItem, eConnString.HisabCenter)
+                Using Rs As SqlClient.SqlDataReader = oSQL.Run.Reader(sqlItem, eConnString.BussinessOrData)
                     If Rs.HasRows = True Then
                         Do While Rs.Read
                             totItem = CInt(Rs("totCount"))
@@ -163,7 +163,7 @@ Partial Public Class DOS
                 CrGstn = BsItemLedger.Current("CrAcGSTN").ToString
                 ' Company name and memo number are in two bold columns of 45 characters each.
                 ' AllowAutomaticCRLF is off, so text stays on one line.
-                Dim TitleGSTTaxable As tDosTbl = .GetClone(RowTemp, "TITLE2", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TitleGSTTaxable As tDosTbl = .GetClone(RowTemp, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 Dim TitleRegNoCrGST As tDosTbl = .GetClone(RowTemp)
                 Dim TitleRegNoRateMRP As tDosTbl = .GetClone(RowTemp)
                 With TitleGSTTaxable
@@ -180,7 +180,7 @@ Partial Public Class DOS
                 End With
                 ' The customer block uses 45 and 50 character columns, and the TITLE4 and TITLE5
                 ' rows are cloned from it to keep that layout.
-                Dim TitleGSTTotalValue As tDosTbl = .GetClone(RowTemp, "TITLE3", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TitleGSTTotalValue As tDosTbl = .GetClone(RowTemp, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 Dim TitleGSTTax As tDosTbl = .GetClone(RowTemp)
                 Dim TitleNetPayable As tDosTbl = .GetClone(RowTemp)
                 With TitleGSTTotalValue
@@ -188,21 +188,21 @@ Partial Public Class DOS
                     .Cols.Add(TitleNetPayable)
                     .Cols(0).SetColumnAttribs(45, AllowAutomaticCRLF:=False)
                     .Cols(1).SetColumnAttribs(50, AllowAutomaticCRLF:=False)
-                    .Cols(0).EscCode = eEscPrint.DefaultChar
-                    .Cols(1).EscCode = eEscPrint.DefaultChar
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
 
                     .Cols(1).Align = eHoriAlign.Left
                     .Cols(0).Text = BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Customer: " & TailName & " [" & RouteName & "]"
                 End With
 
-                Dim TitleGSTTotalNetAmt1 As tDosTbl = .GetClone(TitleGSTTotalValue, "TITLE4", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TitleGSTTotalNetAmt1 As tDosTbl = .GetClone(TitleGSTTotalValue, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 With TitleGSTTotalNetAmt1
                     .Cols(0).Text = BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & TailAddress
                 End With
 
-                Dim TitleGSTTotalNetAmt2 As tDosTbl = .GetClone(TitleGSTTotalValue, "TITLE5", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TitleGSTTotalNetAmt2 As tDosTbl = .GetClone(TitleGSTTotalValue, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 With TitleGSTTotalNetAmt2
                     .Cols(0).Text = BusinessData.Options.Company.tin
                     ' The trimmed length picks the label: 15 characters print as GSTN, 10 as PAN,
@@ -216,7 +216,7 @@ Partial Public Class DOS
                     End If
                 End With
 
-                Dim TitleGSTTotalTax1 As tDosTbl = .GetClone(TitleGSTTotalValue, "TITLE5", eHoriAlign.Left, eEscPrint.DefaultChar, eStrngCase.AsIs)
+                Dim TitleGSTTotalTax1 As tDosTbl = .GetClone(TitleGSTTotalValue, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal)
                 With TitleGSTTotalTax1
                     .Cols(0).Text = "DL : " & BusinessData.Options.Company.dl_no
                     .Cols(1).Text = "DL : " & RegNo
@@ -281,8 +281,8 @@ Partial Public Class DOS
                         TR.Cols(0).EscCode = eEscPrint.Bold
                         TR.Cols(1).EscCode = eEscPrint.Bold
                     Else
-                        TR.Cols(0).EscCode = eEscPrint.DefaultChar
-                        TR.Cols(1).EscCode = eEscPrint.DefaultChar
+                        TR.Cols(0).EscCode = eEscPrint.Normal
+                        TR.Cols(1).EscCode = eEscPrint.Normal
                     End If
 
                     'Prepare Data
@@ -455,11 +455,11 @@ Partial Public Class DOS
                     'Show PartyBalance if here
                     If oOPTION1.PrintBalanceOnBill Then
                         Dim TrAmt As Decimal = 0
-                        TrAmt = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.HisabCenter))
+                        TrAmt = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData))
                         If IsDBNull(TrAmt) Then
                         Else
                             If TrAmt <> 0 Then
-                                TrAmt = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.HisabCenter))
+                                TrAmt = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData))
                             Else
                                 TrAmt = 0
                             End If

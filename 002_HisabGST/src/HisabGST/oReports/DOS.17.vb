@@ -26,11 +26,11 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.RB
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
 
-            Dim oDOS As New DosTable(journalID.ToString(), pgSettings, eDotPitch.Pica, 0, 0)
+            Dim oDOS As New DosTable(journalID.ToString(), pgSettings, eDotPitch.CPI10, 0, 0)
             With oDOS
 
                 .ShowMarginBoundsInPreview = True 'Set to hide/show the margin bounds in Print Preview
@@ -41,9 +41,9 @@ Partial Public Class DOS
                 TemplateRow.Text = "Row Template"
 
                 Dim TableOrginTitle As tDosTbl
-                TableOrginTitle = .GetClone(TemplateRow, " TAX INVOICE ", eHoriAlign.Left, eEscPrint.Regular, eStrngCase.None, 0)
+                TableOrginTitle = .GetClone(TemplateRow, " TAX INVOICE ", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With TableOrginTitle
-                    .Align = eHoriAlign.Centre
+                    .Align = eHoriAlign.Center
                     .EscCode = eEscPrint.Bold
                     .SkipFullCompress = True
                 End With
@@ -98,7 +98,7 @@ Partial Public Class DOS
                 ' the SUM columns come back NULL, the Decimal casts below throw, and the error
                 ' ends in the outer Catch.
                 Dim sSQLitem As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString()
-                Using reader As SqlDataReader = DataMaster.oSQL.Run.Reader(sSQLitem, eConnString.WithError)
+                Using reader As SqlDataReader = DataMaster.oSQL.Run.Reader(sSQLitem, eConnString.BussinessOrData)
                     If reader.HasRows Then
                         Do While reader.Read()
 
@@ -186,7 +186,7 @@ Partial Public Class DOS
 
 
                 'Rows
-                Dim R1 As tDosTbl = .GetClone(TemplateRow, "TITLE2", eHoriAlign.Left, eEscPrint.Regular, eStrngCase.None, 0)
+                Dim R1 As tDosTbl = .GetClone(TemplateRow, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 Dim R2 As tDosTbl = .GetClone(TemplateRow)
                 Dim R3 As tDosTbl = .GetClone(TemplateRow)
                 With R1
@@ -194,8 +194,8 @@ Partial Public Class DOS
                     .Cols.Add(R3)
                     .Cols(0).SetColumnAttribs(35, False, 1)
                     .Cols(1).SetColumnAttribs(60, False, 1)
-                    .Cols(0).EscCode = eEscPrint.Italic
-                    .Cols(1).EscCode = eEscPrint.Italic
+                    .Cols(0).EscCode = eEscPrint.Italics
+                    .Cols(1).EscCode = eEscPrint.Italics
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Right
                     .Cols(0).Text = BusinessData.Options.Company.Name
@@ -203,7 +203,7 @@ Partial Public Class DOS
                 End With
 
                 'Address
-                Dim R11 As tDosTbl = .GetClone(TemplateRow, "TITLE3", eHoriAlign.Left, eEscPrint.Regular, eStrngCase.None, 0)
+                Dim R11 As tDosTbl = .GetClone(TemplateRow, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 Dim R12 As tDosTbl = .GetClone(TemplateRow)
                 Dim R13 As tDosTbl = .GetClone(TemplateRow)
                 With R11
@@ -211,22 +211,22 @@ Partial Public Class DOS
                     .Cols.Add(R13)
                     .Cols(0).SetColumnAttribs(45, False, 1)
                     .Cols(1).SetColumnAttribs(50, False, 1)
-                    .Cols(0).EscCode = eEscPrint.Regular
-                    .Cols(1).EscCode = eEscPrint.Regular
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
                     .Cols(1).Align = eHoriAlign.Left
                     .Cols(0).Text = BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Customer: " & RouteName & " [" & LedgerRoute & "]"
                 End With
 
                 'Address
-                Dim R14 As tDosTbl = .GetClone(R11, "TITLE4", eHoriAlign.Left, eEscPrint.Regular, eStrngCase.None, 0)
+                Dim R14 As tDosTbl = .GetClone(R11, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With R14
                     .Cols(0).Text = BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & PartyAlias
                 End With
 
                 'Address
-                Dim R15 As tDosTbl = .GetClone(R11, "TITLE5", eHoriAlign.Left, eEscPrint.Regular, eStrngCase.None, 0)
+                Dim R15 As tDosTbl = .GetClone(R11, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With R15
                     .Cols(0).Text = BusinessData.Options.Company.tin & "  DL: " & BusinessData.Options.Company.dl_no
                     ' Length is judged on the trimmed value. Fifteen characters print as GSTN, ten
@@ -296,19 +296,19 @@ Partial Public Class DOS
                     .Cols(11).SetColumnAttribs(7, True, 1)
                     .Cols(12).SetColumnAttribs(8, True, 1)
 
-                    .Cols(0).EscCode = eEscPrint.Condensed
-                    .Cols(1).EscCode = eEscPrint.Condensed
-                    .Cols(2).EscCode = eEscPrint.Condensed
-                    .Cols(3).EscCode = eEscPrint.Condensed
-                    .Cols(4).EscCode = eEscPrint.Condensed
-                    .Cols(5).EscCode = eEscPrint.Condensed
-                    .Cols(6).EscCode = eEscPrint.Condensed
-                    .Cols(7).EscCode = eEscPrint.Condensed
-                    .Cols(8).EscCode = eEscPrint.Condensed
-                    .Cols(9).EscCode = eEscPrint.Condensed
-                    .Cols(10).EscCode = eEscPrint.Condensed
-                    .Cols(11).EscCode = eEscPrint.Condensed
-                    .Cols(12).EscCode = eEscPrint.Condensed
+                    .Cols(0).EscCode = eEscPrint.Compressed
+                    .Cols(1).EscCode = eEscPrint.Compressed
+                    .Cols(2).EscCode = eEscPrint.Compressed
+                    .Cols(3).EscCode = eEscPrint.Compressed
+                    .Cols(4).EscCode = eEscPrint.Compressed
+                    .Cols(5).EscCode = eEscPrint.Compressed
+                    .Cols(6).EscCode = eEscPrint.Compressed
+                    .Cols(7).EscCode = eEscPrint.Compressed
+                    .Cols(8).EscCode = eEscPrint.Compressed
+                    .Cols(9).EscCode = eEscPrint.Compressed
+                    .Cols(10).EscCode = eEscPrint.Compressed
+                    .Cols(11).EscCode = eEscPrint.Compressed
+                    .Cols(12).EscCode = eEscPrint.Compressed
                     .Cols(0).Text = sqtyT
                     .Cols(1).Text = sFRT
                     .Cols(2).Text = sDescriptionT
@@ -413,27 +413,27 @@ Partial Public Class DOS
                     sNettAmt = .Tools.FormatDec(CType(R("NetAmt"), Decimal), 2)
 
                     With RowName2
-                        .Cols(0).EscCode = eEscPrint.Condensed
-                        .Cols(1).EscCode = eEscPrint.Condensed
-                        .Cols(2).EscCode = eEscPrint.Condensed
-                        .Cols(3).EscCode = eEscPrint.Condensed
-                        .Cols(4).EscCode = eEscPrint.Condensed
-                        .Cols(5).EscCode = eEscPrint.Condensed
-                        .Cols(6).EscCode = eEscPrint.Condensed
-                        .Cols(7).EscCode = eEscPrint.Condensed
-                        .Cols(8).EscCode = eEscPrint.Condensed
-                        .Cols(9).EscCode = eEscPrint.Condensed
-                        .Cols(10).EscCode = eEscPrint.Condensed
-                        .Cols(11).EscCode = eEscPrint.Condensed
-                        .Cols(12).EscCode = eEscPrint.Condensed
+                        .Cols(0).EscCode = eEscPrint.Compressed
+                        .Cols(1).EscCode = eEscPrint.Compressed
+                        .Cols(2).EscCode = eEscPrint.Compressed
+                        .Cols(3).EscCode = eEscPrint.Compressed
+                        .Cols(4).EscCode = eEscPrint.Compressed
+                        .Cols(5).EscCode = eEscPrint.Compressed
+                        .Cols(6).EscCode = eEscPrint.Compressed
+                        .Cols(7).EscCode = eEscPrint.Compressed
+                        .Cols(8).EscCode = eEscPrint.Compressed
+                        .Cols(9).EscCode = eEscPrint.Compressed
+                        .Cols(10).EscCode = eEscPrint.Compressed
+                        .Cols(11).EscCode = eEscPrint.Compressed
+                        .Cols(12).EscCode = eEscPrint.Compressed
                         ' An item with remarks prints its description and MRP in italics. Every
                         ' other column stays condensed.
                         If Len(R("remarks").ToString().Trim()) > 0 Then
-                            RowName2.Cols(2).EscCode = eEscPrint.Italic
-                            RowName2.Cols(7).EscCode = eEscPrint.Italic
+                            RowName2.Cols(2).EscCode = eEscPrint.Italics
+                            RowName2.Cols(7).EscCode = eEscPrint.Italics
                         Else
-                            RowName2.Cols(2).EscCode = eEscPrint.Condensed
-                            RowName2.Cols(7).EscCode = eEscPrint.Condensed
+                            RowName2.Cols(2).EscCode = eEscPrint.Compressed
+                            RowName2.Cols(7).EscCode = eEscPrint.Compressed
                         End If
                         .Cols(0).Text = sqty
                         .Cols(1).Text = sFR
@@ -593,12 +593,12 @@ Partial Public Class DOS
                 With newR1
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                         Dim NetBalance As Decimal = Nothing
-                        NetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString(), eConnString.WithError)
+                        NetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString(), eConnString.BussinessOrData)
 
                         If IsDBNull(NetBalance) Then
                         Else
                             If NetBalance <> 0 Then
-                                NetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString(), eConnString.WithError)
+                                NetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString(), eConnString.BussinessOrData)
                             Else
                                 NetBalance = 0
                             End If

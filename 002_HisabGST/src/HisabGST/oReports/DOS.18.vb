@@ -22,12 +22,12 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.RightFoot
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
 
             Dim oTable As New DosTable(journalID.ToString, params, _
-                                       eDotPitch.CpcP15, 0, 0)
+                                       eDotPitch.CPI15, 0, 0)
             With oTable
                 .ShowMarginBoundsInPreview = True
                 Dim InSameState As Boolean = False, totDebit As Decimal = 0,
@@ -46,10 +46,10 @@ Partial Public Class DOS
                 Dim tbl0 As tDosTbl = .GetClone(rowTemplate, _
                                  "Memo No:" & sQuotation & " TAX INVOICE" & " Date:" & sMemoDate, _
                                  eHoriAlign.Left, _
-                                 eEscPrint.Normal, eStrngCase.Uppercase, 0)
+                                 eEscPrint.Normal, eStrngCase.Upper, 0)
                 With tbl0
                     .Align = eHoriAlign.Center
-                    .EscCode = eEscPrint.Grandeur
+                    .EscCode = eEscPrint.Bold
                     .SkipFullCompress = True
                 End With
                 Dim sDL As String = "", sGSTN As String = "",
@@ -69,7 +69,7 @@ Partial Public Class DOS
                 ' includes free goods. totFree values the free quantity at MRP: mrpall 50 with
                 ' freeqty 2 adds 100. itemCount counts rows with a non-null ItemID.
                 Dim sQuery As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using reader As SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sQuery, eConnString.SqlConString_HisabKhata)
+                Using reader As SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sQuery, eConnString.BussinessOrData)
                     If reader.HasRows Then
                         While reader.Read
                             itemCount = reader("totCount")
@@ -142,7 +142,7 @@ Partial Public Class DOS
                 'ROW 1 COMPANY
                 Dim tbl1 As tDosTbl = .GetClone(rowTemplate, _
                               "TITLE2", eHoriAlign.Left, _
-                              eEscPrint.Normal, eStrngCase.Uppercase, 0)
+                              eEscPrint.Normal, eStrngCase.Upper, 0)
                 Dim tbl11 As tDosTbl = .GetClone(rowTemplate)
                 Dim tbl12 As tDosTbl = .GetClone(rowTemplate)
                 With tbl1
@@ -150,8 +150,8 @@ Partial Public Class DOS
                     .Cols.Add(tbl12)
                     .Cols(0).SetColumnAttribs(45, False, 1)
                     .Cols(1).SetColumnAttribs(50, False, 1)
-                    .Cols(0).EscCode = eEscPrint.DoubleStrike
-                    .Cols(1).EscCode = eEscPrint.DoubleStrike
+                    .Cols(0).EscCode = eEscPrint.Bold
+                    .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Right
                     .Cols(0).Text = BusinessData.Options.Company.Name
@@ -161,7 +161,7 @@ Partial Public Class DOS
                 '2
                 Dim tbl2 As tDosTbl = .GetClone(rowTemplate, _
                            "TITLE3", eHoriAlign.Left, _
-                            eEscPrint.Normal, eStrngCase.Uppercase, 0)
+                            eEscPrint.Normal, eStrngCase.Upper, 0)
                 Dim tbl21 As tDosTbl = .GetClone(rowTemplate)
                 Dim tbl22 As tDosTbl = .GetClone(rowTemplate)
                 With tbl2
@@ -179,7 +179,7 @@ Partial Public Class DOS
                 '3
                 Dim tbl31 As tDosTbl = .GetClone(tbl2, _
                            "TITLE4", eHoriAlign.Left, _
-                            eEscPrint.Normal, eStrngCase.Uppercase, 0)
+                            eEscPrint.Normal, eStrngCase.Upper, 0)
                 ' Cloned from tbl2, so it inherits the 45/50 column split and its escape codes;
                 ' only the texts change. tbl41 and tbl42 are built the same way.
                 With tbl31
@@ -198,7 +198,7 @@ Partial Public Class DOS
                 '4
                 Dim tbl41 As tDosTbl = .GetClone(tbl2, _
                            "TITLE5", eHoriAlign.Left, _
-                            eEscPrint.Normal, eStrngCase.Uppercase, 0)
+                            eEscPrint.Normal, eStrngCase.Upper, 0)
                 With tbl41
                     .Cols(0).Text = BusinessData.Options.Company.tin
                     .Cols(1).Text = "DL : " & sDL
@@ -206,7 +206,7 @@ Partial Public Class DOS
                 '4
                 Dim tbl42 As tDosTbl = .GetClone(tbl2, _
                            "TITLE5", eHoriAlign.Left, _
-                            eEscPrint.Normal, eStrngCase.Uppercase, 0)
+                            eEscPrint.Normal, eStrngCase.Upper, 0)
                 With tbl42
                     .Cols(0).Text = "DL : " & BusinessData.Options.Company.dl_no
                     .Cols(1).Text = "Contact No- " & sCusPh & " State- " & sStateCode
@@ -399,8 +399,8 @@ Partial Public Class DOS
                         ' what returns description and MRP to compressed print after a row with
                         ' MultiMRP > 1 or remarks made them double-struck.
                         If drItemTran.Item("MultiMRP") > 1 Or Len(drItemTran.Item("remarks").ToString.Trim) > 0 Then
-                            detailCol.Cols(3).EscCode = eEscPrint.DoubleStrike
-                            detailCol.Cols(7).EscCode = eEscPrint.DoubleStrike
+                            detailCol.Cols(3).EscCode = eEscPrint.Bold
+                            detailCol.Cols(7).EscCode = eEscPrint.Bold
                         Else
                             detailCol.Cols(3).EscCode = eEscPrint.Compressed
                             detailCol.Cols(7).EscCode = eEscPrint.Compressed
@@ -463,7 +463,7 @@ Partial Public Class DOS
 
                     .Cols(4).Text = "MRP"
                     .Cols(5).Text = "Free"
-                    .Cols(6).EscCode = eEscPrint.DoubleStrike
+                    .Cols(6).EscCode = eEscPrint.Bold
                     .Cols(6).Text = "TCS"
                     .Cols(7).Text = "Taxable"
                     .Cols(8).Text = .FormatDec(totDebit, 2)
@@ -506,7 +506,7 @@ Partial Public Class DOS
 
                     .Cols(4).Text = .FormatDec(totMRP, 2)
                     .Cols(5).Text = .FormatDec(totFree, 2)
-                    .Cols(6).EscCode = eEscPrint.DoubleStrike
+                    .Cols(6).EscCode = eEscPrint.Bold
                     .Cols(6).Text = .FormatDec(tcsAmt, 2)
                     If InSameState = False Then
                         .Cols(7).Text = "GST"
@@ -588,13 +588,13 @@ Partial Public Class DOS
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                         Dim netBal As Decimal = 0
                         netBal = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, _
-                                                          eConnString.SqlConString_HisabKhata)
+                                                          eConnString.BussinessOrData)
                         If IsDBNull(netBal) Then
 
                         Else
                             If netBal <> 0 Then
                                 netBal = HisabSys.DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, _
-                                                           eConnString.SqlConString_HisabKhata)
+                                                           eConnString.BussinessOrData)
                             Else
                                 netBal = 0
                             End If

@@ -26,16 +26,16 @@ Namespace HisabGST.oReports
                     With .AutoPgNo
                         .SwithOn = False
                         .Prefix = "Page - "
-                        .Align = eAutoPgnoAlign.Right
+                        .Align = eAutoPgnoAlign.BottomRight
                     End With
                 End With
-                Dim oReports As New Reports.DosTable(journalID.ToString, o, eDotPitch.Char12, 0, 0)
+                Dim oReports As New Reports.DosTable(journalID.ToString, o, eDotPitch.CPI12, 0, 0)
                 With oReports
                     .ShowMarginBoundsInPreview = True
                     Dim L_ As Reports.tDosTbl = .GetNew
                     L_.Text = "Row Template"
 
-                    Dim t_00 As Reports.tDosTbl = .GetClone(L_, "    TAX INVOICE", eHoriAlign.Left, eEscPrint.NormalPrint, eStrngCase.Normal, 0)
+                    Dim t_00 As Reports.tDosTbl = .GetClone(L_, "    TAX INVOICE", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     t_00.Align = eHoriAlign.Center
                     t_00.EscCode = eEscPrint.Bold
                     t_00.SkipFullCompress = True
@@ -205,7 +205,7 @@ Namespace HisabGST.oReports
                     Dim strSupGSTn As String = ""
                     strSupGSTn = BsItemLedger.Current("CrAcGSTN").ToString
 
-                    Dim stnnm As Reports.tDosTbl = .GetClone(L_, "TITLE2", eHoriAlign.Left, eEscPrint.NormalPrint, eStrngCase.Normal, 0)
+                    Dim stnnm As Reports.tDosTbl = .GetClone(L_, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     Dim stnaddress1 As Reports.tDosTbl = .GetClone(L_)
                     Dim TitTRSL As Reports.tDosTbl = .GetClone(L_)
                     With stnnm
@@ -226,7 +226,7 @@ Namespace HisabGST.oReports
                     End With
 
 
-                    Dim stnaddress2 As Reports.tDosTbl = .GetClone(L_, "TITLE3", eHoriAlign.Left, eEscPrint.NormalPrint, eStrngCase.Normal, 0)
+                    Dim stnaddress2 As Reports.tDosTbl = .GetClone(L_, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     Dim stnaddress22 As Reports.tDosTbl = .GetClone(L_)
                     Dim TitTRCL As Reports.tDosTbl = .GetClone(L_)
                     With stnaddress2
@@ -237,8 +237,8 @@ Namespace HisabGST.oReports
                         .Cols(0).SetColumnAttribs(45, False, 1)
                         .Cols(1).SetColumnAttribs(50, False, 1)
 
-                        .Cols(0).EscCode = eEscPrint.NormalPrint
-                        .Cols(1).EscCode = eEscPrint.NormalPrint
+                        .Cols(0).EscCode = eEscPrint.Normal
+                        .Cols(1).EscCode = eEscPrint.Normal
 
                         .Cols(1).Align = eHoriAlign.Left
 
@@ -247,12 +247,12 @@ Namespace HisabGST.oReports
                         .Cols(1).Text = "Customer: " & strADDDescription & " [" & strRoute & "]"
                     End With
 
-                    Dim stnaddress3 As Reports.tDosTbl = .GetClone(stnaddress2, "TITLE4", eHoriAlign.Left, eEscPrint.NormalPrint, eStrngCase.Normal, 0)
+                    Dim stnaddress3 As Reports.tDosTbl = .GetClone(stnaddress2, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With stnaddress3
                         .Cols(0).Text = BusinessData.Options.Company.Address2
                         .Cols(1).Text = "Address : " & strLESSDescription
                     End With
-                    Dim stnaddress4 As Reports.tDosTbl = .GetClone(stnaddress2, "TITLE5", eHoriAlign.Left, eEscPrint.NormalPrint, eStrngCase.Normal, 0)
+                    Dim stnaddress4 As Reports.tDosTbl = .GetClone(stnaddress2, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With stnaddress4
                         .Cols(0).Text = BusinessData.Options.Company.tin
                         ' A 15-character value is labelled as a GSTN and a 10-character value as a
@@ -267,7 +267,7 @@ Namespace HisabGST.oReports
                         End If
                     End With
 
-                    Dim stnaddress34 As Reports.tDosTbl = .GetClone(stnaddress2, "TITLE5", eHoriAlign.Left, eEscPrint.NormalPrint, eStrngCase.Normal, 0)
+                    Dim stnaddress34 As Reports.tDosTbl = .GetClone(stnaddress2, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                     With stnaddress34
                         .Cols(0).Text = "DL : " & BusinessData.Options.Company.dl_no
                         .Cols(1).Text = "DL : " & stragtnm
@@ -373,8 +373,8 @@ Namespace HisabGST.oReports
                             t_Head.Cols(7).EscCode = eEscPrint.UnderLine
 
                         Else
-                            t_Head.Cols(3).EscCode = eEscPrint.NormalPrint
-                            t_Head.Cols(7).EscCode = eEscPrint.NormalPrint
+                            t_Head.Cols(3).EscCode = eEscPrint.Normal
+                            t_Head.Cols(7).EscCode = eEscPrint.Normal
                         End If
                         ' A maker name longer than 4 characters keeps only its first 3 characters,
                         ' so "ABCDEF" prints as "ABC". Names of 4 characters or fewer are kept

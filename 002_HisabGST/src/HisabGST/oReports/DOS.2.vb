@@ -31,7 +31,7 @@ Namespace HisabGST.oReports
                     Dim RowTemplate = .GetNew()
                     RowTemplate.Text = "Row Template"
 
-                    Dim tblMemo = .GetClone(RowTemplate, "   CREDIT NOTE", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.None)
+                    Dim tblMemo = .GetClone(RowTemplate, "   CREDIT NOTE", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.Normal)
                     tblMemo.Align = HisabSys.eHoriAlign.Center
                     tblMemo.EscCode = HisabSys.eEscPrint.Bold
 
@@ -100,7 +100,7 @@ Namespace HisabGST.oReports
                     ' An aggregate without GROUP BY always returns exactly one row, so this loop
                     ' reads once. With no item rows, COUNT gives 0 but every SUM comes back NULL,
                     ' and CDec of DBNull throws, so the outer Catch receives it.
-                    Using sdr = HisabSys.DataMaster.oSQL.Run.Reader(GrossQry, HisabSys.eConnString.Client)
+                    Using sdr = HisabSys.DataMaster.oSQL.Run.Reader(GrossQry, HisabSys.eConnString.BussinessOrData)
                         If sdr.HasRows Then
                             Do While sdr.Read
                                 itmCount = CInt(sdr("totCount"))
@@ -192,7 +192,7 @@ Namespace HisabGST.oReports
                     '-----------------TITLE2---------------------------------------------------------
                     '---------------------------------------------------------------------------
                     Dim BillTitle As HisabSys.Reports.tDosTbl
-                    BillTitle = .GetClone(RowTemplate, "TITLE2", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.None)
+                    BillTitle = .GetClone(RowTemplate, "TITLE2", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.Normal)
                     Dim BillSubTitle1 As HisabSys.Reports.tDosTbl
                     BillSubTitle1 = .GetClone(RowTemplate)
 
@@ -219,7 +219,7 @@ Namespace HisabGST.oReports
                     'TITLE2-------Name & Address
                     '---------------------------------------------------------------------------
                     Dim NameTitle As HisabSys.Reports.tDosTbl
-                    NameTitle = .GetClone(RowTemplate, "TITLE3", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.None)
+                    NameTitle = .GetClone(RowTemplate, "TITLE3", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.Normal)
 
                     Dim NameSubTitle1 As HisabSys.Reports.tDosTbl
                     NameSubTitle1 = .GetClone(RowTemplate)
@@ -233,8 +233,8 @@ Namespace HisabGST.oReports
                         .Cols(0).SetColumnAttribs(45, , )
                         .Cols(1).SetColumnAttribs(50, , )
 
-                        .Cols(0).EscCode = HisabSys.eEscPrint.None
-                        .Cols(1).EscCode = HisabSys.eEscPrint.None
+                        .Cols(0).EscCode = HisabSys.eEscPrint.Normal
+                        .Cols(1).EscCode = HisabSys.eEscPrint.Normal
 
                         .Cols(1).Align = HisabSys.eHoriAlign.Left
 
@@ -246,7 +246,7 @@ Namespace HisabGST.oReports
                     Dim NameTitle2 As HisabSys.Reports.tDosTbl
                     ' This is cloned from NameTitle, so it already has the 45 and 50 wide columns.
                     ' Only the texts are replaced. TITLE5 below is built the same way.
-                    NameTitle2 = .GetClone(NameTitle, "TITLE4", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.None)
+                    NameTitle2 = .GetClone(NameTitle, "TITLE4", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.Normal)
                     With NameTitle2
                         .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address2
                         .Cols(1).Text = "Address : " & Address
@@ -254,7 +254,7 @@ Namespace HisabGST.oReports
 
 
                     Dim NameTitle3 As HisabSys.Reports.tDosTbl
-                    NameTitle3 = .GetClone(NameTitle, "TITLE5", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.None)
+                    NameTitle3 = .GetClone(NameTitle, "TITLE5", HisabSys.eHoriAlign.Left, HisabSys.eEscPrint.Normal)
                     With NameTitle3
                         .Cols(0).Text = HisabSys.BusinessData.Options.Company.tin & "  DL: " & HisabSys.BusinessData.Options.Company.dl_no
 

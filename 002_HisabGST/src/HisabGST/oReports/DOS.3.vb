@@ -21,20 +21,20 @@ Partial Public Class DOS
                 With .AutoPgNo
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.Center
+                    .Align = eAutoPgnoAlign.TopCenter
                 End With
             End With
 
             'Create A Table
-            Dim TableTaxi As DosTable = New DosTable(journalGUID.ToString, pgSett, eDotPitch.P17_12CharsPerInch)
+            Dim TableTaxi As DosTable = New DosTable(journalGUID.ToString, pgSett, eDotPitch.CPI17)
             With TableTaxi
                 .ShowMarginBoundsInPreview = True
                 'Some Variables
                 Dim cP5C20CWS As tDosTbl = .GetNew
                 cP5C20CWS.Text = "Row Template"
-                Dim tTitle1 As tDosTbl = .GetClone(cP5C20CWS, "   CREDIT NOTE", eHoriAlign.Left, eEscPrint.None)
+                Dim tTitle1 As tDosTbl = .GetClone(cP5C20CWS, "   CREDIT NOTE", eHoriAlign.Left, eEscPrint.Normal)
                 tTitle1.Align = eHoriAlign.Center
-                tTitle1.EscCode = eEscPrint.DoubleWidthOn
+                tTitle1.EscCode = eEscPrint.Enlarged
                 tTitle1.SkipFullCompress = True
 
                 Dim blnFlag As Boolean = False
@@ -138,52 +138,52 @@ Partial Public Class DOS
                 Dim partyGSTN As String = "" : partyGSTN = BsItemLedger.Current("CrAcGSTN").ToString
 
 
-                Dim tTitle2 As tDosTbl = .GetClone(cP5C20CWS, "TITLE2", eHoriAlign.Left, eEscPrint.None)
+                Dim tTitle2 As tDosTbl = .GetClone(cP5C20CWS, "TITLE2", eHoriAlign.Left, eEscPrint.Normal)
                 Dim cHead As tDosTbl = .GetClone(cP5C20CWS)
                 Dim cHead2 As tDosTbl = .GetClone(cP5C20CWS)
                 With tTitle2
                     .Cols.Add(cHead)
                     .Cols.Add(cHead2)
 
-                    .Cols(0).SetColumnAttribs(35, False, ePadSide.Padding_Right)       '0 Name
-                    .Cols(1).SetColumnAttribs(55, False, ePadSide.Padding_Right)       '1 Memo No & Date
+                    .Cols(0).SetColumnAttribs(35, False, 1)       '0 Name
+                    .Cols(1).SetColumnAttribs(55, False, 1)       '1 Memo No & Date
 
-                    .Cols(0).EscCode = eEscPrint.BoldOn
-                    .Cols(1).EscCode = eEscPrint.BoldOn
+                    .Cols(0).EscCode = eEscPrint.Bold
+                    .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Left
 
-                    .Cols(0).Text = Options.Company.Name
+                    .Cols(0).Text = BusinessData.Options.Company.Name
                     .Cols(1).Text = "Memo No: " & voucherNo & " Date:" & voucherDate
                 End With
 
-                Dim Title3 As tDosTbl = .GetClone(cP5C20CWS, "TITLE3", eHoriAlign.Left, eEscPrint.None)
+                Dim Title3 As tDosTbl = .GetClone(cP5C20CWS, "TITLE3", eHoriAlign.Left, eEscPrint.Normal)
                 Dim cAdd11 As tDosTbl = .GetClone(cP5C20CWS)
                 Dim cAdd12 As tDosTbl = .GetClone(cP5C20CWS)
                 With Title3
                     .Cols.Add(cAdd11)
                     .Cols.Add(cAdd12)
 
-                    .Cols(0).SetColumnAttribs(45, False, ePadSide.Padding_Right)       '0 Company
-                    .Cols(1).SetColumnAttribs(50, False, ePadSide.Padding_Right)       '1 Party
+                    .Cols(0).SetColumnAttribs(45, False, 1)       '0 Company
+                    .Cols(1).SetColumnAttribs(50, False, 1)       '1 Party
 
-                    .Cols(0).EscCode = eEscPrint.None
-                    .Cols(1).EscCode = eEscPrint.None
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
                     .Cols(1).Align = eHoriAlign.Left
 
-                    .Cols(0).Text = Options.Company.Address1
+                    .Cols(0).Text = BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Customer: " & custName
                 End With
 
-                Dim Title4 As tDosTbl = .GetClone(Title3, "TITLE4", eHoriAlign.Left, eEscPrint.None)
+                Dim Title4 As tDosTbl = .GetClone(Title3, "TITLE4", eHoriAlign.Left, eEscPrint.Normal)
                 With Title4
-                    .Cols(0).Text = Options.Company.Address2
+                    .Cols(0).Text = BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & custAddress
                 End With
 
-                Dim Title5 As tDosTbl = .GetClone(Title3, "TITLE5", eHoriAlign.Left, eEscPrint.None)
+                Dim Title5 As tDosTbl = .GetClone(Title3, "TITLE5", eHoriAlign.Left, eEscPrint.Normal)
                 With Title5
-                    .Cols(0).Text = Options.Company.tin & "  DL: " + Options.Company.dl_no
+                    .Cols(0).Text = BusinessData.Options.Company.tin & "  DL: " + BusinessData.Options.Company.dl_no
 
                     ' GSTIN is 15 characters and PAN is 10. The length is checked on the trimmed
                     ' value, but the value is printed as read. Any other length prints N/A.
@@ -233,16 +233,16 @@ Partial Public Class DOS
                     ' Item column widths total 94 characters. The title, totals, net and remarks
                     ' rows are laid out to 90 to 95, so a change here needs matching changes
                     ' there.
-                    .Cols(0).SetColumnAttribs(8, False, ePadSide.Padding_Right)   'Qty
-                    .Cols(1).SetColumnAttribs(5, False, ePadSide.Padding_Right)   'Fr
-                    .Cols(2).SetColumnAttribs(27, False, ePadSide.Padding_Right)        'Name
-                    .Cols(3).SetColumnAttribs(4, False, ePadSide.Padding_Right)   'MFG
-                    .Cols(4).SetColumnAttribs(6, True, ePadSide.Padding_Right)   'Exp
-                    .Cols(5).SetColumnAttribs(12, True, ePadSide.Padding_Right)   'Batch
-                    .Cols(6).SetColumnAttribs(5, True, ePadSide.Padding_Right)   'Hsn
-                    .Cols(7).SetColumnAttribs(8, True, ePadSide.Padding_Right)  'MRP
-                    .Cols(8).SetColumnAttribs(9, True, ePadSide.Padding_Right)  'Nett
-                    .Cols(9).SetColumnAttribs(10, True, ePadSide.Padding_Right) 'Amount
+                    .Cols(0).SetColumnAttribs(8, False, 1)   'Qty
+                    .Cols(1).SetColumnAttribs(5, False, 1)   'Fr
+                    .Cols(2).SetColumnAttribs(27, False, 1)        'Name
+                    .Cols(3).SetColumnAttribs(4, False, 1)   'MFG
+                    .Cols(4).SetColumnAttribs(6, True, 1)   'Exp
+                    .Cols(5).SetColumnAttribs(12, True, 1)   'Batch
+                    .Cols(6).SetColumnAttribs(5, True, 1)   'Hsn
+                    .Cols(7).SetColumnAttribs(8, True, 1)  'MRP
+                    .Cols(8).SetColumnAttribs(9, True, 1)  'Nett
+                    .Cols(9).SetColumnAttribs(10, True, 1) 'Amount
 
                     .Cols(0).Text = colQty
                     .Cols(1).Text = colFree
@@ -327,13 +327,13 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(10, True, ePadSide.Padding_Right)     '0 Item Count Label
-                    .Cols(1).SetColumnAttribs(5, True, ePadSide.Padding_Right)     '1 Item Count
-                    .Cols(2).SetColumnAttribs(15, True, ePadSide.Padding_Right)     '2 Blank
-                    .Cols(3).SetColumnAttribs(10, True, ePadSide.Padding_Right)  '3 Rounding Label
-                    .Cols(4).SetColumnAttribs(10, True, ePadSide.Padding_Right)  '4 Rounding Value
-                    .Cols(5).SetColumnAttribs(35, True, ePadSide.Padding_Right)  '5 Amount Label
-                    .Cols(6).SetColumnAttribs(10, True, ePadSide.Padding_Right)  '6 Amount Value
+                    .Cols(0).SetColumnAttribs(10, True, 1)     '0 Item Count Label
+                    .Cols(1).SetColumnAttribs(5, True, 1)     '1 Item Count
+                    .Cols(2).SetColumnAttribs(15, True, 1)     '2 Blank
+                    .Cols(3).SetColumnAttribs(10, True, 1)  '3 Rounding Label
+                    .Cols(4).SetColumnAttribs(10, True, 1)  '4 Rounding Value
+                    .Cols(5).SetColumnAttribs(35, True, 1)  '5 Amount Label
+                    .Cols(6).SetColumnAttribs(10, True, 1)  '6 Amount Value
 
 
                     .Cols(0).Text = "TotalItem"
@@ -354,9 +354,9 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
 
-                    .Cols(0).SetColumnAttribs(58, False, ePadSide.Padding_Right)     '0 Amount In Words
-                    .Cols(1).SetColumnAttribs(27, True, ePadSide.Padding_Right)        '1
-                    .Cols(2).SetColumnAttribs(10, True, ePadSide.Padding_Right)  '2
+                    .Cols(0).SetColumnAttribs(58, False, 1)     '0 Amount In Words
+                    .Cols(1).SetColumnAttribs(27, True, 1)        '1
+                    .Cols(2).SetColumnAttribs(10, True, 1)  '2
 
                     ' Amount in words, and NET, both come from GrossAmt in BsTran. The Amount in
                     ' the totals row comes from the itemtran sum.
@@ -380,8 +380,8 @@ Partial Public Class DOS
                 With remarksRow
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(60, True, ePadSide.Padding_Right)    '0
-                    .Cols(1).SetColumnAttribs(35, True, ePadSide.Padding_Right)       '1
+                    .Cols(0).SetColumnAttribs(60, True, 1)    '0
+                    .Cols(1).SetColumnAttribs(35, True, 1)       '1
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = "Remarks: " & remarks
                     ' The journal remarks text set above is always replaced here. The billRemarks
@@ -396,7 +396,7 @@ Partial Public Class DOS
                             .Cols(0).Text = "Hisab EBA"
                         End If
                     End If
-                    .Cols(1).Text = "For " & Options.Company.Name
+                    .Cols(1).Text = "For " & BusinessData.Options.Company.Name
                 End With
                 .ToSummaryBand(remarksRow)
 
@@ -404,8 +404,8 @@ Partial Public Class DOS
                 With blankRow
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(55, True, ePadSide.Padding_Right)    '0
-                    .Cols(1).SetColumnAttribs(40, True, ePadSide.Padding_Right)       '1
+                    .Cols(0).SetColumnAttribs(55, True, 1)    '0
+                    .Cols(1).SetColumnAttribs(40, True, 1)       '1
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = ""
                     .Cols(1).Text = ""

@@ -122,7 +122,7 @@ Namespace HisabGST.oReports
                         AdjDesc = IIf(AdjDesc.Length > 0, AdjDesc, "Adjustment")
                         ' This lookup runs on the Transaction connection, while the lookups above
                         ' use the default one.
-                        ItemType = CStr(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hGUID = " & oLIB.Strings.ToSave(BsTran.Current("ID1").ToString), eConnString.Transaction))
+                        ItemType = CStr(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hGUID = " & oLIB.Strings.ToSave(BsTran.Current("ID1").ToString), eConnString.BussinessOrData))
                     End If
                 End If
 
@@ -162,7 +162,7 @@ Namespace HisabGST.oReports
                 tPRi = .GetNew()
                 With tPRi
                     .Text = ":: DEBIT NOTE ::"
-                    .Align = eHoriAlign.Middle
+                    .Align = eHoriAlign.Center
                 End With
                 '--------------- Column Heads----------------------
                 tHd1 = .GetNew
@@ -318,7 +318,7 @@ Namespace HisabGST.oReports
 
                 Dim bsTrans As New BindingSource
                 ' Item rows print in hid order.
-                bsTrans.DataSource = HisabSys.DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID) & " order by hid", eConnString.Transaction, -100)
+                bsTrans.DataSource = HisabSys.DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID) & " order by hid", eConnString.BussinessOrData, -100)
                 Dim tempstr1 As String
                 Dim tempstr2 As String
                 Dim tempstr4 As String

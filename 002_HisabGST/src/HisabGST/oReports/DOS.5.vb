@@ -18,12 +18,12 @@ Partial Public Class DOS
                     ' Prefix and alignment take effect only if page numbering is switched on.
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.eAPP_TopRight
+                    .Align = eAutoPgnoAlign.TopRight
                 End With
 
             End With
             ' The table is named by the journal key and printed at 12 pitch.
-            Dim oTbl As New DosTable(journalGUID.ToString, PgSettings, eDotPitch.p12, 0, 0)
+            Dim oTbl As New DosTable(journalGUID.ToString, PgSettings, eDotPitch.CPI12, 0, 0)
             With oTbl
 
                 .ShowMarginBoundsInPreview = True
@@ -33,10 +33,10 @@ Partial Public Class DOS
                     .Text = "Row Template"
                 End With
 
-                Dim Title1 As tDosTbl = .GetClone(tblTemplate, " TAX INVOICE ", eHoriAlign.AlignLeft, eEscPrint.NoEscPrint)
+                Dim Title1 As tDosTbl = .GetClone(tblTemplate, " TAX INVOICE ", eHoriAlign.Left, eEscPrint.Normal)
                 With Title1
-                    .Align = eHoriAlign.AlignCenter
-                    .EscCode = eEscPrint.Emphasised
+                    .Align = eHoriAlign.Center
+                    .EscCode = eEscPrint.Bold
                     .SkipFullCompress = True
                 End With
 
@@ -86,7 +86,7 @@ Partial Public Class DOS
                 ' An aggregate without GROUP BY returns exactly one row, so the loop body runs
                 ' once. Free goods are valued at MRP (mrpall*freeqty), and totMRP covers totqty.
                 Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalKey
-                Using drData As SqlDataReader = oSQL.Run.Reader(sql, eConnString.SysData)
+                Using drData As SqlDataReader = oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                     If drData.HasRows Then
                         Do While drData.Read
                             totItemCount = CInt(drData("totCount"))
@@ -149,7 +149,7 @@ Partial Public Class DOS
                 End If
                 Dim GSTN As String = ""
                 GSTN = BsItemLedger.Current("CrAcGSTN").ToString
-                Dim title2 As tDosTbl = .GetClone(tblTemplate, "TITLE2", eHoriAlign.AlignLeft, eEscPrint.NoEscPrint)
+                Dim title2 As tDosTbl = .GetClone(tblTemplate, "TITLE2", eHoriAlign.Left, eEscPrint.Normal)
                 Dim title2_1 As tDosTbl = .GetClone(tblTemplate)
                 Dim title2_2 As tDosTbl = .GetClone(tblTemplate)
                 With title2
@@ -159,15 +159,15 @@ Partial Public Class DOS
                     ' detail row is 93. New widths should keep within that.
                     .Cols(0).SetColumnAttribs(35, False)
                     .Cols(1).SetColumnAttribs(60, False)
-                    .Cols(0).EscCode = eEscPrint.BoldOn
-                    .Cols(1).EscCode = eEscPrint.BoldOn
-                    .Cols(0).Align = eHoriAlign.AlignLeft
-                    .Cols(1).Align = eHoriAlign.AlignRight
-                    .Cols(0).Text = Options.Company.Name
+                    .Cols(0).EscCode = eEscPrint.Bold
+                    .Cols(1).EscCode = eEscPrint.Bold
+                    .Cols(0).Align = eHoriAlign.Left
+                    .Cols(1).Align = eHoriAlign.Right
+                    .Cols(0).Text = BusinessData.Options.Company.Name
                     .Cols(1).Text = "Memo No: " & VoucherId & " Date:" & MemoDt & " [Due:" & DueDt & "]"
                 End With
 
-                Dim title3 As tDosTbl = .GetClone(tblTemplate, "TITLE3", eHoriAlign.AlignLeft, eEscPrint.NoEscPrint)
+                Dim title3 As tDosTbl = .GetClone(tblTemplate, "TITLE3", eHoriAlign.Left, eEscPrint.Normal)
                 Dim title3_1 As tDosTbl = .GetClone(tblTemplate)
                 Dim title3_2 As tDosTbl = .GetClone(tblTemplate)
                 With title3
@@ -175,25 +175,25 @@ Partial Public Class DOS
                     .Cols.Add(title3_2)
                     .Cols(0).SetColumnAttribs(45, False)
                     .Cols(1).SetColumnAttribs(50, False)
-                    .Cols(0).EscCode = eEscPrint.NoEscPrint
-                    .Cols(1).EscCode = eEscPrint.NoEscPrint
-                    .Cols(1).Align = eHoriAlign.AlignLeft
-                    .Cols(0).Text = Options.Company.Address1
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
+                    .Cols(1).Align = eHoriAlign.Left
+                    .Cols(0).Text = BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Customer: " & T1 & " [" & RouteName & "]"
                 End With
 
 
                 ' Cloning title3 carries over its 45/50 widths and alignment, so only the text
                 ' changes.
-                Dim title4 As tDosTbl = .GetClone(title3, "TITLE4", eHoriAlign.AlignLeft, eEscPrint.NoEscPrint)
+                Dim title4 As tDosTbl = .GetClone(title3, "TITLE4", eHoriAlign.Left, eEscPrint.Normal)
                 With title4
-                    .Cols(0).Text = Options.Company.Address2
+                    .Cols(0).Text = BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & GstToClaim
                 End With
 
-                Dim title5 As tDosTbl = .GetClone(title3, "TITLE5", eHoriAlign.AlignLeft, eEscPrint.NoEscPrint)
+                Dim title5 As tDosTbl = .GetClone(title3, "TITLE5", eHoriAlign.Left, eEscPrint.Normal)
                 With title5
-                    .Cols(0).Text = Options.Company.tin & "  DL: " & Options.Company.dl_no
+                    .Cols(0).Text = BusinessData.Options.Company.tin & "  DL: " & BusinessData.Options.Company.dl_no
                     ' A 15-character value is printed as a GSTN and a 10-character one as a PAN.
                     ' Any other length prints N/A. The length is checked on the trimmed text.
                     If Len(GSTN.ToString.Trim) = 15 Then
@@ -223,7 +223,7 @@ Partial Public Class DOS
                 Dim MRP As String = "GST"
                 Dim PercentMRP As String = "Nett"
                 Dim Amount As String = "Amount"
-                Dim spacer As tDosTbl = .GetLine(0, eHoriAlign.AlignLeft)
+                Dim spacer As tDosTbl = .GetLine(0, eHoriAlign.Left)
                 Dim Detail2 As tDosTbl = .GetClone(tblTemplate)
                 With Detail2
                     .Cols.Add(.GetNew)
@@ -252,19 +252,19 @@ Partial Public Class DOS
                     .Cols(10).SetColumnAttribs(4, True)
                     .Cols(11).SetColumnAttribs(7, True)
                     .Cols(12).SetColumnAttribs(8, True)
-                    .Cols(0).EscCode = eEscPrint.prnt1
-                    .Cols(1).EscCode = eEscPrint.prnt1
-                    .Cols(2).EscCode = eEscPrint.prnt1
-                    .Cols(3).EscCode = eEscPrint.prnt1
-                    .Cols(4).EscCode = eEscPrint.prnt1
-                    .Cols(5).EscCode = eEscPrint.prnt1
-                    .Cols(6).EscCode = eEscPrint.prnt1
-                    .Cols(7).EscCode = eEscPrint.prnt1
-                    .Cols(8).EscCode = eEscPrint.prnt1
-                    .Cols(9).EscCode = eEscPrint.prnt1
-                    .Cols(10).EscCode = eEscPrint.prnt1
-                    .Cols(11).EscCode = eEscPrint.prnt1
-                    .Cols(12).EscCode = eEscPrint.prnt1
+                    .Cols(0).EscCode = eEscPrint.Normal
+                    .Cols(1).EscCode = eEscPrint.Normal
+                    .Cols(2).EscCode = eEscPrint.Normal
+                    .Cols(3).EscCode = eEscPrint.Normal
+                    .Cols(4).EscCode = eEscPrint.Normal
+                    .Cols(5).EscCode = eEscPrint.Normal
+                    .Cols(6).EscCode = eEscPrint.Normal
+                    .Cols(7).EscCode = eEscPrint.Normal
+                    .Cols(8).EscCode = eEscPrint.Normal
+                    .Cols(9).EscCode = eEscPrint.Normal
+                    .Cols(10).EscCode = eEscPrint.Normal
+                    .Cols(11).EscCode = eEscPrint.Normal
+                    .Cols(12).EscCode = eEscPrint.Normal
                     .Cols(0).Text = MarketedBy
                     .Cols(1).Text = Manufacturer
                     .Cols(2).Text = ProductDet
@@ -351,26 +351,26 @@ Partial Public Class DOS
                     ' columns 2 and 7 to bold for items with remarks, and that bold must not carry
                     ' into the next item.
                     With Detail2
-                        .Cols(0).EscCode = eEscPrint.prnt1
-                        .Cols(1).EscCode = eEscPrint.prnt1
-                        .Cols(2).EscCode = eEscPrint.prnt1
-                        .Cols(3).EscCode = eEscPrint.prnt1
-                        .Cols(4).EscCode = eEscPrint.prnt1
-                        .Cols(5).EscCode = eEscPrint.prnt1
-                        .Cols(6).EscCode = eEscPrint.prnt1
-                        .Cols(7).EscCode = eEscPrint.prnt1
-                        .Cols(8).EscCode = eEscPrint.prnt1
-                        .Cols(9).EscCode = eEscPrint.prnt1
-                        .Cols(10).EscCode = eEscPrint.prnt1
-                        .Cols(11).EscCode = eEscPrint.prnt1
-                        .Cols(12).EscCode = eEscPrint.prnt1
+                        .Cols(0).EscCode = eEscPrint.Normal
+                        .Cols(1).EscCode = eEscPrint.Normal
+                        .Cols(2).EscCode = eEscPrint.Normal
+                        .Cols(3).EscCode = eEscPrint.Normal
+                        .Cols(4).EscCode = eEscPrint.Normal
+                        .Cols(5).EscCode = eEscPrint.Normal
+                        .Cols(6).EscCode = eEscPrint.Normal
+                        .Cols(7).EscCode = eEscPrint.Normal
+                        .Cols(8).EscCode = eEscPrint.Normal
+                        .Cols(9).EscCode = eEscPrint.Normal
+                        .Cols(10).EscCode = eEscPrint.Normal
+                        .Cols(11).EscCode = eEscPrint.Normal
+                        .Cols(12).EscCode = eEscPrint.Normal
                         ' Items with remarks print their name and MRP columns bold.
                         If Len(drData("remarks").ToString.Trim) > 0 Then
-                            Detail2.Cols(2).EscCode = eEscPrint.BoldOn
-                            Detail2.Cols(7).EscCode = eEscPrint.BoldOn
+                            Detail2.Cols(2).EscCode = eEscPrint.Bold
+                            Detail2.Cols(7).EscCode = eEscPrint.Bold
                         Else
-                            Detail2.Cols(2).EscCode = eEscPrint.prnt1
-                            Detail2.Cols(7).EscCode = eEscPrint.prnt1
+                            Detail2.Cols(2).EscCode = eEscPrint.Normal
+                            Detail2.Cols(7).EscCode = eEscPrint.Normal
                         End If
                         .Cols(0).Text = MarketedBy
                         .Cols(1).Text = Manufacturer
@@ -390,7 +390,7 @@ Partial Public Class DOS
                     .ToTable(Detail2)
                 Next
 
-                .ToSummaryBand(.GetLine(0, eHoriAlign.AlignLeft))
+                .ToSummaryBand(.GetLine(0, eHoriAlign.Left))
                 Dim SummaryTitle1 As tDosTbl = .GetNew()
                 With SummaryTitle1
                     .Cols.Add(.GetNew)
@@ -496,7 +496,7 @@ Partial Public Class DOS
                 End With
                 .ToSummaryBand(SummaryTotal2)
                 'real summary
-                .ToSummaryBand(.GetLine(0, eHoriAlign.AlignLeft))
+                .ToSummaryBand(.GetLine(0, eHoriAlign.Left))
                 Dim Summary2_1 As tDosTbl = .GetNew()
                 With Summary2_1
                     .Cols.Add(.GetNew)
@@ -516,11 +516,11 @@ Partial Public Class DOS
                     ' With balance printing off, column 0 holds the remarks or stays blank.
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                         ledgbal = 0
-                        ledgbal = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & crAccKey, eConnString.SysData))
+                        ledgbal = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & crAccKey, eConnString.BussinessOrData))
                         If IsDBNull(ledgbal) Then
                         Else
                             If ledgbal <> 0 Then
-                                ledgbal = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & crAccKey, eConnString.SysData))
+                                ledgbal = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & crAccKey, eConnString.BussinessOrData))
                             Else
                                 ledgbal = 0
                             End If
@@ -555,7 +555,7 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols(0).SetColumnAttribs(60, True)
                     .Cols(1).SetColumnAttribs(35, True)
-                    .Cols(0).Align = eHoriAlign.AlignLeft
+                    .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = "Remarks: " & remarks
                     ' A non-empty billRemarks setting takes precedence over the last-payment text.
                     ' Every branch overwrites the text set at 498.
@@ -568,7 +568,7 @@ Partial Public Class DOS
                             .Cols(0).Text = "Hisab EBA"
                         End If
                     End If
-                    .Cols(1).Text = "For " & Options.Company.Name
+                    .Cols(1).Text = "For " & BusinessData.Options.Company.Name
                 End With
                 .ToSummaryBand(Summary2_3)
                 Dim Summary2_4 As tDosTbl = .GetNew()
@@ -577,7 +577,7 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols(0).SetColumnAttribs(55, True)
                     .Cols(1).SetColumnAttribs(40, True)
-                    .Cols(0).Align = eHoriAlign.AlignLeft
+                    .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = ""
                     .Cols(1).Text = ""
                 End With

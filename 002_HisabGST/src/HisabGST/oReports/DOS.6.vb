@@ -19,7 +19,7 @@ Partial Public Class DOS
 			With .AutoPgNo
 				.SwithOn = False
 				.Prefix = "Page - "
-				.Align = eAutoPgnoAlign.Right
+				.Align = eAutoPgnoAlign.BottomRight
 			End With
 		End With
 		Dim dos As New DosTable(journalGUID, Pg) With {.ShowMarginBoundsInPreview = True}
@@ -32,7 +32,7 @@ Partial Public Class DOS
 		' The title is cloned with left alignment, then centred and set bold here.
 		With h_rwL1C
 			.Align = eHoriAlign.Center
-			.EscCode = eEscPrint.EscBoldON
+			.EscCode = eEscPrint.Bold
 			.SkipFullCompress = True
 		End With
 		'Header
@@ -131,9 +131,9 @@ Partial Public Class DOS
 			.Cols(0).SetColumnAttribs(58, False, 1)
 			.Cols(1).SetColumnAttribs(28, False, 1)
 			.Cols(2).SetColumnAttribs(10, False, 1)
-			.Cols(0).EscCode = eEscPrint.EscBoldON
-			.Cols(1).EscCode = eEscPrint.EscBoldON
-			.Cols(2).EscCode = eEscPrint.EscBoldOFF
+			.Cols(0).EscCode = eEscPrint.Bold
+			.Cols(1).EscCode = eEscPrint.Bold
+			.Cols(2).EscCode = eEscPrint.Bold
 			.Cols(1).Align = eHoriAlign.Right
 			.Cols(2).Align = eHoriAlign.Right
 			.Cols(0).Text = BusinessData.Options.Company.Name
@@ -148,8 +148,8 @@ Partial Public Class DOS
 			.Cols.Add(R_3CTop1)
 			.Cols(0).SetColumnAttribs(40, False, 1)
 			.Cols(1).SetColumnAttribs(40, False, 1)
-			.Cols(0).EscCode = eEscPrint.EscBoldOFF
-			.Cols(1).EscCode = eEscPrint.EscBoldOFF
+			.Cols(0).EscCode = eEscPrint.Bold
+			.Cols(1).EscCode = eEscPrint.Bold
 			.Cols(0).Text = BusinessData.Options.Company.Address1
 			.Cols(1).Text = CustomerAddress
 		End With
@@ -244,7 +244,7 @@ Partial Public Class DOS
 		Dim RepeatSQL3rd As New BindingSource
 		' Item rows are read from ItemLedger, while the count and the summary totals come from
 		' itemtran.
-		RepeatSQL3rd.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & journalGUID.ToSave, eConnString.Live)
+		RepeatSQL3rd.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & journalGUID.ToSave, eConnString.BussinessOrData)
 		Dim blSerialNo As Integer = 0
 		Dim dr As DataRow
 		For Each dr In CType(RepeatSQL3rd.DataSource, DataTable).Rows

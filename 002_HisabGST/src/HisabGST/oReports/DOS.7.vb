@@ -20,7 +20,7 @@ Partial Public Class DOS
                 .Align = eAutoPgnoAlign.bottomRight
             End With
         End With
-        Dim oDos = New DosTable(journalGUID, PgSettings, eDotPitch.CPI05, 0, 0)
+        Dim oDos = New DosTable(journalGUID, PgSettings, eDotPitch.CPI10, 0, 0)
         With oDos
             .ShowMarginBoundsInPreview = True
             Dim tpl = .GetNew()
@@ -30,7 +30,7 @@ Partial Public Class DOS
             Dim trCRNote As tDosTbl = .GetClone(tpl, "  CREDIT NOTE")
             With trCRNote
                 .Align = eHoriAlign.Center
-                .EscCode = eEscPrint.DoubleWidth
+                .EscCode = eEscPrint.Enlarged
                 .SkipFullCompress = True
             End With
             Dim Amount As Decimal = 0.0
@@ -73,7 +73,7 @@ Partial Public Class DOS
                     dL = ""
                 End If
             End If
-            Dim tDL = DataMaster.oSQL.Run.GetValue("SELECT dl_no FROM company", eConnString.Connection)
+            Dim tDL = DataMaster.oSQL.Run.GetValue("SELECT dl_no FROM company", eConnString.BussinessOrData)
             If tDL IsNot Nothing Then
 
                 If Len(tDL.ToString()) > 0 Then
@@ -83,7 +83,7 @@ Partial Public Class DOS
                 End If
             End If
 
-            CSTNo = DataMaster.oSQL.Run.GetValue("SELECT dl_no FROM company", eConnString.Connection)
+            CSTNo = DataMaster.oSQL.Run.GetValue("SELECT dl_no FROM company", eConnString.BussinessOrData)
             itemcount = CInt(DataMaster.oSQL.Run.GetValue("SELECT COUNT(ItemGUID) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave()))
             MRP = CDec(DataMaster.oSQL.Run.GetValue("SELECT SUM(mrpall*totqty) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave()))
             basicBill = CDec(DataMaster.oSQL.Run.GetValue("SELECT SUM(billRate*qty) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave()))
@@ -134,7 +134,7 @@ Partial Public Class DOS
 
                 .Cols(0).EscCode = eEscPrint.Underline
                 .Cols(1).EscCode = eEscPrint.Underline
-                .Cols(2).EscCode = eEscPrint.DoubleWidth
+                .Cols(2).EscCode = eEscPrint.Enlarged
                 .Cols(1).Align = eHoriAlign.Right
                 .Cols(2).Align = eHoriAlign.Right
 
@@ -151,8 +151,8 @@ Partial Public Class DOS
                 .Cols(0).SetColumnAttribs(40, , )
                 .Cols(1).SetColumnAttribs(40, , )
 
-                .Cols(0).EscCode = eEscPrint.None
-                .Cols(1).EscCode = eEscPrint.None
+                .Cols(0).EscCode = eEscPrint.Normal
+                .Cols(1).EscCode = eEscPrint.Normal
                 .Cols(0).Text = BusinessData.Options.Company.Address1
                 .Cols(1).Text = ItCr
             End With
@@ -242,7 +242,7 @@ Partial Public Class DOS
             .ToRepeat(trHeader)
             .ToRepeat(trTopLine)
             Dim oDB As New BindingSource
-            oDB.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & journalGUID.ToSave, eConnString.Connection, -100)
+            oDB.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & journalGUID.ToSave, eConnString.BussinessOrData, -100)
             Dim ro As Integer = 0
             ' Each item reuses trHeader, so the lines keep the header's widths and alignment. All
             ' twelve texts are overwritten before every ToTable.

@@ -17,7 +17,7 @@ Partial Public Class DOS
                     ' turned on.
                     .SwithOn = False
                     .Prefix = "Page - "
-                    .Align = eAutoPgnoAlign.Right
+                    .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
 
@@ -29,10 +29,10 @@ Partial Public Class DOS
                 With clnText
                     .Text = "Row Template"
                 End With
-                Dim clnLogo As tDosTbl = .GetClone(clnText, " TAX INVOICE", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.None, 0)
+                Dim clnLogo As tDosTbl = .GetClone(clnText, " TAX INVOICE", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With clnLogo
                     .Align = eHoriAlign.Center
-                    .EscCode = eEscPrint.Italic
+                    .EscCode = eEscPrint.Italics
                     .SkipFullCompress = True
                 End With
                 Dim IGSTSale As Boolean = False
@@ -95,7 +95,7 @@ Partial Public Class DOS
                     " FROM itemtran WHERE journalID = " & journalID.ToString
 
                 ' The aggregate query returns a single row, so the loop reads it once.
-                Using dr As SqlClient.SqlDataReader = oSQL.Run.Reader(sqlTot, eConnString.SysMain)
+                Using dr As SqlClient.SqlDataReader = oSQL.Run.Reader(sqlTot, eConnString.BussinessOrData)
                     If dr.HasRows Then
                         Do While dr.Read
                             billCount = CInt(dr("totCount"))  ' Items in bill
@@ -173,7 +173,7 @@ Partial Public Class DOS
 
                 panGSTN = BsItemLedger.Current!CrAcGSTN.ToString
                 '----****T1*Title***-----for TITLES!!!!
-                Dim clnTitle1 As tDosTbl = .GetClone(clnText, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.None, 0)
+                Dim clnTitle1 As tDosTbl = .GetClone(clnText, "TITLE2", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 Dim cln1 As tDosTbl = .GetClone(clnText)
                 Dim cln2 As tDosTbl = .GetClone(clnText)
                 With clnTitle1
@@ -181,15 +181,15 @@ Partial Public Class DOS
                     .Cols.Add(cln2)
                     .Cols(0).SetColumnAttribs(35, False, 1)
                     .Cols(1).SetColumnAttribs(60, False, 1)
-                    .Cols(0).EscCode = eEscPrint.Heavy_Bold
-                    .Cols(1).EscCode = eEscPrint.Heavy_Bold
+                    .Cols(0).EscCode = eEscPrint.Bold
+                    .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Right
                     .Cols(0).Text = BusinessData.Options.Company.Name
                     .Cols(1).Text = "Memo No: " & MemoNumber & " Date:" & BillDate & " [Due:" & DueDate & "]"
                 End With
                 '----****T1*Title**2 Address**---for Address!!!!
-                Dim clnTitle11 As tDosTbl = .GetClone(clnText, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.None, 0)
+                Dim clnTitle11 As tDosTbl = .GetClone(clnText, "TITLE3", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 Dim cln11 As tDosTbl = .GetClone(clnText)
                 Dim cln21 As tDosTbl = .GetClone(clnText)
                 With clnTitle11
@@ -203,12 +203,12 @@ Partial Public Class DOS
                     .Cols(0).Text = BusinessData.Options.Company.Address1
                     .Cols(1).Text = "Customer: " & Addr1 & " [" & route & "]"
                 End With
-                Dim clnTitle12 As tDosTbl = .GetClone(clnTitle11, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.None, 0)
+                Dim clnTitle12 As tDosTbl = .GetClone(clnTitle11, "TITLE4", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With clnTitle12
                     .Cols(0).Text = BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & Addr2
                 End With
-                Dim clnTitle13 As tDosTbl = .GetClone(clnTitle11, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.None, 0)
+                Dim clnTitle13 As tDosTbl = .GetClone(clnTitle11, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With clnTitle13
                     .Cols(0).Text = BusinessData.Options.Company.tin
                     ' A 15-character value is printed as a GSTN and a 10-character value as a PAN.
@@ -221,7 +221,7 @@ Partial Public Class DOS
                         .Cols(1).Text = "GSTN : N/A: Contact No- " & RetailerPhoneNo
                     End If
                 End With
-                Dim clnTitle14 As tDosTbl = .GetClone(clnTitle11, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.None, 0)
+                Dim clnTitle14 As tDosTbl = .GetClone(clnTitle11, "TITLE5", eHoriAlign.Left, eEscPrint.Normal, eStrngCase.Normal, 0)
                 With clnTitle14
                     .Cols(0).Text = "DL : " & BusinessData.Options.Company.dl_no
                     .Cols(1).Text = "DL : " & RetailerDLNO
@@ -319,7 +319,7 @@ Partial Public Class DOS
 
                     ' The style is set on every row, both ways, so bold from a row with remarks
                     ' does not carry over to the next item.
-                    If Len(dtRow!remarks.ToString.Trim) > 0 Then cln5.Cols(3).EscCode = eEscPrint.Heavy_Bold : cln5.Cols(7).EscCode = eEscPrint.Heavy_Bold Else cln5.Cols(3).EscCode = eEscPrint.Normal : cln5.Cols(7).EscCode = eEscPrint.Normal
+                    If Len(dtRow!remarks.ToString.Trim) > 0 Then cln5.Cols(3).EscCode = eEscPrint.Bold : cln5.Cols(7).EscCode = eEscPrint.Bold Else cln5.Cols(3).EscCode = eEscPrint.Normal : cln5.Cols(7).EscCode = eEscPrint.Normal
                     ' Names longer than 4 characters are cut to 3 to fit the 4-wide column, so
                     ' "ABCDE" prints as "ABC". A name of exactly 4 characters prints whole.
                     If Len(dtRow!MFG.ToString) > 4 Then
@@ -328,7 +328,7 @@ Partial Public Class DOS
                     End If
                     ' Only the last 9 characters of the batch are kept, which fits the 10-wide
                     ' column.
-                    strBatch = Strings.Right(dtRow!mybatch.ToString, 9)
+                    strBatch = Microsoft.VisualBasic.Strings.Right(dtRow!mybatch.ToString, 9)
                     ' An empty expiry is left blank. Otherwise it prints as a two-digit month and
                     ' two-digit year.
                     If dtRow!expdt.ToString <> "" Then strExp = CDate(dtRow!expdt).ToString("MM/yy") Else strExp = ""
@@ -504,10 +504,10 @@ Partial Public Class DOS
                     ' carries just the journal remarks.
                     If oOPTION1.PrintBalanceOnBill Then
                         LastLedgerBal1 = vbNullString
-                        LastLedgerBal1 = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current!CrAccID.ToString, eConnString.SysMain)
+                        LastLedgerBal1 = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current!CrAccID.ToString, eConnString.BussinessOrData)
                         If IsDBNull(LastLedgerBal1) Then GoTo gt
                         If LastLedgerBal1 <> 0 Then
-                            LastLedgerBal1 = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current!CrAccID.ToString, eConnString.SysMain)
+                            LastLedgerBal1 = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current!CrAccID.ToString, eConnString.BussinessOrData)
                         Else : LastLedgerBal1 = 0
                         End If
 gt:

@@ -19,7 +19,7 @@ Partial Public Class DOS
 
                 ' Automatic page numbering is turned off, so the prefix and alignment are not
                 ' used.
-                With .AutoPgNo : .SwithOn = False : .Prefix = "Page - " : .Align = eAutoPgnoAlign.Right : End With
+                With .AutoPgNo : .SwithOn = False : .Prefix = "Page - " : .Align = eAutoPgnoAlign.BottomRight : End With
 
             End With
 
@@ -33,7 +33,7 @@ Partial Public Class DOS
                 Dim tblTaxInvoice As Reports.tDosTbl = .GetClone(tblRowTemplate, " TAX INVOICE", , eEscPrint.Normal, , 0)
                 With tblTaxInvoice
                     .Align = eHoriAlign.Center
-                    .EscCode = eEscPrint.UnderLine_On
+                    .EscCode = eEscPrint.Underline
                     .SkipFullCompress = True
                 End With
                 'END TaxInvoice
@@ -157,8 +157,8 @@ Partial Public Class DOS
                     .Cols(0).SetColumnAttribs(35)
                     .Cols(1).SetColumnAttribs(60)
 
-                    .Cols(0).EscCode = eEscPrint.Italic_On
-                    .Cols(1).EscCode = eEscPrint.Italic_On
+                    .Cols(0).EscCode = eEscPrint.Italics
+                    .Cols(1).EscCode = eEscPrint.Italics
 
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(1).Align = eHoriAlign.Right
@@ -256,10 +256,10 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew())
 
                     ' grid style row
-                    .Cols(0).SetColumnAttribs(6, , eFontStyle.Regular)
-                    .Cols(1).SetColumnAttribs(5, , eFontStyle.Regular)
-                    .Cols(2).SetColumnAttribs(19, , eFontStyle.Regular)
-                    .Cols(3).SetColumnAttribs(4, , eFontStyle.Regular)
+                    .Cols(0).SetColumnAttribs(6, , 1)
+                    .Cols(1).SetColumnAttribs(5, , 1)
+                    .Cols(2).SetColumnAttribs(19, , 1)
+                    .Cols(3).SetColumnAttribs(4, , 1)
                     .Cols(4).SetColumnAttribs(6, True)
                     .Cols(5).SetColumnAttribs(10, True)
                     .Cols(6).SetColumnAttribs(5, True)
@@ -312,8 +312,8 @@ Partial Public Class DOS
                     ' columns to Normal because the same columns are reused on every pass and
                     ' would otherwise stay italic.
                     If Len(oRow("remarks").ToString.Trim) > 0 Then
-                        tblDetailHead.Cols(2).EscCode = eEscPrint.Italic_On
-                        tblDetailHead.Cols(7).EscCode = eEscPrint.Italic_On
+                        tblDetailHead.Cols(2).EscCode = eEscPrint.Italics
+                        tblDetailHead.Cols(7).EscCode = eEscPrint.Italics
                     Else
                         tblDetailHead.Cols(2).EscCode = eEscPrint.Normal
                         tblDetailHead.Cols(7).EscCode = eEscPrint.Normal

@@ -16,7 +16,7 @@ Partial Public Class DOS
         With pgsetup.AutoPgNo
             .SwithOn = False
             .Prefix = "Page - "
-            .Align = eAutoPgnoAlign.Right
+            .Align = eAutoPgnoAlign.BottomRight
         End With
 
         Dim tblMain As New DosTable(, pgsetup)
@@ -42,7 +42,7 @@ Partial Public Class DOS
             .Cols(0).SetColumnAttribs(20)
             .Cols(1).SetColumnAttribs(30)
             .Cols(2).SetColumnAttribs(30)
-            .Cols(0).EscCode = eEscPrint.BoldOn
+            .Cols(0).EscCode = eEscPrint.Bold
             .Cols(1).EscCode = eEscPrint.Normal
             .Cols(2).EscCode = eEscPrint.Normal
             .Cols(0).Align = eHoriAlign.Left
@@ -64,7 +64,7 @@ Partial Public Class DOS
         With tblCustName
             .Text = CustomerName
             .Align = eHoriAlign.Left
-            .EscCode = eEscPrint.BoldOn
+            .EscCode = eEscPrint.Bold
             .SkipFullCompress = True
         End With
 
@@ -86,15 +86,15 @@ Partial Public Class DOS
 
         tblCompanyName = tblMain.GetClone(tblNew, "", eHoriAlign.Left, eEscPrint.Normal)
         With tblCompanyName
-            .Text = Options.Company.Name
+            .Text = BusinessData.Options.Company.Name
             .Align = eHoriAlign.Left
-            .EscCode = eEscPrint.BoldOn
+            .EscCode = eEscPrint.Bold
             .SkipFullCompress = True
         End With
 
         tblCompanyAddress = tblMain.GetClone(tblNew, "", eHoriAlign.Left, eEscPrint.Normal)
         With tblCompanyAddress
-            .Text = Options.Company.Address1
+            .Text = BusinessData.Options.Company.Address1
             .Align = eHoriAlign.Left
             .EscCode = eEscPrint.Normal
             .SkipFullCompress = True
@@ -193,8 +193,8 @@ Partial Public Class DOS
 
         tblFltTotnums.SetColumnAttribs(60)
         tblFltTotwrds.SetColumnAttribs(30)
-        tblFltTotnums.EscCode = eEscPrint.BoldOn
-        tblFltTotwrds.EscCode = eEscPrint.BoldOn
+        tblFltTotnums.EscCode = eEscPrint.Bold
+        tblFltTotwrds.EscCode = eEscPrint.Bold
         tblFltTotnums.Align = eHoriAlign.Left
         tblFltTotwrds.Align = eHoriAlign.Right
 

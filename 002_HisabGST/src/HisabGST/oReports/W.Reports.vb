@@ -24,7 +24,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 
-        Dim D As New HisabSys.Reports.WinTable(pgSet, 0, HisabSys.Reports.WinTable.eWaitWindType.Show)
+        Dim D As New HisabSys.Reports.WinTable(pgSet, 0, HisabSys.Reports.WinTable.eWaitWindType.WaitWind)
 
         Dim f As New BindingSource
         Dim Amt As Decimal = 0, BNo As String = "", Dated As String = "", Remark As String = "", PaidBy As String = "", Narration As String = ""
@@ -68,7 +68,7 @@ Partial Public Class WIN
                 .Width = 600
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Left
-                .CellBorder = HisabSys.eCellBorder.NoBorders
+                .CellBorder = HisabSys.eCellBorder.None
             End With
             With r1
                 .Cols.Add(c1_1)
@@ -126,7 +126,7 @@ Partial Public Class WIN
                 .Text = Options.Company.Address2
                 .Width = 300
                 .Font = fmt
-                .CellBorder = HisabSys.eCellBorder.NoBorders
+                .CellBorder = HisabSys.eCellBorder.None
             End With
 
             Dim c4_2 As HisabSys.Reports.tDocuTbl = .GetNew
@@ -134,7 +134,7 @@ Partial Public Class WIN
                 .Text = "To " & PaidBy
                 .Width = 300
                 .Font = fmt
-                .CellBorder = HisabSys.eCellBorder.NoBorders
+                .CellBorder = HisabSys.eCellBorder.None
             End With
             With r4
                 .Cols.Add(c4_1)
@@ -151,7 +151,7 @@ Partial Public Class WIN
                 .Font = fmt
                 ' The bottom borders on this row close off the header block under the last address
                 ' line.
-                .CellBorder = HisabSys.eCellBorder.BottomBorder
+                .CellBorder = HisabSys.eCellBorder.Bottom
             End With
 
             Dim c5_2 As HisabSys.Reports.tDocuTbl = .GetNew
@@ -159,7 +159,7 @@ Partial Public Class WIN
                 .Text = Narration
                 .Width = 300
                 .Font = fmt
-                .CellBorder = HisabSys.eCellBorder.BottomBorder
+                .CellBorder = HisabSys.eCellBorder.Bottom
             End With
             With r5
                 .Cols.Add(c5_1)
@@ -179,7 +179,7 @@ Partial Public Class WIN
                 .Width = 600
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Left
-                .CellBorder = HisabSys.eCellBorder.NoBorders
+                .CellBorder = HisabSys.eCellBorder.None
             End With
             With r6
                 .Cols.Add(c6_1)
@@ -197,7 +197,7 @@ Partial Public Class WIN
                 .Width = 600
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Left
-                .CellBorder = HisabSys.eCellBorder.NoBorders
+                .CellBorder = HisabSys.eCellBorder.None
             End With
             With r7
                 .Cols.Add(c7_1)
@@ -212,7 +212,7 @@ Partial Public Class WIN
                 .Width = 600
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Left
-                .CellBorder = HisabSys.eCellBorder.NoBorders
+                .CellBorder = HisabSys.eCellBorder.None
             End With
             With r8
                 .Cols.Add(c8_1)
@@ -227,7 +227,7 @@ Partial Public Class WIN
                 .Width = 300
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Center
-                .CellBorder = HisabSys.eCellBorder.CellBorder
+                .CellBorder = HisabSys.eCellBorder.Grid
             End With
 
             Dim c9_2 As HisabSys.Reports.tDocuTbl = .GetNew
@@ -236,7 +236,7 @@ Partial Public Class WIN
                 .Width = 300
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Left
-                .CellBorder = HisabSys.eCellBorder.CellBorder
+                .CellBorder = HisabSys.eCellBorder.Grid
             End With
             With r9
                 .Cols.Add(c9_1)
@@ -254,7 +254,7 @@ Partial Public Class WIN
                 .Width = 600
                 .Font = fmt
                 .Align = HisabSys.eHoriAlign.Center
-                .CellBorder = HisabSys.eCellBorder.CellBorder
+                .CellBorder = HisabSys.eCellBorder.Grid
             End With
 
             .ToSummary(r10)

@@ -23,7 +23,7 @@ Partial Public Class WIN
             .AutoPgNo.AdjustY = 20
             .ClosePreviewAfterPrint = True
         End With
-        Dim repo As New WinTable(r, 0, WinTable.eWaitWindType.Show)
+        Dim repo As New WinTable(r, 0, WinTable.eWaitWindType.WaitWind)
 
         With repo
             Dim invoiceTotal As Decimal = 0D
@@ -92,7 +92,7 @@ Partial Public Class WIN
                     & "SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
 
                     ' The aggregate query has no GROUP BY, so the loop reads a single row.
-                    Using reader As SqlDataReader = oSQL.Run.Reader(sqlTots, eConnString.Main)
+                    Using reader As SqlDataReader = oSQL.Run.Reader(sqlTots, eConnString.BussinessOrData)
                         If reader.HasRows Then
                             Do While reader.Read()
                                 totCount = reader("totCount")
@@ -637,8 +637,8 @@ Partial Public Class WIN
                 .Cols(6).CellBorder = eCellBorder.Left
                 .Cols(7).CellBorder = eCellBorder.Left
             End With
-            tb15Tots.Text = repo.GetCasing("Tot Items", eStrngCase.Capital)
-            tb16TaxAmt.Text = repo.GetCasing("Taxable AMT", eStrngCase.Capital)
+            tb15Tots.Text = repo.GetCasing("Tot Items", eStrngCase.Upper)
+            tb16TaxAmt.Text = repo.GetCasing("Taxable AMT", eStrngCase.Upper)
             ' Within the state, GST is split evenly into CGST and SGST, so totTax 180.50 prints
             ' 90.25 in each. For another state, the whole amount is IGST and the second tax cell
             ' is left blank.
@@ -650,7 +650,7 @@ Partial Public Class WIN
                 tb18SGST.Text = ""
             End If
             tb19SGST.Text = "Tot GST"
-            tb21Discount.Text = repo.GetCasing("Gross Total", eStrngCase.Capital)
+            tb21Discount.Text = repo.GetCasing("Gross Total", eStrngCase.Upper)
             ' Gross Total is the sum of NetAmt over the invoice's item lines.
             tb22NetAmount.Text = repo.FormatDec(totNetAmt, 2)
 
@@ -691,7 +691,7 @@ Partial Public Class WIN
                 tb18SGST.Text = ""
             End If
             tb19SGST.Text = repo.FormatDec(totTax, 2)
-            tb21Discount.Text = repo.GetCasing(AddDesc, eStrngCase.Capital)
+            tb21Discount.Text = repo.GetCasing(AddDesc, eStrngCase.Upper)
             tb22NetAmount.Text = repo.FormatDec(totAdd, 2)
 
             repo.ToSummary(tr16)
@@ -744,7 +744,7 @@ Partial Public Class WIN
                 .Width = 90
             End With
             With tb47Less
-                .Text = .GetCasing(LessDesc, eStrngCase.Capital)
+                .Text = .GetCasing(LessDesc, eStrngCase.Upper)
                 .Font = oFont11fs
                 .Color = Color.Black
                 .Align = eHoriAlign.Right
@@ -796,7 +796,7 @@ Partial Public Class WIN
                 .Width = 90
             End With
             With tb45A
-                .Text = .GetCasing(LessDesc, eStrngCase.Capital)
+                .Text = .GetCasing(LessDesc, eStrngCase.Upper)
                 .Font = oFont11fs
                 .Color = Color.Black
                 .Align = eHoriAlign.Right
@@ -819,7 +819,7 @@ Partial Public Class WIN
             End With
 
             ' This row reuses its cells to show the adjustment amount, total MRP and round-off.
-            tb42A.Text = .GetCasing(AdjDesc, eStrngCase.Capital)
+            tb42A.Text = .GetCasing(AdjDesc, eStrngCase.Upper)
             tb43A.Text = .FormatDec(totAdj, 2)
             tb44A.Text = .FormatDec(totMRP, 2)
             tb45A.Text = "Round Off"
@@ -841,11 +841,11 @@ Partial Public Class WIN
             ' leaves the empty text set above.
             If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                 Dim BalAcBeforeInv As Decimal = 0
-                BalAcBeforeInv = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main))
+                BalAcBeforeInv = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData))
                 If IsDBNull(BalAcBeforeInv) Then
                 Else
                     If BalAcBeforeInv <> 0 Then
-                        BalAcBeforeInv = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main))
+                        BalAcBeforeInv = CDec(oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData))
                     Else
                         BalAcBeforeInv = 0
                     End If

@@ -29,7 +29,7 @@ Namespace HisabGST.oReports
                 .ClosePreviewAfterPrint = True
             End With
 
-            Dim oRpt As New WinTable(pgs, 0, WinTable.eWaitWindType.AutoClose)
+            Dim oRpt As New WinTable(pgs, 0, WinTable.eWaitWindType.WaitWind)
             With oRpt
 
                 'get master data
@@ -112,7 +112,7 @@ Namespace HisabGST.oReports
                         ' billRate on paid qty only. For example, mrpall 50 with totqty 12 adds
                         ' 600 to totMRP.
                         Dim TaxMain As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                        Using reader = oSQL.Run.Reader(TaxMain, eConnString.LocalDb)
+                        Using reader = oSQL.Run.Reader(TaxMain, eConnString.BussinessOrData)
                             If reader.HasRows = True Then
                                 Do While reader.Read
                                     totItem = CInt(reader!totCount)
@@ -176,7 +176,7 @@ Namespace HisabGST.oReports
                     .Font = font9
                     .Color = Color.Black
                     .Width = 80
-                    .Align = eHoriAlign.eCenter
+                    .Align = eHoriAlign.Center
                 End With
 
                 'DEine COlumns
@@ -203,14 +203,14 @@ Namespace HisabGST.oReports
                     .Text = "Qty."
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 45
                 End With
 
                 With colFr
                     .Text = "Fr."
                     .Font = font8
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Color = Color.Black
                     .Width = 35
                 End With
@@ -228,14 +228,14 @@ Namespace HisabGST.oReports
                     .Text = "Qty."
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 45
                 End With
 
                 With colBatch
                     .Text = "Fr."
                     .Font = font8
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Color = Color.Black
                     .Width = 35
                 End With
@@ -264,7 +264,7 @@ Namespace HisabGST.oReports
                     .Text = "HSN"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 50
                 End With
 
@@ -272,7 +272,7 @@ Namespace HisabGST.oReports
                     .Text = "MRP"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 55
                 End With
 
@@ -280,7 +280,7 @@ Namespace HisabGST.oReports
                     .Text = "Rate"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 55
                 End With
 
@@ -288,21 +288,21 @@ Namespace HisabGST.oReports
                     .Text = "Dis"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 35
                 End With
                 With colGST
                     .Text = "GST"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 35
                 End With
                 With colNettAmt
                     .Text = "Nett"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 55
                 End With
 
@@ -310,21 +310,21 @@ Namespace HisabGST.oReports
                     .Text = "Amount"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 75
                 End With
                 With colRem
                     .Text = "Rem"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 5
                 End With
                 With colH1
                     .Text = "H1"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 1
                 End With
 
@@ -374,7 +374,7 @@ Namespace HisabGST.oReports
                     .Text = BusinessData.Options.Company.Name
                     .Font = New Font("Arial", 12, FontStyle.Bold)
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 400
                 End With
 
@@ -382,7 +382,7 @@ Namespace HisabGST.oReports
                     .Text = "Memo No. " & billNo & "  Memo Date : " & billDate
                     .Font = New Font("Arial", 11, FontStyle.Bold)
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 100
                 End With
                 With Right1
@@ -393,7 +393,7 @@ Namespace HisabGST.oReports
                     .Text = BusinessData.Options.Company.Address1
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 400
                 End With
 
@@ -401,7 +401,7 @@ Namespace HisabGST.oReports
                     .Text = T1
                     .Font = New Font("Arial", 11, FontStyle.Bold)
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 100
                 End With
                 With Left1
@@ -413,7 +413,7 @@ Namespace HisabGST.oReports
                     .Text = BusinessData.Options.Company.Address2
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 400
                 End With
 
@@ -421,7 +421,7 @@ Namespace HisabGST.oReports
                     .Text = T11 & " [Route : " & After & "]"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 100
                 End With
                 With Right2
@@ -433,7 +433,7 @@ Namespace HisabGST.oReports
                     .Text = "GSTN : " & BusinessData.Options.Company.tin & "  DL : " & BusinessData.Options.Company.dl_no
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 400
                 End With
 
@@ -451,7 +451,7 @@ Namespace HisabGST.oReports
 
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 100
                 End With
 
@@ -491,19 +491,19 @@ Namespace HisabGST.oReports
                 End With
 
                 With headClone
-                    .Cols(0).CellBorder = eCellBorder.eLogyFull
-                    .Cols(1).CellBorder = eCellBorder.eLogyFull
-                    .Cols(2).CellBorder = eCellBorder.eLogyFull
-                    .Cols(3).CellBorder = eCellBorder.eLogyFull
-                    .Cols(4).CellBorder = eCellBorder.eLogyFull
-                    .Cols(5).CellBorder = eCellBorder.eLogyFull
-                    .Cols(6).CellBorder = eCellBorder.eLogyFull
-                    .Cols(7).CellBorder = eCellBorder.eLogyFull
-                    .Cols(8).CellBorder = eCellBorder.eLogyFull
-                    .Cols(9).CellBorder = eCellBorder.eLogyFull
-                    .Cols(10).CellBorder = eCellBorder.eLogyFull
-                    .Cols(11).CellBorder = eCellBorder.eLogyFull
-                    .Cols(12).CellBorder = eCellBorder.eLogyFull
+                    .Cols(0).CellBorder = eCellBorder.Grid
+                    .Cols(1).CellBorder = eCellBorder.Grid
+                    .Cols(2).CellBorder = eCellBorder.Grid
+                    .Cols(3).CellBorder = eCellBorder.Grid
+                    .Cols(4).CellBorder = eCellBorder.Grid
+                    .Cols(5).CellBorder = eCellBorder.Grid
+                    .Cols(6).CellBorder = eCellBorder.Grid
+                    .Cols(7).CellBorder = eCellBorder.Grid
+                    .Cols(8).CellBorder = eCellBorder.Grid
+                    .Cols(9).CellBorder = eCellBorder.Grid
+                    .Cols(10).CellBorder = eCellBorder.Grid
+                    .Cols(11).CellBorder = eCellBorder.Grid
+                    .Cols(12).CellBorder = eCellBorder.Grid
 
                 End With
 
@@ -653,31 +653,31 @@ Namespace HisabGST.oReports
 
                 With headLeft1
                     .Text = "Tot Items"
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
 
                 With headLeft2
                     .Text = "Taxable Amt"
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
 
                 With headLeft3
                     .Text = "Tot ED"
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
 
                 With headLeft4
                     .Text = "Tot Free"
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
 
                 With headLeft5
                     .Text = "Tot GST"
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
                 With colH1
@@ -686,7 +686,7 @@ Namespace HisabGST.oReports
                 End With
                 With headLeft6
                     .Text = "Gross Total"
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 160
                 End With
 
@@ -696,7 +696,7 @@ Namespace HisabGST.oReports
                     .Text = oRpt.FormatDec(totTrade, 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 80
                 End With
 
@@ -712,21 +712,21 @@ Namespace HisabGST.oReports
                     .Cols.Add(headLeft7)
                 End With
                 With foot1
-                    .Cols(0).CellBorder = eCellBorder.eLeft
-                    .Cols(1).CellBorder = eCellBorder.eLeft
-                    .Cols(2).CellBorder = eCellBorder.eLeft
-                    .Cols(3).CellBorder = eCellBorder.eLeft
-                    .Cols(4).CellBorder = eCellBorder.eLeft
-                    .Cols(5).CellBorder = eCellBorder.eLeft
-                    .Cols(6).CellBorder = eCellBorder.eLeft
-                    .Cols(7).CellBorder = eCellBorder.eLeft
+                    .Cols(0).CellBorder = eCellBorder.Left
+                    .Cols(1).CellBorder = eCellBorder.Left
+                    .Cols(2).CellBorder = eCellBorder.Left
+                    .Cols(3).CellBorder = eCellBorder.Left
+                    .Cols(4).CellBorder = eCellBorder.Left
+                    .Cols(5).CellBorder = eCellBorder.Left
+                    .Cols(6).CellBorder = eCellBorder.Left
+                    .Cols(7).CellBorder = eCellBorder.Left
                 End With
 
                 ' The headLeft cells and colH1 serve both summary rows. Labels are set and foot1
                 ' is summarised first, then the same cells receive the values for foot1Value, so
                 ' keep that order when editing.
-                headLeft1.Text = .GetCasing("Tot Items", eStrngCase.eProper)
-                headLeft2.Text = .GetCasing("Taxable AMT", eStrngCase.eProper)
+                headLeft1.Text = .GetCasing("Tot Items", eStrngCase.Proper)
+                headLeft2.Text = .GetCasing("Taxable AMT", eStrngCase.Proper)
                 ' Interstate bills show all tax as IGST and leave the fourth cell blank.
                 ' Intrastate bills split it between CGST and SGST.
                 If Inter = False Then
@@ -737,7 +737,7 @@ Namespace HisabGST.oReports
                     headLeft4.Text = ""
                 End If
                 headLeft5.Text = "Tot GST"
-                headLeft6.Text = .GetCasing("Gross Total", eStrngCase.eProper)
+                headLeft6.Text = .GetCasing("Gross Total", eStrngCase.Proper)
                 headLeft7.Text = oRpt.FormatDec(totAmount, 2)
                 .ToSummary(foot1)
 
@@ -754,14 +754,14 @@ Namespace HisabGST.oReports
                     .Cols.Add(headLeft7)
                 End With
                 With foot1Value
-                    .Cols(0).CellBorder = eCellBorder.eNone
-                    .Cols(1).CellBorder = eCellBorder.eNone
-                    .Cols(2).CellBorder = eCellBorder.eNone
-                    .Cols(3).CellBorder = eCellBorder.eNone
-                    .Cols(4).CellBorder = eCellBorder.eNone
-                    .Cols(5).CellBorder = eCellBorder.eNone
-                    .Cols(6).CellBorder = eCellBorder.eNone
-                    .Cols(7).CellBorder = eCellBorder.eNone
+                    .Cols(0).CellBorder = eCellBorder.None
+                    .Cols(1).CellBorder = eCellBorder.None
+                    .Cols(2).CellBorder = eCellBorder.None
+                    .Cols(3).CellBorder = eCellBorder.None
+                    .Cols(4).CellBorder = eCellBorder.None
+                    .Cols(5).CellBorder = eCellBorder.None
+                    .Cols(6).CellBorder = eCellBorder.None
+                    .Cols(7).CellBorder = eCellBorder.None
                 End With
 
                 headLeft1.Text = .FormatDec(totItem, 0)
@@ -779,7 +779,7 @@ Namespace HisabGST.oReports
                     headLeft4.Text = ""
                 End If
                 headLeft5.Text = .FormatDec(taxGst, 2)
-                headLeft6.Text = .GetCasing(AddDesp, eStrngCase.eProper)
+                headLeft6.Text = .GetCasing(AddDesp, eStrngCase.Proper)
                 headLeft7.Text = .FormatDec(AddAmt, 2)
                 .ToSummary(foot1Value)
 
@@ -797,7 +797,7 @@ Namespace HisabGST.oReports
                     .Text = "Tot Free"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
                 With footerPart2
@@ -805,14 +805,14 @@ Namespace HisabGST.oReports
                     .Text = .FormatDec(totFree, 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 90
                 End With
                 With footerPart3
                     .Text = "Tot Discount"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
                 With footerPart4
@@ -820,21 +820,21 @@ Namespace HisabGST.oReports
                     .Text = .FormatDec(Math.Abs(totDisc), 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 90
                 End With
                 With footerPart5
                     .Text = "Total MRP"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
                 With footerPart6
-                    .Text = .GetCasing(LessDesp, eStrngCase.eProper)
+                    .Text = .GetCasing(LessDesp, eStrngCase.Proper)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 250
                 End With
                 With footerPart7
@@ -842,7 +842,7 @@ Namespace HisabGST.oReports
                     .Text = .FormatDec(LessAmt, 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 80
                 End With
                 Dim FP6 As tDocuTbl = .GetNew
@@ -874,7 +874,7 @@ Namespace HisabGST.oReports
                     .Text = "Adjustment"
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 270
                 End With
                 With footerPart8
@@ -884,21 +884,21 @@ Namespace HisabGST.oReports
                     .Text = .FormatDec(Math.Abs(totDisc), 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 90
                 End With
                 With AdjVal2
                     .Text = .FormatDec(totMrp, 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 90
                 End With
                 With AdjTot6
-                    .Text = .GetCasing(LessDesp, eStrngCase.eProper)
+                    .Text = .GetCasing(LessDesp, eStrngCase.Proper)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 250
                 End With
                 With AdjTot7
@@ -906,7 +906,7 @@ Namespace HisabGST.oReports
                     .Text = .FormatDec(LessAmt, 2)
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                     .Width = 80
                 End With
                 Dim FP5 As tDocuTbl = .GetNew
@@ -917,7 +917,7 @@ Namespace HisabGST.oReports
                     .Cols.Add(AdjTot6)
                     .Cols.Add(AdjTot7)
                 End With
-                AdjHead.Text = .GetCasing(AdjDesp, eStrngCase.eProper)
+                AdjHead.Text = .GetCasing(AdjDesp, eStrngCase.Proper)
                 footerPart8.Text = .FormatDec(AdjAmt, 2)
                 AdjVal2.Text = .FormatDec(totMrp, 2)
                 AdjTot6.Text = "Round Off"
@@ -931,7 +931,7 @@ Namespace HisabGST.oReports
                     .Text = ""
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 600
                 End With
 
@@ -940,11 +940,11 @@ Namespace HisabGST.oReports
                 'Upper Note Section
                 If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                     ObV = 0
-                    ObV = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & Val(BsMaster.Current("CrAccID").ToString), eConnString.LocalDb)
+                    ObV = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & Val(BsMaster.Current("CrAccID").ToString), eConnString.BussinessOrData)
                     If IsDBNull(ObV) Then
                     Else
                         If ObV <> 0 Then
-                            ObV = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & Val(BsMaster.Current("CrAccID").ToString), eConnString.LocalDb)
+                            ObV = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & Val(BsMaster.Current("CrAccID").ToString), eConnString.BussinessOrData)
                         Else
                             ObV = 0
                         End If
@@ -990,21 +990,21 @@ Namespace HisabGST.oReports
                     .Text = .NumSpell(Val(GrossAmt))
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 445
                 End With
                 With footerPart00
                     .Text = "E. & O. E."
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 65
                 End With
                 With footerPart000
                     .Text = "For " & BusinessData.Options.Company.Name & Space(5)
                     .Font = New Font("Arial", 10, FontStyle.Bold)
                     .Color = Color.Black
-                    .Align = eHoriAlign.eRight
+                    .Align = eHoriAlign.Right
                 End With
                 Dim FP00 As tDocuTbl = .GetNew
                 With FP00
@@ -1033,7 +1033,7 @@ Namespace HisabGST.oReports
 
                     .Font = font8
                     .Color = Color.Black
-                    .Align = eHoriAlign.eLeft
+                    .Align = eHoriAlign.Left
                     .Width = 700
                 End With
                 Dim FP As tDocuTbl = .GetNew

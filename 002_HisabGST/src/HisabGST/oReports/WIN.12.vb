@@ -23,7 +23,7 @@ Partial Public Class WIN
         dp7.AutoPgNo.Prefix = "Page :"
         dp7.AutoPgNo.AdjustY = 20
         dp7.ClosePreviewAfterPrint = True
-        Dim tb As New WinTable(dp7, 0, WinTable.eWaitWindType.eDotted)
+        Dim tb As New WinTable(dp7, 0, WinTable.eWaitWindType.WaitWind)
         With tb
             Dim DrAmt As Decimal = 0
             Dim bill_no As String = ""
@@ -97,7 +97,7 @@ Partial Public Class WIN
                     ' mrpall 50 with freeqty 2 adds 100 to totFree. Tot Items counts rows with a
                     ' non-null ItemID.
                     Dim dsq As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                    Using drr As SqlClient.SqlDataReader = oSQL.Run.Reader(dsq, eConnString.eDefault)
+                    Using drr As SqlClient.SqlDataReader = oSQL.Run.Reader(dsq, eConnString.BussinessOrData)
                         If drr.HasRows Then
                             While drr.Read
                                 TotItem = drr("totCount")
@@ -149,7 +149,7 @@ Partial Public Class WIN
                 .Font = font2
                 .Color = Color.Black
                 .Width = 80
-                .Align = HisabSys.eHoriAlign.eRight
+                .Align = HisabSys.eHoriAlign.Right
             End With
             Dim style0 As tDocuTbl = .GetNew
             Dim style01 As tDocuTbl = .GetNew
@@ -187,7 +187,7 @@ Partial Public Class WIN
                 .Text = "HSN"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 50
             End With
             With style04
@@ -200,13 +200,13 @@ Partial Public Class WIN
                 .Text = "Qty."
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 45
             End With
             With style06
                 .Text = "Fr."
                 .Font = font1
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Color = Color.Black
                 .Width = 35
             End With
@@ -214,14 +214,14 @@ Partial Public Class WIN
                 .Text = "MRP"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 55
             End With
             With style08
                 .Text = "Rate"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 55
             End With
 
@@ -229,42 +229,42 @@ Partial Public Class WIN
                 .Text = "Dis"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 35
             End With
             With style010
                 .Text = "GST"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 35
             End With
             With style011
                 .Text = "Nett"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 55
             End With
             With style012
                 .Text = "Amount"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 70
             End With
             With style13
                 .Text = "Rem"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 20
             End With
             With style014
                 .Text = "H1"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 20
             End With
             ' Column order here fixes the indexes 0 to 12 used by thRow and by each item row. The
@@ -304,14 +304,14 @@ Partial Public Class WIN
                 .Text = ""
                 .Font = New Font("Arial", 12, FontStyle.Bold)
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 400
             End With
             With style12
                 .Text = "Memo No. " & bill_no & "  Memo Date : " & bill_date
                 .Font = New Font("Arial", 11, FontStyle.Bold)
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 100
             End With
             With headingRow1
@@ -323,14 +323,14 @@ Partial Public Class WIN
                 .Text = ""
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 400
             End With
             With style22
                 .Text = T1
                 .Font = New Font("Arial", 11, FontStyle.Bold)
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 100
             End With
             With headingRow2
@@ -341,14 +341,14 @@ Partial Public Class WIN
                 .Text = ""
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 400
             End With
             With style32
                 .Text = T11 & " [Route : " & Route & "]"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 100
             End With
             With headingRow3
@@ -359,7 +359,7 @@ Partial Public Class WIN
                 .Text = ""
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 400
             End With
             With style42
@@ -376,7 +376,7 @@ Partial Public Class WIN
 
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 100
             End With
             With headingRow4
@@ -412,19 +412,19 @@ Partial Public Class WIN
                 .Cols(12).Font = ThFont
             End With
             With [thRow]
-                .Cols(0).CellBorder = eCellBorder.eFull
-                .Cols(1).CellBorder = eCellBorder.eFull
-                .Cols(2).CellBorder = eCellBorder.eFull
-                .Cols(3).CellBorder = eCellBorder.eFull
-                .Cols(4).CellBorder = eCellBorder.eFull
-                .Cols(5).CellBorder = eCellBorder.eFull
-                .Cols(6).CellBorder = eCellBorder.eFull
-                .Cols(7).CellBorder = eCellBorder.eFull
-                .Cols(8).CellBorder = eCellBorder.eFull
-                .Cols(9).CellBorder = eCellBorder.eFull
-                .Cols(10).CellBorder = eCellBorder.eFull
-                .Cols(11).CellBorder = eCellBorder.eFull
-                .Cols(12).CellBorder = eCellBorder.eFull
+                .Cols(0).CellBorder = eCellBorder.Grid
+                .Cols(1).CellBorder = eCellBorder.Grid
+                .Cols(2).CellBorder = eCellBorder.Grid
+                .Cols(3).CellBorder = eCellBorder.Grid
+                .Cols(4).CellBorder = eCellBorder.Grid
+                .Cols(5).CellBorder = eCellBorder.Grid
+                .Cols(6).CellBorder = eCellBorder.Grid
+                .Cols(7).CellBorder = eCellBorder.Grid
+                .Cols(8).CellBorder = eCellBorder.Grid
+                .Cols(9).CellBorder = eCellBorder.Grid
+                .Cols(10).CellBorder = eCellBorder.Grid
+                .Cols(11).CellBorder = eCellBorder.Grid
+                .Cols(12).CellBorder = eCellBorder.Grid
             End With
             .ToTable([thRow], 0)
             'write thead on each new page.
@@ -550,27 +550,27 @@ Partial Public Class WIN
             Dim style47ft As tDocuTbl = .GetNew
             With style41ft
                 .Text = "Tot Items"
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style42ft
                 .Text = "Taxable Amt"
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style43ft
                 .Text = "Tot ED"
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style44ft
                 .Text = "Tot Free"
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style45ft
                 .Text = "Tot GST"
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             ' style014 is reused as a blank 90-wide spacer, so the caption and value rows reach
@@ -581,14 +581,14 @@ Partial Public Class WIN
             End With
             With style46ft
                 .Text = "Gross Total"
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 160
             End With
             With style47ft
                 .Text = tb.FormatDec(TotTrade, 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 80
             End With
             Dim trw2 As tDocuTbl = .GetNew
@@ -603,19 +603,19 @@ Partial Public Class WIN
                 .Cols.Add(style47ft)
             End With
             With trw2
-                .Cols(0).CellBorder = eCellBorder.eTop
-                .Cols(1).CellBorder = eCellBorder.eTop
-                .Cols(2).CellBorder = eCellBorder.eTop
-                .Cols(3).CellBorder = eCellBorder.eTop
-                .Cols(4).CellBorder = eCellBorder.eTop
-                .Cols(5).CellBorder = eCellBorder.eTop
-                .Cols(6).CellBorder = eCellBorder.eTop
-                .Cols(7).CellBorder = eCellBorder.eTop
+                .Cols(0).CellBorder = eCellBorder.Top
+                .Cols(1).CellBorder = eCellBorder.Top
+                .Cols(2).CellBorder = eCellBorder.Top
+                .Cols(3).CellBorder = eCellBorder.Top
+                .Cols(4).CellBorder = eCellBorder.Top
+                .Cols(5).CellBorder = eCellBorder.Top
+                .Cols(6).CellBorder = eCellBorder.Top
+                .Cols(7).CellBorder = eCellBorder.Top
             End With
             ' The same style objects carry the captions for trw2 and the values for trw3. Each
             ' row's text is set right before its ToSummary call; keep that order.
-            style41ft.Text = .GetCasing("Tot Items", eStrngCase.eProper)
-            style42ft.Text = .GetCasing("Taxable AMT", eStrngCase.eProper)
+            style41ft.Text = .GetCasing("Tot Items", eStrngCase.Proper)
+            style42ft.Text = .GetCasing("Taxable AMT", eStrngCase.Proper)
             ' GST is split evenly into CGST and SGST unless OtherState is set. In that case all of
             ' it is shown as IGST and the SGST cell is blank.
             If ApplyGst = False Then
@@ -626,7 +626,7 @@ Partial Public Class WIN
                 style44ft.Text = ""
             End If
             style45ft.Text = "Tot GST"
-            style46ft.Text = .GetCasing("Gross Total", eStrngCase.eProper)
+            style46ft.Text = .GetCasing("Gross Total", eStrngCase.Proper)
             style47ft.Text = tb.FormatDec(TotAmount, 2)
             .ToSummary(trw2)
             Dim trw3 As tDocuTbl = .GetNew
@@ -641,14 +641,14 @@ Partial Public Class WIN
                 .Cols.Add(style47ft)
             End With
             With trw3
-                .Cols(0).CellBorder = eCellBorder.eNone
-                .Cols(1).CellBorder = eCellBorder.eNone
-                .Cols(2).CellBorder = eCellBorder.eNone
-                .Cols(3).CellBorder = eCellBorder.eNone
-                .Cols(4).CellBorder = eCellBorder.eNone
-                .Cols(5).CellBorder = eCellBorder.eNone
-                .Cols(6).CellBorder = eCellBorder.eNone
-                .Cols(7).CellBorder = eCellBorder.eNone
+                .Cols(0).CellBorder = eCellBorder.None
+                .Cols(1).CellBorder = eCellBorder.None
+                .Cols(2).CellBorder = eCellBorder.None
+                .Cols(3).CellBorder = eCellBorder.None
+                .Cols(4).CellBorder = eCellBorder.None
+                .Cols(5).CellBorder = eCellBorder.None
+                .Cols(6).CellBorder = eCellBorder.None
+                .Cols(7).CellBorder = eCellBorder.None
             End With
             style41ft.Text = .FormatDec(TotItem, 0)
             ' The taxable amount comes from the master's dr_amt, not from the itemtran sums.
@@ -662,7 +662,7 @@ Partial Public Class WIN
                 style44ft.Text = ""
             End If
             style45ft.Text = .FormatDec(TotGST, 2)
-            style46ft.Text = .GetCasing(AddText, eStrngCase.eProper)
+            style46ft.Text = .GetCasing(AddText, eStrngCase.Proper)
             style47ft.Text = .FormatDec(AddAmt, 2)
             .ToSummary(trw3)
 
@@ -678,49 +678,49 @@ Partial Public Class WIN
                 .Text = "Tot Free"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style410ft
                 .Text = style410ft.FormatDec(TotFree, 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 90
             End With
             With style411ft
                 .Text = "Tot Discount"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style412ft
                 .Text = style412ft.FormatDec(Math.Abs(totDisc), 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 90
             End With
             With style413ft
                 .Text = "Total MRP"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style414ft
-                .Text = style414ft.GetCasing(LessText, eStrngCase.eProper)
+                .Text = style414ft.GetCasing(LessText, eStrngCase.Proper)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 250
             End With
             With style415ft
                 .Text = style415ft.FormatDec(LessAmt, 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 80
             End With
             Dim trw4 As tDocuTbl = .GetNew
@@ -743,7 +743,7 @@ Partial Public Class WIN
                 .Text = "Adjustment"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 ' 270 spans the first three 90-wide cells of trw4. That puts the adjustment amount
                 ' under the discount value, TotMRP under the Total MRP caption, and Round Off with
                 ' its amount under the Less caption and amount.
@@ -753,28 +753,28 @@ Partial Public Class WIN
                 .Text = style416ft.FormatDec(Math.Abs(totDisc), 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 90
             End With
             With style414ft1
                 .Text = style414ft1.FormatDec(TotMRP, 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 90
             End With
             With style415ft1
-                .Text = style415ft1.GetCasing(LessText, eStrngCase.eProper)
+                .Text = style415ft1.GetCasing(LessText, eStrngCase.Proper)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 250
             End With
             With style416ft1
                 .Text = style416ft1.FormatDec(LessAmt, 2)
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
                 .Width = 80
             End With
             Dim trw5 As tDocuTbl = .GetNew
@@ -785,7 +785,7 @@ Partial Public Class WIN
                 .Cols.Add(style415ft1)
                 .Cols.Add(style416ft1)
             End With
-            style413ft1.Text = .GetCasing(AdjText, eStrngCase.eProper)
+            style413ft1.Text = .GetCasing(AdjText, eStrngCase.Proper)
             style416ft.Text = .FormatDec(AdjAmt, 2)
             style414ft1.Text = .FormatDec(TotMRP, 2)
             style415ft1.Text = "Round Off"
@@ -797,17 +797,17 @@ Partial Public Class WIN
                 .Text = ""
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 600
             End With
             If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                 ' This reads BsMaster.Current, so a master row is needed whenever the balance
                 ' option is on.
-                Dim projLight As Decimal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.eDefault)
+                Dim projLight As Decimal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                 If IsDBNull(projLight) Then
                 Else
                     If projLight <> 0 Then
-                        projLight = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.eDefault)
+                        projLight = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                     Else
                         projLight = 0
                     End If
@@ -852,21 +852,21 @@ Partial Public Class WIN
                 .Text = .NumSpell(Val(GrossAmt))
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 445
             End With
             With style417ft
                 .Text = "E. & O. E."
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 65
             End With
             With style416f3
                 .Text = ""
                 .Font = New Font("Arial", 10, FontStyle.Bold)
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eCenter
+                .Align = HisabSys.eHoriAlign.Center
             End With
             Dim trw7 As tDocuTbl = .GetNew
             With trw7
@@ -880,7 +880,7 @@ Partial Public Class WIN
                 .Text = "[Powered by Hisab]"
                 .Font = font1
                 .Color = Color.Black
-                .Align = HisabSys.eHoriAlign.eLeft
+                .Align = HisabSys.eHoriAlign.Left
                 .Width = 700
             End With
             Dim trw8 As tDocuTbl = .GetNew

@@ -28,7 +28,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 #End Region
-        Dim WT As New WinTable(pg, 0, WinTable.eWaitWindType.Normal)
+        Dim WT As New WinTable(pg, 0, WinTable.eWaitWindType.WaitWind)
 
         '------------------------------------------------
         Dim Amount As Decimal = 0D '<===Bind from BsMaster
@@ -109,7 +109,7 @@ Partial Public Class WIN
                 ' values the free units at MRP, e.g. mrpall 50 with freeqty 2 adds 100.
                 Dim SQL As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax " &
                 "FROM itemtran WHERE journalID = " + journalID.ToString
-                Using rd As SqlDataReader = DataMaster.oSQL.Run.Reader(SQL, eConnString.HSAW)
+                Using rd As SqlDataReader = DataMaster.oSQL.Run.Reader(SQL, eConnString.BussinessOrData)
                     If rd.HasRows Then
                         While rd.Read
                             totCount = rd("totCount")
@@ -163,7 +163,7 @@ Partial Public Class WIN
             .Font = sFontB
             .Color = Color.Black
             .Width = 80
-            .Align = eHoriAlign.Middle
+            .Align = eHoriAlign.Center
         End With
 
         'Columns
@@ -186,14 +186,14 @@ Partial Public Class WIN
             .Text = "Qty."
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 45
         End With
 
         With CFr
             .Text = "Fr."
             .Font = sFont
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Color = Color.Black
             .Width = 35
         End With
@@ -209,7 +209,7 @@ Partial Public Class WIN
             .Text = "HSN"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 50
         End With
 
@@ -238,7 +238,7 @@ Partial Public Class WIN
             .Text = "MRP"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 55
         End With
 
@@ -246,7 +246,7 @@ Partial Public Class WIN
             .Text = "Rate"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 55
         End With
 
@@ -254,7 +254,7 @@ Partial Public Class WIN
             .Text = "Dis"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 35
         End With
 
@@ -262,7 +262,7 @@ Partial Public Class WIN
             .Text = "GST"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 35
         End With
 
@@ -270,7 +270,7 @@ Partial Public Class WIN
             .Text = "Nett"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 55
         End With
 
@@ -278,7 +278,7 @@ Partial Public Class WIN
             .Text = "Amount"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 70
         End With
 
@@ -286,7 +286,7 @@ Partial Public Class WIN
             .Text = "Rem"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 20
         End With
 
@@ -294,7 +294,7 @@ Partial Public Class WIN
             .Text = "H1"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 20
         End With
 
@@ -338,14 +338,14 @@ Partial Public Class WIN
             .Text = BusinessData.Options.Company.Name
             .Font = New Font("Arial", 12, FontStyle.Bold)
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 400
         End With
         With T2_1
             .Text = "Memo No. " + voucherID + "  Memo Date : " + BillDate
             .Font = New Font("Arial", 11, FontStyle.Bold)
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 100
         End With
         With T1Sub
@@ -357,7 +357,7 @@ Partial Public Class WIN
             .Text = BusinessData.Options.Company.Address1
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 400
         End With
 
@@ -365,7 +365,7 @@ Partial Public Class WIN
             .Text = MemoNoCOS
             .Font = New Font("Arial", 11, FontStyle.Bold)
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 100
         End With
         With T1_1
@@ -377,7 +377,7 @@ Partial Public Class WIN
             .Text = BusinessData.Options.Company.Address2
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 400
         End With
 
@@ -385,7 +385,7 @@ Partial Public Class WIN
             .Text = Otherinfo + " [Route : " + RouteName + "]"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 100
         End With
 
@@ -398,7 +398,7 @@ Partial Public Class WIN
             .Text = "GSTN : " + BusinessData.Options.Company.tin + "  DL : " + BusinessData.Options.Company.dl_no
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 400
         End With
 
@@ -414,7 +414,7 @@ Partial Public Class WIN
             End If
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 100
         End With
 
@@ -448,19 +448,19 @@ Partial Public Class WIN
         End With
 
         With CTitleB
-            .Cols(0).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(1).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(2).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(3).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(4).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(5).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(6).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(7).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(8).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(9).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(10).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(11).CellBorder = eCellBorder.Top_Bottom_Boxed
-            .Cols(12).CellBorder = eCellBorder.Top_Bottom_Boxed
+            .Cols(0).CellBorder = eCellBorder.TopBottom
+            .Cols(1).CellBorder = eCellBorder.TopBottom
+            .Cols(2).CellBorder = eCellBorder.TopBottom
+            .Cols(3).CellBorder = eCellBorder.TopBottom
+            .Cols(4).CellBorder = eCellBorder.TopBottom
+            .Cols(5).CellBorder = eCellBorder.TopBottom
+            .Cols(6).CellBorder = eCellBorder.TopBottom
+            .Cols(7).CellBorder = eCellBorder.TopBottom
+            .Cols(8).CellBorder = eCellBorder.TopBottom
+            .Cols(9).CellBorder = eCellBorder.TopBottom
+            .Cols(10).CellBorder = eCellBorder.TopBottom
+            .Cols(11).CellBorder = eCellBorder.TopBottom
+            .Cols(12).CellBorder = eCellBorder.TopBottom
         End With
         WT.ToTable(CTitleB, 0)
 
@@ -604,27 +604,27 @@ Partial Public Class WIN
 
         With Fs1
             .Text = "Tot Items"
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs3
             .Text = "Taxable Amt"
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs4
             .Text = "Tot ED"
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs5
             .Text = "Tot Free"
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs6
             .Text = "Tot GST"
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
 
@@ -638,14 +638,14 @@ Partial Public Class WIN
 
         With Fs8
             .Text = "Gross Total"
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 160
         End With
         With Fs9
             .Text = WT.FormatDec(totTrade, 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 80
         End With
 
@@ -666,18 +666,18 @@ Partial Public Class WIN
         ' ToSummary(Fss) and are then replaced by the figures for ToSummary(Fsq), so keep each set
         ' of texts between its matching call.
         With Fss
-            .Cols(0).CellBorder = eCellBorder.Border
-            .Cols(1).CellBorder = eCellBorder.Border
-            .Cols(2).CellBorder = eCellBorder.Border
-            .Cols(3).CellBorder = eCellBorder.Border
-            .Cols(4).CellBorder = eCellBorder.Border
-            .Cols(5).CellBorder = eCellBorder.Border
-            .Cols(6).CellBorder = eCellBorder.Border
-            .Cols(7).CellBorder = eCellBorder.Border
+            .Cols(0).CellBorder = eCellBorder.Grid
+            .Cols(1).CellBorder = eCellBorder.Grid
+            .Cols(2).CellBorder = eCellBorder.Grid
+            .Cols(3).CellBorder = eCellBorder.Grid
+            .Cols(4).CellBorder = eCellBorder.Grid
+            .Cols(5).CellBorder = eCellBorder.Grid
+            .Cols(6).CellBorder = eCellBorder.Grid
+            .Cols(7).CellBorder = eCellBorder.Grid
         End With
 
-        Fs1.Text = WT.GetCasing("Tot Items", eStrngCase.AsPerSettings)
-        Fs3.Text = WT.GetCasing("Taxable AMT", eStrngCase.AsPerSettings)
+        Fs1.Text = WT.GetCasing("Tot Items", eStrngCase.Normal)
+        Fs3.Text = WT.GetCasing("Taxable AMT", eStrngCase.Normal)
         ' Within the state the GST is split evenly as CGST and SGST. For another state the whole
         ' tax is IGST and the SGST cell stays blank. For example, totTaxamt 180 prints 90.00 and
         ' 90.00, or 180.00 as IGST.
@@ -689,7 +689,7 @@ Partial Public Class WIN
             Fs5.Text = ""
         End If
         Fs6.Text = "Tot GST"
-        Fs8.Text = WT.GetCasing("Gross Total", eStrngCase.AsPerSettings)
+        Fs8.Text = WT.GetCasing("Gross Total", eStrngCase.Normal)
         ' Gross Total prints the sum of NetAmt. The totTrade text given to Fs9 at creation is
         ' replaced before anything is sent.
         Fs9.Text = WT.FormatDec(totAmount, 2)
@@ -707,14 +707,14 @@ Partial Public Class WIN
             .Cols.Add(Fs9)
         End With
         With Fsq
-            .Cols(0).CellBorder = eCellBorder.NotSet
-            .Cols(1).CellBorder = eCellBorder.NotSet
-            .Cols(2).CellBorder = eCellBorder.NotSet
-            .Cols(3).CellBorder = eCellBorder.NotSet
-            .Cols(4).CellBorder = eCellBorder.NotSet
-            .Cols(5).CellBorder = eCellBorder.NotSet
-            .Cols(6).CellBorder = eCellBorder.NotSet
-            .Cols(7).CellBorder = eCellBorder.NotSet
+            .Cols(0).CellBorder = eCellBorder.None
+            .Cols(1).CellBorder = eCellBorder.None
+            .Cols(2).CellBorder = eCellBorder.None
+            .Cols(3).CellBorder = eCellBorder.None
+            .Cols(4).CellBorder = eCellBorder.None
+            .Cols(5).CellBorder = eCellBorder.None
+            .Cols(6).CellBorder = eCellBorder.None
+            .Cols(7).CellBorder = eCellBorder.None
         End With
 
         Fs1.Text = WT.FormatDec(totCount, 0)
@@ -728,7 +728,7 @@ Partial Public Class WIN
             Fs5.Text = ""
         End If
         Fs6.Text = WT.FormatDec(totTaxamt, 2)
-        Fs8.Text = WT.GetCasing(AddLessName, eStrngCase.AsPerSettings)
+        Fs8.Text = WT.GetCasing(AddLessName, eStrngCase.Normal)
         Fs9.Text = WT.FormatDec(AddAmt, 2)
         WT.ToSummary(Fsq)
 
@@ -744,49 +744,49 @@ Partial Public Class WIN
             .Text = "Tot Free"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs101
             .Text = .FormatDec(totFree, 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = HisabSys.eHoriAlign.Near
+            .Align = HisabSys.eHoriAlign.Left
             .Width = 90
         End With
         With Fs102
             .Text = "Tot Discount"
             .Font = sFont
             .Color = Color.Black
-            .Align = HisabSys.eHoriAlign.Far
+            .Align = HisabSys.eHoriAlign.Right
             .Width = 90
         End With
         With Fs103
             .Text = .FormatDec(Math.Abs(totDisc), 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = HisabSys.eHoriAlign.Near
+            .Align = HisabSys.eHoriAlign.Left
             .Width = 90
         End With
         With Fs104
             .Text = "Total MRP"
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs11
-            .Text = .GetCasing(LessLessName, eStrngCase.AsPerSettings)
+            .Text = .GetCasing(LessLessName, eStrngCase.Normal)
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 250
         End With
         With Fss1
             .Text = .FormatDec(LessAmt, 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 80
         End With
         Dim Fsq2 As tDocuTbl = WT.GetNew
@@ -810,35 +810,35 @@ Partial Public Class WIN
             .Text = "Adjustment"
             .Font = sFont
             .Color = Color.Black
-            .Align = HisabSys.eHoriAlign.Far
+            .Align = HisabSys.eHoriAlign.Right
             .Width = 270
         End With
         With Fs121
             .Text = .FormatDec(Math.Abs(totDisc), 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = HisabSys.eHoriAlign.Near
+            .Align = HisabSys.eHoriAlign.Left
             .Width = 90
         End With
         With Fs122
             .Text = .FormatDec(totMRP, 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 90
         End With
         With Fs123
-            .Text = .GetCasing(LessLessName, eStrngCase.AsPerSettings)
+            .Text = .GetCasing(LessLessName, eStrngCase.Normal)
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 250
         End With
         With Fs124
             .Text = .FormatDec(LessAmt, 2)
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
             .Width = 80
         End With
         Dim Fsq3 As tDocuTbl = WT.GetNew
@@ -849,7 +849,7 @@ Partial Public Class WIN
             .Cols.Add(Fs123)
             .Cols.Add(Fs124)
         End With
-        Fs12.Text = WT.GetCasing(AdjDesc, eStrngCase.AsPerSettings)
+        Fs12.Text = WT.GetCasing(AdjDesc, eStrngCase.Normal)
         ' Fs12 and Fs121 were created with a fixed label and the discount. Both are replaced here
         ' by the adjustment description and amount before Fsq3 is sent.
         Fs121.Text = WT.FormatDec(AdjAmt, 2)
@@ -863,16 +863,16 @@ Partial Public Class WIN
         Fs102.Text = ""
         Fs102.Font = sFont
         Fs102.Color = Color.Black
-        Fs102.Align = eHoriAlign.Near
+        Fs102.Align = eHoriAlign.Left
         Fs102.Width = 600
         Dim LedgBal As Decimal
         If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
             LedgBal = 0D
-            LedgBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.HSAW)
+            LedgBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
             If IsDBNull(LedgBal) Then
             Else
                 If LedgBal <> 0D Then
-                    LedgBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.HSAW)
+                    LedgBal = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                 Else
                     LedgBal = 0D
                 End If
@@ -916,21 +916,21 @@ Partial Public Class WIN
             .Text = .NumSpell(Val(GrossAmt))
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 445
         End With
         With Fs131
             .Text = "E. & O. E."
             .Font = sFont
             .Color = Color.Black
-            .Align = eHoriAlign.Near
+            .Align = eHoriAlign.Left
             .Width = 65
         End With
         With Fs132
             .Text = "For " + BusinessData.Options.Company.Name + Space(5)
             .Font = New Font("Arial", 10, FontStyle.Bold)
             .Color = Color.Black
-            .Align = eHoriAlign.Far
+            .Align = eHoriAlign.Right
         End With
         Dim Fss3 As tDocuTbl = WT.GetNew
         With Fss3
@@ -956,7 +956,7 @@ Partial Public Class WIN
             End If
             .Font = sFont
             .Color = Color.Black
-            .Align = HisabSys.eHoriAlign.Near
+            .Align = HisabSys.eHoriAlign.Left
             .Width = 700
         End With
 

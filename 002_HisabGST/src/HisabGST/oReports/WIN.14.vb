@@ -30,7 +30,7 @@ Partial Public Class WIN
             ' Automatic page numbers start from page 2, with the "Page :" prefix moved down by 20.
             .AutoPgNo.SwithOn = True : .AutoPgNo.SkipPage1 = True
             .AutoPgNo.Prefix = "Page :" : .AutoPgNo.AdjustY = 20
-            .ClosePreviewAfterPrint = True : End With : Dim Wn As New WinTable(PgSett, , WinTable.eWaitWindType.Custom)
+            .ClosePreviewAfterPrint = True : End With : Dim Wn As New WinTable(PgSett, , WinTable.eWaitWindType.WaitWind)
         With Wn
             Dim dr_amount As Decimal = 0 : Dim VouchNo As String = "" : Dim VouchDate As String = "" : Dim remarks As String = ""
             If BsMaster IsNot Nothing Then
@@ -110,17 +110,17 @@ Partial Public Class WIN
                 End With
             tRow = .GetNew() : tRow_1row = .GetNew() : tRow_2row = .GetNew() : tRow_3row = .GetNew()
             tCel = .GetNew() : tCel1 = .GetNew() : tCel2 = .GetNew() : tCel3 = .GetNew() : tCel4 = .GetNew() : tCel5 = .GetNew() : tCel6 = .GetNew() : tCel7 = .GetNew()
-            With tCel : .Text = Options.Company.Name : .Font = New Font("Arial", 12, FontStyle.Bold) : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
+            With tCel : .Text = BusinessData.Options.Company.Name : .Font = New Font("Arial", 12, FontStyle.Bold) : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
             With tCel1 : .Text = "CR Note No. " & VouchNo & "  CR Note Date : " & VouchDate
                 .Font = New Font("Arial", 11, FontStyle.Bold) : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 100 : End With
             With tRow : .Cols.Add(tCel) : .Cols.Add(tCel1) : End With
-            With tCel2 : .Text = Options.Company.Address1 : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
+            With tCel2 : .Text = BusinessData.Options.Company.Address1 : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
             With tCel3 : .Text = tSub1 : .Font = New Font("Arial", 11, FontStyle.Bold) : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 100 : End With
             With tRow_1row : .Cols.Add(tCel2) : .Cols.Add(tCel3) : End With
-            With tCel4 : .Text = Options.Company.Address2 : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
+            With tCel4 : .Text = BusinessData.Options.Company.Address2 : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
             With tCel5 : .Text = tSub2 : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 100 : End With
             With tRow_2row : .Cols.Add(tCel4) : .Cols.Add(tCel5) : End With
-            With tCel6 : .Text = "GSTN : " & Options.Company.tin & "  DL : " & Options.Company.dl_no
+            With tCel6 : .Text = "GSTN : " & BusinessData.Options.Company.tin & "  DL : " & BusinessData.Options.Company.dl_no
                 .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 400 : End With
             With tCel7
                 ' A 15-character party number is printed as a GSTN and a 10-character one as a
@@ -141,10 +141,10 @@ Partial Public Class WIN
             ' texts are overwritten for each row.
             Dim tItem = .GetClone(tHeader) : Dim tFontBld = .Font2Font(Font, FontStyle.Bold)
             With tItem
-                .Cols(0).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(1).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(2).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight
-                .Cols(3).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(4).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(5).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight
-                .Cols(6).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(7).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(8).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight
-                .Cols(9).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : .Cols(10).CellBorder = eCellBorder.Top_Bottom_NoLeft_NoRight : End With
+                .Cols(0).CellBorder = eCellBorder.TopBottom : .Cols(1).CellBorder = eCellBorder.TopBottom : .Cols(2).CellBorder = eCellBorder.TopBottom
+                .Cols(3).CellBorder = eCellBorder.TopBottom : .Cols(4).CellBorder = eCellBorder.TopBottom : .Cols(5).CellBorder = eCellBorder.TopBottom
+                .Cols(6).CellBorder = eCellBorder.TopBottom : .Cols(7).CellBorder = eCellBorder.TopBottom : .Cols(8).CellBorder = eCellBorder.TopBottom
+                .Cols(9).CellBorder = eCellBorder.TopBottom : .Cols(10).CellBorder = eCellBorder.TopBottom : End With
             With tItem : .Cols(0).Font = tFontBld : .Cols(1).Font = tFontBld : .Cols(2).Font = tFontBld : .Cols(3).Font = tFontBld
                 .Cols(4).Font = tFontBld : .Cols(5).Font = tFontBld : .Cols(6).Font = tFontBld : .Cols(7).Font = tFontBld : .Cols(8).Font = tFontBld
                 .Cols(9).Font = tFontBld : .Cols(10).Font = tFontBld : End With
@@ -156,7 +156,7 @@ Partial Public Class WIN
             For Each dr As DataRow In BsItemLedger.DataSource.Rows
                 ' The name is cut to 25 characters and indented by two spaces to line up under "
                 ' Description".
-                Dim Cell1Txt As String = .FormatDec(dr("qty"), 1) : Dim Cell2Txt As String = "  " & Left(dr("nm").ToString, 25)
+                Dim Cell1Txt As String = .FormatDec(dr("qty"), 1) : Dim Cell2Txt As String = "  " & oLIB.Strings.Left(dr("nm").ToString, 25)
                 ' The manufacturer is shortened to its first 4 characters to fit the 60-wide
                 ' column.
                 Dim Cell3Txt As String = "" : If Len(dr("MFG").ToString) > 4 Then Cell3Txt = dr("MFG").ToString.Substring(0, 4) Else Cell3Txt = dr("MFG").ToString
@@ -165,7 +165,7 @@ Partial Public Class WIN
                 ' shown.
                 Dim Cell5Txt As String = "" : If dr("expdt").ToString <> "" Then Cell5Txt = CDate(dr("expdt")).ToString("MM/yy") Else Cell5Txt = ""
                 ' Only the first 4 characters of the HSN code are printed.
-                Dim Cell6Txt As String = "" : If dr("HSN").ToString.Trim = "" Then Cell6Txt = "" Else Cell6Txt = Left(dr("hsn").ToString.Trim, 4)
+                Dim Cell6Txt As String = "" : If dr("HSN").ToString.Trim = "" Then Cell6Txt = "" Else Cell6Txt = oLIB.Strings.Left(dr("hsn").ToString.Trim, 4)
                 Dim Cell7Txt As String = .FormatDec(dr("mrpall"), 2) : Dim Cell8Txt As String = .FormatDec(dr("billrate"), 2)
                 ' The shown Disc% adds the absolute trade and item percents, so -5 and 2 print as
                 ' 7.00.
@@ -194,17 +194,17 @@ Partial Public Class WIN
             Dim tRow_sum1 = .GetNew : With tRow_sum1 : .Cols.Add(tRow_) : .Cols.Add(tRow_1) : .Cols.Add(tRow_2) : .Cols.Add(tRow_3) : End With
             ' The texts set just above are replaced here before the first ToSummary, so this row
             ' shows the Less amount beside the Gross Total.
-            .ToSummary(.Line(92, eHoriAlign.Left)) : tRow_.Text = .GetCasing(LessDescription, eStrngCase.Title) : tRow_1.Text = .FormatDec(tLessAmt, 2)
-            tRow_2.Text = .GetCasing("Gross Total", eStrngCase.Title) : tRow_3.Text = "" & Wn.FormatDec(tLessSaleVal, 2)
+            .ToSummary(.Line(92, eHoriAlign.Left)) : tRow_.Text = .GetCasing(LessDescription, eStrngCase.ProperWords) : tRow_1.Text = .FormatDec(tLessAmt, 2)
+            tRow_2.Text = .GetCasing("Gross Total", eStrngCase.ProperWords) : tRow_3.Text = "" & Wn.FormatDec(tLessSaleVal, 2)
             .ToSummary(tRow_sum1)
             ' The GST line shows the summed TaxAmt of the journal's items.
-            tRow_.Text = .GetCasing(AddDescription, eStrngCase.Title) : tRow_1.Text = .FormatDec(tAddAmt, 2) : tRow_2.Text = .GetCasing("GST (+)", eStrngCase.Title)
+            tRow_.Text = .GetCasing(AddDescription, eStrngCase.ProperWords) : tRow_1.Text = .FormatDec(tAddAmt, 2) : tRow_2.Text = .GetCasing("GST (+)", eStrngCase.ProperWords)
             tRow_3.Text = .FormatDec(tTaxAmt, 2)
             .ToSummary(tRow_sum1)
             Dim tRow2_1 = .GetNew : Dim tRow2_2 = .GetNew : Dim tRow2_3 = .GetNew : Dim tRow2_4 = .GetNew : Dim tRow_sum2 = .GetNew : With tRow2_1 : .Text = ""
                 .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Right : .Width = 300 : End With
             With tRow2_2 : .Text = "" : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Right : .Width = 80 : End With
-            With tRow2_3 : .Text = .GetCasing("Discount (-)", eStrngCase.Title) : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Right : .Width = 320 : End With
+            With tRow2_3 : .Text = .GetCasing("Discount (-)", eStrngCase.ProperWords) : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Right : .Width = 320 : End With
             With tRow2_4 : .Text = .FormatDec(tTotDiscs, 2) : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Right : .Width = 80 : End With
             Dim tRowSum_3 = .GetNew : With tRowSum_3 : .Cols.Add(tRow2_1) : .Cols.Add(tRow2_2) : .Cols.Add(tRow2_3) : .Cols.Add(tRow2_4) : End With
             ' tRowSum_3 is reused in the same way: the discount line is written first, then its
@@ -217,7 +217,7 @@ Partial Public Class WIN
             ' The amount in words follows the same stored net amount as the NETT line.
             With tRow4_1 : .Text = .NumSpell(Val(tGrossAmt)) : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 445 : End With
             With tRow4_2 : .Text = "E. & O.E." : .Font = Font : .Color = Color.Black : .Align = eHoriAlign.Left : .Width = 65 : End With
-            With tRow4_3 : .Text = "For " & Options.Company.Name & Space(5) : .Font = New Font("Arial", 10, FontStyle.Bold) : .Color = Color.Black : .Align = eHoriAlign.Right : End With
+            With tRow4_3 : .Text = "For " & BusinessData.Options.Company.Name & Space(5) : .Font = New Font("Arial", 10, FontStyle.Bold) : .Color = Color.Black : .Align = eHoriAlign.Right : End With
             Dim tRow_sum4 = .GetNew : With tRow_sum4 : .Cols.Add(tRow4_1) : .Cols.Add(tRow4_2) : .Cols.Add(tRow4_3) : End With
             .ToSummary(tRow_sum4)
             Dim tRow5_1 = .GetNew()

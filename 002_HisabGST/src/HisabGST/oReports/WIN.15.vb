@@ -25,7 +25,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 
-        Dim Tab As New Reports.WinTable(PgSet, 0, Reports.WinTable.eWaitWindType.Animation)
+        Dim Tab As New Reports.WinTable(PgSet, 0, Reports.WinTable.eWaitWindType.WaitWind)
 
         With Tab
             Dim BillAmt As Decimal = 0D
@@ -124,7 +124,7 @@ Partial Public Class WIN
                     mLess = IIf(mLess.Length > 0, mLess, "Less")
                     ' An empty adjustment description falls back to the plain "Adjustment" label.
                     mAdjust = IIf(mAdjust.Length > 0, mAdjust, "Adjustment")
-                    mAsPer = oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hID = " & ToSave(BsTran.Current("ID1").ToString), eConnString.AppData)
+                    mAsPer = oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hID = " & ToSave(BsTran.Current("ID1").ToString), eConnString.BussinessOrData)
                 End If
             End If
 
@@ -365,16 +365,16 @@ Partial Public Class WIN
             Dim tRow0b As Reports.tDocuTbl = .GetClone(tRow0)
             Dim FontBold As Font = .Font2Font(Font1, FontStyle.Bold)
             With tRow0b
-                .Cols(0).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(1).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(2).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(3).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(4).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(5).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(6).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(7).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(8).CellBorder = eCellBorder.ColLeftRight_RowBottom
-                .Cols(9).CellBorder = eCellBorder.ColLeftRight_RowBottom
+                .Cols(0).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(1).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(2).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(3).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(4).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(5).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(6).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(7).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(8).CellBorder = eCellBorder.LeftBottomRight
+                .Cols(9).CellBorder = eCellBorder.LeftBottomRight
             End With
 
             With tRow0b
@@ -406,7 +406,7 @@ Partial Public Class WIN
             BsTranItem = New BindingSource
             Dim dt As DataTable
             ' Items print in hID order, which is their entry order in ItemLedger.
-            dt = oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & ToSave(journalGUID) & " ORDER BY hID", eConnString.AppData, -100)
+            dt = oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & ToSave(journalGUID) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             BsTranItem.DataSource = dt
 
             Dim num As String

@@ -25,7 +25,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 
-        Dim oRpt As New Reports.WinTable(pgSett, 0, Reports.WinTable.eWaitWindType.Simple)
+        Dim oRpt As New Reports.WinTable(pgSett, 0, Reports.WinTable.eWaitWindType.WaitWind)
 
         With oRpt
             '==============================================================================================================================================
@@ -124,7 +124,7 @@ Partial Public Class WIN
                     Less1Name = IIf(Less1Name.Length > 0, Less1Name, "Less")
                     AdjDesc = IIf(AdjDesc.Length > 0, AdjDesc, "Adjustment")
 
-                    AdjName = DataMaster.oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hID = " & oLIB.Strings.ToSave(BsTran.Current("ID1").ToString()), eConnString.Trans)
+                    AdjName = DataMaster.oSQL.Run.GetValue("SELECT nm FROM ListMaster WHERE hID = " & oLIB.Strings.ToSave(BsTran.Current("ID1").ToString()), eConnString.BussinessOrData)
                 End If
             End If
 
@@ -142,7 +142,7 @@ Partial Public Class WIN
                     .Font = MainTitleFont
                     .Color = Drawing.Color.Black
                     .Width = 80
-                    .Align = eHoriAlign.Centre
+                    .Align = eHoriAlign.Center
                 End With
 
                 Dim oCell_Qty As Reports.tDocuTbl = .GetNew      '======INVOICE BY TAX
@@ -361,16 +361,16 @@ Partial Public Class WIN
                 With oTableHead
                     ' Each heading cell gets a bottom and a left border; the two flags combine
                     ' with Or.
-                    .Cols(0).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
+                    .Cols(0).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
 
-                    .Cols(1).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(2).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(3).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(4).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(5).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(6).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(7).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
-                    .Cols(8).CellBorder = eCellBorder.Bottom1 Or eCellBorder.Left1
+                    .Cols(1).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(2).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(3).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(4).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(5).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(6).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(7).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
+                    .Cols(8).CellBorder = eCellBorder.Bottom Or eCellBorder.Left
                 End With
 
                 With oTableHead
@@ -403,7 +403,7 @@ Partial Public Class WIN
                 ' Items print in hID order. The loop below reads DataSource.Rows late-bound, so
                 ' openQuery has to return a DataTable or another object whose Rows hold DataRow
                 ' items.
-                loadedData.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID) & " ORDER BY hID", eConnString.Trans, -100)
+                loadedData.DataSource = DataMaster.oSQL.openQuery("select * from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 For Each RowData As DataRow In loadedData.DataSource.Rows
                     ' Quantities print with one decimal place; MRP, rate and amount print with
                     ' two.

@@ -26,7 +26,7 @@ Partial Public Class WIN
             .PageSettings.Landscape = True
             .ClosePreviewAfterPrint = True
         End With
-        Dim reportTable As New HReportSys.WinTable(pgSet, 0, HReportSys.WinTable.eWaitWindType.Float)
+        Dim reportTable As New HReportSys.WinTable(pgSet, 0, HReportSys.WinTable.eWaitWindType.WaitWind)
         With reportTable
 
             Dim billAmt As Decimal = 0.0
@@ -90,7 +90,7 @@ Partial Public Class WIN
                     ' An aggregate with no GROUP BY returns exactly one row, so the loop below
                     ' runs at most once.
                     Dim sqlQ As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                    Using rdr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sqlQ, HisabSys.eConnString.HisabMeltano)
+                    Using rdr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sqlQ, HisabSys.eConnString.BussinessOrData)
                         If rdr.HasRows Then
                             Do While rdr.Read
                                 docCount = rdr.Item("totCount")
@@ -140,7 +140,7 @@ Partial Public Class WIN
             With row1
                 .Text = "TAX INVOICE"
                 .Font = font2
-                .Align = eHoriAlign.Mid
+                .Align = eHoriAlign.Center
             End With
             .ToTable(row1, 0)
 
@@ -191,14 +191,14 @@ Partial Public Class WIN
                 .Text = "GSTN : " & BusinessData.Options.Company.tin & "  DL : " & BusinessData.Options.Company.dl_no
                 .Width = 340
                 .Font = fontD
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cMRight3 As tDocuTbl = .GetNew
             With cMRight3
                 .Text = AddAmountDesc
                 .Width = 340
                 .Font = fontD
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             With rowSub1
                 .Cols.Add(cMLeft3)
@@ -213,8 +213,8 @@ Partial Public Class WIN
                 .Text = "Qty"
                 .Width = 60
                 .Font = fontD
-                .Align = eHoriAlign.Mid
-                .CellBorder = eCellBorder.AllBorder
+                .Align = eHoriAlign.Center
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell222 As tDocuTbl = .GetNew  'middle cell of row of caption
             With cell222
@@ -222,7 +222,7 @@ Partial Public Class WIN
                 .Width = 200
                 .Font = fontD
                 .Align = eHoriAlign.Left
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell223 As tDocuTbl = .GetNew 'middle cell of row of caption
             With cell223
@@ -230,7 +230,7 @@ Partial Public Class WIN
                 .Width = 95
                 .Font = fontD
                 .Align = eHoriAlign.Left
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             ' Columns 3 and 4 have no caption. The detail loop also blanks them on every line.
             Dim cell224 As tDocuTbl = .GetNew  'middle cell of row of caption
@@ -239,7 +239,7 @@ Partial Public Class WIN
                 .Width = 55
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell225 As tDocuTbl = .GetNew
             With cell225
@@ -247,7 +247,7 @@ Partial Public Class WIN
                 .Width = 50
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell2252 As tDocuTbl = .GetNew
             With cell2252
@@ -255,7 +255,7 @@ Partial Public Class WIN
                 .Width = 50
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell226 As tDocuTbl = .GetNew
             With cell226
@@ -263,7 +263,7 @@ Partial Public Class WIN
                 .Width = 80
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
 
             Dim cell227 As tDocuTbl = .GetNew  'last cell of row of caption
@@ -272,7 +272,7 @@ Partial Public Class WIN
                 .Width = 95
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.AllBorder
+                .CellBorder = eCellBorder.Grid
             End With
 
             With rowSub22
@@ -294,7 +294,7 @@ Partial Public Class WIN
                 .Font = fontD
                 ' Quantity is shown to 3 decimal places, matching the FormatDec call in the loop.
                 .DecPlace = 3
-                .Align = eHoriAlign.Mid
+                .Align = eHoriAlign.Center
             End With
             Dim ccell242 As tDocuTbl = .GetNew
             With ccell242
@@ -388,8 +388,8 @@ Partial Public Class WIN
                 .Text = "Gross"
                 .Width = 50
                 .Font = fontD
-                .Align = eHoriAlign.Mid
-                .CellBorder = eCellBorder.BothBorders
+                .Align = eHoriAlign.Center
+                .CellBorder = eCellBorder.Grid
             End With
 
             Dim cell31A As tDocuTbl = .GetNew
@@ -399,7 +399,7 @@ Partial Public Class WIN
                 .Width = 200
                 .Font = fontD
                 .Align = eHoriAlign.Left
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell31MID2 As tDocuTbl = .GetNew
             With cell31MID2
@@ -407,7 +407,7 @@ Partial Public Class WIN
                 .Width = 80
                 .Font = fontD
                 .Align = eHoriAlign.Left
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cell31MID3 As tDocuTbl = .GetNew
             With cell31MID3
@@ -417,7 +417,7 @@ Partial Public Class WIN
                 .Width = 70
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
 
             Dim cMID4 As tDocuTbl = .GetNew
@@ -426,7 +426,7 @@ Partial Public Class WIN
                 .Width = 50
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cMID5 As tDocuTbl = .GetNew
             With cMID5
@@ -434,7 +434,7 @@ Partial Public Class WIN
                 .Width = 50
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cMID6 As tDocuTbl = .GetNew
             With cMID6
@@ -442,7 +442,7 @@ Partial Public Class WIN
                 .Width = 80
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
             Dim cMID7 As tDocuTbl = .GetNew
             With cMID7
@@ -451,7 +451,7 @@ Partial Public Class WIN
                 .Width = 100
                 .Font = fontD
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.BothBorders
+                .CellBorder = eCellBorder.Grid
             End With
 
             With rowSub3

@@ -24,7 +24,7 @@ Namespace HisabGST.oReports
                 .PageSettings.Landscape = False
                 .ClosePreviewAfterPrint = True
             End With
-            Dim DO2 As New Reports.WinTable(Setts, printUI:=Reports.WinTable.eWaitWindType.WaitCursor)
+            Dim DO2 As New Reports.WinTable(Setts, printUI:=Reports.WinTable.eWaitWindType.WaitWind)
             With DO2
 
                 Dim gross As Decimal = 0
@@ -391,7 +391,7 @@ Namespace HisabGST.oReports
                     .Width = 170
                     .Font = FD1
                     .Align = eHoriAlign.Left
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
                 Dim T42 As Reports.tDocuTbl = .GetNew
                 With T42
@@ -399,7 +399,7 @@ Namespace HisabGST.oReports
                     .Width = 70
                     .Font = FD1
                     .Align = eHoriAlign.Left
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
                 Dim T43 As Reports.tDocuTbl = .GetNew
                 With T43
@@ -407,7 +407,7 @@ Namespace HisabGST.oReports
                     .Width = 10
                     .Font = FD1
                     .Align = eHoriAlign.Right
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
                 Dim T44 As Reports.tDocuTbl = .GetNew
                 With T44
@@ -415,7 +415,7 @@ Namespace HisabGST.oReports
                     .Width = 100
                     .Font = FD1
                     .Align = eHoriAlign.Right
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
                 Dim T45 As Reports.tDocuTbl = .GetNew
                 With T45
@@ -425,7 +425,7 @@ Namespace HisabGST.oReports
                     .Width = 100
                     .Font = FD1
                     .Align = eHoriAlign.Right
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
                 With Rline4
                     .Cols.Add(T41)
@@ -595,7 +595,7 @@ Namespace HisabGST.oReports
                     .Width = 100
                     .Font = FD2
                     .Align = eHoriAlign.Right
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
                 Dim T75 As Reports.tDocuTbl = .GetNew
                 With T75
@@ -604,7 +604,7 @@ Namespace HisabGST.oReports
                     .Width = 100
                     .Font = FD2
                     .Align = eHoriAlign.Right
-                    .CellBorder = eCellBorder.All
+                    .CellBorder = eCellBorder.Grid
                 End With
 
                 With Rline7

@@ -138,7 +138,7 @@ Partial Public Class WIN
             oRow = .GetNew
             Dim cel1 As tDocuTbl = .GetNew
             With cel1
-                .Text = Options.Company.Name
+                .Text = BusinessData.Options.Company.Name
                 ' The two header cells total 680 (340 + 340), the same total as the summary row,
                 ' so the right column lines up with the summary's right edge. Change both
                 ' together.
@@ -160,7 +160,7 @@ Partial Public Class WIN
             oRow = .GetNew
             cel1 = .GetNew
             With cel1
-                .Text = Options.Company.Address1
+                .Text = BusinessData.Options.Company.Address1
                 .Width = 340
                 .Font = Font
             End With
@@ -179,17 +179,17 @@ Partial Public Class WIN
             oRow = .GetNew
             cel1 = .GetNew
             With cel1
-                .Text = Options.Company.Address2
+                .Text = BusinessData.Options.Company.Address2
                 .Width = 340
                 .Font = Font
-                .CellBorder = eCellBorder.Down
+                .CellBorder = eCellBorder.Bottom
             End With
             cel2 = .GetNew
             With cel2
                 .Text = UserName
                 .Width = 340
                 .Font = Font
-                .CellBorder = eCellBorder.Down
+                .CellBorder = eCellBorder.Bottom
             End With
             With oRow
                 .Cols.Add(cel1)
@@ -207,7 +207,7 @@ Partial Public Class WIN
                 .Width = 60
                 .Font = Font
                 .Align = eHoriAlign.Center
-                .CellBorder = eCellBorder.Down
+                .CellBorder = eCellBorder.Bottom
             End With
             Dim cel2a As tDocuTbl = .GetNew
             With cel2a
@@ -215,7 +215,7 @@ Partial Public Class WIN
                 .Width = 450
                 .Font = Font
                 .Align = eHoriAlign.Left
-                .CellBorder = eCellBorder.Down
+                .CellBorder = eCellBorder.Bottom
             End With
             Dim cel3 As tDocuTbl = .GetNew
             With cel3
@@ -223,7 +223,7 @@ Partial Public Class WIN
                 .Width = 80
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Down
+                .CellBorder = eCellBorder.Bottom
             End With
             Dim cel4 As tDocuTbl = .GetNew
             With cel4
@@ -231,7 +231,7 @@ Partial Public Class WIN
                 .Width = 95
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Down
+                .CellBorder = eCellBorder.Bottom
             End With
             With oRow
                 .Cols.Add(cel1)
@@ -304,7 +304,7 @@ Partial Public Class WIN
                 .Width = 50
                 .Font = Font
                 .Align = eHoriAlign.Center
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel22 As tDocuTbl = .GetNew
             With cel22
@@ -312,7 +312,7 @@ Partial Public Class WIN
                 .Width = 100
                 .Font = Font
                 .Align = eHoriAlign.Left
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel23 As tDocuTbl = .GetNew
             With cel23
@@ -320,7 +320,7 @@ Partial Public Class WIN
                 .Width = 130
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel24 As tDocuTbl = .GetNew
             With cel24
@@ -328,7 +328,7 @@ Partial Public Class WIN
                 .Width = 70
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel25 As tDocuTbl = .GetNew
             With cel25
@@ -336,7 +336,7 @@ Partial Public Class WIN
                 .Width = 100
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel26 As tDocuTbl = .GetNew
             With cel26
@@ -344,7 +344,7 @@ Partial Public Class WIN
                 .Width = 50
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel27 As tDocuTbl = .GetNew
             With cel27
@@ -352,7 +352,7 @@ Partial Public Class WIN
                 .Width = 80
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             Dim cel28 As tDocuTbl = .GetNew
             With cel28
@@ -360,7 +360,7 @@ Partial Public Class WIN
                 .Width = 100
                 .Font = Font
                 .Align = eHoriAlign.Right
-                .CellBorder = eCellBorder.Up
+                .CellBorder = eCellBorder.Top
             End With
             With oRow2
                 .Cols.Add(cel21)

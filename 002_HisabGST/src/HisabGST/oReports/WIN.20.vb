@@ -34,7 +34,7 @@ Namespace HisabGST.oReports
             End With
 
             ' Rows are added with ToTable and ToSummary until TableStop at the end.
-            Dim table As New HisabSys.Reports.WinTable(pg, 0, WinTable.eWaitWindType.ProcessingData)
+            Dim table As New HisabSys.Reports.WinTable(pg, 0, WinTable.eWaitWindType.WaitWind)
             With table
 
                 Const FontSize As Integer = 12
@@ -150,7 +150,7 @@ Namespace HisabGST.oReports
 
                 'Customer and Company Bill details
                 With tCustDtls9
-                    .Text = Options.Company.Name
+                    .Text = BusinessData.Options.Company.Name
                     .Font = New Font("Arial", FontSize, FontStyle.Bold)
                     .Color = Color.Black
                     .Align = eHoriAlign.Left
@@ -164,7 +164,7 @@ Namespace HisabGST.oReports
                 'Company Address
 
                 With tCustDtls10
-                    .Text = Options.Company.Address1
+                    .Text = BusinessData.Options.Company.Address1
                     .Font = FontName
                     .Color = Color.Black
                     .Align = eHoriAlign.Left
@@ -249,12 +249,12 @@ Namespace HisabGST.oReports
                 ' therefore runs from midnight of DateFrom to midnight of DateTo. BETWEEN includes
                 ' both ends. Rows are sorted by date, then by voucher, and that order is the print
                 ' order.
-                SalesDetails.DataSource = DataMaster.oSQL.openQuery("select * from Sales WHERE CustomerID = " & CustomerID.ToString() & " AND ( journal_dt BETWEEN " & ToSaveSql(CDate(DateFrom.ToLongDateString())) & " AND " & ToSaveSql(CDate(DateTo.ToLongDateString())) & ") order by journal_dt,voucher_id", eConnString.Analysis, -100)
+                SalesDetails.DataSource = DataMaster.oSQL.openQuery("select * from Sales WHERE CustomerID = " & CustomerID.ToString() & " AND ( journal_dt BETWEEN " & ToSaveSql(CDate(DateFrom.ToLongDateString())) & " AND " & ToSaveSql(CDate(DateTo.ToLongDateString())) & ") order by journal_dt,voucher_id", eConnString.BussinessOrData, -100)
                 Dim SalesAmount As Decimal = 0
                 ' The total uses the same customer and date filter as the list query. If either
                 ' WHERE clause changes, the other must change with it, or the printed total will
                 ' not match the listed bills.
-                SalesAmount = CDec(DataMaster.oSQL.Run.GetValue("select sum(grossamt) from Sales WHERE CustomerID = " & CustomerID.ToString() & " AND ( journal_dt BETWEEN " & ToSaveSql(CDate(DateFrom.ToLongDateString())) & " AND " & ToSaveSql(CDate(DateTo.ToLongDateString())) & ")", eConnString.Analysis))
+                SalesAmount = CDec(DataMaster.oSQL.Run.GetValue("select sum(grossamt) from Sales WHERE CustomerID = " & CustomerID.ToString() & " AND ( journal_dt BETWEEN " & ToSaveSql(CDate(DateFrom.ToLongDateString())) & " AND " & ToSaveSql(CDate(DateTo.ToLongDateString())) & ")", eConnString.BussinessOrData))
                 For Each eRow As DataRow In SalesDetails.DataSource.Rows
                     Dim iSaleBarcode1 As String = eRow("journal_dt").ToShortDateString()
                     Dim iSalesBillNo As String = eRow("voucher_id").ToString
@@ -339,11 +339,11 @@ Namespace HisabGST.oReports
                     .Cols.Add(tTit2)
                 End With
 
-                tSpace.Text = .GetCasing("", eStrngCase.NameCase)
+                tSpace.Text = .GetCasing("", eStrngCase.ProperWords)
                 tSpace.Width = 200
 
                 tTit2.Font = FontName
-                tTit2.Text = .GetCasing("Receiver Signature", eStrngCase.NameCase)
+                tTit2.Text = .GetCasing("Receiver Signature", eStrngCase.ProperWords)
                 tTit2.Align = eHoriAlign.Right
                 tTit2.Width = 200
 
@@ -409,7 +409,7 @@ Namespace HisabGST.oReports
                 .ClosePreviewAfterPrint = True
             End With
 
-            Dim table As New HisabSys.Reports.WinTable(pg, 0, WinTable.eWaitWindType.ProcessingData)
+            Dim table As New HisabSys.Reports.WinTable(pg, 0, WinTable.eWaitWindType.WaitWind)
             With table
 
                 Const FontSize As Integer = 10
@@ -564,7 +564,7 @@ Namespace HisabGST.oReports
 
                 Dim tCompName As tDocuTbl = .GetNew()
                 With tCompName
-                    .Text = Options.Company.Name
+                    .Text = BusinessData.Options.Company.Name
                     .Font = FontNormal
                     .Color = Color.Black
                     .Width = 200
@@ -573,7 +573,7 @@ Namespace HisabGST.oReports
 
                 Dim tCompAdd1 As tDocuTbl = .GetNew()
                 With tCompAdd1
-                    .Text = Options.Company.Address1.Trim() & ", " & Options.Company.Address2.Trim()
+                    .Text = BusinessData.Options.Company.Address1.Trim() & ", " & BusinessData.Options.Company.Address2.Trim()
                     .Font = New Font("Arial", 10, FontStyle.Regular)
                     .Color = Color.Black
                     .Width = 400
@@ -582,7 +582,7 @@ Namespace HisabGST.oReports
 
                 Dim tCompAdd2 As tDocuTbl = .GetNew()
                 With tCompAdd2
-                    .Text = Options.Company.Address3
+                    .Text = BusinessData.Options.Company.Address3
                     .Font = New Font("Arial", 10, FontStyle.Regular)
                     .Color = Color.Black
                     .Width = 400

@@ -32,7 +32,7 @@ Partial Public Class WIN
             .AutoPgNo.AdjustY = 20
             .ClosePreviewAfterPrint = True
         End With
-        rm = New WinTable(pgSet, 0, WinTable.eWaitWindType.Show)
+        rm = New WinTable(pgSet, 0, WinTable.eWaitWindType.WaitWind)
 
         'Premises & Initialization
         Dim DrAmt As Decimal = 0 : Dim billNo As String = "" : Dim billDt As String = "" : Dim remark As String = ""
@@ -84,7 +84,7 @@ Partial Public Class WIN
                 ' This returns one aggregate row for the journal. Free goods are valued at MRP, so
                 ' an MRP of 50 with a free qty of 2 adds 100 to totFree.
                 Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using read As SqlDataReader = DataMaster.oSQL.Run.Reader(sql, eConnString.Nett_DataBase)
+                Using read As SqlDataReader = DataMaster.oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                     If read.HasRows Then
                         While read.Read
                             ItemCount = read("totCount")
@@ -300,7 +300,7 @@ Partial Public Class WIN
         Dim tH44 As tDocuTbl = rm.GetNew
 
         With tH1
-            .Text = Options.Company.Name
+            .Text = BusinessData.Options.Company.Name
             .Font = New Font("Arial", 12, FontStyle.Bold)
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -321,7 +321,7 @@ Partial Public Class WIN
         End With
 
         With tH2
-            .Text = Options.Company.Address1
+            .Text = BusinessData.Options.Company.Address1
             .Font = sansSerifF8R
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -342,7 +342,7 @@ Partial Public Class WIN
         End With
 
         With tH3
-            .Text = Options.Company.Address2
+            .Text = BusinessData.Options.Company.Address2
             .Font = sansSerifF8R
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -363,7 +363,7 @@ Partial Public Class WIN
         End With
 
         With tH4
-            .Text = "GSTN : " & Options.Company.tin & "  DL : " & Options.Company.dl_no
+            .Text = "GSTN : " & BusinessData.Options.Company.tin & "  DL : " & BusinessData.Options.Company.dl_no
             .Font = sansSerifF8R
             .Color = Color.Black
             .Align = eHoriAlign.Left
@@ -419,18 +419,18 @@ Partial Public Class WIN
 
         'Give border to column captions
         With tHD1
-            .Cols(0).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(1).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(2).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(3).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(4).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(5).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(6).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(7).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(8).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(9).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(10).CellBorder = eCellBorder.BorderBottomTop
-            .Cols(11).CellBorder = eCellBorder.BorderBottomTop
+            .Cols(0).CellBorder = eCellBorder.TopBottom
+            .Cols(1).CellBorder = eCellBorder.TopBottom
+            .Cols(2).CellBorder = eCellBorder.TopBottom
+            .Cols(3).CellBorder = eCellBorder.TopBottom
+            .Cols(4).CellBorder = eCellBorder.TopBottom
+            .Cols(5).CellBorder = eCellBorder.TopBottom
+            .Cols(6).CellBorder = eCellBorder.TopBottom
+            .Cols(7).CellBorder = eCellBorder.TopBottom
+            .Cols(8).CellBorder = eCellBorder.TopBottom
+            .Cols(9).CellBorder = eCellBorder.TopBottom
+            .Cols(10).CellBorder = eCellBorder.TopBottom
+            .Cols(11).CellBorder = eCellBorder.TopBottom
         End With
 
         rm.ToTable(tHD1, 0)
@@ -603,19 +603,19 @@ Partial Public Class WIN
         ' t2C and t2CData hold the same column objects. The top borders set here are switched off
         ' for the data row further down, so the caption row must be added before that happens.
         With t2C
-            .Cols(0).CellBorder = eCellBorder.BorderTop
-            .Cols(1).CellBorder = eCellBorder.BorderTop
-            .Cols(2).CellBorder = eCellBorder.BorderTop
-            .Cols(3).CellBorder = eCellBorder.BorderTop
-            .Cols(4).CellBorder = eCellBorder.BorderTop
-            .Cols(5).CellBorder = eCellBorder.BorderTop
-            .Cols(6).CellBorder = eCellBorder.BorderTop
-            .Cols(7).CellBorder = eCellBorder.BorderTop
+            .Cols(0).CellBorder = eCellBorder.Top
+            .Cols(1).CellBorder = eCellBorder.Top
+            .Cols(2).CellBorder = eCellBorder.Top
+            .Cols(3).CellBorder = eCellBorder.Top
+            .Cols(4).CellBorder = eCellBorder.Top
+            .Cols(5).CellBorder = eCellBorder.Top
+            .Cols(6).CellBorder = eCellBorder.Top
+            .Cols(7).CellBorder = eCellBorder.Top
         End With
         ' The caption texts are set only now. Each ToSummary call has to follow directly after its
         ' own texts are written, because the data row rewrites the same objects.
-        t20.Text = rm.GetCasing("Tot Items", eStrngCase.TitleCase)
-        t21.Text = rm.GetCasing("Taxable AMT", eStrngCase.TitleCase)
+        t20.Text = rm.GetCasing("Tot Items", eStrngCase.ProperWords)
+        t21.Text = rm.GetCasing("Taxable AMT", eStrngCase.ProperWords)
 
         ' Intra-state bills show CGST and SGST; interstate bills show IGST in the first tax cell
         ' and leave the second blank.
@@ -628,7 +628,7 @@ Partial Public Class WIN
         End If
 
         t24.Text = "Tot GST"
-        t26.Text = rm.GetCasing("Gross Total", eStrngCase.TitleCase)
+        t26.Text = rm.GetCasing("Gross Total", eStrngCase.ProperWords)
         t27.Text = rm.FormatDec(totAmount, 2)
         rm.ToSummary(t2C)
 
@@ -645,14 +645,14 @@ Partial Public Class WIN
         End With
 
         With t2CData
-            .Cols(0).CellBorder = eCellBorder.BorderNone
-            .Cols(1).CellBorder = eCellBorder.BorderNone
-            .Cols(2).CellBorder = eCellBorder.BorderNone
-            .Cols(3).CellBorder = eCellBorder.BorderNone
-            .Cols(4).CellBorder = eCellBorder.BorderNone
-            .Cols(5).CellBorder = eCellBorder.BorderNone
-            .Cols(6).CellBorder = eCellBorder.BorderNone
-            .Cols(7).CellBorder = eCellBorder.BorderNone
+            .Cols(0).CellBorder = eCellBorder.None
+            .Cols(1).CellBorder = eCellBorder.None
+            .Cols(2).CellBorder = eCellBorder.None
+            .Cols(3).CellBorder = eCellBorder.None
+            .Cols(4).CellBorder = eCellBorder.None
+            .Cols(5).CellBorder = eCellBorder.None
+            .Cols(6).CellBorder = eCellBorder.None
+            .Cols(7).CellBorder = eCellBorder.None
         End With
         t20.Text = rm.FormatDec(ItemCount, 0)
         ' Taxable Amt is the master's dr_amt, not a sum of the item rows.
@@ -670,7 +670,7 @@ Partial Public Class WIN
         t24.Text = rm.FormatDec(totTax, 2)
         ' The last two cells of the data row carry the "Add" charge caption and amount under the
         ' Gross Total figure.
-        t26.Text = rm.GetCasing(add, eStrngCase.TitleCase)
+        t26.Text = rm.GetCasing(add, eStrngCase.ProperWords)
         t27.Text = rm.FormatDec(addAmt, 2)
         rm.ToSummary(t2CData)
 
@@ -726,7 +726,7 @@ Partial Public Class WIN
         End With
 
         With t34c
-            .Text = .GetCasing(less, eStrngCase.TitleCase)
+            .Text = .GetCasing(less, eStrngCase.ProperWords)
             .Font = sansSerifF8R
             .Color = Color.Black
             .Align = eHoriAlign.Right
@@ -810,7 +810,7 @@ Partial Public Class WIN
 
         ' The texts set when t4a to t4e were built are replaced here. This row shows the
         ' adjustment, the TCS and the round-off.
-        t4a.Text = rm.GetCasing(adj, eStrngCase.TitleCase)
+        t4a.Text = rm.GetCasing(adj, eStrngCase.ProperWords)
         t4b2.Text = rm.FormatDec(l_adj, 2)
         t4c.Text = rm.FormatDec(tcsAmt, 2)
         t4c.Bold = True
@@ -835,10 +835,10 @@ Partial Public Class WIN
 
         If oOPTION1.PrintBalanceOnBill = True Then
             Dim balAmount As Decimal = 0
-            balAmount = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Nett_DataBase)
+            balAmount = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
             If IsDBNull(balAmount) Then
             ElseIf balAmount <> 0 Then
-                balAmount = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Nett_DataBase)
+                balAmount = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
             Else : balAmount = 0
             End If
 
@@ -890,7 +890,7 @@ Partial Public Class WIN
         End With
 
         With t13c
-            .Text = "For " & Options.Company.Name & Space(5)
+            .Text = "For " & BusinessData.Options.Company.Name & Space(5)
             .Font = New Font("Arial", 10, FontStyle.Bold)
             .Color = Color.Black
             .Align = eHoriAlign.Right
@@ -909,11 +909,11 @@ Partial Public Class WIN
         Dim lastBillPrepared As Integer = 0
         ' The creating user's id comes from the journal in the Nett database. The user name is
         ' then looked up in the Hisab database.
-        lastBillPrepared = DataMaster.oSQL.Run.GetValue("Select create_user From journal where hID = " & journalID.ToString, eConnString.Nett_DataBase)
+        lastBillPrepared = DataMaster.oSQL.Run.GetValue("Select create_user From journal where hID = " & journalID.ToString, eConnString.BussinessOrData)
         Dim payDate As Date = Now
-        payDate = DataMaster.oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, eConnString.Nett_DataBase)
+        payDate = DataMaster.oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, eConnString.BussinessOrData)
         Dim usrNm As String = ""
-        usrNm = DataMaster.oSQL.Run.GetValue("Select user_name From usr where user_id = " & lastBillPrepared.ToString, eConnString.Hisab_DataBase)
+        usrNm = DataMaster.oSQL.Run.GetValue("Select user_name From usr where user_id = " & lastBillPrepared.ToString, eConnString.User)
 
         ' Footer precedence: bill remarks from the options win; otherwise the last payment is
         ' shown when one exists; otherwise the bill's creation time is shown. The preparer's name

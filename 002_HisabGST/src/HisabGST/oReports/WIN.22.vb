@@ -175,7 +175,7 @@ Partial Public Class WIN
 
             Dim Tx1 As tDocuTbl = .GetNew
             With Tx1
-                .Text = Options.Company.Name
+                .Text = BusinessData.Options.Company.Name
                 .Font = Font2
                 .Color = Color.Black
                 .Width = 200
@@ -183,7 +183,7 @@ Partial Public Class WIN
             End With
             Dim Tx2 As tDocuTbl = .GetNew
             With Tx2
-                .Text = Options.Company.Address1.Trim & ", " & Options.Company.Address2.Trim
+                .Text = BusinessData.Options.Company.Address1.Trim & ", " & BusinessData.Options.Company.Address2.Trim
                 .Font = New Font("Arial", 10, FontStyle.Regular)
                 .Color = Color.Black
                 .Width = 400
@@ -191,7 +191,7 @@ Partial Public Class WIN
             End With
             Dim Tx2A As tDocuTbl = .GetNew
             With Tx2A
-                .Text = Options.Company.Address3
+                .Text = BusinessData.Options.Company.Address3
                 .Font = New Font("Arial", 10, FontStyle.Regular)
                 .Color = Color.Black
                 .Width = 400
@@ -221,15 +221,15 @@ Partial Public Class WIN
             Dim Hd2E As tDocuTbl = .ToTable(Tx2A)
             .ToBlank()
 
-            Dim mDash As tDocuTbl = .LineText("", 92, eHoriAlign.LEFT, True, eLineTxtType.DASH, DashStyle.Solid)
-            Dim mLine As tDocuTbl = .LineText("", 92, eHoriAlign.LEFT, True, eLineTxtType.LINE, DashStyle.Solid)
+            Dim mDash As tDocuTbl = .LineText("", 92, eHoriAlign.LEFT, True, eLineTxtType.AboveText, DashStyle.Solid)
+            Dim mLine As tDocuTbl = .LineText("", 92, eHoriAlign.LEFT, True, eLineTxtType.AboveText, DashStyle.Solid)
 
             ' Column 2 also gets a right edge, which divides the two halves of the header.
             Dim Th_A_c As tDocuTbl = .GetClone(Th_B10)
             With Th_A_c
                 .Cols(0).CellBorder = eCellBorder.BOTTOM
                 .Cols(1).CellBorder = eCellBorder.BOTTOM
-                .Cols(2).CellBorder = eCellBorder.BOTTOM_RIGHT
+                .Cols(2).CellBorder = eCellBorder.RightBottom
                 .Cols(3).CellBorder = eCellBorder.BOTTOM
                 .Cols(4).CellBorder = eCellBorder.BOTTOM
                 .Cols(5).CellBorder = eCellBorder.BOTTOM
@@ -461,7 +461,7 @@ Partial Public Class WIN
                 .Cols(0).CellBorder = eCellBorder.BOTTOM
                 .Cols(1).CellBorder = eCellBorder.BOTTOM
                 .Cols(2).CellBorder = eCellBorder.BOTTOM
-                .Cols(3).CellBorder = eCellBorder.BOTTOM_RIGHT
+                .Cols(3).CellBorder = eCellBorder.RightBottom
                 .Cols(4).CellBorder = eCellBorder.BOTTOM
                 .Cols(5).CellBorder = eCellBorder.BOTTOM
                 .Cols(6).CellBorder = eCellBorder.BOTTOM

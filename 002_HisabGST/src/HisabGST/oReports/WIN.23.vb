@@ -27,7 +27,7 @@ Namespace HisabGST.oReports
 				.ClosePreviewAfterPrint = True
 			End With
 
-			Dim tbl As New WinTable(pgs, , WinTable.eWaitWindType.WaitWind_SubThread)
+			Dim tbl As New WinTable(pgs, , WinTable.eWaitWindType.WaitWind)
 
 			With tbl
 
@@ -217,8 +217,8 @@ Namespace HisabGST.oReports
 				End With
 				.ToTable(d_Heading3)
 
-				Dim l_SubHead As WinLine = .LineText("", 92, eHoriAlign.Left, True, eLineTxtType.SingleTop)
-				Dim l_ = .LineText("", 92, eHoriAlign.Left, True, eLineTxtType.SingleBottom)
+				Dim l_SubHead As tDocuTbl = .LineText("", 92, eHoriAlign.Left, True, eLineTxtType.AboveText)
+				Dim l_ = .LineText("", 92, eHoriAlign.Left, True, eLineTxtType.BelowText)
 
 				.ToTable(l_SubHead)
 

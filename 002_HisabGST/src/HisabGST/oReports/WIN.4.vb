@@ -22,7 +22,7 @@ Partial Public Class WIN
             .AutoPgNo.AdjustY = 20
             .ClosePreviewAfterPrint = True
         End With
-        Dim Rpt As New Reports.WinTable(PgSett, 0, HisabSys.Reports.WinTable.eWaitWindType.SplashWindow)
+        Dim Rpt As New Reports.WinTable(PgSett, 0, HisabSys.Reports.WinTable.eWaitWindType.WaitWind)
 
 
         With Rpt
@@ -694,8 +694,8 @@ Partial Public Class WIN
                 .Cols(7).CellBorder = eCellBorder.Top
             End With
 
-            ET0.Text = .GetCasing("Tot Items", eStrngCase.FirstWordUpper)
-            ET1.Text = .GetCasing("Taxable AMT", eStrngCase.FirstWordUpper)
+            ET0.Text = .GetCasing("Tot Items", eStrngCase.Upper)
+            ET1.Text = .GetCasing("Taxable AMT", eStrngCase.Upper)
 
             If (bRetLater = False) Then
                 ET2.Text = "Tot CGST"
@@ -708,7 +708,7 @@ Partial Public Class WIN
             ET4.Text = "Tot GST"
 
 
-            ET9.Text = .GetCasing("Gross Total", eStrngCase.FirstWordUpper)
+            ET9.Text = .GetCasing("Gross Total", eStrngCase.Upper)
             ET91.Text = Rpt.FormatDec((totAmount), 2)
 
             .ToSummary(ET51)
@@ -764,7 +764,7 @@ Partial Public Class WIN
 
             ' The last cells of the value row show the Add description and AddAmt, in the columns
             ' captioned Gross Total above.
-            ET9.Text = .GetCasing(AddDesc, eStrngCase.FirstWordUpper)
+            ET9.Text = .GetCasing(AddDesc, eStrngCase.Upper)
             ET9.Color = Color.Red
 
             ET91.Text = .FormatDec(AddAmt, 2)
@@ -819,7 +819,7 @@ Partial Public Class WIN
                 .Width = 90
             End With
             With ET111
-                .Text = .GetCasing(LessDesc, eStrngCase.FirstWordUpper)
+                .Text = .GetCasing(LessDesc, eStrngCase.Upper)
                 .Font = GF1
                 .Color = Color.Red
                 .Align = eHoriAlign.Right
@@ -876,7 +876,7 @@ Partial Public Class WIN
                 .Width = 90
             End With
             With ET911
-                .Text = .GetCasing(LessDesc, eStrngCase.FirstWordUpper)
+                .Text = .GetCasing(LessDesc, eStrngCase.Upper)
                 .Font = GF1
                 .Color = Color.Black
                 .Align = eHoriAlign.Right
@@ -899,7 +899,7 @@ Partial Public Class WIN
                 .Cols.Add(ET1011)
             End With
 
-            ET521.Text = .GetCasing(RemarksAdj, eStrngCase.FirstWordUpper)
+            ET521.Text = .GetCasing(RemarksAdj, eStrngCase.Upper)
             ' ET711 first held the discount. Here it is rewritten with adjAmt beside the
             ' adjustment description, while ET811 places totMRP under the "Tot Mrp" caption of the
             ' row above.

@@ -33,7 +33,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 
-        Dim WinTb As New WinTable(Pg, 0, WinTable.eWaitWindType.showProgress)
+        Dim WinTb As New WinTable(Pg, 0, WinTable.eWaitWindType.WaitThermo)
 
         With WinTb
             ' SET TABLE VARIABLES
@@ -113,7 +113,7 @@ Partial Public Class WIN
                     ' totFree values free goods at MRP, for example 2 free at MRP 35.00 gives
                     ' 70.00. totMRP uses totqty, and totTrade uses billRate × qty.
                     Dim sqlItmDet As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                    Using Rdr As SqlDataReader = oSQL.Run.Reader(sqlItmDet, eConnString.Main)
+                    Using Rdr As SqlDataReader = oSQL.Run.Reader(sqlItmDet, eConnString.BussinessOrData)
                         If Rdr.HasRows Then
                             Do While Rdr.Read
                                 ItmCount = Rdr.Item("totCount")
@@ -439,18 +439,18 @@ Partial Public Class WIN
 
             End With
             With t_spaceRowClone
-                .Cols.Item(0).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(1).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(2).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(3).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(4).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(5).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(6).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(7).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(8).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(9).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(10).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
-                .Cols.Item(11).CellBorder = CType(CellBorder.FullBorder, eCellBorder)
+                .Cols.Item(0).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(1).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(2).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(3).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(4).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(5).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(6).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(7).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(8).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(9).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(10).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(11).CellBorder = CType(eCellBorder.Grid, eCellBorder)
             End With
             .ToTable(t_spaceRowClone, 0)
             .ToRepeat(t_HeadBar)
@@ -697,19 +697,19 @@ Partial Public Class WIN
                 .Cols.Add(t_Summary7)
             End With
             With t_SummaryStripe1
-                .Cols.Item(0).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(1).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(2).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(3).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(4).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(5).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(6).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(7).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
-                .Cols.Item(8).CellBorder = CType(CellBorder.BottomBorder, eCellBorder)
+                .Cols.Item(0).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(1).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(2).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(3).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(4).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(5).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(6).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(7).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(8).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
             End With
             'FILL DATA
-            t_Summary1.Text = .GetCasing("Tot Items", eStrngCase.First)
-            t_Summary2.Text = .GetCasing("Taxable AMT", eStrngCase.First)
+            t_Summary1.Text = .GetCasing("Tot Items", eStrngCase.ProperSentence)
+            t_Summary2.Text = .GetCasing("Taxable AMT", eStrngCase.ProperSentence)
 
             If IsGSTRcm = False Then
                 t_Summary3.Text = "Tot CGST"
@@ -721,7 +721,7 @@ Partial Public Class WIN
 
 
             t_Summary5.Text = "Tot GST"
-            t_Summary6.Text = .GetCasing("Gross Total", eStrngCase.First)
+            t_Summary6.Text = .GetCasing("Gross Total", eStrngCase.ProperSentence)
             ' This replaces the trade total set earlier, so stripe 1 shows the sum of NetAmt as
             ' Gross Total.
             t_Summary7.Text = WinTb.FormatDec(ItmTot, 2)
@@ -741,14 +741,14 @@ Partial Public Class WIN
             End With
 
             With t_SummaryStripe2
-                .Cols.Item(0).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(1).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(2).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(3).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(4).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(5).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(6).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
-                .Cols.Item(7).CellBorder = CType(CellBorder.NoBorder, eCellBorder)
+                .Cols.Item(0).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(1).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(2).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(3).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(4).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(5).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(6).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(7).CellBorder = CType(eCellBorder.None, eCellBorder)
             End With
             t_Summary1.Text = .FormatDec(ItmCount, 0)
             t_Summary1.Color = Color.Black
@@ -773,7 +773,7 @@ Partial Public Class WIN
             t_Summary5.Color = Color.Black
             ' Cells 6 and 7 change from the Gross Total label and value to the Add description and
             ' TotExtra for stripe 2. The width grows to 250.
-            t_Summary6.Text = .GetCasing(AddDesc, eStrngCase.First)
+            t_Summary6.Text = .GetCasing(AddDesc, eStrngCase.ProperSentence)
             t_Summary6.Width = 250
             t_Summary6.Color = Color.Red
             t_Summary6.Align = eHoriAlign.Center
@@ -827,7 +827,7 @@ Partial Public Class WIN
                 .Width = 90
             End With
             With t_SummaryStripe8
-                .Text = .GetCasing(LessDesc, eStrngCase.First)
+                .Text = .GetCasing(LessDesc, eStrngCase.ProperSentence)
                 .Font = oFont
                 .Color = Color.Red
                 .Align = eHoriAlign.Center
@@ -879,7 +879,7 @@ Partial Public Class WIN
                 .Width = 90
             End With
             With t_SummaryStripe15
-                .Text = .GetCasing(LessDesc, eStrngCase.First)
+                .Text = .GetCasing(LessDesc, eStrngCase.ProperSentence)
                 .Font = oFont
                 .Color = Color.Black
                 .Align = eHoriAlign.Center
@@ -902,7 +902,7 @@ Partial Public Class WIN
             End With
             ' The initial texts of stripes 12 to 16 are replaced here before queuing. The row
             ' prints adjustment, total MRP, round-off label and round-off amount.
-            t_SummaryStripe12.Text = .GetCasing(AdjDesc, eStrngCase.First)
+            t_SummaryStripe12.Text = .GetCasing(AdjDesc, eStrngCase.ProperSentence)
             t_SummaryStripe13.Text = .FormatDec(TotAdj, 2)
             t_SummaryStripe13.Color = Color.Red
             t_SummaryStripe14.Text = .FormatDec(ItmMRP, 2)
@@ -927,11 +927,11 @@ Partial Public Class WIN
             Dim LastBal As Decimal
             If oOPTION1.PrintBalanceOnBill Then
                 LastBal = 0
-                LastBal = oSQL.Run.getValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main)
+                LastBal = oSQL.Run.getValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                 If IsDBNull(LastBal) Then
                 Else
                     If LastBal <> 0 Then
-                        LastBal = oSQL.Run.getValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Main)
+                        LastBal = oSQL.Run.getValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                     Else
                         LastBal = 0
                     End If

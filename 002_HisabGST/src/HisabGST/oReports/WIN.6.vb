@@ -27,7 +27,7 @@ Partial Public Class WIN
             .AutoPgNo.AdjustY = 20
             .ClosePreviewAfterPrint = True
         End With
-        Dim rpt As New HisabSys.Reports.WinTable(pg, 0, WinTable.eWaitWindType.smallWind)
+        Dim rpt As New HisabSys.Reports.WinTable(pg, 0, WinTable.eWaitWindType.WaitWind)
         With rpt
             Dim BillAmt As Decimal = 0
             Dim VoucherID As String = ""
@@ -251,7 +251,7 @@ Partial Public Class WIN
             Dim c20 As tDocuTbl = .GetNew()
             Dim c19 As tDocuTbl = .GetNew()
             With c13
-                .Text = Options.Company.Name : .Font = New Font("Arial", 12, FontStyle.Bold) : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 400
+                .Text = BusinessData.Options.Company.Name : .Font = New Font("Arial", 12, FontStyle.Bold) : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 400
             End With
             With c14
                 .Text = "Memo No. " & VoucherID & "  Memo Date : " & BillDt : .Font = New Font("Arial", 11, FontStyle.Bold) : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 100
@@ -262,7 +262,7 @@ Partial Public Class WIN
             End With
 
             With c16
-                .Text = Options.Company.Address1 : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 400
+                .Text = BusinessData.Options.Company.Address1 : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 400
             End With
             With c15
                 ' Only a name that is exactly "Cash" after trimming prints without the "Patient :"
@@ -280,7 +280,7 @@ Partial Public Class WIN
             End With
 
             With c18
-                .Text = Options.Company.Address2 : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 400
+                .Text = BusinessData.Options.Company.Address2 : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 400
             End With
             With c17
                 If Len(mh_add) > 0 Then
@@ -299,7 +299,7 @@ Partial Public Class WIN
             End With
 
             With c20
-                .Text = "GSTN : " & Options.Company.tin + "  DL : " + Options.Company.dl_no + Options.Company.reg_no.Trim
+                .Text = "GSTN : " & BusinessData.Options.Company.tin + "  DL : " + BusinessData.Options.Company.dl_no + BusinessData.Options.Company.reg_no.Trim
                 .Font = _FontNm
                 .Color = System.Drawing.Color.Black
                 .Align = eHoriAlign.Left
@@ -349,18 +349,18 @@ Partial Public Class WIN
                 .Cols(11).Font = _FontBold
             End With
             With rowHead
-                .Cols(0).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(1).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(2).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(3).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(4).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(5).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(6).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(7).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(8).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(9).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(10).CellBorder = eCellBorder.TopBottomBorder
-                .Cols(11).CellBorder = eCellBorder.TopBottomBorder
+                .Cols(0).CellBorder = eCellBorder.TopBottom
+                .Cols(1).CellBorder = eCellBorder.TopBottom
+                .Cols(2).CellBorder = eCellBorder.TopBottom
+                .Cols(3).CellBorder = eCellBorder.TopBottom
+                .Cols(4).CellBorder = eCellBorder.TopBottom
+                .Cols(5).CellBorder = eCellBorder.TopBottom
+                .Cols(6).CellBorder = eCellBorder.TopBottom
+                .Cols(7).CellBorder = eCellBorder.TopBottom
+                .Cols(8).CellBorder = eCellBorder.TopBottom
+                .Cols(9).CellBorder = eCellBorder.TopBottom
+                .Cols(10).CellBorder = eCellBorder.TopBottom
+                .Cols(11).CellBorder = eCellBorder.TopBottom
             End With
             .ToTable(rowHead, 0)
 
@@ -556,14 +556,14 @@ Partial Public Class WIN
                 .Cols.Add(c8z)
             End With
             With row3
-                .Cols(0).CellBorder = eCellBorder.TopBorder
-                .Cols(1).CellBorder = eCellBorder.TopBorder
-                .Cols(2).CellBorder = eCellBorder.TopBorder
-                .Cols(3).CellBorder = eCellBorder.TopBorder
-                .Cols(4).CellBorder = eCellBorder.TopBorder
-                .Cols(5).CellBorder = eCellBorder.TopBorder
-                .Cols(6).CellBorder = eCellBorder.TopBorder
-                .Cols(7).CellBorder = eCellBorder.TopBorder
+                .Cols(0).CellBorder = eCellBorder.Top
+                .Cols(1).CellBorder = eCellBorder.Top
+                .Cols(2).CellBorder = eCellBorder.Top
+                .Cols(3).CellBorder = eCellBorder.Top
+                .Cols(4).CellBorder = eCellBorder.Top
+                .Cols(5).CellBorder = eCellBorder.Top
+                .Cols(6).CellBorder = eCellBorder.Top
+                .Cols(7).CellBorder = eCellBorder.Top
             End With
 
             ' row3 and row4 are built from the same cell objects c1z to c8z. Each caption or value
@@ -575,7 +575,7 @@ Partial Public Class WIN
             c4z.Text = "Tot SGST"
             c5z.Text = "Tot GST"
 
-            c7z.Text = .GetCasing("Gross Total", eStrngCase.ProperCase)
+            c7z.Text = .GetCasing("Gross Total", eStrngCase.Proper)
             ' The earlier totTrade text of c8z is replaced here. Gross Total prints the sum of
             ' NetAmt over the journal's item lines.
             c8z.Text = .FormatDec(totNett, 2)
@@ -594,14 +594,14 @@ Partial Public Class WIN
                 .Cols.Add(c8z)
             End With
             With row4
-                .Cols(0).CellBorder = eCellBorder.NoBorder
-                .Cols(1).CellBorder = eCellBorder.NoBorder
-                .Cols(2).CellBorder = eCellBorder.NoBorder
-                .Cols(3).CellBorder = eCellBorder.NoBorder
-                .Cols(4).CellBorder = eCellBorder.NoBorder
-                .Cols(5).CellBorder = eCellBorder.NoBorder
-                .Cols(6).CellBorder = eCellBorder.NoBorder
-                .Cols(7).CellBorder = eCellBorder.NoBorder
+                .Cols(0).CellBorder = eCellBorder.None
+                .Cols(1).CellBorder = eCellBorder.None
+                .Cols(2).CellBorder = eCellBorder.None
+                .Cols(3).CellBorder = eCellBorder.None
+                .Cols(4).CellBorder = eCellBorder.None
+                .Cols(5).CellBorder = eCellBorder.None
+                .Cols(6).CellBorder = eCellBorder.None
+                .Cols(7).CellBorder = eCellBorder.None
             End With
 
             c1z.Text = .FormatDec(totItem, 0)
@@ -615,7 +615,7 @@ Partial Public Class WIN
             c3z.Text = .FormatDec(tot_tax / 2, 2)
             c4z.Text = .FormatDec(tot_tax / 2, 2)
             c5z.Text = .FormatDec(tot_tax, 2)
-            c7z.Text = .GetCasing(topHeadingAdd, eStrngCase.ProperCase)
+            c7z.Text = .GetCasing(topHeadingAdd, eStrngCase.Proper)
             c8z.Text = .FormatDec(itemADD, 2)
             .ToSummary(row4)
             Dim c1ab As tDocuTbl = .GetNew()
@@ -639,7 +639,7 @@ Partial Public Class WIN
                 .Text = "" : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 90
             End With
             With c5ab
-                .Text = .GetCasing(topHeadingLess, eStrngCase.ProperCase) : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Right : .Width = 340
+                .Text = .GetCasing(topHeadingLess, eStrngCase.Proper) : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Right : .Width = 340
             End With
             With c6ab
                 .Text = .FormatDec(itemLess, 2) : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 80
@@ -745,7 +745,7 @@ Partial Public Class WIN
                 .Text = "E. & O. E." : .Font = _FontNm : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Left : .Width = 65
             End With
             With c3ad
-                .Text = "For " & Options.Company.Name & Space(5) : .Font = New Font("Arial", 10, FontStyle.Bold) : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Right
+                .Text = "For " & BusinessData.Options.Company.Name & Space(5) : .Font = New Font("Arial", 10, FontStyle.Bold) : .Color = System.Drawing.Color.Black : .Align = eHoriAlign.Right
             End With
 
             Dim row9 As HisabSys.Reports.tDocuTbl = .GetNew

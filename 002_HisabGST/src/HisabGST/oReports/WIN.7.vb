@@ -155,7 +155,7 @@ Partial Public Class WIN
                 .Font = oF1U
                 .Color = Color.Black
                 .Width = 80
-                .Align = eHoriAlign.Middle
+                .Align = eHoriAlign.Center
 
             End With
 
@@ -403,18 +403,18 @@ Partial Public Class WIN
                 .Cols(11).Font = fontBold
             End With
             With oRow3_3_bold
-                .Cols(0).CellBorder = eCellBorder.All
-                .Cols(1).CellBorder = eCellBorder.All
-                .Cols(2).CellBorder = eCellBorder.All
-                .Cols(3).CellBorder = eCellBorder.All
-                .Cols(4).CellBorder = eCellBorder.All
-                .Cols(5).CellBorder = eCellBorder.All
-                .Cols(6).CellBorder = eCellBorder.All
-                .Cols(7).CellBorder = eCellBorder.All
-                .Cols(8).CellBorder = eCellBorder.All
-                .Cols(9).CellBorder = eCellBorder.All
-                .Cols(10).CellBorder = eCellBorder.All
-                .Cols(11).CellBorder = eCellBorder.All
+                .Cols(0).CellBorder = eCellBorder.Grid
+                .Cols(1).CellBorder = eCellBorder.Grid
+                .Cols(2).CellBorder = eCellBorder.Grid
+                .Cols(3).CellBorder = eCellBorder.Grid
+                .Cols(4).CellBorder = eCellBorder.Grid
+                .Cols(5).CellBorder = eCellBorder.Grid
+                .Cols(6).CellBorder = eCellBorder.Grid
+                .Cols(7).CellBorder = eCellBorder.Grid
+                .Cols(8).CellBorder = eCellBorder.Grid
+                .Cols(9).CellBorder = eCellBorder.Grid
+                .Cols(10).CellBorder = eCellBorder.Grid
+                .Cols(11).CellBorder = eCellBorder.Grid
             End With
             .ToTable(oRow3_3_bold, 0)
 

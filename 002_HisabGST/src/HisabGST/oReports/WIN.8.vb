@@ -26,7 +26,7 @@ Namespace HisabGST.oReports
                 .AutoPgNo.AdjustY = 20
                 .ClosePreviewAfterPrint = True
             End With
-            Dim objTable As New WinTable(SetPrnSetup, , WinTable.eWaitWindType.SplashWind)
+            Dim objTable As New WinTable(SetPrnSetup, , WinTable.eWaitWindType.WaitWind)
 
             Dim totBill As Decimal = 0
             Dim BillNo As String = ""
@@ -102,7 +102,7 @@ Namespace HisabGST.oReports
                     ' variables. The journal therefore needs at least one itemtran row.
                     str = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
 
-                    Using mRd As SqlClient.SqlDataReader = oSQL.Run.Reader(str, eConnString.oLib)
+                    Using mRd As SqlClient.SqlDataReader = oSQL.Run.Reader(str, eConnString.BussinessOrData)
                         If mRd.HasRows Then
                             ' The aggregate query yields exactly one row, so this loop body runs
                             ' once.
@@ -453,19 +453,19 @@ Namespace HisabGST.oReports
             End With
 
             With GrayThis
-                .Cols(0).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(1).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(2).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(3).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(4).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(5).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(6).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(7).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(8).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(9).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(10).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(11).CellBorder = eCellBorder.Left + eCellBorder.BTM
-                .Cols(12).CellBorder = eCellBorder.Left + eCellBorder.BTM
+                .Cols(0).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(1).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(2).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(3).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(4).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(5).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(6).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(7).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(8).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(9).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(10).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(11).CellBorder = eCellBorder.Left + eCellBorder.Bottom
+                .Cols(12).CellBorder = eCellBorder.Left + eCellBorder.Bottom
             End With
 
             objTable.ToTable(GrayThis, 0)
@@ -692,8 +692,8 @@ Namespace HisabGST.oReports
                 .Cols(7).CellBorder = eCellBorder.Left
             End With
 
-            TblItemTotHead1.Text = objTable.GetCasing("Tot Items", eStrngCase.ProperCase)
-            TblItemTotHead2.Text = objTable.GetCasing("Taxable AMT", eStrngCase.ProperCase)
+            TblItemTotHead1.Text = objTable.GetCasing("Tot Items", eStrngCase.Proper)
+            TblItemTotHead2.Text = objTable.GetCasing("Taxable AMT", eStrngCase.Proper)
 
             If IsOtherState = False Then
                 TblItemTotHead3.Text = "Tot CGST"
@@ -703,7 +703,7 @@ Namespace HisabGST.oReports
                 TblItemTotHead4.Text = ""
             End If
             TblItemSubTotHead.Text = "Tot GST"
-            TblItemSubTotHead1.Text = objTable.GetCasing("Gross Total", eStrngCase.ProperCase)
+            TblItemSubTotHead1.Text = objTable.GetCasing("Gross Total", eStrngCase.Proper)
             TblItemSubTotHead4.Text = objTable.FormatDec(TotalBill, 2)
 
             ' The caption row must be summarised before the assignments below, which put amounts
@@ -755,7 +755,7 @@ Namespace HisabGST.oReports
             ' In the amount row, the gross-total caption column shows the Add description and the
             ' amount column shows AddAmt. The gross total itself (TotalBill, the summed NetAmt)
             ' appears only in the caption row.
-            TblItemSubTotHead1.Text = objTable.GetCasing(AddDesc, eStrngCase.ProperCase)
+            TblItemSubTotHead1.Text = objTable.GetCasing(AddDesc, eStrngCase.Proper)
             TblItemSubTotHead4.Text = objTable.FormatDec(AddAmt, 2)
 
             objTable.ToSummary(TblGrandTot)
@@ -817,7 +817,7 @@ Namespace HisabGST.oReports
             End With
 
             With TblItemSubTotHead10
-                .Text = .GetCasing(LessDesc, eStrngCase.ProperCase)
+                .Text = .GetCasing(LessDesc, eStrngCase.Proper)
                 .Font = OneLineFont
                 .Color = Color.Black
                 .Align = eHoriAlign.Right
@@ -879,7 +879,7 @@ Namespace HisabGST.oReports
             End With
 
             With TblItemSubTotHead15
-                .Text = .GetCasing(LessDesc, eStrngCase.ProperCase)
+                .Text = .GetCasing(LessDesc, eStrngCase.Proper)
                 .Font = OneLineFont
                 .Color = Color.Black
                 .Align = eHoriAlign.Right
@@ -908,7 +908,7 @@ Namespace HisabGST.oReports
             ' These replace the texts set in the With blocks above. Column 13 shows AdjAmt instead
             ' of the discount, and column 15 shows "Round Off" instead of the Less description.
             ' GrossTotal is the MRP total, SUM(mrpall*totqty).
-            TblItemSubTotHead12.Text = objTable.GetCasing(AdjDesc, eStrngCase.ProperCase)
+            TblItemSubTotHead12.Text = objTable.GetCasing(AdjDesc, eStrngCase.Proper)
             TblItemSubTotHead13.Text = objTable.FormatDec(AdjAmt, 2)
             TblItemSubTotHead14.Text = objTable.FormatDec(GrossTotal, 2)
             TblItemSubTotHead15.Text = "Round Off"
@@ -928,11 +928,11 @@ Namespace HisabGST.oReports
             If oOPTION1.PrintBalanceOnBill = True Then
                 Dim blnc As Decimal = 0
                 ' This is the NetBalance of the party's ledger row, keyed by the master's CrAccID.
-                blnc = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString, eConnString.oLib)
+                blnc = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString, eConnString.BussinessOrData)
                 If IsDBNull(blnc) Then
                 Else
                     If blnc <> 0 Then
-                        blnc = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString, eConnString.oLib)
+                        blnc = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString, eConnString.BussinessOrData)
                     Else
                         blnc = 0
                     End If

@@ -26,7 +26,7 @@ Partial Public Class WIN
 
 
         Dim o As New HisabSys.Reports.WinTable(oPg)
-        Dim oTable As Reports.WinTable = o
+        Dim oTable As HisabSys.Reports.WinTable = o
 
         Dim VoucherID As String = ""
         Dim JournalDt As String = ""
@@ -162,7 +162,7 @@ Partial Public Class WIN
         ' oFont2 is the larger caption size derived from the base 9-point font.
         Dim oFont As Font = New Font("Arial", 9, FontStyle.Regular)
         Dim oFont2 As Font = oTable.Font2Font(oFont, 11)
-        Dim maincaption As Reports.tDocuTbl = oTable.GetNew
+        Dim maincaption As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With maincaption
             .Text = "TAX INVOICE"
             .Font = oFont2
@@ -171,20 +171,20 @@ Partial Public Class WIN
             .Align = eHoriAlign.Center
         End With
 
-        Dim hQty As Reports.tDocuTbl = oTable.GetNew
-        Dim hFree As Reports.tDocuTbl = oTable.GetNew
-        Dim hdesc As Reports.tDocuTbl = oTable.GetNew
-        Dim hHsn As Reports.tDocuTbl = oTable.GetNew
-        Dim hMfg As Reports.tDocuTbl = oTable.GetNew
-        Dim hbatch As Reports.tDocuTbl = oTable.GetNew
-        Dim hExp As Reports.tDocuTbl = oTable.GetNew
-        Dim hMrp As Reports.tDocuTbl = oTable.GetNew
-        Dim hRate As Reports.tDocuTbl = oTable.GetNew
-        Dim hGST As Reports.tDocuTbl = oTable.GetNew
-        Dim hNett As Reports.tDocuTbl = oTable.GetNew
-        Dim hAmount As Reports.tDocuTbl = oTable.GetNew
-        Dim hSpace As Reports.tDocuTbl = oTable.GetNew
-        Dim harrow As Reports.tDocuTbl = oTable.GetNew
+        Dim hQty As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hFree As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hdesc As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hHsn As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hMfg As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hbatch As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hExp As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hMrp As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hRate As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hGST As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hNett As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hAmount As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim hSpace As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim harrow As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With hQty
             .Text = "Qty."
@@ -283,7 +283,7 @@ Partial Public Class WIN
             .Width = 10
         End With
 
-        Dim groupHead As Reports.tDocuTbl = oTable.GetNew
+        Dim groupHead As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With groupHead
             .Cols.Add(hQty)
             .Cols.Add(hFree)
@@ -300,23 +300,23 @@ Partial Public Class WIN
             .Cols.Add(hSpace)
         End With
 
-        Dim company As Reports.tDocuTbl = oTable.GetNew
-        Dim compname As Reports.tDocuTbl = oTable.GetNew
-        Dim addr As Reports.tDocuTbl = oTable.GetNew
+        Dim company As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim compname As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim addr As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
-        Dim billno As Reports.tDocuTbl = oTable.GetNew
+        Dim billno As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
-        Dim dlno As Reports.tDocuTbl = oTable.GetNew
-        Dim regno1 As Reports.tDocuTbl = oTable.GetNew
-        Dim Caddr As Reports.tDocuTbl = oTable.GetNew
+        Dim dlno As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim regno1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Caddr As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
-        Dim cTIN As Reports.tDocuTbl = oTable.GetNew
-        Dim cR_TIN As Reports.tDocuTbl = oTable.GetNew
+        Dim cTIN As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim cR_TIN As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
-        Dim linedl As Reports.tDocuTbl = oTable.GetNew
-        Dim linereg As Reports.tDocuTbl = oTable.GetNew
+        Dim linedl As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim linereg As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
-        Dim dblLine As Reports.tDocuTbl = oTable.GetNew
+        Dim dblLine As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With compname
             .Text = BusinessData.Options.Company.Name
@@ -415,7 +415,7 @@ Partial Public Class WIN
 
         ' Bold and borders are set on the clone head, not on groupHead, because the detail loop
         ' reuses groupHead's column cells.
-        Dim head As Reports.tDocuTbl = oTable.GetClone(groupHead)
+        Dim head As HisabSys.Reports.tDocuTbl = oTable.GetClone(groupHead)
         Dim headfont As Font = oTable.Font2Font(oFont, FontStyle.Bold)
         With head
             .Cols(0).Font = headfont
@@ -542,7 +542,7 @@ Partial Public Class WIN
 
             ' Each detail row adds the header cell objects and overwrites their Text. The row gets
             ' 12 columns because it has no trailing spacer.
-            Dim details As Reports.tDocuTbl = oTable.GetNew
+            Dim details As HisabSys.Reports.tDocuTbl = oTable.GetNew
             With details
                 .Cols.Add(hQty)
                 .Cols.Add(hFree)
@@ -594,13 +594,13 @@ Partial Public Class WIN
             oTable.ToTable(details, 0)
         Next
 
-        Dim StandardNumbers As Reports.tDocuTbl = oTable.GetNew
-        Dim StandardNumbersTitle As Reports.tDocuTbl = oTable.GetNew
-        Dim Weight As Reports.tDocuTbl = oTable.GetNew
-        Dim Weight_Title As Reports.tDocuTbl = oTable.GetNew
-        Dim Freight As Reports.tDocuTbl = oTable.GetNew
-        Dim Freight_title As Reports.tDocuTbl = oTable.GetNew
-        Dim PagerNo As Reports.tDocuTbl = oTable.GetNew
+        Dim StandardNumbers As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim StandardNumbersTitle As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Weight As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Weight_Title As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Freight As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Freight_title As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim PagerNo As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With StandardNumbersTitle
             .Text = "Tot Items"
@@ -638,7 +638,7 @@ Partial Public Class WIN
             .Align = eHoriAlign.Right
             .Width = 160
         End With
-        Dim headerAmt As Reports.tDocuTbl = oTable.GetNew
+        Dim headerAmt As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With headerAmt
             .Text = o.FormatDec(totTradePrice, 2)
             .Font = oFont
@@ -647,7 +647,7 @@ Partial Public Class WIN
             .Width = 80
         End With
 
-        Dim groupHead2 As Reports.tDocuTbl = oTable.GetNew
+        Dim groupHead2 As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With groupHead2
             .Cols.Add(StandardNumbersTitle)
             .Cols.Add(StandardNumbers)
@@ -670,8 +670,8 @@ Partial Public Class WIN
             .Cols(7).CellBorder = eCellBorder.top
         End With
 
-        StandardNumbersTitle.Text = oTable.GetCasing("Tot Items", eStrngCase.PropCase)
-        StandardNumbers.Text = oTable.GetCasing("Taxable AMT", eStrngCase.PropCase)
+        StandardNumbersTitle.Text = oTable.GetCasing("Tot Items", eStrngCase.Proper)
+        StandardNumbers.Text = oTable.GetCasing("Taxable AMT", eStrngCase.Proper)
         ' The label row follows the same state rule as the value row below it, so the two must
         ' change together.
         If totalOtherState = False Then
@@ -683,7 +683,7 @@ Partial Public Class WIN
         End If
 
         Freight_title.Text = "Tot GST"
-        PagerNo.Text = oTable.GetCasing("Gross Total", eStrngCase.PropCase)
+        PagerNo.Text = oTable.GetCasing("Gross Total", eStrngCase.Proper)
         ' Gross total is SUM(NetAmt) over the item rows.
         headerAmt.Text = o.FormatDec(totAmount, 2)
 
@@ -692,7 +692,7 @@ Partial Public Class WIN
         ' groupHead3 reuses the very cell objects of groupHead2. The label row is sent to
         ' ToSummary first, and the lines below then rewrite the same cells as the value row. Keep
         ' this order.
-        Dim groupHead3 As Reports.tDocuTbl = oTable.GetNew
+        Dim groupHead3 As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With groupHead3
             .Cols.Add(StandardNumbersTitle)
             .Cols.Add(StandardNumbers)
@@ -732,20 +732,20 @@ Partial Public Class WIN
         End If
 
         Freight_title.Text = o.FormatDec(TaxAmt, 2)
-        PagerNo.Text = o.GetCasing(AddBillDesc, eStrngCase.PropCase)
+        PagerNo.Text = o.GetCasing(AddBillDesc, eStrngCase.Proper)
         headerAmt.Text = o.FormatDec(AddAmt, 2)
 
         oTable.ToSummary(groupHead3)
 
 
-        Dim StandardNumbersTitle1 As Reports.tDocuTbl = oTable.GetNew
-        Dim weight0 As Reports.tDocuTbl = oTable.GetNew
-        Dim Numbers As Reports.tDocuTbl = oTable.GetNew
-        Dim Numbers0 As Reports.tDocuTbl = oTable.GetNew
-        Dim Freight0 As Reports.tDocuTbl = oTable.GetNew
-        Dim PagerNo0 As Reports.tDocuTbl = oTable.GetNew
-        Dim Numbers1 As Reports.tDocuTbl = oTable.GetNew
-        Dim adjAmt1 As Reports.tDocuTbl = oTable.GetNew
+        Dim StandardNumbersTitle1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim weight0 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Numbers As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Numbers0 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Freight0 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim PagerNo0 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Numbers1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim adjAmt1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With StandardNumbersTitle1
             .Text = "Tot Free"
             .Font = oFont
@@ -784,7 +784,7 @@ Partial Public Class WIN
             .Width = 90
         End With
         With PagerNo0
-            .Text = PagerNo0.GetCasing(LessBillDesc, eStrngCase.PropCase)
+            .Text = PagerNo0.GetCasing(LessBillDesc, eStrngCase.Proper)
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Right
@@ -801,7 +801,7 @@ Partial Public Class WIN
 
         ' The "Total MRP" label sits in this row, and its value prints in the adjustment row
         ' below.
-        Dim groupAmt1 As Reports.tDocuTbl = oTable.GetNew
+        Dim groupAmt1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With groupAmt1
             .Cols.Add(StandardNumbersTitle1)
             .Cols.Add(weight0)
@@ -814,10 +814,10 @@ Partial Public Class WIN
 
         oTable.ToSummary(groupAmt1)
 
-        Dim AdjDesc As Reports.tDocuTbl = oTable.GetNew
-        Dim blank As Reports.tDocuTbl = oTable.GetNew
-        Dim adjvalue As Reports.tDocuTbl = oTable.GetNew
-        Dim headerAmt0 As Reports.tDocuTbl = oTable.GetNew
+        Dim AdjDesc As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim blank As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim adjvalue As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim headerAmt0 As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With AdjDesc
             .Text = "Adjustment"
@@ -843,7 +843,7 @@ Partial Public Class WIN
         End With
 
         With blank
-            .Text = blank.GetCasing(LessBillDesc, eStrngCase.PropCase)
+            .Text = blank.GetCasing(LessBillDesc, eStrngCase.Proper)
             .Font = oFont
             .Color = Color.Black
             .Align = eHoriAlign.Right
@@ -860,7 +860,7 @@ Partial Public Class WIN
 
         ' Adjustment row: the adjustment label and amount, the MRP total under its label, then
         ' round-off.
-        Dim groupAmt As Reports.tDocuTbl = oTable.GetNew
+        Dim groupAmt As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With groupAmt
             .Cols.Add(AdjDesc)
@@ -872,7 +872,7 @@ Partial Public Class WIN
 
         ' These cells were given texts while being built. They are set here again, right before
         ' the row is sent, because the cells carry whatever text they hold at that point.
-        AdjDesc.Text = o.GetCasing(AdjBillDesc, eStrngCase.PropCase)
+        AdjDesc.Text = o.GetCasing(AdjBillDesc, eStrngCase.Proper)
         adjAmt1.Text = o.FormatDec(AdjAmt, 2)
         adjvalue.Text = o.FormatDec(TotMRP, 2)
         blank.Text = "Round Off"
@@ -897,11 +897,11 @@ Partial Public Class WIN
             createBalance = 0
             ' The balance is read through the CumHisab connection for the same credit account as
             ' the last payment.
-            createBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.CumHisab)
+            createBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.BussinessOrData)
             If IsDBNull(createBalance) Then
             Else
                 If createBalance <> 0 Then
-                    createBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.CumHisab)
+                    createBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & CLng(BsMaster.Current("CrAccID")).ToString, eConnString.BussinessOrData)
                 Else
                     createBalance = 0
                 End If
@@ -931,7 +931,7 @@ Partial Public Class WIN
         Freight0.Text = "NETT (Round)"
         PagerNo0.Text = o.FormatDec(GrossAmt, 2)
         PagerNo0.Bold = True
-        Dim ActualBalance0 As Reports.tDocuTbl = oTable.GetNew
+        Dim ActualBalance0 As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With ActualBalance0
             .Cols.Add(Numbers)
@@ -940,9 +940,9 @@ Partial Public Class WIN
         End With
         oTable.ToSummary(ActualBalance0)
 
-        Dim NofItems As Reports.tDocuTbl = oTable.GetNew
-        Dim spaced1 As Reports.tDocuTbl = oTable.GetNew
-        Dim Authority As Reports.tDocuTbl = oTable.GetNew
+        Dim NofItems As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim spaced1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
+        Dim Authority As HisabSys.Reports.tDocuTbl = oTable.GetNew
 
         With NofItems
             ' The amount in words is spelt from the same GrossAmt printed as NETT (Round).
@@ -969,7 +969,7 @@ Partial Public Class WIN
             .Align = eHoriAlign.Right
         End With
 
-        Dim Last_Total1 As Reports.tDocuTbl = oTable.GetNew
+        Dim Last_Total1 As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With Last_Total1
             .Cols.Add(NofItems)
             .Cols.Add(spaced1)
@@ -978,7 +978,7 @@ Partial Public Class WIN
 
         oTable.ToSummary(Last_Total1)
 
-        Dim Last_Total2 As Reports.tDocuTbl = oTable.GetNew
+        Dim Last_Total2 As HisabSys.Reports.tDocuTbl = oTable.GetNew
         With Last_Total2
             ' Bill remarks from the options take precedence over the last-payment line.
             If Len(oOPTION1.billRemarks) > 0 Then

@@ -24,7 +24,7 @@ Partial Public Class WIN
 
             .ClosePreviewAfterPrint = True
         End With
-        Dim ot As New WinTable(oSett,, WinTable.eWaitWindType.Progress)
+        Dim ot As New WinTable(oSett,, WinTable.eWaitWindType.WaitThermo)
         With ot
             Dim GdTotal As Decimal = 0D
             Dim memoNo As String = ""

@@ -27,7 +27,7 @@ Partial Public Class WIN
             .ClosePreviewAfterPrint = True
         End With
 
-        Dim oRepo As New WinTable(oPgSet, 0, WinTable.eWaitWindType.Synch)
+        Dim oRepo As New WinTable(oPgSet, 0, WinTable.eWaitWindType.WaitWind)
 
 
         With oRepo
@@ -320,7 +320,7 @@ Partial Public Class WIN
             Dim tdRegDetail As tDocuTbl = .GetNew
 
             With tdCompName
-                .Text = Options.Company.Name
+                .Text = BusinessData.Options.Company.Name
                 .Font = New Font("Arial", 12, FontStyle.Bold)
                 .Color = Color.Black
                 .Align = eHoriAlign.Left
@@ -341,7 +341,7 @@ Partial Public Class WIN
             End With
 
             With td2title1
-                .Text = Options.Company.Address1
+                .Text = BusinessData.Options.Company.Address1
                 .Font = fontTitle9
                 .Color = Color.Black
                 .Align = eHoriAlign.Left
@@ -362,7 +362,7 @@ Partial Public Class WIN
             End With
 
             With td3title1
-                .Text = Options.Company.Address2
+                .Text = BusinessData.Options.Company.Address2
                 .Font = fontTitle9
 
                 .Color = Color.Black
@@ -386,7 +386,7 @@ Partial Public Class WIN
 
             With tdGSTNo
                 ' dl_no and reg_no are joined with no separator between them.
-                .Text = "GSTN : " & Options.Company.tin & "  DL : " & Options.Company.dl_no & Options.Company.reg_no.Trim
+                .Text = "GSTN : " & BusinessData.Options.Company.tin & "  DL : " & BusinessData.Options.Company.dl_no & BusinessData.Options.Company.reg_no.Trim
                 .Font = fontTitle9
                 .Color = Color.Black
                 .Align = eHoriAlign.Left
@@ -686,8 +686,8 @@ Partial Public Class WIN
 
             End With
 
-            footAmt.Text = oRepo.GetCasing("Tot Items", eStrngCase.Title)
-            tdtradedisc.Text = oRepo.GetCasing("Taxable AMT", eStrngCase.Title)
+            footAmt.Text = oRepo.GetCasing("Tot Items", eStrngCase.ProperWords)
+            tdtradedisc.Text = oRepo.GetCasing("Taxable AMT", eStrngCase.ProperWords)
             If OtherState = False Then
                 tdTotCD.Text = "Tot CGST"
                 tdTotFree.Text = "Tot SGST"
@@ -698,7 +698,7 @@ Partial Public Class WIN
             tdTotGST.Text = "Tot GST"
 
 
-            tdGrossAmt.Text = oRepo.GetCasing("Gross Total", eStrngCase.Title)
+            tdGrossAmt.Text = oRepo.GetCasing("Gross Total", eStrngCase.ProperWords)
 
             ' Gross Total under the caption row is the sum of NetAmt over the item lines.
             tdItmDisc.Text = oRepo.FormatDec(gstAmt, 2)
@@ -718,14 +718,14 @@ Partial Public Class WIN
             End With
             With footSummaryVal
                 ' The value row is drawn without borders.
-                .Cols(0).CellBorder = eCellBorder.NoBorder
-                .Cols(1).CellBorder = eCellBorder.NoBorder
-                .Cols(2).CellBorder = eCellBorder.NoBorder
-                .Cols(3).CellBorder = eCellBorder.NoBorder
-                .Cols(4).CellBorder = eCellBorder.NoBorder
-                .Cols(5).CellBorder = eCellBorder.NoBorder
-                .Cols(6).CellBorder = eCellBorder.NoBorder
-                .Cols(7).CellBorder = eCellBorder.NoBorder
+                .Cols(0).CellBorder = eCellBorder.None
+                .Cols(1).CellBorder = eCellBorder.None
+                .Cols(2).CellBorder = eCellBorder.None
+                .Cols(3).CellBorder = eCellBorder.None
+                .Cols(4).CellBorder = eCellBorder.None
+                .Cols(5).CellBorder = eCellBorder.None
+                .Cols(6).CellBorder = eCellBorder.None
+                .Cols(7).CellBorder = eCellBorder.None
 
             End With
 
@@ -746,7 +746,7 @@ Partial Public Class WIN
             tdTotGST.Text = .FormatDec(totTax, 2)
             ' In the value row, the Gross Total column carries the Add caption, and the next
             ' column carries the Add amount.
-            tdGrossAmt.Text = .GetCasing(AddCaption, eStrngCase.Title)
+            tdGrossAmt.Text = .GetCasing(AddCaption, eStrngCase.ProperWords)
 
             tdItmDisc.Text = .FormatDec(AddAmt, 2)
             .ToSummary(footSummaryVal)
@@ -810,7 +810,7 @@ Partial Public Class WIN
             End With
 
             With tdTCS1
-                .Text = .GetCasing(LessCaption, eStrngCase.Title)
+                .Text = .GetCasing(LessCaption, eStrngCase.ProperWords)
                 .Font = fontTitle9
                 .Color = Color.Black
                 .Align = eHoriAlign.Right
@@ -898,7 +898,7 @@ Partial Public Class WIN
                 .Cols.Add(tdDist3)
 
             End With
-            tdAdj.Text = .GetCasing(AdjCaption, eStrngCase.Title)
+            tdAdj.Text = .GetCasing(AdjCaption, eStrngCase.ProperWords)
             tdAdjAmt1.Text = .FormatDec(TotAdj, 2)
             ' The TCS amount is shown in bold in the adjustment row.
             tdROTOT.Text = .FormatDec(TCSAmount, 2)
@@ -996,7 +996,7 @@ Partial Public Class WIN
             End With
             With tdSign
                 ' The five trailing spaces keep the signature text off the right edge.
-                .Text = "For " + Options.Company.Name + Space(5)
+                .Text = "For " + BusinessData.Options.Company.Name + Space(5)
                 .Font = New Font("Arial", 10, FontStyle.Bold)
                 .Color = Color.Black
 

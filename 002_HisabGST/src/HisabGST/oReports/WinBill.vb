@@ -115,7 +115,7 @@ Namespace HisabGST.oReports
                         Term2 = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount," & _
                             "SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax" & _
                             " FROM itemtran WHERE journalID = " & journalID.ToString
-                        Using rdrT As SqlDataReader = oSQL.Run.Reader(Term2, eConnString.CloudRO)
+                        Using rdrT As SqlDataReader = oSQL.Run.Reader(Term2, eConnString.BussinessOrData)
                             If rdrT.HasRows Then
                                 While rdrT.Read
                                     TitemsCount = CInt(rdrT("totCount"))
@@ -608,18 +608,18 @@ Namespace HisabGST.oReports
                     .Cols.Add(oColTotAmount2)
                 End With
                 With oRowTot1
-                    .Cols(0).CellBorder = eCellBorder.All
-                    .Cols(1).CellBorder = eCellBorder.All
-                    .Cols(2).CellBorder = eCellBorder.All
-                    .Cols(3).CellBorder = eCellBorder.All
-                    .Cols(4).CellBorder = eCellBorder.All
-                    .Cols(5).CellBorder = eCellBorder.All
-                    .Cols(6).CellBorder = eCellBorder.All
-                    .Cols(7).CellBorder = eCellBorder.All
+                    .Cols(0).CellBorder = eCellBorder.Grid
+                    .Cols(1).CellBorder = eCellBorder.Grid
+                    .Cols(2).CellBorder = eCellBorder.Grid
+                    .Cols(3).CellBorder = eCellBorder.Grid
+                    .Cols(4).CellBorder = eCellBorder.Grid
+                    .Cols(5).CellBorder = eCellBorder.Grid
+                    .Cols(6).CellBorder = eCellBorder.Grid
+                    .Cols(7).CellBorder = eCellBorder.Grid
                 End With
                 'footer lwr
-                oColItemCount.Text = .GetCasing("Tot Items", eStrngCase.Initcap)
-                oColTotAmt.Text = .GetCasing("Taxable AMT", eStrngCase.Initcap)
+                oColItemCount.Text = .GetCasing("Tot Items", eStrngCase.ProperSentence)
+                oColTotAmt.Text = .GetCasing("Taxable AMT", eStrngCase.ProperSentence)
                 ' Within the state the total GST is split evenly between CGST and SGST, e.g. tax
                 ' 180 shows 90 and 90. For an other-state buyer the whole amount shows as IGST and
                 ' the SGST cell is left blank.
@@ -631,7 +631,7 @@ Namespace HisabGST.oReports
                     oColTotFre.Text = ""
                 End If
                 oColTotTax.Text = "Tot GST"
-                oColTotAmount1.Text = .GetCasing("Gross Total", eStrngCase.Initcap)
+                oColTotAmount1.Text = .GetCasing("Gross Total", eStrngCase.ProperSentence)
                 oColTotAmount2.Text = T.FormatDec(tot_amt, 2)
                 ' oRowTot1 and oRowTot2 hold the same column objects. Labels and borders are set
                 ' before this call and the values only after it, and that order is what makes one
@@ -671,7 +671,7 @@ Namespace HisabGST.oReports
                     oColTotFre.Text = ""
                 End If
                 oColTotTax.Text = .FormatDec(tax_amt, 2)
-                oColTotAmount1.Text = .GetCasing(TaddCaption, eStrngCase.Initcap)
+                oColTotAmount1.Text = .GetCasing(TaddCaption, eStrngCase.ProperSentence)
                 oColTotAmount2.Text = .FormatDec(Taddamt, 2)
                 .ToSummary(oRowTot2)
                 '
@@ -711,7 +711,7 @@ Namespace HisabGST.oReports
                     .Width = 90
                 End With
                 With oCol33
-                    .Text = .GetCasing(TlessCaption, eStrngCase.Initcap)
+                    .Text = .GetCasing(TlessCaption, eStrngCase.ProperSentence)
                     .Font = Ftable
                     .Color = Color.Black
                     .Align = eHoriAlign.Right
@@ -755,7 +755,7 @@ Namespace HisabGST.oReports
                     .Width = 90
                 End With
                 With Colman22
-                    .Text = .GetCasing(TlessCaption, eStrngCase.Initcap)
+                    .Text = .GetCasing(TlessCaption, eStrngCase.ProperSentence)
                     .Font = Ftable
                     .Color = Color.Black
                     .Align = eHoriAlign.Right
@@ -776,7 +776,7 @@ Namespace HisabGST.oReports
                     .Cols.Add(Colman22)
                     .Cols.Add(Colman11)
                 End With
-                Colman33.Text = .GetCasing(TAdjustmentCaption, eStrngCase.Initcap)
+                Colman33.Text = .GetCasing(TAdjustmentCaption, eStrngCase.ProperSentence)
                 Colman44.Text = .FormatDec(TadjAmt, 2)
                 Colman22.Text = "Round Off"
                 Colman11.Text = .FormatDec(TroundAmt, 2)

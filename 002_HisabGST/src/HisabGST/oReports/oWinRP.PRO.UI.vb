@@ -37,7 +37,7 @@ Partial Public Class WIN
         Next
 
         If True Then
-            oWinTable = New HisabSys.Reports.WinTable(Pg, 0, HisabSys.Reports.WinTable.eWaitWindType.ContinueWithOk)
+            oWinTable = New HisabSys.Reports.WinTable(Pg, 0, HisabSys.Reports.WinTable.eWaitWindType.WaitWind)
             With oWinTable
                 ''********* Define font for table *************
                 Dim fn = New System.Drawing.Font("Arial", 9, FontStyle.Regular)
@@ -194,7 +194,7 @@ Partial Public Class WIN
 
                 With tabl
                     .Cols.Add(tabHead4)
-                    .Cols(0).CellBorder = HisabSys.eCellBorder.BottomLine
+                    .Cols(0).CellBorder = HisabSys.eCellBorder.Bottom
                 End With
                 .ToTable(tabl)
 
@@ -320,21 +320,21 @@ Partial Public Class WIN
                     .Cols.Add(tabcell12)
 
                     '' To draw Vertical Line
-                    .Cols(0).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(1).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(2).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(3).CellBorder = HisabSys.eCellBorder.BottomLine
+                    .Cols(0).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(1).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(2).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(3).CellBorder = HisabSys.eCellBorder.Bottom
                     ' Only the two 15-wide gap columns carry left and right lines, so they form
                     ' the vertical dividers between the three blocks. Every other header cell gets
                     ' only a bottom line.
-                    .Cols(4).CellBorder = HisabSys.eCellBorder.LeftLine Or HisabSys.eCellBorder.RightLine Or HisabSys.eCellBorder.BottomLine
-                    .Cols(5).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(6).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(7).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(8).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(9).CellBorder = HisabSys.eCellBorder.LeftLine Or HisabSys.eCellBorder.RightLine Or HisabSys.eCellBorder.BottomLine
-                    .Cols(10).CellBorder = HisabSys.eCellBorder.BottomLine
-                    .Cols(11).CellBorder = HisabSys.eCellBorder.BottomLine
+                    .Cols(4).CellBorder = HisabSys.eCellBorder.Left Or HisabSys.eCellBorder.Right Or HisabSys.eCellBorder.Bottom
+                    .Cols(5).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(6).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(7).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(8).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(9).CellBorder = HisabSys.eCellBorder.Left Or HisabSys.eCellBorder.Right Or HisabSys.eCellBorder.Bottom
+                    .Cols(10).CellBorder = HisabSys.eCellBorder.Bottom
+                    .Cols(11).CellBorder = HisabSys.eCellBorder.Bottom
 
 
                 End With

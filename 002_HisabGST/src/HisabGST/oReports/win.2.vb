@@ -34,7 +34,7 @@ Namespace HisabGST.oReports
 
             End With
 
-            Dim T As WinTable = New WinTable(pgS, 0, WinTable.eWaitWindType.Discrete)
+            Dim T As WinTable = New WinTable(pgS, 0, WinTable.eWaitWindType.WaitWind)
             With T
                 Dim DrAmt As Decimal = 0
                 Dim VoucherId As String = ""
@@ -109,7 +109,7 @@ Namespace HisabGST.oReports
                         ' tDscSurCharge, and free quantity is valued at MRP. On a journal with no
                         ' item lines, every SUM column comes back NULL and only COUNT is zero.
                         Dim S0 As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                        Using rd As System.Data.SqlClient.SqlDataReader = oSQL.Run.Reader(S0, eConnString.Server)
+                        Using rd As System.Data.SqlClient.SqlDataReader = oSQL.Run.Reader(S0, eConnString.BussinessOrData)
                             If rd.HasRows = True Then
                                 Do While rd.Read
                                     tId = rd.Item("totCount")
@@ -167,7 +167,7 @@ Namespace HisabGST.oReports
                 Dim strIRN As String = ""
                 ' The IRN text also names the image file, read from photos\<IRN>.png under the
                 ' program home folder.
-                strIRN = oSQL.Run.GetValue("select T2 from ItemLedgerForSaleBillPrint WHERE journalID = " & journalID.ToString, eConnString.Server)
+                strIRN = oSQL.Run.GetValue("select T2 from ItemLedgerForSaleBillPrint WHERE journalID = " & journalID.ToString, eConnString.BussinessOrData)
 
                 ' The file name uses the trimmed IRN, so spaces around the stored value do not
                 ' change the path.
@@ -380,20 +380,20 @@ Namespace HisabGST.oReports
                 End With
 
                 With CloneHead
-                    .Cols(0).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
+                    .Cols(0).CellBorder = eCellBorder.Top + eCellBorder.Bottom
 
-                    .Cols(1).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(2).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(3).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
+                    .Cols(1).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(2).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(3).CellBorder = eCellBorder.Top + eCellBorder.Bottom
 
-                    .Cols(4).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(5).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(6).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(7).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(8).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(9).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(10).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
-                    .Cols(11).CellBorder = eCellBorder.NORTH + eCellBorder.SOUTH
+                    .Cols(4).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(5).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(6).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(7).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(8).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(9).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(10).CellBorder = eCellBorder.Top + eCellBorder.Bottom
+                    .Cols(11).CellBorder = eCellBorder.Top + eCellBorder.Bottom
 
                 End With
 
@@ -595,14 +595,14 @@ Namespace HisabGST.oReports
                     .Cols.Add(qtNettAmt)
                 End With
                 With QtSum
-                    .Cols(0).CellBorder = eCellBorder.NORTH
-                    .Cols(1).CellBorder = eCellBorder.NORTH
-                    .Cols(2).CellBorder = eCellBorder.NORTH
-                    .Cols(3).CellBorder = eCellBorder.NORTH
-                    .Cols(4).CellBorder = eCellBorder.NORTH
-                    .Cols(5).CellBorder = eCellBorder.NORTH
-                    .Cols(6).CellBorder = eCellBorder.NORTH
-                    .Cols(7).CellBorder = eCellBorder.NORTH
+                    .Cols(0).CellBorder = eCellBorder.Top
+                    .Cols(1).CellBorder = eCellBorder.Top
+                    .Cols(2).CellBorder = eCellBorder.Top
+                    .Cols(3).CellBorder = eCellBorder.Top
+                    .Cols(4).CellBorder = eCellBorder.Top
+                    .Cols(5).CellBorder = eCellBorder.Top
+                    .Cols(6).CellBorder = eCellBorder.Top
+                    .Cols(7).CellBorder = eCellBorder.Top
                 End With
 
                 ' These cells are shared with QtSumL. The label texts are set and QtSum is queued
@@ -774,11 +774,11 @@ Namespace HisabGST.oReports
                 If OOPTION1.PrintBalanceOnBill = True Then
 
                     LedgerBal = 0
-                    LedgerBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Server)
+                    LedgerBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
 
                     If Not IsDBNull(LedgerBal) Then
                         If Not LedgerBal = 0 Then
-                            LedgerBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Server)
+                            LedgerBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         Else
                             LedgerBal = 0
                         End If
@@ -864,9 +864,9 @@ Namespace HisabGST.oReports
                     Dim CompID As Integer = 0
                     ' The creator's id and the creation time come from the journal header. The
                     ' user name is then looked up from the creator id.
-                    CompID = oSQL.Run.GetValue("Select create_user From journal where hID = " & journalID.ToString, eConnString.Server)
+                    CompID = oSQL.Run.GetValue("Select create_user From journal where hID = " & journalID.ToString, eConnString.BussinessOrData)
                     Dim crTime As Date = Now
-                    crTime = oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, eConnString.Server)
+                    crTime = oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, eConnString.BussinessOrData)
 
                     Dim c1 As String = ""
                     c1 = oSQL.Run.GetValue("Select user_name From usr where user_id = " & CompID.ToString, 3)

@@ -10,7 +10,7 @@ Class Crypto
     Friend Shared ReadOnly Property KeyForCrypt() As String
         Get
             If IsEmpty(Master.solar_key) Then
-                Return Reverse(H_HISAB)
+                Return oLIB.Strings.Reverse(H_HISAB)
             Else
                 Return Master.solar_key
             End If

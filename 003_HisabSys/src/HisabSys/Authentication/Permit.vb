@@ -55,7 +55,7 @@ Class Permit
         'Date(s) stored values must be only operated in BRITISH lang format
         '*/
         Dim lStatus As Boolean = False
-        Dim dCurr_text As String = DTOS(Now)
+        Dim dCurr_text As String = oLIB.Dates.DTOS(Now)
 
         ' And, not AndAlso, so CryptoDt always runs and may update cLAST even when the first
         ' comparison already fails.
@@ -129,7 +129,7 @@ Class Permit
                     ZENVAREX.WaitWind.Stop(Nothing)
                     If lStatus Then
 
-                        Dim t_cCurDate_text As String = DTOS(Now)
+                        Dim t_cCurDate_text As String = oLIB.Dates.DTOS(Now)
 
                         '/*Test start date */
                         Dim t_cpc_start_DATE As String = C_TESTCODE_DE
@@ -205,7 +205,7 @@ Class Permit
                     ' A missing table leaves lStatus False.
                     If oMDB.IsTableExist(TableName, ConnString) Then
 
-                        Dim cCurDate As String = DTOS(Now)
+                        Dim cCurDate As String = oLIB.Dates.DTOS(Now)
                         Dim cBuildDate As String = Master.Permit_Dt
 
                         '/* Date operation formats should be BRITISH    */
@@ -328,7 +328,7 @@ Class Permit
                     End If
 
                     If (lIsTableExist) Then
-                        Dim cCurDate_text As String = DTOS(Now)
+                        Dim cCurDate_text As String = oLIB.Dates.DTOS(Now)
                         Dim cBuildDate_text As String = Master.Permit_Dt
 
                         '/* Date operation formats should be BRITISH    */
@@ -461,7 +461,7 @@ Class Permit
 
                     If oMDB.IsTableExist(TableName, ConnString) Then
 
-                        Dim cCurDate As String = DTOS(Now)
+                        Dim cCurDate As String = oLIB.Dates.DTOS(Now)
                         Dim cBuildDate As String = Master.Permit_Dt
 
                         '/* Date operation formats should be BRITISH    */
@@ -567,7 +567,7 @@ Class Permit
                     End If
 
                     If (lIsTableExist) Then
-                        Dim cCurDate As String = DTOS(Now)
+                        Dim cCurDate As String = oLIB.Dates.DTOS(Now)
                         Dim cBuildDate As String = Master.Permit_Dt
 
                         '/* Date operation formats should be BRITISH    */

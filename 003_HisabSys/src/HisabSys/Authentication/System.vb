@@ -18,7 +18,7 @@ Class System
         ' The name is the serial-derived characters, then the Reverse segment, then the trimmed
         ' upper-case product name. GetHisOBJ leaves out the middle segment, so one serial gives
         ' different names to the two licence objects.
-        t_scrlc_z = MKserialAsChar(t_SCRLC_s) & Reverse("solarMimic") & global.System.Windows.Forms.Application.ProductName.ToString.Trim.ToUpper
+        t_scrlc_z = MKserialAsChar(t_SCRLC_s) & oLIB.Strings.Reverse("solarMimic") & global.System.Windows.Forms.Application.ProductName.ToString.Trim.ToUpper
         Dim oSOL As SolarMimic = Nothing
         oSOL = New SolarMimic(t_scrlc_z, Master.hislock_sid)
         With oSOL
@@ -90,7 +90,7 @@ Class System
         'Date(s) stored values must be only operated in BRITISH lang format
         '*/
         Dim lStatus As Boolean = False
-        Dim dCurr_text As String = DTOS(Now)
+        Dim dCurr_text As String = oLIB.Dates.DTOS(Now)
         ' This is a text comparison, so it orders dates correctly only when DTOS output and
         ' Permit_Dt share one fixed-width, most-significant-first format.
         If dCurr_text <= Master.Permit_Dt Then   '/*  OK, System date is lower or equals to Build date*/

@@ -6,8 +6,8 @@ Imports System.Security.Cryptography
 
 Namespace HisabSys.Authentication
 Friend Class TrialReg
-    Friend Shared ReadOnly fname As String = ModuleSystem.AddBs(Master.KEY_PATH) & Master.ProductName & ".hspl"
-    Private ReadOnly InstallDtFile As String = Master.ProductName & ".hspl"
+    Friend Shared ReadOnly fname As String = ModuleSystem.AddBs(Master.KEY_PATH) & SystemData.Master.ProductName & ".hspl"
+    Private ReadOnly InstallDtFile As String = SystemData.Master.ProductName & ".hspl"
     Private globalPath As String
     Private DaysPermit_v As Int32 = 30
     Private TrialStatus_v As eTrialStatus = eTrialStatus.NA
@@ -211,7 +211,7 @@ Friend Class TrialReg
 
         If File.Exists(fname) Then
             Dim fromfile As String = oLIB.Files.FileToStr(fname)
-            Dim deCrypt2 = New Crypto(Crypto.KeyForCrypt)
+            Dim deCrypt2 = New SystemData.Crypto(Crypto.KeyForCrypt)
             dateString = deCrypt2.DecryptData(fromfile.ToString)
         Else
             ' CreateNew fails if the file exists; the File.Exists check above keeps this branch
@@ -220,7 +220,7 @@ Friend Class TrialReg
             Dim today As String = Date.Now.ToString(oLIB.Dates.Formats.ddMMyyyy)
             dateString = today
 
-            Dim enCrypt = New Crypto(Crypto.KeyForCrypt)
+            Dim enCrypt = New SystemData.Crypto(Crypto.KeyForCrypt)
 
             Dim str23 As String = enCrypt.EncryptData(today)
             Dim length As Integer = str23.Length

@@ -133,7 +133,7 @@ Public Class TxtBoxCalculatorManager
     <DefaultValue(0)> Public Property PositionsExtraHt As Integer
     Public Property BorderColor As Color = Color.DarkGray
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
-    Public Property FillColor As New FillColorManager
+    Public Property FillColor As New FillColorNoMouseManager
 End Class
 
 ''' <summary>

@@ -109,7 +109,7 @@ Partial Public Class LstView
                                         ByVal index As Integer) As Rectangle
 
         If Me.Columns IsNot Nothing Then
-            If index.Between(0, Me.Columns.Count - 1) = True Then
+            If ModuleSystem.Between(index, 0, Me.Columns.Count - 1) = True Then
                 ' The cached column list is rebuilt only when its count differs from
                 ' Columns.Count. A change that keeps the count does not trigger a rebuild here.
                 If Me.Columns.Count <> Me.allColumns2_v.Count Then
@@ -466,12 +466,12 @@ Partial Public Class LstView
         End Set
     End Property
 
-    <DefaultValue(GetType(Label), "Nothing")> _
-    Public Property CounterLabel() As Label
+    <DefaultValue(GetType(System.Windows.Forms.Label), "Nothing")> _
+    Public Property CounterLabel() As System.Windows.Forms.Label
         Get
             Return _CounterLabel
         End Get
-        Set(value As Label)
+        Set(value As System.Windows.Forms.Label)
             ' Assigning the same label again does nothing. A new label gets the current counter
             ' text at once, and a replaced label keeps its last text.
             If _CounterLabel Is value Then Return

@@ -208,5 +208,62 @@ Namespace HisabSys.Controls
             Next
             Return True
         End Function
+        ''' <summary>
+        ''' Adds one item a value into the group of the header text, made when the view has none.
+        ''' </summary>
+        Public Sub GroupAddingRange(ByVal header As String, ByVal values() As Object)
+            isGroupAdding = True
+            BeginUpdate()
+            Try
+                Dim grp As ListViewGroup = Groups(header)
+                If grp Is Nothing Then
+                    grp = New ListViewGroup(header, header)
+                    Groups.Add(grp)
+                End If
+                For Each v As Object In values
+                    Items.Add(New ListViewItem(Convert.ToString(v), grp))
+                Next
+                ShowGroups = True
+                ShowGroupsCounter()
+            Finally
+                EndUpdate()
+                isGroupAdding = False
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Merges all columns into the first: each column becomes a group, headed by its text, that
+        ''' holds the column's values of every item.
+        ''' </summary>
+        Public Sub GroupingByMergeAllColumns()
+            If Columns.Count = 0 Then Return
+            Dim rows As New List(Of ListViewItem)
+            For Each lvi As ListViewItem In Items
+                rows.Add(lvi)
+            Next
+            BeginUpdate()
+            Try
+                Dim heads As New List(Of String)
+                For Each col As ColumnHeader In Columns
+                    heads.Add(col.Text)
+                Next
+                Items.Clear()
+                columnGroupingInit()
+                Do While Columns.Count > 1
+                    Columns.RemoveAt(Columns.Count - 1)
+                Loop
+                For c As Integer = 0 To heads.Count - 1
+                    Dim grp As New ListViewGroup(heads(c), heads(c))
+                    Groups.Add(grp)
+                    For Each lvi As ListViewItem In rows
+                        If c < lvi.SubItems.Count Then Items.Add(New ListViewItem(lvi.SubItems(c).Text, lvi.ImageIndex, grp))
+                    Next
+                Next
+                ShowGroups = True
+                ShowGroupsCounter()
+            Finally
+                EndUpdate()
+            End Try
+        End Sub
     End Class
 End Namespace

@@ -230,6 +230,35 @@ Friend NotInheritable Class NativeMethods
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As HDITEM) As IntPtr
     End Function
 
+    ''' <summary>
+    ''' The Windows version record that GetVersionEx fills (Win.vb, oLIB.Systems).
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)> _
+    Friend Structure OSVERSIONINFOEX
+        Public dwOSVersionInfoSize As Integer
+        Public dwMajorVersion As Integer
+        Public dwMinorVersion As Integer
+        Public dwBuildNumber As Integer
+        Public dwPlatformId As Integer
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=128)> _
+        Public szCSDVersion As String
+        Public wServicePackMajor As Short
+        Public wServicePackMinor As Short
+        Public wSuiteMask As Short
+        Public wProductType As Byte
+        Public wReserved As Byte
+    End Structure
+
+    <DllImport("kernel32.dll", CharSet:=CharSet.Auto)> _
+    Friend Shared Function GetVersionEx(ByRef osVersionInfo As OSVERSIONINFOEX) As Boolean
+    End Function
+
+    <DllImport("kernel32.dll")> _
+    Friend Shared Function GetProductInfo(ByVal dwOSMajorVersion As Integer, ByVal dwOSMinorVersion As Integer, _
+                                          ByVal dwSpMajorVersion As Integer, ByVal dwSpMinorVersion As Integer, _
+                                          ByRef pdwReturnedProductType As Integer) As Boolean
+    End Function
+
     Friend Shared Sub SetItemCount(ByVal lv As ListView, ByVal count As Integer)
         SendMessage(lv.Handle, LVM_SETITEMCOUNT, count, 0)
     End Sub

@@ -342,6 +342,61 @@ Public Class DGVPrinter
         e.HasMorePages = nextRow < printRows.Count
     End Sub
 
+    ''' <summary>
+    ''' Puts the default print settings back into the options form.
+    ''' </summary>
+    Public Shared Sub reset(ByVal frm As frmDGVPrintOptions)
+        Dim d As New DGVPrinter
+        With frm
+            .TxtBoxNum2.Text = d.PrintMargins.Left.ToString
+            .TxtBoxNum3.Text = d.PrintMargins.Right.ToString
+            .TxtBoxNum4.Text = d.PrintMargins.Top.ToString
+            .TxtBoxNum5.Text = d.PrintMargins.Bottom.ToString
+            .RadioButton1.Checked = True
+            .chkPrintHeader.Checked = d.PrintHeader
+            .ChkBox1.Checked = d.PrintFooter
+            .ChkBox2.Checked = d.PrintSummary
+            .ChkBox3.Checked = d.KeepRowsTogether
+            .ChkBox4.Checked = d.HeaderColorCustom
+            .ChkBox5.Checked = d.PageNumbers
+            .ChkBox6.Checked = d.PageNumberInHeader
+            .ChkBox7.Checked = d.PageNumberOnSeparateLine
+            .ChkBox8.Checked = d.ShowTotalPageNumber
+            .ChkBox12.Checked = d.PorportionalColumns
+            .ChkBox10.Checked = d.PrintColumnHeaders.GetValueOrDefault(True)
+            .ChkBox11.Checked = d.PrintRowHeaders.GetValueOrDefault(False)
+            .TextBox1.Text = d.SkipColumns
+            .TextBox2.Text = d.Title
+            .TextBox3.Text = d.SubTitle
+            .TextBox7.Text = d.Footer
+            .TextBox4.Text = d.PageText
+            .TextBox5.Text = d.PageSeparator
+            .TextBox6.Text = d.PartText
+            .TxtBoxNum1.Text = d.TitleSpacing.ToString
+            .TxtBoxNum6.Text = d.SubTitleSpacing.ToString
+            .TxtBoxNum7.Text = d.FooterSpacing.ToString
+            ShowFont(.LabelSp1, .LabelSp2, d.TitleFont)
+            ShowFont(.LabelSp3, .LabelSp4, d.SubTitleFont)
+            ShowFont(.LabelSp12, .LabelSp10, d.PageNumberFont)
+            ShowFont(.LabelSp18, .LabelSp17, d.FooterFont)
+            .LabelSp5.BackColor = d.TitleColor
+            .LabelSp6.BackColor = d.SubTitleColor
+            .LabelSp9.BackColor = d.PageNumberColor
+            .LabelSp16.BackColor = d.FooterColor
+            .LabelSp14.BackColor = d.HeaderForeColor
+            .LabelSp13.BackColor = d.HeaderBackColor
+            .ChkBox4.ForeColor = d.HeaderForeColor
+            .ChkBox4.BackColor = d.HeaderBackColor
+            .PreviewPageNumText()
+            .previewPict()
+        End With
+    End Sub
+
+    Private Shared Sub ShowFont(ByVal sample As Control, ByVal desc As Control, ByVal fnt As Font)
+        sample.Font = fnt
+        desc.Text = fnt.Name & ", " & fnt.Size.ToString & ", " & fnt.Style.ToString
+    End Sub
+
     Public Overrides Function ToString() As String
         Return If(Title, "(Print options)")
     End Function

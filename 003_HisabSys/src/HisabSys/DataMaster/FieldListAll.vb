@@ -7,8 +7,8 @@ Friend NotInheritable Class FieldListAll
         Dim bs As BindingSource
         Try
             bs = New BindingSource
-            bs = GetSchemaBs(eSchemaTyp.Columns, conString, dbType)
-            bs.Filter = "table_name=" & Strings.ToSave(tblNm)
+            bs = CommonAll.GetSchemaBs(eSchemaTyp.Columns, conString, dbType)
+            bs.Filter = "table_name=" & oLIB.Strings.ToSave(tblNm)
             bs.Sort = "table_name,ordinal_position"
             bs.MoveFirst()
             Dim cRet As String = ""
@@ -30,7 +30,7 @@ Friend NotInheritable Class FieldListAll
         ''
         If (oBS.Count > 0) Then
             ''
-            Dim dt As DataTable = GetDataTableFromBs(oBS)
+            Dim dt As DataTable = CommonAll.GetDataTableFromBs(oBS)
 
             Dim bShouldAdd As Boolean = False
             For idx As Integer = 0 To dt.Columns.Count - 1
@@ -66,7 +66,7 @@ Friend NotInheritable Class FieldListAll
             ''
             Dim dt As DataTable = oBS.DataSource
             Dim cKeyField As String = ""
-            cKeyField = GetProperties(oBS, eDataTableExtendedProperties.KeyField)
+            cKeyField = DExtendedProps.GetProperties(oBS, eDataTableExtendedProperties.KeyField)
             Dim bShouldAdd As Boolean = False
             For idx As Integer = 0 To dt.Columns.Count - 1
                 ''EXCLUDE PK
@@ -112,8 +112,8 @@ Friend NotInheritable Class FieldListAll
             Dim dt As DataTable = oBS.DataSource
             Dim tblNm As String = dt.TableName
             Dim cKeyField As String = ""
-            cKeyField = GetProperties(oBS, eDataTableExtendedProperties.KeyField)
-            tblNm = GetTableAlias(oBS).ToString.Trim
+            cKeyField = DExtendedProps.GetProperties(oBS, eDataTableExtendedProperties.KeyField)
+            tblNm = DExtendedProps.GetTableAlias(oBS).ToString.Trim
             ''
             Dim bShouldAdd As Boolean = False
             For idx As Integer = 0 To dt.Columns.Count - 1
@@ -189,7 +189,7 @@ Friend NotInheritable Class FieldListAll
                             retVal = Dates.ToSave(o, True)
                             If Not dbType = eDataBaseTyp.MDB Then retVal = Dates.ToSaveSql(o, True)
                         Case "System.String"
-                            retVal = Strings.ToSave(o)
+                            retVal = oLIB.Strings.ToSave(o)
                         Case "System.DBNull"
                             retVal = "null"
                         Case Else
@@ -216,7 +216,7 @@ Friend NotInheritable Class FieldListAll
         ''
         If (oBS.Count > 0) Then
             ''
-            Dim dt As DataTable = GetDataTableFromBs(oBS)
+            Dim dt As DataTable = CommonAll.GetDataTableFromBs(oBS)
             ''
             Dim bShouldAdd As Boolean = False
             For idx As Integer = 0 To dt.Columns.Count - 1
@@ -244,7 +244,7 @@ Friend NotInheritable Class FieldListAll
                             retVal = Dates.ToSave(o, True)
                             If Not dbType = eDataBaseTyp.MDB Then retVal = Dates.ToSaveSql(o, True)
                         Case "System.String"
-                            retVal = Strings.ToSave(o)
+                            retVal = oLIB.Strings.ToSave(o)
                         Case "System.DBNull"
                             retVal = "null"
                         Case Else

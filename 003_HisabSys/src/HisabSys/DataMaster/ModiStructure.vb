@@ -86,7 +86,7 @@ Partial Public NotInheritable Class oSQL
                     '   Function(s)
                     oSQL.DDL.MetaData.ActionReport.Header = "Copies absent Function(s):"
                     e.Window.Message = "Copies absent Function(s):"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .FnMissingAll(db, db2, Nothing) Then
                         Else
                         End If
@@ -100,14 +100,14 @@ Partial Public NotInheritable Class oSQL
                     End If
                     oSQL.DDL.MetaData.ActionReport.Header = "Copies absent Table(s):"
                     e.Window.Message = "Copies absent Table(s):"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .MissingTables(db, db2, Nothing) Then
                         End If
                     End With
                     '   Default Constraint(s)
                     oSQL.DDL.MetaData.ActionReport.Header = "DefaultConstraint(s):"
                     e.Window.Message = "Adding missing DefaultConstraint(s):"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .MissingDFAll(db, db2, Nothing) Then
                         Else
                         End If
@@ -115,7 +115,7 @@ Partial Public NotInheritable Class oSQL
                     '   Primary Key Constraint(s)
                     oSQL.DDL.MetaData.ActionReport.Header = "Primary Key Constraint(s):"
                     e.Window.Message = "Adding missing Primary Key Constraint(s):"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .MissingPKAll(db, db2, Nothing) Then
                         Else
                         End If
@@ -123,7 +123,7 @@ Partial Public NotInheritable Class oSQL
                     '   Foreign Key Constraint(s)
                     oSQL.DDL.MetaData.ActionReport.Header = "Foreign Key Constraint(s):"
                     e.Window.Message = "Adding missing Foreign Key Constraint(s):"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .MissingFKAll(db, db2, Nothing) Then
                         Else
                         End If
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class oSQL
                     '   View(s)
                     oSQL.DDL.MetaData.ActionReport.Header = "Drop all existing Views:"
                     e.Window.Message = "Drop all existing Views:"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         ' All views are dropped before any are copied, so every view is created
                         ' fresh from the catalog.
                         If .DropViewsAll(db, db2, Nothing) Then
@@ -139,21 +139,21 @@ Partial Public NotInheritable Class oSQL
                     End With
                     oSQL.DDL.MetaData.ActionReport.Header = "Recreates all Views:"
                     e.Window.Message = "Recreates all existing Views:"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .CopyViewsAll(db, db2, Nothing) Then
                         End If
                     End With
                     '   Stored Procedure(s)
                     oSQL.DDL.MetaData.ActionReport.Header = "Drop all existing StoredProcedures:"
                     e.Window.Message = "Drop all existing StoredProcedures:"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         ' Stored procedures follow the same pattern: drop all, then copy all.
                         If .DropStoredProceduresAll(db, db2, Nothing) Then
                         End If
                     End With
                     oSQL.DDL.MetaData.ActionReport.Header = "Creates all StoredProcedures:"
                     e.Window.Message = "Creates all StoredProcedures:"
-                    With oSQL.DDL.MetaData.Creates
+                    With New oSQL.DDL.MetaData.Creates
                         If .CopyStoredProceduresAll(db, db2, Nothing) Then
                         End If
                     End With

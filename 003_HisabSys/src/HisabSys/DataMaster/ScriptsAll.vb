@@ -63,9 +63,9 @@ Public NotInheritable Class ScriptsAll
         ''
         If Not IsNothing(r) Then
             ''
-            Dim dt As DataTable = GetDataTableFromBs(oBS)
+            Dim dt As DataTable = CommonAll.GetDataTableFromBs(oBS)
             Dim cKeyField As String = ""
-            cKeyField = UsedKeyField(oBS)
+            cKeyField = DExtendedProps.UsedKeyField(oBS)
             ''
             Dim bShouldAdd As Boolean = False
             For Each c As DataColumn In dt.Columns
@@ -104,7 +104,7 @@ Public NotInheritable Class ScriptsAll
                             retVal = Dates.ToSave(o, True)
                             If Not dbType = eDataBaseTyp.MDB Then retVal = Dates.ToSaveSql(o, True)
                         Case "System.String"
-                            retVal = Strings.ToSave(o)
+                            retVal = oLIB.Strings.ToSave(o)
                         Case "System.Boolean"
                             retVal = o.ToString.Trim()
                             If dbType = eDataBaseTyp.SQLServer Then retVal = ToSave(o.ToString.Trim())
@@ -153,7 +153,7 @@ Public NotInheritable Class ScriptsAll
                 cVal = Dates.ToSave(oVal, True)
                 If Not dbType = eDataBaseTyp.MDB Then cVal = Dates.ToSaveSql(oVal, True)
             Case "System.String"
-                cVal = Strings.ToSave(oVal)
+                cVal = oLIB.Strings.ToSave(oVal)
             Case "System.Boolean"
                 cVal = oVal.ToString.Trim()
                 If dbType = eDataBaseTyp.SQLServer Then cVal = ToSave(oVal.ToString.Trim())

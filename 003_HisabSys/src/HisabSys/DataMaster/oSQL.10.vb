@@ -213,7 +213,7 @@ Partial Public NotInheritable Class oSQL
                         .Close()
                     End With
                 Catch ex As Exception
-                    If z_user Then
+                    If SystemData.Master.z_user Then
                     End If
                 End Try
             End Using

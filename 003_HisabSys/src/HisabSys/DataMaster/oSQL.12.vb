@@ -28,7 +28,7 @@ Namespace HisabSys.DataMaster
         Public Shared Function TableIdentityColNm(ByVal tblNm As String, ByVal conString As String) As String
             Dim colNm As String = ""
             Try
-                If oSQL.IsTableHasIdentity(tblNm, conString) Then
+                If IsTableHasIdentity(tblNm, conString) Then
                     Dim cSql As String = "SELECT [name] FROM sys.identity_columns WHERE OBJECT_NAME(object_id)=" & oLIB.Strings.ToSave(tblNm)
                     colNm = CStr(oSQL.Run.Scalar(cSql, conString))
                 End If
@@ -607,7 +607,7 @@ Namespace HisabSys.DataMaster
                     End With
 
                 Catch ex As System.Exception
-                    If z_User Then
+                    If SystemData.Master.z_user Then
                     End If
                 End Try
             End Using

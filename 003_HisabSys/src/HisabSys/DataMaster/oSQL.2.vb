@@ -19,7 +19,7 @@ Partial Public NotInheritable Class oSQL
         Dim bIsExist As Boolean = False
         Try
             Dim xExist As Boolean = False
-            Dim sql As String = "SELECT COUNT([name]) FROM sys.views WHERE [name]=" & Strings.ToSave(viewNm)
+            Dim sql As String = "SELECT COUNT([name]) FROM sys.views WHERE [name]=" & oLIB.Strings.ToSave(viewNm)
             ' True when at least one view of that name exists. Any error is swallowed and reported
             ' as False.
             xExist = Run.Scalar(sql, conString) > 0
@@ -156,7 +156,7 @@ Partial Public NotInheritable Class oSQL
         End Function
         Public Shared Function IsExistUser(ByVal usrName As String, Optional connString As String = "") As Boolean
             Dim sql As String = ""
-            sql = "SELECT COUNT(name) FROM sys.server_principals WHERE name = " & Strings.ToSave(usrName)
+            sql = "SELECT COUNT(name) FROM sys.server_principals WHERE name = " & oLIB.Strings.ToSave(usrName)
 
             Dim ckString As String = connString
             ' An empty string falls back to the master connection. connString must not be Nothing,
@@ -187,7 +187,7 @@ Partial Public NotInheritable Class oSQL
                 ' USE switches the database inside this batch, so the count reads the target
                 ' database's principals while connecting through master.
                 Dim sql As String = "USE [" & dbName & "] " & vbCrLf
-                sql &= "SELECT COUNT(name) FROM sys.database_principals WHERE name = " & Strings.ToSave(usrName)
+                sql &= "SELECT COUNT(name) FROM sys.database_principals WHERE name = " & oLIB.Strings.ToSave(usrName)
 
                 bResult = (oSQL.Run.Scalar(sql, ckString) <> 0)
             End If
@@ -375,7 +375,7 @@ Partial Public NotInheritable Class oSQL
                 ' Same preparation as a drop: backup history is cleared and the catalog is forced
                 ' to SINGLE_USER so the restore script below can take the database exclusively.
                 ' Other sessions' open transactions are rolled back.
-                sql = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & Strings.ToSave(CatNm) & vbCrLf
+                sql = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & oLIB.Strings.ToSave(CatNm) & vbCrLf
                 sql &= "ALTER DATABASE [" & CatNm & "]" & vbCrLf
                 sql &= "SET SINGLE_USER WITH ROLLBACK IMMEDIATE" & vbCrLf & vbCrLf
 
@@ -487,7 +487,7 @@ Partial Public NotInheritable Class oSQL
                     ' switches to master so this connection is not holding the database.
                     ' SINGLE_USER WITH ROLLBACK IMMEDIATE then rolls back and disconnects other
                     ' sessions, and only after that can DROP DATABASE get exclusive access.
-                    Dim xSQL As String = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & Strings.ToSave(dbName) & vbCrLf
+                    Dim xSQL As String = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & oLIB.Strings.ToSave(dbName) & vbCrLf
                     xSQL &= "USE [master]" & vbCrLf
                     xSQL &= "ALTER DATABASE [" & dbName & "] SET SINGLE_USER WITH ROLLBACK IMMEDIATE" & vbCrLf
                     xSQL &= "DROP DATABASE [" & dbName & "] "
@@ -541,7 +541,7 @@ Partial Public NotInheritable Class oSQL
                 Dim dbNm As String = Company.Server.GetDatabaseNameByCode(co_code)
 
                 Dim sql As String = ""
-                sql = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & Strings.ToSave(dbNm) & vbCrLf
+                sql = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & oLIB.Strings.ToSave(dbNm) & vbCrLf
                 sql &= "ALTER DATABASE [" & dbNm & "]" & vbCrLf
                 sql &= "SET SINGLE_USER WITH ROLLBACK IMMEDIATE" & vbCrLf & vbCrLf
 
@@ -574,7 +574,7 @@ Partial Public NotInheritable Class oSQL
             If (bResult) Then
                 ' This UPDATE has no WHERE clause, so every row of the business company table gets
                 ' the new co_code. It runs only after a successful restore.
-                oSQL.Run.UpdateCommand("UPDATE company SET co_code=" & Strings.ToSave(co_code), eConnString.Bussiness)
+                oSQL.Run.UpdateCommand("UPDATE company SET co_code=" & oLIB.Strings.ToSave(co_code), eConnString.Bussiness)
 
                 Dim sqlBs As New BindingSource
                 ' Company details are read back from the restored business database so the master
@@ -588,7 +588,7 @@ Partial Public NotInheritable Class oSQL
                 ' The SET list is built from the columns of sqlBs, so the column list in the
                 ' SELECT above decides which master columns get overwritten.
                 sql &= "SET " & CommaSeparatedList.SetValesUsingBS(sqlBs).ToString & vbCrLf
-                sql &= "WHERE master.dbo.company.co_code = " & Strings.ToSave(co_code)
+                sql &= "WHERE master.dbo.company.co_code = " & oLIB.Strings.ToSave(co_code)
 
                 oSQL.Run.UpdateCommand(sql, MasterConnString)
 
@@ -628,7 +628,7 @@ Partial Public NotInheritable Class oSQL
 
             e.Window.AutoCounterStart(eShowAutoCounter.Details)
 
-            Dim tmId As Integer = e.ThreadId
+            e.ThreadId()
             Dim bResult As Boolean = False
             Dim sql As String = ""
             Dim connString As String = ""
@@ -662,7 +662,7 @@ Partial Public NotInheritable Class oSQL
 
                 Dim dbNm As String = Company.Server.GetDatabaseNameByCode(co_code)
 
-                sql = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & Strings.ToSave(dbNm) & vbCrLf
+                sql = "EXEC msdb.dbo.sp_delete_database_backuphistory @database_name = " & oLIB.Strings.ToSave(dbNm) & vbCrLf
                 sql &= "USE [master]" & vbCrLf
                 sql &= "ALTER DATABASE [" & dbNm & "] SET SINGLE_USER WITH ROLLBACK IMMEDIATE" & vbCrLf
                 sql &= "DROP DATABASE [" & dbNm & "] "
@@ -851,12 +851,12 @@ Partial Public NotInheritable Class oSQL
                 Run(sqlDel, MasterConnString, NONQUERY_FAIL)
                 ' 1 padded to three characters with "0", the same form as the '001' char_id
                 ' checked above.
-                Dim rank As String = Strings.ToPaddedID(1, 3, "", "0")
+                Dim rank As String = oLIB.Strings.ToPaddedID(1, 3, "", "0")
                 sqlF = "char_id, " & "user_gr, user_name, pass, hGUID"
-                sqlV = Strings.ToSave(rank.ToString) & ","
+                sqlV = oLIB.Strings.ToSave(rank.ToString) & ","
                 ' user_gr is 2 for the admin. Each insert gets a fresh GUID, so repeated setup
                 ' gives a different hGUID.
-                sqlV &= 2.ToString & "," & Strings.ToSave("admin") & "," & Strings.ToSave("<admin-password>") & "," & Strings.ToSave(Maintenance.genGUID().ToString)
+                sqlV &= 2.ToString & "," & oLIB.Strings.ToSave("admin") & "," & oLIB.Strings.ToSave("<admin-password>") & "," & oLIB.Strings.ToSave(Maintenance.genGUID().ToString)
                 ' The insert connects as admin through ckString, while the delete and reseed above
                 ' used MasterConnString.
                 oSQL.Run.InsertCommand(tbNm, sqlF, sqlV, ckString)

@@ -45,10 +45,10 @@ Namespace HisabSys.DataMaster
                         End If
                         ' Both SELECT branches end with a line break, so this WHERE clause follows
                         ' either one.
-                        sql &= "WHERE OBJECT_NAME(i.object_id)=" & Strings.get_ToSave(tbl) & " AND i.is_primary_key = 1"
+                        sql &= "WHERE OBJECT_NAME(i.object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.is_primary_key = 1"
 
                         Dim scon As String = ConnStringOfAnyBusiness(db1)
-                        strPrimaryKeyFieldName = Run.GetValue(sql, scon)
+                        strPrimaryKeyFieldName = oSQL.Run.GetValue(sql, scon)
                     Catch ex As Exception
                     Finally
                     End Try
@@ -64,7 +64,7 @@ Namespace HisabSys.DataMaster
                     sql = "SELECT COL_NAME(ic.OBJECT_ID,ic.column_id) AS ColumnName,i.* " & vbCrLf
                     sql &= "FROM sys.indexes AS i INNER JOIN " & vbCrLf
                     sql &= "sys.index_columns AS ic ON i.OBJECT_ID = ic.OBJECT_ID AND i.index_id = ic.index_id" & vbCrLf
-                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & Strings.get_ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 1"
+                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 1"
 
                     Try
 
@@ -102,8 +102,8 @@ Namespace HisabSys.DataMaster
                     ' Only objects whose parent is tbl match, such as constraints and triggers,
                     ' not the table itself. A query error also returns False.
                     sql = "SELECT OBJECT_NAME(o.parent_object_id) AS TableName,o.name,o.type FROM sys.objects o" & vbCrLf
-                    sql &= "WHERE OBJECT_NAME(o.parent_object_id)=" & Strings.get_ToSave(tbl) & vbCrLf
-                    sql &= "AND name=" & Strings.get_ToSave(objNm)
+                    sql &= "WHERE OBJECT_NAME(o.parent_object_id)=" & oLIB.Strings.ToSave(tbl) & vbCrLf
+                    sql &= "AND name=" & oLIB.Strings.ToSave(objNm)
 
                     Try
                         Dim scon As String = ConnStringOfAnyBusiness(db1)
@@ -126,7 +126,7 @@ Namespace HisabSys.DataMaster
                     sql &= "FROM sys.indexes AS i " & vbCrLf
                     ' Rows with a NULL name are heaps, which have no index to script. A table has
                     ' at most one primary key, so this yields at most one statement.
-                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & Strings.get_ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 1"
+                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 1"
 
                     Try
 
@@ -162,7 +162,7 @@ Namespace HisabSys.DataMaster
                     sql &= "FROM sys.indexes AS i INNER JOIN " & vbCrLf
                     sql &= "sys.index_columns AS ic ON i.OBJECT_ID = ic.OBJECT_ID AND i.index_id = ic.index_id" & vbCrLf
                     ' Primary keys are left out here and scripted separately as constraints.
-                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & Strings.get_ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 0"
+                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 0"
 
                     Try
 
@@ -214,7 +214,7 @@ Namespace HisabSys.DataMaster
                     sql &= "FROM sys.indexes AS i " & vbCrLf
                     ' The query has no column join, so each index gives one row and one DROP
                     ' INDEX.
-                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & Strings.get_ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 0"
+                    sql &= "WHERE OBJECT_NAME(i.object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.is_primary_key = 0"
 
                     Try
 
@@ -262,7 +262,7 @@ Namespace HisabSys.DataMaster
 
                     sql = "SELECT COL_NAME(i.parent_object_id,i.parent_column_id) AS ColumnName,i.* " & vbCrLf
                     sql &= "FROM sys.default_constraints AS i " & vbCrLf
-                    sql &= "WHERE OBJECT_NAME(i.parent_object_id)=" & Strings.get_ToSave(tbl) & " AND i.name IS NOT NULL AND i.type='D'"
+                    sql &= "WHERE OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.type='D'"
 
                     Try
 
@@ -291,7 +291,7 @@ Namespace HisabSys.DataMaster
 
                     sql = "SELECT i.* " & vbCrLf
                     sql &= "FROM sys.default_constraints AS i " & vbCrLf
-                    sql &= "WHERE OBJECT_NAME(i.parent_object_id)=" & Strings.get_ToSave(tbl) & " AND i.name IS NOT NULL AND i.type='D'"
+                    sql &= "WHERE OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.type='D'"
 
                     Try
                         Dim scon As String = ConnStringOfAnyBusiness(db1)
@@ -322,7 +322,7 @@ Namespace HisabSys.DataMaster
                     sql &= "FROM sys.objects AS ii INNER JOIN sys.foreign_keys AS i ON ii.object_id=i.object_id " & vbCrLf
                     sql &= " INNER JOIN sys.foreign_key_columns AS ic ON ii.object_id=ic.constraint_object_id " & vbCrLf
                     sql &= "WHERE ii.type = 'F' "
-                    sql &= "AND OBJECT_NAME(i.parent_object_id)=" & Strings.get_ToSave(tbl)
+                    sql &= "AND OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl)
 
                     Try
 
@@ -368,7 +368,7 @@ Namespace HisabSys.DataMaster
                     sql &= "FROM sys.foreign_keys AS i " & vbCrLf
                     ' sys.foreign_keys has one row per constraint, so each foreign key is dropped
                     ' once.
-                    sql &= "WHERE OBJECT_NAME(i.parent_object_id)=" & Strings.get_ToSave(tbl)
+                    sql &= "WHERE OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl)
 
                     Try
                         Dim scon As String = ConnStringOfAnyBusiness(db1)
@@ -483,8 +483,8 @@ Namespace HisabSys.DataMaster
                         ' left out because SQL Server generates their values. Example: Id
                         ' identity, Name, Amt, RowVer timestamp gives "[Name],[Amt]".
                         sql = "SELECT [name],is_identity,iif(i.system_type_id=189,1,0) AS is_ts FROM sys.columns i " & _
-                            " WHERE OBJECT_NAME(object_id)=" & Strings.get_ToSave(tblNm)
-                        Dim reader As SqlDataReader = Run.Reader(sql, conString)
+                            " WHERE OBJECT_NAME(object_id)=" & oLIB.Strings.ToSave(tblNm)
+                        Dim reader As SqlDataReader = oSQL.Run.Reader(sql, conString)
                         If reader.HasRows Then
                             While reader.Read
                                 If reader("is_identity") = 0 Then
@@ -520,7 +520,7 @@ Namespace HisabSys.DataMaster
                     sql &= "+' '+IIF(is_nullable=1,'','NOT ')+'NULL' AS col_body," & vbCrLf
                     sql &= "*" & vbCrLf
                     sql &= "FROM sys.columns AS o " & vbCrLf
-                    sql &= "WHERE OBJECT_NAME(o.object_id)=" & Strings.get_ToSave(tbl)
+                    sql &= "WHERE OBJECT_NAME(o.object_id)=" & oLIB.Strings.ToSave(tbl)
 
                     Try
                         Dim scon As String = ConnStringOfAnyBusiness(db1)

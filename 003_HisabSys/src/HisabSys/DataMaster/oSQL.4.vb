@@ -120,7 +120,7 @@ Partial Public NotInheritable Class oSQL
                                     script &= "DROP PROCEDURE [dbo].[" & foundRow.Item("name").ToString() & "]" & vbCrLf & vbCrLf
                                 End If
                             Next
-                            If z_user Then
+                            If SystemData.Master.z_user Then
                             End If
                             ' All drops go to the server as one script in one call. A False result
                             ' is logged as "Partly Success" because some statements may already
@@ -417,7 +417,7 @@ Partial Public NotInheritable Class oSQL
                                 Next
                             End If
                         End If
-                        If z_user Then
+                        If SystemData.Master.z_user Then
                         End If
                     Catch ex As Exception
 

@@ -30,7 +30,7 @@ Partial Public NotInheritable Class oSQL
                 Dim sSQL As String
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = GetAsBs.ObjectList(db1, eObjKind.View)
+                    Dim bs As BindingSource = GetAsBs.ObjectList(db1, "V")
                     If bs.Count > 0 Then
                         Dim sSri As String = ""
                         bDone = False
@@ -73,7 +73,7 @@ Partial Public NotInheritable Class oSQL
                 sSQL &= "AND type = 'D'"
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                    Dim bs As BindingSource = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             sDrops &= "ALTER TABLE [dbo].[" & tbl & "] " & vbCrLf
@@ -89,7 +89,7 @@ Partial Public NotInheritable Class oSQL
                     ' FK_Table is the referencing table, so each ALTER targets that table and not
                     ' tbl. SQL Server refuses to drop a primary or unique key while a foreign key
                     ' still references it, so these drops must run before tbl's key is dropped.
-                    bs = oSQL.GetBs(sSQL, cnStr)
+                    bs = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             sDrops &= "ALTER TABLE [dbo].[" & r.Item("FK_Table").ToString & "] " & vbCrLf
@@ -121,7 +121,7 @@ Partial Public NotInheritable Class oSQL
 
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
 
-                    Dim bs As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                    Dim bs As BindingSource = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             ' WITH CHECK validates existing rows when the key is created. The
@@ -170,7 +170,7 @@ Partial Public NotInheritable Class oSQL
                 Try
 
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                    Dim bs As BindingSource = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             If bWithDb Then
@@ -189,12 +189,12 @@ Partial Public NotInheritable Class oSQL
                 Return sDrops
             End Function
             ''' <summary>
-            ''' Returns the trimmed action text, or an empty string for No_Action. The callers use
+            ''' Returns the trimmed action text, or an empty string for NoAction. The callers use
             ''' the empty string to decide whether to write an ON UPDATE or ON DELETE clause.
             ''' </summary>
             Private Shared Function getUDExp(UdTyp As eUDTyp, ByVal desc As String) As String
                 Dim sOnX As String = ""
-                If UdTyp <> eUDTyp.No_Action Then
+                If UdTyp <> eUDTyp.NoAction Then
                     sOnX = desc.Trim
                 End If
                 Return sOnX
@@ -379,7 +379,7 @@ Partial Public NotInheritable Class oSQL
                 Dim sSQL As String
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = GetAsBs.ObjectList(db1, eObjKind.View)
+                    Dim bs As BindingSource = GetAsBs.ObjectList(db1, "V")
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             sSQL = "SELECT view_definition FROM INFORMATION_SCHEMA.VIEWS AS i " & vbCrLf
@@ -408,7 +408,7 @@ Partial Public NotInheritable Class oSQL
                 Dim sSQL As String
                 Try
                     Dim cnStr As String = oSQL.ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = GetAsBs.ObjectList(db1, eObjKind.View)
+                    Dim bs As BindingSource = GetAsBs.ObjectList(db1, "V")
                     If bs.Count > 0 Then
                         Dim sSri As String = ""
                         bDone = False
@@ -416,7 +416,7 @@ Partial Public NotInheritable Class oSQL
                         For Each r As DataRowView In bs
                             sSQL = "SELECT view_definition FROM INFORMATION_SCHEMA.VIEWS AS i " & vbCrLf
                             sSQL &= "WHERE i.TABLE_NAME=" & ToSave(r.Item("name").ToString())
-                            Dim bs2 As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                            Dim bs2 As BindingSource = GetBs(sSQL, cnStr)
                             For Each r2 As DataRowView In bs2
                                 sSri = ""
                                 sSri = r2.Item("view_definition").ToString
@@ -447,7 +447,7 @@ Partial Public NotInheritable Class oSQL
                 sSQL &= " WHERE xtype = 'V'"
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                    Dim bs As BindingSource = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             Dim sSri As String = ""
@@ -568,7 +568,7 @@ Partial Public NotInheritable Class oSQL
                 sSQL &= " WHERE xtype = 'TR'"
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                    Dim bs As BindingSource = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             Dim sSri As String = ""
@@ -610,7 +610,7 @@ Partial Public NotInheritable Class oSQL
 
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
-                    Dim bs As BindingSource = oSQL.GetBs(sSQL, cnStr)
+                    Dim bs As BindingSource = GetBs(sSQL, cnStr)
                     If bs.Count > 0 Then
                         For Each r As DataRowView In bs
                             sAll &= "DROP TRIGGER " & r.Item("tr").ToString & vbCrLf & vbCrLf

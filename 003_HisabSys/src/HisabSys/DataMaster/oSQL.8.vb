@@ -24,7 +24,7 @@ Partial Public NotInheritable Class oSQL
                     strSql = "SELECT COL_NAME(i.parent_object_id,i.parent_column_id) AS column_nm,"
                     strSql &= vbCrLf & "'ALTER TABLE [dbo].['+OBJECT_NAME(i.parent_object_id)+'] ADD CONSTRAINT ['+i.name+'] DEFAULT '+i.definition+' FOR ['+COL_NAME(i.parent_object_id,i.parent_column_id)+']' AS DF "
                     strSql &= vbCrLf & "FROM sys.default_constraints AS i "
-                    strSql &= vbCrLf & "WHERE i.name = " & Strings.ToSave(dfName) & vbCrLf
+                    strSql &= vbCrLf & "WHERE i.name = " & oLIB.Strings.ToSave(dfName) & vbCrLf
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -41,7 +41,7 @@ Partial Public NotInheritable Class oSQL
                     strSql &= vbCrLf & "FROM sys.default_constraints AS i "
                     ' The table and the column are both matched by name, so the result depends on
                     ' both spellings being exact.
-                    strSql &= vbCrLf & "WHERE OBJECT_NAME(i.parent_object_id)=" & Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.type='D' AND COL_NAME(i.parent_object_id,i.parent_column_id) = " & Strings.ToSave(fld)
+                    strSql &= vbCrLf & "WHERE OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl) & " AND i.name IS NOT NULL AND i.type='D' AND COL_NAME(i.parent_object_id,i.parent_column_id) = " & oLIB.Strings.ToSave(fld)
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -78,7 +78,7 @@ Partial Public NotInheritable Class oSQL
                     tSql &= "FROM sys.indexes i " & vbCrLf
                     ' OBJECT_NAME matching ignores schema, so tables of the same name in different
                     ' schemas all match.
-                    tSql &= "WHERE OBJECT_NAME(i.object_id) = " & Strings.ToSave(tblNm) & vbCrLf
+                    tSql &= "WHERE OBJECT_NAME(i.object_id) = " & oLIB.Strings.ToSave(tblNm) & vbCrLf
                     tSql &= "AND i.is_primary_key = 1), '') "
                     '--
                     Dim tRet As String = ""
@@ -100,7 +100,7 @@ Partial Public NotInheritable Class oSQL
                     '--
                     strSql = "SELECT COL_NAME(k.parent_object_id,k.unique_index_id) AS column_nm "
                     strSql &= vbCrLf & "FROM sys.key_constraints AS k "
-                    strSql &= vbCrLf & "WHERE k.type = 'PK' AND OBJECT_NAME(k.parent_object_id) = " & Strings.ToSave(tblNm) & vbCrLf
+                    strSql &= vbCrLf & "WHERE k.type = 'PK' AND OBJECT_NAME(k.parent_object_id) = " & oLIB.Strings.ToSave(tblNm) & vbCrLf
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -115,8 +115,8 @@ Partial Public NotInheritable Class oSQL
                     '--
                     strSql = "SELECT i.name "
                     strSql &= vbCrLf & "FROM sys.key_constraints AS i "
-                    strSql &= vbCrLf & "WHERE i.type = 'PK' AND OBJECT_NAME(i.parent_object_id)=" & Strings.ToSave(tbl) & vbCrLf
-                    strSql &= " AND COL_NAME(i.parent_object_id,i.unique_index_id) = " & Strings.ToSave(fld) & vbCrLf
+                    strSql &= vbCrLf & "WHERE i.type = 'PK' AND OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl) & vbCrLf
+                    strSql &= " AND COL_NAME(i.parent_object_id,i.unique_index_id) = " & oLIB.Strings.ToSave(fld) & vbCrLf
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -131,8 +131,8 @@ Partial Public NotInheritable Class oSQL
                     '--
                     strSql = "SELECT OBJECT_NAME(ic.constraint_object_id) AS name "
                     strSql &= vbCrLf & "FROM sys.foreign_key_columns AS ic "
-                    strSql &= vbCrLf & "WHERE OBJECT_NAME(ic.parent_object_id) = " & Strings.ToSave(tbl) & vbCrLf
-                    strSql &= " AND COL_NAME(ic.parent_object_id,ic.parent_column_id) = " & Strings.ToSave(fld)
+                    strSql &= vbCrLf & "WHERE OBJECT_NAME(ic.parent_object_id) = " & oLIB.Strings.ToSave(tbl) & vbCrLf
+                    strSql &= " AND COL_NAME(ic.parent_object_id,ic.parent_column_id) = " & oLIB.Strings.ToSave(fld)
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -175,7 +175,7 @@ Partial Public NotInheritable Class oSQL
                     strSql &= "INNER JOIN sys.foreign_keys AS i ON ii.object_id=i.object_id " & vbCrLf
                     strSql &= "INNER JOIN sys.foreign_key_columns AS ic ON ii.object_id=ic.constraint_object_id " & vbCrLf
                     strSql &= "WHERE ii.type = 'F' " & vbCrLf
-                    strSql &= "AND OBJECT_NAME(ic.constraint_object_id) = " & Strings.ToSave(fkNm) & vbCrLf
+                    strSql &= "AND OBJECT_NAME(ic.constraint_object_id) = " & oLIB.Strings.ToSave(fkNm) & vbCrLf
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -190,7 +190,7 @@ Partial Public NotInheritable Class oSQL
                     '--
                     strSql = "SELECT COL_NAME(ic.parent_object_id,ic.parent_column_id) AS FKColumn " & vbCrLf
                     strSql &= "FROM sys.foreign_key_columns AS ic  " & vbCrLf
-                    strSql &= "WHERE OBJECT_NAME(ic.constraint_object_id) = " & Strings.ToSave(fkName) & vbCrLf
+                    strSql &= "WHERE OBJECT_NAME(ic.constraint_object_id) = " & oLIB.Strings.ToSave(fkName) & vbCrLf
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
@@ -311,7 +311,7 @@ Partial Public NotInheritable Class oSQL
                     ' SchemaNm comes back already in brackets, for example "[dbo]".
                     strSql = "SELECT '['+SCHEMA_NAME(o.schema_id)+']' AS SchemaNm,o.* " & vbCrLf
                     strSql &= "FROM sys.objects AS o " & vbCrLf
-                    strSql &= "WHERE type =" & Strings.ToSave(Typ_1)
+                    strSql &= "WHERE type =" & oLIB.Strings.ToSave(Typ_1)
                     Return GetTable(strSql, ConnStringOfAnyBusiness(db))
                 End Function
                 Private Shared Function GetObjectsAsTable(db As String, Optional typ As String = "") As DataTable
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class oSQL
                         strSql &= "ORDER BY o.type "
                     Else
                         If Not typ = "*" Then
-                            strSql &= "WHERE type =" & Strings.ToSave(typ)
+                            strSql &= "WHERE type =" & oLIB.Strings.ToSave(typ)
                         End If
                     End If
                     Return GetTable(strSql, ConnStringOfAnyBusiness(db))
@@ -429,7 +429,7 @@ Partial Public NotInheritable Class oSQL
                     If String.IsNullOrEmpty(tblNm) Then
                         strSql &= "WHERE t2.type ='U' " & vbCrLf
                     Else
-                        strSql &= "WHERE OBJECT_NAME(i.object_id) = " & Strings.ToSave(tblNm)
+                        strSql &= "WHERE OBJECT_NAME(i.object_id) = " & oLIB.Strings.ToSave(tblNm)
                     End If
                     strSql &= "ORDER BY i.OBJECT_ID"
 

@@ -22,7 +22,7 @@ Public Class Methods
 
     Public Shared Sub Excel(ByVal oMyObject As Object)
         Dim cSheet$ = "MethodsFunctions"
-        Dim cFile$ = GetExcelFileName(oMyObject, cSheet)
+        Dim cFile$ = Master.GetExcelFileName(oMyObject, cSheet)
 
         ' Exports the table built with default options: only methods declared in HisabSys types,
         ' sorted by name.
@@ -134,13 +134,13 @@ Public Class Properties
 
     Public Shared Sub Excel(ByVal oMyObject As Object)
         Dim cSheet$ = "Properties"
-        Dim cFile$ = GetExcelFileName(oMyObject, cSheet)
+        Dim cFile$ = Master.GetExcelFileName(oMyObject, cSheet)
         MyExcel.Exports.Excel(cSheet, cFile, GetAsDataTable(oMyObject), True, False, False, False, MyExcel.Exports.eExcel.Excel2007)
     End Sub
 
     Public Shared Sub Word(ByVal oMyObject As Object)
         Dim cSheet$ = "Properties"
-        Dim cFile$ = GetExcelFileName(oMyObject, cSheet)
+        Dim cFile$ = Master.GetExcelFileName(oMyObject, cSheet)
         MyWord.Exports.ByDatatable(GetAsDataTable(oMyObject), cFile, True, False)
     End Sub
 
@@ -220,7 +220,7 @@ Public Class Properties
 
                 Dim cDefaultValue$ = ""
                 ' A Nothing default leaves this cell empty.
-                If Not IsNothing(GetDefaultValue(prop)) Then cDefaultValue = StringRectifier(GetDefaultValue(prop).ToString)
+                If Not IsNothing(GetDefaultValue(prop)) Then cDefaultValue = Master.StringRectifier(GetDefaultValue(prop).ToString)
                 Dim cReturnDataTYpe$ = ""
                 cReturnDataTYpe = prop.PropertyType.Name
 
@@ -242,7 +242,7 @@ Public Class Properties
                     dr(3) = cDefaultValue
                     ' A Nothing value shows the text "Nothing", unlike the default column, which
                     ' stays empty.
-                    dr(4) = If(oProperty Is Nothing, "Nothing", StringRectifier(oProperty.ToString))
+                    dr(4) = If(oProperty Is Nothing, "Nothing", Master.StringRectifier(oProperty.ToString))
                     dr(5) = cDescription
 
                     dt.Rows.Add(dr)

@@ -228,7 +228,7 @@ Friend Class PrintDocuTable : Inherits PrintBase
 
         ' Any other alignment value prints no page number.
         Select Case PgSettings.AutoPgNo.Align
-            Case eAutoPgnoAlign.Left, eAutoPgnoAlign.Center, eAutoPgnoAlign.Right
+            Case eAutoPgnoAlign.TopLeft, eAutoPgnoAlign.TopCenter, eAutoPgnoAlign.TopRight
                 AutoPgNumbering(e, False, 0, 0)
             Case Else
 

@@ -114,13 +114,13 @@ Class PrintDosTable : Inherits PrintBase
                     For nL As Integer = 0 To LineEjector - 1
                         sBlankLine &= ChrW(27) & "j$"
                     Next
-                    Print(FileNoV, sBlankLine)
+                    FileSystem.Print(FileNoV, sBlankLine)
                 End If
                 '----SET Pitch in the File-----
                 Select Case Pitch_v
-                    Case eDotPitch.CPI12 : Print(FileNoV, ChrW(27) & "M!" & ChrW(1))
-                    Case eDotPitch.CPI15 : Print(FileNoV, ChrW(27) & "g")
-                    Case eDotPitch.CPI17 : Print(FileNoV, ChrW(15))
+                    Case eDotPitch.CPI12 : FileSystem.Print(FileNoV, ChrW(27) & "M!" & ChrW(1))
+                    Case eDotPitch.CPI15 : FileSystem.Print(FileNoV, ChrW(27) & "g")
+                    Case eDotPitch.CPI17 : FileSystem.Print(FileNoV, ChrW(15))
                 End Select
 
                 ' bCustom is passed as Not bPrint, so a preview always opens the custom form and a
@@ -334,7 +334,7 @@ Class PrintDosTable : Inherits PrintBase
         ' SkipPage1 is set.
         Select Case PgSettings.AutoPgNo.Align
             Case eAutoPgnoAlign.TopLeft, _
-                 eAutoPgnoAlign.TopMiddle, _
+                 eAutoPgnoAlign.TopCenter, _
                  eAutoPgnoAlign.TopRight
 
                 If PgSettings.AutoPgNo.SwithOn Then
@@ -350,7 +350,7 @@ Class PrintDosTable : Inherits PrintBase
         Dim isPgNoBelowPageBreak As Boolean = False
         Select Case PgSettings.AutoPgNo.Align
             Case eAutoPgnoAlign.BottomLeft, _
-                 eAutoPgnoAlign.BottomMiddle, _
+                 eAutoPgnoAlign.BottomCenter, _
                  eAutoPgnoAlign.BottomRight
 
                 If PgSettings.AutoPgNo.SwithOn Then
@@ -406,7 +406,7 @@ Class PrintDosTable : Inherits PrintBase
             '----- AutoPgno Call 1: @Start ABOVE Page Break -----
             Select Case PgSettings.AutoPgNo.Align
                 Case eAutoPgnoAlign.TopLeft, _
-                     eAutoPgnoAlign.TopMiddle, _
+                     eAutoPgnoAlign.TopCenter, _
                      eAutoPgnoAlign.TopRight
                     ' AutoPgNumbering returns the lines it used; they are added to all three
                     ' counters.
@@ -697,9 +697,9 @@ Class PrintDosTable : Inherits PrintBase
 
         Select Case Pitch_v
             Case eDotPitch.CPI12
-                Print(FileNoV, ChrW(27) & "P")
-            Case eDotPitch.CPI15 : Print(FileNoV, ChrW(27) & "@")
-            Case eDotPitch.CPI17 : Print(FileNoV, ChrW(18))
+                FileSystem.Print(FileNoV, ChrW(27) & "P")
+            Case eDotPitch.CPI15 : FileSystem.Print(FileNoV, ChrW(27) & "@")
+            Case eDotPitch.CPI17 : FileSystem.Print(FileNoV, ChrW(18))
         End Select
         If LineEjector > 0 Then
             ' Each eject here ends with its own line end, unlike the opening ejects.

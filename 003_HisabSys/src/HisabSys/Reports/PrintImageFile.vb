@@ -253,7 +253,7 @@ Partial Class PrintImageFile : Inherits PrintBase : Implements IDisposable
         ' Top page numbers are drawn before the picture and bottom ones after it, so a bottom
         ' number is drawn over the picture.
         Select Case PgSettings.AutoPgNo.Align
-            Case autopgnoTopL, autopgnoTopMid, autopgnoTopR
+            Case eAutoPgnoAlign.TopLeft, eAutoPgnoAlign.TopCenter, eAutoPgnoAlign.TopRight
                 AutoPgNumbering(e)
         End Select
 
@@ -307,7 +307,7 @@ Partial Class PrintImageFile : Inherits PrintBase : Implements IDisposable
         e.Graphics.DrawImage(bmp, DestAreaFit, src_Left, src_Top, src_Width, src_Hight, unit)
 
         Select Case PgSettings.AutoPgNo.Align
-            Case autopgnoBotL, autopgnoBotMid, autopgnoBotR
+            Case eAutoPgnoAlign.BottomLeft, eAutoPgnoAlign.BottomCenter, eAutoPgnoAlign.BottomRight
                 AutoPgNumbering(e) 
         End Select
 

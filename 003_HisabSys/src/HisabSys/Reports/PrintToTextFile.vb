@@ -73,7 +73,7 @@ Friend Class PrintToTextFile
 
                     If bPrint = False Then
                         If bCustom = False Then
-                            Using ppd As PrintPreviewDialog = getPrintPreviewDial()
+                            Using ppd As System.Windows.Forms.PrintPreviewDialog = getPrintPreviewDial()
                                 ppd.Document = pd
                                 If Me.PgSettings Is Nothing = False Then pd.DefaultPageSettings.PaperSize = Me.PgSettings.PageSettings.PaperSize
 

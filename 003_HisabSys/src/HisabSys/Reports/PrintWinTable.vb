@@ -273,7 +273,7 @@ Namespace HisabSys.Reports
                     ' the number row is not overwritten.
                     If PgSettings.AutoPgNo.SwithOn Then
                         Select Case PgSettings.AutoPgNo.Align
-                            Case eAutoPgnoAlign.LEFT_TOP, eAutoPgnoAlign.CENTER_TOP, eAutoPgnoAlign.RIGHT_TOP
+                            Case eAutoPgnoAlign.TopLeft, eAutoPgnoAlign.TopCenter, eAutoPgnoAlign.TopRight
                                 If PgSettings.AutoPgNo.SkipPage1 Then
                                     If PageCount > 1 Then
                                         Me.Y += gLINE_HT '20
@@ -396,7 +396,7 @@ Namespace HisabSys.Reports
         ''' This is the space from the current Y down to the bottom margin. It is negative once Y
         ''' has passed the margin.
         ''' </summary>
-        Friend ReadOnly Property PrintablePixelsRemain(ByVal e As PrintPageEventArgs) As Integer
+        Default Friend ReadOnly Property PrintablePixelsRemain(ByVal e As PrintPageEventArgs) As Integer
             Get
                 Return e.MarginBounds.Top + e.MarginBounds.Height - Me.Y
             End Get
@@ -433,7 +433,7 @@ Namespace HisabSys.Reports
             Me.X1 = e.MarginBounds.Left
 
             Select Case PgSettings.AutoPgNo.Align
-                Case eAutoPgnoAlign.LEFT_TOP, eAutoPgnoAlign.CENTER_TOP, eAutoPgnoAlign.RIGHT_TOP
+                Case eAutoPgnoAlign.TopLeft, eAutoPgnoAlign.TopCenter, eAutoPgnoAlign.TopRight
                     Dim Y_Start As Integer = 0
                     Dim AutoPgNumberRowHeight As Single = 0.0!
                     AutoPgNumbering(e, False, Y_Start, AutoPgNumberRowHeight)
@@ -458,7 +458,7 @@ Namespace HisabSys.Reports
             End Select
             Dim DisplayAutoPgNo2 As Boolean = False
             Select Case PgSettings.AutoPgNo.Align
-                Case eAutoPgnoAlign.LEFT_BOTTOM, eAutoPgnoAlign.CENTER_BOTTOM, eAutoPgnoAlign.RIGHT_BOTTOM
+                Case eAutoPgnoAlign.BottomLeft, eAutoPgnoAlign.BottomCenter, eAutoPgnoAlign.BottomRight
                     If PgSettings.AutoPgNo.SwithOn Then
                         If PgSettings.AutoPgNo.SkipPage1 Then
                             If pgCount > 1 Then DisplayAutoPgNo2 = True
@@ -776,7 +776,7 @@ L_1:
             ' The same bottom page number rule as in pd_PrintThisPageCompleted's caller applies;
             ' keep both in step.
             Select Case PgSettings.AutoPgNo.Align
-                Case eAutoPgnoAlign.LEFT_BOTTOM, eAutoPgnoAlign.CENTER_BOTTOM, eAutoPgnoAlign.RIGHT_BOTTOM
+                Case eAutoPgnoAlign.BottomLeft, eAutoPgnoAlign.BottomCenter, eAutoPgnoAlign.BottomRight
                     If PgSettings.AutoPgNo.SwithOn Then
                         If PgSettings.AutoPgNo.SkipPage1 Then
                             If pgCount > 1 Then

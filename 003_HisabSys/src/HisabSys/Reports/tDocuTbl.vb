@@ -481,14 +481,14 @@ Public Class tDocuTbl : Implements IDisposable
             ' reported height is then raised to at least the text height.
             retHt -= BorderAdj
             If ImageRatioMaintain Then
-                e.Graphics.DrawImage(Image, X + ImageLocation.X, Y, ZENVAREX.Images.Util.GetScaledWidth(Image, retHt, 100), retHt)
+                e.Graphics.DrawImage(Image, X + ImageLocation.X, Y, CInt(ZENVAREX.Images.Util.GetScaledWidth(Image, retHt, 100)), retHt)
             Else
                 e.Graphics.DrawImage(Image, X + ImageLocation.X, Y, ImageSize.Width, retHt)
             End If
             If IsPreview Then
                 If WinTable.DisplayRectangles Then
                     If ImageRatioMaintain Then
-                        e.Graphics.DrawRectangle(Pens.Red, X + ImageLocation.X, Y, ZENVAREX.Images.Util.GetScaledWidth(Image, retHt, 100), retHt)
+                        e.Graphics.DrawRectangle(Pens.Red, X + ImageLocation.X, Y, CInt(ZENVAREX.Images.Util.GetScaledWidth(Image, retHt, 100)), retHt)
                     Else
                         e.Graphics.DrawRectangle(Pens.Red, X + ImageLocation.X, Y, ImageSize.Width, retHt)
                     End If
@@ -616,7 +616,7 @@ Public Class tDocuTbl : Implements IDisposable
                     Dim BorderAdj As Integer = 5
                     ImgHt -= BorderAdj
                     If ImageRatioMaintain Then
-                        e.Graphics.DrawImage(.Image, .X + .ImageLocation.X, Y, ZENVAREX.Images.Util.GetScaledWidth(.Image, ImgHt - BorderAdj, 100), ImgHt)
+                        e.Graphics.DrawImage(.Image, .X + .ImageLocation.X, Y, CInt(ZENVAREX.Images.Util.GetScaledWidth(.Image, ImgHt - BorderAdj, 100)), ImgHt)
                     Else
                         e.Graphics.DrawImage(.Image, .X + .ImageLocation.X, Y, .ImageSize.Width, ImgHt)
                     End If
@@ -747,7 +747,7 @@ Public Class tDocuTbl : Implements IDisposable
             End If
             Dim BorderAdj As Integer = 5
             If ImageRatioMaintain Then
-                e.Graphics.DrawImage(Image, X + ImageLocation.X, Y, ZENVAREX.Images.Util.GetScaledWidth(Image, ImgHt - BorderAdj, 100), ImgHt - BorderAdj)
+                e.Graphics.DrawImage(Image, X + ImageLocation.X, Y, CInt(ZENVAREX.Images.Util.GetScaledWidth(Image, ImgHt - BorderAdj, 100)), ImgHt - BorderAdj)
             Else
                 e.Graphics.DrawImage(Image, X + ImageLocation.X, Y, ImageSize.Width, ImgHt - BorderAdj)
             End If
@@ -975,7 +975,7 @@ Public Class tDocuTbl : Implements IDisposable
     End Function
     Private Sub MakeFitTextWidthAndX(ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal txt As String, ByVal fnt As Font, ByRef x As Integer, ByRef w As Integer)
         '======================================
-        Dim retVal As Integer = FitTextWidth(e.Graphics, txt, fnt, w, 0)
+        Dim retVal As Integer = Fonts.FitTextWidth(e.Graphics, txt, fnt, w, 0)
         If retVal <> w Then
             ' Keeps the right edge fixed by moving x left by the extra width, unless that would
             ' pass the left margin. An item already at the left margin grows to the right instead.

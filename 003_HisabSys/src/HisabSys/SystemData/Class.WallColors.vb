@@ -11,9 +11,9 @@ Namespace HisabSys.SystemData
         ''' Does nothing unless the passed value equals z_code, or while MainForm is Nothing.
         ''' </summary>
         Friend Shared Sub SetBackPanel(ByVal security As String)
-            If z_code <> security Then Exit Sub
+            If Master.z_code <> security Then Exit Sub
 
-            If MainForm Is Nothing Then Exit Sub
+            If Master.MainForm Is Nothing Then Exit Sub
             ' When both wall colours and wallpaper are off, the panel is hidden, but only if the
             ' wallpaper is not drawn through it. The panel is never removed, so it is reused
             ' later.
@@ -29,14 +29,14 @@ Namespace HisabSys.SystemData
             If BackPanel Is Nothing Then
                 Dim aPanel As New HisabSys.Controls.Panel
                 With aPanel
-                    .Size = MainForm.Size
+                    .Size = Master.MainForm.Size
                     .Corners = New CornersProperty(0)
                     .Location = New Point(0, 0)
                     .Dock = DockStyle.Fill
                     .SendToBack()
                     .Visible = True
                 End With
-                MainForm.Controls.Add(aPanel)
+                Master.MainForm.Controls.Add(aPanel)
                 BackPanel_v = aPanel
             Else
                 BackPanel.Visible = True

@@ -24,12 +24,12 @@ Namespace HisabSys.SystemData
         End Property
 
         ''' <summary>
-        ''' This value is not stored per instance. It is read from SystemDatabaseType() on each
+        ''' This value is not stored per instance. It is read from Master.SystemDatabaseType() on each
         ''' call, so it follows the current setting.
         ''' </summary>
         Public ReadOnly Property DatabaseType() As eDataBaseTyp
             Get
-                Return SystemDatabaseType()
+                Return Master.SystemDatabaseType()
             End Get
         End Property
 
@@ -48,11 +48,11 @@ Namespace HisabSys.SystemData
             Get
                 Dim [cStr] As String = ""
 
-                Select Case SystemDatabaseType()
-                    Case eDataBaseTyp.Acc
+                Select Case Master.SystemDatabaseType()
+                    Case eDataBaseTyp.MDB
                         [cStr] = HisabSys.DataMaster.oMDB.mkConnString(Master.SysPath & DbFileName, Pwd)
-                    Case eDataBaseTyp.SQL, eDataBaseTyp.MySQL
-                        [cStr] = HisabSys.DataMaster.oSQL.mkConnString(LoginDatabase, LoginNm, LoginPwd)
+                    Case eDataBaseTyp.SQLServer, eDataBaseTyp.MySQL
+                        [cStr] = HisabSys.DataMaster.oSQL.mkConnString(Master.LoginDatabase, Master.LoginNm, Master.LoginPwd)
                 End Select
 
                 Return [cStr]

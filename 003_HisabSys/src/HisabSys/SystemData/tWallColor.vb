@@ -41,6 +41,12 @@ Public Class tWallColor
         End Get
     End Property
 
+    Public ReadOnly Property IsNoColor As Boolean
+        Get
+            Return IsEmpty
+        End Get
+    End Property
+
     Public Function ToFillColor() As FillColorNoMouseManager
         Dim a As New FillColorNoMouseManager
         With a

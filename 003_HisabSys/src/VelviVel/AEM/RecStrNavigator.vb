@@ -5,6 +5,7 @@ Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports HisabSys.Controls
+Imports Label = System.Windows.Forms.Label
 
 Namespace HisabSys.AEM
 

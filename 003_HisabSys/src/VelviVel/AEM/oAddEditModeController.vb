@@ -4,6 +4,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports System.ComponentModel
 Imports HisabSys.Controls
+Imports Label = System.Windows.Forms.Label
 Imports HisabSys.SystemData.Master
 
 Namespace HisabSys.AEM

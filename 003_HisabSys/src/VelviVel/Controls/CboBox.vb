@@ -896,7 +896,7 @@ Namespace HisabSys.Controls
             ' Only the first "&" is removed before comparing. For example, "R&D" becomes "RD".
             InsertionPosition = InStr(Text, "&")
             If InsertionPosition > 0 Then
-                lCurrentText = Strings.Left(Text, InsertionPosition - 1) & Strings.Right(Text, Len(Text) - InsertionPosition)
+                lCurrentText = Microsoft.VisualBasic.Strings.Left(Text, InsertionPosition - 1) & Microsoft.VisualBasic.Strings.Right(Text, Len(Text) - InsertionPosition)
             Else
                 lCurrentText = Text
             End If

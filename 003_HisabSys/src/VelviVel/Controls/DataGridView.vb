@@ -1,9 +1,9 @@
 Imports HisabSys.SystemBase
 Imports HisabSys.DataMaster
 Imports HisabSys.SystemData
-Imports oLIB = HisabSys.Library
-Imports MyWord = HisabSys.ZENVAREXWord
-Imports MyExcel = HisabSys.ZENVAREX.ToExcel
+Imports oLIB = HisabSys.oLIB
+Imports MyWord = HisabSys.MyWord
+Imports MyExcel = HisabSys.MyExcel
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Reflection
@@ -1035,7 +1035,7 @@ Namespace HisabSys.Controls
             Select Case BackColorStyle
                 Case eBackColorStyle.BackColor
                     Return
-                Case eBackColorStyle.FullTransparent, eBackColorStyle.BackColorTransparent
+                Case eBackColorStyle.FullTransparent, eBackColorStyle.Transparent
                 Case Else
                     Return
             End Select
@@ -3184,13 +3184,13 @@ Namespace HisabSys.Controls
         ''' The assigned label receives the row-position text and is disposed together with this
         ''' grid.
         ''' </summary>
-        Dim ShowRecPosition_v As Label = Nothing
+        Dim ShowRecPosition_v As System.Windows.Forms.Label = Nothing
         <DefaultValue(GetType(System.Windows.Forms.Label), "Nothing")> _
-        Public Property ShowRecPosition() As Label
+        Public Property ShowRecPosition() As System.Windows.Forms.Label
             Get
                 Return ShowRecPosition_v
             End Get
-            Set(ByVal value As Label)
+            Set(ByVal value As System.Windows.Forms.Label)
                 ShowRecPosition_v = value
             End Set
         End Property

@@ -229,7 +229,7 @@ Public Class DataGridViewBase
         Else
             Select Case Me.BackColorStyle
                 Case eBackColorStyle.BackColor
-                Case eBackColorStyle.FullTransparent, eBackColorStyle.ParentTransparent
+                Case eBackColorStyle.FullTransparent, eBackColorStyle.Transparent
                     Dim e As New PaintEventArgs(graphics, clipRect)
                     ZENVAREX.Images.DrawJustMyParent(Me, e.Graphics)
                     If Me.BackColorStyle = eBackColorStyle.FullTransparent Then

@@ -501,7 +501,7 @@ Public Class TbControl
 
         ' Unselected tabs get the fill color passed through TheColo.DimTheColor with
         ' TabColorDimmer. The selected tab ignores both values and uses TabSelectdBackColor.
-        Dim br As Brush = New SolidBrush(HisabSys.Controls.TheColo.DimTheColor(fillColor, TabColorDimmer))
+        Dim br As Brush = New SolidBrush(HisabSys.TheColo.DimTheColor(fillColor, TabColorDimmer))
         If selected Then
             br = New SolidBrush(TabSelectdBackColor)
         End If

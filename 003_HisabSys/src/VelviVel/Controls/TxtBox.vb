@@ -828,7 +828,7 @@ Public Class TxtBox
         End If
 
         Select Case EntryValidity.ValidityTyp
-            Case eEntryValidity.Date, eEntryValidity.DateDDMMYY
+            Case eEntryValidity.DateDDMMYYYY, eEntryValidity.DateDDMMYY
                 ' The text is parsed by oLIB.Dates.Convert.CTOD. A date bound equal to Nothing
                 ' (DateTime.MinValue) counts as unset.
                 Dim inDate As Date = oLIB.Dates.Convert.CTOD(Text.ToString())
@@ -904,14 +904,14 @@ Public Class TxtBox
                     Select Case EntryValidity.ValidityTyp
                         ' Dates are checked again character by character on leaving the box. This
                         ' catches pasted text that never went through the typing checks.
-                        Case eEntryValidity.Date, eEntryValidity.DateDDMMYY
+                        Case eEntryValidity.DateDDMMYYYY, eEntryValidity.DateDDMMYY
                             If Text <> "" Then
                                 ' Clears firstTime so the text-changed scan does not run while a
                                 ' date is being validated.
                                 firstTime = False
                                 For i As Integer = 0 To Text.Length - 1
                                     ' DateDDMMYY selects the two-digit-year rule in IsDateEnterOK;
-                                    ' the Date type expects a four-digit year.
+                                    ' DateDDMMYYYY expects a four-digit year.
                                     Dim b As Boolean = EntryValidity.ValidityTyp = eEntryValidity.DateDDMMYY
                                     If IsDateEnterOK(Text(i), i, b) = False Then
                                         e.Cancel = True
@@ -1056,7 +1056,7 @@ Public Class TxtBox
     ''' Required check here means a blank required field cannot be saved by hotkey.
     ''' </summary>
     Protected Sub SaveKeyOperation(ByVal e As KeyEventArgs)
-        If AEM.SaveKeySupport <> eSaveKey.NoAcess Then
+        If AEM.SaveKeySupport <> eSaveKey.None Then
             If e.KeyValue = AEM.SaveKey Then
                 ' The hotkey is refused whenever any range check is configured, even if the value
                 ' is in range. OnPaint hides the save icon on the same condition.
@@ -1693,7 +1693,7 @@ Public Class TxtBox
     ''' Runs when EntryValidity raises ValidityOptionsChanged. It also resets EntryRestrict to None
     ''' when the new validity type does not allow the current restriction.
     ''' </summary>
-    Private Sub ValidityOptionsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ValidityOptionsChanged()
         ' Implemented code to identify required field
         If EntryValidity.Required = True Then
             ' A required field must raise Validating, or OnValidating would never enforce it.

@@ -33,7 +33,7 @@ Public NotInheritable Class Dialogs
                 If rsDr.HasRows Then
                     While rsDr.Read
                         sCoCode = rsDr(Master.IdField).ToString.Trim()
-                        If Not chkCoDataFilePresent(CStr(sCoCode)) Then
+                        If Not Status.chkCoDataFilePresent(CStr(sCoCode)) Then
                             ' Empty codes are skipped, so a row with a blank code is never deleted
                             ' or listed.
                             If sCoCode.Length > 0 Then
@@ -102,7 +102,7 @@ Public NotInheritable Class Dialogs
                         sCoCode = rsDr(Master.IdField).ToString.Trim()
                         ' A row is acted on only when both the server database is missing and the
                         ' data file check fails.
-                        If Not chkCoDataFilePresent(CStr(sCoCode)) Then
+                        If Not Status.chkCoDataFilePresent(CStr(sCoCode)) Then
                             If sCoCode.Length > 0 Then
                                 Try
                                     If Options.RemoveInvalidCompaniesFromList Then
@@ -264,8 +264,8 @@ Public NotInheritable Class Dialogs
 
         If Status.chkCoCodePresent(cCODE, True) Then
             If Pwd.IsMatchedDialog(cCODE, "") Then
-                If chkCoDataFilePresent(cCODE) Then
-                    If chkPeriodValidity(cCODE) Then
+                If Status.chkCoDataFilePresent(cCODE) Then
+                    If Period.chkPeriodValidity(cCODE) Then
                         CompanyOpenStatus_v = eCoOpenSTATUS.OpenWithSuccess
                         AfterSelectAnyCompany(cCODE)
                     End If
@@ -286,7 +286,7 @@ Public NotInheritable Class Dialogs
         '----------------------------------------------------------------------------------
         If Options.SupportCompanyOpen Then
             ' The dialog is shown only when at least one company exists.
-            If CoCount > 0 Then
+            If Master.CoCount > 0 Then
                 Dim sCoCode As String = ""
                 sCoCode = Co_Open()
                 If sCoCode.Length > 0 Then
@@ -351,7 +351,7 @@ Public NotInheritable Class Dialogs
                             ' The after-create step runs only when the new company has already
                             ' become the current one.
                             If Master.CurCode = .NewCoCode Then
-                                Call OnAfterCreateCompany()
+                                Call SystemEvents.OnAfterCreateCompany()
                             End If
                         End If
                     End If
@@ -378,12 +378,12 @@ Public NotInheritable Class Dialogs
         Else
             Dim bContinue As Boolean = False
 
-            bContinue = chkCoCodePresent(cCODE)
+            bContinue = Status.chkCoCodePresent(cCODE)
             If BusinessData.Master.DataBaseType = eDataBaseTyp.MDB Then
-                bContinue = chkCoDataFilePresent(cCODE)
+                bContinue = Status.chkCoDataFilePresent(cCODE)
             End If
             If bContinue Then
-                bContinue = chkPeriodValidity(cCODE)
+                bContinue = Period.chkPeriodValidity(cCODE)
             End If
             OnBeforeCompanyOpen = bContinue
         End If
@@ -444,7 +444,7 @@ Public NotInheritable Class Dialogs
                     'Opens the COMPANY Creation dialog
                     If sCoCode.Length > 0 Then
                         ' The new code is opened only after it is found in the company list.
-                        If chkCoCodePresent(cCODE) Then
+                        If Status.chkCoCodePresent(cCODE) Then
                             cCODE = sCoCode
                             CompanyOpenStatus_v = eCoOpenSTATUS.NewCreated
                             AfterSelectAnyCompany(cCODE)
@@ -523,7 +523,7 @@ Public NotInheritable Class Dialogs
                     End If
                 End If
             End If
-            OnAfterCompanyOpen()
+            SystemEvents.OnAfterCompanyOpen()
         Else
             CompanyOpenStatus_v = eCoOpenSTATUS.UnableToOpen
             HisabStatusBar.SetMsgText("Unable to open company " & cCODE.ToString & ".", False)
@@ -563,7 +563,7 @@ Public NotInheritable Class Dialogs
                     End If
                 End If
             End If
-            OnAfterCompanyOpen()
+            SystemEvents.OnAfterCompanyOpen()
         Else
             CompanyOpenStatus_v = eCoOpenSTATUS.UnableToOpen
             HisabStatusBar.SetMsgText("Unable to open company " & cCODE.ToString & ".", False)

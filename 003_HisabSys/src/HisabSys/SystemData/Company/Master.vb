@@ -166,7 +166,7 @@ Public Class Master
                 Case eDataBaseTyp.MySQL, eDataBaseTyp.SQLServer
                     Dim NewServerDatabaseName As String = ""
                     ' The server database name is derived from the company code.
-                    NewServerDatabaseName = ZENVAREX.Server.GetNewServerDatabaseNameForNewCo(CoCode)
+                    NewServerDatabaseName = Server.GetNewServerDatabaseNameForNewCo(CoCode)
                     BusinessData.Master.InitServer(SystemData.Master.z_code,
                                                    BusinessData.Master.DataBaseType,
                                                    BusinessData.Master.DataPath,
@@ -250,7 +250,7 @@ Public Class Master
                 Case Else
             End Select
         End If
-        ZENVAREX.Dialogs.SetCompanyOpenStatus(SystemData.Master.z_code, eCoOpenSTATUS.CloseWithSuccess)
+        Dialogs.SetCompanyOpenStatus(SystemData.Master.z_code, eCoOpenSTATUS.CloseWithSuccess)
         ' Example: LastCode "005" gives "Company closed 005."; an empty LastCode gives "Company
         ' closed."
         HisabStatusBar.SetMsgText("Company closed" + IIf(LastCode.ToString.Length > 0, " ", "") + LastCode.ToString + ".")
@@ -514,7 +514,7 @@ Public Class Master
                 Flag = (oSQL.Run.Scalar(sSql, oSQL.MasterConnString) = 1)
 
                 If Flag Then
-                    Dim BusinessServerDatabase As String = ZENVAREX.Server.GetDatabaseNameByCode((CoCode))
+                    Dim BusinessServerDatabase As String = Server.GetDatabaseNameByCode((CoCode))
                     Flag = BusinessServerDatabase.ToString.Length > 0
                     If Flag Then Flag = oSQL.IsDatabaseExist5(BusinessServerDatabase)
                 End If
@@ -620,7 +620,7 @@ Public Class Master
             e.Window.Message = "Updating server ..."
 
             Dim NewServerDatabaseName As String = ""
-            NewServerDatabaseName = ZENVAREX.Server.GetNewServerDatabaseNameForNewCo(cNewID)
+            NewServerDatabaseName = Server.GetNewServerDatabaseNameForNewCo(cNewID)
             ' A database for this code already exists, so the company row in the system table is
             ' refreshed from that database's company table, with co_code overwritten by the new
             ' code.

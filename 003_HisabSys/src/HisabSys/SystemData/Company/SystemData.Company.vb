@@ -146,19 +146,19 @@ Namespace HisabSys.SystemData.Company
             End If
             IsMatchedDialog = bResult
         End Function
-        Public Shared Function SetNew(cCODE As String, cPwd As String) As Boolean
+        Public Shared Function SetNew(cCODE As String, Optional cPwd As String = "") As Boolean
             SetNew = False
             If Not IsPwdProtected(cCODE) Then
                 If cPwd = "" Then cPwd = MyLib.Dialogs.Pwd.TypePwd
                 If cPwd <> "" Then
                     SetNew = Master.EditSave(cCODE, "pwd", cPwd)
                     If SetNew Then
-                        HisabSys.SystemForm.HisabStatusBar.SetMsgText("Password sets successfully", False)
+                        SystemData.HisabStatusBar.SetMsgText("Password sets successfully", False)
                     End If
                 End If
             End If
         End Function
-        Public Shared Function ChangeIt(cCODE As String, cPwd As String) As Boolean
+        Public Shared Function ChangeIt(cCODE As String, Optional cPwd As String = "") As Boolean
             ChangeIt = False
             If IsPwdProtected(cCODE) Then
                 If cPwd = "" Then cPwd = MyLib.Dialogs.Pwd.TypePwd
@@ -166,21 +166,21 @@ Namespace HisabSys.SystemData.Company
                     If IsMatchedDialog(cCODE, cPwd) = False Then
                         ChangeIt = Master.EditSave(cCODE, "pwd", cPwd)
                         If ChangeIt Then
-                            HisabSys.SystemForm.HisabStatusBar.SetMsgText("Password changes successfully", False)
+                            SystemData.HisabStatusBar.SetMsgText("Password changes successfully", False)
                         End If
                     Else
                     End If
                 End If
             End If
         End Function
-        Public Shared Function RemoveIt(cCODE As String, cPwd As String) As Boolean
+        Public Shared Function RemoveIt(cCODE As String, Optional cPwd As String = "") As Boolean
             RemoveIt = False
             Dim bMatched As Boolean = IsMatchedDialog(cCODE, cPwd)
             If bMatched Then
                 If MessageBox.Show("Are you sure to remove company's password ?" & Space(15), "COMPANY PASSWORD", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     RemoveIt = Master.EditSave(cCODE, "pwd", "")
                     If RemoveIt Then
-                        HisabSys.SystemForm.HisabStatusBar.SetMsgText("Password removes successfully", False)
+                        SystemData.HisabStatusBar.SetMsgText("Password removes successfully", False)
                     End If
                 End If
             End If

@@ -9,6 +9,7 @@ Public Class sUser
     Private Name_v As String = ""
     Private Group_v As eUsrGROUP = eUsrGROUP.InvalidUser
     Private GUID_v As String = ""
+    Private Pwd_v As String = ""
 
     Public ReadOnly Property nID() As Integer
         Get
@@ -35,6 +36,29 @@ Public Class sUser
             Return GUID_v
         End Get
     End Property
+    Public ReadOnly Property Pwd() As String
+        Get
+            Return Pwd_v
+        End Get
+    End Property
+    Public ReadOnly Property PwdProtected() As Boolean
+        Get
+            Return Pwd_v.Trim.Length > 0
+        End Get
+    End Property
+    Public ReadOnly Property GroupDescription() As String
+        Get
+            Return SystemData.User.Master.GetUserGroupDesc(Group_v)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The numeric id of the user logged in before this one (-1 at the first login).
+    ''' </summary>
+    Public ReadOnly Property PrevIDn() As Integer
+        Get
+            Return SystemData.User.Master.PrevUserIDn
+        End Get
+    End Property
 
     ''' <summary>
     ''' Reads the user's attributes from the user table by name.
@@ -45,6 +69,7 @@ Public Class sUser
         cID_v = SystemData.User.Master.GetINFO(cUser, eUsrInfoTYP.UsrIDc).ToString
         Group_v = CType(CInt(Val(SystemData.User.Master.GetINFO(cUser, eUsrInfoTYP.UsrGroup))), eUsrGROUP)
         GUID_v = SystemData.User.Master.GetINFO(cUser, eUsrInfoTYP.UsrGUID).ToString
+        Pwd_v = SystemData.User.Master.GetINFO(cUser, eUsrInfoTYP.Pwd).ToString
     End Sub
 End Class
 

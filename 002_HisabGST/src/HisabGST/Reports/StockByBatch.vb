@@ -1,0 +1,35 @@
+Namespace HisabGST
+''' <summary>
+''' The report StockByBatch.rpt, embedded as HisabGST.StockByBatch.rpt.
+''' </summary>
+Public Class StockByBatch
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "StockByBatch.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "HisabGST.StockByBatch.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+End Class
+End Namespace

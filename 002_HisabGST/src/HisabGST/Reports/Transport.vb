@@ -1,0 +1,35 @@
+Namespace HisabGST
+''' <summary>
+''' The report Transport.rpt, embedded as HisabGST.Transport.rpt.
+''' </summary>
+Public Class Transport
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "Transport.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "HisabGST.Transport.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+End Class
+End Namespace
