@@ -51,6 +51,10 @@ Public Class Reports
         frm.Show()
     End Sub
 
+    Public Shared Sub Preview(ByVal rptName As String, Optional ByVal formula As String = "", Optional ByVal params As IEnumerable = Nothing, Optional ByVal dataSource As Object = Nothing)
+        Preview(rptName, Options, formula, params, dataSource)
+    End Sub
+
     Public Shared Sub Print(ByVal rptName As String, Optional ByVal formula As String = "", Optional ByVal params As IEnumerable = Nothing, Optional ByVal dataSource As Object = Nothing)
         Load(rptName, formula, params, dataSource).PrintToPrinter(1, True, 0, 0)
     End Sub

@@ -536,7 +536,7 @@ Partial Public Class aMDIParent_SQL
                             ' delete has already run and no transaction is used.
                             DataMaster.oSQL.Run.InsertCommand("SupplierWiseMfg", "VendorName,MfgName", oLIB.Strings.ToSave(dr("VendorName")) + "," + oLIB.Strings.ToSave(dr("MfgName")))
                         Catch ex As Exception
-                            clsCommon.ShowError(exception:=ex)
+                            clsCommon.ShowError(ex:=ex)
                         End Try
 
                     End If
@@ -664,7 +664,7 @@ Partial Public Class aMDIParent_SQL
             ' Only the Manufacturer business type opens the journal. For any other type the click
             ' does nothing and shows no message.
             Select Case CInt(oOPTION1.BusinessType)
-                Case eBusinessTypes.Manufacturer
+                Case eBusinessTypes.Manufacturing
                     Using obj As New frmManufacturingJournal
                         obj.ShowDialog()
                         obj.Dispose()

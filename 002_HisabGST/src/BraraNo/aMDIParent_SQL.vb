@@ -379,9 +379,6 @@ Partial Public Class aMDIParent_SQL
                         oParams.Add(param5)
                         oParams.Add(param4)
                         oParams.Add(param6)
-                        ' Points the parameter helper at the default connection before the stored
-                        ' procedure runs.
-                        DataMaster.oSQL.Paramertic.Connection = DataMaster.oSQL.Connect.defaultConnection
                         DataMaster.oSQL.Paramertic.RunStored("usp_UpdateLastPurchaseatItemDetails", oParams)
                         If oParams.Item(0).SqlValue = False Then
                             MessageBox.Show(oParams.Item(2).Value.ToString)

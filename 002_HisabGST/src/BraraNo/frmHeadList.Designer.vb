@@ -362,7 +362,7 @@ Partial Class frmHeadList
         Me.dtJournalDt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtJournalDt.Location = New System.Drawing.Point(528, 123)
         Me.dtJournalDt.Name = "dtJournalDt"
-        CType(Me.dtJournalDt.RequiredValidity, HisabSys.ValidityManager).ShowErrorIcon = False
+        CType(Me.dtJournalDt.RequiredValidity, HisabSys.ValidityManagerTxtDt).ShowErrorIcon = False
         Me.dtJournalDt.Size = New System.Drawing.Size(98, 29)
         CType(Me.dtJournalDt, HisabSys.Controls.TxtBox).StatusBarText.StatusBarText = Nothing
         Me.dtJournalDt.TabIndex = 4

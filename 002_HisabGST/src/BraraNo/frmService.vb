@@ -204,7 +204,7 @@ Public Class frmService
             param.Add(p21)
             param.Add(p22)
             param.Add(p23)
-            oSQL.Paramertic.RunStored("usp_AddItems", 5, param, -100)
+            oSQL.Paramertic.RunStored("usp_AddItems", eConnString.Bussiness, param, -100)
             ' A false flag means the procedure refused the row, and its message is shown. On
             ' success nothing is shown here.
             If CType(param.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -316,7 +316,7 @@ Public Class frmService
             param.Add(p22)
             param.Add(p23)
             param.Add(p24)
-            oSQL.Paramertic.RunStored("usp_UpdateItems", 5, param, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateItems", eConnString.Bussiness, param, -100)
             If CType(param.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param.Item(2).Value.ToString)
             Else
@@ -339,7 +339,7 @@ Public Class frmService
             ' Count is checked before obs.Current is read, because an empty list has no current
             ' row.
             If obs.Count > 0 Then
-                Dim x As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE hID = " & CInt(obs.Current.Item("hID")), 5)
+                Dim x As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE hID = " & CInt(obs.Current.Item("hID")), eConnString.Bussiness)
                 If x > 0 Then
                     oLIB.Msg.Show("Transaction present delete not possible", Me.Text, 0, 3)
                     e.Cancel = True
@@ -365,7 +365,7 @@ Public Class frmService
             If oLIB.Msg.Show("Want to delete this record ?" & deleteinfo, "items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button1) = eYesNoANS.Yes Then
                 Dim tblname As String = "items"
                 Dim where As String = oLIB.GetExpr("hID", obs.Current.Item("hID"), 0)
-                oSQL.Run.DeleteCommand(tblname, where, 5)
+                oSQL.Run.DeleteCommand(tblname, where, eConnString.Bussiness)
             Else
                 e.Cancel = True
             End If

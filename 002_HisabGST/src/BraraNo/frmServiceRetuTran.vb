@@ -168,7 +168,7 @@ Partial Public Class frmServiceRetuTran
                                     cboPreGST.SelectedIndex.ToString & "," & _
                                     update_by.ToString
 
-            With oSQL.Run
+            With New oSQL.Run
                 Try
                     .InsertCommand(tbl, Flds, valu, eConnString.BussinessOrData)
                 Catch ex As Exception
@@ -198,7 +198,7 @@ Partial Public Class frmServiceRetuTran
                 .WHEREc = "ItranID = " & hID.ToString
 
             End With
-            With oSQL.Run
+            With New oSQL.Run
                 Try
                     .UpdateCommand(sqlItran.GetSql)
                 Catch ex As Exception
@@ -270,7 +270,7 @@ Partial Public Class frmServiceRetuTran
             Dim id As String = "hID"
             Dim Nm As String = "CrAccNm"
             Dim pnm As String = "Sales List"
-            Dim result As Object = ListBrow.Show(sql, id, Nm, pnm, , ListBrow.eFilChr.Numeric)
+            Dim result As Object = ListBrow.Show(sql, id, Nm, pnm)
 
             If Not result Is Nothing Then
                 ' A result of 0 or less means nothing was picked, so the matched fields stay as

@@ -404,7 +404,7 @@ Public Class BundleAccEntry
             ZENVAREX.Dialogs.ListBrow.CloseSupportForFilteredBlank = True
             ZENVAREX.Dialogs.ListBrow.BinarySearch = True
 
-            Dim lnID As Object = ZENVAREX.Dialogs.ListBrow.Show("SELECT voucher_id,journal_dt,DrAccNm,CrAccNm,dr_amt,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt,entryScreen,hID", "hID", "CrAccNm", "Journal List", Nothing, ZENVAREX.ShowBy.SqlRst)
+            Dim lnID As Object = ZENVAREX.Dialogs.ListBrow.Show("SELECT voucher_id,journal_dt,DrAccNm,CrAccNm,dr_amt,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt,entryScreen,hID", "hID", "CrAccNm", "Journal List", Nothing)
 
             If lnID IsNot Nothing Then
                 If lnID > 0 Then
@@ -499,7 +499,7 @@ Public Class BundleAccEntry
                 ZENVAREX.Dialogs.ListBrow.CloseSupportForFilteredBlank = True
                 ZENVAREX.Dialogs.ListBrow.BinarySearch = True
 
-                Dim lnID As Object = ZENVAREX.Dialogs.ListBrow.Show("SELECT voucher_id,journal_dt,DrAccNm,CrAccNm,dr_amt,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt,entryScreen,hID", "hID", "voucher_id", "Journal List", Nothing, ZENVAREX.ShowBy.SqlRst)
+                Dim lnID As Object = ZENVAREX.Dialogs.ListBrow.Show("SELECT voucher_id,journal_dt,DrAccNm,CrAccNm,dr_amt,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt,entryScreen,hID", "hID", "voucher_id", "Journal List", Nothing)
 
                 If lnID IsNot Nothing Then
                     If lnID > 0 Then

@@ -234,7 +234,7 @@ Public Class CashbookPaymentNew
             newparamcol.Add(param7)
             newparamcol.Add(param8)
             newparamcol.Add(param9)
-            oSQL.Paramertic.RunStored("usp_InsertJournal", , newparamcol)
+            oSQL.Paramertic.RunStored("usp_InsertJournal", newparamcol)
             If CType(newparamcol(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(newparamcol(2).Value.ToString)
             Else
@@ -285,7 +285,7 @@ Public Class CashbookPaymentNew
             newparamcol.Add(param6)
             newparamcol.Add(param7)
             newparamcol.Add(param8)
-            oSQL.Paramertic.RunStored("usp_UpdateJournal", , newparamcol)
+            oSQL.Paramertic.RunStored("usp_UpdateJournal", newparamcol)
             If CType(newparamcol(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(newparamcol(2).Value.ToString)
             Else
@@ -806,7 +806,7 @@ Public Class CashbookPaymentNew
                     Dim Iday, Imonth, Iyear As Integer
                     Dim strDate As String
                     strDate = ""
-                    Iday = Day(CDate(obs.Current("journal_dt")))
+                    Iday = Microsoft.VisualBasic.DateAndTime.Day(CDate(obs.Current("journal_dt")))
                     Imonth = Month(CDate(obs.Current("journal_dt")))
                     Iyear = Year(CDate(obs.Current("journal_dt")))
                     If Iday < 10 Then

@@ -145,7 +145,7 @@ Public Class CashbookReceiveNew
             newparamcol.Add(oSQL.Paramertic.MkParam("@entryScreen", SqlDbType.Char, "Receive", ParameterDirection.Input))
             newparamcol.Add(oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, oLIB.update_by.ToString, ParameterDirection.Input))
             newparamcol.Add(oSQL.Paramertic.MkParam("@EntryType", SqlDbType.Char, "Receive", ParameterDirection.Input))
-            oSQL.Paramertic.RunStored("usp_InsertJournal", , newparamcol)
+            oSQL.Paramertic.RunStored("usp_InsertJournal", newparamcol)
             If CType(newparamcol(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(newparamcol(2).Value.ToString)
             End If
@@ -175,7 +175,7 @@ Public Class CashbookReceiveNew
             newparamcol.Add(oSQL.Paramertic.MkParam("@edit_user", SqlDbType.Int, oLIB.update_by.ToString, ParameterDirection.Input))
             newparamcol.Add(oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.NVarChar, dtJournalDt.Value.ToLongDateString, ParameterDirection.Input))
             newparamcol.Add(oSQL.Paramertic.MkParam("@journal_remarks", SqlDbType.VarChar, txtNarration.Text.ToString, ParameterDirection.Input))
-            oSQL.Paramertic.RunStored("usp_UpdateJournal", , newparamcol)
+            oSQL.Paramertic.RunStored("usp_UpdateJournal", newparamcol)
             If CType(newparamcol(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(newparamcol(2).Value.ToString)
             End If

@@ -124,7 +124,7 @@ Partial Public Class GaldatecBarcode
             sqlCmd.Add(ncAddlCessAmt)
 
 
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", SEARCH_MAIN, sqlCmd)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, sqlCmd)
 
             ' The result check reads the list by position, index 0 for the outcome and index 2 for
             ' the message, so the first three Add calls must keep their order.
@@ -134,7 +134,7 @@ Partial Public Class GaldatecBarcode
             End If
             ' Reload the line grid and the journal totals so they include the saved line.
             DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " _
-                                                      & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", SEARCH_MAIN)
+                                                      & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
             obsTotal.DataSource = oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " _
                                                 + _myJournalID.ToString)
 
@@ -161,7 +161,7 @@ Partial Public Class GaldatecBarcode
                 e.Cancel = True
             End If
             DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " _
-                                                  & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", SEARCH_MAIN)
+                                                  & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
             ' Restore Esc to close the form after the delete prompt.
             Me.CancelButton = btnExit
             oAEM1.CancelByEsc = 1

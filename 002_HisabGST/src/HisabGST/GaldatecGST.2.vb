@@ -38,7 +38,7 @@ Partial Public Class GaldatecGST
                 .ValueMember = "hID"
                 ' Only active entries of list group 8 are loaded, ordered by name. The list shows
                 ' nm and returns hID as the value.
-                .DataSource = oSQL.openQuery(sSQL:="select listvalue,nm,hID from ListMaster WHERE underGroupID=" & 8 & " and is_inactive = 'False' ORDER BY nm")
+                .DataSource = oSQL.openQuery(sql:="select listvalue,nm,hID from ListMaster WHERE underGroupID=" & 8 & " and is_inactive = 'False' ORDER BY nm")
                 ' Clears the selection that setting DataSource makes, so no tax rate appears
                 ' chosen before the binding supplies one.
                 .SelectedIndex = -1

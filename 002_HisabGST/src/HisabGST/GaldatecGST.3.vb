@@ -225,7 +225,7 @@ Partial Public Class GaldatecGST
                     ' There is one row per MRP with positive saleable quantity. No rows means
                     ' nothing can be sold, and the add is cancelled.
                     If dt1.Rows.Count > 0 Then
-                        ShowWaitInFormReset = False
+                        oLIB.Systems.ShowWaitInFormReset = False
                         ' The look-up receives the cut-off date and returns the referance the user
                         ' picked; the later queries and the ledger load all key on this referance.
                         myReferance = oLookList1.lookList_SalableBatchStockDetails(obs1.Current("hID"), dt)

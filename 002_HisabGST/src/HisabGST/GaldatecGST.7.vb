@@ -246,7 +246,7 @@ Partial Public Class GaldatecGST
             Dim tmpBatch As Integer = 0
             ' The current myBatch is passed as a hint. It is replaced below by the batch actually
             ' found.
-            tmpBatch = oLookList1.lookList_CurrentPurchaseBatch(obs1.Current("hID"), myBatch)
+            tmpBatch = oLookList1.lookList_CurrentPurchaseBatch(obs1.Current("hID"), myBatch, 3)
             obsItemLedger.DataSource = oSQL.openQuery(
                 "SELECT * FROM ItemLedgerForSalePurchaseGrid WHERE hID = " & tmpBatch.ToString, eConnString.BussinessOrData)
 
@@ -262,7 +262,7 @@ Partial Public Class GaldatecGST
             ' Last year's data is read only when there is no sale this year and a previous-year
             ' connection string is set.
             If tmpCount > 0 Then
-                tmpSaleTranID = oLookList1.lookList_CurrentSales(_myCustomerID, tmpItemID)
+                tmpSaleTranID = oLookList1.lookList_CurrentSales(_myCustomerID, tmpItemID, 6)
                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & tmpSaleTranID.ToString)
             Else
                 If Len(oOPTION1.ConnPreviousYear.Trim()) > 0 Then

@@ -491,7 +491,7 @@ Public Class ItemConsumption
             ls1.Add(prmAddlCessRt)
             ls1.Add(prmAddlCessAmt)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", , ls1)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", ls1)
             ' These are list positions. The first entry is read back as a success flag and the
             ' third as the error text. The parameters added above must stay behind those entries.
             If CType(ls1(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -640,7 +640,7 @@ Public Class ItemConsumption
             ls1.Add(prmEDamt)
             ls1.Add(prmAddlCessRt)
             ls1.Add(prmAddlCessAmt)
-            oSQL.Paramertic.RunStored("usp_UpdateItemTran", , ls1)
+            oSQL.Paramertic.RunStored("usp_UpdateItemTran", ls1)
             ' As in the add save, position 0 holds the success flag and position 2 the message.
             ' The grid reloads whether or not the procedure reported success.
             If CType(ls1(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then

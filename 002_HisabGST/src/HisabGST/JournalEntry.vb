@@ -426,7 +426,7 @@ Public Class JournalEntry
 
     Private Sub btnFind_Click(sender As Object, e As EventArgs) Handles btnFind.Click
         Try
-            With ZENVAREX.Dialogs.ListBrow
+            With New ZENVAREX.Dialogs.ListBrow
                 .WindowSize = New Size(950, 600)
                 .CaptionList = "Voucher,Date,Dr Ac,Cr Ac,Amount,ID"
                 .WidthList = "100,100,300,300,100,0"
@@ -540,7 +540,7 @@ Public Class JournalEntry
     Private Sub btnFind_MouseDown(sender As Object, e As MouseEventArgs) Handles btnFind.MouseDown
         Try
             If e.Button = MouseButtons.Right Then
-                With ZENVAREX.Dialogs.ListBrow
+                With New ZENVAREX.Dialogs.ListBrow
                     .WindowSize = New Size(950, 600)
                     .CaptionList = "Voucher,Date,Dr Ac,Cr Ac,Amount,ID"
                     .WidthList = "100,100,300,300,100,0"

@@ -226,7 +226,7 @@ Public Class ListMaster
                 .SETc = (GetExpr("nm", txtNM.Text.ToString.Trim(), eDataType.Strings) & "," & GetExpr("listValue", txtValue.Value, eDataType.Numeric) & "," & GetExpr("underGroupID", cboUnderGroup.SelectedValue, eDataType.Numeric) & "," & GetExpr("is_inactive", chkInactive.Checked.ToString, eDataType.Strings) & "," & GetExpr("edit_user", update_by, eDataType.Strings) & "," & GetExpr("editTime", update_time, eDataType.DateSQL))
                 .WHEREc = "hID=" & tempID.ToString
             End With
-            oSQL.Run.UpdateCommand(oSQL.GetSql)
+            DataMaster.oSQL.Run.UpdateCommand(oSQL.GetSql)
 
             tempID = 0
             Me.Refresh()

@@ -50,7 +50,7 @@ Public Class OpenBal
                 .SetPARENT(obs, "journal", "hID")
             End With
             SetBIND(cboDrAc, obs, "DrAccID", "SelectedValue", False)
-            SetBIND(txtDrAmt, obs, "dr_amt", False)
+            SetBIND(txtDrAmt, obs, "dr_amt")
             ' dr_side is stored as the position in oACC1.aDrSide, so reordering that array changes
             ' the meaning of rows already saved.
             SetBIND(cboDrSide, obs, "dr_side", "SelectedIndex", False)

@@ -7,6 +7,8 @@ Namespace HisabGST
 Partial Public Class SalesOrderTranGST
     Inherits oFormBase
 
+    Private lnTempDiscPercent As Decimal = 0
+
 
     ''' <summary>
     ''' Sets up the line form whenever a line is added or edited. Edit loads stock, batch and rates

@@ -148,7 +148,7 @@ Namespace HisabGST
                 oPara.Add(oitemtype)
                 oPara.Add(oAddlCessRt)
                 oPara.Add(oAddlCessAmt)
-                oSQL.Paramertic.RunStored("usp_UpdateSalesOrderTran", 5, oPara, -100)
+                oSQL.Paramertic.RunStored("usp_UpdateSalesOrderTran", eConnString.Bussiness, oPara, -100)
                 ' The check reads oPara(0) as the success flag and oPara(2) as the message text.
                 ' The three entries made by MkParam3Collection must stay ahead of the parameters
                 ' added below, or these indexes point at the wrong values.
@@ -167,7 +167,7 @@ Namespace HisabGST
 
         Private Sub oAEM1_OnDel(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnDel
             Try
-                With oLIB.Msg
+                With New oLIB.Msg
                     .FontSize = 12
                     .FillColor = Color.FromArgb(214, 227, 250)
                     ' Answering No cancels the delete, so the manager keeps the record.
@@ -175,7 +175,7 @@ Namespace HisabGST
                         Dim tbl As String = "SalesOrderDetails"
                         ' Only the row with the current hID is deleted from the order details.
                         Dim what As String = oLIB.GetExpr("hID", obs.Current("hID").ToString, 0)
-                        oSQL.Run.DeleteCommand(tbl, what, 5)
+                        oSQL.Run.DeleteCommand(tbl, what, eConnString.Bussiness)
                     Else
                         e.Cancel = True
                     End If

@@ -147,7 +147,7 @@ Public Class StockTransfer
             strJournalGUID = GUIDs.GUID
             ' The voucher number saved is this generated value. Whatever txtVouNum shows is not
             ' sent on add.
-            Dim i As Integer = GenID.GetHelpRowID.Int(, "VoucherSerial", "ItemIssue")
+            Dim i As Integer = GenID.GetHelpRowID.Int("VoucherSerial", "ItemIssue")
             ' With no Transfer By chosen, a fixed default entry is used so @PreparedBy is always
             ' filled.
             If cboRoute.SelectedIndex = -1 Then cboRoute.SelectedValue = "64FA0A26-593C-475E-BD99-4502DFD39A64"
@@ -176,7 +176,7 @@ Public Class StockTransfer
             MyParam.Add(param9)
             MyParam.Add(param17)
 
-            oSQL.Paramertic.RunStored("usp_InsertStockTransferJournal", , MyParam)
+            oSQL.Paramertic.RunStored("usp_InsertStockTransferJournal", MyParam)
 
             ' A false flag means the procedure reported a problem; its message is at index 2.
             If CType(MyParam(0).SqlValue, SqlTypes.SqlBoolean) = False Then
@@ -247,7 +247,7 @@ Public Class StockTransfer
                 MyParam.Add(param17)
                 MyParam.Add(param16)
 
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", , MyParam)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", MyParam)
 
                 If CType(MyParam(0).SqlValue, SqlTypes.SqlBoolean) = False Then
                     MessageBox.Show(MyParam(2).Value.ToString)
@@ -349,7 +349,7 @@ Public Class StockTransfer
             MessageBox.Show("You are not authorised to find sales")
         Else
             Try
-                With ZENVAREX.Dialogs.ListBrow
+                With New ZENVAREX.Dialogs.ListBrow
                     .WindowSize = New System.Drawing.Size(720, 500)
                     .CaptionList = "Voucher,Date,Name,Amount,ID"
                     ' The ID column has width 0, so it is hidden but still returned. The visible
@@ -427,7 +427,7 @@ Public Class StockTransfer
     Private Sub btnFind_MouseDown(sender As Object, e As MouseEventArgs) Handles btnFind.MouseDown
         Try
             If e.Button = MouseButtons.Right Then
-                With ZENVAREX.Dialogs.ListBrow
+                With New ZENVAREX.Dialogs.ListBrow
                     .WindowSize = New System.Drawing.Size(720, 500)
                     .CaptionList = "Voucher,Date,Name,Amount,ID"
                     .WidthList = "200,100,300,100,0"

@@ -108,7 +108,7 @@ Public Class Units_Simple
             pc.Add(pType)
             pc.Add(pCreate_user)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_AddSimpleUnit", 5, pc)
+            DataMaster.oSQL.Paramertic.RunStored("usp_AddSimpleUnit", eConnString.Bussiness, pc)
 
             ' After RunStored, pc(0) is read as the success flag and pc(2) as the message shown on
             ' failure. Add appends, so the parameters added here never shift entries already in
@@ -150,7 +150,7 @@ Public Class Units_Simple
             pc.Add(pType)
             pc.Add(pedit_user)
 
-            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateSimpleUnit", 5, pc)
+            DataMaster.oSQL.Paramertic.RunStored("usp_UpdateSimpleUnit", eConnString.Bussiness, pc)
 
             ' The success flag and message are read from the same positions as in the add path.
             Dim tmpSuccess As SqlTypes.SqlBoolean = pc(0).SqlValue

@@ -196,7 +196,7 @@ Partial Public Class aMDIParent_SQL
         Try
             ' Wholesale and medical wholesale stockist businesses get the full item ledger, and
             ' every other business type gets frmPrintItemLedger.
-            If ModuleMain1.oOPTION1.BusinessType = eBusinessType.WholeSale Or ModuleMain1.oOPTION1.BusinessType = eBusinessType.MedicalWholeSaleStockist Then
+            If ModuleMain1.oOPTION1.BusinessType = eBusinessTypes.WholeSale Or ModuleMain1.oOPTION1.BusinessType = eBusinessTypes.MedicalWholeSaleStockist Then
                 Dim frm As New frmPrintItemLedgerFull
                 frm.ShowDialog()
                 frm.Dispose()

@@ -499,7 +499,7 @@ Public Class frmAddlExp
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Try
             ZENVAREX.Dialogs.ListBrow.WindowSize = New System.Drawing.Size(950, 600)
-            With HisabSys.ZENVAREX.Dialogs.ListBrow
+            With New HisabSys.ZENVAREX.Dialogs.ListBrow
                 .CaptionList = "Voucher,Date,Dr Ac,Cr Ac,Amount,ID"
                 .WidthList = "100,100,300,300,100,0"
                 .CloseSupportForFilteredBlank = True
@@ -569,7 +569,7 @@ Public Class frmAddlExp
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 ZENVAREX.Dialogs.ListBrow.WindowSize = New System.Drawing.Size(950, 600)
-                With HisabSys.ZENVAREX.Dialogs.ListBrow
+                With New HisabSys.ZENVAREX.Dialogs.ListBrow
                     .CaptionList = "Voucher,Date,Dr Ac,Cr Ac,Amount,ID"
                     .WidthList = "100,100,300,300,100,0"
                     .CloseSupportForFilteredBlank = True

@@ -26,9 +26,9 @@ Public Class frmCompositeAccDetails
     End Sub
 
     Private Sub ShowAccounts()
-        DataGridView1.DataSource = oSQL.openQuery("SELECT acclist.nm, CompositeAccHead.amount, CompositeAccHead.hID
+        DataGridView1.DataSource = ParamSql.OpenTable("SELECT acclist.nm, CompositeAccHead.amount, CompositeAccHead.hID
                 FROM CompositeAccHead INNER JOIN
-                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and MasterAccHID = " & myAccID.ToString, eConnString.BussinessOrData, -100)
+                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and MasterAccHID = @MasterAccHID", oSQL.Paramertic.MkParam("@MasterAccHID", SqlDbType.Int, myAccID))
     End Sub
 
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
@@ -37,8 +37,10 @@ Public Class frmCompositeAccDetails
                 cboAcc.Focus()
                 Exit Sub
             End If
-            oSQL.Run.InsertCommand("CompositeAccHead", "MasterAccHID,ChildAccHID,amount",
-                myAccID.ToString & "," & CInt(cboAcc.SelectedValue).ToString & "," & Val(txtAmount.Text).ToString(Globalization.CultureInfo.InvariantCulture))
+            ParamSql.Execute("INSERT INTO CompositeAccHead (MasterAccHID, ChildAccHID, amount) VALUES (@MasterAccHID, @ChildAccHID, @amount)",
+                oSQL.Paramertic.MkParam("@MasterAccHID", SqlDbType.Int, myAccID),
+                oSQL.Paramertic.MkParam("@ChildAccHID", SqlDbType.Int, CInt(cboAcc.SelectedValue)),
+                oSQL.Paramertic.MkParam("@amount", SqlDbType.Decimal, CDec(Val(txtAmount.Text))))
             ShowAccounts()
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -49,7 +51,7 @@ Public Class frmCompositeAccDetails
         Try
             If DataGridView1.CurrentRow Is Nothing Then Exit Sub
             If MessageBox.Show("Want to delete this record ?", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                oSQL.Run.DeleteCommand("CompositeAccHead", oLIB.GetExpr("hID", DataGridView1.CurrentRow.Cells("hID").Value), eConnString.BussinessOrData)
+                ParamSql.Execute("DELETE FROM CompositeAccHead WHERE hID = @hID", oSQL.Paramertic.MkParam("@hID", SqlDbType.Int, DataGridView1.CurrentRow.Cells("hID").Value))
                 ShowAccounts()
             End If
         Catch ex As Exception

@@ -40,8 +40,8 @@ Public Class frmCompositeDetails
                 With txtQty
                     ' This overrides the single decimal set in the designer with the application's
                     ' quantity precision.
-                    .EntryNumber.DecimalLength = oOption.DecimalQty
-                    .SetBind(obs, fldOQTY)
+                    .EntryNumber.DecimalLength = oOPTION1.DecimalQty
+                    .SetBind(obs, "qty")
                 End With
             End If
 

@@ -242,7 +242,7 @@ Public Class frmContacts
         Try
             Dim s As String = ""
             s = vbCrLf & vbCrLf & "Name: " & txtNM.Text.ToString
-            With HisabSys.oLIB.Msg
+            With New HisabSys.oLIB.Msg
                 .FontSize = 12
                 .FillColor = Color.FromArgb(214, 227, 250)
                 If .Show("Want to delete this record ?" & s, "Member.", HisabSys.oLIB.Msg.eMsgBtns.YesNo, HisabSys.oLIB.Msg.eMsgIcon.Question, HisabSys.oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then

@@ -120,7 +120,7 @@ Public Class frmCustomer
     Private Sub btnFind_Click(sender As Object, e As EventArgs) Handles btnFind.Click
         Try
             Dim val As String = ""
-            With ZENVAREX.Dialogs.LookList
+            With New ZENVAREX.Dialogs.LookList
                 .Title2 = "Customer List"
                 .CaptionList = "Name,Address"
                 ' The third column, hID, has width 0, so it is hidden from the list while still
@@ -271,7 +271,7 @@ Public Class frmCustomer
             param.Add(p26)
             param.Add(p27)
             param.Add(p28)
-            oSQL.Paramertic.RunStored("usp_AddCustomerVendor", , param)
+            oSQL.Paramertic.RunStored("usp_AddCustomerVendor", param)
             '' Check for success.
             If CType(param(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param(2).Value.ToString)
@@ -428,7 +428,7 @@ Public Class frmCustomer
             param.Add(p26)
             param.Add(p27)
             param.Add(p28)
-            oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", , param)
+            oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", param)
             '' Check for success.
             If CType(param(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param(2).Value.ToString)

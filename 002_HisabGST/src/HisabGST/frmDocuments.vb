@@ -42,7 +42,7 @@ Public Class frmDocuments
             End With
 
             ' The title box is bound to the FileTitle column of the current row in obs.
-            Call oLIB.DataManage.SetBIND(txtTitle, obs, "FileTitle", False)
+            Call oLIB.DataManage.SetBIND(txtTitle, obs, "FileTitle")
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)

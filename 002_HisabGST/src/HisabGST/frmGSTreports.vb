@@ -206,7 +206,7 @@ Public Class frmGSTreports
     Private Sub ConvertToCsv(ByVal path As String, ByVal filename As String, ByVal extension As String)
         Dim excelApp As New Excel.Application()
         Dim excelCsv As Excel.Workbook = excelApp.Workbooks.Open(path & filename & "." & extension)
-        excelCsv.SaveAs(path & filename & ".csv", FileFormat:=Excel.XlFileFormat.xlCSV)
+        excelCsv.SaveAs(path & filename & ".csv", FileFormat:=Microsoft.Office.Interop.Excel.XlFileFormat.xlCSV)
         excelCsv.Close()
         excelApp.Quit()
     End Sub

@@ -239,7 +239,7 @@ Partial Public Class frmGeneralOptions
             If oAEM1.editmode Then
                 Return lblWallPic1.Text.ToString.Trim
             Else
-                Return oOPTION1.WallPaper.PictureFile
+                Return oOPTION1.WallPaper.PictureFileName
             End If
         End Get
     End Property
@@ -419,7 +419,7 @@ Partial Public Class frmGeneralOptions
             If Not oAEM1.editmode Then Exit Sub
             ' The working copy is emptied. The rebuild that follows still takes the fill and
             ' gradient types from the combos.
-            WallbackColor_v = WallbackColor.Empty()
+            WallbackColor_v = New tWallColor()
             onChangeWallColors()
         Catch ex As Exception
             MyError.Show(ex, True)

@@ -23,7 +23,7 @@ Public Class frmHeadListBundle
             With cboUnderGroup
                 ' Only heads with is_ledger above 0 are offered as parents, so ledger-only
                 ' accounts never appear in this list.
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT nm,hID FROM acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", , -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT nm,hID FROM acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
@@ -46,7 +46,6 @@ Public Class frmHeadListBundle
     Private Sub frmHeadList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
-            HisabSys.SetTagProperty(Me)
             CancelButton = btnExit
 
             With oAEM1
@@ -173,7 +172,7 @@ Public Class frmHeadListBundle
             ' The first three parameters come from MkParam3Collection; after the call the first is
             ' read as a success flag and the third as the failure message.
             pms = HisabSys.DataMaster.oSQL.Paramertic.MkParam3Collection(100)
-            With HisabSys.DataMaster.oSQL.Paramertic
+            With New HisabSys.DataMaster.oSQL.Paramertic
                 pms.Add(.MkParam("@nm", SqlDbType.NVarChar, txtNM.Text.Trim.ToString))
                 pms.Add(.MkParam("@accAlias", SqlDbType.NVarChar, txtNM.Text.Trim.ToString))
                 pms.Add(.MkParam("@identifier", SqlDbType.NVarChar, ""))
@@ -187,7 +186,7 @@ Public Class frmHeadListBundle
                 ' GSTNDT is sent as SQL null.
                 pms.Add(.MkParam("@GSTNDT", SqlDbType.Date, SqlTypes.SqlDateTime.Null))
 
-                .RunStored("usp_InsertAcclist", , pms)
+                .RunStored("usp_InsertAcclist", pms)
 
                 If CType(pms.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(pms.Item(2).Value.ToString)
@@ -245,7 +244,7 @@ Public Class frmHeadListBundle
                 End If
 
                 ' Any journal row that uses this head as DrAccID blocks the delete.
-                Dim c As Integer = HisabSys.DataMaster.oSQL.Run.GetCount("journal", "DrAccID", , "DrAccID =" & obs.Current("hID").ToString)
+                Dim c As Integer = HisabSys.DataMaster.oSQL.Run.GetCount("journal", "DrAccID", "DrAccID =" & obs.Current("hID").ToString)
                 If c > 0 Then
                     HisabSys.oLIB.Msg.Show("Transaction present account delete not possible", Me.Text)
                     e.Cancel = True
@@ -276,7 +275,7 @@ Public Class frmHeadListBundle
                 End If
                 tmpID = 0
                 ' Reloads the parent list so a deleted head is no longer offered as a group.
-                cboUnderGroup.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", , -100)
+                cboUnderGroup.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", -100)
             End If
             Me.Refresh()
         Catch ex As Exception
@@ -307,7 +306,7 @@ Public Class frmHeadListBundle
                     ' Compares the trimmed upper-case name and leaves out the record itself, so
                     ' saving an unchanged name passes. For example, editing hID 150 named "Rent"
                     ' counts only other rows named "RENT".
-                    Dim c As Integer = HisabSys.DataMaster.oSQL.Run.GetCount("acclist", "hID", , "UPPER(RTRIM(LTRIM(nm))) =" & HisabSys.oLIB.Strings.ToSave(txtNM.Text.Trim.ToUpper.ToString) & " AND hID != " & tmpID.ToString)
+                    Dim c As Integer = HisabSys.DataMaster.oSQL.Run.GetCount("acclist", "hID", "UPPER(RTRIM(LTRIM(nm))) =" & HisabSys.oLIB.Strings.ToSave(txtNM.Text.Trim.ToUpper.ToString) & " AND hID != " & tmpID.ToString)
                     If c > 0 Then
                         HisabSys.oLIB.Msg.Show("Name already exist edit cancelled", Me.Text)
                         txtNM.Focus()
@@ -320,7 +319,7 @@ Public Class frmHeadListBundle
 
                 tmpID = 0
                 ' Reloads the parent list so a renamed head shows its new name.
-                cboUnderGroup.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", , -100)
+                cboUnderGroup.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from acclist WHERE is_ledger>0 AND is_inactive = 'False' ORDER BY nm", -100)
                 ' Navigating to the record again raises AfterNavigation, which reloads the
                 ' component grid.
                 RecNavigator1.GotoID(obs.Current("hID"))
@@ -352,7 +351,7 @@ Public Class frmHeadListBundle
             ' The printed list covers every active account in acclist, not only bundles.
             s = "SELECT A.*,B.nm AS under_nm FROM acclist A LEFT JOIN acclist B ON A.underGroupID = B.hID WHERE A.is_inactive = 'False' ORDER BY A.hID "
 
-            Dim l As New HisabSys.Reports.tLINES("frmHeadListBundle")
+            Dim l As New HisabSys.Reports.tLINES("frmHeadListBundle", HisabSys.Reports.eLinesTyp.File)
             With l
                 Dim tl As String
                 tl = .Line("Account Ledger List", HisabSys.eHoriAlign.Center, HisabSys.eEscPrint.Underline, HisabSys.eStrngCase.Upper)
@@ -440,7 +439,7 @@ Public Class frmHeadListBundle
 
                 DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT acclist.nm, CompositeAccHead.amount, CompositeAccHead.hID
                 FROM CompositeAccHead INNER JOIN
-                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and MasterAccHID = " & obs.Current("hID").ToString, , -100)
+                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and MasterAccHID = " & obs.Current("hID").ToString, -100)
             Else
                 ' The "1 = 0" join returns no rows but keeps the column layout, so the grid stays
                 ' shaped when no head is current.
@@ -450,7 +449,7 @@ Public Class frmHeadListBundle
 
                 DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT acclist.nm, CompositeAccHead.amount, CompositeAccHead.hID
                 FROM CompositeAccHead INNER JOIN
-                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and 1 = 0", , -100)
+                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and 1 = 0", -100)
             End If
         Catch ex As Exception
             clsCommon.ShowError(ex)
@@ -472,7 +471,7 @@ Public Class frmHeadListBundle
 
                 DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT acclist.nm, CompositeAccHead.amount, CompositeAccHead.hID
                 FROM CompositeAccHead INNER JOIN
-                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and 1 = 0", , -100)
+                acclist ON CompositeAccHead.ChildAccHID = acclist.hID and 1 = 0", -100)
             End If
         Catch ex As Exception
             clsCommon.ShowError(ex)

@@ -35,7 +35,7 @@ Public Class frmImportOldHisab
     Private Sub frmImportOldHisab_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Dim Count As Integer = 0
-            Count = Run.GetCount("journal", "journalGUID", , "journalGUID =" & ToSave(JurOpenStockGUID))
+            Count = Run.GetCount("journal", "journalGUID", "journalGUID =" & ToSave(JurOpenStockGUID))
 
             ' The journal pair is inserted only when no row with this GUID exists, so reopening
             ' the form does not add a second pair.
@@ -93,7 +93,7 @@ Public Class frmImportOldHisab
             ' this must stay ahead of the ItemTran insert.
             Run.NonQuery("update Itemtran1 set journalID=" & lnJournalID.ToString, eConnString.BussinessOrData)
 
-            Run.NonQuery("set identity_insert dbo.ItemTran on INSERT into dbo.ItemTran ([hID],[JournalID],[journalGUID],[ItemID],[batch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[TradeRate],[NetTradeRate],[NetRate],[TaxableAmt],[NetAmt],[dr_side],[Excise],[EDamt]) SELECT [hID],[JournalID],[journalGUID],[ItemID],[batch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[TradeRate],[NetTradeRate],[NetRate],[TaxableAmt],[NetAmt],[dr_side],[Excise],[EDamt] from dbo.ItemTran1 WHERE dbo.ItemTran1.hID not in (select hID from dbo.ItemTran) set identity_insert dbo.ItemTran off", , 5000)
+            Run.NonQuery("set identity_insert dbo.ItemTran on INSERT into dbo.ItemTran ([hID],[JournalID],[journalGUID],[ItemID],[batch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[TradeRate],[NetTradeRate],[NetRate],[TaxableAmt],[NetAmt],[dr_side],[Excise],[EDamt]) SELECT [hID],[JournalID],[journalGUID],[ItemID],[batch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[cst_rt],[TradeRate],[NetTradeRate],[NetRate],[TaxableAmt],[NetAmt],[dr_side],[Excise],[EDamt] from dbo.ItemTran1 WHERE dbo.ItemTran1.hID not in (select hID from dbo.ItemTran) set identity_insert dbo.ItemTran off", 5000)
             ' This update has no WHERE clause and applies to every ItemTran row, including rows
             ' that were there before the import.
             Run.NonQuery("UPDATE ItemTran SET NetTradeRate=NetRate,TaxRate=NetRate,PrevRate=prate,barcodeID='',gross_amt = TaxableAmt,batch=ltrim(rtrim(batch)), mybatch=ltrim(rtrim(batch)),itemtype=2,binID=78,create_user=1,NCCDPercent=0,NCCDAmt=0,CessPercent=0,CessAmt=0", eConnString.BussinessOrData)
@@ -110,12 +110,12 @@ Public Class frmImportOldHisab
 
             ' This insert has no NOT IN filter, so running it again adds the same discount rows a
             ' second time.
-            Run.NonQuery("INSERT into dbo.Mfg_Discount (VendorID, customerID,mfgID,TradeDiscPercent) select ebavid,ebacid,mfgid,disc_rt from dbo.disc_rt1", , 50000)
+            Run.NonQuery("INSERT into dbo.Mfg_Discount (VendorID, customerID,mfgID,TradeDiscPercent) select ebavid,ebacid,mfgid,disc_rt from dbo.disc_rt1", 50000)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
 
-            Run.NonQuery("INSERT into dbo.OldItemTran (hID,journal_dt, voucher_id,DrAccID, CrAccID,itemid,batch,expdt,qty,freeqty,totqty,totsaleqty,saleunitid,billrate,prate,mrpall,idiscpercent,tradediscpercent,spldiscamt,taxid,taxpercent,cst_rt,excise,edamt,traderate,nettraderate,netrate,netamt,dr_side,Party,EntryType,NCCDPercent,NCCDAmt,CessPercent,CessAmt) select hID,journal_dt, voucher_id,DrAccID, CrAccID,itemid,batch,expdt,qty,freeqty,totqty,totsaleqty,saleunitid,billrate,prate,mrpall,idiscpercent,tradediscpercent,spldiscamt,taxid,taxpercent,cst_rt,excise,edamt,traderate,nettraderate,netrate,netamt,dr_side,Party,EntryType,NCCDPercent,NCCDAmt,CessPercent,CessAmt from dbo.OldItemTran1 where dbo.OldItemTran1.hid not in (select hid from dbo.OldItemTran)", , 50000)
+            Run.NonQuery("INSERT into dbo.OldItemTran (hID,journal_dt, voucher_id,DrAccID, CrAccID,itemid,batch,expdt,qty,freeqty,totqty,totsaleqty,saleunitid,billrate,prate,mrpall,idiscpercent,tradediscpercent,spldiscamt,taxid,taxpercent,cst_rt,excise,edamt,traderate,nettraderate,netrate,netamt,dr_side,Party,EntryType,NCCDPercent,NCCDAmt,CessPercent,CessAmt) select hID,journal_dt, voucher_id,DrAccID, CrAccID,itemid,batch,expdt,qty,freeqty,totqty,totsaleqty,saleunitid,billrate,prate,mrpall,idiscpercent,tradediscpercent,spldiscamt,taxid,taxpercent,cst_rt,excise,edamt,traderate,nettraderate,netrate,netamt,dr_side,Party,EntryType,NCCDPercent,NCCDAmt,CessPercent,CessAmt from dbo.OldItemTran1 where dbo.OldItemTran1.hid not in (select hid from dbo.OldItemTran)", 50000)
 
 
             ProgressBarControl1.PerformStep()
@@ -183,7 +183,7 @@ Public Class frmImportOldHisab
 
             Dim VoucherId As String
 
-            VoucherNo = GenID.GetHelpRowID.Int(, "VoucherSerial", "PurchaseBill", eConnString.BussinessOrData)
+            VoucherNo = GenID.GetHelpRowID.Int("VoucherSerial", "PurchaseBill")
             VoucherId = "Opening Stock"
 
             ' Passing the date through ToLongDateString and CDate drops any time part of the

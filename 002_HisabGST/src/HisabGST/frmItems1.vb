@@ -137,9 +137,9 @@ Public Class frmItems1
                 ' Items with hID of 20 or less and inactive items are not reached by navigation.
                 ' Find reuses this filter.
                 .TableParent.Filter = "hID>20 AND is_inactive = 'False'"
-                ' obs is filled by the navigator from TblItem and keyed on hID. All the bindings
+                ' obs is filled by the navigator from "items" and keyed on hID. All the bindings
                 ' above read from it.
-                Call .SetPARENT(obs, TblItem, TblItem_F.hID.Name)
+                Call .SetPARENT(obs, "items", "hID")
             End With
         Catch ex As Exception
             Call clsCommon.ShowError(ex)
@@ -289,7 +289,7 @@ Public Class frmItems1
             oParam.Add(AddlCess)
             oParam.Add(AddlCessOn)
 
-            oSQL.Paramertic.RunStored("usp_AddItems", , oParam)
+            oSQL.Paramertic.RunStored("usp_AddItems", oParam)
             ' Index 0 is read as the success flag and index 2 as the message shown on failure. A
             ' new barcode is drawn only on success.
             If CBool(oParam(0).SqlValue) = False Then
@@ -380,7 +380,7 @@ Public Class frmItems1
             oParam.Add(hID)
             oParam.Add(AddlCess)
             oParam.Add(AddlCessOn)
-            oSQL.Paramertic.RunStored("usp_UpdateItems", , oParam)
+            oSQL.Paramertic.RunStored("usp_UpdateItems", oParam)
             ' Same result convention as usp_AddItems: index 0 is the success flag and index 2 is
             ' the message.
             If CBool(oParam(0).SqlValue) = False Then
@@ -465,7 +465,7 @@ Public Class frmItems1
             Msg.FillColor = Color.FromArgb(214, 227, 250)
             ' The second button (No) is the default, so pressing Enter does not delete.
             If Msg.Show("Want to delete this record ?" & u, "items", eMsgBtns.YesNo, eMsgIcon.Question, eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
-                Call oSQL.Run.DeleteCommand(TblItem, GetExpr(TblItem_F.hID.Name, obs.Current("hID")))
+                Call oSQL.Run.DeleteCommand("items", GetExpr("hID", obs.Current("hID")))
             Else
                 e.Cancel = True 'abort deleting
             End If
@@ -548,7 +548,7 @@ Public Class frmItems1
         Try
             ' The search uses the navigator's filter, so it cannot find the records that
             ' navigation skips.
-            Dim mPK As Object = Dialogs.Search.ShowListed(RecNavigator1.TableName, RecNavigator1.IdField, TblItem_F.nm.Name, Me.Text, RecNavigator1.TableParent.Filter)
+            Dim mPK As Object = Dialogs.Search.ShowListed(RecNavigator1.TableName, RecNavigator1.IdField, "nm", Me.Text, RecNavigator1.TableParent.Filter)
             ' Nothing means the search was closed without a choice.
             If Not (mPK Is Nothing) Then
                 With RecNavigator1

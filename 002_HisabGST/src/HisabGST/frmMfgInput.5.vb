@@ -232,7 +232,7 @@ Partial Public Class frmMfgInput
             myparam.Add(param47)
             myparam.Add(param48)
 
-            oSQL.Paramertic.RunStored("usp_InsertItemTran", , myparam)
+            oSQL.Paramertic.RunStored("usp_InsertItemTran", myparam)
             If CType(myparam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
 
                 MessageBox.Show(myparam(2).Value.ToString)

@@ -23,7 +23,7 @@ Partial Public Class frmMfgOutput
 
         ' The row's own hID is excluded, so an entry never blocks its own deletion. obs1 holds the
         ' item loaded for the current entry, so its hID is the item ID.
-        Dim myLiveTransaction = oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " & obs.Current.Item("hID").ToString & " AND itemID = " & obs1.Current.Item("hID").ToString & " AND referance = " & oLIB.Strings.ToSave(myReferance), , eConnString.BussinessOrData)
+        Dim myLiveTransaction = oSQL.Run.GetValue("SELECT count(referance) FROM ItemTran WHERE hID <> " & obs.Current.Item("hID").ToString & " AND itemID = " & obs1.Current.Item("hID").ToString & " AND referance = " & oLIB.Strings.ToSave(myReferance), eConnString.BussinessOrData)
         ' A null count skips the guard and lets the delete go ahead.
         If IsNothing(myLiveTransaction) = False Then
             If myLiveTransaction > 0 Then
@@ -41,14 +41,14 @@ Partial Public Class frmMfgOutput
         If oLIB.Msg.Show("Want to delete this record ?", "Items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
             Dim t As String = "ItemTran"
             Dim e1 As String = oLIB.GetExpr("hID", obs.Current.Item("hID").ToString)
-            oSQL.Run.DeleteCommand(t, cExpr:=e1, eConn:=eConnString.BussinessOrData)
+            oSQL.Run.DeleteCommand(t, e1, eConnString.BussinessOrData)
         Else
             e.Cancel = True
             Exit Sub
         End If
         ' The grid is reloaded from the database after the delete, and totals are rebuilt from the
         ' fields that are now current.
-        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConn:=eConnString.BussinessOrData)
+        DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData)
         fillvalueOnNavigation()
         TagTotal()
         Me.CancelButton = btnExit

@@ -236,7 +236,7 @@ Namespace HisabGST
                         Dim myEndDate As Date
                         Dim GTPQty As Decimal
                         Dim myClosingQty As Decimal
-                        Dim bPeriodOK As Boolean = DialogTo.Periodx(myStartdate, myEndDate, ePeriodSpan.DefaultToDefault)
+                        DialogTo.Periodx(myStartdate, myEndDate, ePeriodSpan.DefaultToDefault)
                         'calculating gtp quantity
                         Dim myClosingGtp = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & oLib.Dates.ToSaveSql(myStartdate))
                         If myClosingGtp IsNot Nothing Then

@@ -498,7 +498,7 @@ Public Class frmOtherReports
                 Dim myResult As String = ""
                 ' The chosen customer id is turned into the account name, and that name is what
                 ' the report receives as its last parameter.
-                myResult = oSQL.Run.GetValue("SELECT nm FROM acclist where hID = " + x.ToString, 5)
+                myResult = oSQL.Run.GetValue("SELECT nm FROM acclist where hID = " + x.ToString, eConnString.Bussiness)
                 myParams.Add(myResult)
 
 
@@ -841,7 +841,7 @@ Public Class frmOtherReports
                 Dim x1 As Integer = 0
                 ' The parameter is the number of days between the earliest and latest ItemLedger
                 ' entries. For example, entries spanning a full non-leap year give 365.
-                x1 = oSQL.Run.GetValue("SELECT DATEDIFF(DAY,MIN(journal_dt),MAX(journal_dt)) FROM ItemLedger", 5)
+                x1 = oSQL.Run.GetValue("SELECT DATEDIFF(DAY,MIN(journal_dt),MAX(journal_dt)) FROM ItemLedger", eConnString.Bussiness)
                 myParams.Add(x1)
 
                 myAttribs.WinTitle = "FSN Analysis"

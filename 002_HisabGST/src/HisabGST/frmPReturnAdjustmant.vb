@@ -54,7 +54,7 @@ Public Class frmPReturnAdjustmant
             ' Single quotes in the dates are doubled so they cannot end the SQL literal. BETWEEN
             ' includes both end dates.
             str = "select journal_dt,voucher_id,GrossAmt,nm,journalID from PuschaseReturnJournalID where journal_dt between '" + _DateFrom.ToString().Trim().Replace("'", "''") + "' And '" + _DateTo.ToString().Trim().Replace("'", "''") + "' ORDER BY journal_dt, voucher_no"
-            Bills = DataMaster.oSQL.openQuery(str, , -100)
+            Bills = DataMaster.oSQL.openQuery(str, -100)
             Me.GridControl1.DataSource = Bills
             Me.GridControl1.Focus()
 
@@ -364,7 +364,7 @@ Public Class frmPReturnAdjustmant
                 t = DataMaster.oSQL.Paramertic.MkParam("@itemtype", SqlDbType.Int, 2, ParameterDirection.Input)
                 myParamter.Add(t)
 
-                DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", , myParamter, -100)
+                DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", myParamter, -100)
                 ' Runs after every line update, so the voucher totals already include this line's
                 ' new amounts.
                 EditSales(dt.Rows(0)("journalGUID"))
@@ -478,7 +478,7 @@ Public Class frmPReturnAdjustmant
         t = DataMaster.oSQL.Paramertic.MkParam("@ID2", SqlDbType.Int, dtNarration.Rows(0)("ID2"), ParameterDirection.Input)
         myParamater.Add(t)
 
-        DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", , myParamater, -100)
+        DataMaster.oSQL.Paramertic.RunStored("usp_EditPurchaseSale", myParamater, -100)
     End Sub
     ''' <summary>
     ''' Closes without changing anything. The button is disabled once the update has started.

@@ -12,9 +12,9 @@ Public Class frmPurTranJute
 
     Private Sub frmPurTranJute_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            DataGridView1.DataSource = oSQL.openQuery("SELECT items.nm AS Item, ItemTran.batch AS Batch, ItemTran.qty AS Qty, ItemTran.billRate AS Rate, ItemTran.gross_amt AS Amount" &
+            DataGridView1.DataSource = ParamSql.OpenTable("SELECT items.nm AS Item, ItemTran.batch AS Batch, ItemTran.qty AS Qty, ItemTran.billRate AS Rate, ItemTran.gross_amt AS Amount" &
                 " FROM ItemTran LEFT OUTER JOIN items ON ItemTran.ItemID = items.hID" &
-                " WHERE ItemTran.journalGUID IN (SELECT journalGUID FROM journal WHERE CrAccID IN (SELECT hID FROM acclist WHERE accGUID = " & oLIB.Strings.ToSave(myVendorguid) & ")) ORDER BY ItemTran.hID", eConnString.BussinessOrData, -100)
+                " WHERE ItemTran.journalGUID IN (SELECT journalGUID FROM journal WHERE CrAccID IN (SELECT hID FROM acclist WHERE accGUID = @accGUID)) ORDER BY ItemTran.hID", oSQL.Paramertic.MkParam("@accGUID", SqlDbType.Char, myVendorguid))
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try

@@ -11,8 +11,8 @@ Public Class frmPurTranRetailView
 
     Private Sub frmPurTranRetailView_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            DataGridView1.DataSource = oSQL.openQuery("SELECT items.nm AS Item, ItemTran.batch AS Batch, ItemTran.expdt AS Expiry, ItemTran.qty AS Qty, ItemTran.freeqty AS Free, ItemTran.billRate AS Rate, ItemTran.mrpall AS MRP, ItemTran.TaxPercent AS [Tax %], ItemTran.TaxAmt AS Tax, ItemTran.gross_amt AS Amount" &
-                " FROM ItemTran LEFT OUTER JOIN items ON ItemTran.ItemID = items.hID WHERE ItemTran.journalGUID = " & oLIB.Strings.ToSave(myHguid) & " ORDER BY ItemTran.hID", eConnString.BussinessOrData, -100)
+            DataGridView1.DataSource = ParamSql.OpenTable("SELECT items.nm AS Item, ItemTran.batch AS Batch, ItemTran.expdt AS Expiry, ItemTran.qty AS Qty, ItemTran.freeqty AS Free, ItemTran.billRate AS Rate, ItemTran.mrpall AS MRP, ItemTran.TaxPercent AS [Tax %], ItemTran.TaxAmt AS Tax, ItemTran.gross_amt AS Amount" &
+                " FROM ItemTran LEFT OUTER JOIN items ON ItemTran.ItemID = items.hID WHERE ItemTran.journalGUID = @journalGUID ORDER BY ItemTran.hID", oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, myHguid))
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try

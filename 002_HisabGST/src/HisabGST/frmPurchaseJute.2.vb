@@ -52,7 +52,7 @@ Partial Public Class frmPurchaseJute
 
                 ' Only this business type opens the item dialog; the totals below are recalculated
                 ' for every listed type.
-                If oOPTION1.BusinessType = eBusinessType.JariPatPaikKobalazat Then
+                If oOPTION1.BusinessType = eBusinessTypes.JariPatPaikKobalazat Then
 
                     Dim oTran As New frmPurTranJute
                     oTran.myVendorguid = obs.Current("CrAccID").ToString
@@ -63,7 +63,7 @@ Partial Public Class frmPurchaseJute
 
                 Select Case oOPTION1.BusinessType
 
-                    Case eBusinessType.modeBhejal, eBusinessType.modeGola, eBusinessType.modeBaler, eBusinessType.JariPatPaikKobalazat
+                    Case eBusinessTypes.modeBhejal, eBusinessTypes.modeGola, eBusinessTypes.modeBaler, eBusinessTypes.JariPatPaikKobalazat
 
                         ' SUM gives NULL when the voucher has no ItemTran rows. When that arrives
                         ' as DBNull its text is empty, and the voucher takes the zero branch.
@@ -110,7 +110,7 @@ Partial Public Class frmPurchaseJute
                         End If
                     ' These business types total TaxableAmt instead of gross_amt and also rebuild
                     ' the less amount from the special discount.
-                    Case eBusinessType.AasterPartDeshic, eBusinessType.AasterPartBideshi
+                    Case eBusinessTypes.AasterPartDeshic, eBusinessTypes.AasterPartBideshi
 
                         Dim TotQty As Object = oSQL.Run.GetValue("SELECT SUM(TaxableAmt) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(Me.strhID))
 

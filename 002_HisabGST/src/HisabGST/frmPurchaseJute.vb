@@ -246,7 +246,7 @@ Partial Public Class frmPurchaseJute
             ' The next PurchaseBill serial is used only when the voucher box is left blank; for
             ' example, blank box and serial 57 give voucher_id "57", while a typed number is kept
             ' as entered.
-            Dim WHID As Integer = GenID.GetHelpRowID.Int(HisabSys.eDataBaseTyp.SQLSERVER, "VoucherSerial", "PurchaseBill")
+            Dim WHID As Integer = GenID.GetHelpRowID.Int(HisabSys.eDataBaseTyp.SQLSERVER, "VoucherSerial", "PurchaseBill", eConnString.BussinessOrData)
 
 
             Dim sVNo As String
@@ -289,7 +289,7 @@ Partial Public Class frmPurchaseJute
             p.Add(p1) : p.Add(p2) : p.Add(p3) : p.Add(p4) : p.Add(p5) : p.Add(p6) : p.Add(p7) : p.Add(p8) : p.Add(p9) : p.Add(p10) : p.Add(p11) : p.Add(p12)
             p.Add(p13) : p.Add(p14) : p.Add(p15) : p.Add(p16) : p.Add(p17) : p.Add(p18) : p.Add(p19) : p.Add(p20)
 
-            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", , p)
+            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", p)
 
             ' The collection's first entry is read back as the procedure's success flag and its
             ' third as the message to show when that flag is false.
@@ -378,7 +378,7 @@ Partial Public Class frmPurchaseJute
                 Dim p1 = oSQL.Paramertic.MkParam("@edit_user", SqlDbType.Int, oLIB.update_by.ToString, ParameterDirection.Input)
                 Dim p2 = oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, Me.obs.Current("journalGUID").ToString, ParameterDirection.Input)
                 p.Add(p1) : p.Add(p2)
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", , p)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", p)
                 ' Same convention as the add save: first entry is the success flag, third the
                 ' message.
                 If p(0).SqlValue = False Then

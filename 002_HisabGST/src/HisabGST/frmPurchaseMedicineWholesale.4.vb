@@ -181,7 +181,7 @@ Partial Public Class frmPurchaseMedicineWholesale
 
             ' The list uses the navigator's current filter, so while the supplier filter is on
             ' only that supplier's vouchers are offered.
-            Dim i = ListBrow.Show("SELECT voucher_id,journal_dt,dr_amt,CrAccNm,CrAccIdentifier,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt", "hID", "CrAccNm", "Purchase List", Nothing, eLBTypeOfList.NormalListBox)
+            Dim i = ListBrow.Show("SELECT voucher_id,journal_dt,dr_amt,CrAccNm,CrAccIdentifier,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt", "hID", "CrAccNm", "Purchase List", Nothing, 3)
 
             ' A value above 0 means a row was chosen, and it is that row's hID.
             If i > 0 Then
@@ -209,7 +209,7 @@ Partial Public Class frmPurchaseMedicineWholesale
                 ListBrow.CloseSupportForFilteredBlank = True
                 ListBrow.BinarySearch = True
 
-                Dim i = ListBrow.Show("SELECT voucher_id,journal_dt,dr_amt,CrAccNm,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt", "hID", "voucher_id", "Purchase List by Voucher No", Nothing, eLBTypeOfList.NormalListBox)
+                Dim i = ListBrow.Show("SELECT voucher_id,journal_dt,dr_amt,CrAccNm,hID FROM AccountsLedger WHERE " & RecNavigator1.TableParent.Filter & " ORDER BY journal_dt", "hID", "voucher_id", "Purchase List by Voucher No", Nothing, 3)
 
                 If i > 0 Then
                     With RecNavigator1
@@ -294,7 +294,7 @@ Partial Public Class frmPurchaseMedicineWholesale
         Try
             Dim FromDt As Date = oOPTION1.MyFromDt
             Dim ToDt As Date = oOPTION1.MyToDt
-            Periodx(FromDt, ToDt, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict, True, True)
+            ZENVAREX.DialogTo.Periodx(FromDt, ToDt, ePeriodSpan.OpenToClose, eSpanRestrict.NoRestrict, True, True)
             ' The period in use is stored back in oOPTION1.
             oOPTION1.SetMyPeriod(FromDt, ToDt)
 
@@ -388,7 +388,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             x.WinTitle = "Accounts Books"
             x.DisplayGroupTree = False
             x.ShowGroupTreeButton = False
-            Preview("RepoAccountsLedgerSummaryByVoucherID.rpt", x, "", param, Nothing)
+            HisabSAP.Reports.Preview("RepoAccountsLedgerSummaryByVoucherID.rpt", x, "", param, Nothing)
             Me.Focus()
 
         Catch ex As Exception

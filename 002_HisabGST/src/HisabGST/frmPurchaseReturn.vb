@@ -446,7 +446,7 @@ Public Class frmPurchaseReturn
                     oCA.ShowGroupTreeButton = False
 
                     ' Business types not listed here print nothing.
-                    If oOPTION1.BusinessType = eBusinessType.Wholesale Or oOPTION1.BusinessType = eBusinessType.Manufacturing Or oOPTION1.BusinessType = eBusinessType.trading Or oOPTION1.BusinessType = eBusinessType.Restaurant Or oOPTION1.BusinessType = eBusinessType.Hardware Or oOPTION1.BusinessType = eBusinessType.Retail Then
+                    If oOPTION1.BusinessType = eBusinessTypes.Wholesale Or oOPTION1.BusinessType = eBusinessTypes.Manufacturing Or oOPTION1.BusinessType = eBusinessTypes.trading Or oOPTION1.BusinessType = eBusinessTypes.Restaurant Or oOPTION1.BusinessType = eBusinessTypes.Hardware Or oOPTION1.BusinessType = eBusinessTypes.Retail Then
 
                         obsCompany.DataSource = oSQL.openQuery("SELECT * FROM company")
                         ' Values go in by position, so this order must match what the report
@@ -523,7 +523,7 @@ Public Class frmPurchaseReturn
                 Dim JournalID As Integer
                 JournalID = CInt(obs.Current("hID"))
                 Me.Opacity = 0.1
-                If oOPTION1.BusinessType = eBusinessType.Wholesale Then
+                If oOPTION1.BusinessType = eBusinessTypes.Wholesale Then
                     ' Both branches open the same details form, so business type makes no
                     ' difference here.
                     Dim o As New frmPurRetuTranWholesaleGST

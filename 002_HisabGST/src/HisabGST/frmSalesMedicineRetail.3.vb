@@ -18,7 +18,7 @@ Partial Public Class frmSalesMedicineRetail
             Dim msg5 As String = "Want to delete this transsaction"
             oLIB.Msg.FontSize = 12
             oLIB.Msg.FillColor = Color.FromArgb(214, 227, 250)
-            Dim bAns = (oLIB.Msg.Show(msg5 & "?", MsgText:=2) = eYesNoANS.Yes)
+            Dim bAns = (oLIB.Msg.Show(msg5 & "?", 2) = eYesNoANS.Yes)
             If bAns Then
                 Dim oPre = DataMaster.oSQL.Paramertic.MkParam3Collection(100)
                 Dim pr0a As System.Data.SqlClient.SqlParameter

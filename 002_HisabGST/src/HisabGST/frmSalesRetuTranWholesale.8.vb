@@ -331,7 +331,7 @@ Partial Public Class frmSalesRetuTranWholesale
                 Dim Tmp_SQL As New HisabSys.sUpdateSQL
                 Tmp_SQL.TABLEc = "ItranDetails"
                 Tmp_SQL.SETc = HisabSys.oLIB.GetExpr("PurchaseInvoice", txtInvoiceNo.Text.ToString) + "," + _
-                            If(dtJournalDt.IsEmpty = True, "PurchaseDate = NULL", HisabSys.oLIB.GetExpr("PurchaseDate", dtJournalDt.Value.ToLongDateString, 3)) + "," + HisabSys.oLIB.GetExpr("brforegst", cboPreGST.SelectedIndex.ToString, 1)
+                            If(dtJournalDt.IsEmpty = True, "PurchaseDate = NULL", HisabSys.oLIB.GetExpr("PurchaseDate", dtJournalDt.Value.ToLongDateString, eDataType.DateSQL)) + "," + HisabSys.oLIB.GetExpr("brforegst", cboPreGST.SelectedIndex.ToString, eDataType.Numeric)
                 Tmp_SQL.WHEREc = "ItranID = " + hID.ToString
                 Try
                     Try
@@ -394,7 +394,7 @@ Partial Public Class frmSalesRetuTranWholesale
             Dim sqlText As String = "SELECT voucher_id,journal_dt,dr_amt,CrAccNm,CrAccIdentifier,hID FROM AccountsLedger " & _
                                     "WHERE dr_side=0 AND entryScreen='Sales'  AND EntryType='Sales' AND CrAccID=" + _myCustomerID.ToString + " AND journal_dt<=" & ToSaveSql(_myJournalDate) & " AND dr_amt>" + obsTotal.Current("NetAmt").ToString + " ORDER BY journal_dt,voucher_no"
             Dim rv As Object
-            rv = ListBrow.Show(sqlText, "hID", "CrAccNm", "Sales List", Nothing, ListSearch.FastLike)
+            rv = ListBrow.Show(sqlText, "hID", "CrAccNm", "Sales List", Nothing, 3)
             If Not rv Is Nothing Then
                 ' Nothing or 0 means no invoice was picked, so the matched fields keep their
                 ' previous values.

@@ -205,7 +205,6 @@ Partial Public Class frmServiceProvide
                 End With
                 Focus()
             End If
-            oLocalEntry.Clear()
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try

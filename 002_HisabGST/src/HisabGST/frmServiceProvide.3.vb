@@ -255,7 +255,7 @@ Partial Public Class frmServiceProvide
                     obsItemTran.DataSource = oSQL.openQuery("SELECT SUM(NetAmt) AS SalesAmt,SUM(TaxAmt) AS VAT FROM ServiceLedger WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
                     ' For business types not listed here, txtVAT keeps whatever it already holds.
                     Select Case System.Convert.ToInt32(oOPTION1.BusinessType)
-                        Case BusinessTypes.KiranaStore, BusinessTypes.LiquorVends, BusinessTypes.Paint, BusinessTypes.Medical
+                        Case eBusinessTypes.KiranaStore, eBusinessTypes.LiquorVends, eBusinessTypes.Paint, eBusinessTypes.Medical
                             ' When SaleTaxType is 1, the tax shown is 0 even though line tax
                             ' exists.
                             If oOPTION1.SaleTaxType = 1 Then
@@ -263,7 +263,7 @@ Partial Public Class frmServiceProvide
                             Else
                                 txtVAT.Text = obsItemTran.Current("VAT")
                             End If
-                        Case BusinessTypes.TexMart
+                        Case eBusinessTypes.TexMart
                             txtVAT.Text = obsItemTran.Current("VAT")
                     End Select
                 Else

@@ -192,7 +192,7 @@ Public Class frmServiceReceive
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
                 ElseIf SystemData.Master.Default_dt > BusinessData.Options.Company.ClosingDt Then
-                    dtJournalDt.Value = Company.ClosingDt
+                    dtJournalDt.Value = BusinessData.Options.Company.ClosingDt
                 End If
 
                 cboCrAc.SelectedIndex = -1
@@ -214,7 +214,7 @@ Public Class frmServiceReceive
             Dim lb1 As Boolean = False
             ' The bill date must lie within the company's opening and closing dates, inclusive;
             ' otherwise the save is cancelled and focus returns to the date.
-            If dtJournalDt.Value < Company.OpeningDt Or dtJournalDt.Value > Company.ClosingDt Then
+            If dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
                 oLIB.Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 lb1 = False
                 dtJournalDt.Focus()

@@ -25,12 +25,12 @@ Partial Public Class frmServiceRetuTran
             ' A match in this year's books always wins over earlier years. A zero MRP means none
             ' was entered, so the NoMRP lookup filters on customer and item only.
             If _cnt > 0 And txtMrpAll.Value > 0 Then
-                _itmTRecID1 = oLookList1.lookList_CurrentSales_byBatch(_myCustomerID, tmpItemID, txtBatch.Text, txtMrpAll.Value)
+                _itmTRecID1 = oLookList1.lookList_CurrentSales_byBatch(_myCustomerID, tmpItemID, txtBatch.Text, txtMrpAll.Value, 100)
                 ' The lookup returns an hID, and only the rows with that hID are loaded into
                 ' obsItemTran.
                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & _itmTRecID1.ToString)
             ElseIf _cnt > 0 And txtMrpAll.Value = 0 Then
-                _itmTRecID1 = oLookList1.lookList_CurrentSales_NoMRP(_myCustomerID, tmpItemID)
+                _itmTRecID1 = oLookList1.lookList_CurrentSales_NoMRP(_myCustomerID, tmpItemID, 100)
                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & _itmTRecID1.ToString)
             Else
                 ' Earlier years are searched only when a previous-year connection is set. When it
@@ -62,7 +62,7 @@ Partial Public Class frmServiceRetuTran
                                 _mrpAllcnt = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear))
                                 ' This lookup takes no customer and matches the item by batch and
                                 ' MRP in that year's books.
-                                _itmTRecPYID = oLookList1.lookList_PreviousSales_anyCustomer(tmpItemID, txtBatch.Text, txtMrpAll.Value, _ComName)
+                                _itmTRecPYID = oLookList1.lookList_PreviousSales_anyCustomer(tmpItemID, txtBatch.Text, txtMrpAll.Value, _ComName, 100)
 
                                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & _itmTRecPYID.ToString, oOPTION1.ConnPreviousYear)
                             Else
@@ -87,7 +87,7 @@ Partial Public Class frmServiceRetuTran
                                             If _itmTRecPYID > 0 Then
                                                 Dim _mrpAllCnt As Integer = 0
                                                 _mrpAllCnt = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear2))
-                                                _itmTRecPYID = oLookList1.lookList_PreviousSales_anyCustomer(tmpItemID, txtBatch.Text, txtMrpAll.Value, _ComName)
+                                                _itmTRecPYID = oLookList1.lookList_PreviousSales_anyCustomer(tmpItemID, txtBatch.Text, txtMrpAll.Value, _ComName, 100)
 
                                                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & _itmTRecPYID.ToString, oOPTION1.ConnPreviousYear2)
                                             Else
@@ -111,7 +111,7 @@ Partial Public Class frmServiceRetuTran
                                                             If _itmTRecPYID3 > 0 Then
                                                                 Dim _mrpAllCnt As Integer = 0
                                                                 _mrpAllCnt = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear3))
-                                                                _itmTRecPYID = oLookList1.lookList_PreviousSales_anyCustomer(tmpItemID, txtBatch.Text, txtMrpAll.Value, _ComName)
+                                                                _itmTRecPYID = oLookList1.lookList_PreviousSales_anyCustomer(tmpItemID, txtBatch.Text, txtMrpAll.Value, _ComName, 100)
                                                                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & _itmTRecPYID.ToString, oOPTION1.ConnPreviousYear3)
                                                             Else
                                                                 ' No year matched, so this binds an empty result

@@ -142,7 +142,7 @@ Public Class frmServiceReturnDrNote
                 ' in the details screen first.
                 Dim rowCnt As Integer = DataMaster.oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave(Me.obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
                 If rowCnt > 0 Then
-                    Msg.Show("Transaction present purchase delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                    Msg.Show("Transaction present purchase delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                     e.Cancel = True
                 End If
             Else
@@ -200,7 +200,7 @@ Public Class frmServiceReturnDrNote
             ' Only dates inside the company year are accepted; both boundary dates pass. Setting
             ' e.Cancel keeps the form in add/edit mode with focus on the date.
             If dtJournalDt.Value < Company.OpeningDt Or dtJournalDt.Value > Company.ClosingDt Then
-                Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Warning)
+                Msg.Show("Date beyond date", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Exclamation)
                 blnOk = False
                 dtJournalDt.Focus()
             Else

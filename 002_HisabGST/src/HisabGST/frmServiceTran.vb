@@ -32,8 +32,8 @@ Public Class frmServiceTran
     End Sub
 
     Private Sub ShowLines()
-        DataGridView1.DataSource = oSQL.openQuery("SELECT items.nm AS Service, ItemTran.qty AS Qty, ItemTran.billRate AS Rate, ItemTran.TaxPercent AS [Tax %], ItemTran.TaxAmt AS Tax, ItemTran.NetAmt AS Amount, ItemTran.hID" &
-            " FROM ItemTran LEFT OUTER JOIN items ON ItemTran.ItemID = items.hID WHERE ItemTran.journalGUID = " & oLIB.Strings.ToSave(myHguid) & " ORDER BY ItemTran.hID", eConnString.BussinessOrData, -100)
+        DataGridView1.DataSource = ParamSql.OpenTable("SELECT items.nm AS Service, ItemTran.qty AS Qty, ItemTran.billRate AS Rate, ItemTran.TaxPercent AS [Tax %], ItemTran.TaxAmt AS Tax, ItemTran.NetAmt AS Amount, ItemTran.hID" &
+            " FROM ItemTran LEFT OUTER JOIN items ON ItemTran.ItemID = items.hID WHERE ItemTran.journalGUID = @journalGUID ORDER BY ItemTran.hID", oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, myHguid))
     End Sub
 
     Private ReadOnly Property CurItem As DataRowView
@@ -101,7 +101,7 @@ Public Class frmServiceTran
         Try
             If DataGridView1.CurrentRow Is Nothing Then Exit Sub
             If MessageBox.Show("Want to delete this line ?", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("hID", DataGridView1.CurrentRow.Cells("hID").Value), eConnString.BussinessOrData)
+                ParamSql.Execute("DELETE FROM ItemTran WHERE hID = @hID", oSQL.Paramertic.MkParam("@hID", SqlDbType.Int, DataGridView1.CurrentRow.Cells("hID").Value))
                 ShowLines()
             End If
         Catch ex As Exception

@@ -12,7 +12,7 @@ Public Class frmStatistics
             aParam.Add(oParam)
             ' Sent on the Master connection string, not the data file's own, with the data file
             ' name as the target database.
-            DataMaster.oSQL.Paramertic.RunStored("usp_CloseConnection", DataMaster.eConnString.BussinessOrData,
+            DataMaster.oSQL.Paramertic.RunStored("usp_CloseConnection", eConnString.BussinessOrData,
                                                     aParam, -100)
             Dim retVal = CType(aParam(0).SqlValue, SqlTypes.SqlBoolean)
             If retVal = SqlTypes.SqlBoolean.False Then

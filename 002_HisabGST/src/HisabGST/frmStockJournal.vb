@@ -263,7 +263,7 @@ Public Class frmStockJournal
 
     Private Sub btnFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Try
-            With ListBrow
+            With New ListBrow
                 .WindowSize = New Size(950, 600)
                 .CaptionList = "Voucher,Date,Dr Ac,Cr Ac,Amount,ID"
                 .WidthList = "100,100,300,300,100,0"

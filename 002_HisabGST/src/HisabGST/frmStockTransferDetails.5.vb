@@ -14,8 +14,8 @@ Partial Public Class frmStockTransferDetails
         Try
             Msg.FontSize = 12
             Msg.FillColor = Color.FromArgb(214, 227, 250)
-            If Msg.Show("Want to delete this record ?", "Items", buttons:=Msg.eMsgBtns.YesNo, micon:=Msg.eMsgIcon.Question, _
-                                       defaultButton:=Msg.eMsgBtnDefault.Button1) = HisabSys.eYesNoANS.yes Then
+            If Msg.Show("Want to delete this record ?", "Items", btn:=Msg.eMsgBtns.YesNo, icon:=Msg.eMsgIcon.Question, _
+                                       defaBtn:=Msg.eMsgBtnDefault.Button1) = HisabSys.eYesNoANS.yes Then
                 ' Deletes every ItemTran row sharing the current record's JournalhGUID, not just a
                 ' single line.
                 oSQL.Run.DeleteCommand("ItemTran", oLIB.GetExpr("JournalhGUID", obs.Current("JournalhGUID").ToString()))

@@ -97,7 +97,7 @@ Public Class frmVendor
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Try
             Dim myID As String = ""
-            With HisabSys.ZENVAREX.Dialogs.LookList
+            With New HisabSys.ZENVAREX.Dialogs.LookList
                 .Title2 = "Supplier List"
                 .CaptionList = "Name,Address"
                 ' The third width is 0, so hID is fetched but not shown in the list.

@@ -546,7 +546,7 @@ Partial Public Class oAccounts
             ' limited to one ledger group. The sign is reversed as on the rest of the liability
             ' side.
             sSQL = "SELECT SUM(-1 * amount) FROM AccountsLedger " & _
-                        "WHERE DrAccID = " & Taxes.FiedlID.GSTPayAble & _
+                        "WHERE DrAccID = " & AC_VAT & _
                         " AND ( journal_dt BETWEEN " + HisabSys.oLIB.Dates.ToSaveSql(fromDt.ToLongDateString) & _
                             " AND " & HisabSys.oLIB.Dates.ToSaveSql(toDate.ToLongDateString) & ")"
 

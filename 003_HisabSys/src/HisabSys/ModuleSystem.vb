@@ -56,6 +56,11 @@ Public Module ModuleSystem
     End Function
 
     <Extension()>
+    Public Function ToSaveSql(ByVal cDt As String) As String
+        Return oLIB.Dates.ToSave(cDt, eDataBaseTyp.SQLServer)
+    End Function
+
+    <Extension()>
     Public Function IsNullDate(ByVal dt As Date) As Boolean
         Return oLIB.Dates.IsNullDate(dt)
     End Function
@@ -78,6 +83,7 @@ Public Module ModuleSystem
         Return oLIB.Strings.Replicate(txt, n)
     End Function
 
+    <Extension()>
     Public Function Left(ByVal txt As String, ByVal n As Integer) As String
         Return oLIB.Strings.Left(txt, n)
     End Function

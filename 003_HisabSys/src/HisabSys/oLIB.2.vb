@@ -410,7 +410,7 @@ Partial Public Class oLIB
     ''' Builds a fragment such as " Amount = 12.5". A data type with no case yields " Name = " with
     ''' no value.
     ''' </summary>
-    Public Shared Function GetExpr(ByVal FieldName As String, ByVal FieldValue As Object, ByVal DataTyp As eDataType) As String
+    Public Shared Function GetExpr(ByVal FieldName As String, ByVal FieldValue As Object, Optional ByVal DataTyp As eDataType = eDataType.Strings) As String
         Dim r As String = ""
         r = " " & FieldName & " = "
 

@@ -286,18 +286,18 @@ Partial Public Class oLIB
         End Function
 
         ''' <summary>
-        ''' Returns the text before the last backslash, without that backslash. "C:\a\b.txt" gives
+        ''' Returns the text before the last backslash or slash, without it. "C:\a\b.txt" gives
         ''' "C:\a", "C:\" gives "C:" and "b.txt" gives "".
         ''' </summary>
         Public Shared Function JustPath(ByVal cPath As String) As String
             Dim ctrimPath As System.String
 
             ctrimPath = cPath.Trim()
-            If ctrimPath.IndexOf("\"c) = -1 Then
-                ' No backslash embedded in path
+            If ctrimPath.IndexOfAny({"\"c, "/"c}) = -1 Then
+                ' No backslash or slash embedded in path
                 JustPath = ""
             Else
-                JustPath = ctrimPath.Substring(0, ctrimPath.LastIndexOf("\"c))
+                JustPath = ctrimPath.Substring(0, ctrimPath.LastIndexOfAny({"\"c, "/"c}))
             End If
 
         End Function
@@ -768,9 +768,9 @@ Partial Public Class oLIB
             Return Show(MsgText, title, btn, icon, defaBtn, Nothing)
         End Function
         Public Overloads Shared Function Show(ByVal MsgText As String,
-                                           ByVal title As String,
-                                           ByVal btn As eMsgBtns,
-                                           ByVal icon As eMsgIcon) As eYesNoANS
+                                           Optional ByVal title As String = "",
+                                           Optional ByVal btn As eMsgBtns = eMsgBtns.YesNo,
+                                           Optional ByVal icon As eMsgIcon = eMsgIcon.None) As eYesNoANS
             ' When not given, the icon is None and the default button is Button1.
             Return Show(MsgText, title, btn, icon, eMsgBtnDefault.Button1)
         End Function

@@ -279,7 +279,7 @@ Partial Public Class oLIB
             End Get
         End Property
 
-        Public Shared Function GetExpr(ByVal FieldName As String, ByVal FieldValue As Object, ByVal DataTyp As eDataType) As String
+        Public Shared Function GetExpr(ByVal FieldName As String, ByVal FieldValue As Object, Optional ByVal DataTyp As eDataType = eDataType.Strings) As String
             Return oLIB.GetExpr(FieldName, FieldValue, DataTyp)
         End Function
 

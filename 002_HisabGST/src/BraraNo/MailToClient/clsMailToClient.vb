@@ -162,7 +162,7 @@ Public Class clsMailToClient
                         ' Item lines are read in hid order, so the CSV rows follow that order.
                         oBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,packing,qty,freeqty,hsn,mybatch,FORMAT(expdt,'dd/MM/yyyy') AS expdt,
                         mrpall,billRate,idiscPercent,TradeDiscPercent,TaxRate,
-                        TaxPercent,NetAmt from ItemLedgerForSaleBillPrint WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
+                        TaxPercent,NetAmt from ItemLedgerForSaleBillPrint WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
                         If oBs.Count > 0 Then
                             Dim i As Integer = 0
                             ' Every item row repeats seller, bill number, bill date and the bill's
@@ -390,7 +390,7 @@ Public Class clsMailToClient
                         Dim oBs As New BindingSource
                         oBs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,packing,qty,freeqty,hsn,mybatch,FORMAT(expdt,'dd/MM/yyyy') AS expdt,
                         mrpall,billRate,idiscPercent,TradeDiscPercent,TaxRate,
-                        TaxPercent,NetAmt from ItemLedgerForSaleBillPrint WHERE journalGUID = " & SoldalixSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
+                        TaxPercent,NetAmt from ItemLedgerForSaleBillPrint WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID) & " order by hid")
                         If oBs.Count > 0 Then
                             Dim i As Integer = 0
                             For Each Wr As DataRow In oBs.DataSource.Rows

@@ -25,7 +25,7 @@ Partial Public Class DOS
                     .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
-            With New Reports.DosTable(journalID.ToString(), setts, eDotPitch.CPI10, MarginLeft:=0, MarginTop:=0)
+            With New Reports.DosTable(journalID.ToString(), setts, eDotPitch.CPI10, nCustomRptWidth:=0, nEjector:=0)
                 .ShowMarginBoundsInPreview = True
                 '---------------------------------------------------------------------
                 '...Definition
@@ -187,7 +187,7 @@ Partial Public Class DOS
 
                 ' First header row: company name on the left (35) and memo number, invoice date
                 ' and due date on the right (60), together 95 wide.
-                Dim rowGSTbillingname As tDosTbl = .GetClone(RowTemplate, "TITLE2", justify:=eHoriAlign.Left)
+                Dim rowGSTbillingname As tDosTbl = .GetClone(RowTemplate, "TITLE2", align:=eHoriAlign.Left)
                 Dim rowCompanyName As tDosTbl = .GetClone(RowTemplate)
                 Dim rowDateDue As tDosTbl = .GetClone(RowTemplate)
                 With rowGSTbillingname
@@ -205,7 +205,7 @@ Partial Public Class DOS
 
                 ' Later header rows are cloned from rowGST, so they inherit its 45/50 widths and
                 ' only their texts change.
-                Dim rowGST As tDosTbl = .GetClone(RowTemplate, "TITLE3", justify:=eHoriAlign.Left)
+                Dim rowGST As tDosTbl = .GetClone(RowTemplate, "TITLE3", align:=eHoriAlign.Left)
                 Dim rowMemoNo As tDosTbl = .GetClone(RowTemplate)
                 Dim rowCust As tDosTbl = .GetClone(RowTemplate)
                 With rowGST
@@ -221,12 +221,12 @@ Partial Public Class DOS
                 End With
 
 
-                Dim rowGSTAdd As tDosTbl = .GetClone(rowGST, "TITLE4", justify:=eHoriAlign.Left)
+                Dim rowGSTAdd As tDosTbl = .GetClone(rowGST, "TITLE4", align:=eHoriAlign.Left)
                 With rowGSTAdd
                     .Cols(0).Text = HisabSys.BusinessData.Options.Company.Address2
                     .Cols(1).Text = "Address : " & AdjDesc
                 End With
-                Dim rowGSTTIN As tDosTbl = .GetClone(rowGST, "TITLE5", justify:=eHoriAlign.Left)
+                Dim rowGSTTIN As tDosTbl = .GetClone(rowGST, "TITLE5", align:=eHoriAlign.Left)
                 With rowGSTTIN
                     .Cols(0).Text = HisabSys.BusinessData.Options.Company.tin
                     ' The length of the trimmed value picks the label. 15 characters prints as
@@ -241,7 +241,7 @@ Partial Public Class DOS
                     End If
 
                 End With
-                Dim rowDL As tDosTbl = .GetClone(rowGST, "TITLE5", justify:=eHoriAlign.Left)
+                Dim rowDL As tDosTbl = .GetClone(rowGST, "TITLE5", align:=eHoriAlign.Left)
                 With rowDL
                     .Cols(0).Text = "DL : " & HisabSys.BusinessData.Options.Company.dl_no
                     .Cols(1).Text = "DL : " & Customer

@@ -106,7 +106,7 @@ Namespace HisabGST.oReports
                     ' and totFree is 100. SUM over no rows returns NULL, not zero, so these
                     ' Decimal assignments expect the journal to have at least one itemtran row.
                     Dim sqlStr As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " + journalID.ToString
-                    Using dr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sqlStr, 5)
+                    Using dr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sqlStr, eConnString.Bussiness)
                         If dr.HasRows Then
                             Do While dr.Read
                                 TotItem = dr.Item("totCount")
@@ -798,11 +798,11 @@ Namespace HisabGST.oReports
             ' is treated as no balance.
             If oOPTION1.PrintBalanceOnBill Then
                 tmpLastPay = 0
-                tmpLastPay = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, 5)
+                tmpLastPay = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                 If IsDBNull(tmpLastPay) Then
                 Else
                     If tmpLastPay <> 0 Then
-                        tmpLastPay = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, 5)
+                        tmpLastPay = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                     Else
                         tmpLastPay = 0
                     End If
@@ -878,11 +878,11 @@ Namespace HisabGST.oReports
             Dim tmpUsr As Integer = 0
             ' Creator id and creation time come from the journal header, and the user name comes
             ' from usr for that id.
-            tmpUsr = oSQL.Run.GetValue("Select create_user From journal where hID = " + journalID.ToString, 5)
+            tmpUsr = oSQL.Run.GetValue("Select create_user From journal where hID = " + journalID.ToString, eConnString.Bussiness)
             Dim tmpDt As Date = Now
-            tmpDt = oSQL.Run.GetValue("Select createTime From journal where hID = " + journalID.ToString, 5)
+            tmpDt = oSQL.Run.GetValue("Select createTime From journal where hID = " + journalID.ToString, eConnString.Bussiness)
             Dim tmpUser As String = ""
-            tmpUser = oSQL.Run.GetValue("Select user_name From usr where user_id = " + tmpUsr.ToString, 3)
+            tmpUser = oSQL.Run.GetValue("Select user_name From usr where user_id = " + tmpUsr.ToString, eConnString.MasterOrLogin)
 
             ' Shop bill remarks take priority. The last-payment text only appears when there are
             ' none and a payment was found.

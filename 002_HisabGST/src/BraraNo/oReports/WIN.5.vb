@@ -98,7 +98,7 @@ Namespace HisabGST.oReports
                         ' while TotFree uses freeqty. For example, mrpall 50 with totqty 12 adds
                         ' 600 to TotMRP.
                         Dim sq As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                        Using dr = oSQL.Run.Reader(sq, 5)
+                        Using dr = oSQL.Run.Reader(sq, eConnString.Bussiness)
                             If dr.HasRows = True Then
                                 While dr.Read
                                     TotalCount = dr("totCount")
@@ -852,11 +852,11 @@ Namespace HisabGST.oReports
                 If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
                     'Last ledger balance
                     LastPayment = 0
-                    LastPayment = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, 5)
+                    LastPayment = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                     If IsDBNull(LastPayment) Then
                     Else
                         If LastPayment <> 0 Then
-                            LastPayment = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, 5)
+                            LastPayment = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                         Else
                             LastPayment = 0
                         End If

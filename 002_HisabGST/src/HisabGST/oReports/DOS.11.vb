@@ -120,7 +120,7 @@ Partial Public Class DOS
                         .Cols(1).Text = "GSTN: N/A  DL: " + CrDrNo
                     End If
 
-                End With : .ToTable(tblTitle1, ) : .ToTable(tblTitle1_2) : .ToTable(tbltitle1_4) : .ToTable(tbltitle1_5) : .ToTable(tbltitle1_6)
+                End With : .ToTable(tblTitle1) : .ToTable(tblTitle1_2) : .ToTable(tbltitle1_4) : .ToTable(tbltitle1_5) : .ToTable(tbltitle1_6)
                 Dim strQty As String = "Qty" : Dim strFree As String = "Fr." : Dim strItem As String = "Description & Pack" : Dim strmfg As String = "MFG" : Dim strExp As String = "Exp"
                 Dim strBatch As String = "Batch" : Dim strHSN As String = "HSN" : Dim strMRP As String = "MRP" : Dim strPRate As String = "Rate" : Dim strDisc As String = "DISC"
                 Dim strGST As String = "GST" : Dim strNett As String = "Nett" : Dim strAmt As String = "Amount" : Dim tblColTitles As tDosTbl = .GetLine(, eHoriAlign.Left) : Dim tblContColums As tDosTbl = .GetClone(tblPrintSettings)
@@ -133,7 +133,7 @@ Partial Public Class DOS
                     .Cols(10).SetColumnAttribs(4, True) : .Cols(11).SetColumnAttribs(7, True) : .Cols(12).SetColumnAttribs(8, True)
                     .Cols(0).Text = strQty : .Cols(1).Text = strFree : .Cols(2).Text = strItem : .Cols(3).Text = strmfg : .Cols(4).Text = strExp : .Cols(5).Text = strBatch
                     .Cols(6).Text = strHSN : .Cols(7).Text = strMRP : .Cols(8).Text = strPRate : .Cols(9).Text = strDisc : .Cols(10).Text = strGST : .Cols(11).Text = strNett : .Cols(12).Text = strAmt
-                End With : .ToTable(tblColTitles, ) : .ToTable(tblContColums, ) : .ToTable(tblColTitles, ) : .ToRepeat(tblTitle1) : .ToRepeat(tblTitle1_2) : .ToRepeat(tbltitle1_4) : .ToRepeat(tbltitle1_5)
+                End With : .ToTable(tblColTitles) : .ToTable(tblContColums) : .ToTable(tblColTitles) : .ToRepeat(tblTitle1) : .ToRepeat(tblTitle1_2) : .ToRepeat(tbltitle1_4) : .ToRepeat(tbltitle1_5)
                 .ToRepeat(tblColTitles) : .ToRepeat(tblContColums) : .ToRepeat(tblColTitles)
                 Dim cnt As Integer = 0
                 ' This walks the underlying table directly, so any Filter or Sort set on the

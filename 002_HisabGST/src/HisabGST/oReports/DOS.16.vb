@@ -169,8 +169,8 @@ Partial Public Class DOS
                 With TitleGSTTaxable
                     .Cols.Add(TitleRegNoCrGST)
                     .Cols.Add(TitleRegNoRateMRP)
-                    .Cols(0).SetColumnAttribs(45, AllowAutomaticCRLF:=False)
-                    .Cols(1).SetColumnAttribs(45, AllowAutomaticCRLF:=False)
+                    .Cols(0).SetColumnAttribs(45, bRight:=False)
+                    .Cols(1).SetColumnAttribs(45, bRight:=False)
                     .Cols(0).EscCode = eEscPrint.Bold
                     .Cols(1).EscCode = eEscPrint.Bold
                     .Cols(0).Align = eHoriAlign.Left
@@ -186,8 +186,8 @@ Partial Public Class DOS
                 With TitleGSTTotalValue
                     .Cols.Add(TitleGSTTax)
                     .Cols.Add(TitleNetPayable)
-                    .Cols(0).SetColumnAttribs(45, AllowAutomaticCRLF:=False)
-                    .Cols(1).SetColumnAttribs(50, AllowAutomaticCRLF:=False)
+                    .Cols(0).SetColumnAttribs(45, bRight:=False)
+                    .Cols(1).SetColumnAttribs(50, bRight:=False)
                     .Cols(0).EscCode = eEscPrint.Normal
                     .Cols(1).EscCode = eEscPrint.Normal
 
@@ -244,12 +244,12 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
 
-                    .Cols(0).SetColumnAttribs(45, AllowAutomaticCRLF:=False)
-                    .Cols(1).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(2).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(3).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(4).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(5).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(45, bRight:=False)
+                    .Cols(1).SetColumnAttribs(10, bRight:=True)
+                    .Cols(2).SetColumnAttribs(10, bRight:=True)
+                    .Cols(3).SetColumnAttribs(10, bRight:=True)
+                    .Cols(4).SetColumnAttribs(10, bRight:=True)
+                    .Cols(5).SetColumnAttribs(10, bRight:=True)
 
                     .Cols(0).Text = RowDescr
                     .Cols(1).Text = RowMRP
@@ -342,13 +342,13 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
 
-                    .Cols(0).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(1).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(2).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(3).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(4).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(5).SetColumnAttribs(35, AllowAutomaticCRLF:=True)
-                    .Cols(6).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(10, bRight:=True)
+                    .Cols(1).SetColumnAttribs(10, bRight:=True)
+                    .Cols(2).SetColumnAttribs(10, bRight:=True)
+                    .Cols(3).SetColumnAttribs(10, bRight:=True)
+                    .Cols(4).SetColumnAttribs(10, bRight:=True)
+                    .Cols(5).SetColumnAttribs(35, bRight:=True)
+                    .Cols(6).SetColumnAttribs(10, bRight:=True)
 
                     .Cols(0).Text = "TotalItem"
                     .Cols(1).Text = ""
@@ -395,12 +395,12 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(20, AllowAutomaticCRLF:=True)
-                    .Cols(1).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(2).SetColumnAttribs(20, AllowAutomaticCRLF:=True)
-                    .Cols(3).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(4).SetColumnAttribs(25, AllowAutomaticCRLF:=True)
-                    .Cols(5).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(20, bRight:=True)
+                    .Cols(1).SetColumnAttribs(10, bRight:=True)
+                    .Cols(2).SetColumnAttribs(20, bRight:=True)
+                    .Cols(3).SetColumnAttribs(10, bRight:=True)
+                    .Cols(4).SetColumnAttribs(25, bRight:=True)
+                    .Cols(5).SetColumnAttribs(10, bRight:=True)
                     .Cols(0).Text = ""
                     .Cols(1).Text = ""
 
@@ -421,9 +421,9 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(50, AllowAutomaticCRLF:=True)
-                    .Cols(1).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
-                    .Cols(2).SetColumnAttribs(25, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(50, bRight:=True)
+                    .Cols(1).SetColumnAttribs(10, bRight:=True)
+                    .Cols(2).SetColumnAttribs(25, bRight:=True)
                     .Cols(3).SetColumnAttribs(10, True)
                     .Cols(0).Text = ChargeAdj
                     .Cols(1).Text = .FormatDec(PartyPendingAmount, 2)
@@ -439,9 +439,9 @@ Partial Public Class DOS
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(58, AllowAutomaticCRLF:=False)
-                    .Cols(1).SetColumnAttribs(27, AllowAutomaticCRLF:=True)
-                    .Cols(2).SetColumnAttribs(10, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(58, bRight:=False)
+                    .Cols(1).SetColumnAttribs(27, bRight:=True)
+                    .Cols(2).SetColumnAttribs(10, bRight:=True)
                     ' The amount in words and the NET figure both come from GrossAmt.
                     .Cols(0).Text = .NumSpell(Val(TailValue1))
                     .Cols(1).Text = "NET"
@@ -483,8 +483,8 @@ Partial Public Class DOS
                 With SumRow5
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(60, AllowAutomaticCRLF:=True)
-                    .Cols(1).SetColumnAttribs(35, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(60, bRight:=True)
+                    .Cols(1).SetColumnAttribs(35, bRight:=True)
                     .Cols(0).Align = eHoriAlign.Left
                     ' Either branch below replaces this text.
                     .Cols(0).Text = "Remarks: " & BottomInfo
@@ -505,8 +505,8 @@ Partial Public Class DOS
                 With SumRow6
                     .Cols.Add(.GetNew)
                     .Cols.Add(.GetNew)
-                    .Cols(0).SetColumnAttribs(55, AllowAutomaticCRLF:=True)
-                    .Cols(1).SetColumnAttribs(40, AllowAutomaticCRLF:=True)
+                    .Cols(0).SetColumnAttribs(55, bRight:=True)
+                    .Cols(1).SetColumnAttribs(40, bRight:=True)
                     .Cols(0).Align = eHoriAlign.Left
                     .Cols(0).Text = ""
                     .Cols(1).Text = ""

@@ -19,7 +19,7 @@ Partial Public Class DOS
             .Align = eAutoPgnoAlign.BottomRight
         End With
 
-        Dim tblMain As New DosTable(, pgsetup)
+        Dim tblMain As New DosTable("CrSlip", pgsetup)
         Dim tblNew As tDosTbl
         With tblMain
             .ShowMarginBoundsInPreview = True

@@ -24,7 +24,7 @@ Namespace HisabGST.oReports
                 .PageSettings.Landscape = False
                 .ClosePreviewAfterPrint = True
             End With
-            Dim DO2 As New Reports.WinTable(Setts, printUI:=Reports.WinTable.eWaitWindType.WaitWind)
+            Dim DO2 As New Reports.WinTable(Setts, WaitWindType:=Reports.WinTable.eWaitWindType.WaitWind)
             With DO2
 
                 Dim gross As Decimal = 0

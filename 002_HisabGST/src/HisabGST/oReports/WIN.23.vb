@@ -161,7 +161,7 @@ Namespace HisabGST.oReports
 
 				Dim d_Heading1 = .GetNew
 				With d_Heading1
-					.Text = Options.Company.Name
+					.Text = BusinessData.Options.Company.Name
 					.Font = fontBig
 					.Color = System.Drawing.Color.Black
 					.Width = 200
@@ -170,7 +170,7 @@ Namespace HisabGST.oReports
 
 				Dim d_Heading2 = .GetNew
 				With d_Heading2
-					.Text = Options.Company.Address1.Trim & ", " & Options.Company.Address2.Trim
+					.Text = BusinessData.Options.Company.Address1.Trim & ", " & BusinessData.Options.Company.Address2.Trim
 					.Font = New System.Drawing.Font("Arial", 10, FontStyle.Regular)
 					.Color = System.Drawing.Color.Black
 					.Width = 400
@@ -179,7 +179,7 @@ Namespace HisabGST.oReports
 
 				Dim d_Heading3 = .GetNew
 				With d_Heading3
-					.Text = Options.Company.Address3
+					.Text = BusinessData.Options.Company.Address3
 					.Font = New System.Drawing.Font("Arial", 10, FontStyle.Regular)
 					.Color = System.Drawing.Color.Black
 					.Width = 400

@@ -116,7 +116,7 @@ Partial Public Class WIN
                     ' COUNT and SUM without GROUP BY return exactly one row, so the loop body runs
                     ' once. When the journal has no itemtran rows, the SUM columns come back as
                     ' DBNull, so this expects at least one item row for the journal.
-                    Using myRD As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(qxTotal, 5)
+                    Using myRD As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(qxTotal, eConnString.Bussiness)
                         If myRD.HasRows Then
                             While (myRD.Read)
                                 itemCount = myRD.Item("totCount")
@@ -932,11 +932,11 @@ Partial Public Class WIN
             ' empty.
             If (ModuleMain1.oOPTION1.PrintBalanceOnBill) Then
                 RunResult = 0
-                RunResult = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, 5)
+                RunResult = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                 If (IsDBNull(RunResult)) Then
                 Else
                     If (RunResult <> 0) Then
-                        RunResult = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, 5)
+                        RunResult = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                     Else
                         RunResult = 0
                     End If

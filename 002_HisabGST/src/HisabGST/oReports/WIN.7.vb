@@ -10,6 +10,7 @@ Imports HisabSys.Reports
 
 Namespace HisabGST.oReports
 Partial Public Class WIN
+    Private Const StdFontSize As Single = 10
 
     Public Function SaleBill17(ByVal journalID As Integer, ByVal BsMaster As BindingSource, ByVal BsTran As BindingSource, ByVal BsItemLedger As BindingSource) As eRepoStatus
         SaleBill17 = eRepoStatus.NA
@@ -102,7 +103,7 @@ Partial Public Class WIN
                     Dim sSQL = "SELECT COUNT(ItemTran.ItemID) as totCount,SUM((mrpall*totqty)/ConversionRatio) as totMRP," + "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax " +
                                "FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID " +
                                "WHERE journalID = " + journalID.ToString
-                    Using rdr As SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sSQL, 5)
+                    Using rdr As SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sSQL, eConnString.Bussiness)
                         If rdr.HasRows Then
                             ' The loop body runs once because the aggregate query yields a single
                             ' row.

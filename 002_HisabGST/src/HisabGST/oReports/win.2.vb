@@ -869,7 +869,7 @@ Namespace HisabGST.oReports
                     crTime = oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, eConnString.BussinessOrData)
 
                     Dim c1 As String = ""
-                    c1 = oSQL.Run.GetValue("Select user_name From usr where user_id = " & CompID.ToString, 3)
+                    c1 = oSQL.Run.GetValue("Select user_name From usr where user_id = " & CompID.ToString, eConnString.MasterOrLogin)
 
                     ' Footer priority is the configured bill remarks first. After that comes the
                     ' last payment when a positive one was found, and otherwise the bill's

@@ -16,11 +16,11 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Declare Ansi Function SendMessageA Lib "user32.dll" (ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Friend Declare Auto Function GetWindow Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal uCmd As Integer) As IntPtr
     Friend Declare Auto Function GetWindow Lib "user32.dll" (ByVal hWnd As Integer, ByVal uCmd As Integer) As Integer
-    Friend Declare Auto Function SetWindowLong Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
-    Friend Declare Auto Function SetLayeredWindowAttributes Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal crKey As Integer, ByVal bAlpha As Byte, ByVal dwFlags As Integer) As Boolean
-    Friend Declare Auto Function GetSystemMenu Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
-    Friend Declare Auto Function GetMenuItemCount Lib "user32.dll" (ByVal hMenu As IntPtr) As Integer
-    Friend Declare Auto Function RemoveMenu Lib "user32.dll" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As Boolean
+    Private Declare Auto Function SetWindowLong32 Lib "user32.dll" Alias "SetWindowLong" (ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+    Private Declare Auto Function SetLayeredWindowAttributes32 Lib "user32.dll" Alias "SetLayeredWindowAttributes" (ByVal hWnd As IntPtr, ByVal crKey As Integer, ByVal bAlpha As Byte, ByVal dwFlags As Integer) As Boolean
+    Private Declare Auto Function GetSystemMenu32 Lib "user32.dll" Alias "GetSystemMenu" (ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
+    Private Declare Auto Function GetMenuItemCount32 Lib "user32.dll" Alias "GetMenuItemCount" (ByVal hMenu As IntPtr) As Integer
+    Private Declare Auto Function RemoveMenu32 Lib "user32.dll" Alias "RemoveMenu" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As Boolean
     Friend Declare Auto Function GetSystemMetrics Lib "user32.dll" (ByVal nIndex As Integer) As Integer
     Friend Declare Auto Function GetAsyncKeyState Lib "user32.dll" (ByVal vKey As Integer) As Short
     Friend Declare Auto Function ShellExecute Lib "shell32.dll" (ByVal hwnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As IntPtr) As IntPtr
@@ -29,6 +29,33 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
     Friend Declare Function CoInitialize Lib "ole32.dll" (ByVal pvReserved As IntPtr) As Integer
     Friend Declare Sub CoUninitialize Lib "ole32.dll" ()
+
+    ''' <summary>
+    ''' The window-menu and layered-window calls; where user32 is not there (Mono), they do nothing and
+    ''' return 0, Nothing or False.
+    ''' </summary>
+    Friend Shared Function GetSystemMenu(ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
+        Return OnUser32(Function() GetSystemMenu32(hWnd, bRevert))
+    End Function
+    Friend Shared Function GetMenuItemCount(ByVal hMenu As IntPtr) As Integer
+        Return OnUser32(Function() GetMenuItemCount32(hMenu))
+    End Function
+    Friend Shared Function RemoveMenu(ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As Boolean
+        Return OnUser32(Function() RemoveMenu32(hMenu, nPosition, wFlags))
+    End Function
+    Friend Shared Function SetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+        Return OnUser32(Function() SetWindowLong32(hWnd, nIndex, dwNewLong))
+    End Function
+    Friend Shared Function SetLayeredWindowAttributes(ByVal hWnd As IntPtr, ByVal crKey As Integer, ByVal bAlpha As Byte, ByVal dwFlags As Integer) As Boolean
+        Return OnUser32(Function() SetLayeredWindowAttributes32(hWnd, crKey, bAlpha, dwFlags))
+    End Function
+    Private Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
+        Try
+            Return f()
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            Return Nothing
+        End Try
+    End Function
 
     ''' <summary>
     ''' True while the Esc key is down. Where the key state cannot be read, it is False.

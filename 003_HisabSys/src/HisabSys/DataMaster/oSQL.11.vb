@@ -141,6 +141,9 @@ Partial Public NotInheritable Class oSQL
             Return IsValuePresent(tblNm, fldNm, fldVal, oLIB.GetConnString(eConnString.BussinessOrData))
         End Function
 
+        Public Shared Function Reader(ByVal sql As String) As SqlClient.SqlDataReader
+            Return Reader(sql, oSQL.DataConnectionString)
+        End Function
         Public Shared Function Reader(ByVal sql As String, ByVal eConString As eConnString) As SqlClient.SqlDataReader
             Return Reader(sql, oLIB.GetConnString(eConString))
         End Function

@@ -830,7 +830,7 @@ Partial Public NotInheritable Class oSQL
 
         End Function
         Friend Shared Sub InsertAdminUser55()
-            Dim ckString As String = mkConnString("master", "admin", "<admin-password>")
+            Dim ckString As String = MasterConnString
             ' If both the '001' char_id and user_id 1 are already present, nothing is changed. In
             ' every other case the whole user table is emptied and the admin row is written again.
             If DataManage.IsFieldValuePresent("001", "char_id", SystemData.Master.UserData.TableName, ckString, eDataBaseTyp.SQLServer) AndAlso
@@ -857,8 +857,6 @@ Partial Public NotInheritable Class oSQL
                 ' user_gr is 2 for the admin. Each insert gets a fresh GUID, so repeated setup
                 ' gives a different hGUID.
                 sqlV &= 2.ToString & "," & oLIB.Strings.ToSave("admin") & "," & oLIB.Strings.ToSave("<admin-password>") & "," & oLIB.Strings.ToSave(Maintenance.genGUID().ToString)
-                ' The insert connects as admin through ckString, while the delete and reseed above
-                ' used MasterConnString.
                 oSQL.Run.InsertCommand(tbNm, sqlF, sqlV, ckString)
 
             End If

@@ -45,7 +45,7 @@ Namespace HisabSys.Reports
         ''' <summary>
         ''' Each access creates a new tPapers, so nothing set on it carries over to the next read.
         ''' </summary>
-        Public ReadOnly Property Papers() As tPapers
+        Public Shared ReadOnly Property Papers() As tPapers
             Get
                 Return New tPapers
             End Get

@@ -37,12 +37,10 @@ Namespace HisabSys.ZENVAREX
 
         Private Sub frm_v_Load(ByVal sender As Object, ByVal e As EventArgs) Handles frm_v.Load
             If Form IsNot Nothing Then
-                ' The form is hidden while its opacity drops to 0, so it does not show at full
-                ' opacity before the first tick.
+                ' The form starts transparent, so it does not show at full opacity before the
+                ' first tick.
                 If Form.Opacity <> 0 Then
-                    Form.Visible = False
                     Form.Opacity = 0
-                    Form.Visible = True
                 End If
                 T1FadeIn.Interval = FadeInSpeed
                 T1FadeIn.Enabled = True

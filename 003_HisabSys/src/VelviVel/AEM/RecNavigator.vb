@@ -1378,7 +1378,7 @@ Namespace HisabSys.AEM
     ''' is closed when its base type matches the active form or oFormBase, and the message shows
     ''' only when SystemData.Master.z_user is True.
     ''' </summary>
-    Sub SetPARENT(ByRef oB As BindingSource, ByVal Tbl As String, ByVal KeyFld As String)
+    Sub SetPARENT(ByRef oB As BindingSource, ByVal Tbl As String, Optional ByVal KeyFld As String = "hID")
 
         Dim bValidCo As Boolean = False
 

@@ -859,8 +859,8 @@ Namespace HisabSys.ZENVAREX
  Public NotInheritable Class DialogTo
 
    Public Overloads Shared Sub Periodx(ByRef dt1 As Date, ByRef dt2 As Date, _
-                            ByVal periodSpanType As ePeriodSpan, _
-                            ByVal SpanRestriction As eSpanRestrict, _
+                            Optional ByVal periodSpanType As ePeriodSpan = ePeriodSpan.OpenToClose, _
+                            Optional ByVal SpanRestriction As eSpanRestrict = eSpanRestrict.RestrictBothDates, _
                             Optional ByVal bSysCentury As Boolean = True,
                             Optional ByVal bApplyExitValidity As Boolean = True)
 
