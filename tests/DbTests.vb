@@ -18,6 +18,12 @@ Public Class DbTests
         Dim d As New DataManager.SQL(SystemData.Master.LoginNm, db, SystemData.Master.LoginPwd(Sec), True)
     End Sub
 
+    ' WinForms is started on the test thread first, as the program's UI thread starts it before any wait window opens.
+    <OneTimeSetUp>
+    Public Sub StartUi()
+        Application.DoEvents()
+    End Sub
+
     <SetUp>
     Public Sub SetUp()
         UseCatalog(If(Co Is Nothing, "hisab", "hisab" & Co))
@@ -75,10 +81,20 @@ Public Class DbTests
     <Test>
     Public Sub CreateCompanyRestoresTheTemplate()
         CreateCompany()
-        Assert.AreEqual("001", Co)
-        Assert.IsTrue(oSQL.IsDatabaseExist5("hisab001"))
-        Assert.AreEqual("Test Traders", oSQL.Run.GetValue("SELECT co_nm FROM company WHERE co_code = '001'", Cs("hisab001")).ToString.Trim)
-        Assert.AreEqual("Sales Accounts", oSQL.Run.GetValue("SELECT nm FROM acclist WHERE hID = 29", Cs("hisab001")))
+        Assert.IsTrue(oSQL.IsDatabaseExist5("hisab" & Co), Co)
+        Dim cs1 = Cs("hisab" & Co)
+        Assert.AreEqual("Test Traders", oSQL.Run.GetValue("SELECT co_nm FROM company WHERE co_code = '" & Co & "'", cs1).ToString.Trim)
+        Assert.AreEqual("Sales Accounts", oSQL.Run.GetValue("SELECT nm FROM acclist WHERE hID = 29", cs1))
+    End Sub
+
+    ' The company is deleted as the program deletes one (its database dropped), so that later tests meet a new install.
+    <OneTimeTearDown>
+    Public Sub DeleteCompany()
+        If String.IsNullOrEmpty(Co) Then Return
+        UseCatalog("hisab")
+        Assert.IsTrue(SystemData.Company.Master.del(Co, True))
+        Assert.IsFalse(oSQL.IsDatabaseExist5("hisab" & Co))
+        Co = Nothing
     End Sub
 
     ' A voucher saved as the entry screens save it (SalesGST, frmPurchaseMedicineWholesale, CashbookPaymentNew); returns
@@ -121,5 +137,21 @@ Public Class DbTests
         Assert.AreEqual(6D, oSQL.Run.GetValue("SELECT SUM(SignedSaleQty) FROM ItemLedger WHERE itemID = " & item.ToString & upTo))
         Dim bill = oSQL.openQuery("SELECT SUM(SignedAmt) AS SalesAmt,SUM(TaxAmt) AS VAT FROM ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave(sale("journalGUID").ToString), -100)
         Assert.AreEqual(-400D, bill.Rows(0)("SalesAmt"))
+    End Sub
+
+    <Test>
+    Public Sub EditAndDeleteKeepBothSidesOfAVoucher()
+        CreateCompany()
+        Dim g = Voucher("usp_InsertJournal", "Payment", 44, 43, 100D, 1)("journalGUID").ToString
+        Dim ps = Proc("usp_UpdateJournal", "@journalGUID", SqlDbType.VarChar, g, "@DrAccID", SqlDbType.Int, 44, "@CrAccID", SqlDbType.Int, 43,
+                      "@dr_amt", SqlDbType.Decimal, 120D, "@dr_side", SqlDbType.TinyInt, 1, "@edit_user", SqlDbType.Int, 1,
+                      "@journal_dt", SqlDbType.NVarChar, Dt.ToLongDateString, "@journal_remarks", SqlDbType.VarChar, "edited") ' as CashbookPaymentNew
+        Assert.AreEqual(True, ps(0).Value, CStr(ps(2).Value))
+        Dim w = " FROM AccountsLedger WHERE journalGUID = " & oLIB.Strings.ToSave(g)
+        Assert.AreEqual(120D, oSQL.Run.GetValue("SELECT SUM(amount)" & w & " AND DrAccID = 44"))
+        Assert.AreEqual(-120D, oSQL.Run.GetValue("SELECT SUM(amount)" & w & " AND DrAccID = 43"))
+        Assert.AreEqual(2, oSQL.Run.GetValue("SELECT COUNT(*)" & w & " AND journal_remarks = 'edited' AND EntryType = 'Payment'"))
+        Assert.AreEqual(True, Proc("usp_DeleteJournal", "@edit_user", SqlDbType.Int, 1, "@journalGUID", SqlDbType.Char, g)(0).Value)
+        Assert.AreEqual(0, oSQL.Run.GetValue("SELECT COUNT(*)" & w))
     End Sub
 End Class

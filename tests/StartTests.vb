@@ -41,7 +41,7 @@ Public Class StartTests
                             trialLeft = Find(f, "lblAmtRemain").Text
                             seen.Add("frmHISLOCK " & Find(f, "cmdTrial1").Text) : Click(f, "cmdTrial1")
                         Case "frmMsgSplash"
-                            seen.Add("splash " & Find(f, "lblMessage").Text)
+                            seen.Add("splash " & Find(f, "lblMessage").Text.Trim)
                         Case "frmLOGIN"
                             Find(f, "txtUSR_NM1").Text = "admin"
                             CType(Find(f, "cboGRP1"), ComboBox).SelectedIndex = 1 ' System

@@ -39,7 +39,8 @@ Module Program
         Server.Start(IO.Path.GetFullPath(args(1)))
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
-        Call New Thread(Sub() Accept(l)) With {.IsBackground = True}.Start()
+        Dim th As New Thread(Sub() Accept(l)) With {.IsBackground = True}
+        th.Start()
         Dim db = args(2)
         Using c As New SqlClient.SqlConnection("Data Source=127.0.0.1," & CType(l.LocalEndpoint, IPEndPoint).Port & ";Initial Catalog=master;User ID=sa;Password=sa;Pooling=false")
             c.Open()
@@ -51,5 +52,6 @@ Module Program
             c.ChangeDatabase("master")
             If args.Length > 4 Then Call New SqlClient.SqlCommand("BACKUP DATABASE [" & db & "] TO DISK = N'" & IO.Path.GetFullPath(args(4)).Replace("'", "''") & "'", c).ExecuteNonQuery()
         End Using
+        l.Stop() : th.Join() ' no thread left in a socket call as the process ends
     End Sub
 End Module

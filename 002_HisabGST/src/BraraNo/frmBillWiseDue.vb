@@ -23,10 +23,10 @@ Public Class frmBillWiseDue
         Try
             ' Every row is cleared before the rebuild, so old and new results never mix; a failure
             ' partway leaves rows only for the accounts already processed.
-            DataMaster.oSQL.Run.DeleteCommand("BillDueStatus", "1=1", eConnString.Company)
+            DataMaster.oSQL.Run.DeleteCommand("BillDueStatus", "1=1", eConnString.BussinessOrData)
             Dim dtAccounts As New DataTable
             Dim currentAccountID As Integer = 0
-            dtAccounts = DataMaster.oSQL.openQuery("SELECT accID FROM AccBal WHERE PrimaryLavelID=35 OR PrimaryLavelID=36", eConnString.Company, -100)
+            dtAccounts = DataMaster.oSQL.openQuery("SELECT accID FROM AccBal WHERE PrimaryLavelID=35 OR PrimaryLavelID=36", eConnString.BussinessOrData, -100)
             If dtAccounts.Rows.Count > 0 Then
                 For ia = 0 To dtAccounts.Rows.Count - 1
                     currentAccountID = CInt(dtAccounts.Rows(ia)("accID"))

@@ -57,13 +57,13 @@ Public Class frmItemListGrid
             ' Mode names must match exactly. Any other value, including the default empty string,
             ' lists ItemStock. Sales lists only items whose SignedSaleQty is above zero.
             If _myEntryMode = "Purchase Return" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Purchase" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Sales" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             Else
-                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select rtrim(nm) as nm,rtrim(mfg) as mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
             With GridControl1
                 .DataSource = obs
@@ -100,23 +100,23 @@ Public Class frmItemListGrid
         End If
         If Len(myQuery) > 0 Then
             If _myEntryMode = "Purchase Return" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll " & myQuery & " ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll " & myQuery & " ORDER BY nm", eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Purchase" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock " & myQuery & " ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock " & myQuery & " ORDER BY nm", eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Sales" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             Else
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
         Else
             If _myEntryMode = "Purchase Return" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Purchase" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.BussinessOrData, -100)
             ElseIf _myEntryMode = "Sales" Then
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
             Else
-                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.Company, -100)
+                obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.BussinessOrData, -100)
             End If
         End If
 
@@ -131,13 +131,13 @@ Public Class frmItemListGrid
             MessageBox.Show("No item having stock available")
             With GridControl1
                 If _myEntryMode = "Purchase Return" Then
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.Company, -100)
+                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
                 ElseIf _myEntryMode = "Purchase" Then
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.Company, -100)
+                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.BussinessOrData, -100)
                 ElseIf _myEntryMode = "Sales" Then
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.Company, -100)
+                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
                 Else
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.Company, -100)
+                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.BussinessOrData, -100)
                 End If
             End With
             TxtBox1.Focus()

@@ -126,14 +126,14 @@ Public Class frmRunPrograms
                         oSQL.Run.NonQuery("Update ListMaster Set underGroupID=7, nm ='N/A', is_inactive=0 where hID=90", -100)
                         ' Only orphaned payments with NULL remarks are removed. Rows that have
                         ' remarks are kept even without a journal.
-                        oSQL.Run.NonQuery("DELETE From BillWisePayments Where remarks Is null And journalGUID Not In (Select journalGUID from journal)", eConnString.Company, 10000)
+                        oSQL.Run.NonQuery("DELETE From BillWisePayments Where remarks Is null And journalGUID Not In (Select journalGUID from journal)", eConnString.BussinessOrData, 10000)
                         Try
                             ' CREATE VIEW fails if the view already exists, so it is dropped
                             ' first. If this check itself fails, the error is ignored and the
                             ' CREATE below may then fail and stop case 0.
                             Dim vStatus = oSQL.Run.GetValue("select 1 from sys.views where name='ItemLedgerTotal' and type='v'")
                             If vStatus = 1 Then
-                                oSQL.Run.NonQuery("DROP VIEW [ItemLedgerTotal]", eConnString.Company, -100)
+                                oSQL.Run.NonQuery("DROP VIEW [ItemLedgerTotal]", eConnString.BussinessOrData, -100)
                             End If
                         Catch ex As Exception
                         End Try
@@ -143,12 +143,12 @@ Public Class frmRunPrograms
                                                 AS
                                                 SELECT JournalID, SUM(NetAmt) AS netAmount, SUM(gross_amt) AS GrossAmt, SUM(TaxAmt) AS TaxAmount
                                                 FROM dbo.ItemLedgerForSaleBillPrint
-                                                GROUP BY JournalID", eConnString.Company, 10000)
+                                                GROUP BY JournalID", eConnString.BussinessOrData, 10000)
                         Try
                             ' Same drop-then-create pattern as ItemLedgerTotal above.
                             Dim vStatus = oSQL.Run.GetValue("select 1 from sys.views where name='ItemLedgerReturnTotal' and type='v'")
                             If vStatus = 1 Then
-                                oSQL.Run.NonQuery("DROP VIEW [ItemLedgerReturnTotal]", eConnString.Company, -100)
+                                oSQL.Run.NonQuery("DROP VIEW [ItemLedgerReturnTotal]", eConnString.BussinessOrData, -100)
                             End If
                         Catch ex As Exception
 
@@ -157,7 +157,7 @@ Public Class frmRunPrograms
                                                 AS
                                                 SELECT JournalID, SUM(NetAmt) AS netAmount, SUM(gross_amt) AS GrossAmt, SUM(TaxAmt) AS TaxAmount
                                                 FROM dbo.ItemLedgerForSaleReturnPrint
-                                                GROUP BY JournalID", eConnString.Company, 10000)
+                                                GROUP BY JournalID", eConnString.BussinessOrData, 10000)
                         ' These defaults replace only NULLs, so running the task again leaves
                         ' values already set unchanged.
                         oSQL.Run.NonQuery("update GeneralOptions set AutomaticDisc=0 where [AutomaticDisc] IS NULL", -100)
@@ -250,13 +250,13 @@ Public Class frmRunPrograms
                                                 And Type = N'U')
                                                 BEGIN
                                                 DROP VIEW [ItemLedgerTotal]
-                                                END", eConnString.Company, -100)
+                                                END", eConnString.BussinessOrData, -100)
                         oSQL.Run.NonQuery("if EXISTS(SELECT 1 FROM sys.Objects
                                                 WHERE Object_id = OBJECT_ID(N'ItemLedgerReturnTotal')
                                                 And Type = N'U')
                                                 BEGIN
                                                 DROP VIEW [ItemLedgerReturnTotal]
-                                                END", eConnString.Company, -100)
+                                                END", eConnString.BussinessOrData, -100)
                         ' DROP VIEW fails when the view is absent. Control then goes to the Catch
                         ' and neither view is created.
                         oSQL.Run.NonQuery("DROP VIEW [ItemLedgerTotal]", -100)
@@ -265,12 +265,12 @@ Public Class frmRunPrograms
                                                 AS
                                                 SELECT JournalID, SUM(NetAmt) AS netAmount, SUM(gross_amt) AS GrossAmt, SUM(TaxAmt) AS TaxAmount
                                                 FROM dbo.ItemLedgerForSaleBillPrint
-                                                GROUP BY JournalID", eConnString.Company, -100)
+                                                GROUP BY JournalID", eConnString.BussinessOrData, -100)
                         oSQL.Run.NonQuery("CREATE VIEW [dbo].[ItemLedgerReturnTotal]
                                                 AS
                                                 SELECT JournalID, SUM(NetAmt) AS netAmount, SUM(gross_amt) AS GrossAmt, SUM(TaxAmt) AS TaxAmount
                                                 FROM dbo.ItemLedgerForSaleReturnPrint
-                                                GROUP BY JournalID", eConnString.Company, -100)
+                                                GROUP BY JournalID", eConnString.BussinessOrData, -100)
                     Catch ex As Exception
                         MessageBox.Show("There was an error " & ex.ToString)
                     End Try
@@ -359,7 +359,7 @@ Public Class frmRunPrograms
         If dtHdr.Rows.Count > 0 Then
             For iRow = 0 To dtHdr.Rows.Count - 1
                 Dim journalGUID As String = ""
-                journalGUID = oSQL.Run.GetValue("SELECT journalGUID FROM SalesOrder WHERE voucher_no = " & dtHdr.Rows(iRow).Item("voucher_no").ToString, eConnString.Company)
+                journalGUID = oSQL.Run.GetValue("SELECT journalGUID FROM SalesOrder WHERE voucher_no = " & dtHdr.Rows(iRow).Item("voucher_no").ToString, eConnString.BussinessOrData)
                 Qty = dtHdr.Rows(iRow).Item("qty") + dtHdr.Rows(iRow).Item("freeqty")
 
                 If Not journalGUID Is Nothing Then

@@ -36,7 +36,7 @@ Partial Public Class frmSalesOrder
                         ' customer and due before the order date. The date passes through
                         ' ToLongDateString, so the time of day is dropped and the cut-off is
                         ' midnight of the order date.
-                        Dim lnOverDueDays As Integer = DataMaster.oSQL.Run.GetCount("BillWiseDue", "DueDate", eConnString.Company, "DrAccID = " & obs.Current("CrAccID").ToString() & " AND DueDate < " & CDate(obs.Current("journal_dt").ToLongDateString).ToSaveSql)
+                        Dim lnOverDueDays As Integer = DataMaster.oSQL.Run.GetCount("BillWiseDue", "DueDate", eConnString.BussinessOrData, "DrAccID = " & obs.Current("CrAccID").ToString() & " AND DueDate < " & CDate(obs.Current("journal_dt").ToLongDateString).ToSaveSql)
                         If lnOverDueDays > 0 Then
                             MessageBox.Show("Overdue Days Exceed ")
                             Return
@@ -139,7 +139,7 @@ Partial Public Class frmSalesOrder
             If (obs.Count > 0) Then
                 obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT hID,journal_dt,voucher_id,dr_amt FROM SalesOrder WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt<>0 AND is_memo=1 AND CrAccID = " & obs.Current("CrAccID").ToString(), -100)
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave, -100)
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave & " order by hid", eConnString.Company, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave & " order by hid", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM SalesOrderGroupByJournalGUID WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave, -100)
 
                 getLedgerBal()
@@ -150,7 +150,7 @@ Partial Public Class frmSalesOrder
                 ' columns but show no rows.
                 obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM SalesOrder WHERE 1 = 0", -100)
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.Company, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM SalesOrderGroupByJournalGUID WHERE 1 = 0", -100)
             End If
         Catch ex As Exception
@@ -163,7 +163,7 @@ Partial Public Class frmSalesOrder
             ' After a cancel, only the item grid is reloaded. Totals and pending credit notes keep
             ' their values from the last navigation.
             If (obs.Count > 0) Then
-                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave & " order by hid", eConnString.Company, -100)
+                DataGridView1.DataSource = DataMaster.oSQL.openQuery("select ItemNm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave & " order by hid", eConnString.BussinessOrData, -100)
                 Dim lnPendingReturn = DataMaster.oSQL.Run.GetValue("SELECT count(hID) FROM SalesOrder WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt>0 AND is_memo=1 AND CrAccID = " & obs.Current("CrAccID").ToString())
                 Dim OrderAdjReferance = DataMaster.oSQL.Run.GetValue("SELECT AdjReferance FROM journalDetails WHERE journalGUID = " & obs.Current("journalGUID").ToString().ToSave)
             End If
@@ -229,8 +229,8 @@ Partial Public Class frmSalesOrder
             ' Name and address are filled only when a customer is selected. Clearing the selection
             ' leaves the previous values in place.
             If cboCrAc.SelectedIndex > -1 Then
-                Me.txtName.Text = DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & Me.cboCrAc.SelectedValue.ToString, eConnString.Company)
-                Dim obj = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & Me.cboCrAc.SelectedValue.ToString, eConnString.Company)
+                Me.txtName.Text = DataMaster.oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & Me.cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
+                Dim obj = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & Me.cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                 ' An empty identifier clears the address box.
                 If obj.ToString.Length > 0 Then
                     Me.txtAddress.Text = obj.ToString

@@ -62,7 +62,7 @@ Public Class CheckGSTN
                                                    "                                                    dbo.accDetails ON dbo.ListMaster.hID = dbo.accDetails.id1 RIGHT OUTER JOIN" & vbCrLf &
                                                    "                                                    dbo.acclist ON dbo.accDetails.accID = dbo.acclist.hID" & vbCrLf &
                                                    "                                                    WHERE (dbo.acclist.PrimaryLavelID = 35) AND (dbo.acclist.is_ledger < 2) " & vbCrLf &
-                                                   "                                                    ORDER BY dbo.ListMaster.nm,dbo.acclist.nm", eConnString.Company, -100)
+                                                   "                                                    ORDER BY dbo.ListMaster.nm,dbo.acclist.nm", eConnString.BussinessOrData, -100)
         GridControl1.DataSource = obs
     End Sub
 

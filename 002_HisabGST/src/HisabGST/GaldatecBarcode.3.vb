@@ -45,7 +45,7 @@ Partial Public Class GaldatecBarcode
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 ' The combo shows nm and stores hID, which is bound to taxID further down.
-                .DataSource = DataMaster.oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.Company, -100)
+                .DataSource = DataMaster.oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 ' Nothing is preselected, so a new line does not take the first tax rate by
                 ' default.
                 .SelectedIndex = -1
@@ -142,10 +142,10 @@ Partial Public Class GaldatecBarcode
             ' With no lines, the "1 = 0" queries still return the columns but no rows, so the grid
             ' and the totals bindings have a schema to work with.
             If obs.Count > 0 Then
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & _myHguid.ToSave & " ORDER BY hID", eConnString.Company, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & _myHguid.ToSave & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 Me.obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             Else
-                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.Company, -100)
+                Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 Me.obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
 
@@ -180,7 +180,7 @@ Partial Public Class GaldatecBarcode
             Me.DataGridView1.GoRowBottom()
 
             ' Loaded empty here; only the column layout is needed at this point.
-            Me.dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.Company, -100)
+            Me.dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             With Me.dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True
@@ -291,7 +291,7 @@ Partial Public Class GaldatecBarcode
                 If oAEM1.editmode And oAEM1.addmode = False Then
                     ' Fetches only the newest dr_side=1 ledger row, ordered by journal_dt, for the
                     ' same referance and item. It feeds the read-only purchase panel.
-                    obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & myReferance.ToSave & " AND itemID =" & Me.obs.Current("ItemID").ToString & " ORDER BY journal_dt DESC", eConnString.Company, -100)
+                    obsItemLedger.DataSource = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & myReferance.ToSave & " AND itemID =" & Me.obs.Current("ItemID").ToString & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                     If obsItemLedger.Count > 0 Then
                         txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
                         ' Lot percent and item discount percent are shown together as one figure.

@@ -45,7 +45,7 @@ Partial Public Class GaldatecBarcode
             ' A zero or negative choice leaves dtComponents empty. No lines are inserted, but the
             ' grid is still reloaded.
             If CDbl(frmList.myChoice) > 0 Then
-                dtComponents = DataMaster.oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID" & vbCrLf & "                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & frmList.myChoice.ToString(), eConnString.Company, -100)
+                dtComponents = DataMaster.oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID" & vbCrLf & "                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & frmList.myChoice.ToString(), eConnString.BussinessOrData, -100)
             End If
             ' dtItems only stages values between the lookups and the inserts. It is never bound or
             ' saved itself.
@@ -94,7 +94,7 @@ Partial Public Class GaldatecBarcode
                         newRow("TaxAmt") = dtBatch.Rows(0)("TradeRate") * compRow("qty") * obs1.Current("taxpercent") / 100
                         ' The purchase rate comes from the newest dr_side=1 ledger row for the
                         ' same reference and item. If there is none, Prate stays DBNull.
-                        Using dtLedger As DataTable = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(dtBatch.Rows(0)("referance").ToString()) & " AND itemID =" & compRow("ChildItemHID").ToString() & " ORDER BY journal_dt DESC", eConnString.Company, -100)
+                        Using dtLedger As DataTable = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(dtBatch.Rows(0)("referance").ToString()) & " AND itemID =" & compRow("ChildItemHID").ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
                             If dtLedger.Rows.Count > 0 Then
                                 newRow("Prate") = dtLedger.Rows(0)("Prate").ToString()
                             End If
@@ -234,7 +234,7 @@ Partial Public Class GaldatecBarcode
                 prm.Add(pMultiMRP)
                 prm.Add(pAddlCessRt)
                 prm.Add(pAddlCessAmt)
-                DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.Company, prm, -100)
+                DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, prm, -100)
                 ' The first parameter is read back as a success flag. On false, the third
                 ' parameter's value is shown and the loop moves to the next row.
                 If CType(prm(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
@@ -246,7 +246,7 @@ Partial Public Class GaldatecBarcode
         Next
         ' The grid is reloaded from the ledger view by journal GUID. It therefore lists every line
         ' of this voucher, not only the ones just added, ordered by hID.
-        DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Company, -100)
+        DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData, -100)
         ' Both the navigator and the grid are moved to their last row before focus goes to btnAdd.
         RecNavigator1.GotoBottom()
         DataGridView1.GoRowBottom()

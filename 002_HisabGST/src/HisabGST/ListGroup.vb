@@ -132,7 +132,7 @@ ext1:
                     tmpPrIMARYID.ToString & "," & _
                     ToSave(update_by)
             Try
-                oSQL.Run.InsertCommand(tmptable, fields, strval, HisabSys.eConnString.Company)
+                oSQL.Run.InsertCommand(tmptable, fields, strval, HisabSys.eConnString.BussinessOrData)
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
@@ -207,7 +207,7 @@ ext1:
                 Dim tmpTable As String = "ListGroup"
                 Dim TmpWhere As String = oLIB.GetExpr("hID", tmpID, HisabSys.eDataType.Strings)
                 Try
-                    oSQL.Run.DeleteCommand(tmpTable, TmpWhere, HisabSys.eConnString.Company)
+                    oSQL.Run.DeleteCommand(tmpTable, TmpWhere, HisabSys.eConnString.BussinessOrData)
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                     MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)

@@ -68,7 +68,7 @@ Public Class ListMaster
 
             With cboUnderGroup
                 ' Only active groups with hID above 1 can be chosen.
-                .DataSource = oSQL.openQuery("select nm,hID from ListGroup WHERE hID>1 AND is_inactive = 'False' ORDER BY nm", eConnString.Company, -100)
+                .DataSource = oSQL.openQuery("select nm,hID from ListGroup WHERE hID>1 AND is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 ' Starts with no group selected, so a record must supply one or BeforeSave rejects
@@ -201,7 +201,7 @@ Public Class ListMaster
                 ' The id is read from the current row before deleting and reset to 0 afterwards,
                 ' whether or not the delete went ahead.
                 tempID = obs.Current("hID")
-                oSQL.Run.DeleteCommand("ListMaster", GetExpr("hID", tempID, eDataType.Numeric), eConnString.Company)
+                oSQL.Run.DeleteCommand("ListMaster", GetExpr("hID", tempID, eDataType.Numeric), eConnString.BussinessOrData)
             Else
                 e.Cancel = True
             End If
@@ -270,7 +270,7 @@ Public Class ListMaster
     Private Sub RefreshList()
         Try
             ' Rebinds obs to a fresh read of ListMaster, so added or deleted rows show up.
-            obs.DataSource = oSQL.openQuery("SELECT * FROM ListMaster", eConnString.Company, -100)
+            obs.DataSource = oSQL.openQuery("SELECT * FROM ListMaster", eConnString.BussinessOrData, -100)
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try

@@ -20,10 +20,10 @@ Public Class ReSerial
     Private Sub ReSerial_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Dim cnt As Integer = 0
-            cnt = Run.GetValue("SELECT count(table_name) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = N'journal1'", eConnString.Company)
+            cnt = Run.GetValue("SELECT count(table_name) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = N'journal1'", eConnString.BussinessOrData)
             ' A journal1 left over from a run that stopped early would make the CREATE TABLE below
             ' fail.
-            If cnt > 0 Then Run.NonQuery("drop table journal1", eConnString.Company, -100)
+            If cnt > 0 Then Run.NonQuery("drop table journal1", eConnString.BussinessOrData, -100)
             ' Sales and Service Outward start unchecked, so by default their bill numbers are left
             ' as they are.
             chkSales.Checked = False
@@ -48,9 +48,9 @@ Public Class ReSerial
 	                        [edit_user] [int] NULL,
 	                        [editTime] [datetime] NULL
                         ) ON [PRIMARY]"
-            Run.NonQuery(sql, eConnString.Company, -100)
+            Run.NonQuery(sql, eConnString.BussinessOrData, -100)
 
-            Run.NonQuery("DELETE From journal1", eConnString.Company, -100)
+            Run.NonQuery("DELETE From journal1", eConnString.BussinessOrData, -100)
             Dim vsql As String = "INSERT INTO journal1 " &
                                     "Select hID, journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, " &
                                     "DrAccID, CrAccID, dr_amt, dr_side, entryScreen, is_memo, create_user, createTime, edit_user, editTime " &
@@ -58,18 +58,18 @@ Public Class ReSerial
             ' An ORDER BY on an INSERT does not fix the order of later reads. UpdateSerial sorts
             ' again on the same keys.
             Dim osql As String = "' order by journal_dt, entryScreen, hID"
-            Run.NonQuery(vsql + "OpenStock" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "OpenBal" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "Purchase" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "SalesReturn" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "Sales" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "PurchaseReturn" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "Receive" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "Journal" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "Contra" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "Payment" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "ServiceInward" + osql, eConnString.Company, -100)
-            Run.NonQuery(vsql + "ServiceOutward" + osql, eConnString.Company, -100)
+            Run.NonQuery(vsql + "OpenStock" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "OpenBal" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "Purchase" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "SalesReturn" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "Sales" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "PurchaseReturn" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "Receive" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "Journal" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "Contra" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "Payment" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "ServiceInward" + osql, eConnString.BussinessOrData, -100)
+            Run.NonQuery(vsql + "ServiceOutward" + osql, eConnString.BussinessOrData, -100)
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try
@@ -93,7 +93,7 @@ Public Class ReSerial
             ProgressBarControl1.Update()
         End If
         If chkOpenBal.Checked = True Then
-            serialno = Run.GetValue("SELECT journal FROM VoucherSerial", eConnString.Company)
+            serialno = Run.GetValue("SELECT journal FROM VoucherSerial", eConnString.BussinessOrData)
             UpdateSerial("OpenBal", serialno)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -124,7 +124,7 @@ Public Class ReSerial
             ProgressBarControl1.Update()
         End If
         If ChkJournal.Checked = True Then
-            serialno = Run.GetValue("SELECT journal FROM VoucherSerial", eConnString.Company)
+            serialno = Run.GetValue("SELECT journal FROM VoucherSerial", eConnString.BussinessOrData)
             UpdateSerial("Journal", serialno)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -140,22 +140,22 @@ Public Class ReSerial
             ProgressBarControl1.Update()
         End If
         If ChkServiceInward.Checked = True Then
-            serialno = Run.GetValue("SELECT PurchaseBill FROM VoucherSerial", eConnString.Company)
+            serialno = Run.GetValue("SELECT PurchaseBill FROM VoucherSerial", eConnString.BussinessOrData)
             UpdateSerial("tmpSerial", 0)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
         End If
         If chkServiceOutward.Checked = True Then
-            serialno = Run.GetValue("SELECT salesbill FROM VoucherSerial", eConnString.Company)
+            serialno = Run.GetValue("SELECT salesbill FROM VoucherSerial", eConnString.BussinessOrData)
             UpdateSerial("ServiceOutward", serialno)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
         End If
         '---UPDATE VOUCHER ID---
-        Run.NonQuery("update journal set journal.voucher_no=journal1.voucher_no,journal.voucher_id=journal1.voucher_id from journal join journal1 on (journal.hID=journal1.hID)", eConnString.Company, -100)
+        Run.NonQuery("update journal set journal.voucher_no=journal1.voucher_no,journal.voucher_id=journal1.voucher_id from journal join journal1 on (journal.hID=journal1.hID)", eConnString.BussinessOrData, -100)
         ' This is reached only if every step succeeded. After an exception, journal1 remains until
         ' the next Load replaces it.
-        Run.NonQuery("drop table journal1", eConnString.Company, -100)
+        Run.NonQuery("drop table journal1", eConnString.BussinessOrData, -100)
         BtnReserial.Enabled = True
         Me.HisabForm.CloseButtonDisabled = False
         MessageBox.Show("Completed Successfully")
@@ -188,7 +188,7 @@ Public Class ReSerial
                     sObj.TABLEc = "journal1"
                     sObj.SETc = oLIB.GetExpr("voucher_no", serialno.ToString, eDataType.Numeric)
                     sObj.WHEREc = "journalGUID = " + ToSave(strID)
-                    Run.UpdateCommand(sObj.GetSql, eConnString.Company)
+                    Run.UpdateCommand(sObj.GetSql, eConnString.BussinessOrData)
                 End If
             Next
         End If
@@ -203,44 +203,44 @@ Public Class ReSerial
             Case "OpenStock"
                 ' SQL Server STR right-pads the number to ten characters, so the trim is needed.
                 ' For example, STR(7) gives '         7', which becomes '7'.
-                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET journal=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET journal=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "OpenBal"
-                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET journal=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET journal=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "Receive"
-                Run.NonQuery("update journal1 SET voucher_id='Rec-'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET ReceiptVoucher=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id='Rec-'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET ReceiptVoucher=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "Payment"
-                Run.NonQuery("update journal1 SET voucher_id='Pay-'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET PaymentVoucher=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id='Pay-'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET PaymentVoucher=" + serialno.ToString, eConnString.BussinessOrData, -100)
             ' Purchase only updates the counter here. The voucher_id values already in the rows
             ' are kept.
             Case "Purchase"
-                Run.NonQuery("update VoucherSerial SET PurchaseBill=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update VoucherSerial SET PurchaseBill=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "Sales"
                 ' The prefix and suffix are embedded as SQL literals, so their quotes are doubled.
                 ' For example, prefix INV/ with number 7 gives 'INV/7'.
-                Run.NonQuery("update journal1 SET voucher_id='" + Microsoft.VisualBasic.Replace(pfx, "'", "''") + "'+LTRIM(RTRIM(str(voucher_no)))+'" + Microsoft.VisualBasic.Replace(sfx, "'", "''") + "' where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET salesbill=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id='" + Microsoft.VisualBasic.Replace(pfx, "'", "''") + "'+LTRIM(RTRIM(str(voucher_no)))+'" + Microsoft.VisualBasic.Replace(sfx, "'", "''") + "' where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET salesbill=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "SalesReturn"
-                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET salesreturn=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET salesreturn=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "PurchaseReturn"
-                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET purchasereturn=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET purchasereturn=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "Journal"
-                Run.NonQuery("update journal1 SET voucher_id='J'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET journal=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id='J'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET journal=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "Contra"
-                Run.NonQuery("update journal1 SET voucher_id='Con-'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET contra=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id='Con-'+LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET contra=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "ServiceInward"
-                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET PurchaseBill=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET PurchaseBill=" + serialno.ToString, eConnString.BussinessOrData, -100)
             Case "ServiceOutward"
-                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.Company, -100)
-                Run.NonQuery("update VoucherSerial SET salesbill=" + serialno.ToString, eConnString.Company, -100)
+                Run.NonQuery("update journal1 SET voucher_id=LTRIM(RTRIM(str(voucher_no))) where entryscreen=" + ToSave(entryscreen), eConnString.BussinessOrData, -100)
+                Run.NonQuery("update VoucherSerial SET salesbill=" + serialno.ToString, eConnString.BussinessOrData, -100)
         End Select
         dt.Dispose()
     End Sub

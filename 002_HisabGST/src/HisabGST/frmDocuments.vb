@@ -171,7 +171,7 @@ Public Class frmDocuments
             ' picked, because update_picture does nothing when strPhoto is empty.
             oUS.SETc = oLIB.GetExpr("FileTitle", txtTitle.Text.ToString, eDataType.Strings)
             oUS.WHEREc = "hGUID=" + ToSave(obs.Current("hGUID").ToString)
-            oSQL.Run.UpdateCommand(oUS.GetSql, eConnString.Company)
+            oSQL.Run.UpdateCommand(oUS.GetSql, eConnString.BussinessOrData)
 
             update_picture(obs.Current("hGUID").ToString)
             strhGUID = ""
@@ -416,7 +416,7 @@ Public Class frmDocuments
                         "," & oLIB.GetExpr("FileExtension", extension, eDataType.Strings) &
                         "," & oLIB.GetExpr("FileSizeC", fileSize, eDataType.Strings)
             oUS.WHEREc = "hGUID=" + ToSave(hGUID)
-            oSQL.Run.UpdateCommand(oUS.GetSql, eConnString.Company)
+            oSQL.Run.UpdateCommand(oUS.GetSql, eConnString.BussinessOrData)
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)

@@ -56,7 +56,7 @@ Public Class frmImportFromOldEBA
             Try
                 ' The import is refused when the count is over 100. Only accounts above hID 100
                 ' are ever copied.
-                Dim checkallready As Integer = HisabSys.DataMaster.oSQL.Run.GetCount("acclist", "hID", HisabSys.eConnString.Company, "")
+                Dim checkallready As Integer = HisabSys.DataMaster.oSQL.Run.GetCount("acclist", "hID", HisabSys.eConnString.BussinessOrData, "")
                 If (checkallready > 100) Then
                     MessageBox.Show("Already have data import not possible")
                 Else
@@ -176,7 +176,7 @@ Public Class frmImportFromOldEBA
             ' underGroupID takes PrimaryLavelID, and nccd and cess start at 0. hIDs already in the
             ' target are skipped, so a rerun does not duplicate items. identity_insert is switched
             ' off in the same batch.
-            Run.NonQuery("set identity_insert " + TargetDb + ".dbo.items on INSERT into " + TargetDb + ".dbo.items ([hID],[itemcode],[nm],[itemAlias],[underGroupID],[unitID],[packing],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[hasComponent],[is_ledger],[sapcode],[nccd],[cess],[PrimaryLavelID],[isReadonly],[is_inactive],[create_user],[createTime],[edit_user],[editTime]) select [hID],[itemcode],[nm],[itemAlias],[PrimaryLavelID],[unitID],[packing],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[hasComponent],[is_ledger],[sapcode],0 as [nccd],0 as [cess],[PrimaryLavelID],[isReadonly],[is_inactive],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.items where " + SourceDb + ".dbo.items.hID not in (select hID from " + TargetDb + ".dbo.items) set identity_insert " + TargetDb + ".dbo.items off", HisabSys.eConnString.Company, -100)
+            Run.NonQuery("set identity_insert " + TargetDb + ".dbo.items on INSERT into " + TargetDb + ".dbo.items ([hID],[itemcode],[nm],[itemAlias],[underGroupID],[unitID],[packing],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[hasComponent],[is_ledger],[sapcode],[nccd],[cess],[PrimaryLavelID],[isReadonly],[is_inactive],[create_user],[createTime],[edit_user],[editTime]) select [hID],[itemcode],[nm],[itemAlias],[PrimaryLavelID],[unitID],[packing],[hsn],[DrugType],[mfgID],[taxID],[BinID],[maintainBatch],[hasComponent],[is_ledger],[sapcode],0 as [nccd],0 as [cess],[PrimaryLavelID],[isReadonly],[is_inactive],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.items where " + SourceDb + ".dbo.items.hID not in (select hID from " + TargetDb + ".dbo.items) set identity_insert " + TargetDb + ".dbo.items off", HisabSys.eConnString.BussinessOrData, -100)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
             'Items Complete
@@ -205,38 +205,38 @@ Public Class frmImportFromOldEBA
 
             ' Each target discount table is emptied first, so the copy replaces the target's
             ' discounts instead of merging with them.
-            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.item_discount", HisabSys.eConnString.Company, -100)
+            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.item_discount", HisabSys.eConnString.BussinessOrData, -100)
             Run.NonQuery(" INSERT INTO " + TargetDb + ".dbo.item_discount" +
                          " (customerid,vendorid,itemID,TradeDiscPercent," +
                          "idiscPercent,ReturnTradeDiscPercent,ReturnIdiscPercent)" +
                          " SELECT customerid,vendorid,itemID,TradeDiscPercent," +
                          "idiscPercent,ReturnTradeDiscPercent,ReturnIdiscPercent" +
-                         " FROM " + SourceDb + ".dbo.item_discount", HisabSys.eConnString.Company, 1000)
+                         " FROM " + SourceDb + ".dbo.item_discount", HisabSys.eConnString.BussinessOrData, 1000)
 
-            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.mfg_discount", HisabSys.eConnString.Company, -100)
+            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.mfg_discount", HisabSys.eConnString.BussinessOrData, -100)
             Run.NonQuery(" INSERT INTO " + TargetDb + ".dbo.mfg_discount" +
                                      " (customerid,vendorid,mfgID,TradeDiscPercent,ReturnDiscPercent)" +
                                      " SELECT customerid,vendorid,mfgID,TradeDiscPercent,ReturnDiscPercent" +
-                                     " FROM " + SourceDb + ".dbo.mfg_discount", HisabSys.eConnString.Company, 10000)
+                                     " FROM " + SourceDb + ".dbo.mfg_discount", HisabSys.eConnString.BussinessOrData, 10000)
 
-            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.trade_discount", HisabSys.eConnString.Company, -100)
+            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.trade_discount", HisabSys.eConnString.BussinessOrData, -100)
             Run.NonQuery(" INSERT INTO " + TargetDb + ".dbo.trade_discount" +
                          " (customerid,vendorid,TradeDiscPercent,ReturnDiscPercent)" +
                          " SELECT customerid,vendorid,TradeDiscPercent,ReturnDiscPercent" +
-                         " FROM " + SourceDb + ".dbo.trade_discount", HisabSys.eConnString.Company, -100)
+                         " FROM " + SourceDb + ".dbo.trade_discount", HisabSys.eConnString.BussinessOrData, -100)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
             'Discount Routine Complete
 
             'Start routine company data
-            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.company", HisabSys.eConnString.Company, -100)
+            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.company", HisabSys.eConnString.BussinessOrData, -100)
             ' SELECT * inserts by column position, so both company tables must have the same
             ' columns in the same order.
             Run.NonQuery(" INSERT INTO " + TargetDb + ".dbo.company" +
-                        " SELECT * FROM " + SourceDb + ".dbo.company", HisabSys.eConnString.Company, -100)
+                        " SELECT * FROM " + SourceDb + ".dbo.company", HisabSys.eConnString.BussinessOrData, -100)
             ' Replaces the source co_code copied above with the target code. Otherwise the master
             ' update below would not match the target company.
-            Run.NonQuery("update " + TargetDb + ".dbo.company set co_code = " + oLIB.Strings.ToSave(txtTargetDatabase.Text.Trim()), HisabSys.eConnString.Company, -100)
+            Run.NonQuery("update " + TargetDb + ".dbo.company set co_code = " + oLIB.Strings.ToSave(txtTargetDatabase.Text.Trim()), HisabSys.eConnString.BussinessOrData, -100)
             ' Copies name, address, registration, dates and pwd into the master.dbo.company row
             ' that has the target code.
             Run.NonQuery(
@@ -251,9 +251,9 @@ Public Class frmImportFromOldEBA
             'company data completed
 
             'Voucher Serial start
-            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.VoucherSerial", HisabSys.eConnString.Company, -100)
+            Run.NonQuery("DELETE FROM " + TargetDb + ".dbo.VoucherSerial", HisabSys.eConnString.BussinessOrData, -100)
             Run.NonQuery("INSERT INTO " + TargetDb + ".dbo.VoucherSerial (salesbill,PurchaseBill,cashmemo,journal,salesreturn,purchasereturn,quotation,PurchaseOrder,MemoJournal,ItemReceive,ItemIssue,ReceiptVoucher,PaymentVoucher,contra) 
-                    SELECT salesbill,PurchaseBill,cashmemo,journal,salesreturn,purchasereturn,quotation,PurchaseOrder,MemoJournal,ItemReceive,ItemIssue,ReceiptVoucher,PaymentVoucher,contra FROM " + SourceDb + ".dbo.VoucherSerial", HisabSys.eConnString.Company, -100)
+                    SELECT salesbill,PurchaseBill,cashmemo,journal,salesreturn,purchasereturn,quotation,PurchaseOrder,MemoJournal,ItemReceive,ItemIssue,ReceiptVoucher,PaymentVoucher,contra FROM " + SourceDb + ".dbo.VoucherSerial", HisabSys.eConnString.BussinessOrData, -100)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
             'Voucherserial complete
@@ -269,7 +269,7 @@ Public Class frmImportFromOldEBA
             ProgressBarControl1.Update()
             ' Journals keep their hID, so the JournalID values set on details and item rows stay
             ' valid in the target. Rows already present are skipped.
-            Run.NonQuery("set identity_insert " + TargetDb + ".dbo.journal on INSERT into " + TargetDb + ".dbo.journal ([hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID],[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo],[create_user],[createTime],[edit_user],[editTime]) SELECT [hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID],[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.journal WHERE " + SourceDb + ".dbo.journal.hID not in (select hID from " + TargetDb + ".dbo.journal) set identity_insert " + TargetDb + ".dbo.journal off", HisabSys.eConnString.Company, 10000)
+            Run.NonQuery("set identity_insert " + TargetDb + ".dbo.journal on INSERT into " + TargetDb + ".dbo.journal ([hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID],[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo],[create_user],[createTime],[edit_user],[editTime]) SELECT [hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID],[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.journal WHERE " + SourceDb + ".dbo.journal.hID not in (select hID from " + TargetDb + ".dbo.journal) set identity_insert " + TargetDb + ".dbo.journal off", HisabSys.eConnString.BussinessOrData, 10000)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
             'journal route complete
@@ -282,7 +282,7 @@ Public Class frmImportFromOldEBA
             Run.NonQuery("update " + SourceDb + ".dbo.journalDetails set journalDetails.RouteID=table2.hID from " + SourceDb + ".dbo.journalDetails join " + TargetDb + ".dbo.ListMaster as table2 on (" + SourceDb + ".dbo.journalDetails.id1 COLLATE SQL_Latin1_General_CP1_CI_AS)=(table2.hGUID COLLATE SQL_Latin1_General_CP1_CI_AS)", 10000)
             ' Only details whose journal has not yet been given details in the target are
             ' inserted, so a rerun adds none for those journals.
-            Run.NonQuery("INSERT into " + TargetDb + ".dbo.journalDetails ([JournalID],[journalGUID],[create_user],[createTime],[edit_user],[editTime],[EffectDate],[EffectReferance],[AddDescription],[AddAmt],[LessDescription],[LessAmt],[RoundOffAmt],[GrossAmt],[AdjDescription],[AdjAmt],[AdjReferance],[T1],[T2],[T3],[T4],[T5],[T6],[T7],[T8],[T9],[T10],[T11],[T12],[T13],[T14],[T15],[N1],[N2],[N3],[N4],[N5],[D1],[D2],[D3],[D4],[D5],[YN1],[YN2],[YN3],[YN4],[YN5],[id1]) SELECT [JournalID],[journalGUID],[create_user],[createTime],[edit_user],[editTime],[EffectDate],[EffectReferance],[AddDescription],[AddAmt],[LessDescription],[LessAmt],[RoundOffAmt],[GrossAmt],[AdjDescription],[AdjAmt],[AdjReferance],[T1],[T2],[T3],[T4],[T5],[T6],[T7],[T8],[T9],[T10],[T11],[T12],[T13],[T14],[T15],[N1],[N2],[N3],[N4],[N5],[D1],[D2],[D3],[D4],[D5],[YN1],[YN2],[YN3],[YN4],[YN5],[RouteID] from " + SourceDb + ".dbo.journalDetails WHERE " + SourceDb + ".dbo.journalDetails.JournalID in (select JournalID from " + TargetDb + ".dbo.journal) AND " + SourceDb + ".dbo.journalDetails.JournalID not in (select JournalID from " + TargetDb + ".dbo.journalDetails)", HisabSys.eConnString.Company, 10000)
+            Run.NonQuery("INSERT into " + TargetDb + ".dbo.journalDetails ([JournalID],[journalGUID],[create_user],[createTime],[edit_user],[editTime],[EffectDate],[EffectReferance],[AddDescription],[AddAmt],[LessDescription],[LessAmt],[RoundOffAmt],[GrossAmt],[AdjDescription],[AdjAmt],[AdjReferance],[T1],[T2],[T3],[T4],[T5],[T6],[T7],[T8],[T9],[T10],[T11],[T12],[T13],[T14],[T15],[N1],[N2],[N3],[N4],[N5],[D1],[D2],[D3],[D4],[D5],[YN1],[YN2],[YN3],[YN4],[YN5],[id1]) SELECT [JournalID],[journalGUID],[create_user],[createTime],[edit_user],[editTime],[EffectDate],[EffectReferance],[AddDescription],[AddAmt],[LessDescription],[LessAmt],[RoundOffAmt],[GrossAmt],[AdjDescription],[AdjAmt],[AdjReferance],[T1],[T2],[T3],[T4],[T5],[T6],[T7],[T8],[T9],[T10],[T11],[T12],[T13],[T14],[T15],[N1],[N2],[N3],[N4],[N5],[D1],[D2],[D3],[D4],[D5],[YN1],[YN2],[YN3],[YN4],[YN5],[RouteID] from " + SourceDb + ".dbo.journalDetails WHERE " + SourceDb + ".dbo.journalDetails.JournalID in (select JournalID from " + TargetDb + ".dbo.journal) AND " + SourceDb + ".dbo.journalDetails.JournalID not in (select JournalID from " + TargetDb + ".dbo.journalDetails)", HisabSys.eConnString.BussinessOrData, 10000)
             ' Rewrites AdjReferance values that hold a source journal hGUID into that row's
             ' journalGUID.
             Run.NonQuery("update " + TargetDb + ".dbo.journalDetails set AdjReferance=table2.journalGUID
@@ -312,7 +312,7 @@ Public Class frmImportFromOldEBA
             ProgressBarControl1.Update()
             ' Every copied stock row gets itemtype 2 and zero NCCD and cess. hIDs already in the
             ' target are skipped.
-            Run.NonQuery("set identity_insert " + TargetDb + ".dbo.ItemTran on INSERT into " + TargetDb + ".dbo.ItemTran ([hID],[JournalID],[journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[NCCDPercent],[NCCDAmt],[CessPercent],[CessAmt],[cst_rt],[gross_amt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[dr_side],[is_memo],[create_user],[createTime],[edit_user],[editTime],[remarks],[referance],[isvalid],[binID],[itemtype],[Excise],[EDamt]) SELECT [hID],[JournalID],[journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],0 as [NCCDPercent],0 as [NCCDAmt],0 as [CessPercent],0 as [CessAmt],[cst_rt],[gross_amt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[dr_side],[is_memo],[create_user],[createTime],[edit_user],[editTime],[remarks],[referance],[isvalid],[binID],2 as [itemtype],[Excise],[EDamt] from " + SourceDb + ".dbo.ItemTran WHERE " + SourceDb + ".dbo.ItemTran.hID not in (select hID from " + TargetDb + ".dbo.ItemTran) set identity_insert " + TargetDb + ".dbo.ItemTran off", HisabSys.eConnString.Company, 10000)
+            Run.NonQuery("set identity_insert " + TargetDb + ".dbo.ItemTran on INSERT into " + TargetDb + ".dbo.ItemTran ([hID],[JournalID],[journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],[NCCDPercent],[NCCDAmt],[CessPercent],[CessAmt],[cst_rt],[gross_amt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[dr_side],[is_memo],[create_user],[createTime],[edit_user],[editTime],[remarks],[referance],[isvalid],[binID],[itemtype],[Excise],[EDamt]) SELECT [hID],[JournalID],[journalGUID],[ItemID],[barcodeID],[batch],[mybatch],[expdt],[qty],[freeqty],[totqty],[totSaleQty],[SaleUnitID],[billqty],[billUnitID],[billRate],[TaxRate],[prate],[mrpall],[mrpbeforetax],[idiscPercent],[TradeDiscPercent],[SplDiscAmt],[TaxID],[TaxAfterDisc],[TaxonFree],[TaxPercent],[TaxAmt],0 as [NCCDPercent],0 as [NCCDAmt],0 as [CessPercent],0 as [CessAmt],[cst_rt],[gross_amt],[TradeRate],[NetTradeRate],[NetRate],[PrevRate],[TaxableAmt],[NetAmt],[dr_side],[is_memo],[create_user],[createTime],[edit_user],[editTime],[remarks],[referance],[isvalid],[binID],2 as [itemtype],[Excise],[EDamt] from " + SourceDb + ".dbo.ItemTran WHERE " + SourceDb + ".dbo.ItemTran.hID not in (select hID from " + TargetDb + ".dbo.ItemTran) set identity_insert " + TargetDb + ".dbo.ItemTran off", HisabSys.eConnString.BussinessOrData, 10000)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
             'itemTran route complete
@@ -328,7 +328,7 @@ Public Class frmImportFromOldEBA
             ProgressBarControl1.Update()
             ' Only details whose stock row now exists in the target are copied, and each ItranID
             ' is copied at most once across reruns.
-            Run.NonQuery("INSERT into " + TargetDb + ".dbo.ItranDetails ([ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate],[brforegst],[vendorid],[create_user],[createTime],[edit_user],[editTime]) SELECT [ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate],[brforegst],[vendorid],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.ItranDetails WHERE " + SourceDb + ".dbo.ItranDetails.ItranID in (select hID from " + TargetDb + ".dbo.ItemTran) and " + SourceDb + ".dbo.ItranDetails.ItranID not in (select ItranID from " + TargetDb + ".dbo.ItranDetails)", HisabSys.eConnString.Company, 10000)
+            Run.NonQuery("INSERT into " + TargetDb + ".dbo.ItranDetails ([ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate],[brforegst],[vendorid],[create_user],[createTime],[edit_user],[editTime]) SELECT [ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate],[brforegst],[vendorid],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.ItranDetails WHERE " + SourceDb + ".dbo.ItranDetails.ItranID in (select hID from " + TargetDb + ".dbo.ItemTran) and " + SourceDb + ".dbo.ItranDetails.ItranID not in (select ItranID from " + TargetDb + ".dbo.ItranDetails)", HisabSys.eConnString.BussinessOrData, 10000)
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
             ' Accounts whose underGroupGUID matched no source group are still 0 after the join

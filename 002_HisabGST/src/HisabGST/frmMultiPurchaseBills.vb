@@ -82,7 +82,7 @@ Public Class frmMultiPurchaseBills
             ' Single quotes are doubled so the date text cannot end the SQL literal early.
             Condition = "select journal_dt,voucher_id,GrossAmt,nm,identifier,voucher_no from Purchase where journal_dt between '" & (_DateFrom.ToString.Trim).Replace("'", "''") & "' And '" & (_DateTo.ToString.Trim).Replace("'", "''") & "' ORDER BY journal_dt, voucher_no"
 
-            Bills = DataMaster.oSQL.openQuery(Condition, eConnString.Company, -100)
+            Bills = DataMaster.oSQL.openQuery(Condition, eConnString.BussinessOrData, -100)
             With Me.GridControl1
                 .DataSource = Bills
             End With
@@ -155,7 +155,7 @@ Public Class frmMultiPurchaseBills
                 Condition = "select journal_dt,voucher_id,GrossAmt,nm,identifier,voucher_no from Purchase where journal_dt between '" & (_DateFrom.ToString.Trim).Replace("'", "''") & "' And '" & (_DateTo.ToString.Trim).Replace("'", "''") & "' And ltrim(rtrim(nm)) = '" & (Me.cboCrAc.Text.Trim).Replace("'", "''") & "'ORDER BY journal_dt, voucher_no"
             End If
 
-            Bills = DataMaster.oSQL.openQuery(Condition, eConnString.Company, -100)
+            Bills = DataMaster.oSQL.openQuery(Condition, eConnString.BussinessOrData, -100)
             With Me.GridControl1
                 .DataSource = Bills
             End With

@@ -103,7 +103,7 @@ Partial Public Class frmPurTranWholesaleGST
                         ' When YN1 is true, cess is charged on an MRP-based value instead of the
                         ' taxable value. If MRP is zero the cess amount is not touched.
                         Dim myyn1 = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " + _
-                                                      obs1.Current("hID").ToString, eConnString.Company)
+                                                      obs1.Current("hID").ToString, eConnString.BussinessOrData)
                         If myyn1 IsNot Nothing Then
                             If myyn1 = True Then
                                 Dim lnCessRate As Decimal = 0
@@ -155,7 +155,7 @@ Partial Public Class frmPurTranWholesaleGST
 
                 If txtAddlCessRt.Value > 0 Then
                     Dim CessOn = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + _
-                                                       obs1.Current("hID").ToString, eConnString.Company)
+                                                       obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If CessOn.ToString.Trim <> "" Then
                         ' These two values make the additional cess a fixed rate per quantity. Any
                         ' other non-blank value makes it a percent of the bill amount.
@@ -397,11 +397,11 @@ Partial Public Class frmPurTranWholesaleGST
             ' Counting first avoids converting an absent row. With no discount row, or on an
             ' error, the result is 0.
             Dim myCount = oSQL.Run.GetValue("SELECT count(vendorid) FROM item_discount WHERE vendorid= " + myVendorID.ToString + _
-                                            " AND itemID = " + myitemID.ToString + " AND (idiscPercent is not null)", eConnString.Company)
+                                            " AND itemID = " + myitemID.ToString + " AND (idiscPercent is not null)", eConnString.BussinessOrData)
             If myCount IsNot Nothing Then
                 If myCount > 0 Then
                     lnDiscPer = CDec(oSQL.Run.GetValue("SELECT idiscPercent FROM item_discount WHERE vendorid= " + myVendorID.ToString + _
-                                                       " AND itemID = " + myitemID.ToString, eConnString.Company))
+                                                       " AND itemID = " + myitemID.ToString, eConnString.BussinessOrData))
                 End If
             End If
             Return lnDiscPer

@@ -35,7 +35,7 @@ Partial Public Class frmSalesRetuTranWholesale
             With cboTaxPercent
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.Company, -100)
+                .DataSource = oSQL.openQuery("select listvalue,nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.BussinessOrData, -100)
                 ' With index -1 nothing is preselected until the binding supplies a value.
                 .SelectedIndex = -1
             End With
@@ -110,12 +110,12 @@ Partial Public Class frmSalesRetuTranWholesale
             If obs.Count > 0 Then
                 ' The GUID goes through ToSave before it is joined into the SQL. The journal ID is
                 ' an Integer, so only digits can reach its query.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(myHguid) & " ORDER BY HID", eConnString.Company, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(myHguid) & " ORDER BY HID", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT JournalID,JournalGUID,TotNetTrade,TotMRP,TotTrade,NetAmt,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE JournalID = " & myJournalID.ToString(), -100)
             Else
                 ' With no detail rows, WHERE 1 = 0 still returns an empty table with the same
                 ' columns, so the captions, widths and indexed column formats below still apply.
-                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE 1 = 0 ", eConnString.Company, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedger WHERE 1 = 0 ", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT JournalID,JournalGUID,TotNetTrade,TotMRP,TotTrade,NetAmt,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0", -100)
             End If
             With DataGridView1
@@ -150,7 +150,7 @@ Partial Public Class frmSalesRetuTranWholesale
             DataGridView1.GoRowBottom()
 
             'side Part
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt FROM CurrentItemTran WHERE 1=0", eConnString.Company, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             With dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True

@@ -13,7 +13,7 @@ Partial Public Class frmSalesRetuTranWholesale
                 ' Filters on the journal GUID, so every detail line of this journal gets the same
                 ' invoice and date, not only the selected row.
                 r.WHEREc = "journalGUID=" & HisabSys.oLIB.Strings.ToSave(_myHguid)
-                HisabSys.DataMaster.oSQL.Run.UpdateCommand(r.GetSql, HisabSys.eConnString.Company)
+                HisabSys.DataMaster.oSQL.Run.UpdateCommand(r.GetSql, HisabSys.eConnString.BussinessOrData)
                 With RecNavigator1
                     ' Goes back to the same record by hID so the written values show.
                     .GotoID(obs.Current("hID"))

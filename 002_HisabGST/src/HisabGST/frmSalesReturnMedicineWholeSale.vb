@@ -101,7 +101,7 @@ Public Class frmSalesReturnMedicineWholeSale
             Dim CountJournal As Integer = 0
 
 
-            CountJournal = CInt(oSQL.Run.GetValue("SELECT COUNT(CrAccID) FROM journal WHERE dr_side=1 AND entryScreen='SalesReturn'  AND EntryType='SalesReturn' AND CrAccID=" & _myCustomerID.ToString, eConnString.Company))
+            CountJournal = CInt(oSQL.Run.GetValue("SELECT COUNT(CrAccID) FROM journal WHERE dr_side=1 AND entryScreen='SalesReturn'  AND EntryType='SalesReturn' AND CrAccID=" & _myCustomerID.ToString, eConnString.BussinessOrData))
 
             With RecNavigator1
                 .SetConnString()
@@ -188,7 +188,7 @@ Public Class frmSalesReturnMedicineWholeSale
                 Dim iCount As Integer
                 ' Deletion is refused while item rows still point at this journal, so the items
                 ' must be removed through Open Details first.
-                iCount = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)), eConnString.Company)
+                iCount = oSQL.Run.GetValue("SELECT COUNT(journalGUID) FROM ItemTran WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)), eConnString.BussinessOrData)
 
                 If iCount > 0 Then
                     HisabSys.oLIB.Msg.Show("Transaction present purchase delete not possible", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Information)
@@ -211,7 +211,7 @@ Public Class frmSalesReturnMedicineWholeSale
         Try
             If oAEM1.addmode Then
                 lblAdjustedBill.Text = ""
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.Company, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 ' The default date is clamped into the company's opening-to-closing range. For
                 ' example, a default before the opening date becomes the opening date.
                 If (Master.Default_dt >= Company.OpeningDt) And (Master.Default_dt <= Company.ClosingDt) Then
@@ -344,7 +344,7 @@ Public Class frmSalesReturnMedicineWholeSale
             param.Add(sqlParam30)
             param.Add(sqlParam31)
 
-            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.Company, param, -100)
+            oSQL.Paramertic.RunStored("usp_AddPurchaseSale", eConnString.BussinessOrData, param, -100)
 
             ' The outcome is read from the first and third entries of the collection. The input
             ' parameters are appended after the entries MkParam3Collection creates, so those
@@ -415,7 +415,7 @@ Public Class frmSalesReturnMedicineWholeSale
                 param.Add(sqlparam3)
                 param.Add(sqlParam30)
 
-                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.Company, param, -100)
+                oSQL.Paramertic.RunStored("usp_DeleteJournal", eConnString.BussinessOrData, param, -100)
 
                 ' Same contract as the save: the first entry holds the success flag and the third
                 ' holds the message.
@@ -484,28 +484,28 @@ Public Class frmSalesReturnMedicineWholeSale
                     ' not listed here prints nothing.
                     If oOPTION1.PrinterType.Trim = "DMP80" And oOPTION1.CrNote.Trim = "CrNote1" Then
                         Dim oReports As New oReports.DOS
-                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                         oReports.CrNote1(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger, lblAdjustedBill.Text)
                     ElseIf oOPTION1.PrinterType.Trim = "DMP80" And oOPTION1.CrNote.Trim = "CrNote2" Then
                         Dim oReports As New oReports.DOS
-                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                         oReports.CrNote2(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger, lblAdjustedBill.Text)
                     ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.CrNote.Trim = "CrNote1" Then
                         Dim oReports As New oReports.WIN
-                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                         ' The laser layouts print only when the journal has at least one item row.
                         If obsReportItemLedger.Count > 0 Then
                             oReports.SaleReturn1(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger)
                         End If
                     ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.CrNote.Trim = "CrNote2" Then
                         Dim oReports As New oReports.WIN
-                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                         If obsReportItemLedger.Count > 0 Then
                             oReports.SaleReturn2(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger)
                         End If
                     ElseIf oOPTION1.PrinterType.Trim = "Laser" And oOPTION1.CrNote.Trim = "CrNote4" Then
                         Dim oReports As New oReports.WIN
-                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+                        obsReportItemLedger.DataSource = oSQL.openQuery("select * from ItemLedgerForSaleReturnPrint WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                         If obsReportItemLedger.Count > 0 Then
                             oReports.SaleReturn4(obs.Current("journalGUID").ToString, obs, obs1, obsReportItemLedger)
                         End If
@@ -636,7 +636,7 @@ Public Class frmSalesReturnMedicineWholeSale
             ' keep the previous record.
             If obs.Count > 0 Then
                 obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)), -100)
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)), -100)
                 If obsTotal.Count > 0 Then
                     ' The item totals and bill reference load only when the totals are positive.
@@ -660,7 +660,7 @@ Public Class frmSalesReturnMedicineWholeSale
                 End If
             Else
                 obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.Company, -100)
+                DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
                 obsAdjustedBillRef.DataSource = oSQL.openQuery("SELECT '' AS REFERANCE FROM AdjustedReturn WHERE 1=0", -100)
             End If
@@ -705,9 +705,9 @@ Public Class frmSalesReturnMedicineWholeSale
         Try
             If cboCrAc.SelectedIndex > -1 Then
                 ' The account's identifier field is used as the address.
-                txtName.Text = CStr(oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.Company))
+                txtName.Text = CStr(oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData))
                 Dim obj1 As Object
-                obj1 = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.Company)
+                obj1 = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                 If obj1.ToString.Length > 0 Then
                     txtAddress.Text = obj1.ToString
 
@@ -872,7 +872,7 @@ Public Class frmSalesReturnMedicineWholeSale
             param.Add(sqlParam36)
             param.Add(sqlParam37)
 
-            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.Company, param, -100)
+            oSQL.Paramertic.RunStored("usp_EditPurchaseSale", eConnString.BussinessOrData, param, -100)
 
             ' Same contract as the save: the first entry holds the success flag and the third
             ' holds the message.
@@ -907,9 +907,9 @@ Public Class frmSalesReturnMedicineWholeSale
 
             If cboCrAc.SelectedIndex > -1 Then
 
-                txtName.Text = CStr(oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.Company))
+                txtName.Text = CStr(oSQL.Run.GetValue("SELECT nm FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData))
                 Dim obj1 As Object
-                obj1 = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.Company)
+                obj1 = oSQL.Run.GetValue("SELECT identifier FROM AccountsList WHERE hID = " & cboCrAc.SelectedValue.ToString, eConnString.BussinessOrData)
                 If obj1.ToString.Length > 0 Then
                     txtAddress.Text = obj1.ToString
 
@@ -1092,7 +1092,7 @@ Public Class frmSalesReturnMedicineWholeSale
         ' opening, so the two must be kept in step.
         If obs.Count > 0 Then
             obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)), -100)
-            DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.Company, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)) & " ORDER BY hID", eConnString.BussinessOrData, -100)
             obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave((obs.Current("journalGUID").ToString)), -100)
             If obsTotal.Count > 0 Then
                 If obsTotal.Current("TotGross") > 0 Then
@@ -1112,7 +1112,7 @@ Public Class frmSalesReturnMedicineWholeSale
             End If
         Else
             obs1.DataSource = oSQL.openQuery("SELECT * FROM journalDetails WHERE 1 = 0", -100)
-            DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.Company, -100)
+            DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
             obsTotal.DataSource = oSQL.openQuery("SELECT TotGross,TotTax,TotCess FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             obsAdjustedBillRef.DataSource = oSQL.openQuery("SELECT '' AS REFERANCE FROM AdjustedReturn WHERE 1=0", -100)
         End If

@@ -593,7 +593,7 @@ Public Class oOption
         Try
             Dim sSQL As String = "SELECT TOP 1 * FROM [GeneralOptions] ;"
             Dim oREAD As SqlClient.SqlDataReader
-            oREAD = oSQL.Reader(sSQL, eConnString.Company)
+            oREAD = oSQL.Reader(sSQL, eConnString.BussinessOrData)
             If oREAD.HasRows Then
                 While oREAD.Read()
                     _TaxonFreePurchase = oREAD("TaxonFreePurchase")
@@ -748,7 +748,7 @@ Public Class oOption
         Try
             Dim sSQL As String = "SELECT TOP 1 * FROM [PreviousCompany] ;"
             Dim oREAD As SqlClient.SqlDataReader
-            oREAD = oSQL.Reader(sSQL, eConnString.Company)
+            oREAD = oSQL.Reader(sSQL, eConnString.BussinessOrData)
             If oREAD.HasRows Then
                 While oREAD.Read()
                     _ConnPreviousYear = IIf(IsDBNull(oREAD("co_code1")), "", oREAD("co_code1")).ToString.Trim

@@ -106,7 +106,7 @@ Partial Public Class DOS
                 ' once. Free goods are valued at MRP: MRP 50 with 2 free adds 100 to totFree.
                 Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
 
-                Using dr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sql, eConnString.Company)
+                Using dr As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                     If dr.HasRows Then
                         Do While dr.Read
                             TotRowCount = dr("totCount")
@@ -587,11 +587,11 @@ Partial Public Class DOS
                     Dim ledgerBalance As Decimal
                     If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                         ledgerBalance = 0
-                        ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                        ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         If IsDBNull(ledgerBalance) Then
                         Else
                             If ledgerBalance <> 0 Then
-                                ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                                ledgerBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                             Else
                                 ledgerBalance = 0
                             End If

@@ -102,7 +102,7 @@ Partial Public Class DOS
                 ' qty. With no item rows the SUM columns come back as DBNull, CDec throws and the
                 ' bill goes to ShowError.
                 Dim strSql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                Using rdrTotals As SqlDataReader = oSQL.Run.Reader(strSql, eConnString.Company)
+                Using rdrTotals As SqlDataReader = oSQL.Run.Reader(strSql, eConnString.BussinessOrData)
                     If rdrTotals.HasRows Then
                         ' An aggregate without GROUP BY returns exactly one row, so this loop runs
                         ' once.
@@ -513,11 +513,11 @@ Partial Public Class DOS
                     ' sets Cols(0), so it keeps the amount-in-words text from the row above.
                     If oOPTION1.PrintBalanceOnBill = True Then
                         Dim LedgerBalance As Decimal = 0
-                        LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                        LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         If IsDBNull(LedgerBalance) Then
                         Else
                             If LedgerBalance <> 0 Then
-                                LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                                LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                             Else
                                 LedgerBalance = 0
                             End If

@@ -113,7 +113,7 @@ Namespace HisabGST.oReports
                     "SUM(TaxAmt) as totTax " &
                     "FROM itemtran WHERE journalID = " & journalID.ToString
 
-                    Using d As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(t, eConnString.Company)
+                    Using d As SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(t, eConnString.BussinessOrData)
                         If d.HasRows Then
 
                             While d.Read()
@@ -589,11 +589,11 @@ Namespace HisabGST.oReports
                         ' :: " when both are present.
                         If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
                             dLedBalance = 0.0
-                            dLedBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                            dLedBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                             If (IsDBNull(dLedBalance)) Then
                             Else
                                 If Not dLedBalance = Decimal.Zero Then
-                                    dLedBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                                    dLedBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                                 Else
                                     dLedBalance = Decimal.Zero
                                 End If

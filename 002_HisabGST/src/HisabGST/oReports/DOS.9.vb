@@ -72,7 +72,7 @@ Partial Public Class DOS
                 Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax " &
                     "FROM itemtran WHERE journalID = " & journalID.ToString
 
-                Using r = DataMaster.oSQL.Run.Reader(sql, eConnString.Company)
+                Using r = DataMaster.oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                     If r.HasRows Then
                         While r.Read
                             iTotItem = r("totCount")
@@ -532,11 +532,11 @@ Partial Public Class DOS
                     Dim dNetBalance As Decimal
                     If oOPTION1.PrintBalanceOnBill Then
                         dNetBalance = 0
-                        dNetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                        dNetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
 
                         If IsDBNull(dNetBalance) Then
                         ElseIf dNetBalance <> 0 Then
-                            dNetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.Company)
+                            dNetBalance = DataMaster.oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
                         Else
                             dNetBalance = 0
                         End If

@@ -104,7 +104,7 @@ Partial Public Class WIN
                 & "SUM(TaxAmt) as totTax" _
                 & " FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID" _
                 & " WHERE journalID = " & journalID.ToString
-                    Using ocmd = oSQL.Run.Reader(sql, eConnString.Company)
+                    Using ocmd = oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                         If ocmd.HasRows Then
                             ' The aggregate yields a single row, so this loop assigns the totals
                             ' once.

@@ -14,8 +14,7 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Friend Declare Ansi Function SendMessageA Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Friend Declare Ansi Function SendMessageA Lib "user32.dll" (ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    Friend Declare Auto Function GetWindow Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal uCmd As Integer) As IntPtr
-    Friend Declare Auto Function GetWindow Lib "user32.dll" (ByVal hWnd As Integer, ByVal uCmd As Integer) As Integer
+    Private Declare Auto Function GetWindow32 Lib "user32.dll" Alias "GetWindow" (ByVal hWnd As IntPtr, ByVal uCmd As Integer) As IntPtr
     Private Declare Auto Function SetWindowLong32 Lib "user32.dll" Alias "SetWindowLong" (ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
     Private Declare Auto Function SetLayeredWindowAttributes32 Lib "user32.dll" Alias "SetLayeredWindowAttributes" (ByVal hWnd As IntPtr, ByVal crKey As Integer, ByVal bAlpha As Byte, ByVal dwFlags As Integer) As Boolean
     Private Declare Auto Function GetSystemMenu32 Lib "user32.dll" Alias "GetSystemMenu" (ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
@@ -27,8 +26,8 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Declare Auto Function ShellExecute Lib "shell32.dll" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
     Friend Declare Function GetCurrentProcess Lib "kernel32.dll" () As IntPtr
     Friend Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
-    Friend Declare Function CoInitialize Lib "ole32.dll" (ByVal pvReserved As IntPtr) As Integer
-    Friend Declare Sub CoUninitialize Lib "ole32.dll" ()
+    Private Declare Function CoInitialize32 Lib "ole32.dll" Alias "CoInitialize" (ByVal pvReserved As IntPtr) As Integer
+    Private Declare Sub CoUninitialize32 Lib "ole32.dll" Alias "CoUninitialize" ()
 
     ''' <summary>
     ''' The window-menu and layered-window calls; where user32 is not there (Mono), they do nothing and
@@ -49,6 +48,22 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Shared Function SetLayeredWindowAttributes(ByVal hWnd As IntPtr, ByVal crKey As Integer, ByVal bAlpha As Byte, ByVal dwFlags As Integer) As Boolean
         Return OnUser32(Function() SetLayeredWindowAttributes32(hWnd, crKey, bAlpha, dwFlags))
     End Function
+    Friend Shared Function GetWindow(ByVal hWnd As IntPtr, ByVal uCmd As Integer) As IntPtr
+        Return OnUser32(Function() GetWindow32(hWnd, uCmd))
+    End Function
+    Friend Shared Function GetWindow(ByVal hWnd As Integer, ByVal uCmd As Integer) As Integer
+        Return GetWindow(New IntPtr(hWnd), uCmd).ToInt32()
+    End Function
+    ''' <summary>COM initialisation; where ole32 is not there (Mono), nothing to initialise.</summary>
+    Friend Shared Function CoInitialize(ByVal pvReserved As IntPtr) As Integer
+        Return OnUser32(Function() CoInitialize32(pvReserved))
+    End Function
+    Friend Shared Sub CoUninitialize()
+        OnUser32(Function()
+                     CoUninitialize32()
+                     Return 0
+                 End Function)
+    End Sub
     Private Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
         Try
             Return f()

@@ -413,7 +413,7 @@ Namespace HisabSys.Controls
 
             ' Msg 15 matches the border-drawing branch in WndProc. Passing this message at the end
             ' redraws the flat border for the new state.
-            DebugMsg.Msg = 15
+            DebugMsg.Msg = 15 : DebugMsg.HWnd = Handle
 
             If Enabled Then currentColor = ColorsNormal.Border Else currentColor = ColorsDisabled.Border
             If Enabled = False Then
