@@ -192,9 +192,9 @@ Friend Class LstViewCollapsibleGroup
     End Function
 
     Friend Shared Sub setGroupState(ByVal lvGroup As ListViewGroup, ByVal state As ListViewGroupState)
-        ' Does nothing on Windows versions below 6 (before Vista), or for a group not yet in a
+        ' Does nothing off Windows or on Windows versions below 6 (before Vista), or for a group not yet in a
         ' list view.
-        If Environment.OSVersion.Version.Major < 6 Then Return
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT OrElse Environment.OSVersion.Version.Major < 6 Then Return
         If lvGroup Is Nothing OrElse lvGroup.ListView Is Nothing Then Return
 
         ' Invoke re-runs this method on the control's thread and waits for it to finish.
@@ -224,7 +224,7 @@ Friend Class LstViewCollapsibleGroup
     End Sub
 
     Friend Shared Sub setGroupHeader(ByVal lvGroup As ListViewGroup, ByVal header As String, Optional ByVal bAppended As Boolean = True)
-        If Environment.OSVersion.Version.Major < 6 Then Return
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT OrElse Environment.OSVersion.Version.Major < 6 Then Return
         If lvGroup Is Nothing OrElse lvGroup.ListView Is Nothing Then Return
 
         If lvGroup.ListView.InvokeRequired Then
@@ -257,7 +257,7 @@ Friend Class LstViewCollapsibleGroup
     End Sub
 
     Friend Shared Sub setGroupFooter(ByVal lvGroup As ListViewGroup, ByVal footer As String)
-        If Environment.OSVersion.Version.Major < 6 Then Return
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT OrElse Environment.OSVersion.Version.Major < 6 Then Return
         If lvGroup Is Nothing OrElse lvGroup.ListView Is Nothing Then Return
 
         If lvGroup.ListView.InvokeRequired Then

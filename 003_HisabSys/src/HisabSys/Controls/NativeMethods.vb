@@ -143,17 +143,47 @@ Friend NotInheritable Class LvNativeMethods
     <DllImport("user32.dll", EntryPoint:="SendMessage")> _
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As HDHITTESTINFO) As IntPtr
     End Function
-    <DllImport("user32.dll")> _
-    Friend Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
+    <DllImport("user32.dll", EntryPoint:="GetWindowRect")> _
+    Private Shared Function GetWindowRectNative(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
     End Function
     <DllImport("user32.dll", EntryPoint:="GetClientRect")> _
     Private Shared Function GetClientRectNative(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
     End Function
-    <DllImport("user32.dll")> _
-    Friend Shared Function GetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer) As Integer
+    <DllImport("user32.dll", EntryPoint:="GetWindowLong")> _
+    Private Shared Function GetWindowLongNative(ByVal hWnd As IntPtr, ByVal nIndex As Integer) As Integer
     End Function
-    <DllImport("user32.dll")> _
+    <DllImport("user32.dll", EntryPoint:="GetScrollPos")> _
+    Private Shared Function GetScrollPosNative(ByVal hWnd As IntPtr, ByVal nBar As Integer) As Integer
+    End Function
+
+    ''' <summary>
+    ''' The screen rectangle of a window: of the control itself where the handle is one of this
+    ''' program's, else from user32; False where neither knows it (user32 missing under Mono).
+    ''' </summary>
+    Friend Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
+        Dim c As Control = Control.FromHandle(hWnd)
+        If c IsNot Nothing Then
+            Dim r As Rectangle = c.RectangleToScreen(c.ClientRectangle)
+            lpRect.left = r.Left : lpRect.top = r.Top : lpRect.right = r.Right : lpRect.bottom = r.Bottom
+            Return True
+        End If
+        Dim rc As RECT
+        Dim ok As Boolean = OnUser32(Function() GetWindowRectNative(hWnd, rc))
+        lpRect = rc
+        Return ok
+    End Function
+    Friend Shared Function GetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer) As Integer
+        Return OnUser32(Function() GetWindowLongNative(hWnd, nIndex))
+    End Function
     Private Shared Function GetScrollPos(ByVal hWnd As IntPtr, ByVal nBar As Integer) As Integer
+        Return OnUser32(Function() GetScrollPosNative(hWnd, nBar))
+    End Function
+    Private Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
+        Try
+            Return f()
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            Return Nothing
+        End Try
     End Function
 
     ''' <summary>
@@ -166,7 +196,7 @@ Friend NotInheritable Class LvNativeMethods
             Return True
         End If
         Dim rc As RECT
-        If Not GetClientRectNative(hWnd, rc) Then Return False
+        If Not OnUser32(Function() GetClientRectNative(hWnd, rc)) Then Return False
         rect = New Rectangle(rc.left, rc.top, rc.right - rc.left, rc.bottom - rc.top)
         Return True
     End Function
