@@ -11,8 +11,7 @@ Public Class DbTests
     Private Shared Co As String
 
     ' Business and system data on SQL Server, catalog hisab, as MainSql.Config sets them.
-    Private Shared Sub UseCatalog(db As String)
-        oLIB.CULTURE.SetHisabCulture()
+    Friend Shared Sub UseCatalog(db As String)
         SystemData.Master.InitProductName(Sec, SqlServerStandIn.Home & "\", "Hisab GST") ' install folder (DATA\, BIN\)
         SystemData.Master.InitSysDatabaseType(Sec, eDataBaseTyp.SQLServer)
         Dim d As New DataManager.SQL(SystemData.Master.LoginNm, db, SystemData.Master.LoginPwd(Sec), True)
@@ -99,9 +98,9 @@ Public Class DbTests
 
     ' A voucher saved as the entry screens save it (SalesGST, frmPurchaseMedicineWholesale, CashbookPaymentNew); returns
     ' the row the screen shows (hID, journalGUID), which its item lines point at.
-    Private Shared ReadOnly Dt As New Date(2024, 5, 10)
+    Private Shared ReadOnly Dt As New Date(2024, 5, 10) ' sent as the screens' ToLongDateString text in the program's culture
     Private Shared Function Voucher(sp As String, entry As String, dr As Integer, cr As Integer, amt As Decimal, side As Integer) As DataRow
-        Dim ps = Proc(sp, "@journal_dt", SqlDbType.NVarChar, Dt.ToLongDateString, "@EntryType", SqlDbType.Char, entry, "@entryScreen", SqlDbType.Char, entry,
+        Dim ps = Proc(sp, "@journal_dt", SqlDbType.NVarChar, Dt.ToString("D", oLIB.CULTURE.GetIndia), "@EntryType", SqlDbType.Char, entry, "@entryScreen", SqlDbType.Char, entry,
                       "@DrAccID", SqlDbType.Int, dr, "@CrAccID", SqlDbType.Int, cr, "@dr_amt", SqlDbType.Decimal, amt, "@dr_side", SqlDbType.Int, side,
                       "@create_user", SqlDbType.Int, 1)
         Assert.AreEqual(True, ps(0).Value, CStr(ps(2).Value))
@@ -145,7 +144,7 @@ Public Class DbTests
         Dim g = Voucher("usp_InsertJournal", "Payment", 44, 43, 100D, 1)("journalGUID").ToString
         Dim ps = Proc("usp_UpdateJournal", "@journalGUID", SqlDbType.VarChar, g, "@DrAccID", SqlDbType.Int, 44, "@CrAccID", SqlDbType.Int, 43,
                       "@dr_amt", SqlDbType.Decimal, 120D, "@dr_side", SqlDbType.TinyInt, 1, "@edit_user", SqlDbType.Int, 1,
-                      "@journal_dt", SqlDbType.NVarChar, Dt.ToLongDateString, "@journal_remarks", SqlDbType.VarChar, "edited") ' as CashbookPaymentNew
+                      "@journal_dt", SqlDbType.NVarChar, Dt.ToString("D", oLIB.CULTURE.GetIndia), "@journal_remarks", SqlDbType.VarChar, "edited") ' as CashbookPaymentNew
         Assert.AreEqual(True, ps(0).Value, CStr(ps(2).Value))
         Dim w = " FROM AccountsLedger WHERE journalGUID = " & oLIB.Strings.ToSave(g)
         Assert.AreEqual(120D, oSQL.Run.GetValue("SELECT SUM(amount)" & w & " AND DrAccID = 44"))

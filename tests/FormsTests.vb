@@ -1,33 +1,131 @@
 Imports NUnit.Framework
+Imports HisabSys
 
-''' <summary>Builds every form class of a part, as the program does before it shows one.</summary>
+''' <summary>Builds, shows and closes every form class of a part, as the program does with each window it opens, with
+''' the program's data on the SQL Server stand-in and a company open. A UI-thread timer records any other window that
+''' opens meanwhile (an error or message box) as a failure and closes it, so the run never waits for a click.</summary>
 <TestFixture>
 Public Class FormsTests
+    Private Shared Co As String
 
-    Friend Shared Function BuildEachForm(ByVal part As Reflection.Assembly) As List(Of String)
+    ' The company is created and opened as a user does it: Company > Open, frmOPENCO answered with the new company.
+    <OneTimeSetUp>
+    Public Sub OpenCompany()
+        ' the install folder holds the program's files, as oLIB.Versions reads HisabSys.dll there
+        IO.File.Copy(GetType(oLIB).Assembly.Location, IO.Path.Combine(SqlServerStandIn.Home, "HisabSys.dll"), True)
+        DbTests.UseCatalog("hisab")
+        Assert.IsTrue(SystemData.Master.IsValidCompanyTableSure)
+        Co = SystemData.Company.Master.CreateNewCompanyThermo("Forms Test Traders", New Date(2024, 4, 1))
+        Assert.IsNotEmpty(Co)
+        Dim failed = WithWatch(Sub() SystemData.Company.Dialogs.CompanyOpen(), Nothing,
+                               Function(f)
+                                   If f.GetType.Name <> "frmOPENCO" Then Return False
+                                   Dim lv = CType(f.Controls.Find("lstViewCO1", True)(0), ListView)
+                                   lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text.Trim = Co).Selected = True
+                                   f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                                   Return True
+                               End Function)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub DeleteCompany()
+        If String.IsNullOrEmpty(Co) Then Return
+        SystemData.Company.Master.Co_Close()
+        DbTests.UseCatalog("hisab")
+        Assert.IsTrue(SystemData.Company.Master.del(Co, True))
+        Co = Nothing
+    End Sub
+
+    ''' <summary>Runs work on the UI thread while a timer answers the windows that <paramref name="answer"/> knows and
+    ''' records every other window that opens beside <paramref name="own"/>, and each exception the message loop reports.
+    ''' HisabSys's own handler (MyError, an error window) is set aside meanwhile: under Mono a second exception while that
+    ''' window is open ends the process.</summary>
+    Friend Shared Function WithWatch(work As Action, own As HashSet(Of Form), answer As Func(Of Form, Boolean)) As List(Of String)
+        Dim failed As New List(Of String), seen As New HashSet(Of Form)(If(own, New HashSet(Of Form)))
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) failed.Add(Describe(e.Exception))
+        Dim myError = CType([Delegate].CreateDelegate(GetType(Threading.ThreadExceptionEventHandler), GetType(oLIB).Assembly.GetType("HisabSys.MyError"), "MYThreadHandler"), Threading.ThreadExceptionEventHandler)
+        For i = 1 To 20 : RemoveHandler Application.ThreadException, myError : Next
+        Dim t As New Timer With {.Interval = 200}, clock = Stopwatch.StartNew()
+        AddHandler t.Tick,
+            Sub()
+                If clock.Elapsed.TotalSeconds > 60 Then
+                    failed.Add("timeout") : t.Stop()
+                    For Each f In Application.OpenForms.Cast(Of Form).ToList() : f.Dispose() : Next
+                End If
+                For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                    If Not f.Visible OrElse seen.Contains(f) OrElse (own IsNot Nothing AndAlso own.Contains(f)) Then Continue For
+                    seen.Add(f)
+                    If answer IsNot Nothing AndAlso answer(f) Then Continue For
+                    failed.Add("window " & f.GetType.Name & " '" & f.Text & "': " & Shows(f))
+                    f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                Next
+            End Sub
+        AddHandler Application.ThreadException, onError
+        t.Start()
+        Try
+            work()
+        Catch ex As Exception
+            failed.Add(Describe(If(ex.InnerException, ex)))
+        Finally
+            t.Stop()
+            RemoveHandler Application.ThreadException, onError
+            AddHandler Application.ThreadException, myError
+        End Try
+        Return failed
+    End Function
+
+    ''' <summary>A message box's text, else the texts of a window's controls.</summary>
+    Private Shared Function Shows(f As Form) As String
+        Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
+        Return If(CStr(text), String.Join(" / ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text).Where(Function(x) x <> "")))
+    End Function
+
+    ' Message boxes that a form shows by design when it is opened and closed with no entry made.
+    Private Shared ReadOnly Expected As New Dictionary(Of String, String) From {
+        {"HisabGST.CustomerGSTN", "1"}, ' Load shows the row count of its order list
+        {"HisabGST.frmPOMedicineWholesale", "Select Supplier"}} ' the supplier box's Validating, as it loses focus on Close
+
+    Private Shared Function Describe(ex As Exception) As String
+        Return ex.GetType.Name & " " & ex.Message & " @ " & String.Join(" | ", ex.StackTrace.Split(ChrW(10)).Select(Function(l) l.Trim).Where(Function(l) Not l.StartsWith("at Microsoft.VisualBasic.CompilerServices") AndAlso Not l.StartsWith("at (wrapper")).Take(4))
+    End Function
+
+    Friend Shared Function ShowEachForm(part As Reflection.Assembly) As List(Of String)
         Dim failed As New List(Of String)
         For Each t As Type In part.GetTypes()
             If t.IsAbstract OrElse Not GetType(Form).IsAssignableFrom(t) OrElse t.GetConstructor(Type.EmptyTypes) Is Nothing Then Continue For
-            Try
-                Using f As Form = CType(Activator.CreateInstance(t), Form)
-                End Using
-            Catch ex As Exception
-                Dim inner As Exception = If(ex.InnerException, ex)
-                failed.Add(t.FullName & ": " & inner.GetType().Name & " " & inner.Message)
-            End Try
+            Dim own As New HashSet(Of Form)
+            failed.AddRange(WithWatch(
+                Sub()
+                    Using f As Form = CType(Activator.CreateInstance(t), Form)
+                        own.Add(f)
+                        f.Show()
+                        Dim clock = Stopwatch.StartNew()
+                        Do While clock.ElapsedMilliseconds < 300 : Application.DoEvents() : Loop
+                        f.Close()
+                        Application.DoEvents()
+                    End Using
+                End Sub, own, Function(w) Expected.ContainsKey(t.FullName) AndAlso Shows(w) = Expected(t.FullName) AndAlso w.BeginInvoke(New MethodInvoker(AddressOf w.Close)) IsNot Nothing).Select(Function(e) t.FullName & ": " & e))
         Next
         Return failed
     End Function
 
     <Test>
-    Public Sub EachFormOfHisabSysIsBuilt()
-        Dim failed As List(Of String) = BuildEachForm(GetType(HisabSys.oLIB).Assembly)
+    Public Sub EachFormOfHisabSysIsBuiltAndShown()
+        Dim failed As List(Of String) = ShowEachForm(GetType(HisabSys.oLIB).Assembly)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
     End Sub
 
     <Test>
-    Public Sub EachFormOfHisabSAPIsBuilt()
-        Dim failed As List(Of String) = BuildEachForm(GetType(HisabSAP.Reports).Assembly)
+    Public Sub EachFormOfHisabSAPIsBuiltAndShown()
+        Dim failed As List(Of String) = ShowEachForm(GetType(HisabSAP.Reports).Assembly)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+    End Sub
+
+    <Test>
+    Public Sub EachFormOfHisabGSTIsBuiltAndShown()
+        Dim failed As List(Of String) = ShowEachForm(GetType(HisabGST.aMDIParent_SQL).Assembly)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
     End Sub
 

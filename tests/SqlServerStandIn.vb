@@ -27,7 +27,9 @@ Public Class SqlServerStandIn
         ' as the start script does: the template catalog and its backup, then master's own tables
         RunStandIn(exe, "--script", DataDir, "hisab", Path.Combine(Root, "002_HisabGST", "src", "Data", "hisab.sql"), Path.Combine(Home, "DATA", "hisab.bak"))
         RunStandIn(exe, "--script", DataDir, "master", Path.Combine(Root, "003_HisabSys", "src", "Data", "master.sql"))
-        Server = Process.Start(New ProcessStartInfo("mono", Quote(exe, Port.ToString, DataDir)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        ' the server ends with this process: its shell waits on our stdin and stops it when the pipe closes
+        Server = Process.Start(New ProcessStartInfo("bash", "-c 'mono ""$0"" $1 ""$2"" & read; kill $!' " & Quote(exe, Port.ToString, DataDir)) With
+                               {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True})
         Dim ready = Server.StandardOutput.ReadLineAsync()
         If Not ready.Wait(30000) OrElse ready.Result Is Nothing OrElse Not ready.Result.StartsWith("SQL Server stand-in listening") Then
             StopServer() : Assert.Fail("SQL Server stand-in did not start on port " & Port)
@@ -38,7 +40,8 @@ Public Class SqlServerStandIn
 
     <OneTimeTearDown>
     Public Sub StopServer()
-        If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.Kill() : Server.WaitForExit()
+        Data.SqlClient.SqlConnection.ClearAllPools() : Application.Exit()
+        If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.StandardInput.Close() : Server.WaitForExit()
         If OldDir IsNot Nothing Then Environment.CurrentDirectory = OldDir
         Try : Directory.Delete(Tmp, True) : Catch : End Try
     End Sub

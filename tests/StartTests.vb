@@ -2,8 +2,10 @@ Imports NUnit.Framework
 Imports HisabSys
 
 ' The program's start as a user meets it on a new install, against the SQL Server stand-in of SqlServerStandIn:
-' registration window (trial), login, create-company, main window, close. A UI-thread timer answers the windows the
-' start opens, as the user would click them. Submit ends in Application.Exit, so this fixture runs last (by name).
+' HisabGST's Sub Main (LocalUsrRole handlers, status bar, aMDIParent_SQL as main form) and MainSql.Config, then the
+' registration window (trial), login, create-company, the main window and its close. A UI-thread timer answers the
+' windows, as the user would click them. The start runs once a process (Submit ends in Application.Exit): this
+' fixture runs last (by name), and HisabGST's own start is an explicit test, run alone.
 <TestFixture>
 Public Class StartTests
     Private Const Sec As String = "<security-code>" ' the program's start code (HisabGstES.MainSql)
@@ -17,12 +19,17 @@ Public Class StartTests
         f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
     End Sub
 
+    Private Shared Function Handlers(evt As String) As String
+        Dim d = CType(GetType(SystemEvents).GetField(evt & "Event", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), [Delegate])
+        Return String.Join(",", d.GetInvocationList().Select(Function(h) h.Method.DeclaringType.Name & "." & h.Method.Name))
+    End Function
+
+    ' HisabSys's start path alone (Config.Init as MainSql.Config sets it), with a plain form as the main form.
     <Test>
     Public Sub NewInstallRunsInTrialLogsInCreatesCompanyAndShowsMainForm()
-        ' a new install: no company yet, and a product name that has no trial record on this machine
         Dim master = DataMaster.oSQL.mkConnString("master", SystemData.Master.LoginNm, SystemData.Master.LoginPwd(Sec))
         If DataMaster.oSQL.IsTableExist5("company", master) Then DataMaster.oSQL.Run.NonQuery("DELETE FROM company", master)
-        Dim product = "Hisab GST test " & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim product = "Hisab GST test " & Guid.NewGuid.ToString("N").Substring(0, 8) ' no trial record of it yet
         Dim seen As New List(Of String), events As New List(Of String), answered As New HashSet(Of Form)
         Dim coCode = "", coName = "", catalog = "", trialLeft = ""
         Dim main As New Form With {.Text = "Hisab GST"}
@@ -102,4 +109,109 @@ Public Class StartTests
                          "CompanyCodeChanged", "CompanyCodeChanged"}, events.ToArray(), trace)
     End Sub
 
+    ' Explicit: run it alone (bash tests/run --where "test=~RealStart"); it fails now at the company open (see
+    ' /tmp/work/start-notes.txt: GST's GeneralOptions read, error box whose Cancel ends the UI thread).
+    <Test, Explicit("HisabGST's start; one start a process")>
+    Public Sub RealStartRunsInTrialCreatesCompanyAndShowsMainWindow()
+        ' a new install: no company yet; no trial record of the product on this machine (see hadTrial)
+        Dim master = DataMaster.oSQL.mkConnString("master", SystemData.Master.LoginNm, SystemData.Master.LoginPwd(Sec))
+        If DataMaster.oSQL.IsTableExist5("company", master) Then DataMaster.oSQL.Run.NonQuery("DELETE FROM company", master)
+        Dim hadTrial = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Hisab GST") IsNot Nothing
+        Dim seen As New List(Of String), events As New List(Of String), answered As New HashSet(Of Form)
+        Dim trialLeft = "", title = "", menus = "", status = "", catalog = "", wall = False, moved = False
+        AddHandler SystemEvents.UserChanged, Sub() events.Add("UserChanged")
+        AddHandler SystemEvents.AfterCreateCompany, Sub() events.Add("AfterCreateCompany")
+        AddHandler SystemEvents.CompanyCodeChanged, Sub() events.Add("CompanyCodeChanged")
+        AddHandler SystemEvents.BeforeCloseCompany, Sub() events.Add("BeforeCloseCompany")
+        Dim clock = Stopwatch.StartNew()
+        Dim t As New Timer With {.Interval = 250}
+        AddHandler t.Tick,
+            Sub()
+                If Not moved Then
+                    ' HisabHome is the runner's folder here: the data location (DevMediaLOC, as MainSql.Config's
+                    ' SetProductName sets it) becomes the fixture's install folder before anything is kept there
+                    SystemData.Master.InitProductName(Sec, SqlServerStandIn.Home & "\", SystemData.Master.ProductName)
+                    moved = True
+                End If
+                For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                    If Not f.Visible OrElse answered.Contains(f) Then Continue For
+                    Select Case f.GetType.Name
+                        Case "frmHISLOCK"
+                            trialLeft = Find(f, "lblAmtRemain").Text
+                            seen.Add("frmHISLOCK " & Find(f, "cmdTrial1").Text) : Click(f, "cmdTrial1")
+                        Case "frmMsgSplash"
+                            seen.Add("splash " & Find(f, "lblMessage").Text.Trim)
+                        Case "frmLOGIN"
+                            Find(f, "txtUSR_NM1").Text = "admin"
+                            CType(Find(f, "cboGRP1"), ComboBox).SelectedIndex = 1 ' System
+                            Find(f, "txtPWD1").Text = "<admin-password>" ' the admin row the start writes (oSQL.DDL.InsertAdminUser55)
+                            seen.Add("frmLOGIN") : Click(f, "btnOK1")
+                        Case "frmCREATECO"
+                            Find(f, "txtCO_NM1").Text = "Start Test Traders"
+                            seen.Add("frmCREATECO") : Click(f, "btnAdd")
+                        Case "frmMSG"
+                            seen.Add("frmMSG " & f.Text) : Click(f, "btnOK")
+                        Case "frmQUIT"
+                            seen.Add("frmQUIT") : Click(f, "btnOK")
+                        Case "frmGeneralOptions", "frmBACKUP"
+                            seen.Add(f.GetType.Name) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                        Case "frmErrorBox" ' HisabGST's error box: its Cancel ends the UI thread, so it is closed
+                            seen.Add("frmErrorBox " & Find(f, "txtError").Text.Trim & " @ " & String.Join(" < ", Find(f, "txtStack").Text.Split(CChar(vbLf)).Where(Function(l) l.Contains("Hisab")).Take(4).Select(Function(l) l.Trim.Split(" "c)(1)))) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                        Case "MessageBoxForm"
+                            Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
+                            seen.Add("MessageBox " & f.Text & ": " & CStr(text)) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                        Case "aMDIParent_SQL"
+                            title = f.Text
+                            menus = String.Join(",", f.MainMenuStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available).Select(Function(i) i.Text.Replace("&", "")))
+                            Dim bar = f.Controls.OfType(Of StatusStrip).First()
+                            status = String.Join("|", {"StatBarLabel_CO_CODE", "StatBarLabel_CO_NM", "StatBarLabel_CO_PERIOD", "StatBarLabel_UsrDesc", "StatBarLabel_DefaDt"}.Select(Function(n) bar.Items(n).Text.Trim))
+                            wall = f.Controls.OfType(Of HisabSys.Controls.Panel).Any()
+                            Using c = DataMaster.oSQL.getNewConnection(eConnString.Bussiness)
+                                catalog = c.Database
+                            End Using
+                            seen.Add("main") : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                        Case Else
+                            Continue For
+                    End Select
+                    answered.Add(f)
+                Next
+                If clock.Elapsed.TotalSeconds > 120 Then
+                    seen.Add("timeout") : t.Stop()
+                    For Each f In Application.OpenForms.Cast(Of Form).ToList() : f.Dispose() : Next
+                End If
+            End Sub
+        t.Start()
+        Try
+            GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetMethod("Main", Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, Nothing)
+        Finally
+            t.Stop()
+            If Not hadTrial Then ' leave no trial record of this run behind
+                Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Hisab GST", False)
+                IO.File.Delete(IO.Path.Combine(Application.UserAppDataPath, "Hisab GST.hspl"))
+            End If
+        End Try
+        Dim trace = String.Join(" | ", seen)
+        Assert.IsFalse(hadTrial, "this machine already holds a trial record of Hisab GST (HKCU\Software\Hisab GST): not a new install")
+        Assert.AreEqual({"frmHISLOCK Close", "splash The software is in trial.", "frmLOGIN", "frmCREATECO", "frmMSG CREATE NEW COMPANY",
+                         "frmMSG CREATE NEW COMPANY [001]", "frmGeneralOptions", "main", "frmQUIT"}, seen.ToArray(), trace)
+        Assert.AreEqual(eAuthoRegStatus.Trial, Authentication.Master.ActivationStatus)
+        Assert.AreEqual("0", trialLeft) ' HisabKeyGen's window shows 0 and "Close" for any status but Free (oHis_Lock.customRegWin)
+        Assert.AreEqual("Hisab GST 3.0", title)
+        StringAssert.StartsWith("File,", menus)
+        Dim period = SystemData.Company.Period.mkPERIOD(New Date(Now.Year, 4, 1), New Date(Now.Year + 1, 3, 31))
+        Assert.AreEqual("001|Start Test Traders|" & period & "|System / admin|" & Now.ToString("dd/MM/yyyy"), status)
+        Assert.AreEqual("hisab001", catalog)
+        Assert.IsTrue(wall, "wallpaper colours panel")
+        Assert.AreEqual("", SystemData.Company.Master.CurCode)
+        Assert.AreEqual({"UserChanged", "CompanyCodeChanged", "AfterCreateCompany", "CompanyCodeChanged", "BeforeCloseCompany",
+                         "CompanyCodeChanged", "CompanyCodeChanged"}, events.ToArray(), trace)
+        ' Sub Main's handlers are the ones that ran with them
+        StringAssert.StartsWith("LocalUsrRole.ResetByUser,", Handlers("UserChanged"))
+        StringAssert.StartsWith("LocalUsrRole.ResetByCompanyChanged,", Handlers("CompanyCodeChanged"))
+        StringAssert.StartsWith("LocalUsrRole.CompanyOptionOpen,", Handlers("AfterCreateCompany"))
+        StringAssert.StartsWith("LocalUsrRole.OpenBackup,", Handlers("BeforeCloseCompany"))
+        Assert.AreEqual("oCoDelete.DelBaks", Handlers("AfterCompanyDeleted"))
+    End Sub
+
 End Class
+

@@ -381,7 +381,7 @@ CREATE TABLE [dbo].[GeneralOptions](
 	[SalesReturn] [int] NULL DEFAULT (0), [PurchaseReturn] [int] NULL DEFAULT (0), [StockAdjustment] [int] NULL DEFAULT (0),
 	[GoodsReceive] [int] NULL DEFAULT (0), [GoodsReceiveDetails] [int] NULL DEFAULT (0), [GoodsIssue] [int] NULL DEFAULT (0), [GoodsIssueDetails] [int] NULL DEFAULT (0),
 	[DefaultUnit] [int] NULL DEFAULT (0), [DefaultExpiry] [decimal](18, 2) NULL DEFAULT (0), [ItemListType] [int] NULL DEFAULT (0), [max_bill] [int] NULL DEFAULT (0),
-	[dos_prn_model] [int] NULL DEFAULT (0), [SaleReturnDiscCalculation] [nvarchar](50) NULL DEFAULT (''), [SaleReturnTaxCalculation] [nvarchar](50) NULL DEFAULT (''),
+	[dos_prn_model] [int] NULL DEFAULT (0), [SaleReturnDiscCalculation] [nvarchar](50) NULL DEFAULT (''), [SaleReturnTaxCalculation] [bit] NULL DEFAULT (0),
 	[SupportCESS] [bit] NULL DEFAULT (0), [SupportSufferedTax] [bit] NULL DEFAULT (0), [ShowCustomerListByRoute] [bit] NULL DEFAULT (0),
 	[PrintBillOnSale] [bit] NULL DEFAULT (0), [ExpiryWarningDays] [int] NULL DEFAULT (0), [PrinterType] [nvarchar](50) NULL DEFAULT (''),
 	[SaleBill] [nvarchar](100) NULL DEFAULT (''), [ApprovalSlip] [nvarchar](100) NULL DEFAULT (''), [CrNote] [nvarchar](100) NULL DEFAULT (''),

@@ -18,7 +18,7 @@ Namespace HisabGST
 
         Public ReadOnly Property ConnString As String
             Get
-                Return oSQL.mkConnString(DatabaseNm, "admin", TablePwd)
+                Return oSQL.mkConnString(DatabaseNm, SystemData.Master.LoginNm, SystemData.Master.LoginPwd(HisabGstES.MainSql.s_go))
             End Get
         End Property
 

@@ -6,7 +6,7 @@ Namespace HisabGstES
     ''' which runs the licence and trial checks, the login and the company open.
     ''' </summary>
     Public Class MainSql
-        Private Const s_go As String = "<security-code>"
+        Friend Const s_go As String = "<security-code>"
 
         Public Shared Sub Config()
             Dim go As New HisabSys.Config.Init(s_go)

@@ -442,7 +442,7 @@ Namespace HisabSys
             ''' <returns>System.Version</returns>
             ''' <remarks></remarks>
             Public Shared Function Access() As Version
-                '
+                If Environment.OSVersion.Platform <> PlatformID.Win32NT Then Return Nothing ' no WMI registry provider, no MS Access
                 Dim oShell As Object = GetObject("winmgmts:{impersonationLevel=impersonate}//./root/default:StdRegProv")
                 Dim oFs As Object = CreateObject("Scripting.FileSystemObject")
                 Dim strKeyPath As String = "Software\Microsoft\Windows\CurrentVersion\App Paths"

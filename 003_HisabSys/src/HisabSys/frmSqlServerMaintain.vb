@@ -100,7 +100,7 @@ Friend Class frmSqlServerMaintain
                 ' and Filter, and the list is sorted by name before the view or base-table filter
                 ' is applied.
                 .DataSource = oSQL.GetSchemaBs(eSchemaTyp.Tables, ConnStr)
-                .DataSource.Sort = "table_name"
+                .DataSource.Sort = "TABLE_NAME"
 
                 Label26.Text = "Tables"
                 If chkViewList.Checked Then
@@ -135,7 +135,7 @@ Friend Class frmSqlServerMaintain
 
             With ListBox2
                 .DataSource = oSQL.GetSchemaBs(eSchemaTyp.Tables, ConnStr)
-                .DataSource.Sort = "table_name"
+                .DataSource.Sort = "TABLE_NAME"
 
 
                 If chkViewList.Checked Then

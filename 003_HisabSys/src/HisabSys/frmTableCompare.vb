@@ -39,7 +39,7 @@ Public Class frmTableCompare
             ' Sort and Filter are resolved at run time on the returned data source. The filter
             ' keeps base tables only, so views never appear in the lists, and Label20 counts the
             ' filtered items.
-            .DataSource.Sort = "table_name"
+            .DataSource.Sort = "TABLE_NAME"
             .DataSource.Filter = "table_type='BASE TABLE'"
             .DisplayMember = "table_name"
             .ValueMember = "table_name"
@@ -96,7 +96,7 @@ Public Class frmTableCompare
 
             With ListBox2
                 .DataSource = oSQL.GetSchemaBs(eSchemaTyp.Tables, cConnStr)
-                .DataSource.Sort = "table_name"
+                .DataSource.Sort = "TABLE_NAME"
                 .DataSource.Filter = "table_type='BASE TABLE'"
                 .DisplayMember = "table_name"
                 .ValueMember = "table_name"

@@ -98,7 +98,7 @@ Namespace HisabSys.Controls
         ''' This columnList holds the list of columns which shows the Hisab Image and Name.
         ''' </summary>
         ''' <remarks></remarks>
-        Private columnList As SortedList
+        Private columnList As New SortedList
 
         Private HotPreview_v As Boolean
         Private HotPreviewSize_v As System.Drawing.Size
@@ -152,8 +152,8 @@ Namespace HisabSys.Controls
         Private DataSource_v As Object
         Private _last As ListViewItem
 
-        Private AllItems2_v As List(Of tLvInfoBase)
-        Private allColumns2_v As List(Of tLvInfoBase)
+        Private AllItems2_v As New List(Of tLvInfoBase)
+        Private allColumns2_v As New List(Of tLvInfoBase)
 
         Private _LastRect As Rectangle
 
@@ -230,7 +230,7 @@ Namespace HisabSys.Controls
         ''' <summary>
         ''' This message is displayed in the empty list.
         ''' </summary>
-        Private EmptyListMsg_v As String
+        Private EmptyListMsg_v As String = "No item present to show."
 
         Private HighlighterBoderDimmer_v As Integer
 

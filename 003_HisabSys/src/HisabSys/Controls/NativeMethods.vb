@@ -321,8 +321,16 @@ Friend NotInheritable Class NativeMethods
         Public wReserved As Byte
     End Structure
 
-    <DllImport("kernel32.dll", CharSet:=CharSet.Auto)> _
+    <DllImport("kernel32.dll", CharSet:=CharSet.Auto, EntryPoint:="GetVersionEx")> _
+    Private Shared Function GetVersionEx32(ByRef osVersionInfo As OSVERSIONINFOEX) As Boolean
+    End Function
+    ''' <summary>GetVersionEx; where kernel32 has no such entry point (Mono), False, as for a failed call.</summary>
     Friend Shared Function GetVersionEx(ByRef osVersionInfo As OSVERSIONINFOEX) As Boolean
+        Try
+            Return GetVersionEx32(osVersionInfo)
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            Return False
+        End Try
     End Function
 
     <DllImport("kernel32.dll")> _

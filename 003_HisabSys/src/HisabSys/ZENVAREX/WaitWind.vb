@@ -18,6 +18,9 @@ Public NotInheritable Class WaitWind
 
     Public Shared Sub Start()
         Debug.WriteLine("WaitWind [Start] Thread " & oLIB.CurrentThreadId().ToString())
+        ' The window runs a modal loop on a pool thread: only on Windows (Mono's windowing is one
+        ' X connection; there its modal loops disable and lock the forms of the other threads).
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then Exit Sub
         ' A second Start while a window is open reuses that window instead of opening another.
         If p Is Nothing Then
             p = WaitForm.ShowProgress()

@@ -1663,7 +1663,7 @@ Namespace HisabSys.Controls
 
 
         MyBase.OnEnabledChanged(e)
-        Dim msg As New Message With {.Msg = &HF}
+        Dim msg As New Message With {.Msg = &HF, .HWnd = Me.Handle}
 
         If Me.Enabled Then
         End If

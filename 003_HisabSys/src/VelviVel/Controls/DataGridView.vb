@@ -2894,8 +2894,8 @@ Namespace HisabSys.Controls
                         .HeaderText = headTitle
                         ' The base column's MinimumWidth defaults to 5 and cannot go below 2, so
                         ' it is lowered to 2 before a narrow width is set.
-                        If widt <= 2 Then .MinimumWidth = 2 : .Width = widt
-                        .Width = widt
+                        If widt <= 2 Then .MinimumWidth = 2
+                        .Width = Math.Max(widt, .MinimumWidth) ' .NET takes a smaller width as MinimumWidth; Mono throws
 
                         If widt > 2 Then
                             If .ValueType IsNot Nothing Then

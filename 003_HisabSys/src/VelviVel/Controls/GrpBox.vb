@@ -213,7 +213,7 @@ Namespace HisabSys.Controls
             PaintIcon(g, GrpOptions.Icon, rcicon, state)
             PaintText(g, Text, [Font], rctext, m_Renderer.GetColor(ColorProperty.TextColor), BackColor, txtflags)
             PaintBackground(g, rctemp2, rctext, GrpOptions.Icon.Width, txtflags)
-            g.Dispose()
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then g.Dispose() ' Mono paints a transparent child's background on the child's Graphics
         End Sub
 #End Region
 
@@ -415,7 +415,7 @@ Namespace HisabSys.Controls
             PaintXpBackground(g)
             PaintBorder(g)
             PaintCaption(g)
-            g.Dispose()
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then g.Dispose() ' Mono paints a transparent child's background on the child's Graphics
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
