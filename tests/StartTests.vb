@@ -153,7 +153,9 @@ Public Class StartTests
                             seen.Add("frmMSG " & f.Text) : Click(f, "btnOK")
                         Case "frmQUIT"
                             seen.Add("frmQUIT") : Click(f, "btnOK")
-                        Case "frmGeneralOptions", "frmBACKUP"
+                        Case "frmGeneralOptions"
+                            seen.Add(f.GetType.Name) : Click(f, "btnExit")
+                        Case "frmBACKUP"
                             seen.Add(f.GetType.Name) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                         Case "frmErrorBox" ' HisabGST's error box: its Cancel ends the UI thread, so it is closed
                             seen.Add("frmErrorBox " & Find(f, "txtError").Text.Trim & " @ " & String.Join(" < ", Find(f, "txtStack").Text.Split(CChar(vbLf)).Where(Function(l) l.Contains("Hisab")).Take(4).Select(Function(l) l.Trim.Split(" "c)(1)))) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))

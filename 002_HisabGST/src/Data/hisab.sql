@@ -4867,8 +4867,8 @@ VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
 -- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset.
 INSERT INTO GeneralOptions (BusinessType, SaleBill, ApprovalSlip, CrNote, PurchaseBill, DrNote, AutomaticDisc, CostCentre, TCSpercent,
-	UseHiddenDiscount, UseBarcodeBilling, auto_backup)
-VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0)
+	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC)
+VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712)
 GO
 -- Chart of accounts the code addresses by id (ModuleMain1.eAccountHeads 1-41, AC_OPENINGBAL 6, AC_VAT 51,
 -- AC_OPENSTOCK 60; sales 29 and purchase 30 ledgers; 42-46 read by the profit and loss; 47/48 the service
