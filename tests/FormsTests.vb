@@ -4,11 +4,12 @@ Imports HisabSys
 ''' <summary>Builds, shows and closes every form class of a part, as the program does with each window it opens, with
 ''' the program's data on the SQL Server stand-in and a company open. A UI-thread timer records any other window that
 ''' opens meanwhile (an error or message box) as a failure and closes it, so the run never waits for a click.</summary>
-<TestFixture, Explicit("Opening a company and showing every form still meets faults under Mono; run by hand")>
+<TestFixture, Explicit("Some forms still fail (catalog gaps, no printer, a caller's or logged-in user's data missing, Mono ListView groups); run by hand")>
 Public Class FormsTests
     Private Shared Co As String
 
-    ' The company is created and opened as a user does it: Company > Open, frmOPENCO answered with the new company.
+    ' The company is created and opened as a user does it: Company > Open, frmOPENCO answered with the new company, OK
+    ' to the messages on the way.
     <OneTimeSetUp>
     Public Sub OpenCompany()
         ' the install folder holds the program's files, as oLIB.Versions reads HisabSys.dll there
@@ -19,6 +20,10 @@ Public Class FormsTests
         Assert.IsNotEmpty(Co)
         Dim failed = WithWatch(Sub() SystemData.Company.Dialogs.CompanyOpen(), Nothing,
                                Function(f)
+                                   If f.GetType.Name = "frmMSG" Then ' e.g. the catalog update from the backup on the first open
+                                       f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                                       Return True
+                                   End If
                                    If f.GetType.Name <> "frmOPENCO" Then Return False
                                    Dim lv = CType(f.Controls.Find("lstViewCO1", True)(0), ListView)
                                    lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text.Trim = Co).Selected = True
@@ -36,7 +41,8 @@ Public Class FormsTests
         DbTests.UseCatalog("hisab")
         Assert.IsTrue(SystemData.Company.Master.del(Co, True))
         Co = Nothing
-        IO.File.WriteAllText("/tmp/monoforms/state.txt", String.Join(vbLf, {"threaded=" & oLIB.IsThreadedSysAlive, "closeDlg=" & SystemData.Options.SupprotCloseDialog, "main=" & If(SystemData.Master.MainForm?.GetType.Name, "-"), "shown=" & SystemData.Master.IsMdiParentSHOWN, "cur=" & SystemData.Company.Master.CurCode, "open=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & ":" & f.Visible))})) ' DEBUG-MONOFORMS
+        ' the program asks once per run whether any company exists (frmSystemDataView did, with this one present)
+        GetType(SystemData.Company.Status).GetField("isAnyCompanyPresent_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
     End Sub
 
     ''' <summary>Runs work on the UI thread while a timer answers the windows that <paramref name="answer"/> knows and
