@@ -8,41 +8,14 @@ Imports HisabSys
 Public Class FormsTests
     Private Shared Co As String
 
-    ' The company is created and opened as a user does it: Company > Open, frmOPENCO answered with the new company, OK
-    ' to the messages on the way.
     <OneTimeSetUp>
     Public Sub OpenCompany()
-        ' the install folder holds the program's files, as oLIB.Versions reads HisabSys.dll there
-        IO.File.Copy(GetType(oLIB).Assembly.Location, IO.Path.Combine(SqlServerStandIn.Home, "HisabSys.dll"), True)
-        DbTests.UseCatalog("hisab")
-        Assert.IsTrue(SystemData.Master.IsValidCompanyTableSure)
-        Co = SystemData.Company.Master.CreateNewCompanyThermo("Forms Test Traders", New Date(2024, 4, 1))
-        Assert.IsNotEmpty(Co)
-        Dim failed = WithWatch(Sub() SystemData.Company.Dialogs.CompanyOpen(), Nothing,
-                               Function(f)
-                                   If f.GetType.Name = "frmMSG" Then ' e.g. the catalog update from the backup on the first open
-                                       f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
-                                       Return True
-                                   End If
-                                   If f.GetType.Name <> "frmOPENCO" Then Return False
-                                   Dim lv = CType(f.Controls.Find("lstViewCO1", True)(0), ListView)
-                                   lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text.Trim = Co).Selected = True
-                                   f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
-                                   Return True
-                               End Function)
-        Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
+        Co = TestCompany.Open("Forms Test Traders")
     End Sub
 
     <OneTimeTearDown>
     Public Sub DeleteCompany()
-        If String.IsNullOrEmpty(Co) Then Return
-        SystemData.Company.Master.Co_Close()
-        DbTests.UseCatalog("hisab")
-        Assert.IsTrue(SystemData.Company.Master.del(Co, True))
-        Co = Nothing
-        ' the program asks once per run whether any company exists (frmSystemDataView did, with this one present)
-        GetType(SystemData.Company.Status).GetField("isAnyCompanyPresent_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
+        TestCompany.Delete(Co) : Co = Nothing
     End Sub
 
     ''' <summary>Runs work on the UI thread while a timer answers the windows that <paramref name="answer"/> knows and
