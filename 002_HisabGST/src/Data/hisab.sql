@@ -1095,7 +1095,7 @@ WHERE a.is_ledger < 2
 GO
 CREATE VIEW [dbo].[AccBal] AS
 SELECT a.hID AS accID, a.hID AS CrAccID, a.nm, a.PrimaryLavelID, a.CreditLimit, g.nm AS UnderGroup,
-	(SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID) AS NetBalance
+	ISNULL((SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID), 0) AS NetBalance
 FROM acclist a
 	LEFT OUTER JOIN acclist g ON a.underGroupID = g.hID
 WHERE a.is_ledger < 2

@@ -889,7 +889,8 @@ Namespace HisabSys.Controls
         ''' hides the property, so Me.SelectedIndex must be used to reach the property.
         ''' </summary>
         Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
-            Dim OldText As String = Me.AccessibilityObject.Value
+            ' Mono's ComboBox gives no accessible value; its text stands for it there.
+            Dim OldText As String = If(String.IsNullOrEmpty(Me.AccessibilityObject.Value), Text, Me.AccessibilityObject.Value)
             Dim InsertionPosition As Long, lCurrentText As String
             Dim SelectedIndex As Integer
 

@@ -1,0 +1,128 @@
+Imports NUnit.Framework
+Imports HisabSys
+Imports HisabSys.DataMaster
+
+''' <summary>The Entry-level menu jobs as a user runs them: the main window's menu handler opens the entry form, the user
+''' adds a voucher, picks the accounts, types the amounts and saves with the form's own buttons; the stored voucher
+''' and the program's own ledger read (AccBal) are checked after.</summary>
+<TestFixture>
+Public Class EntryTests
+    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL, Culture As Globalization.CultureInfo
+    Private Shared ReadOnly Said As New List(Of String)
+
+    <OneTimeSetUp>
+    Public Sub OpenCompany()
+        ' the program's users run it with India's dates, day first, as its date boxes (TxtBoxDt) write and read them
+        Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Co = TestCompany.Open("Entry Test Traders")
+        Assert.IsTrue(SystemData.Master.IsValidUserTableSure) ' master's user table with its admin, as the start makes it
+        ' the start (MainSql.Config, Submit) turns logins on, which shows the login: the user logs in as admin
+        Dim failed = FormsTests.WithWatch(Sub() GetType(SystemData.Options).GetProperties(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).First(Function(p) p.Name = "SupportLogin").SetValue(Nothing, True, {"<security-code>"}), Nothing,
+            Function(f)
+                IO.File.AppendAllText("/tmp/h6dbg.log", "DBG login sees " & f.GetType.Name & " " & f.Text & vbLf)
+                If f.GetType.Name <> "frmLOGIN" Then Return False
+                f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
+                CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
+                f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
+                f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                Return True
+            End Function)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.IsTrue(SystemData.User.Role.IsAdminUsr, SystemData.User.Master.CurUserName & "|" & SystemData.User.Master.Info.cID)
+        Main = New HisabGST.aMDIParent_SQL
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub DeleteCompany()
+        Main?.Dispose()
+        TestCompany.Delete(Co) : Co = Nothing
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
+    End Sub
+
+    ''' <summary>Runs a menu handler of the main window; each form it opens whose type is named in drive is worked by
+    ''' that action once shown, then closed. Message boxes are answered OK and their texts kept in Said.</summary>
+    Private Shared Sub Menu(handler As String, drive As Dictionary(Of String, Action(Of Form)))
+        Said.Clear()
+        Dim failed = FormsTests.WithWatch(
+            Sub() GetType(HisabGST.aMDIParent_SQL).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main, EventArgs.Empty}), Nothing,
+            Function(f)
+                IO.File.AppendAllText("/tmp/h6dbg.log", "DBG menu sees " & f.GetType.Name & " " & f.Text & vbLf)
+                Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
+                If text IsNot Nothing Then
+                    Said.Add(CStr(text)) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                ElseIf f.GetType.Name = "frmMSG" Then
+                    Said.Add(f.Controls.Find("Label1", True)(0).Text)
+                    f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                ElseIf drive.ContainsKey(f.GetType.Name) Then
+                    f.BeginInvoke(New MethodInvoker(Sub()
+                                                        drive(f.GetType.Name)(f)
+                                                        For i = 1 To 2 ' Esc: cancels an entry left unsaved, then closes
+                                                            If f.Visible AndAlso f.CancelButton IsNot Nothing Then f.CancelButton.PerformClick() : Application.DoEvents()
+                                                        Next
+                                                        If f.Visible Then f.Close()
+                                                    End Sub))
+                Else
+                    Return False
+                End If
+                Return True
+            End Function)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed) & vbLf & String.Join(vbLf, Said))
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Sub Click(f As Form, name As String)
+        Ctl(Of Button)(f, name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Pick(f As Form, combo As String, account As String)
+        Dim c = Ctl(Of ComboBox)(f, combo)
+        c.Focus()
+        c.SelectedIndex = c.FindStringExact(account)
+        Assert.GreaterOrEqual(c.SelectedIndex, 0, account)
+        f.SelectNextControl(c, True, True, True, True) ' the Validated handlers show the balance
+    End Sub
+
+    Private Shared Sub Choose(f As Form, list As String, item As String)
+        Dim l = Ctl(Of ListBox)(f, list)
+        l.SelectedIndex = l.FindStringExact(item)
+        Assert.GreaterOrEqual(l.SelectedIndex, 0, item)
+    End Sub
+
+    Private Shared Function Balance(acc As Integer) As Decimal
+        Dim v = oSQL.Run.GetValue("SELECT NetBalance FROM AccBal WHERE accID = " & acc)
+        Return If(v Is Nothing OrElse IsDBNull(v), 0D, CDec(v))
+    End Function
+
+    ''' <summary>A two-account voucher as a user makes it: Add, Dr account, Cr account, amount, Save.</summary>
+    Private Shared Function Voucher(dr As String, cr As String, amount As Decimal) As Action(Of Form)
+        Return Sub(f)
+                   Click(f, "btnAdd")
+                   Pick(f, "cboDrAc", dr)
+                   Pick(f, "cboCrAc", cr)
+                   Dim a = Ctl(Of Control)(f, "txtDrAmt")
+                   a.Focus() : a.Text = amount.ToString
+                   Click(f, "btnEdit") ' Save in add mode
+               End Sub
+    End Function
+
+    ' Cash Book > Payment, Receipt, Contra and Journal Proper: one voucher each; the Dr account's balance rises by the
+    ' amount and the Cr account's falls, and the voucher is stored under its screen.
+    <TestCase("PaymentToolStripMenuItem_Click", "CashbookPaymentNew", "Payment", "Indirect Expenses", 34, "Cash", 27)>
+    <TestCase("ReceiptToolStripMenuItem_Click", "CashbookReceiveNew", "Receive", "Cash", 27, "Customer", 35)>
+    <TestCase("ContraToolStripMenuItem_Click", "CashbookContra", "Contra", "Bank Accounts", 28, "Cash", 27)>
+    <TestCase("JournalProperToolStripMenuItem_Click", "JournalEntry", "Journal", "Indirect Expenses", 34, "Capital Account", 7)>
+    Public Sub CashBookAndJournalVoucherIsSavedAndPostedToBothLedgers(handler As String, form As String, screen As String, dr As String, drID As Integer, cr As String, crID As Integer)
+        Dim dr0 = Balance(drID), cr0 = Balance(crID)
+        Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{form, Voucher(dr, cr, 1234.5D)},
+             {"frmPayableAccountsList", Sub(l) Choose(l, "AccountsList", dr)}}) ' Payment asks for the payee as the date is left
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(dr0 + 1234.5D, Balance(drID))
+        Assert.AreEqual(cr0 - 1234.5D, Balance(crID))
+        Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE entryScreen = '" & screen & "' AND dr_side = 1 AND DrAccID = " & drID & " AND CrAccID = " & crID & " AND dr_amt = 1234.5"))
+    End Sub
+End Class
