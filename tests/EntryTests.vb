@@ -15,6 +15,9 @@ Public Class EntryTests
         ' the program's users run it with India's dates, day first, as its date boxes (TxtBoxDt) write and read them
         Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        ' Sub Main's handlers: the user's rights and the company's options (oOPTION1) are read as they change
+        AddHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
+        AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         Co = TestCompany.Open("Entry Test Traders")
         Assert.IsTrue(SystemData.Master.IsValidUserTableSure) ' master's user table with its admin, as the start makes it
         ' the start (MainSql.Config, Submit) turns logins on, which shows the login: the user logs in as admin
@@ -36,6 +39,8 @@ Public Class EntryTests
     <OneTimeTearDown>
     Public Sub DeleteCompany()
         Main?.Dispose()
+        RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
+        RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         TestCompany.Delete(Co) : Co = Nothing
         Threading.Thread.CurrentThread.CurrentCulture = Culture
     End Sub
@@ -75,7 +80,9 @@ Public Class EntryTests
     End Function
 
     Private Shared Sub Click(f As Form, name As String)
-        Ctl(Of Button)(f, name).PerformClick()
+        Dim b = Ctl(Of Button)(f, name)
+        b.Focus() ' as the mouse does: the box left behind is validated
+        b.PerformClick()
         Application.DoEvents()
     End Sub
 
@@ -84,7 +91,6 @@ Public Class EntryTests
         c.Focus()
         c.SelectedIndex = c.FindStringExact(account)
         Assert.GreaterOrEqual(c.SelectedIndex, 0, account)
-        f.SelectNextControl(c, True, True, True, True) ' the Validated handlers show the balance
     End Sub
 
     Private Shared Sub Choose(f As Form, list As String, item As String)
