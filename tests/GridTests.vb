@@ -1,0 +1,92 @@
+Imports NUnit.Framework
+Imports DevExpress.XtraGrid
+Imports DevExpress.XtraGrid.Views.Grid
+Imports HisabSys
+
+''' <summary>Forms of HisabGST with a DevExpress grid (stubs/DevExpress), driven with the keyboard as a user drives them,
+''' with a company open: the grid shows the rows of its DataSource, and the form's code reads the picked row back.</summary>
+<TestFixture>
+Public Class GridTests
+    Private Shared Co As String
+
+    <OneTimeSetUp>
+    Public Sub OpenCompany()
+        Co = TestCompany.Open("Grid Test Traders")
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub DeleteCompany()
+        TestCompany.Delete(Co) : Co = Nothing
+    End Sub
+
+    ''' <summary>The grid of a form, its view and the DataGridView that shows it; the rows shown, as text.</summary>
+    Private Shared Function Shown(f As Form, ByRef view As GridView, ByRef dgv As DataGridView) As List(Of String)
+        Dim gc = CType(f.Controls.Find("GridControl1", True)(0), GridControl)
+        view = CType(gc.MainView, GridView) : dgv = CType(gc.Controls(0), DataGridView)
+        Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList()
+    End Function
+
+    ''' <summary>A key stroke as the message loop hands it to the focused control: key down (the control and its form
+    ''' see it first), the character it types, key up.</summary>
+    Private Shared Sub Press(c As Control, key As Keys, Optional ch As Char = Nothing)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each m In {Message.Create(c.Handle, &H100, CType(key, IntPtr), IntPtr.Zero), Message.Create(c.Handle, &H102, CType(AscW(ch), IntPtr), IntPtr.Zero), Message.Create(c.Handle, &H101, CType(key, IntPtr), IntPtr.Zero)}
+            If m.Msg = &H102 AndAlso ch = Nothing Then Continue For
+            If Not c.PreProcessMessage(m) Then wndProc.Invoke(c, {m})
+        Next
+    End Sub
+
+    Private Shared Function Query(sql As String) As DataTable
+        Return DataMaster.oSQL.openQuery(sql, eConnString.BussinessOrData, -100)
+    End Function
+
+    ' The supplier list that the purchase screen opens (frmPurchaseMedicineWholesale.ShowVendorList): Down, Enter.
+    <Test>
+    Public Sub VendorListShowsTheSuppliersAndReturnsThePickedOne()
+        Dim rows As List(Of String) = Nothing, v As GridView = Nothing, g As DataGridView = Nothing
+        Dim frm As New HisabGST.VendorList With {.myEntryMode = "Purchase"}
+        Dim failed = FormsTests.WithWatch(Sub() frm.ShowDialog(), New HashSet(Of Form), Function(f)
+                                                                                         If f IsNot frm Then Return False
+                                                                                         rows = Shown(f, v, g)
+                                                                                         g.Focus()
+                                                                                         Press(g, Keys.Down) : Press(g, Keys.Enter, ChrW(13))
+                                                                                         Return True
+                                                                                     End Function)
+        frm.Close()
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Dim expected = Query("SELECT nm, identifier, hID FROM acclist WHERE is_ledger < 2 AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm")
+        CollectionAssert.AreEqual(expected.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "|" & r(1).ToString), rows)
+        Assert.AreEqual(expected.Rows(1)("hID").ToString, frm.myChoice)
+    End Sub
+
+    ' List-tables > Others > Activate Tax (frmTax): the template's GST rates; Right, Right, Space ticks Inactive on GST 28%, Save Details.
+    <Test>
+    Public Sub ActivateTaxShowsTheRatesAndSavesTheTickedInactiveCell()
+        Dim rows As List(Of String) = Nothing, v As GridView = Nothing, g As DataGridView = Nothing
+        Dim failed = FormsTests.WithWatch(
+            Sub()
+                Using f As New HisabGST.frmTax : f.ShowDialog() : End Using
+            End Sub, Nothing,
+            Function(f)
+                If f.GetType.Name = "frmTax" Then
+                    rows = Shown(f, v, g)
+                    v.FocusedRowHandle = v.LocateByDisplayText(0, v.Columns("nm"), "GST 28%")
+                    g.Focus()
+                    Press(g, Keys.Right) : Press(g, Keys.Right) ' to Inactive
+                    Press(g, Keys.Space, " "c)
+                    f.Controls.Find("btnSaveDetails", True)(0).Focus()
+                    f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnSaveDetails", True)(0), Button).PerformClick))
+                    Return True
+                End If
+                If CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)) <> "Completed Successfully" Then Return False
+                f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                f.BeginInvoke(New MethodInvoker(AddressOf Application.OpenForms.OfType(Of HisabGST.frmTax).Single.Close))
+                Return True
+            End Function)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Dim saved = Query("SELECT nm, listValue, is_inactive FROM ListMaster WHERE underGroupID=8 ORDER BY nm").Rows.Cast(Of DataRow)
+        CollectionAssert.AreEqual(saved.Select(Function(r) r(0).ToString & "|" & CDec(r(1)).ToString("N2") & "|False"), rows) ' as the template has them
+        CollectionAssert.AreEqual(saved.Select(Function(r) r(0).ToString = "GST 28%"), saved.Select(Function(r) CBool(r(2))))
+    End Sub
+
+End Class
