@@ -414,6 +414,8 @@ Partial Public Class Session
                     End If
                     If db.Equals(Database, StringComparison.OrdinalIgnoreCase) Then Throw New SqlError(3702, "Cannot drop database """ & db & """ because it is currently in use.")
                     DetachAll(db)
+                    ' sessions in it were ended by SET SINGLE_USER WITH ROLLBACK IMMEDIATE: a pooled one opens the file anew on reuse
+                    For Each s In Server.Sessions.Where(Function(x) x IsNot Me AndAlso db.Equals(x.Database, StringComparison.OrdinalIgnoreCase)) : s.Conn.Close() : Next
                     SqliteConnection.ClearAllPools()
                     File.Delete(Server.DbFile(db))
                     For Each ext In {"-journal", "-wal", "-shm"}

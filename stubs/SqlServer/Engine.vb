@@ -229,7 +229,7 @@ Partial Public Class Session
 
     Sub Reset()
         SyncLock Server.Lock
-            If Not Database.Equals(LoginDatabase, StringComparison.OrdinalIgnoreCase) AndAlso Server.DbExists(LoginDatabase) Then OpenDb(LoginDatabase)
+            If (Conn.State <> ConnectionState.Open OrElse Not Database.Equals(LoginDatabase, StringComparison.OrdinalIgnoreCase)) AndAlso Server.DbExists(LoginDatabase) Then OpenDb(LoginDatabase)
             FmtOnly = False : NoBrowse = False : NoCount = False
             If InTran Then Try : Server.Exec(Conn, "ROLLBACK") : Catch : End Try
             InTran = False
