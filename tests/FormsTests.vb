@@ -4,7 +4,7 @@ Imports HisabSys
 ''' <summary>Builds, shows and closes every form class of a part, as the program does with each window it opens, with
 ''' the program's data on the SQL Server stand-in and a company open. A UI-thread timer records any other window that
 ''' opens meanwhile (an error or message box) as a failure and closes it, so the run never waits for a click.</summary>
-<TestFixture, Explicit("Some forms still fail (catalog gaps, no printer, a caller's or logged-in user's data missing, Mono ListView groups); run by hand")>
+<TestFixture>
 Public Class FormsTests
     Private Shared Co As String
 
@@ -71,10 +71,24 @@ Public Class FormsTests
         Return ex.GetType.Name & " " & ex.Message & " @ " & String.Join(" | ", ex.StackTrace.Split(ChrW(10)).Select(Function(l) l.Trim).Where(Function(l) Not l.StartsWith("at Microsoft.VisualBasic.CompilerServices") AndAlso Not l.StartsWith("at (wrapper")).Take(4))
     End Function
 
+    ''' <summary>The form classes of a part that the program can build with New.</summary>
+    Private Shared Function FormsOf(part As Reflection.Assembly) As IEnumerable(Of Type)
+        Return part.GetTypes().Where(Function(t) Not t.IsAbstract AndAlso GetType(Form).IsAssignableFrom(t) AndAlso t.GetConstructor(Type.EmptyTypes) IsNot Nothing)
+    End Function
+
+    ''' <summary>Builds each form class of a part (its designer code reads its resources) and disposes of it unshown.</summary>
+    <TestCase(GetType(HisabSys.oLIB)), TestCase(GetType(HisabSAP.Reports)), TestCase(GetType(HisabGST.aMDIParent_SQL))>
+    Public Sub EachFormOfPartIsBuilt(ofPart As Type)
+        Dim failed As New List(Of String)
+        For Each t In FormsOf(ofPart.Assembly)
+            failed.AddRange(WithWatch(Sub() CType(Activator.CreateInstance(t), Form).Dispose(), Nothing, Nothing).Select(Function(e) t.FullName & ": " & e))
+        Next
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+    End Sub
+
     Friend Shared Function ShowEachForm(part As Reflection.Assembly) As List(Of String)
         Dim failed As New List(Of String)
-        For Each t As Type In part.GetTypes()
-            If t.IsAbstract OrElse Not GetType(Form).IsAssignableFrom(t) OrElse t.GetConstructor(Type.EmptyTypes) Is Nothing Then Continue For
+        For Each t As Type In FormsOf(part)
             Dim own As New HashSet(Of Form)
             failed.AddRange(WithWatch(
                 Sub()

@@ -47,7 +47,7 @@ Friend Class frmUSER_MANAGER
                 Case Is = eDataBaseTyp.MDB
                     .SetConnString(eDataBaseTyp.MDB, SystemData.Master.SysPath, SystemData.Master.UserData.DbFileName, SystemData.Master.UserData.Pwd)
                 Case eDataBaseTyp.SQLServer
-                    .SetConnString(eDataBaseTyp.SQLServer, "admin", "master", "manager")
+                    .SetConnString(eDataBaseTyp.SQLServer, SystemData.Master.LoginNm, SystemData.Master.LoginDatabase, SystemData.Master.LoginPwd)
                 Case eDataBaseTyp.MySQL
             End Select
 
