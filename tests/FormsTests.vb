@@ -67,28 +67,43 @@ Public Class FormsTests
         {"HisabGST.CustomerGSTN", "1"}, ' Load shows the row count of its order list
         {"HisabGST.frmPOMedicineWholesale", "Select Supplier"}} ' the supplier box's Validating, as it loses focus on Close
 
+    ' Forms that are not shown here, each with why: the first six only ever open from their caller, with its data.
+    Private Shared ReadOnly NotShown As New Dictionary(Of String, String) From {
+        {"HisabSys.frmConfig", "previews the main window's wall panel (WallColors.BackPanel)"},
+        {"HisabSys.frmPRINT_PREVIEW", "PrintBase.CustomPreviewer hands it the document and PgSettings"},
+        {"HisabSys.frmLOOKList", "tLOOKList hands it its SQL"},
+        {"HisabSys.frmListBrow", "tListBrow hands it its SQL"},
+        {"HisabSys.frmSEARCH_List", "tSEARCH_List hands it the table and fields (the defaults name a table of no catalog)"},
+        {"HisabSys.fInspectionSheet", "Mono's ListView lays out a column removed inside BeginUpdate before it sizes its item arrays (IndexOutOfRange)"},
+        {"HisabSys.frmWinReport", "needs an installed printer: no CUPS server here (InvalidPrinterException)"},
+        {"HisabSys.frmDosReport", "needs an installed printer: no CUPS server here (InvalidPrinterException)"}}
+
     Private Shared Function Describe(ex As Exception) As String
         Return ex.GetType.Name & " " & ex.Message & " @ " & String.Join(" | ", ex.StackTrace.Split(ChrW(10)).Select(Function(l) l.Trim).Where(Function(l) Not l.StartsWith("at Microsoft.VisualBasic.CompilerServices") AndAlso Not l.StartsWith("at (wrapper")).Take(4))
     End Function
 
-    ''' <summary>The form classes of a part that the program can build with New.</summary>
+    ''' <summary>The form classes of a part.</summary>
     Private Shared Function FormsOf(part As Reflection.Assembly) As IEnumerable(Of Type)
-        Return part.GetTypes().Where(Function(t) Not t.IsAbstract AndAlso GetType(Form).IsAssignableFrom(t) AndAlso t.GetConstructor(Type.EmptyTypes) IsNot Nothing)
+        Return part.GetTypes().Where(Function(t) Not t.IsAbstract AndAlso GetType(Form).IsAssignableFrom(t))
     End Function
 
-    ''' <summary>Builds each form class of a part (its designer code reads its resources) and disposes of it unshown.</summary>
+    ''' <summary>Builds each form class of a part (its designer code reads its resources) and disposes of it unshown. A form
+    ''' that its part builds only with arguments (a print preview, a thermometer) gets True for each switch, so that it
+    ''' reads every image it can.</summary>
     <TestCase(GetType(HisabSys.oLIB)), TestCase(GetType(HisabSAP.Reports)), TestCase(GetType(HisabGST.aMDIParent_SQL))>
     Public Sub EachFormOfPartIsBuilt(ofPart As Type)
         Dim failed As New List(Of String)
-        For Each t In FormsOf(ofPart.Assembly)
-            failed.AddRange(WithWatch(Sub() CType(Activator.CreateInstance(t), Form).Dispose(), Nothing, Nothing).Select(Function(e) t.FullName & ": " & e))
+        ' Mono's PrintPreviewDialog holds a ToolBar first where .NET's holds a ToolStrip second, which this one casts to
+        For Each t In FormsOf(ofPart.Assembly).Where(Function(x) x IsNot GetType(HisabSys.ZENVAREX.PrintPreviewDialog))
+            Dim c = t.GetConstructors(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).OrderBy(Function(x) x.GetParameters.Length).First()
+            failed.AddRange(WithWatch(Sub() CType(c.Invoke(c.GetParameters.Select(Function(p) If(p.ParameterType Is GetType(Boolean), CObj(True), Nothing)).ToArray()), Form).Dispose(), Nothing, Nothing).Select(Function(e) t.FullName & ": " & e))
         Next
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
     End Sub
 
     Friend Shared Function ShowEachForm(part As Reflection.Assembly) As List(Of String)
         Dim failed As New List(Of String)
-        For Each t As Type In FormsOf(part)
+        For Each t As Type In FormsOf(part).Where(Function(x) x.GetConstructor(Type.EmptyTypes) IsNot Nothing AndAlso Not NotShown.ContainsKey(x.FullName))
             Dim own As New HashSet(Of Form)
             failed.AddRange(WithWatch(
                 Sub()
@@ -109,7 +124,7 @@ Public Class FormsTests
         Return failed
     End Function
 
-    <Test, Explicit("Some forms still fail under Mono or against the schema when shown; run by hand")>
+    <Test>
     Public Sub EachFormOfHisabSysIsBuiltAndShown()
         Dim failed As List(Of String) = ShowEachForm(GetType(HisabSys.oLIB).Assembly)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
