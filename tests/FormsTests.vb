@@ -67,7 +67,7 @@ Public Class FormsTests
         {"HisabGST.CustomerGSTN", "1"}, ' Load shows the row count of its order list
         {"HisabGST.frmPOMedicineWholesale", "Select Supplier"}} ' the supplier box's Validating, as it loses focus on Close
 
-    ' Forms that are not shown here, each with why: the first six only ever open from their caller, with its data.
+    ' Forms that are not shown here, each with why: the first five only ever open from their caller, with its data.
     Private Shared ReadOnly NotShown As New Dictionary(Of String, String) From {
         {"HisabSys.frmConfig", "previews the main window's wall panel (WallColors.BackPanel)"},
         {"HisabSys.frmPRINT_PREVIEW", "PrintBase.CustomPreviewer hands it the document and PgSettings"},
@@ -93,7 +93,7 @@ Public Class FormsTests
     <TestCase(GetType(HisabSys.oLIB)), TestCase(GetType(HisabSAP.Reports)), TestCase(GetType(HisabGST.aMDIParent_SQL))>
     Public Sub EachFormOfPartIsBuilt(ofPart As Type)
         Dim failed As New List(Of String)
-        ' Mono's PrintPreviewDialog holds a ToolBar first where .NET's holds a ToolStrip second, which this one casts to
+        ' all but the print preview: Mono's PrintPreviewDialog holds a ToolBar first, .NET's a ToolStrip second that its New casts to
         For Each t In FormsOf(ofPart.Assembly).Where(Function(x) x IsNot GetType(HisabSys.ZENVAREX.PrintPreviewDialog))
             Dim c = t.GetConstructors(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).OrderBy(Function(x) x.GetParameters.Length).First()
             failed.AddRange(WithWatch(Sub() CType(c.Invoke(c.GetParameters.Select(Function(p) If(p.ParameterType Is GetType(Boolean), CObj(True), Nothing)).ToArray()), Form).Dispose(), Nothing, Nothing).Select(Function(e) t.FullName & ": " & e))
