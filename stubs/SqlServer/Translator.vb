@@ -289,6 +289,7 @@ Public Class Translator
         Dim x = New List(Of Tok)(t)
         Names(x)
         Hints(x)
+        OrderByNames(x)
         Literals(x)
         SelectAssignAlias(x)
         ForXml(x)
@@ -377,6 +378,43 @@ Public Class Translator
                 x.RemoveRange(i, 2) : Continue While
             End If
             i += 1
+        End While
+    End Sub
+
+    ''' <summary>ORDER BY name, where name is the output name of a select item t.name -> t.name: SQL Server binds such a
+    ''' name to the select item before the FROM tables; SQLite binds only AS aliases, so a name in two joined tables is
+    ''' ambiguous there.</summary>
+    Private Sub OrderByNames(x As List(Of Tok))
+        Dim i = 0
+        While i < x.Count - 1
+            i += 1
+            If Not (x(i - 1).Is1("ORDER") AndAlso x(i).Is1("BY")) Then Continue While
+            Dim d = 0, s = i - 2, f = -1
+            While s >= 0 AndAlso Not (d = 0 AndAlso (x(s).Is1("SELECT", "UNION") OrElse x(s).Kind = TK.LP))
+                If d = 0 AndAlso x(s).Is1("FROM") Then f = s
+                d += If(x(s).Kind = TK.RP, 1, If(x(s).Kind = TK.LP, -1, 0))
+                s -= 1
+            End While
+            If s < 0 OrElse Not x(s).Is1("SELECT") OrElse f < 0 Then Continue While
+            Dim items As New Dictionary(Of String, List(Of Tok))(StringComparer.OrdinalIgnoreCase)
+            For Each it In SplitCommas(x, s + 1, f - 1)
+                If it.Count > 0 AndAlso it(0).Is1("DISTINCT", "ALL") Then it.RemoveAt(0)
+                If it.Count > 1 AndAlso it(0).Is1("TOP") Then it.RemoveRange(0, If(it(1).Kind = TK.LP, Close(it, 1) + 1, 2))
+                If it.Count = 0 OrElse Not it.Last.IsName Then Continue For
+                Dim named = it.Count >= 3 AndAlso it.Count Mod 2 = 1 AndAlso Enumerable.Range(0, it.Count).All(Function(k) If(k Mod 2 = 0, it(k).IsName, it(k).Kind = TK.Dot))
+                items(it.Last.Text) = If(named AndAlso Not items.ContainsKey(it.Last.Text), it, Nothing)
+            Next
+            d = 0
+            Dim j = i + 1
+            While j < x.Count AndAlso d >= 0 AndAlso x(j).Kind <> TK.Semi AndAlso Not x(j).Is1("OFFSET", "FOR", "OPTION")
+                Dim nx = If(j + 1 < x.Count, x(j + 1), Nothing), it As List(Of Tok) = Nothing
+                If d = 0 AndAlso x(j).IsName AndAlso (j = i + 1 OrElse x(j - 1).Kind = TK.Comma) AndAlso items.TryGetValue(x(j).Text, it) AndAlso it IsNot Nothing _
+                    AndAlso (nx Is Nothing OrElse nx.Kind = TK.Comma OrElse nx.Kind = TK.RP OrElse nx.Is1("ASC", "DESC")) Then
+                    x.RemoveAt(j) : x.InsertRange(j, it) : j += it.Count - 1
+                End If
+                d += If(x(j).Kind = TK.LP, 1, If(x(j).Kind = TK.RP, -1, 0))
+                j += 1
+            End While
         End While
     End Sub
 

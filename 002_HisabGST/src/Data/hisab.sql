@@ -157,6 +157,8 @@ CREATE TABLE [dbo].[items](
 	[mfgID] [int] NULL,
 	[mfgGUID] [char](36) NULL,
 	[taxID] [int] NULL,
+	[taxGUID] [char](36) NULL,
+	[unitGUID] [char](36) NULL,
 	[DrugType] [nvarchar](50) NULL,
 	[is_inactive] [bit] NULL DEFAULT (0),
 	[itemcode] [nvarchar](50) NULL,
@@ -1073,7 +1075,7 @@ SELECT j.hID, j.hGUID, j.journalGUID, j.GroupJournalGUID, j.journal_dt, j.vouche
 	j.EntryType, j.entryScreen, j.journal_remarks, j.DrAccID, j.CrAccID,
 	dr.accGUID AS DrAccGUID, cr.accGUID AS CrAccGUID, dr.nm AS DrAccNm, cr.nm AS CrAccNm,
 	dr.identifier AS DrAccIdentifier, cr.identifier AS CrAccIdentifier,
-	dr.PrimaryLavelID AS PrimaryLavelID, dr.PrimaryLavelID AS DrPrimaryLavelID, cr.PrimaryLavelID AS CrPrimaryLavelID,
+	dr.PrimaryLavelID AS PrimaryLavelID, dr.PrimaryLavelID AS DrPrimaryLavelID, cr.PrimaryLavelID AS CrPrimaryLavelID, dr.underGroupID,
 	j.dr_amt, j.dr_side, j.amount, j.is_memo, j.isprinted, j.create_user, j.createTime, j.edit_user, j.editTime,
 	d.GrossAmt, d.GrossAmt AS NetAmt, d.AddAmt, d.LessAmt, d.RoundOffAmt, d.T1, d.T11
 FROM journal j
@@ -1394,7 +1396,7 @@ FROM journal j
 WHERE j.DrAccID = 30 AND j.dr_side = 0
 GO
 CREATE VIEW [dbo].[SalesWithJournalID] AS
-SELECT j.hID AS journalID, j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_id, j.dr_amt, ISNULL(d.GrossAmt, j.dr_amt) AS GrossAmt,
+SELECT j.hID AS journalID, j.journal_dt, j.voucher_no, j.voucher_id, j.dr_amt, ISNULL(d.GrossAmt, j.dr_amt) AS GrossAmt,
 	j.CrAccID, a.nm, a.identifier, ad.T8 AS email
 FROM journal j
 	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
@@ -1418,6 +1420,18 @@ SELECT j.hID AS journalID, j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_
 	ISNULL((SELECT SUM(t.TaxableAmt - t.prate * t.totSaleQty) FROM ItemTran t WHERE t.JournalID = j.hID), 0) AS Profit
 FROM journal j
 	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
+	LEFT OUTER JOIN acclist a ON j.CrAccID = a.hID
+WHERE j.DrAccID = 29 AND j.dr_side = 0
+GO
+-- One row a sale bill's item line (the grid shows the view's own column names; the low/high profit report filters
+-- {InventoryProfit.Profit Percent} and {InventoryProfit.Date}); profit as in SalesProfit, its percent on the sale value.
+CREATE VIEW [dbo].[InventoryProfit] AS
+SELECT j.journal_dt AS [Date], j.voucher_id AS [Bill No], a.nm AS [Party], i.nm AS [Item Name], t.batch AS [Batch], t.totSaleQty AS [Qty],
+	t.TaxableAmt AS [Sale Value], t.prate * t.totSaleQty AS [Purchase Value], t.TaxableAmt - t.prate * t.totSaleQty AS [Profit],
+	CASE WHEN t.TaxableAmt = 0 THEN 0 ELSE (t.TaxableAmt - t.prate * t.totSaleQty) * 100 / t.TaxableAmt END AS [Profit Percent]
+FROM ItemTran t
+	INNER JOIN journal j ON t.JournalID = j.hID
+	INNER JOIN items i ON t.ItemID = i.hID
 	LEFT OUTER JOIN acclist a ON j.CrAccID = a.hID
 WHERE j.DrAccID = 29 AND j.dr_side = 0
 GO
