@@ -289,7 +289,7 @@ Public Class Translator
         Dim x = New List(Of Tok)(t)
         Names(x)
         Hints(x)
-        OrderByNames(x)
+        TypedNames(x)
         Literals(x)
         SelectAssignAlias(x)
         ForXml(x)
@@ -381,40 +381,27 @@ Public Class Translator
         End While
     End Sub
 
-    ''' <summary>ORDER BY name, where name is the output name of a select item t.name -> t.name: SQL Server binds such a
-    ''' name to the select item before the FROM tables; SQLite binds only AS aliases, so a name in two joined tables is
-    ''' ambiguous there.</summary>
-    Private Sub OrderByNames(x As List(Of Tok))
-        Dim i = 0
+    ''' <summary>A select item that is a bare column (col, t.col) -> col AS "col" as written: SQL Server names such a
+    ''' result column as the query writes it and binds an ORDER BY name to it before the FROM tables; SQLite names it
+    ''' as the table declares it and binds ORDER BY only to AS aliases (a name in two joined tables is ambiguous).</summary>
+    Private Sub TypedNames(x As List(Of Tok))
+        Dim i = -1
         While i < x.Count - 1
             i += 1
-            If Not (x(i - 1).Is1("ORDER") AndAlso x(i).Is1("BY")) Then Continue While
-            Dim d = 0, s = i - 2, f = -1
-            While s >= 0 AndAlso Not (d = 0 AndAlso (x(s).Is1("SELECT", "UNION") OrElse x(s).Kind = TK.LP))
-                If d = 0 AndAlso x(s).Is1("FROM") Then f = s
-                d += If(x(s).Kind = TK.RP, 1, If(x(s).Kind = TK.LP, -1, 0))
-                s -= 1
-            End While
-            If s < 0 OrElse Not x(s).Is1("SELECT") OrElse f < 0 Then Continue While
-            Dim items As New Dictionary(Of String, List(Of Tok))(StringComparer.OrdinalIgnoreCase)
-            For Each it In SplitCommas(x, s + 1, f - 1)
-                If it.Count > 0 AndAlso it(0).Is1("DISTINCT", "ALL") Then it.RemoveAt(0)
-                If it.Count > 1 AndAlso it(0).Is1("TOP") Then it.RemoveRange(0, If(it(1).Kind = TK.LP, Close(it, 1) + 1, 2))
-                If it.Count = 0 OrElse Not it.Last.IsName Then Continue For
-                Dim named = it.Count >= 3 AndAlso it.Count Mod 2 = 1 AndAlso Enumerable.Range(0, it.Count).All(Function(k) If(k Mod 2 = 0, it(k).IsName, it(k).Kind = TK.Dot))
-                items(it.Last.Text) = If(named AndAlso Not items.ContainsKey(it.Last.Text), it, Nothing)
-            Next
-            d = 0
-            Dim j = i + 1
-            While j < x.Count AndAlso d >= 0 AndAlso x(j).Kind <> TK.Semi AndAlso Not x(j).Is1("OFFSET", "FOR", "OPTION")
-                Dim nx = If(j + 1 < x.Count, x(j + 1), Nothing), it As List(Of Tok) = Nothing
-                If d = 0 AndAlso x(j).IsName AndAlso (j = i + 1 OrElse x(j - 1).Kind = TK.Comma) AndAlso items.TryGetValue(x(j).Text, it) AndAlso it IsNot Nothing _
-                    AndAlso (nx Is Nothing OrElse nx.Kind = TK.Comma OrElse nx.Kind = TK.RP OrElse nx.Is1("ASC", "DESC")) Then
-                    x.RemoveAt(j) : x.InsertRange(j, it) : j += it.Count - 1
+            If Not x(i).Is1("SELECT") Then Continue While
+            Dim d = 0, s = i + 1, j = i + 1
+            Do
+                Dim t = If(j < x.Count, x(j), Nothing)
+                If t IsNot Nothing Then d += If(t.Kind = TK.LP, 1, If(t.Kind = TK.RP, -1, 0))
+                If t IsNot Nothing AndAlso d >= 0 AndAlso Not (d = 0 AndAlso (t.Kind = TK.Comma OrElse t.Kind = TK.Semi OrElse t.Is1("FROM", "INTO", "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "EXCEPT", "INTERSECT", "FOR", "OPTION"))) Then j += 1 : Continue Do
+                If s < j AndAlso x(s).Is1("DISTINCT", "ALL") Then s += 1
+                If s + 1 < j AndAlso x(s).Is1("TOP") Then s += If(x(s + 1).Kind = TK.LP, Close(x, s + 1) - s + 1, 2)
+                If s < j AndAlso (j - s) Mod 2 = 1 AndAlso Enumerable.Range(s, j - s).All(Function(k) If((k - s) Mod 2 = 0, x(k).IsName, x(k).Kind = TK.Dot)) Then
+                    x.InsertRange(j, {New Tok(TK.Word, "AS"), New Tok(TK.Ident, x(j - 1).Text)}) : j += 2
                 End If
-                d += If(x(j).Kind = TK.LP, 1, If(x(j).Kind = TK.RP, -1, 0))
-                j += 1
-            End While
+                If t Is Nothing OrElse t.Kind <> TK.Comma OrElse d <> 0 Then Exit Do
+                j += 1 : s = j
+            Loop
         End While
     End Sub
 

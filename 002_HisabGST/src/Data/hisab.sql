@@ -1090,14 +1090,14 @@ WHERE a.is_ledger < 2
 GO
 CREATE VIEW [dbo].[AccLedgerList] AS
 SELECT a.hID, a.hID AS CrAccID, a.accGUID, a.nm, a.identifier, a.PrimaryLavelID, g.nm AS UnderGroup,
-	(SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID) AS NetBalance
+	ISNULL((SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID), 0) AS NetBalance
 FROM acclist a
 	LEFT OUTER JOIN acclist g ON a.underGroupID = g.hID
 WHERE a.is_ledger < 2
 GO
 CREATE VIEW [dbo].[AccBal] AS
 SELECT a.hID AS accID, a.hID AS CrAccID, a.nm, a.PrimaryLavelID, a.CreditLimit, g.nm AS UnderGroup,
-	(SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID) AS NetBalance
+	ISNULL((SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID), 0) AS NetBalance
 FROM acclist a
 	LEFT OUTER JOIN acclist g ON a.underGroupID = g.hID
 WHERE a.is_ledger < 2
@@ -4879,10 +4879,11 @@ GO
 INSERT INTO VoucherSerial (salesbill, PurchaseBill, cashmemo, journal, salesreturn, purchasereturn, quotation, PurchaseOrder, MemoJournal, ItemReceive, ItemIssue, ReceiptVoucher, PaymentVoucher, contra, SalesOrder, StockTransfer, Manufacturing)
 VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
--- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset.
+-- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset; the wall colours
+-- and fill are SystemData.WallColors.Default's (AppWorkspace, White, Silver, Gray; GradientLinear, Horizontal).
 INSERT INTO GeneralOptions (BusinessType, SaleBill, ApprovalSlip, CrNote, PurchaseBill, DrNote, AutomaticDisc, CostCentre, TCSpercent,
-	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC)
-VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712)
+	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC, bk_coloSolid, bk_fillType, bk_fillLinType)
+VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712, -5526613, 1, 0)
 GO
 -- Chart of accounts the code addresses by id (ModuleMain1.eAccountHeads 1-41, AC_OPENINGBAL 6, AC_VAT 51,
 -- AC_OPENSTOCK 60; sales 29 and purchase 30 ledgers; 42-46 read by the profit and loss; 47/48 the service

@@ -76,9 +76,9 @@ Public Class frmItemsProduction
 
             txtQty.EntryNumber.DecimalLength = ModuleMain1.oOPTION1.DecimalQty
 
-            ' The grid is filled only when the journal already has lines. Rows come in hID order,
-            ' so GoRowBottom lands on the newest.
-            If obs.Count > 0 Then DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
+            ' The grid is bound even when the journal has no lines yet, so its columns exist for the
+            ' formats below. Rows come in hID order, so GoRowBottom lands on the newest.
+            DataGridView1.DataSource = openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " Order By hID", eConnString.BussinessOrData, -100)
             With DataGridView1
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True

@@ -637,6 +637,7 @@ Partial Class frmServiceRetuTran
         '
         'cboRemarks
         '
+        Me.cboRemarks.Items.AddRange(New Object() {"Damage", "Expiry", "Valid"})
         Me.cboRemarks.Location = New System.Drawing.Point(416, 352)
         Me.cboRemarks.Name = "cboRemarks"
         Me.cboRemarks.Size = New System.Drawing.Size(160, 22)
