@@ -273,7 +273,7 @@ Partial Public Class frmOpenStockMedicine
             sql = "journalGUID,journal_dt,voucher_no,voucher_id,DrAccID,dr_amt,CrAccID,journal_remarks,create_user,entryScreen,dr_side,EntryType,is_memo,isprinted"
 
             ' The voucher number is taken from the PurchaseBill serial.
-            Dim lnvoucherNo As Int32 = DataMaster.GenID.GetHelpRowID.Int(eDataBaseTyp.MDB, "VoucherSerial", "PurchaseBill", eConnString.BussinessOrData)
+            Dim lnvoucherNo As Int32 = DataMaster.GenID.GetHelpRowID.Int(eDataBaseTyp.SQLServer, "VoucherSerial", "PurchaseBill", eConnString.BussinessOrData)
             Dim voucherid As String = "Opening Stock"
 
             ' Two mirrored rows share the opening-stock GUID and voucher number. Row one has
