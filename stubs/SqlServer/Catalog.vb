@@ -413,7 +413,9 @@ Partial Public Class Session
                         Throw New SqlError(3701, "Cannot drop the database '" & db & "', because it does not exist or you do not have permission.")
                     End If
                     If db.Equals(Database, StringComparison.OrdinalIgnoreCase) Then Throw New SqlError(3702, "Cannot drop database """ & db & """ because it is currently in use.")
-                    DetachAll(db)
+                    For Each s1 In Server.Sessions ' other sessions let go of the file, as SQL Server ends their use of it
+                        If s1.Database.Equals(db, StringComparison.OrdinalIgnoreCase) Then s1.OpenDb("master") Else s1.DetachAll(db)
+                    Next
                     SqliteConnection.ClearAllPools()
                     File.Delete(Server.DbFile(db))
                     For Each ext In {"-journal", "-wal", "-shm"}
