@@ -1051,7 +1051,17 @@ CREATE TABLE [dbo].[gstinfo](
 )
 GO
 CREATE TABLE [dbo].[documents](
-	[hGUID] [char](36) NULL
+	[hID] [int] IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[hGUID] [char](36) NULL,
+	[FileTitle] [nvarchar](200) NULL,
+	[Ref_Table] [nvarchar](100) NULL,
+	[Ref_Field] [nvarchar](100) NULL,
+	[Ref_hID_Value] [int] NULL,
+	[Ref_Field_Value] [nvarchar](100) NULL,
+	[StorageLocation] [nvarchar](200) NULL,
+	[FileType] [nvarchar](50) NULL,
+	[FileExtension] [nvarchar](50) NULL,
+	[UploadTime] [datetime] NULL
 )
 GO
 CREATE TABLE [dbo].[exportoption](
