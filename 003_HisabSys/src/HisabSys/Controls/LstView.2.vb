@@ -464,8 +464,8 @@ Namespace HisabSys.Controls
 
             ' The last column is removed whenever more than one exists. With three columns, index
             ' 2 is dropped and CurrentColumnIndexSorted becomes 1.
-            ' Mono lays the list out again as a column goes, with its item positions still sized before the
-            ' rows added in this update: ending and restarting the update sizes them first.
+            ' Mono lays the grouped list out again as a column goes and, inside this update, its item layout is
+            ' out of step (IndexOutOfRange in ListView.LayoutDetails): ending and restarting the update lays it out first.
             If Me.Columns.Count > 1 AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then Me.EndUpdate() : Me.BeginUpdate()
             If Me.Columns.Count > 1 Then
                 Dim i As Integer = Me.Columns.Count - 1
