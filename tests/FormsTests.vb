@@ -67,16 +67,13 @@ Public Class FormsTests
         {"HisabGST.CustomerGSTN", "1"}, ' Load shows the row count of its order list
         {"HisabGST.frmPOMedicineWholesale", "Select Supplier"}} ' the supplier box's Validating, as it loses focus on Close
 
-    ' Forms that are not shown here, each with why: the first five only ever open from their caller, with its data.
+    ' Forms that are not shown here, each with why: they only ever open from their caller, with its data.
     Private Shared ReadOnly NotShown As New Dictionary(Of String, String) From {
         {"HisabSys.frmConfig", "previews the main window's wall panel (WallColors.BackPanel)"},
         {"HisabSys.frmPRINT_PREVIEW", "PrintBase.CustomPreviewer hands it the document and PgSettings"},
         {"HisabSys.frmLOOKList", "tLOOKList hands it its SQL"},
         {"HisabSys.frmListBrow", "tListBrow hands it its SQL"},
-        {"HisabSys.frmSEARCH_List", "tSEARCH_List hands it the table and fields (the defaults name a table of no catalog)"},
-        {"HisabSys.fInspectionSheet", "Mono's ListView lays out a column removed inside BeginUpdate before it sizes its item arrays (IndexOutOfRange)"},
-        {"HisabSys.frmWinReport", "needs an installed printer: no CUPS server here (InvalidPrinterException)"},
-        {"HisabSys.frmDosReport", "needs an installed printer: no CUPS server here (InvalidPrinterException)"}}
+        {"HisabSys.frmSEARCH_List", "tSEARCH_List hands it the table and fields (the defaults name a table of no catalog)"}}
 
     Private Shared Function Describe(ex As Exception) As String
         Return ex.GetType.Name & " " & ex.Message & " @ " & String.Join(" | ", ex.StackTrace.Split(ChrW(10)).Select(Function(l) l.Trim).Where(Function(l) Not l.StartsWith("at Microsoft.VisualBasic.CompilerServices") AndAlso Not l.StartsWith("at (wrapper")).Take(4))
@@ -93,8 +90,7 @@ Public Class FormsTests
     <TestCase(GetType(HisabSys.oLIB)), TestCase(GetType(HisabSAP.Reports)), TestCase(GetType(HisabGST.aMDIParent_SQL))>
     Public Sub EachFormOfPartIsBuilt(ofPart As Type)
         Dim failed As New List(Of String)
-        ' all but the print preview: Mono's PrintPreviewDialog holds a ToolBar first, .NET's a ToolStrip second that its New casts to
-        For Each t In FormsOf(ofPart.Assembly).Where(Function(x) x IsNot GetType(HisabSys.ZENVAREX.PrintPreviewDialog))
+        For Each t In FormsOf(ofPart.Assembly)
             Dim c = t.GetConstructors(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).OrderBy(Function(x) x.GetParameters.Length).First()
             failed.AddRange(WithWatch(Sub() CType(c.Invoke(c.GetParameters.Select(Function(p) If(p.ParameterType Is GetType(Boolean), CObj(True), Nothing)).ToArray()), Form).Dispose(), Nothing, Nothing).Select(Function(e) t.FullName & ": " & e))
         Next

@@ -24,7 +24,8 @@ Public Class PrintPreviewDialog
 
         Me.MinimumSize = New System.Drawing.Size(400, 600)
 
-        If bHideAllTools Then
+        ' Mono's preview window has a ToolBar where .NET's has the ToolStrip "toolStrip1": its tools stay as they are
+        If bHideAllTools AndAlso Ts IsNot Nothing Then
             For i = 0 To CType(Me.Controls(1), ToolStrip).Items.Count - 1
                 CType(Me.Controls(1), ToolStrip).Items(i).Visible = False
             Next
@@ -32,6 +33,7 @@ Public Class PrintPreviewDialog
             ShowPrint_v = False
             ShowZoom_v = False
         End If
+        If Ts IsNot Nothing Then
         CType(Me.Controls(1), ToolStrip).Items(0).Image = My.Resources.Print
 
         Dim pageC As NumericUpDown = Ts.Controls("pageCounter")
@@ -39,6 +41,7 @@ Public Class PrintPreviewDialog
         ' show them.
         pageC.Maximum = 99999
         pageC.Width *= 1.5
+        End If
 
         AddHandler btn.Click, AddressOf btn_Click
         Me.CancelButton = btn
@@ -68,7 +71,7 @@ Public Class PrintPreviewDialog
     End Sub
     Private Sub ToolVisible(nTool As Integer, bVisible As Boolean)
         ' Indexes outside the toolbar's item range are ignored instead of throwing.
-        If nTool < 0 Then Return
+        If nTool < 0 OrElse Ts Is Nothing Then Return
         Dim nAllTools = CType(Me.Controls(1), ToolStrip).Items.Count
         If nTool > nAllTools - 1 Then Return
         CType(Me.Controls(1), ToolStrip).Items(nTool).Visible = bVisible
@@ -96,7 +99,7 @@ Public Class PrintPreviewDialog
         End Set
     End Property
     Private Sub ToolEnable(nTool As Integer, bEnable As Boolean)
-        If nTool < 0 Then Return
+        If nTool < 0 OrElse Ts Is Nothing Then Return
         Dim nAllTools = CType(Me.Controls(1), ToolStrip).Items.Count
         If nTool > nAllTools - 1 Then Return
         CType(Me.Controls(1), ToolStrip).Items(nTool).Enabled = bEnable
@@ -152,7 +155,7 @@ Public Class PrintPreviewDialog
                 End If
             Case e.KeyValue = Keys.Right Or e.KeyValue = Keys.PageDown
                 v.StartPage += 1
-            Case e.KeyValue = Keys.End
+            Case e.KeyValue = Keys.End AndAlso Ts IsNot Nothing
                 ' End jumps to the page counter's Maximum, which the constructor sets to 99999.
                 v.StartPage = CType(Ts.Controls("pageCounter"), NumericUpDown).Maximum
             Case e.KeyValue = Keys.Home
@@ -160,7 +163,7 @@ Public Class PrintPreviewDialog
             Case e.KeyValue = Keys.P
                 If ShowPrint Then
                 End If
-                If EnablePrintTool Then
+                If EnablePrintTool AndAlso Ts IsNot Nothing Then
                     ' P clicks toolbar item 0, so it follows the same path as the print button.
                     CType(CType(Me.Controls(1), ToolStrip).Items(0), ToolStripButton).PerformClick()
                 End If
