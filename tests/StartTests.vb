@@ -4,8 +4,8 @@ Imports HisabSys
 ' The program's start as a user meets it on a new install, against the SQL Server stand-in of SqlServerStandIn:
 ' HisabGST's Sub Main (LocalUsrRole handlers, status bar, aMDIParent_SQL as main form) and MainSql.Config, then the
 ' registration window (trial), login, create-company, the main window and its close. A UI-thread timer answers the
-' windows, as the user would click them. The start runs once a process (Submit ends in Application.Exit): this
-' fixture runs last (by name), and HisabGST's own start is an explicit test, run alone.
+' windows, as the user would click them. The start runs once a process (Submit ends in Application.Exit): tests/run
+' runs this fixture last, in a process of its own.
 <TestFixture>
 Public Class StartTests
     Private Const Sec As String = "<security-code>" ' the program's start code (HisabGstES.MainSql)
@@ -24,94 +24,7 @@ Public Class StartTests
         Return String.Join(",", d.GetInvocationList().Select(Function(h) h.Method.DeclaringType.Name & "." & h.Method.Name))
     End Function
 
-    ' HisabSys's start path alone (Config.Init as MainSql.Config sets it), with a plain form as the main form.
     <Test>
-    Public Sub NewInstallRunsInTrialLogsInCreatesCompanyAndShowsMainForm()
-        Dim master = DataMaster.oSQL.mkConnString("master", SystemData.Master.LoginNm, SystemData.Master.LoginPwd(Sec))
-        If DataMaster.oSQL.IsTableExist5("company", master) Then DataMaster.oSQL.Run.NonQuery("DELETE FROM company", master)
-        Dim product = "Hisab GST test " & Guid.NewGuid.ToString("N").Substring(0, 8) ' no trial record of it yet
-        Dim seen As New List(Of String), events As New List(Of String), answered As New HashSet(Of Form)
-        Dim coCode = "", coName = "", catalog = "", trialLeft = ""
-        Dim main As New Form With {.Text = "Hisab GST"}
-        AddHandler SystemEvents.UserChanged, Sub() events.Add("UserChanged")
-        AddHandler SystemEvents.AfterCreateCompany, Sub() events.Add("AfterCreateCompany")
-        AddHandler SystemEvents.CompanyCodeChanged, Sub() events.Add("CompanyCodeChanged")
-        AddHandler SystemEvents.BeforeCloseCompany, Sub() events.Add("BeforeCloseCompany")
-        Dim clock = Stopwatch.StartNew()
-        Dim t As New Timer With {.Interval = 250}
-        AddHandler t.Tick,
-            Sub()
-                For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                    If Not f.Visible OrElse answered.Contains(f) Then Continue For
-                    Select Case f.GetType.Name
-                        Case "frmHISLOCK"
-                            trialLeft = Find(f, "lblAmtRemain").Text
-                            seen.Add("frmHISLOCK " & Find(f, "cmdTrial1").Text) : Click(f, "cmdTrial1")
-                        Case "frmMsgSplash"
-                            seen.Add("splash " & Find(f, "lblMessage").Text.Trim)
-                        Case "frmLOGIN"
-                            Find(f, "txtUSR_NM1").Text = "admin"
-                            CType(Find(f, "cboGRP1"), ComboBox).SelectedIndex = 1 ' System
-                            Find(f, "txtPWD1").Text = "<admin-password>" ' the admin row the start writes (oSQL.DDL.InsertAdminUser55)
-                            seen.Add("frmLOGIN") : Click(f, "btnOK1")
-                        Case "frmCREATECO"
-                            Find(f, "txtCO_NM1").Text = "Start Test Traders"
-                            seen.Add("frmCREATECO") : Click(f, "btnAdd")
-                        Case "frmMSG"
-                            seen.Add("frmMSG " & f.Text) : Click(f, "btnOK")
-                        Case "MessageBoxForm"
-                            Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
-                            seen.Add("MessageBox " & f.Text & ": " & CStr(text)) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
-                        Case "frmQUIT"
-                            seen.Add("frmQUIT") : Click(f, "btnOK")
-                        Case Else
-                            If f IsNot main Then Continue For
-                            coCode = SystemData.Company.Master.CurCode
-                            coName = SystemData.Company.Master.Info.Name
-                            Using c = DataMaster.oSQL.getNewConnection(eConnString.Bussiness)
-                                catalog = c.Database
-                            End Using
-                            seen.Add("main") : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
-                    End Select
-                    answered.Add(f)
-                Next
-                If clock.Elapsed.TotalSeconds > 120 Then
-                    seen.Add("timeout") : t.Stop()
-                    For Each f In Application.OpenForms.Cast(Of Form).ToList() : f.Dispose() : Next
-                End If
-            End Sub
-        t.Start()
-        Try
-            SystemData.Master.SetMainForm(main)
-            ' as MainSql.Config, with the fixture's install folder as the data location (HisabHome is the runner's folder)
-            Dim go As New HisabSys.Config.Init(Sec)
-            go.SetProductName(SqlServerStandIn.Home & "\", product)
-            go.SetAuthentication(eAuthoringMode.HisabKeyGen, "20271231", "<KEY_VALUE>")
-            go.SetAppLockData("HisabGSTV1.NET.4.5.2", "PUT-APP-LOCK-PASSWORD-HERE", 56478)
-            go.SetSysDatabaseType(eDataBaseTyp.SQLServer)
-            go.SetBusinessServer(eDataBaseTyp.SQLServer, "hisab")
-            go.Submit(True, True, True)
-        Finally
-            t.Stop()
-            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & product, False)
-            IO.File.Delete(IO.Path.Combine(Application.UserAppDataPath, product & ".hspl"))
-        End Try
-        Dim trace = String.Join(" | ", seen)
-        Assert.AreEqual({"frmHISLOCK Close", "splash The software is in trial.", "frmLOGIN", "frmCREATECO", "frmMSG CREATE NEW COMPANY",
-                         "frmMSG CREATE NEW COMPANY [001]", "main", "frmQUIT"}, seen.ToArray(), trace)
-        Assert.AreEqual(eAuthoRegStatus.Trial, Authentication.Master.ActivationStatus)
-        Assert.AreEqual("0", trialLeft) ' HisabKeyGen's window shows 0 and "Close" for any status but Free (oHis_Lock.customRegWin)
-        Assert.AreEqual("001", coCode)
-        Assert.AreEqual("Start Test Traders", coName)
-        Assert.AreEqual("hisab001", catalog)
-        Assert.AreEqual("", SystemData.Company.Master.CurCode)
-        Assert.AreEqual({"UserChanged", "CompanyCodeChanged", "AfterCreateCompany", "CompanyCodeChanged", "BeforeCloseCompany",
-                         "CompanyCodeChanged", "CompanyCodeChanged"}, events.ToArray(), trace)
-    End Sub
-
-    ' Explicit: run it alone (bash tests/run --where "test=~RealStart"); it fails now at the company open (see
-    ' /tmp/work/start-notes.txt: GST's GeneralOptions read, error box whose Cancel ends the UI thread).
-    <Test, Explicit("HisabGST's start; one start a process")>
     Public Sub RealStartRunsInTrialCreatesCompanyAndShowsMainWindow()
         ' a new install: no company yet; no trial record of the product on this machine (see hadTrial)
         Dim master = DataMaster.oSQL.mkConnString("master", SystemData.Master.LoginNm, SystemData.Master.LoginPwd(Sec))
@@ -177,8 +90,8 @@ Public Class StartTests
                     End Select
                     answered.Add(f)
                 Next
-                If clock.Elapsed.TotalSeconds > 120 Then
-                    seen.Add("timeout") : t.Stop()
+                If clock.Elapsed.TotalSeconds > 120 Then ' each tick after, so that no window is left waiting
+                    seen.Add("timeout")
                     For Each f In Application.OpenForms.Cast(Of Form).ToList() : f.Dispose() : Next
                 End If
             End Sub
@@ -199,20 +112,18 @@ Public Class StartTests
         Assert.AreEqual(eAuthoRegStatus.Trial, Authentication.Master.ActivationStatus)
         Assert.AreEqual("0", trialLeft) ' HisabKeyGen's window shows 0 and "Close" for any status but Free (oHis_Lock.customRegWin)
         Assert.AreEqual("Hisab GST 3.0", title)
-        StringAssert.StartsWith("File,", menus)
-        Dim period = SystemData.Company.Period.mkPERIOD(New Date(Now.Year, 4, 1), New Date(Now.Year + 1, 3, 31))
-        Assert.AreEqual("001|Start Test Traders|" & period & "|System / admin|" & Now.ToString("dd/MM/yyyy"), status)
+        Assert.AreEqual("System,Entry-level,Print-level,List-tables,Utility", menus) ' View-level and For me are hidden in the designer
+        ' the period as PeriodStruct.Period writes it: short dates of the Hisab culture (dd/MM/yy, en-IN's "-")
+        Dim period = New Date(Now.Year, 4, 1).ToString("dd-MM-yy") & " To " & New Date(Now.Year + 1, 3, 31).ToString("dd-MM-yy")
+        Assert.AreEqual("001|Start Test Traders|" & period & "|System / admin|" & Now.ToString("dd-MM-yyyy"), status)
         Assert.AreEqual("hisab001", catalog)
         Assert.IsTrue(wall, "wallpaper colours panel")
         Assert.AreEqual("", SystemData.Company.Master.CurCode)
         Assert.AreEqual({"UserChanged", "CompanyCodeChanged", "AfterCreateCompany", "CompanyCodeChanged", "BeforeCloseCompany",
                          "CompanyCodeChanged", "CompanyCodeChanged"}, events.ToArray(), trace)
-        ' Sub Main's handlers are the ones that ran with them
-        StringAssert.StartsWith("LocalUsrRole.ResetByUser,", Handlers("UserChanged"))
-        StringAssert.StartsWith("LocalUsrRole.ResetByCompanyChanged,", Handlers("CompanyCodeChanged"))
-        StringAssert.StartsWith("LocalUsrRole.CompanyOptionOpen,", Handlers("AfterCreateCompany"))
-        StringAssert.StartsWith("LocalUsrRole.OpenBackup,", Handlers("BeforeCloseCompany"))
-        Assert.AreEqual("oCoDelete.DelBaks", Handlers("AfterCompanyDeleted"))
+        ' Sub Main's handlers ran with them (after the test's own; any error of theirs would show an error box)
+        Assert.AreEqual("LocalUsrRole.ResetByUser LocalUsrRole.ResetByCompanyChanged LocalUsrRole.CompanyOptionOpen LocalUsrRole.OpenBackup oCoDelete.DelBaks",
+                        String.Join(" ", {"UserChanged", "CompanyCodeChanged", "AfterCreateCompany", "BeforeCloseCompany", "AfterCompanyDeleted"}.Select(Function(n) Handlers(n).Split(","c).Last())))
     End Sub
 
 End Class

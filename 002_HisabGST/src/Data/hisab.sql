@@ -380,7 +380,7 @@ CREATE TABLE [dbo].[GeneralOptions](
 	[PurchaseDetailsScreen] [int] NULL DEFAULT (0), [SalesScreen] [int] NULL DEFAULT (0), [SalesDetailsScreen] [int] NULL DEFAULT (0),
 	[SalesReturn] [int] NULL DEFAULT (0), [PurchaseReturn] [int] NULL DEFAULT (0), [StockAdjustment] [int] NULL DEFAULT (0),
 	[GoodsReceive] [int] NULL DEFAULT (0), [GoodsReceiveDetails] [int] NULL DEFAULT (0), [GoodsIssue] [int] NULL DEFAULT (0), [GoodsIssueDetails] [int] NULL DEFAULT (0),
-	[DefaultUnit] [int] NULL DEFAULT (0), [DefaultExpiry] [decimal](18, 2) NULL DEFAULT (0), [ItemListType] [int] NULL DEFAULT (0), [max_bill] [int] NULL DEFAULT (0),
+	[DefaultUnit] [int] NULL DEFAULT (0), [DefaultExpiry] [decimal](18, 2) NULL DEFAULT (0), [ItemListType] [int] NULL DEFAULT (0), [max_bill] [decimal](18, 2) NULL DEFAULT (0),
 	[dos_prn_model] [int] NULL DEFAULT (0), [SaleReturnDiscCalculation] [nvarchar](50) NULL DEFAULT (''), [SaleReturnTaxCalculation] [bit] NULL DEFAULT (0),
 	[SupportCESS] [bit] NULL DEFAULT (0), [SupportSufferedTax] [bit] NULL DEFAULT (0), [ShowCustomerListByRoute] [bit] NULL DEFAULT (0),
 	[PrintBillOnSale] [bit] NULL DEFAULT (0), [ExpiryWarningDays] [int] NULL DEFAULT (0), [PrinterType] [nvarchar](50) NULL DEFAULT (''),
@@ -4865,10 +4865,11 @@ GO
 INSERT INTO VoucherSerial (salesbill, PurchaseBill, cashmemo, journal, salesreturn, purchasereturn, quotation, PurchaseOrder, MemoJournal, ItemReceive, ItemIssue, ReceiptVoucher, PaymentVoucher, contra, SalesOrder, StockTransfer, Manufacturing)
 VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
--- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset.
+-- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset; the wall
+-- colours those of SystemData.WallColors.Default (frmGeneralOptions reads them as integers).
 INSERT INTO GeneralOptions (BusinessType, SaleBill, ApprovalSlip, CrNote, PurchaseBill, DrNote, AutomaticDisc, CostCentre, TCSpercent,
-	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC)
-VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712)
+	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC, bk_coloSolid, bk_fillType, bk_fillLinType)
+VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712, -5526613, 1, 0)
 GO
 -- Chart of accounts the code addresses by id (ModuleMain1.eAccountHeads 1-41, AC_OPENINGBAL 6, AC_VAT 51,
 -- AC_OPENSTOCK 60; sales 29 and purchase 30 ledgers; 42-46 read by the profit and loss; 47/48 the service
