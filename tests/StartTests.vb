@@ -26,9 +26,7 @@ Public Class StartTests
 
     <Test>
     Public Sub RealStartRunsInTrialCreatesCompanyAndShowsMainWindow()
-        ' a new install: no company yet; no trial record of the product on this machine (see hadTrial)
-        Dim master = DataMaster.oSQL.mkConnString("master", SystemData.Master.LoginNm, SystemData.Master.LoginPwd(Sec))
-        If DataMaster.oSQL.IsTableExist5("company", master) Then DataMaster.oSQL.Run.NonQuery("DELETE FROM company", master)
+        ' a new install: no company yet (the process's own stand-in data); no trial record of the product (see hadTrial)
         Dim hadTrial = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Hisab GST") IsNot Nothing
         Dim seen As New List(Of String), events As New List(Of String), answered As New HashSet(Of Form)
         Dim trialLeft = "", title = "", menus = "", status = "", catalog = "", wall = False, moved = False

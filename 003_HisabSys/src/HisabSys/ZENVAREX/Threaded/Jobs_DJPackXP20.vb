@@ -194,12 +194,12 @@ Namespace HisabSys.ZENVAREX.Threaded
 
         ''' <summary>
         ''' Called on the pool thread. It re-enters itself on the UI thread through the synchronous
-        ''' Invoke, so restoring the form and raising TaskFinish always happen there. If the form is
-        ''' disposed nothing below runs: TaskFinish is not raised and the running flag stays as
-        ''' DoWork left it.
+        ''' Invoke, so restoring the form and raising TaskFinish always happen there. If the form has
+        ''' no handle (disposed, or closed) nothing below runs: TaskFinish is not raised and the
+        ''' running flag stays as DoWork left it.
         ''' </summary>
         Private Sub WorkComplete(ByVal results As IAsyncResult)
-            If ParentForm.IsDisposed = False Then
+            If ParentForm.IsHandleCreated Then
                 If ParentForm.InvokeRequired Then
                     ParentForm.Invoke(New MethodInvokerDelegate(Of IAsyncResult)(AddressOf WorkComplete), New Object() {results})
                 Else
