@@ -289,6 +289,7 @@ Public Class Translator
         Dim x = New List(Of Tok)(t)
         Names(x)
         Hints(x)
+        TypedNames(x)
         Literals(x)
         SelectAssignAlias(x)
         ForXml(x)
@@ -377,6 +378,30 @@ Public Class Translator
                 x.RemoveRange(i, 2) : Continue While
             End If
             i += 1
+        End While
+    End Sub
+
+    ''' <summary>A select item that is a bare column (col, t.col) -> col AS "col" as written: SQL Server names such a
+    ''' result column as the query writes it and binds an ORDER BY name to it before the FROM tables; SQLite names it
+    ''' as the table declares it and binds ORDER BY only to AS aliases (a name in two joined tables is ambiguous).</summary>
+    Private Sub TypedNames(x As List(Of Tok))
+        Dim i = -1
+        While i < x.Count - 1
+            i += 1
+            If Not x(i).Is1("SELECT") Then Continue While
+            Dim d = 0, s = i + 1, j = i + 1
+            Do
+                Dim t = If(j < x.Count, x(j), Nothing)
+                If t IsNot Nothing Then d += If(t.Kind = TK.LP, 1, If(t.Kind = TK.RP, -1, 0))
+                If t IsNot Nothing AndAlso d >= 0 AndAlso Not (d = 0 AndAlso (t.Kind = TK.Comma OrElse t.Kind = TK.Semi OrElse t.Is1("FROM", "INTO", "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "EXCEPT", "INTERSECT", "FOR", "OPTION"))) Then j += 1 : Continue Do
+                If s < j AndAlso x(s).Is1("DISTINCT", "ALL") Then s += 1
+                If s + 1 < j AndAlso x(s).Is1("TOP") Then s += If(x(s + 1).Kind = TK.LP, Close(x, s + 1) - s + 1, 2)
+                If s < j AndAlso (j - s) Mod 2 = 1 AndAlso Enumerable.Range(s, j - s).All(Function(k) If((k - s) Mod 2 = 0, x(k).IsName, x(k).Kind = TK.Dot)) Then
+                    x.InsertRange(j, {New Tok(TK.Word, "AS"), New Tok(TK.Ident, x(j - 1).Text)}) : j += 2
+                End If
+                If t Is Nothing OrElse t.Kind <> TK.Comma OrElse d <> 0 Then Exit Do
+                j += 1 : s = j
+            Loop
         End While
     End Sub
 

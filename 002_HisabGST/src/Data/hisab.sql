@@ -157,6 +157,8 @@ CREATE TABLE [dbo].[items](
 	[mfgID] [int] NULL,
 	[mfgGUID] [char](36) NULL,
 	[taxID] [int] NULL,
+	[taxGUID] [char](36) NULL,
+	[unitGUID] [char](36) NULL,
 	[DrugType] [nvarchar](50) NULL,
 	[is_inactive] [bit] NULL DEFAULT (0),
 	[itemcode] [nvarchar](50) NULL,
@@ -380,7 +382,7 @@ CREATE TABLE [dbo].[GeneralOptions](
 	[PurchaseDetailsScreen] [int] NULL DEFAULT (0), [SalesScreen] [int] NULL DEFAULT (0), [SalesDetailsScreen] [int] NULL DEFAULT (0),
 	[SalesReturn] [int] NULL DEFAULT (0), [PurchaseReturn] [int] NULL DEFAULT (0), [StockAdjustment] [int] NULL DEFAULT (0),
 	[GoodsReceive] [int] NULL DEFAULT (0), [GoodsReceiveDetails] [int] NULL DEFAULT (0), [GoodsIssue] [int] NULL DEFAULT (0), [GoodsIssueDetails] [int] NULL DEFAULT (0),
-	[DefaultUnit] [int] NULL DEFAULT (0), [DefaultExpiry] [decimal](18, 2) NULL DEFAULT (0), [ItemListType] [int] NULL DEFAULT (0), [max_bill] [int] NULL DEFAULT (0),
+	[DefaultUnit] [int] NULL DEFAULT (0), [DefaultExpiry] [decimal](18, 2) NULL DEFAULT (0), [ItemListType] [int] NULL DEFAULT (0), [max_bill] [decimal](18, 2) NULL DEFAULT (0),
 	[dos_prn_model] [int] NULL DEFAULT (0), [SaleReturnDiscCalculation] [nvarchar](50) NULL DEFAULT (''), [SaleReturnTaxCalculation] [bit] NULL DEFAULT (0),
 	[SupportCESS] [bit] NULL DEFAULT (0), [SupportSufferedTax] [bit] NULL DEFAULT (0), [ShowCustomerListByRoute] [bit] NULL DEFAULT (0),
 	[PrintBillOnSale] [bit] NULL DEFAULT (0), [ExpiryWarningDays] [int] NULL DEFAULT (0), [PrinterType] [nvarchar](50) NULL DEFAULT (''),
@@ -1049,7 +1051,17 @@ CREATE TABLE [dbo].[gstinfo](
 )
 GO
 CREATE TABLE [dbo].[documents](
-	[hGUID] [char](36) NULL
+	[hID] [int] IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[hGUID] [char](36) NULL,
+	[FileTitle] [nvarchar](200) NULL,
+	[Ref_Table] [nvarchar](100) NULL,
+	[Ref_Field] [nvarchar](100) NULL,
+	[Ref_hID_Value] [int] NULL,
+	[Ref_Field_Value] [nvarchar](100) NULL,
+	[StorageLocation] [nvarchar](200) NULL,
+	[FileType] [nvarchar](50) NULL,
+	[FileExtension] [nvarchar](50) NULL,
+	[UploadTime] [datetime] NULL
 )
 GO
 CREATE TABLE [dbo].[exportoption](
@@ -1073,7 +1085,7 @@ SELECT j.hID, j.hGUID, j.journalGUID, j.GroupJournalGUID, j.journal_dt, j.vouche
 	j.EntryType, j.entryScreen, j.journal_remarks, j.DrAccID, j.CrAccID,
 	dr.accGUID AS DrAccGUID, cr.accGUID AS CrAccGUID, dr.nm AS DrAccNm, cr.nm AS CrAccNm,
 	dr.identifier AS DrAccIdentifier, cr.identifier AS CrAccIdentifier,
-	dr.PrimaryLavelID AS PrimaryLavelID, dr.PrimaryLavelID AS DrPrimaryLavelID, cr.PrimaryLavelID AS CrPrimaryLavelID,
+	dr.PrimaryLavelID AS PrimaryLavelID, dr.PrimaryLavelID AS DrPrimaryLavelID, cr.PrimaryLavelID AS CrPrimaryLavelID, dr.underGroupID,
 	j.dr_amt, j.dr_side, j.amount, j.is_memo, j.isprinted, j.create_user, j.createTime, j.edit_user, j.editTime,
 	d.GrossAmt, d.GrossAmt AS NetAmt, d.AddAmt, d.LessAmt, d.RoundOffAmt, d.T1, d.T11
 FROM journal j
@@ -1088,7 +1100,7 @@ WHERE a.is_ledger < 2
 GO
 CREATE VIEW [dbo].[AccLedgerList] AS
 SELECT a.hID, a.hID AS CrAccID, a.accGUID, a.nm, a.identifier, a.PrimaryLavelID, g.nm AS UnderGroup,
-	(SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID) AS NetBalance
+	ISNULL((SELECT SUM(j.amount) FROM journal j WHERE j.DrAccID = a.hID), 0) AS NetBalance
 FROM acclist a
 	LEFT OUTER JOIN acclist g ON a.underGroupID = g.hID
 WHERE a.is_ledger < 2
@@ -1394,7 +1406,7 @@ FROM journal j
 WHERE j.DrAccID = 30 AND j.dr_side = 0
 GO
 CREATE VIEW [dbo].[SalesWithJournalID] AS
-SELECT j.hID AS journalID, j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_id, j.dr_amt, ISNULL(d.GrossAmt, j.dr_amt) AS GrossAmt,
+SELECT j.hID AS journalID, j.journal_dt, j.voucher_no, j.voucher_id, j.dr_amt, ISNULL(d.GrossAmt, j.dr_amt) AS GrossAmt,
 	j.CrAccID, a.nm, a.identifier, ad.T8 AS email
 FROM journal j
 	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
@@ -1418,6 +1430,18 @@ SELECT j.hID AS journalID, j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_
 	ISNULL((SELECT SUM(t.TaxableAmt - t.prate * t.totSaleQty) FROM ItemTran t WHERE t.JournalID = j.hID), 0) AS Profit
 FROM journal j
 	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
+	LEFT OUTER JOIN acclist a ON j.CrAccID = a.hID
+WHERE j.DrAccID = 29 AND j.dr_side = 0
+GO
+-- One row a sale bill's item line (the grid shows the view's own column names; the low/high profit report filters
+-- {InventoryProfit.Profit Percent} and {InventoryProfit.Date}); profit as in SalesProfit, its percent on the sale value.
+CREATE VIEW [dbo].[InventoryProfit] AS
+SELECT j.journal_dt AS [Date], j.voucher_id AS [Bill No], a.nm AS [Party], i.nm AS [Item Name], t.batch AS [Batch], t.totSaleQty AS [Qty],
+	t.TaxableAmt AS [Sale Value], t.prate * t.totSaleQty AS [Purchase Value], t.TaxableAmt - t.prate * t.totSaleQty AS [Profit],
+	CASE WHEN t.TaxableAmt = 0 THEN 0 ELSE (t.TaxableAmt - t.prate * t.totSaleQty) * 100 / t.TaxableAmt END AS [Profit Percent]
+FROM ItemTran t
+	INNER JOIN journal j ON t.JournalID = j.hID
+	INNER JOIN items i ON t.ItemID = i.hID
 	LEFT OUTER JOIN acclist a ON j.CrAccID = a.hID
 WHERE j.DrAccID = 29 AND j.dr_side = 0
 GO
@@ -4865,10 +4889,11 @@ GO
 INSERT INTO VoucherSerial (salesbill, PurchaseBill, cashmemo, journal, salesreturn, purchasereturn, quotation, PurchaseOrder, MemoJournal, ItemReceive, ItemIssue, ReceiptVoucher, PaymentVoucher, contra, SalesOrder, StockTransfer, Manufacturing)
 VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
--- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset.
+-- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset; the wall colours
+-- and fill are SystemData.WallColors.Default's (AppWorkspace, White, Silver, Gray; GradientLinear, Horizontal).
 INSERT INTO GeneralOptions (BusinessType, SaleBill, ApprovalSlip, CrNote, PurchaseBill, DrNote, AutomaticDisc, CostCentre, TCSpercent,
-	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC)
-VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712)
+	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC, bk_coloSolid, bk_fillType, bk_fillLinType)
+VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712, -5526613, 1, 0)
 GO
 -- Chart of accounts the code addresses by id (ModuleMain1.eAccountHeads 1-41, AC_OPENINGBAL 6, AC_VAT 51,
 -- AC_OPENSTOCK 60; sales 29 and purchase 30 ledgers; 42-46 read by the profit and loss; 47/48 the service
