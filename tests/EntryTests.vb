@@ -38,6 +38,7 @@ Public Class EntryTests
 
     <OneTimeTearDown>
     Public Sub DeleteCompany()
+        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG teardown" & vbLf)
         Main?.Dispose()
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
@@ -61,17 +62,28 @@ Public Class EntryTests
                     f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                 ElseIf drive.ContainsKey(f.GetType.Name) Then
                     f.BeginInvoke(New MethodInvoker(Sub()
-                                                        drive(f.GetType.Name)(f)
+                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG drive " & f.GetType.Name & vbLf)
+                                                        Try
+                                                            drive(f.GetType.Name)(f)
+                                                        Catch ex As Exception
+                                                            IO.File.AppendAllText("/tmp/h6dbg.log", "DBG drive failed " & ex.ToString & vbLf)
+                                                            Throw
+                                                        End Try
+                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG driven " & f.GetType.Name & vbLf)
                                                         For i = 1 To 2 ' Esc: cancels an entry left unsaved, then closes
+                                                            IO.File.AppendAllText("/tmp/h6dbg.log", "DBG esc " & i & " " & f.Visible & " " & If(f.CancelButton Is Nothing, "", CType(f.CancelButton, Control).Name) & vbLf)
                                                             If f.Visible AndAlso f.CancelButton IsNot Nothing Then f.CancelButton.PerformClick() : Application.DoEvents()
                                                         Next
+                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG close " & f.Visible & vbLf)
                                                         If f.Visible Then f.Close()
+                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG closed" & vbLf)
                                                     End Sub))
                 Else
                     Return False
                 End If
                 Return True
             End Function)
+        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG menu done " & String.Join("|", failed) & " said " & String.Join("|", Said) & vbLf)
         Assert.IsEmpty(failed, String.Join(vbLf, failed) & vbLf & String.Join(vbLf, Said))
     End Sub
 
@@ -97,6 +109,18 @@ Public Class EntryTests
         Dim l = Ctl(Of ListBox)(f, list)
         l.SelectedIndex = l.FindStringExact(item)
         Assert.GreaterOrEqual(l.SelectedIndex, 0, item)
+    End Sub
+
+    ''' <summary>A row picked in a list window (its BindingSource obs, read as the window is disposed).</summary>
+    Private Shared Sub Row(f As Form, column As String, value As String)
+        Dim obs = CType(f.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), BindingSource)
+        obs.Position = obs.List.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r(column)).Trim = value)
+        Assert.AreEqual(value, CStr(CType(obs.Current, DataRowView)(column)).Trim)
+    End Sub
+
+    Private Shared Sub Type(f As Form, box As String, text As String)
+        Dim b = Ctl(Of Control)(f, box)
+        b.Focus() : b.Text = text
     End Sub
 
     Private Shared Function Balance(acc As Integer) As Decimal
@@ -130,5 +154,72 @@ Public Class EntryTests
         Assert.AreEqual(dr0 + 1234.5D, Balance(drID))
         Assert.AreEqual(cr0 - 1234.5D, Balance(crID))
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE entryScreen = '" & screen & "' AND dr_side = 1 AND DrAccID = " & drID & " AND CrAccID = " & crID & " AND dr_amt = 1234.5"))
+    End Sub
+
+    ' Items/Products, then Purchase Register and Sales Register: an item is made, bought with its line entered through
+    ' Open Details, then sold to a customer the same way; the bills, the item lines and the ledgers are read back.
+    <Test>
+    Public Sub ItemIsBoughtAndSoldWithItsLinesAndLedgers()
+        Menu("SimpleToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"Units_Simple", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Type(f, "txtNM", "Pieces")
+                                  Type(f, "txtSymbol", "PCS")
+                                  Click(f, "btnEdit")
+                              End Sub}})
+        ' the item as the item master saves it (frmItems1's own save reads its result flag with CBool of a SqlBoolean)
+        Dim unit = oSQL.Run.GetValue("SELECT hID FROM units WHERE UnitSymbol = 'PCS'")
+        Dim ps = oSQL.Paramertic.MkParam3Collection(100)
+        For Each p In {("@nm", SqlDbType.NVarChar, CObj("Test Soap")), ("@unitID", SqlDbType.Int, unit), ("@mfgID", SqlDbType.Int, 79), ("@taxID", SqlDbType.Int, 38),
+                       ("@BinID", SqlDbType.Int, 78), ("@underGroupID", SqlDbType.Int, 2), ("@PrimaryLavelID", SqlDbType.Int, 2), ("@maintainBatch", SqlDbType.Bit, False)}
+            ps.Add(oSQL.Paramertic.MkParam(p.Item1, p.Item2, p.Item3, ParameterDirection.Input))
+        Next
+        oSQL.Paramertic.RunStored("usp_AddItems", eConnString.BussinessOrData, ps, -100)
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim item = oSQL.Run.GetValue("SELECT hID FROM ItemsList WHERE nm = 'Test Soap'")
+        Assert.IsNotNull(item)
+
+        Dim sup0 = Balance(36)
+        Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"VendorList", Sub(l) Row(l, "nm", "Supplier")},
+             {"frmPurchaseMedicineWholesale", Sub(f)
+                                                  Click(f, "btnAdd")
+                                                  Ctl(Of Control)(f, "dtJournalDt").Focus() ' the supplier list opens as the date is left
+                                                  Type(f, "txtVouNum", "P-1")
+                                                  Click(f, "btnEdit")
+                                                  Click(f, "btnOpenDetails")
+                                              End Sub},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", "Test Soap")},
+             {"frmPurTranWholesaleGST", Sub(f)
+                                            Click(f, "btnAdd")
+                                            Type(f, "txtQty", "10")
+                                            Type(f, "txtBillRate", "40")
+                                            Type(f, "txtTradeRate", "40")
+                                            Type(f, "txtMrpAll", "50")
+                                            Type(f, "dtExpDt", "31/12/2027")
+                                            Click(f, "btnEdit")
+                                        End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(10, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 1"))
+        Assert.AreEqual(sup0 - 400, Balance(36))
+
+        Dim cus0 = Balance(35)
+        Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"SalesGST", Sub(f)
+                              Click(f, "btnAdd")
+                              Pick(f, "cboCrAc", "Customer")
+                              Click(f, "btnEdit")
+                              Click(f, "btnOpenDetails")
+                          End Sub},
+             {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Test Soap")},
+             {"GaldatecGST", Sub(f)
+                                 Click(f, "btnAdd")
+                                 Type(f, "txtQty", "4")
+                                 Type(f, "txtBillRate", "60")
+                                 Click(f, "btnEdit")
+                             End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(4, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 0"))
+        Assert.AreEqual(cus0 + 240, Balance(35))
     End Sub
 End Class

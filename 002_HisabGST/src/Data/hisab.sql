@@ -4889,6 +4889,9 @@ GO
 INSERT INTO VoucherSerial (salesbill, PurchaseBill, cashmemo, journal, salesreturn, purchasereturn, quotation, PurchaseOrder, MemoJournal, ItemReceive, ItemIssue, ReceiptVoucher, PaymentVoucher, contra, SalesOrder, StockTransfer, Manufacturing)
 VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
+-- The one row frmPreviousCompany edits (it adds none) and the options read: no earlier year linked yet.
+INSERT INTO previouscompany (co_code1, co_code2, co_code3, co_code4) VALUES (NULL, NULL, NULL, NULL)
+GO
 -- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset; the wall colours
 -- and fill are SystemData.WallColors.Default's (AppWorkspace, White, Silver, Gray; GradientLinear, Horizontal).
 INSERT INTO GeneralOptions (BusinessType, SaleBill, ApprovalSlip, CrNote, PurchaseBill, DrNote, AutomaticDisc, CostCentre, TCSpercent,

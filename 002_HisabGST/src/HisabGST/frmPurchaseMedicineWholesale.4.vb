@@ -231,7 +231,7 @@ Partial Public Class frmPurchaseMedicineWholesale
                 ' An empty or Nothing choice gives a length of 0, so the supplier is cleared
                 ' instead of keeping an earlier selection.
                 If Len(Ac) > 0 Then
-                    cboCrAc.SelectedValue = Ac
+                    cboCrAc.SelectedValue = CInt(Ac)
                 Else
                     cboCrAc.SelectedIndex = -1
                 End If

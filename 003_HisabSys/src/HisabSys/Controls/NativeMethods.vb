@@ -24,8 +24,8 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Declare Auto Function GetAsyncKeyState Lib "user32.dll" (ByVal vKey As Integer) As Short
     Friend Declare Auto Function ShellExecute Lib "shell32.dll" (ByVal hwnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As IntPtr) As IntPtr
     Friend Declare Auto Function ShellExecute Lib "shell32.dll" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
-    Friend Declare Function GetCurrentProcess Lib "kernel32.dll" () As IntPtr
-    Friend Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
+    Private Declare Function GetCurrentProcess32 Lib "kernel32.dll" Alias "GetCurrentProcess" () As IntPtr
+    Private Declare Function SetProcessWorkingSetSize32 Lib "kernel32.dll" Alias "SetProcessWorkingSetSize" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
     Private Declare Function CoInitialize32 Lib "ole32.dll" Alias "CoInitialize" (ByVal pvReserved As IntPtr) As Integer
     Private Declare Sub CoUninitialize32 Lib "ole32.dll" Alias "CoUninitialize" ()
 
@@ -64,6 +64,13 @@ Friend NotInheritable Class SafeNativeMethods
                      Return 0
                  End Function)
     End Sub
+    ''' <summary>The working-set trim; where kernel32 is not there (Mono), nothing to trim.</summary>
+    Friend Shared Function GetCurrentProcess() As IntPtr
+        Return OnUser32(Function() GetCurrentProcess32())
+    End Function
+    Friend Shared Function SetProcessWorkingSetSize(ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
+        Return OnUser32(Function() SetProcessWorkingSetSize32(hProcess, dwMinimumWorkingSetSize, dwMaximumWorkingSetSize))
+    End Function
     Private Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
         Try
             Return f()
