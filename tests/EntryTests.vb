@@ -23,7 +23,6 @@ Public Class EntryTests
         ' the start (MainSql.Config, Submit) turns logins on, which shows the login: the user logs in as admin
         Dim failed = FormsTests.WithWatch(Sub() GetType(SystemData.Options).GetProperties(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).First(Function(p) p.Name = "SupportLogin").SetValue(Nothing, True, {"<security-code>"}), Nothing,
             Function(f)
-                IO.File.AppendAllText("/tmp/h6dbg.log", "DBG login sees " & f.GetType.Name & " " & f.Text & vbLf)
                 If f.GetType.Name <> "frmLOGIN" Then Return False
                 f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
                 CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
@@ -38,7 +37,6 @@ Public Class EntryTests
 
     <OneTimeTearDown>
     Public Sub DeleteCompany()
-        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG teardown" & vbLf)
         Main?.Dispose()
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
@@ -53,7 +51,6 @@ Public Class EntryTests
         Dim failed = FormsTests.WithWatch(
             Sub() GetType(HisabGST.aMDIParent_SQL).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main, EventArgs.Empty}), Nothing,
             Function(f)
-                IO.File.AppendAllText("/tmp/h6dbg.log", "DBG menu sees " & f.GetType.Name & " " & f.Text & vbLf)
                 Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
                 If text IsNot Nothing Then
                     Said.Add(CStr(text)) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
@@ -62,28 +59,17 @@ Public Class EntryTests
                     f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                 ElseIf drive.ContainsKey(f.GetType.Name) Then
                     f.BeginInvoke(New MethodInvoker(Sub()
-                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG drive " & f.GetType.Name & vbLf)
-                                                        Try
-                                                            drive(f.GetType.Name)(f)
-                                                        Catch ex As Exception
-                                                            IO.File.AppendAllText("/tmp/h6dbg.log", "DBG drive failed " & ex.ToString & vbLf)
-                                                            Throw
-                                                        End Try
-                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG driven " & f.GetType.Name & vbLf)
+                                                        drive(f.GetType.Name)(f)
                                                         For i = 1 To 2 ' Esc: cancels an entry left unsaved, then closes
-                                                            IO.File.AppendAllText("/tmp/h6dbg.log", "DBG esc " & i & " " & f.Visible & " " & If(f.CancelButton Is Nothing, "", CType(f.CancelButton, Control).Name) & vbLf)
                                                             If f.Visible AndAlso f.CancelButton IsNot Nothing Then f.CancelButton.PerformClick() : Application.DoEvents()
                                                         Next
-                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG close " & f.Visible & vbLf)
                                                         If f.Visible Then f.Close()
-                                                        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG closed" & vbLf)
                                                     End Sub))
                 Else
                     Return False
                 End If
                 Return True
             End Function)
-        IO.File.AppendAllText("/tmp/h6dbg.log", "DBG menu done " & String.Join("|", failed) & " said " & String.Join("|", Said) & vbLf)
         Assert.IsEmpty(failed, String.Join(vbLf, failed) & vbLf & String.Join(vbLf, Said))
     End Sub
 
@@ -196,22 +182,32 @@ Public Class EntryTests
                                             Type(f, "txtBillRate", "40")
                                             Type(f, "txtTradeRate", "40")
                                             Type(f, "txtMrpAll", "50")
-                                            Type(f, "dtExpDt", "31/12/2027")
+                                            CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, 12, 31)
                                             Click(f, "btnEdit")
                                         End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual(10, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 1"))
         Assert.AreEqual(sup0 - 400, Balance(36))
 
+        ' a bill takes as many lines as General Options' Max bill allows (none in a new company); set as that window
+        ' saves it (the window itself stops on an error now), and read again as on a company change
+        oSQL.Run.NonQuery("UPDATE GeneralOptions SET max_bill = 20")
+        HisabGST.LocalUsrRole.ResetByCompanyChanged()
         Dim cus0 = Balance(35)
         Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"SalesGST", Sub(f)
-                              Click(f, "btnAdd")
+                              Click(f, "btnAdd") ' the customer list opens as the date is left
                               Pick(f, "cboCrAc", "Customer")
                               Click(f, "btnEdit")
                               Click(f, "btnOpenDetails")
                           End Sub},
+             {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
              {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Test Soap")},
+             {"frmLOOKList", Sub(l) ' the batch, double-clicked
+                                 Dim lv = Ctl(Of ListView)(l, "LstView1")
+                                 lv.Items(0).Selected = True : lv.FocusedItem = lv.Items(0)
+                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
+                             End Sub},
              {"GaldatecGST", Sub(f)
                                  Click(f, "btnAdd")
                                  Type(f, "txtQty", "4")
