@@ -218,4 +218,22 @@ Public Class EntryTests
         Assert.AreEqual(4, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 0"))
         Assert.AreEqual(cus0 + 240, Balance(35))
     End Sub
+
+    ' The other Entry-level jobs: each menu handler opens its form, which is shown and closed with Esc without an error.
+    <TestCase("SalesReturnToolStripMenuItem_Click", "frmSalesReturnMedicineWholeSale")>
+    <TestCase("PurchaseReturnToolStripMenuItem_Click", "frmPurchaseReturn")>
+    <TestCase("StockJournalToolStripMenuItem_Click", "frmStockJournal")>
+    <TestCase("PurchaseOrderToolStripMenuItem_Click", "frmPOMedicineWholesale", "Select Supplier")> ' its supplier box's check as it is left
+    <TestCase("SalesOrderToolStripMenuItem_Click", "frmSalesOrder")>
+    <TestCase("JournalByBundleACToolStripMenuItem_Click", "BundleAccEntry")>
+    <TestCase("ServiceReceiveToolStripMenuItem_Click", "frmServiceReceive")>
+    <TestCase("ServiceProvideToolStripMenuItem_Click", "frmServiceProvide")>
+    <TestCase("ServiceReturnToolStripMenuItem_Click", "frmSerViceReturn")>
+    <TestCase("ServiceReceiveReturnToolStripMenuItem_Click", "frmServiceReturnDrNote")>
+    Public Sub EntryFormOpensFromItsMenuAndCloses(handler As String, form As String, Optional says As String = "")
+        Dim shown = False
+        Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{form, Sub(f) shown = True}})
+        Assert.IsTrue(shown)
+        Assert.AreEqual(says, String.Join(vbLf, Said))
+    End Sub
 End Class
