@@ -236,4 +236,18 @@ Public Class EntryTests
         Assert.IsTrue(shown)
         Assert.AreEqual(says, String.Join(vbLf, Said))
     End Sub
+
+    ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.
+    <Test>
+    Public Sub SalesReturnVoucherIsSaved()
+        Menu("SalesReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+             {"frmSalesReturnMedicineWholeSale", Sub(f)
+                                                     Click(f, "btnAdd")
+                                                     Pick(f, "cboCrAc", "Customer")
+                                                     Click(f, "btnEdit")
+                                                 End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'SalesReturn' AND dr_side = 1 AND CrAccID = 35"))
+    End Sub
 End Class
