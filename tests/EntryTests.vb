@@ -31,7 +31,7 @@ Public Class EntryTests
                 Return True
             End Function)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.IsTrue(SystemData.User.Role.IsAdminUsr, SystemData.User.Master.CurUserName & "|" & SystemData.User.Master.Info.cID)
+        Assert.IsTrue(SystemData.User.Role.IsAdminUsr)
         Main = New HisabGST.aMDIParent_SQL
     End Sub
 
@@ -187,6 +187,7 @@ Public Class EntryTests
                                         End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual(10, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 1"))
+        Assert.AreEqual(400, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1 AND voucher_id = 'P-1'"))
         Assert.AreEqual(sup0 - 400, Balance(36))
 
         ' a bill takes as many lines as General Options' Max bill allows (none in a new company); set as that window
@@ -216,6 +217,7 @@ Public Class EntryTests
                              End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual(4, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 0"))
+        Assert.AreEqual(240, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND CrAccID = 35"))
         Assert.AreEqual(cus0 + 240, Balance(35))
     End Sub
 
