@@ -190,10 +190,6 @@ Public Class EntryTests
         Assert.AreEqual(400, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1 AND voucher_id = 'P-1'"))
         Assert.AreEqual(sup0 - 400, Balance(36))
 
-        ' a bill takes as many lines as General Options' Max bill allows (none in a new company); set as that window
-        ' saves it (the window itself stops on an error now), and read again as on a company change
-        oSQL.Run.NonQuery("UPDATE GeneralOptions SET max_bill = 20")
-        HisabGST.LocalUsrRole.ResetByCompanyChanged()
         Dim cus0 = Balance(35)
         Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"SalesGST", Sub(f)

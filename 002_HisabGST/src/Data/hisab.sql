@@ -4893,10 +4893,11 @@ GO
 INSERT INTO previouscompany (co_code1, co_code2, co_code3, co_code4) VALUES (NULL, NULL, NULL, NULL)
 GO
 -- The values the program's own repair step (frmRunPrograms) gives a company whose options are unset; the wall colours
--- and fill are SystemData.WallColors.Default's (AppWorkspace, White, Silver, Gray; GradientLinear, Horizontal).
+-- and fill are SystemData.WallColors.Default's (AppWorkspace, White, Silver, Gray; GradientLinear, Horizontal); a bill
+-- takes up to 20 lines (max_bill, as the line-entry forms' notes give it; 0 would refuse every line).
 INSERT INTO GeneralOptions (BusinessType, SaleBill, ApprovalSlip, CrNote, PurchaseBill, DrNote, AutomaticDisc, CostCentre, TCSpercent,
-	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC, bk_coloSolid, bk_fillType, bk_fillLinType)
-VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712, -5526613, 1, 0)
+	UseHiddenDiscount, UseBarcodeBilling, auto_backup, bk_coloA, bk_coloB, bk_coloC, bk_coloSolid, bk_fillType, bk_fillLinType, max_bill)
+VALUES (1, 'SaleBill1', 'ApprovalSlip1', 'CrNote1', 'PurchaseBill1', 'DrNote1', 0, 0, 0, 0, 0, 0, -1, -4144960, -8355712, -5526613, 1, 0, 20)
 GO
 -- Chart of accounts the code addresses by id (ModuleMain1.eAccountHeads 1-41, AC_OPENINGBAL 6, AC_VAT 51,
 -- AC_OPENSTOCK 60; sales 29 and purchase 30 ledgers; 42-46 read by the profit and loss; 47/48 the service
