@@ -11,7 +11,7 @@ Public Class UserPrivilege
     ''' Both the save and the local-user row sync use this master connection. The navigator sets its
     ''' own connection in Load.
     ''' </summary>
-    Private conString As String = HisabSys.DataMaster.oSQL.mkConnString("master", "admin", "manager")
+    Private conString As String = LocalUsrRole.ConnString
     Private obs As New BindingSource
     Private bChanged As Boolean = False
 
@@ -117,7 +117,7 @@ Public Class UserPrivilege
     Private Sub UserPrevelage_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         With RecNavigator1
             .ValidCoSupported = False
-            .SetConnString(eDataBaseTyp.SQLServer, "admin", "master", "manager")
+            .SetConnString(eDataBaseTyp.SQLServer, SystemData.Master.LoginNm, "master", SystemData.Master.LoginPwd(HisabGstES.MainSql.s_go))
             ' The navigator fills obs from the Privilege table keyed by user_id. All the bindings
             ' in the DE handler read from this source.
             .SetPARENT(obs, "Privilege", "user_id")

@@ -1,0 +1,174 @@
+Imports NUnit.Framework
+Imports HisabSys
+
+''' <summary>The main window's System, List-tables and Utility menus as a user runs them: aMDIParent_SQL set up as
+''' Sub Main and Config.Init.Submit set it up, a company open and admin logged in; each item is clicked and the window
+''' the menu map names must open with no other window (error box) and no exception, then it is closed.</summary>
+<TestFixture>
+Public Class MenuTests
+    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL, Diag As New List(Of String)
+
+    <OneTimeSetUp>
+    Public Sub ShowMainWindow()
+        AddHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
+        AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
+        Co = TestCompany.Open("Menu Test Traders") ' at the start, before the main window shows
+        Dim failed = ShowMain()
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        ' the start's login (Config.Init.Submit(True, ...)): the user table, then SupportLogin, which asks for the user
+        Dim nf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        GetType(SystemData.Master).GetMethod("ReadyUserData", nf).Invoke(Nothing, Nothing)
+        failed = Run(Nothing, "frmLOGIN", Sub() GetType(SystemData.Options).GetProperty("SupportLogin", nf, Nothing, GetType(Boolean), {GetType(String)}, Nothing).SetValue(Nothing, True, {"<security-code>"}))
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.IsTrue(SystemData.User.Role.IsAdminUsr)
+    End Sub
+
+    ''' <summary>The main window as Sub Main (ModuleMain1) sets it up, shown.</summary>
+    Private Shared Function ShowMain() As List(Of String)
+        Main = New HisabGST.aMDIParent_SQL
+        Dim bar = Main.Controls.OfType(Of StatusStrip).First(), L = Function(n As String) CType(bar.Items(n), ToolStripStatusLabel)
+        SystemData.HisabStatusBar.Config(L("StatBarLabel_Status"), L("StatBarLabel_DefaDt"), L("StatBarLabel_CO_CODE"), L("StatBarLabel_CO_NM"), L("StatBarLabel_CO_PERIOD"))
+        SystemData.HisabStatusBar.ConfigUsrDesc(L("StatBarLabel_UsrDesc"))
+        SystemData.HisabStatusBar.ConfigDbfDesc(L("StatBarLabel_ACCESS_MODE"))
+        SystemData.MainForm.SetStripStatus(bar)
+        SystemData.MainForm.SetStripMenu(CType(Main.Controls("My_MenuStrip"), MenuStrip))
+        SystemData.Master.SetMainForm(Main)
+        Return FormsTests.WithWatch(AddressOf Main.Show, New HashSet(Of Form)({Main}), Nothing)
+    End Function
+
+    <OneTimeTearDown>
+    Public Sub CloseMainWindow()
+        If Not Main.IsDisposed Then Main.Dispose()
+        RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
+        RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
+        System.Data.SqlClient.SqlConnection.ClearAllPools() ' the forms' pooled connections hold the company's database
+        TestCompany.Delete(Co) : Co = Nothing
+    End Sub
+
+    Private Shared Function Item(name As String, Optional items As ToolStripItemCollection = Nothing) As ToolStripMenuItem
+        For Each i In If(items, CType(Main.Controls("My_MenuStrip"), MenuStrip).Items).OfType(Of ToolStripMenuItem)
+            Dim found = If(i.Name = name, i, Item(name, i.DropDownItems))
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Shows(f As Form) As String
+        Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
+        Return If(CStr(text), String.Join(" / ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text).Where(Function(x) x <> "")))
+    End Function
+
+    ''' <summary>Clicks the item (a hidden one through its Click, as its shortcut key runs it) and answers the window
+    ''' <paramref name="expect"/> names (type, and text start after ':') as the user would; returns the failures.</summary>
+    Private Shared Function Run(name As String, expect As String, Optional work As Action = Nothing) As List(Of String)
+        Dim mi = Item(name), opened = False
+        Dim failed = FormsTests.WithWatch(
+            Sub()
+                If work IsNot Nothing Then
+                    work()
+                ElseIf mi.Available Then
+                    mi.PerformClick()
+                Else
+                    GetType(ToolStripMenuItem).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mi, {EventArgs.Empty})
+                End If
+                Dim clock = Stopwatch.StartNew()
+                Do While clock.ElapsedMilliseconds < If(opened, 300, If(expect Is Nothing, 1000, 10000)) : Application.DoEvents() : Threading.Thread.Sleep(10) : Loop
+            End Sub, New HashSet(Of Form)({Main}),
+            Function(f)
+                Dim e = If(expect, "").Split({":"c}, 2)
+                If opened OrElse f.GetType.Name <> e(0) OrElse (e.Length > 1 AndAlso Not Shows(f).Contains(e(1))) Then Return False
+                opened = True
+                Select Case e(0)
+                    Case "frmLOGIN"
+                        f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
+                        CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
+                        f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
+                        f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                    Case "frmMSG", "frmQUIT", "frmPERIODx"
+                        f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    Case Else ' until it closes: a Close while it loads is lost
+                        Dim t As New Timer With {.Interval = 300, .Enabled = True}, n = 0
+                        AddHandler t.Tick, Sub()
+                                               n += 1
+                                               If n = 20 Then Diag.Add("DIAG " & f.GetType.Name & " vis=" & f.Visible & " disp=" & f.IsDisposed & " act=" & f.ActiveControl?.Name & " open=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & ":" & x.Visible)))
+                                               If Not f.Visible Then
+                                                   t.Dispose()
+                                               ElseIf f.CancelButton IsNot Nothing Then ' Esc, as the user leaves it
+                                                   f.CancelButton.PerformClick()
+                                               Else
+                                                   f.Close()
+                                               End If
+                                           End Sub
+                End Select
+                Return True
+            End Function)
+        If expect IsNot Nothing AndAlso Not opened Then failed.Insert(0, expect & " did not open")
+        failed.AddRange(Diag) : Diag.Clear()
+        If Main.IsDisposed Then ShowMain() ' the watch's time-out closed every window
+        Return failed
+    End Function
+
+    ' (menu item, the window it opens: type[:text]; none for an item with no handler or a disabled one)
+    Private Shared ReadOnly Items As Object()() = {
+        New Object() {"OpenCompanyToolStripMenuItem", "frmOPENCO"}, New Object() {"CreateNewCompanyToolStripMenuItem", "frmCREATECO"},
+        New Object() {"CompanyInfoToolStripMenuItem", "frmCOMPANY"}, New Object() {"GeneralOptionsToolStripMenuItem", "frmGeneralOptions"},
+        New Object() {"ScreenOptionToolStripMenuItem", "frmScreenOption"}, New Object() {"mnuPreviousCompany", "frmPreviousCompany"},
+        New Object() {"UserToolStripMenuItem", "frmLOGIN"}, New Object() {"UserManagerToolStripMenuItem", "frmUSER_MANAGER"},
+        New Object() {"PrivilegeManagerToolStripMenuItem", "UserPrivilege"}, New Object() {"LanGlobalToolStripMenuItem", "MessageBoxForm:LAN.MDB does not exist"},
+        New Object() {"AboutHISABToolStripMenuItem", Nothing}, New Object() {"ToolStripMenuItemVersion", "VersionInformation"},
+        New Object() {"HelpToolStripMenuItem", Nothing},
+        New Object() {"SuppliersToolStripMenuItem", "frmVendor"}, New Object() {"CustomersToolStripMenuItem", "frmCustomer"},
+        New Object() {"PatientToolStripMenuItem", "frmPatient"}, New Object() {"StudentToolStripMenuItem", "frmStudent"},
+        New Object() {"ToolStripMenuItem2", "frmEmployee"}, New Object() {"ItemsProductsToolStripMenuItem", "frmItems1"},
+        New Object() {"ManufacturingToolStripMenuItem", "frmManufactItems"}, New Object() {"ServicesToolStripMenuItem", "frmService"},
+        New Object() {"OpeningStockToolStripMenuItem", "frmOpenStockMedicine"}, New Object() {"mnuDrugList", "frmDrugType"},
+        New Object() {"HSNAndDescriptionToolStripMenuItem", "frmItemHSN"}, New Object() {"ToolStripMenuCustDiscount", "frmCustDiscChart"},
+        New Object() {"TransactionImportModelToolStripMenuItem", "ImportModel"},
+        New Object() {"CreateSupplierWiseManufacturerToolStripMenuItem", "MessageBoxForm:Completed Successfully"},
+        New Object() {"TransporterToolStripMenu", "frmTransport"}, New Object() {"AccountsHeadBundleToolStripMenuItem", "frmHeadListBundle"},
+        New Object() {"ToolStripMenuItemActvateTax", "frmTax"}, New Object() {"GSTInformationToolStripMenuItem", "frmGstInfo"},
+        New Object() {"ContactListToolStripMenuItem", "frmContacts"}, New Object() {"TaskManagerToolStripMenuItem", "frmTaskSchedule"},
+        New Object() {"PrintBarcodeToolStripMenuItem", "BarcodePrint"},
+        New Object() {"BackupRestoreToolStripMenuItem", "frmBACKUP"}, New Object() {"ImportFromAnotherHisabDatabaseToolStripMenuItem", "frmImportAnotherByType"},
+        New Object() {"ImportFromOldHISABToolStripMenuItem1", "frmImportOldHisab"}, New Object() {"ImportFromOldEBAToolStripMenuItem", "frmImportFromOldEBA"},
+        New Object() {"ImportNewTransactionToolStripMenuItem", "frmImportNewTransaction"}, New Object() {"ExportToIQVIAToolStripMenuItem", "frmIQVIA"},
+        New Object() {"ModifyReportFileToolStripMenuItem", Nothing}, New Object() {"DeleteCompanyToolStripMenuItem", "frmCOMPANY_DEL"},
+        New Object() {"IncludeExistingCompanyToolStripMenuItem", Nothing}, New Object() {"ChangeEntryDateToolStripMenuItem", "frmSetDT"},
+        New Object() {"ToolStripMenuSetPeriod", "frmPERIODx"}, New Object() {"CalculatorToolStripMenuItem", "oCalculator"},
+        New Object() {"ViewOptionsToolStripMenuItem", "frmSystemDataView"},
+        New Object() {"ToolStripMenuUpdateCatalog", "frmMSG:Catalog is already upgraded"},
+        New Object() {"ToolStripMenuUpdateData", "frmMSG:This business database is already upgraded"},
+        New Object() {"YearEndingToolStripMenuItem", "frmYearEnding"}, New Object() {"QueryAnaliserToolStripMenuItem", "QueryAnaliser"},
+        New Object() {"RunProgrmsToolStripMenuItem", "frmRunPrograms"}, New Object() {"ConvertSalesOrderToSalesToolStripMenuItem", "frmSaleOrderList"},
+        New Object() {"CreateEInvoiceJSONToolStripMenuItem", "FrmCreateJson"}}
+
+    <Test, Order(1), TestCaseSource(NameOf(Items))>
+    Public Sub MenuItemOpensItsWindow(name As String, expect As String)
+        Dim failed = Run(name, expect)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
+    End Sub
+
+    <Test, Order(1)>
+    Public Sub ViewToolbarShowsAndHidesTheToolbar()
+        Dim bar = Main.Controls.OfType(Of ToolStrip).First(Function(t) t.Name = "ToolStrip")
+        Assert.IsEmpty(Run("ToolbarToolStripMenuItem", Nothing))
+        Assert.IsTrue(bar.Visible)
+        Assert.IsEmpty(Run("ToolbarToolStripMenuItem", Nothing))
+        Assert.IsFalse(bar.Visible)
+    End Sub
+
+    <Test, Ignore("Utility > Calculator (System) starts the system's calc program (Process.Start)")>
+    Public Sub CalculatorSystemStartsCalc()
+    End Sub
+
+    <Test, Order(2)>
+    Public Sub CloseCompanyThenExitAsksAndClosesTheWindow()
+        Assert.IsEmpty(Run("CloseCompanyToolStripMenuItem", Nothing))
+        Assert.AreEqual("", SystemData.Company.Master.CurCode)
+        Dim failed = Run("ExitToolStripMenuItem", "frmQUIT")
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.IsFalse(Main.Visible)
+    End Sub
+
+End Class
