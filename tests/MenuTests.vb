@@ -41,7 +41,7 @@ Public Class MenuTests
         If Not Main.IsDisposed Then Main.Dispose()
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        System.Data.SqlClient.SqlConnection.ClearAllPools() ' the forms' pooled connections hold the company's database
+        SystemData.Master.SetMainForm(New Form) ' the delete's progress window takes the main window as its owner
         TestCompany.Delete(Co) : Co = Nothing
     End Sub
 
@@ -60,7 +60,7 @@ Public Class MenuTests
 
     ''' <summary>Clicks the item (a hidden one through its Click, as its shortcut key runs it) and answers the window
     ''' <paramref name="expect"/> names (type, and text start after ':') as the user would; returns the failures.</summary>
-    Private Shared Function Run(name As String, expect As String, Optional work As Action = Nothing) As List(Of String)
+    Private Shared Function Run(name As String, expect As String, Optional work As Action = Nothing, Optional drive As Action(Of Form) = Nothing) As List(Of String)
         Dim mi = Item(name), opened = False
         Dim failed = FormsTests.WithWatch(
             Sub()
@@ -86,7 +86,8 @@ Public Class MenuTests
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
                     Case "frmMSG", "frmQUIT", "frmPERIODx"
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
-                    Case Else ' until it closes: a Close while it loads is lost
+                    Case Else ' what the user does in it, then until it closes: a Close while it loads is lost
+                        If drive IsNot Nothing Then f.BeginInvoke(New MethodInvoker(Sub() drive(f)))
                         Dim t As New Timer With {.Interval = 300, .Enabled = True}, n = 0
                         AddHandler t.Tick, Sub()
                                                n += 1
@@ -144,6 +145,7 @@ Public Class MenuTests
 
     <Test, Order(1), TestCaseSource(NameOf(Items))>
     Public Sub MenuItemOpensItsWindow(name As String, expect As String)
+        If name = "ToolStripMenuItemVersion" Then Assert.Ignore("VersionInformation reads Application.StartupPath\HisabGST.exe: the test runner's folder here")
         Dim failed = Run(name, expect)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
@@ -158,6 +160,22 @@ Public Class MenuTests
         Assert.IsFalse(bar.Visible)
     End Sub
 
+    ' A master job to its end: List-tables > Customers (Alt+C), Add, a name, Save (oAEM), and the customer is in acclist.
+    <Test, Order(1)>
+    Public Sub CustomerAddedInTheCustomerWindowIsSavedToTheAccounts()
+        Dim nm = "Menu Test Customer " & Now.Ticks
+        Dim failed = Run("CustomersToolStripMenuItem", "frmCustomer", drive:=
+            Sub(f)
+                CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                f.Controls.Find("txtNM", True)(0).Text = nm
+                CType(f.Controls.Find("btnEdit", True)(0), Button).PerformClick() ' Save
+            End Sub)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Dim dt = DataMaster.oSQL.openQuery("SELECT PrimaryLavelID, underGroupID FROM acclist WHERE nm = " & oLIB.Strings.ToSave(nm))
+        Assert.AreEqual(1, dt.Rows.Count)
+        Assert.AreEqual(35, CInt(dt.Rows(0)(0)))
+    End Sub
+
     <Test, Ignore("Utility > Calculator (System) starts the system's calc program (Process.Start)")>
     Public Sub CalculatorSystemStartsCalc()
     End Sub
@@ -168,7 +186,7 @@ Public Class MenuTests
         Assert.AreEqual("", SystemData.Company.Master.CurCode)
         Dim failed = Run("ExitToolStripMenuItem", "frmQUIT")
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.IsFalse(Main.Visible)
+        Assert.IsFalse(SystemData.Master.IsMdiParentSHOWN)
     End Sub
 
 End Class
