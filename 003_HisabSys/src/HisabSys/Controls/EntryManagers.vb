@@ -84,8 +84,8 @@ End Class
 Public Class NumBoxManager
     Public Event NumOptionsChanged()
 
-    Private DecimalLength_v As Integer = 2
-    <DefaultValue(2)> _
+    Private DecimalLength_v As Integer = 0
+    <DefaultValue(0)> _
     Public Property DecimalLength() As Integer
         Get
             Return DecimalLength_v
