@@ -84,7 +84,11 @@ Public Class MenuTests
                         CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
                         f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
-                    Case "frmMSG", "frmQUIT", "frmPERIODx"
+                    Case "frmPERIODx" ' the user types the company's year
+                        CType(f.Controls.Find("TxtBoxDt1", True)(0), Object).Value = BusinessData.Options.Company.OpeningDt
+                        CType(f.Controls.Find("TxtBoxDt2", True)(0), Object).Value = BusinessData.Options.Company.ClosingDt
+                        f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    Case "frmMSG", "frmQUIT"
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                     Case Else ' what the user does in it, then until it closes: a Close while it loads is lost
                         If drive IsNot Nothing Then f.BeginInvoke(New MethodInvoker(Sub() drive(f)))
@@ -105,7 +109,7 @@ Public Class MenuTests
             End Function)
         If expect IsNot Nothing AndAlso Not opened Then failed.Insert(0, expect & " did not open")
         failed.AddRange(Diag) : Diag.Clear()
-        If Main.IsDisposed Then ShowMain() ' the watch's time-out closed every window
+        If failed.Contains("timeout") Then ShowMain() ' the watch's time-out closed every window
         Return failed
     End Function
 
@@ -187,6 +191,7 @@ Public Class MenuTests
         Dim failed = Run("ExitToolStripMenuItem", "frmQUIT")
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Assert.IsFalse(SystemData.Master.IsMdiParentSHOWN)
+        Assert.IsTrue(Main.IsDisposed)
     End Sub
 
 End Class
