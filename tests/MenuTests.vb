@@ -6,7 +6,7 @@ Imports HisabSys
 ''' the menu map names must open with no other window (error box) and no exception, then it is closed.</summary>
 <TestFixture>
 Public Class MenuTests
-    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL, Diag As New List(Of String)
+    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL
 
     <OneTimeSetUp>
     Public Sub ShowMainWindow()
@@ -18,9 +18,13 @@ Public Class MenuTests
         ' the start's login (Config.Init.Submit(True, ...)): the user table, then SupportLogin, which asks for the user
         Dim nf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
         GetType(SystemData.Master).GetMethod("ReadyUserData", nf).Invoke(Nothing, Nothing)
-        failed = Run(Nothing, "frmLOGIN", Sub() GetType(SystemData.Options).GetProperty("SupportLogin", nf, Nothing, GetType(Boolean), {GetType(String)}, Nothing).SetValue(Nothing, True, {"<security-code>"}))
+        failed = Run(Nothing, "frmLOGIN", Sub() SupportLogin(True))
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Assert.IsTrue(SystemData.User.Role.IsAdminUsr)
+    End Sub
+
+    Private Shared Sub SupportLogin(b As Boolean)
+        GetType(SystemData.Options).GetProperty("SupportLogin", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, GetType(Boolean), {GetType(String)}, Nothing).SetValue(Nothing, b, {"<security-code>"})
     End Sub
 
     ''' <summary>The main window as Sub Main (ModuleMain1) sets it up, shown.</summary>
@@ -39,6 +43,7 @@ Public Class MenuTests
     <OneTimeTearDown>
     Public Sub CloseMainWindow()
         If Not Main.IsDisposed Then Main.Dispose()
+        SupportLogin(False)
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         SystemData.Master.SetMainForm(New Form) ' the delete's progress window takes the main window as its owner
@@ -92,10 +97,8 @@ Public Class MenuTests
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                     Case Else ' what the user does in it, then until it closes: a Close while it loads is lost
                         If drive IsNot Nothing Then f.BeginInvoke(New MethodInvoker(Sub() drive(f)))
-                        Dim t As New Timer With {.Interval = 300, .Enabled = True}, n = 0
+                        Dim t As New Timer With {.Interval = 300, .Enabled = True}
                         AddHandler t.Tick, Sub()
-                                               n += 1
-                                               If n = 20 Then Diag.Add("DIAG " & f.GetType.Name & " vis=" & f.Visible & " disp=" & f.IsDisposed & " act=" & f.ActiveControl?.Name & " open=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & ":" & x.Visible)))
                                                If Not f.Visible Then
                                                    t.Dispose()
                                                ElseIf f.CancelButton IsNot Nothing Then ' Esc, as the user leaves it
@@ -108,7 +111,6 @@ Public Class MenuTests
                 Return True
             End Function)
         If expect IsNot Nothing AndAlso Not opened Then failed.Insert(0, expect & " did not open")
-        failed.AddRange(Diag) : Diag.Clear()
         If failed.Contains("timeout") Then ShowMain() ' the watch's time-out closed every window
         Return failed
     End Function
