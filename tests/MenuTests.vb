@@ -44,6 +44,8 @@ Public Class MenuTests
     Public Sub CloseMainWindow()
         If Not Main.IsDisposed Then Main.Dispose()
         SupportLogin(False)
+        Dim user = GetType(SystemData.User.Master).GetField("Info_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        user.SetValue(Nothing, Activator.CreateInstance(user.FieldType)) ' no one logged in, as before the start
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         SystemData.Master.SetMainForm(New Form) ' the delete's progress window takes the main window as its owner
