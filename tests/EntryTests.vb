@@ -7,11 +7,11 @@ Imports HisabSys.DataMaster
 ''' and the program's own ledger read (AccBal) are checked after.</summary>
 <TestFixture>
 Public Class EntryTests
-    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL, Culture As Globalization.CultureInfo
-    Private Shared ReadOnly Said As New List(Of String)
+    Friend Shared Co As String, Main As HisabGST.aMDIParent_SQL, Culture As Globalization.CultureInfo
+    Friend Shared ReadOnly Said As New List(Of String)
 
     <OneTimeSetUp>
-    Public Sub OpenCompany()
+    Public Shared Sub OpenCompany()
         ' the program's users run it with India's dates, day first, as its date boxes (TxtBoxDt) write and read them
         Culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
@@ -36,7 +36,7 @@ Public Class EntryTests
     End Sub
 
     <OneTimeTearDown>
-    Public Sub DeleteCompany()
+    Public Shared Sub DeleteCompany()
         Main?.Dispose()
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
@@ -46,7 +46,7 @@ Public Class EntryTests
 
     ''' <summary>Runs a menu handler of the main window; each form it opens whose type is named in drive is worked by
     ''' that action once shown, then closed. Message boxes are answered OK and their texts kept in Said.</summary>
-    Private Shared Sub Menu(handler As String, drive As Dictionary(Of String, Action(Of Form)))
+    Friend Shared Sub Menu(handler As String, drive As Dictionary(Of String, Action(Of Form)))
         Said.Clear()
         Dim failed = FormsTests.WithWatch(
             Sub() GetType(HisabGST.aMDIParent_SQL).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main, EventArgs.Empty}), Nothing,
@@ -73,18 +73,18 @@ Public Class EntryTests
         Assert.IsEmpty(failed, String.Join(vbLf, failed) & vbLf & String.Join(vbLf, Said))
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
+    Friend Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 
-    Private Shared Sub Click(f As Form, name As String)
+    Friend Shared Sub Click(f As Form, name As String)
         Dim b = Ctl(Of Button)(f, name)
         b.Focus() ' as the mouse does: the box left behind is validated
         b.PerformClick()
         Application.DoEvents()
     End Sub
 
-    Private Shared Sub Pick(f As Form, combo As String, account As String)
+    Friend Shared Sub Pick(f As Form, combo As String, account As String)
         Dim c = Ctl(Of ComboBox)(f, combo)
         c.Focus()
         c.SelectedIndex = c.FindStringExact(account)
@@ -104,7 +104,7 @@ Public Class EntryTests
         Assert.AreEqual(value, CStr(CType(obs.Current, DataRowView)(column)).Trim)
     End Sub
 
-    Private Shared Sub Type(f As Form, box As String, text As String)
+    Friend Shared Sub Type(f As Form, box As String, text As String)
         Dim b = Ctl(Of Control)(f, box)
         b.Focus() : b.Text = text
     End Sub

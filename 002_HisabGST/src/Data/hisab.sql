@@ -375,7 +375,7 @@ CREATE TABLE [dbo].[GeneralOptions](
 	[TaxAfterDiscSales] [bit] NULL DEFAULT (1), [TaxonFreeSales] [bit] NULL DEFAULT (0), [TradeDisAfterIdisSales] [bit] NULL DEFAULT (1),
 	[SaleRateType] [int] NULL DEFAULT (0), [SaleTaxType] [int] NULL DEFAULT (0), [DecimalQty] [int] NULL DEFAULT (2), [DecimalAmt] [int] NULL DEFAULT (2),
 	[TaxPercent] [int] NULL DEFAULT (0), [sal_round] [bit] NULL DEFAULT (1), [pur_round] [bit] NULL DEFAULT (1), [HideItemID] [bit] NULL DEFAULT (0),
-	[HideAlias] [bit] NULL DEFAULT (0), [SundryListType] [bit] NULL DEFAULT (0), [BusinessType] [int] NULL DEFAULT (0),
+	[HideAlias] [bit] NULL DEFAULT (0), [SundryListType] [bit] NULL DEFAULT (0), [BusinessType] [decimal](18, 4) NULL DEFAULT (0),
 	[BillPrefix] [nvarchar](20) NULL DEFAULT (''), [BillSuffix] [nvarchar](20) NULL DEFAULT (''),
 	[QuotPrefix] [nvarchar](20) NULL DEFAULT (''), [QuotSufix] [nvarchar](20) NULL DEFAULT (''), [PoPrefix] [nvarchar](20) NULL DEFAULT (''), [PoSufix] [nvarchar](20) NULL DEFAULT (''),
 	[ItemScreen] [int] NULL DEFAULT (0), [ItemDetailsScreen] [int] NULL DEFAULT (0), [OpeningStockScreen] [int] NULL DEFAULT (0), [PurchaseScreen] [int] NULL DEFAULT (0),

@@ -1,0 +1,44 @@
+Imports NUnit.Framework
+Imports HisabSys.DataMaster
+
+''' <summary>System > General/Options and Screen Options as a user runs them, with the admin logged in (EntryTests'
+''' company and menu driver): Edit, change a setting, Save; the stored row and the program's options (oOPTION1) are read.</summary>
+<TestFixture>
+Public Class OptionsTests
+    <OneTimeSetUp>
+    Public Sub OpenCompany()
+        EntryTests.OpenCompany()
+        ' Sub Main's main window with its wall panel (WallColors.BackPanel), which the options' wallpaper preview paints from
+        HisabSys.SystemData.Master.SetMainForm(EntryTests.Main)
+        HisabSys.SystemData.MainForm.WallColorsOn = True
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub DeleteCompany()
+        HisabSys.SystemData.MainForm.WallColorsOn = False
+        GetType(HisabSys.SystemData.WallColors).GetField("BackPanel_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+        EntryTests.DeleteCompany()
+    End Sub
+
+    ' General/Options: Max Item in a Bill, the bill prefix and the business type changed and saved
+    <Test>
+    Public Sub GeneralOptionsSaveMaxBill()
+        EntryTests.Menu("GeneralOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmGeneralOptions", Sub(f)
+                                       EntryTests.Click(f, "btnEdit")
+                                       EntryTests.Type(f, "TxtMaxBill", "25")
+                                       EntryTests.Type(f, "txtBillPrefix", "HB/")
+                                       EntryTests.Pick(f, "cboBusinessType", "Nursing Home")
+                                       EntryTests.Ctl(Of Control)(f, "txtBillSuffix").Focus() ' the business type is checked as it is left
+                                       EntryTests.Click(f, "btnEdit") ' Save
+                                   End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(25, oSQL.Run.GetValue("SELECT max_bill FROM GeneralOptions"))
+        Assert.AreEqual("HB/", CStr(oSQL.Run.GetValue("SELECT BillPrefix FROM GeneralOptions")).Trim)
+        Dim opt = CType(GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetField("oOPTION1").GetValue(Nothing), HisabGST.oOption)
+        Assert.AreEqual(25, opt.max_bill)
+        Assert.AreEqual("HB/", opt.BillPrefix.Trim)
+        Assert.AreEqual(6, opt.BusinessType)
+        Assert.AreEqual(6, oSQL.Run.GetValue("SELECT BusinessType FROM GeneralOptions"))
+    End Sub
+End Class
