@@ -41,4 +41,21 @@ Public Class OptionsTests
         Assert.AreEqual(6, opt.BusinessType)
         Assert.AreEqual(6, oSQL.Run.GetValue("SELECT BusinessType FROM GeneralOptions"))
     End Sub
+
+    ' Screen Options: the sales screen and the purchase details screen set to Default and saved
+    <Test>
+    Public Sub ScreenOptionsSaveSalesScreen()
+        EntryTests.Menu("ScreenOptionToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmScreenOption", Sub(f)
+                                     EntryTests.Click(f, "btnEdit")
+                                     EntryTests.Pick(f, "cboItem", "Name,Unit,Tax")
+                                     EntryTests.Pick(f, "cboSales", "Default")
+                                     EntryTests.Pick(f, "cboPurchaseDetails", "Default")
+                                     EntryTests.Click(f, "btnEdit") ' Save
+                                 End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual({3, 1, 1}, {oSQL.Run.GetValue("SELECT ItemScreen FROM GeneralOptions"), oSQL.Run.GetValue("SELECT SalesScreen FROM GeneralOptions"), oSQL.Run.GetValue("SELECT PurchaseDetailsScreen FROM GeneralOptions")})
+        Dim opt = CType(GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetField("oOPTION1").GetValue(Nothing), HisabGST.oOption)
+        Assert.AreEqual({3, 1, 1}, {opt.ItemScreen, opt.SalesScreen, opt.PurchaseDetailsScreen})
+    End Sub
 End Class
