@@ -37,12 +37,15 @@ Public Class MenuTests
         SystemData.MainForm.SetStripStatus(bar)
         SystemData.MainForm.SetStripMenu(CType(Main.Controls("My_MenuStrip"), MenuStrip))
         SystemData.Master.SetMainForm(Main)
+        SystemData.MainForm.WallColorsOn = True : SystemData.MainForm.WallpaperOn = True
         Return FormsTests.WithWatch(AddressOf Main.Show, New HashSet(Of Form)({Main}), Nothing)
     End Function
 
     <OneTimeTearDown>
     Public Sub CloseMainWindow()
         If Not Main.IsDisposed Then Main.Dispose()
+        SystemData.MainForm.WallColorsOn = False : SystemData.MainForm.WallpaperOn = False
+        GetType(SystemData.WallColors).GetField("BackPanel_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
         SupportLogin(False)
         Dim user = GetType(SystemData.User.Master).GetField("Info_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
         user.SetValue(Nothing, Activator.CreateInstance(user.FieldType)) ' no one logged in, as before the start
