@@ -2,12 +2,36 @@ Imports NUnit.Framework
 Imports HisabSys
 Imports CrystalDecisions.CrystalReports.Engine
 
-' The Print-level menu of the main window as a user runs it: a company open, aMDIParent_SQL shown as Sub Main shows it,
-' each item clicked (the hidden ones that have a shortcut too), the period dialog answered with OK, and the report's
-' window looked for. The hidden Final Reports and the hidden View-level menu have no shortcut: no user reaches them.
+' The Print-level menu of the main window as a user runs it: a company open with a purchase, a sale to a customer and a
+' payment in it, aMDIParent_SQL shown as Sub Main shows it, each item clicked (the hidden ones that have a shortcut
+' too), the period and month dialogs answered with OK, the report's selection form driven, and the report's window
+' looked for. The hidden Final Reports and the hidden View-level menu have no shortcut: no user reaches them.
 <TestFixture>
 Public Class ReportMenuTests
     Private Shared Co As String, Main As Form, Culture As Globalization.CultureInfo
+    Private Shared ReadOnly Docs As New List(Of ReportDocument)
+
+    Private Shared Sub Proc(name As String, ParamArray v As Object())
+        Dim ps = DataMaster.oSQL.Paramertic.MkParam3Collection(100)
+        For i = 0 To v.Length - 1 Step 3
+            ps.Add(DataMaster.oSQL.Paramertic.MkParam(CStr(v(i)), CType(v(i + 1), SqlDbType), v(i + 2)))
+        Next
+        DataMaster.oSQL.Paramertic.RunStored(name, eConnString.BussinessOrData, ps, -100)
+        Assert.AreEqual(True, ps(0).Value, CStr(ps(2).Value))
+    End Sub
+
+    ' A voucher as the entry screens save it, with its item line when an item is given.
+    Private Shared Sub Voucher(sp As String, entry As String, dr As Object, cr As Object, amt As Decimal, side As Integer, Optional item As Object = Nothing, Optional qty As Decimal = 0)
+        Proc(sp, "@journal_dt", SqlDbType.NVarChar, New Date(2024, 5, 10).ToString("D", oLIB.CULTURE.GetIndia), "@EntryType", SqlDbType.Char, entry,
+                                "@entryScreen", SqlDbType.Char, entry, "@DrAccID", SqlDbType.Int, dr, "@CrAccID", SqlDbType.Int, cr, "@dr_amt", SqlDbType.Decimal, amt,
+                                "@dr_side", SqlDbType.Int, side, "@create_user", SqlDbType.Int, 1)
+        If item Is Nothing Then Return
+        Dim j = DataMaster.oSQL.openQuery("SELECT TOP 1 hID, journalGUID FROM journal ORDER BY hID DESC").Rows(0)
+        Proc("usp_InsertItemTran", "@JournalID", SqlDbType.Int, j("hID"), "@journalGUID", SqlDbType.Char, j("journalGUID"), "@ItemID", SqlDbType.Int, item,
+             "@batch", SqlDbType.NVarChar, "B1", "@qty", SqlDbType.Decimal, qty, "@totqty", SqlDbType.Decimal, qty, "@totSaleQty", SqlDbType.Decimal, qty,
+             "@billRate", SqlDbType.Decimal, amt / qty, "@prate", SqlDbType.Decimal, 60D, "@TaxableAmt", SqlDbType.Decimal, amt, "@NetAmt", SqlDbType.Decimal, amt,
+             "@dr_side", SqlDbType.Int, side, "@referance", SqlDbType.VarChar, "R1", "@isvalid", SqlDbType.Bit, 1, "@itemtype", SqlDbType.Int, 2, "@create_user", SqlDbType.Int, 1)
+    End Sub
 
     <OneTimeSetUp>
     Public Sub OpenCompanyAndMainWindow()
@@ -15,6 +39,20 @@ Public Class ReportMenuTests
         oLIB.CULTURE.SetHisabCulture() ' as Config.Init.Submit
         AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged ' as Sub Main
         Co = TestCompany.Open("Report Menu Traders")
+        Proc("usp_InsertAcclist", "@nm", SqlDbType.NVarChar, "Ram Traders", "@underGroupID", SqlDbType.Int, 35, "@is_ledger", SqlDbType.Int, 1, "@PrimaryLavelID", SqlDbType.Int, 35)
+        Dim customer = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM acclist")
+        DataMaster.oSQL.Run.NonQuery("INSERT INTO items (nm) VALUES ('Test item')")
+        Dim item = DataMaster.oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = 'Test item'")
+        Voucher("usp_AddPurchaseSale", "Purchase", 30, 27, 600D, 1, item, 10D) ' cash purchase
+        Voucher("usp_AddPurchaseSale", "Sales", 29, customer, 400D, 0, item, 4D) ' credit sale
+        Voucher("usp_InsertJournal", "Payment", 42, 27, 150D, 1) ' transport paid in cash
+        SystemData.Master.Default_dt = New Date(2024, 5, 10) ' the entry date of the vouchers, as Change Entry Date (F2) sets it
+        ShowMain()
+    End Sub
+
+    ' The main window, the program's default instance of aMDIParent_SQL, as Sub Main sets it up and shows it.
+    Private Shared Sub ShowMain()
+        If Main IsNot Nothing AndAlso Not Main.IsDisposed Then Return
         Dim forms = GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
         Main = CType(forms.GetType.GetProperty("aMDIParent_SQL").GetValue(forms), Form)
         SystemData.MainForm.SetStripMenu(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip))
@@ -31,35 +69,10 @@ Public Class ReportMenuTests
         Threading.Thread.CurrentThread.CurrentCulture = Culture
     End Sub
 
-    ''' <summary>Clicks a menu item of the main window; answers the period dialog with its default period; the report
-    ''' windows that open (a viewer by its report name, a form by its class name) are closed and named in the result,
-    ''' after <paramref name="drive"/> has worked on them. Any other window or exception is a failure.</summary>
-    Friend Shared Function Run(item As String, failed As List(Of String), Optional drive As Func(Of Form, Boolean) = Nothing) As List(Of String)
-        Dim opened As New List(Of String)
-        Dim mi = Items(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = item)
-        failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
-            Function(f)
-                If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then
-                    Dim ok = CType(f.Controls.Find("btnOK", True)(0), Button)
-                    f.BeginInvoke(New MethodInvoker(AddressOf ok.PerformClick))
-                    Return True
-                End If
-                If Not f.GetType.FullName.StartsWith("HisabGST.") AndAlso TypeOf f IsNot HisabSAP.frmCRYSTAL_SAP_VIEWER Then Return False
-                If drive IsNot Nothing AndAlso drive(f) Then Return True
-                opened.Add(If(TryCast(f, HisabSAP.frmCRYSTAL_SAP_VIEWER)?.myReportName, f.GetType.Name))
-                f.BeginInvoke(New MethodInvoker(Sub() Shut(f)))
-                Return True
-            End Function))
-        For Each v In Application.OpenForms.OfType(Of HisabSAP.frmCRYSTAL_SAP_VIEWER).ToList()
-            If drive Is Nothing OrElse Not drive(v) Then opened.Add(v.myReportName)
-            v.Close()
-        Next
-        Return opened
-    End Function
-
-    Private Shared Function Items(c As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
-        Return c.Cast(Of ToolStripItem).SelectMany(Function(i) If(TypeOf i Is ToolStripMenuItem, Items(CType(i, ToolStripMenuItem).DropDownItems), {}).Prepend(i))
-    End Function
+    Private Shared Sub Click(f As Form, button As String)
+        Dim b = CType(f.Controls.Find(button, True)(0), Button)
+        f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+    End Sub
 
     ' Closes a report window as its user does; under Mono, Close also validates the controls that never had the focus
     ' (a required box left empty keeps the window open; on Windows a dialog's Close validates none).
@@ -68,61 +81,103 @@ Public Class ReportMenuTests
         If f.Visible Then f.Dispose()
     End Sub
 
-    <TestCase("LedgerToolStripMenuItem", "PrintLedger")>
-    <TestCase("ItemLedgerToolStripMenuItem", "frmPrintItemLedger")>
-    <TestCase("AnalysisReportsToolStripMenuItem", "frmAnalysisReports")>
-    <TestCase("OtherReportsToolStripMenuItem", "frmOtherReports")>
-    <TestCase("BatchSearchToolStripMenuItem1", "frmBatchSearchNew")>
-    <TestCase("FullItemLedgerToolStripMenuItem", "frmPrintItemLedgerFull")>
-    <TestCase("GSTReportsToolStripMenuItem", "frmGSTreports")>
-    <TestCase("PeriodicSalesToolStripMenuItem", "SalesRegister.rpt")>
-    <TestCase("PeriodicPurchaseToolStripMenuItem", "PurchaseRegister.rpt")>
-    <TestCase("PrintCombinedLedgerToolStripMenuItem", "PrintCombindLedger")>
-    <TestCase("PeriodicSalesReturnToolStripMenuItem", "SalesReturn.rpt")>
-    <TestCase("MulticompanyLedgerToolStripMenuItem", "frmCombindAccountsAnalysis")>
-    <TestCase("MultipleBillPrintToolStripMenuItem", "frmMultiSaleBills")>
-    <TestCase("PeriodicSalesOrderToolStripMenuItem", "SalesOrder.rpt")>
-    <TestCase("PurchaseWiseSalesToolStripMenuItem", "frmMultiPurchaseBills")>
-    Public Sub PrintLevelItemOpensItsReport(item As String, report As String)
+    ''' <summary>Clicks a menu item of the main window and answers the period and month dialogs with OK. The report
+    ''' windows that open are named in the result: a viewer by its report (its document kept in Docs), a form by its
+    ''' class; a form is prepared, its <paramref name="button"/> clicked, and closed. Any other window (but a message
+    ''' box saying <paramref name="message"/>) or exception is a failure.</summary>
+    Friend Shared Function Run(item As String, failed As List(Of String), Optional button As String = "", Optional prepare As Action(Of Form) = Nothing, Optional message As String = "") As List(Of String)
+        Dim opened As New List(Of String)
+        Docs.Clear()
+        ShowMain() ' again after a timeout closed every window
+        Dim mi = Items(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = item)
+        failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
+            Function(f)
+                If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then Click(f, "btnOK") : Return True
+                If f.Name = "MonthPicker" Then ' the month of the vouchers: the default (today) lies beyond the company's year
+                    CType(f.Controls.Find("dtExpDt", True)(0), Controls.TxtBoxMYr).Value = New Date(2024, 5, 1)
+                    Click(f, "btnExit") : Return True
+                End If
+                If message <> "" AndAlso message = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)) Then
+                    f.BeginInvoke(New MethodInvoker(AddressOf f.Close)) : Return True
+                End If
+                If TypeOf f Is HisabSAP.frmCRYSTAL_SAP_VIEWER Then Take(CType(f, HisabSAP.frmCRYSTAL_SAP_VIEWER), opened) : Return True
+                If Not f.GetType.FullName.StartsWith("HisabGST.") Then Return False
+                opened.Add(f.GetType.Name)
+                f.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        Try
+                            prepare?.Invoke(f)
+                            If button <> "" Then CType(f.Controls.Find(button, True)(0), Button).PerformClick()
+                        Catch ex As Exception
+                            failed.Add(ex.ToString)
+                        End Try
+                        Shut(f)
+                    End Sub))
+                Return True
+            End Function))
+        For Each v In Application.OpenForms.OfType(Of HisabSAP.frmCRYSTAL_SAP_VIEWER).ToList() ' the viewers shown as the work ended
+            Take(v, opened)
+        Next
+        Return opened
+    End Function
+
+    Private Shared Sub Take(v As HisabSAP.frmCRYSTAL_SAP_VIEWER, opened As List(Of String))
+        opened.Add(v.myReportName)
+        Docs.Add(CType(v.ViewerRef1.ReportSource, ReportDocument))
+        Shut(v)
+    End Sub
+
+    Private Shared Function Items(c As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        Return c.Cast(Of ToolStripItem).SelectMany(Function(i) If(TypeOf i Is ToolStripMenuItem, Items(CType(i, ToolStripMenuItem).DropDownItems), {}).Prepend(i))
+    End Function
+
+    <TestCase("LedgerToolStripMenuItem", "PrintLedger", "btnPrint", "RepoAccountsLedgerSummaryByVoucherID.rpt")>
+    <TestCase("ItemLedgerToolStripMenuItem", "frmPrintItemLedger", "btnPrint", "ReportItemsLedgerValidStock.rpt")>
+    <TestCase("AnalysisReportsToolStripMenuItem", "frmAnalysisReports", "", "")>
+    <TestCase("OtherReportsToolStripMenuItem", "frmOtherReports", "", "")>
+    <TestCase("BatchSearchToolStripMenuItem1", "frmBatchSearchNew", "", "")>
+    <TestCase("FullItemLedgerToolStripMenuItem", "frmPrintItemLedgerFull", "btnPrint", "ReportItemsLedger.rpt")>
+    <TestCase("GSTReportsToolStripMenuItem", "frmGSTreports", "btnPrintGSTR1", "GSTR3B.rpt", "ListBoxGstr1")>
+    <TestCase("PeriodicSalesToolStripMenuItem", "", "", "SalesRegister.rpt")>
+    <TestCase("PeriodicPurchaseToolStripMenuItem", "", "", "PurchaseRegister.rpt")>
+    <TestCase("PrintCombinedLedgerToolStripMenuItem", "PrintCombindLedger", "btnPrint", "ReportCombinedLedger.rpt")>
+    <TestCase("PeriodicSalesReturnToolStripMenuItem", "", "", "SalesReturn.rpt")>
+    <TestCase("MulticompanyLedgerToolStripMenuItem", "frmCombindAccountsAnalysis", "btnSearch", "", "", "CompID1=<co>,AccID1=42")>
+    <TestCase("MultipleBillPrintToolStripMenuItem", "frmMultiSaleBills", "btnFind", "")>
+    <TestCase("PeriodicSalesOrderToolStripMenuItem", "", "", "SalesOrder.rpt")>
+    <TestCase("PurchaseWiseSalesToolStripMenuItem", "frmMultiPurchaseBills", "btnPrint", "repoSalesPerPurchase.rpt", "GridView1")>
+    Public Sub PrintLevelItemOpensItsReport(item As String, form As String, button As String, report As String, Optional pick As String = "", Optional fill As String = "")
         Dim failed As New List(Of String)
-        Dim opened = Run(item, failed)
+        Dim opened = Run(item, failed, button,
+            Sub(f) ' the user picks the first entry of a list (a list box or a grid's rows) and fills the boxes named
+                Dim list = If(pick = "", Nothing, f.Controls.Find(pick, True).OfType(Of ListBox).FirstOrDefault())
+                If list IsNot Nothing Then list.SelectedIndex = 0 Else If pick <> "" Then CObj(f.GetType.GetProperty(pick, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).SelectRow(0)
+                For Each kv In fill.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
+                    f.Controls.Find(kv.Split("="c)(0), True)(0).Text = kv.Split("="c)(1).Replace("<co>", Co)
+                Next
+            End Sub, "Completed")
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.AreEqual({report}, opened.ToArray())
+        Assert.AreEqual({form, report}.Where(Function(x) x <> "").ToArray(), opened.ToArray())
     End Sub
 
     ' Ledger (F10) for an account with a voucher: the account searched by name, Summary unchecked, Print, the period OK'd:
     ' the detailed ledger gets the account's selection formula, the period and the balances.
     <Test>
     Public Sub LedgerOfAnAccountGetsItsFormulaPeriodAndBalances()
-        Dim ps = DataMaster.oSQL.Paramertic.MkParam3Collection(100) ' a cash payment for transport, as CashbookPaymentNew saves it
-        Dim v As Object() = {"@journal_dt", SqlDbType.NVarChar, New Date(2024, 5, 10).ToString("D", oLIB.CULTURE.GetIndia), "@EntryType", SqlDbType.Char, "Payment",
-                             "@entryScreen", SqlDbType.Char, "Payment", "@DrAccID", SqlDbType.Int, 42, "@CrAccID", SqlDbType.Int, 27,
-                             "@dr_amt", SqlDbType.Decimal, 150D, "@dr_side", SqlDbType.Int, 1, "@create_user", SqlDbType.Int, 1}
-        For i = 0 To v.Length - 1 Step 3
-            ps.Add(DataMaster.oSQL.Paramertic.MkParam(CStr(v(i)), CType(v(i + 1), SqlDbType), v(i + 2)))
-        Next
-        DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, ps, -100)
-        Assert.AreEqual(True, ps(0).Value, CStr(ps(2).Value))
-        Dim doc As ReportDocument = Nothing, failed As New List(Of String)
-        Dim opened = Run("LedgerToolStripMenuItem", failed,
-            Function(f)
-                If TypeOf f Is HisabSAP.frmCRYSTAL_SAP_VIEWER Then doc = CType(CType(f, HisabSAP.frmCRYSTAL_SAP_VIEWER).ViewerRef1.ReportSource, ReportDocument) : Return False
+        Dim failed As New List(Of String)
+        Dim opened = Run("LedgerToolStripMenuItem", failed, "btnPrint",
+            Sub(f)
                 f.Controls.Find("TxtBox1", True)(0).Text = "Transportation"
                 CType(f.Controls.Find("btnSearch", True)(0), Button).PerformClick()
                 CType(f.Controls.Find("chkSummary", True)(0), CheckBox).Checked = False
-                f.BeginInvoke(New MethodInvoker(Sub()
-                                                    CType(f.Controls.Find("btnPrint", True)(0), Button).PerformClick()
-                                                    Shut(f)
-                                                End Sub))
-                Return True
-            End Function)
+            End Sub)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.AreEqual({"RepoAccountsLedger.rpt"}, opened.ToArray())
+        Assert.AreEqual({"PrintLedger", "RepoAccountsLedger.rpt"}, opened.ToArray())
         Dim d1 = New Date(2024, 4, 1), d2 = New Date(2025, 3, 31)
-        Assert.AreEqual("{AccountsLedger.DrAccID} = 42 AND {AccountsLedger.journal_dt} >= DateTime(" & oLIB.Dates.ToSaveSql(d1) & ") AND {AccountsLedger.journal_dt} <= DateTime(" & oLIB.Dates.ToSaveSql(d2) & ")", doc.RecordSelectionFormula)
+        Assert.AreEqual("{AccountsLedger.DrAccID} = 42 AND {AccountsLedger.journal_dt} >= DateTime(" & oLIB.Dates.ToSaveSql(d1) & ") AND {AccountsLedger.journal_dt} <= DateTime(" & oLIB.Dates.ToSaveSql(d2) & ")", Docs(0).RecordSelectionFormula)
         ' from, to, opening, closing, closing dr, closing cr, address, opening dr, opening cr
         Assert.AreEqual({d1, d2, 0D, 150D, 150D, 0D, DBNull.Value, 0D, 0D},
-                        doc.DataDefinition.ParameterFields.Cast(Of ParameterFieldDefinition).Select(Function(p) p.CurrentValues.Cast(Of CrystalDecisions.Shared.ParameterDiscreteValue).Single.Value).ToArray())
+                        Docs(0).DataDefinition.ParameterFields.Cast(Of ParameterFieldDefinition).Select(Function(p) p.CurrentValues.Cast(Of CrystalDecisions.Shared.ParameterDiscreteValue).Single.Value).ToArray())
     End Sub
 
 End Class

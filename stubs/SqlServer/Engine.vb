@@ -665,7 +665,7 @@ Partial Public Class Session
             ElseIf TypeOf v Is String Then
                 hasS = True
                 maxLen = Math.Max(maxLen, CStr(v).Length)
-                If Not CanonDate.IsMatch(CStr(v)) Then allDate = False
+                If Not CanonDate.IsMatch(CStr(v)) OrElse SqlFuncs.CharDates.ContainsKey(CStr(v)) Then allDate = False
             ElseIf TypeOf v Is Byte() Then
                 hasB = True
             End If

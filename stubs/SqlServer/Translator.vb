@@ -859,6 +859,9 @@ Public Module SqlFuncs
         Return ToDbl(a) + ToDbl(b)
     End Function
 
+    ' Dates written as text by CONVERT to a char type: they stay text, not datetime, in a result's columns.
+    Public ReadOnly CharDates As New System.Collections.Concurrent.ConcurrentDictionary(Of String, Boolean)
+
     Public Function ConvertTo(ty As String, v As Object, style As Object) As Object
         If N(v) Then Return Nothing
         Dim baseT = Regex.Match(ty, "^[a-z]+").Value
@@ -887,6 +890,7 @@ Public Module SqlFuncs
                         Case 108, 8 : s = dt.ToString("HH:mm:ss", Inv)
                         Case Else : s = dt.ToString("MMM d yyyy h:mmtt", Inv)
                     End Select
+                    CharDates(s) = True
                 Else
                     s = ToStr(v)
                 End If
