@@ -93,21 +93,28 @@ Public Class ReportMenuTests
         failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
             Function(f)
                 If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then Click(f, "btnOK") : Return True
+                If f.GetType Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Return True ' InputBox's default
+                If f.Name = "frmLOOKList" Then ' a lookup: the first entry
+                    CType(f.Controls.Find("LstView1", True)(0), ListView).Items(0).Selected = True
+                    opened.Add(f.Name) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close)) : Return True
+                End If
                 If f.Name = "MonthPicker" Then ' the month of the vouchers: the default (today) lies beyond the company's year
                     CType(f.Controls.Find("dtExpDt", True)(0), Controls.TxtBoxMYr).Value = New Date(2024, 5, 1)
                     Click(f, "btnExit") : Return True
                 End If
-                If message <> "" AndAlso message = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)) Then
+                If message <> "" AndAlso message.Split("|"c).Contains(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f))) Then
                     f.BeginInvoke(New MethodInvoker(AddressOf f.Close)) : Return True
                 End If
                 If TypeOf f Is HisabSAP.frmCRYSTAL_SAP_VIEWER Then Take(CType(f, HisabSAP.frmCRYSTAL_SAP_VIEWER), opened) : Return True
                 If Not f.GetType.FullName.StartsWith("HisabGST.") Then Return False
+                Dim first = opened.Count = 0 ' the form the menu opens, not one that it opens in turn
                 opened.Add(f.GetType.Name)
                 f.BeginInvoke(New MethodInvoker(
                     Sub()
                         Try
-                            prepare?.Invoke(f)
-                            If button <> "" Then CType(f.Controls.Find(button, True)(0), Button).PerformClick()
+                            If first Then prepare?.Invoke(f)
+                            If Not first Then f.Controls.Find("TaxList", True).OfType(Of CheckedListBox).FirstOrDefault()?.SetItemChecked(0, True) ' a picker: the first entry
+                            If first AndAlso button <> "" Then CType(f.Controls.Find(button, True)(0), Button).PerformClick()
                         Catch ex As Exception
                             failed.Add(ex.ToString)
                         End Try
@@ -133,8 +140,8 @@ Public Class ReportMenuTests
 
     <TestCase("LedgerToolStripMenuItem", "PrintLedger", "btnPrint", "RepoAccountsLedgerSummaryByVoucherID.rpt")>
     <TestCase("ItemLedgerToolStripMenuItem", "frmPrintItemLedger", "btnPrint", "ReportItemsLedgerValidStock.rpt")>
-    <TestCase("AnalysisReportsToolStripMenuItem", "frmAnalysisReports", "", "")>
-    <TestCase("OtherReportsToolStripMenuItem", "frmOtherReports", "", "")>
+    <TestCase("AnalysisReportsToolStripMenuItem", "frmAnalysisReports", "btnPrint", "frmSalesProfit", "ListBoxAnalysis")>
+    <TestCase("OtherReportsToolStripMenuItem", "frmOtherReports", "btnPrint1", "repoItemList.rpt", "ListBoxStock")>
     <TestCase("BatchSearchToolStripMenuItem1", "frmBatchSearchNew", "", "")>
     <TestCase("FullItemLedgerToolStripMenuItem", "frmPrintItemLedgerFull", "btnPrint", "ReportItemsLedger.rpt")>
     <TestCase("GSTReportsToolStripMenuItem", "frmGSTreports", "btnPrintGSTR1", "GSTR3B.rpt", "ListBoxGstr1")>
@@ -157,7 +164,29 @@ Public Class ReportMenuTests
                 Next
             End Sub, "Completed")
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.AreEqual({form, report}.Where(Function(x) x <> "").ToArray(), opened.ToArray())
+        Assert.AreEqual((form & "," & report).Split({","c}, StringSplitOptions.RemoveEmptyEntries), opened.ToArray())
+    End Sub
+
+    ' Other Reports (F11): each entry of each tab, picked and printed; the pickers it opens are closed as they come.
+    <Test>
+    Public Sub EachOtherReportOpensItsReport()
+        Dim bad As New List(Of String)
+        For Each pair In {"ListBoxStock btnPrint1", "ListBox2 BtnPrint2", "ListBoxDuePayment btnPrint", "ListBoxMisc btnPrintMisc", "ListBoxStatutory btnPrintStatutory"}
+            Dim t = pair.Split(" "c)
+            For n = 0 To 99
+                Dim i = n
+                Dim failed As New List(Of String), entry = ""
+                Dim opened = Run("OtherReportsToolStripMenuItem", failed, t(1),
+                    Sub(f)
+                        Dim list = CType(f.Controls.Find(t(0), True)(0), ListBox)
+                        CType(list.Parent, TabPage).Parent.GetType.GetProperty("SelectedTab").SetValue(list.Parent.Parent, list.Parent)
+                        If i < list.Items.Count Then list.SelectedIndex = i : entry = list.Text
+                    End Sub, "Completed|Want to see report group by Manufacturer?")
+                If entry = "" Then Exit For
+                If failed.Count > 0 OrElse Not opened.Any(Function(o) o.EndsWith(".rpt")) Then bad.Add(t(0) & "(" & i & ") " & entry & ": " & String.Join(" | ", opened) & " " & String.Join(vbLf, failed))
+            Next
+        Next
+        Assert.IsEmpty(bad, String.Join(vbLf, bad))
     End Sub
 
     ' Ledger (F10) for an account with a voucher: the account searched by name, Summary unchecked, Print, the period OK'd:

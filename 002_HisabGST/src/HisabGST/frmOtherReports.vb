@@ -223,7 +223,7 @@ Public Class frmOtherReports
                     MFGlist = MFGlist & " AND SaleQty > 0 AND ExpDt <= " + JD_expDt.ToString("yyyy-MM-dd").ToSave
                     myParams.Add(MFGlist)
 
-                    HisabSAP.Reports.Preview("StockByExpiryManufactRack", myAttribs, "", myParams)
+                    HisabSAP.Reports.Preview("StockByExpiryManufactRack.rpt", myAttribs, "", myParams)
                     Me.Focus()
                 Case 14
                     Dim MFGlist As String = ""

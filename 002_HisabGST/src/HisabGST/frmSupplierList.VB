@@ -20,7 +20,7 @@ Public Class frmSupplierList
   Private Sub frmSupplierList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Try
       KeyPreview = True
-      obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from acclist where PrimaryLavelID=36 ORDER BY nm", HisabSys.eConnString.Company, -100)
+      obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from acclist where PrimaryLavelID=36 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
       With MFG_list1
         .DataSource = obs
         .DisplayMember = "nm"
