@@ -10,6 +10,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Public Class ReportMenuTests
     Private Shared Co As String, Main As Form, Culture As Globalization.CultureInfo
     Private Shared ReadOnly Docs As New List(Of ReportDocument)
+    Private Shared ReadOnly Saved As New Dictionary(Of String, Object) ' the program's culture and entry date, set again as they were
 
     Private Shared Sub Proc(name As String, ParamArray v As Object())
         Dim ps = DataMaster.oSQL.Paramertic.MkParam3Collection(100)
@@ -36,6 +37,9 @@ Public Class ReportMenuTests
     <OneTimeSetUp>
     Public Sub OpenCompanyAndMainWindow()
         Culture = Threading.Thread.CurrentThread.CurrentCulture
+        For Each f In {"IsSetCulture", "Culture_v", "Default_dt_v"}
+            Saved(f) = GetType(SystemData.Master).GetField(f, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Next
         oLIB.CULTURE.SetHisabCulture() ' as Config.Init.Submit
         AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged ' as Sub Main
         Co = TestCompany.Open("Report Menu Traders")
@@ -64,9 +68,13 @@ Public Class ReportMenuTests
     <OneTimeTearDown>
     Public Sub CloseAll()
         Main?.Dispose() : Main = Nothing
+        SystemData.MainForm.SetStripMenu(Nothing)
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         TestCompany.Delete(Co) : Co = Nothing
-        Threading.Thread.CurrentThread.CurrentCulture = Culture
+        Threading.Thread.CurrentThread.CurrentCulture = Culture ' and the program's culture is set again at the next start
+        For Each f In {"IsSetCulture", "Culture_v", "Default_dt_v"}
+            GetType(SystemData.Master).GetField(f, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Saved(f))
+        Next
     End Sub
 
     Private Shared Sub Click(f As Form, button As String)
