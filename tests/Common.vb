@@ -30,6 +30,8 @@ Friend Class TestCompany
 
     Friend Shared Sub Delete(co As String)
         If String.IsNullOrEmpty(co) Then Return
+        ' the delete's progress window takes the main window as its owner: a fixture's own main window is gone by now
+        If HisabSys.SystemData.Master.MainForm IsNot Nothing AndAlso HisabSys.SystemData.Master.MainForm.IsDisposed Then HisabSys.SystemData.Master.SetMainForm(New Form)
         HisabSys.SystemData.Company.Master.Co_Close()
         DbTests.UseCatalog("hisab")
         NUnit.Framework.Assert.IsTrue(HisabSys.SystemData.Company.Master.del(co, True))

@@ -51,7 +51,6 @@ Public Class MenuTests
         user.SetValue(Nothing, Activator.CreateInstance(user.FieldType)) ' no one logged in, as before the start
         RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        SystemData.Master.SetMainForm(New Form) ' the delete's progress window takes the main window as its owner
         TestCompany.Delete(Co) : Co = Nothing
     End Sub
 
