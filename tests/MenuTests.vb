@@ -6,10 +6,12 @@ Imports HisabSys
 ''' the menu map names must open with no other window (error box) and no exception, then it is closed.</summary>
 <TestFixture>
 Public Class MenuTests
-    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL
+    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL, Culture As Globalization.CultureInfo
 
     <OneTimeSetUp>
     Public Sub ShowMainWindow()
+        Culture = Threading.Thread.CurrentThread.CurrentCulture ' the start's day-first dates (Config.Init: SetHisabCulture)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
         AddHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
         AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         Co = TestCompany.Open("Menu Test Traders") ' at the start, before the main window shows
@@ -53,6 +55,7 @@ Public Class MenuTests
         RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
         SystemData.Master.SetMainForm(New Form) ' the delete's progress window takes the main window as its owner
         TestCompany.Delete(Co) : Co = Nothing
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
     End Sub
 
     Private Shared Function Item(name As String, Optional items As ToolStripItemCollection = Nothing) As ToolStripMenuItem
@@ -94,8 +97,8 @@ Public Class MenuTests
                         CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
                         f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
-                    Case "frmPERIODx" ' the user types the company's year
-                        CType(f.Controls.Find("TxtBoxDt1", True)(0), Object).Value = BusinessData.Options.Company.OpeningDt
+                    Case "frmPERIODx" ' the user types the company's year from its second month
+                        CType(f.Controls.Find("TxtBoxDt1", True)(0), Object).Value = BusinessData.Options.Company.OpeningDt.AddMonths(1)
                         CType(f.Controls.Find("TxtBoxDt2", True)(0), Object).Value = BusinessData.Options.Company.ClosingDt
                         f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                     Case "frmMSG", "frmQUIT"
@@ -160,6 +163,10 @@ Public Class MenuTests
         Dim failed = Run(name, expect)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
+        If name <> "ToolStripMenuSetPeriod" Then Return
+        Dim opt = CType(GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetField("oOPTION1").GetValue(Nothing), HisabGST.oOption)
+        Assert.AreEqual({BusinessData.Options.Company.OpeningDt.AddMonths(1), BusinessData.Options.Company.ClosingDt}, {opt.MyFromDt, opt.MyToDt}) ' the working period set
+        opt.SetMyPeriod(BusinessData.Options.Company.OpeningDt, BusinessData.Options.Company.ClosingDt)
     End Sub
 
     <Test, Order(1)>

@@ -771,7 +771,7 @@ CREATE TABLE [dbo].[item_discount](
 )
 GO
 CREATE TABLE [dbo].[previouscompany](
-	[co_code1] [int] NULL,
+	[co_code1] [nvarchar](200) NULL,
 	[co_code2] [nvarchar](200) NULL,
 	[co_code3] [nvarchar](200) NULL,
 	[co_code4] [nvarchar](200) NULL
