@@ -67,13 +67,21 @@ Public Class FormsTests
         {"HisabGST.CustomerGSTN", "1"}, ' Load shows the row count of its order list
         {"HisabGST.frmPOMedicineWholesale", "Select Supplier"}} ' the supplier box's Validating, as it loses focus on Close
 
-    ' Forms that are not shown here, each with why: they only ever open from their caller, with its data.
+    ' Forms that are not shown here, each with why: most only ever open from their caller, with its data.
     Private Shared ReadOnly NotShown As New Dictionary(Of String, String) From {
         {"HisabSys.frmConfig", "previews the main window's wall panel (WallColors.BackPanel)"},
         {"HisabSys.frmPRINT_PREVIEW", "PrintBase.CustomPreviewer hands it the document and PgSettings"},
         {"HisabSys.frmLOOKList", "tLOOKList hands it its SQL"},
         {"HisabSys.frmListBrow", "tListBrow hands it its SQL"},
-        {"HisabSys.frmSEARCH_List", "tSEARCH_List hands it the table and fields (the defaults name a table of no catalog)"}}
+        {"HisabSys.frmSEARCH_List", "tSEARCH_List hands it the table and fields (the defaults name a table of no catalog)"},
+        {"HisabGST.frmGeneralOptions", "previews the main window's wall panel (OptionsTests opens it from the menu)"},
+        {"HisabGST.BatchSearchDetails", "frmBatchSearchNew hands it the item (myHID)"},
+        {"HisabGST.TaxDetails", "its caller hands it the tax row"},
+        {"HisabGST.frmAnalysisReport", "frmAnalysisReports hands it its query"},
+        {"HisabGST.UserPrivilege", "reads the start's user table (MenuTests opens it from the menu, logged in)"},
+        {"HisabGST.frmUserPrivilege", "no code opens it (a twin of UserPrivilege)"},
+        {"HisabGST.frmFileBank", "no code opens it (fixed D:\ paths, no FileBank table)"},
+        {"HisabGST.VersionInformation", "reads HisabGST.exe beside the running exe, here the test runner"}}
 
     Private Shared Function Describe(ex As Exception) As String
         Return ex.GetType.Name & " " & ex.Message & " @ " & String.Join(" | ", ex.StackTrace.Split(ChrW(10)).Select(Function(l) l.Trim).Where(Function(l) Not l.StartsWith("at Microsoft.VisualBasic.CompilerServices") AndAlso Not l.StartsWith("at (wrapper")).Take(4))
@@ -132,7 +140,7 @@ Public Class FormsTests
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
     End Sub
 
-    <Test, Explicit("Some forms still fail under Mono or against the schema when shown; run by hand")>
+    <Test>
     Public Sub EachFormOfHisabGSTIsBuiltAndShown()
         Dim failed As List(Of String) = ShowEachForm(GetType(HisabGST.aMDIParent_SQL).Assembly)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
