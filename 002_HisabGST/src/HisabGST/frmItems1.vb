@@ -292,7 +292,7 @@ Public Class frmItems1
             oSQL.Paramertic.RunStored("usp_AddItems", oParam)
             ' Index 0 is read as the success flag and index 2 as the message shown on failure. A
             ' new barcode is drawn only on success.
-            If CBool(oParam(0).SqlValue) = False Then
+            If CBool(oParam(0).Value) = False Then
                 MessageBox.Show(oParam(2).Value.ToString)
             Else
                 UpdateBarcode()
@@ -383,7 +383,7 @@ Public Class frmItems1
             oSQL.Paramertic.RunStored("usp_UpdateItems", oParam)
             ' Same result convention as usp_AddItems: index 0 is the success flag and index 2 is
             ' the message.
-            If CBool(oParam(0).SqlValue) = False Then
+            If CBool(oParam(0).Value) = False Then
                 MessageBox.Show(oParam(2).Value.ToString)
             Else
                 UpdateBarcode()
