@@ -153,14 +153,14 @@ Public Class EntryTests
                                   Type(f, "txtSymbol", "PCS")
                                   Click(f, "btnEdit")
                               End Sub}})
-        ' the item as the item master saves it (frmItems1's own save reads its result flag with CBool of a SqlBoolean)
-        Dim unit = oSQL.Run.GetValue("SELECT hID FROM units WHERE UnitSymbol = 'PCS'")
-        Dim ps = oSQL.Paramertic.MkParam3Collection(100)
-        For Each p In {("@nm", SqlDbType.NVarChar, CObj("Test Soap")), ("@unitID", SqlDbType.Int, unit), ("@mfgID", SqlDbType.Int, 79), ("@taxID", SqlDbType.Int, 38),
-                       ("@BinID", SqlDbType.Int, 78), ("@underGroupID", SqlDbType.Int, 2), ("@PrimaryLavelID", SqlDbType.Int, 2), ("@maintainBatch", SqlDbType.Bit, False)}
-            ps.Add(oSQL.Paramertic.MkParam(p.Item1, p.Item2, p.Item3, ParameterDirection.Input))
-        Next
-        oSQL.Paramertic.RunStored("usp_AddItems", eConnString.BussinessOrData, ps, -100)
+        Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               Click(f, "btnAdd") ' manufacturer Self, bin General and the options' tax come preset
+                               Type(f, "txtNM", "Test Soap")
+                               Pick(f, "cboUnit", "PCS")
+                               Ctl(Of ComboBox)(f, "cboTaxType").SelectedIndex = Ctl(Of ComboBox)(f, "cboTaxType").FindStringExact("GST 0%")
+                               Click(f, "btnEdit")
+                           End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Dim item = oSQL.Run.GetValue("SELECT hID FROM ItemsList WHERE nm = 'Test Soap'")
         Assert.IsNotNull(item)
