@@ -72,7 +72,7 @@ Public Class MenuTests
 
     ''' <summary>Clicks the item (a hidden one through its Click, as its shortcut key runs it) and answers the window
     ''' <paramref name="expect"/> names (type, and text start after ':') as the user would; returns the failures.</summary>
-    Private Shared Function Run(name As String, expect As String, Optional work As Action = Nothing, Optional drive As Action(Of Form) = Nothing) As List(Of String)
+    Private Shared Function Run(name As String, expect As String, Optional work As Action = Nothing, Optional drive As Action(Of Form) = Nothing, Optional yes As String() = Nothing) As List(Of String)
         Dim mi = Item(name), opened = False
         Dim failed = FormsTests.WithWatch(
             Sub()
@@ -88,6 +88,10 @@ Public Class MenuTests
             End Sub, New HashSet(Of Form)({Main}),
             Function(f)
                 Dim e = If(expect, "").Split({":"c}, 2)
+                If opened AndAlso f.GetType.Name = "frmMSG" AndAlso If(yes, {}).Any(Function(y) Shows(f).Contains(y)) Then ' a message the drive expects: OK (Yes)
+                    f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    Return True
+                End If
                 If opened OrElse f.GetType.Name <> e(0) OrElse (e.Length > 1 AndAlso Not Shows(f).Contains(e(1))) Then Return False
                 opened = True
                 Select Case e(0)
@@ -191,6 +195,48 @@ Public Class MenuTests
         Dim dt = DataMaster.oSQL.openQuery("SELECT PrimaryLavelID, underGroupID FROM acclist WHERE nm = " & oLIB.Strings.ToSave(nm))
         Assert.AreEqual(1, dt.Rows.Count)
         Assert.AreEqual(35, CInt(dt.Rows(0)(0)))
+    End Sub
+
+    ' Utility > Backup/Restore: Backup, a row deleted after it, then the backup picked and Restore (Yes) brings it back.
+    <Test, Order(1)>
+    Public Sub BackupThenRestoreInTheBackupWindowBringsTheDataBack()
+        Dim count = Function() CInt(DataMaster.oSQL.openQuery("SELECT COUNT(*) FROM acclist").Rows(0)(0)), n = count()
+        Dim failed = Run("BackupRestoreToolStripMenuItem", "frmBACKUP", yes:={"completed the server Database backup"}, drive:=
+            Sub(f) CType(f.Controls.Find("btnBackup", True)(0), Button).PerformClick())
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual(1, IO.Directory.GetFiles(oLIB.AddBs(SystemData.Master.RootDataPath & "BACKUP\" & Co), "*.bak").Length)
+        DataMaster.oSQL.Run.UpdateCommand("DELETE FROM acclist WHERE hID = (SELECT MAX(hID) FROM acclist)")
+        Assert.AreEqual(n - 1, count())
+        failed = Run("BackupRestoreToolStripMenuItem", "frmBACKUP", yes:={"Restore data from the backup", "completed the server Database restore"}, drive:=
+            Sub(f)
+                CType(f.Controls.Find("lstViewCO1", True)(0), ListView).Items(0).Selected = True
+                CType(f.Controls.Find("btnRestore", True)(0), Button).PerformClick()
+            End Sub)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual(n, count())
+        Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
+    End Sub
+
+    ' Utility > Delete Company: a second, closed company picked, Del, Yes: its catalog and row are gone, and Sub Main's
+    ' AfterCompanyDeleted handler (oCoDelete.DelBaks) has run.
+    <Test, Order(1)>
+    Public Sub DeleteCompanyRemovesThePickedCompany()
+        Dim co2 = SystemData.Company.Master.CreateNewCompanyThermo("Menu Test Removed", New Date(2024, 4, 1)), db = SystemData.Company.Server.GetDatabaseNameByCode(co2), deleted = ""
+        Assert.IsTrue(DataMaster.oSQL.IsDatabaseExist5(db))
+        Dim h As SystemEvents.AfterCompanyDeletedEventHandler = Sub(c) deleted = c
+        AddHandler SystemEvents.AfterCompanyDeleted, AddressOf HisabGST.oCoDelete.DelBaks
+        AddHandler SystemEvents.AfterCompanyDeleted, h
+        Dim failed = Run("DeleteCompanyToolStripMenuItem", "frmCOMPANY_DEL", yes:={"Do you want to remove", "Company delete successfully"}, drive:=
+            Sub(f)
+                CType(f.Controls.Find("lstViewCO1", True)(0), ListView).Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text.Trim = co2).Selected = True
+                GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Controls.Find("lstViewCO1", True)(0), {New KeyEventArgs(Keys.Delete)}) ' Del: OK (btnOK1) is hidden
+            End Sub)
+        RemoveHandler SystemEvents.AfterCompanyDeleted, AddressOf HisabGST.oCoDelete.DelBaks
+        RemoveHandler SystemEvents.AfterCompanyDeleted, h
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual(co2, deleted)
+        Assert.IsFalse(DataMaster.oSQL.IsDatabaseExist5(db))
+        Assert.AreEqual(0, DataMaster.oSQL.openQuery("SELECT co_code FROM company WHERE co_code = " & oLIB.Strings.ToSave(co2), eConnString.Company).Rows.Count)
     End Sub
 
     <Test, Ignore("Utility > Calculator (System) starts the system's calc program (Process.Start)")>

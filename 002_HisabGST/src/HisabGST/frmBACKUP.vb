@@ -198,7 +198,7 @@ Public Class frmBACKUP
             If Msg.Show("Restore data from the backup" & "(" & lstViewCO1.CountText & "):" & vbCrLf & vbCrLf & BakFile, "DATABASE RESTORE", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 Me.Enabled = False
 
-                If DataMaster.oSQL.DDL.RestoreDatabase(SystemData.Company.Master.Info.Code, BakFile, CType(txtTimOut1.Value, Integer), True, "") Then
+                If DataMaster.oSQL.DDL.RestoreDatabase(SystemData.Company.Master.Info.Code, BakFile, CType(txtTimOut1.Value, Integer), True, BakPath) Then
                     ' Roles are reset because the restored database replaces the company's data.
                     LocalUsrRole.ResetByCompanyChanged()
                     Msg.Show("Successfully completed the server Database restore.", "DATABASE RESTORE", oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
