@@ -14,13 +14,13 @@ Friend Class TestCompany
         Dim failed = FormsTests.WithWatch(Sub() HisabSys.SystemData.Company.Dialogs.CompanyOpen(), Nothing,
                                Function(f)
                                    If f.GetType.Name = "frmMSG" Then ' e.g. the catalog update from the backup on the first open
-                                       f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                                       f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                                        Return True
                                    End If
                                    If f.GetType.Name <> "frmOPENCO" Then Return False
                                    Dim lv = CType(f.Controls.Find("lstViewCO1", True)(0), ListView)
                                    lv.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text.Trim = co).Selected = True
-                                   f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                                   f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
                                    Return True
                                End Function)
         NUnit.Framework.Assert.IsEmpty(failed, String.Join(vbLf, failed))
@@ -39,3 +39,18 @@ Friend Class TestCompany
         GetType(HisabSys.SystemData.Company.Status).GetField("isAnyCompanyPresent_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
     End Sub
 End Class
+
+Friend Module Ui
+    ''' <summary>Runs work on the control's UI thread later, as BeginInvoke does. Mono keeps an exception thrown there for
+    ''' an EndInvoke that nobody calls; it is handed on to Application.ThreadException, where .NET raises it.</summary>
+    <Runtime.CompilerServices.Extension>
+    Friend Sub Later(c As Control, work As MethodInvoker)
+        c.BeginInvoke(New MethodInvoker(Sub()
+                                            Try
+                                                work()
+                                            Catch ex As Exception
+                                                Application.OnThreadException(ex)
+                                            End Try
+                                        End Sub))
+    End Sub
+End Module

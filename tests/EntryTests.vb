@@ -27,7 +27,7 @@ Public Class EntryTests
                 f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
                 CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
                 f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
-                f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
                 Return True
             End Function)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
@@ -53,12 +53,12 @@ Public Class EntryTests
             Function(f)
                 Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
                 If text IsNot Nothing Then
-                    Said.Add(CStr(text)) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                    Said.Add(CStr(text)) : f.Later(New MethodInvoker(AddressOf f.Close))
                 ElseIf f.GetType.Name = "frmMSG" Then
                     Said.Add(f.Controls.Find("Label1", True)(0).Text)
-                    f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                 ElseIf drive.ContainsKey(f.GetType.Name) Then
-                    f.BeginInvoke(New MethodInvoker(Sub()
+                    f.Later(New MethodInvoker(Sub()
                                                         drive(f.GetType.Name)(f)
                                                         For i = 1 To 2 ' Esc: cancels an entry left unsaved, then closes
                                                             If f.Visible AndAlso f.CancelButton IsNot Nothing Then f.CancelButton.PerformClick() : Application.DoEvents()

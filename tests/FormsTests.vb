@@ -39,7 +39,7 @@ Public Class FormsTests
                     seen.Add(f)
                     If answer IsNot Nothing AndAlso answer(f) Then Continue For
                     failed.Add("window " & f.GetType.Name & " '" & f.Text & "': " & Shows(f))
-                    f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                    f.Later(New MethodInvoker(AddressOf f.Close))
                 Next
             End Sub
         AddHandler Application.ThreadException, onError

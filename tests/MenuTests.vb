@@ -89,7 +89,7 @@ Public Class MenuTests
             Function(f)
                 Dim e = If(expect, "").Split({":"c}, 2)
                 If opened AndAlso f.GetType.Name = "frmMSG" AndAlso If(yes, {}).Any(Function(y) Shows(f).Contains(y)) Then ' a message the drive expects: OK (Yes)
-                    f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                     Return True
                 End If
                 If opened OrElse f.GetType.Name <> e(0) OrElse (e.Length > 1 AndAlso Not Shows(f).Contains(e(1))) Then Return False
@@ -99,15 +99,15 @@ Public Class MenuTests
                         f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
                         CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
                         f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
-                        f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                        f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
                     Case "frmPERIODx" ' the user types the company's year from its second month
                         CType(f.Controls.Find("TxtBoxDt1", True)(0), Object).Value = BusinessData.Options.Company.OpeningDt.AddMonths(1)
                         CType(f.Controls.Find("TxtBoxDt2", True)(0), Object).Value = BusinessData.Options.Company.ClosingDt
-                        f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                        f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                     Case "frmMSG", "frmQUIT"
-                        f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                        f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
                     Case Else ' what the user does in it, then until it closes: a Close while it loads is lost
-                        If drive IsNot Nothing Then f.BeginInvoke(New MethodInvoker(Sub() drive(f)))
+                        If drive IsNot Nothing Then f.Later(New MethodInvoker(Sub() drive(f)))
                         Dim t As New Timer With {.Interval = 300, .Enabled = True}
                         AddHandler t.Tick, Sub()
                                                If Not f.Visible Then

@@ -79,7 +79,7 @@ Public Class ReportMenuTests
 
     Private Shared Sub Click(f As Form, button As String)
         Dim b = CType(f.Controls.Find(button, True)(0), Button)
-        f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+        f.Later(New MethodInvoker(AddressOf b.PerformClick))
     End Sub
 
     ' Closes a report window as its user does; under Mono, Close also validates the controls that never had the focus
@@ -104,20 +104,20 @@ Public Class ReportMenuTests
                 If f.GetType Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Return True ' InputBox's default
                 If f.Name = "frmLOOKList" Then ' a lookup: the first entry
                     CType(f.Controls.Find("LstView1", True)(0), ListView).Items(0).Selected = True
-                    opened.Add(f.Name) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close)) : Return True
+                    opened.Add(f.Name) : f.Later(New MethodInvoker(AddressOf f.Close)) : Return True
                 End If
                 If f.Name = "MonthPicker" Then ' the month of the vouchers: the default (today) lies beyond the company's year
                     CType(f.Controls.Find("dtExpDt", True)(0), Controls.TxtBoxMYr).Value = New Date(2024, 5, 1)
                     Click(f, "btnExit") : Return True
                 End If
                 If message <> "" AndAlso message.Split("|"c).Contains(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f))) Then
-                    f.BeginInvoke(New MethodInvoker(AddressOf f.Close)) : Return True
+                    f.Later(New MethodInvoker(AddressOf f.Close)) : Return True
                 End If
                 If TypeOf f Is HisabSAP.frmCRYSTAL_SAP_VIEWER Then Take(CType(f, HisabSAP.frmCRYSTAL_SAP_VIEWER), opened) : Return True
                 If Not f.GetType.FullName.StartsWith("HisabGST.") OrElse f.Name = "frmErrorBox" Then Return False
                 Dim first = opened.Count = 0 ' the form the menu opens, not one that it opens in turn
                 opened.Add(f.GetType.Name)
-                f.BeginInvoke(New MethodInvoker(
+                f.Later(New MethodInvoker(
                     Sub()
                         Try
                             If first Then prepare?.Invoke(f)

@@ -16,7 +16,7 @@ Public Class StartTests
 
     Private Shared Sub Click(f As Form, name As String)
         Dim b = CType(Find(f, name), Button)
-        f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+        f.Later(New MethodInvoker(AddressOf b.PerformClick))
     End Sub
 
     Private Shared Function Handlers(evt As String) As String
@@ -67,12 +67,12 @@ Public Class StartTests
                         Case "frmGeneralOptions"
                             seen.Add(f.GetType.Name) : Click(f, "btnExit")
                         Case "frmBACKUP"
-                            seen.Add(f.GetType.Name) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                            seen.Add(f.GetType.Name) : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case "frmErrorBox" ' HisabGST's error box: its Cancel ends the UI thread, so it is closed
-                            seen.Add("frmErrorBox " & Find(f, "txtError").Text.Trim & " @ " & String.Join(" < ", Find(f, "txtStack").Text.Split(CChar(vbLf)).Where(Function(l) l.Contains("Hisab")).Take(4).Select(Function(l) l.Trim.Split(" "c)(1)))) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                            seen.Add("frmErrorBox " & Find(f, "txtError").Text.Trim & " @ " & String.Join(" < ", Find(f, "txtStack").Text.Split(CChar(vbLf)).Where(Function(l) l.Contains("Hisab")).Take(4).Select(Function(l) l.Trim.Split(" "c)(1)))) : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case "MessageBoxForm"
                             Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
-                            seen.Add("MessageBox " & f.Text & ": " & CStr(text)) : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                            seen.Add("MessageBox " & f.Text & ": " & CStr(text)) : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case "aMDIParent_SQL"
                             title = f.Text
                             menus = String.Join(",", f.MainMenuStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available).Select(Function(i) i.Text.Replace("&", "")))
@@ -82,7 +82,7 @@ Public Class StartTests
                             Using c = DataMaster.oSQL.getNewConnection(eConnString.Bussiness)
                                 catalog = c.Database
                             End Using
-                            seen.Add("main") : f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                            seen.Add("main") : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case Else
                             Continue For
                     End Select
