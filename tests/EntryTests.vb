@@ -235,6 +235,37 @@ Public Class EntryTests
         Assert.AreEqual(says, String.Join(vbLf, Said))
     End Sub
 
+    ' Purchase Return: part of the item bought above goes back to the supplier, its line entered through Open Details
+    ' from the batch in stock; the return's line is stored and the supplier's balance rises by the return amount.
+    <Test>
+    Public Sub PurchaseReturnOfPartOfTheItemIsSavedWithItsLine()
+        Dim sup0 = Balance(36)
+        Menu("PurchaseReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmPurchaseReturn", Sub(f)
+                                       Click(f, "btnAdd")
+                                       Pick(f, "cboCrAc", "Supplier")
+                                       Type(f, "txtVouNum", "PR-1")
+                                       Click(f, "btnEdit")
+                                       Click(f, "btnOpenDetails")
+                                   End Sub},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", "Test Soap")},
+             {"frmLOOKList", Sub(l) ' the batch, double-clicked
+                                 Dim lv = Ctl(Of ListView)(l, "LstView1")
+                                 lv.Items(0).Selected = True : lv.FocusedItem = lv.Items(0)
+                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
+                             End Sub},
+             {"frmPurRetuTranWholesaleGST", Sub(f)
+                                                Click(f, "btnAdd")
+                                                Type(f, "txtQty", "2")
+                                                Click(f, "btnEdit")
+                                            End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'PurchaseReturn' AND voucher_id = 'PR-1'")
+        Assert.AreEqual(2, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE journalGUID = '" & CStr(guid).Trim & "'"))
+        Assert.AreEqual(80, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE journalGUID = '" & CStr(guid).Trim & "'"))
+        Assert.AreEqual(sup0 + 80, Balance(36))
+    End Sub
+
     ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.
     <Test>
     Public Sub SalesReturnVoucherIsSaved()

@@ -818,7 +818,14 @@ CREATE TABLE [dbo].[itrandetails](
 	[ItranID] [int] NULL,
 	[PurchaseInvoice] [nvarchar](200) NULL,
 	[PurchaseDate] [datetime] NULL,
-	[brforegst] [decimal](18, 4) NULL DEFAULT (0)
+	[brforegst] [decimal](18, 4) NULL DEFAULT (0),
+	[JournalID] [int] NULL,
+	[journalGUID] [char](36) NULL,
+	[vendorid] [int] NULL,
+	[create_user] [int] NULL,
+	[createTime] [datetime] NULL DEFAULT (getdate()),
+	[edit_user] [int] NULL,
+	[editTime] [datetime] NULL
 )
 GO
 CREATE TABLE [dbo].[openingitems](

@@ -657,6 +657,7 @@ Partial Class frmPurRetuTranWholesaleGST
         '
         'cboRemarks
         '
+        Me.cboRemarks.Items.AddRange(New Object() {"Damage", "Expiry", "Other"})
         Me.cboRemarks.Location = New System.Drawing.Point(12, 386)
         Me.cboRemarks.Name = "cboRemarks"
         Me.cboRemarks.Size = New System.Drawing.Size(160, 22)
