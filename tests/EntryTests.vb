@@ -266,6 +266,20 @@ Public Class EntryTests
         Assert.AreEqual(sup0 + 80, Balance(36))
     End Sub
 
+    ' Purchase Order: an order to the supplier is saved and stored as the supplier's order. (Its lines are filled from views
+    ' of sales and stock by manufacturer, StockSaleByManufacturer and PurchaseOrderListCurrent, which the catalog lacks.)
+    <Test>
+    Public Sub PurchaseOrderIsSaved()
+        Menu("PurchaseOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmPOMedicineWholesale", Sub(f)
+                                            Click(f, "btnAdd")
+                                            Pick(f, "cboCrAc", "Supplier")
+                                            Click(f, "btnEdit")
+                                        End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM PurchaseOrder WHERE entryScreen = 'PurchaseOrder' AND dr_side = 1 AND CrAccID = 36"))
+    End Sub
+
     ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.
     <Test>
     Public Sub SalesReturnVoucherIsSaved()
