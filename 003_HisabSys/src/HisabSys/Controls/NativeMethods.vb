@@ -71,7 +71,8 @@ Friend NotInheritable Class SafeNativeMethods
     Friend Shared Function SetProcessWorkingSetSize(ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
         Return OnUser32(Function() SetProcessWorkingSetSize32(hProcess, dwMinimumWorkingSetSize, dwMaximumWorkingSetSize))
     End Function
-    Private Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
+    ''' <summary>A native call, or the type's default where its library or entry point is missing (Mono).</summary>
+    Friend Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
         Try
             Return f()
         Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
@@ -175,22 +176,15 @@ Friend NotInheritable Class LvNativeMethods
             Return True
         End If
         Dim rc As RECT
-        Dim ok As Boolean = OnUser32(Function() GetWindowRectNative(hWnd, rc))
+        Dim ok As Boolean = SafeNativeMethods.OnUser32(Function() GetWindowRectNative(hWnd, rc))
         lpRect = rc
         Return ok
     End Function
     Friend Shared Function GetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer) As Integer
-        Return OnUser32(Function() GetWindowLongNative(hWnd, nIndex))
+        Return SafeNativeMethods.OnUser32(Function() GetWindowLongNative(hWnd, nIndex))
     End Function
     Private Shared Function GetScrollPos(ByVal hWnd As IntPtr, ByVal nBar As Integer) As Integer
-        Return OnUser32(Function() GetScrollPosNative(hWnd, nBar))
-    End Function
-    Private Shared Function OnUser32(Of T)(ByVal f As Func(Of T)) As T
-        Try
-            Return f()
-        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
-            Return Nothing
-        End Try
+        Return SafeNativeMethods.OnUser32(Function() GetScrollPosNative(hWnd, nBar))
     End Function
 
     ''' <summary>
@@ -203,7 +197,7 @@ Friend NotInheritable Class LvNativeMethods
             Return True
         End If
         Dim rc As RECT
-        If Not OnUser32(Function() GetClientRectNative(hWnd, rc)) Then Return False
+        If Not SafeNativeMethods.OnUser32(Function() GetClientRectNative(hWnd, rc)) Then Return False
         rect = New Rectangle(rc.left, rc.top, rc.right - rc.left, rc.bottom - rc.top)
         Return True
     End Function
