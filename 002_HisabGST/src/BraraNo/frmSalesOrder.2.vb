@@ -164,7 +164,7 @@ Partial Public Class frmSalesOrder
 
     Private Sub oAEM1_BeforeEdit(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeEdit
 
-        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM SalesOrder WHERE EntryType='Sales' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
+        lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM SalesOrder WHERE EntryType='SalesOrder' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
         Dim diffDays As Integer = 0
         Dim diffMinutes As Integer = 0
         diffDays = DateDiff(DateInterval.Day, lastCreateTime, Now)
