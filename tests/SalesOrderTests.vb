@@ -14,7 +14,7 @@ Public Class SalesOrderTests
         EntryTests.DeleteCompany()
     End Sub
 
-    ' A customer and an item are made; then Add, the customer picked from the list that opens as the date is left, Save,
+    ' An item is made; then Add, the template's customer account picked from the list that opens as the date is left, Save,
     ' and a line of the item entered through Open Details: the order and its line are stored as Convert Sales Order reads
     ' them (SalesOrder, SalesOrderItemTran).
     <Test>
@@ -34,12 +34,6 @@ Public Class SalesOrderTests
                                EntryTests.Pick(f, "cboTaxType", "GST 0%")
                                EntryTests.Click(f, "btnEdit")
                            End Sub}})
-        EntryTests.Menu("ToolStripMenuItemCustomer_Click", New Dictionary(Of String, Action(Of Form)) From {
-             {"frmCustomer", Sub(f)
-                                 EntryTests.Click(f, "btnAdd")
-                                 EntryTests.Type(f, "txtNM", "Order Buyer")
-                                 EntryTests.Click(f, "btnEdit")
-                             End Sub}})
         EntryTests.Menu("SalesOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"frmSalesOrder", Sub(f)
                                    EntryTests.Click(f, "btnAdd")
@@ -47,7 +41,7 @@ Public Class SalesOrderTests
                                    EntryTests.Click(f, "btnEdit")
                                    EntryTests.Click(f, "btnOpenDetails")
                                End Sub},
-             {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Order Buyer")},
+             {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Customer")},
              {"frmItemListGrid", Sub(l) EntryTests.Row(l, "nm", "Order Soap")},
              {"SalesOrderTranGST", Sub(f)
                                        EntryTests.Click(f, "btnAdd")
@@ -56,7 +50,7 @@ Public Class SalesOrderTests
                                        EntryTests.Click(f, "btnEdit")
                                    End Sub}})
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
-        Assert.AreEqual(150, oSQL.Run.GetValue("SELECT NetAmt FROM SalesOrderItemTran WHERE ItemNm = 'Order Soap' AND qty = 5 AND T1 = 'Order Buyer' AND voucher_id = '1'"))
-        Assert.AreEqual(150, oSQL.Run.GetValue("SELECT dr_amt FROM SalesOrder WHERE EntryType = 'SalesOrder' AND dr_side = 0 AND T1 = 'Order Buyer'")) ' its total, kept as the details close
+        Assert.AreEqual(150, oSQL.Run.GetValue("SELECT NetAmt FROM SalesOrderItemTran WHERE ItemNm = 'Order Soap' AND qty = 5 AND T1 = 'Customer' AND voucher_id = '1'"))
+        Assert.AreEqual(150, oSQL.Run.GetValue("SELECT dr_amt FROM SalesOrder WHERE EntryType = 'SalesOrder' AND dr_side = 0 AND T1 = 'Customer'")) ' its total, kept as the details close
     End Sub
 End Class

@@ -4974,6 +4974,8 @@ INSERT INTO acclist (hID, nm, underGroupID, PrimaryLavelID, is_ledger, is_inacti
 INSERT INTO acclist (hID, nm, underGroupID, PrimaryLavelID, is_ledger, is_inactive, isBundle, isReadonly) VALUES (67, 'Transporter', 22, 67, 2, 0, 0, 1)
 INSERT INTO acclist (hID, nm, underGroupID, PrimaryLavelID, is_ledger, is_inactive, isBundle, isReadonly) VALUES (68, 'Accounts Head Bundle', 15, 15, 2, 0, 0, 1)
 SET IDENTITY_INSERT acclist OFF
+-- the seeded party ledgers hold their details row, as each party made in the program does (no grace days, no credit limit)
+INSERT INTO accdetails (accID, accGUID, N1, N2, N3) SELECT hID, accGUID, 0, 0, 0 FROM acclist WHERE hID IN (35, 36)
 GO
 DBCC CHECKIDENT ('acclist', RESEED, 100)
 GO
