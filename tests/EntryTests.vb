@@ -266,18 +266,30 @@ Public Class EntryTests
         Assert.AreEqual(sup0 + 80, Balance(36))
     End Sub
 
-    ' Purchase Order: an order to the supplier is saved and stored as the supplier's order. (Its lines are filled from views
-    ' of sales and stock by manufacturer, StockSaleByManufacturer and PurchaseOrderListCurrent, which the catalog lacks.)
+    ' Purchase Order: an order to the supplier is saved and stored as the supplier's order; its line window lists the item
+    ' bought from the supplier above (at its purchase rate), the user orders 5 of it and saves the lines with the order.
     <Test>
-    Public Sub PurchaseOrderIsSaved()
+    Public Sub PurchaseOrderIsSavedWithItsLine()
         Menu("PurchaseOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"frmPOMedicineWholesale", Sub(f)
                                             Click(f, "btnAdd")
                                             Pick(f, "cboCrAc", "Supplier")
                                             Click(f, "btnEdit")
-                                        End Sub}})
+                                            Click(f, "btnOpenDetails")
+                                        End Sub},
+             {"frmPOTranWholesale", Sub(f)
+                                        Type(f, "txtDays", "30")
+                                        Click(f, "btnFillItems")
+                                        Dim g = Ctl(Of DataGridView)(f, "dgvPurchaseOrder")
+                                        For Each r As DataGridViewRow In g.Rows ' the Order cell of the item, typed in
+                                            If CStr(r.Cells(0).Value).Trim = "Test Soap" Then g.CurrentCell = r.Cells(4) : g.BeginEdit(True) : g.EditingControl.Text = "5" : g.EndEdit()
+                                        Next
+                                        Click(f, "btnSaveDetails")
+                                    End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM PurchaseOrder WHERE entryScreen = 'PurchaseOrder' AND dr_side = 1 AND CrAccID = 36"))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM PurchaseOrder WHERE entryScreen = 'PurchaseOrder' AND dr_side = 1 AND CrAccID = 36")
+        Assert.AreEqual("Test Soap|5|40", oSQL.Run.GetValue("SELECT nm + '|' + CONVERT(varchar(20), CONVERT(int, qty)) + '|' + CONVERT(varchar(20), CONVERT(int, billRate)) FROM PurchaseOrderDetails WHERE journalGUID = '" & CStr(guid).Trim & "'"))
+        Assert.AreEqual(200, oSQL.Run.GetValue("SELECT dr_amt FROM PurchaseOrder WHERE journalGUID = '" & CStr(guid).Trim & "'"))
     End Sub
 
     ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.

@@ -1707,6 +1707,25 @@ SELECT p.hID, p.journalGUID, p.voucher_no, p.journal_dt, a.nm AS Nm
 FROM PurchaseOrder p
 	LEFT OUTER JOIN acclist a ON p.CrAccID = a.hID
 GO
+-- Purchase order fill (frmFillPO): item lines with the voucher's parties (a sale's DrParty is 'Sales Accounts')
+-- and the item's manufacturer.
+CREATE VIEW [dbo].[StockSaleByManufacturer] AS
+SELECT t.ItemID, i.nm, i.mfgID, m.nm AS Mfgby, t.SignedSaleQty, j.journal_dt, dr.nm AS DrParty, cr.nm AS CrParty
+FROM ItemTran t
+	INNER JOIN journal j ON t.JournalID = j.hID
+	LEFT OUTER JOIN items i ON t.ItemID = i.hID
+	LEFT OUTER JOIN ListMaster m ON i.mfgID = m.hID
+	LEFT OUTER JOIN acclist dr ON j.DrAccID = dr.hID
+	LEFT OUTER JOIN acclist cr ON j.CrAccID = cr.hID
+GO
+-- The items of each party (CrAccID) of this year's item lines, with the average purchase rate and the stock.
+CREATE VIEW [dbo].[PurchaseOrderListCurrent] AS
+SELECT s.ItemID, k.SignedSaleQty AS Stock, i.nm, s.VendorID, p.AvgPurchaseRt AS Rate, i.mfgID
+FROM (SELECT c.CrAccID AS VendorID, c.ItemID FROM CurrentItemTran c WHERE c.CrAccID > 0 GROUP BY c.ItemID, c.CrAccID) s
+	INNER JOIN items i ON s.ItemID = i.hID
+	LEFT OUTER JOIN PurchaseRates p ON p.ItemID = i.hID
+	LEFT OUTER JOIN ItemStock k ON k.hID = i.hID
+GO
 CREATE VIEW [dbo].[TasksDetailsView] AS
 SELECT t.hID, t.ProposedStartDate, t.TaskTitle, t.AssignedBy, t.AssignedTo, b.nm AS AssignedByNm, e.nm AS AssignedToNm, t.PresentStatus,
 	t.Status, t.DueDate, t.ContactsID
