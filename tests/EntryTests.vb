@@ -7,41 +7,19 @@ Imports HisabSys.DataMaster
 ''' and the program's own ledger read (AccBal) are checked after.</summary>
 <TestFixture>
 Public Class EntryTests
-    Friend Shared Co As String, Main As HisabGST.aMDIParent_SQL, Culture As Globalization.CultureInfo
+    Friend Shared Co As String, Main As HisabGST.aMDIParent_SQL
     Friend Shared ReadOnly Said As New List(Of String)
 
     <OneTimeSetUp>
     Public Shared Sub OpenCompany()
-        ' the program's users run it with India's dates, day first, as its date boxes (TxtBoxDt) write and read them
-        Culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-        ' Sub Main's handlers: the user's rights and the company's options (oOPTION1) are read as they change
-        AddHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
-        AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        Co = TestCompany.Open("Entry Test Traders")
-        Assert.IsTrue(SystemData.Master.IsValidUserTableSure) ' master's user table with its admin, as the start makes it
-        ' the start (MainSql.Config, Submit) turns logins on, which shows the login: the user logs in as admin
-        Dim failed = FormsTests.WithWatch(Sub() GetType(SystemData.Options).GetProperties(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).First(Function(p) p.Name = "SupportLogin").SetValue(Nothing, True, {"<security-code>"}), Nothing,
-            Function(f)
-                If f.GetType.Name <> "frmLOGIN" Then Return False
-                f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
-                CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
-                f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
-                f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
-                Return True
-            End Function)
-        Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.IsTrue(SystemData.User.Role.IsAdminUsr)
+        Co = TestMain.Open("Entry Test Traders")
+        TestMain.LogIn() ' the start (MainSql.Config, Submit) turns logins on, which shows the login: the user logs in as admin
         Main = New HisabGST.aMDIParent_SQL
     End Sub
 
     <OneTimeTearDown>
     Public Shared Sub DeleteCompany()
-        Main?.Dispose()
-        RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
-        RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        TestCompany.Delete(Co) : Co = Nothing
-        Threading.Thread.CurrentThread.CurrentCulture = Culture
+        TestMain.Close(Co, Main) : Co = Nothing
     End Sub
 
     ''' <summary>Runs a menu handler of the main window; each form it opens whose type is named in drive is worked by
@@ -51,12 +29,12 @@ Public Class EntryTests
         Dim failed = FormsTests.WithWatch(
             Sub() GetType(HisabGST.aMDIParent_SQL).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main, EventArgs.Empty}), Nothing,
             Function(f)
-                Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
+                Dim text = BoxText(f)
                 If text IsNot Nothing Then
-                    Said.Add(CStr(text)) : f.Later(New MethodInvoker(AddressOf f.Close))
+                    Said.Add(text) : f.Later(New MethodInvoker(AddressOf f.Close))
                 ElseIf f.GetType.Name = "frmMSG" Then
                     Said.Add(f.Controls.Find("Label1", True)(0).Text)
-                    f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    f.ClickLater("btnOK")
                 ElseIf drive.ContainsKey(f.GetType.Name) Then
                     f.Later(New MethodInvoker(Sub()
                                                         drive(f.GetType.Name)(f)
@@ -102,6 +80,13 @@ Public Class EntryTests
         Dim obs = CType(f.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), BindingSource)
         obs.Position = obs.List.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r(column)).Trim = value)
         Assert.AreEqual(value, CStr(CType(obs.Current, DataRowView)(column)).Trim)
+    End Sub
+
+    ''' <summary>The first batch in a batch list (frmLOOKList), double-clicked.</summary>
+    Private Shared Sub Batch(l As Form)
+        Dim lv = Ctl(Of ListView)(l, "LstView1")
+        lv.Items(0).Selected = True : lv.FocusedItem = lv.Items(0)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
     End Sub
 
     Friend Shared Sub Type(f As Form, box As String, text As String)
@@ -200,11 +185,7 @@ Public Class EntryTests
                           End Sub},
              {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
              {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Test Soap")},
-             {"frmLOOKList", Sub(l) ' the batch, double-clicked
-                                 Dim lv = Ctl(Of ListView)(l, "LstView1")
-                                 lv.Items(0).Selected = True : lv.FocusedItem = lv.Items(0)
-                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
-                             End Sub},
+             {"frmLOOKList", AddressOf Batch},
              {"GaldatecGST", Sub(f)
                                  Click(f, "btnAdd")
                                  Type(f, "txtQty", "4")
@@ -249,11 +230,7 @@ Public Class EntryTests
                                        Click(f, "btnOpenDetails")
                                    End Sub},
              {"frmItemListGrid", Sub(l) Row(l, "nm", "Test Soap")},
-             {"frmLOOKList", Sub(l) ' the batch, double-clicked
-                                 Dim lv = Ctl(Of ListView)(l, "LstView1")
-                                 lv.Items(0).Selected = True : lv.FocusedItem = lv.Items(0)
-                                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
-                             End Sub},
+             {"frmLOOKList", AddressOf Batch},
              {"frmPurRetuTranWholesaleGST", Sub(f)
                                                 Click(f, "btnAdd")
                                                 Type(f, "txtQty", "2")

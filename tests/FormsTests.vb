@@ -56,12 +56,6 @@ Public Class FormsTests
         Return failed
     End Function
 
-    ''' <summary>A message box's text, else the texts of a window's controls.</summary>
-    Private Shared Function Shows(f As Form) As String
-        Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
-        Return If(CStr(text), String.Join(" / ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text).Where(Function(x) x <> "")))
-    End Function
-
     ' Message boxes that a form shows by design when it is opened and closed with no entry made.
     Private Shared ReadOnly Expected As New Dictionary(Of String, String) From {
         {"HisabGST.CustomerGSTN", "1"}, ' Load shows the row count of its order list

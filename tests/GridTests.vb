@@ -75,10 +75,10 @@ Public Class GridTests
                     Press(g, Keys.Right) : Press(g, Keys.Right) ' to Inactive
                     Press(g, Keys.Space, " "c)
                     f.Controls.Find("btnSaveDetails", True)(0).Focus()
-                    f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnSaveDetails", True)(0), Button).PerformClick))
+                    f.ClickLater("btnSaveDetails")
                     Return True
                 End If
-                If CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)) <> "Completed Successfully" Then Return False
+                If BoxText(f) <> "Completed Successfully" Then Return False
                 f.Later(New MethodInvoker(AddressOf f.Close))
                 f.Later(New MethodInvoker(AddressOf Application.OpenForms.OfType(Of HisabGST.frmTax).Single.Close))
                 Return True

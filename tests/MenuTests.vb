@@ -6,55 +6,20 @@ Imports HisabSys
 ''' the menu map names must open with no other window (error box) and no exception, then it is closed.</summary>
 <TestFixture>
 Public Class MenuTests
-    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL, Culture As Globalization.CultureInfo
+    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL
 
     <OneTimeSetUp>
     Public Sub ShowMainWindow()
-        Culture = Threading.Thread.CurrentThread.CurrentCulture ' the start's day-first dates (Config.Init: SetHisabCulture)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-        AddHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
-        AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        Co = TestCompany.Open("Menu Test Traders") ' at the start, before the main window shows
-        Dim failed = ShowMain()
-        Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        ' the start's login (Config.Init.Submit(True, ...)): the user table, then SupportLogin, which asks for the user
-        Dim nf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
-        GetType(SystemData.Master).GetMethod("ReadyUserData", nf).Invoke(Nothing, Nothing)
-        failed = Run(Nothing, "frmLOGIN", Sub() SupportLogin(True))
-        Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.IsTrue(SystemData.User.Role.IsAdminUsr)
-    End Sub
-
-    Private Shared Sub SupportLogin(b As Boolean)
-        GetType(SystemData.Options).GetProperty("SupportLogin", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, GetType(Boolean), {GetType(String)}, Nothing).SetValue(Nothing, b, {"<security-code>"})
-    End Sub
-
-    ''' <summary>The main window as Sub Main (ModuleMain1) sets it up, shown.</summary>
-    Private Shared Function ShowMain() As List(Of String)
+        Co = TestMain.Open("Menu Test Traders") ' at the start, before the main window shows
         Main = New HisabGST.aMDIParent_SQL
-        Dim bar = Main.Controls.OfType(Of StatusStrip).First(), L = Function(n As String) CType(bar.Items(n), ToolStripStatusLabel)
-        SystemData.HisabStatusBar.Config(L("StatBarLabel_Status"), L("StatBarLabel_DefaDt"), L("StatBarLabel_CO_CODE"), L("StatBarLabel_CO_NM"), L("StatBarLabel_CO_PERIOD"))
-        SystemData.HisabStatusBar.ConfigUsrDesc(L("StatBarLabel_UsrDesc"))
-        SystemData.HisabStatusBar.ConfigDbfDesc(L("StatBarLabel_ACCESS_MODE"))
-        SystemData.MainForm.SetStripStatus(bar)
-        SystemData.MainForm.SetStripMenu(CType(Main.Controls("My_MenuStrip"), MenuStrip))
-        SystemData.Master.SetMainForm(Main)
-        SystemData.MainForm.WallColorsOn = True : SystemData.MainForm.WallpaperOn = True
-        Return FormsTests.WithWatch(AddressOf Main.Show, New HashSet(Of Form)({Main}), Nothing)
-    End Function
+        Dim failed = TestMain.Show(Main)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        TestMain.LogIn()
+    End Sub
 
     <OneTimeTearDown>
     Public Sub CloseMainWindow()
-        If Not Main.IsDisposed Then Main.Dispose()
-        SystemData.MainForm.WallColorsOn = False : SystemData.MainForm.WallpaperOn = False
-        GetType(SystemData.WallColors).GetField("BackPanel_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
-        SupportLogin(False)
-        Dim user = GetType(SystemData.User.Master).GetField("Info_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        user.SetValue(Nothing, Activator.CreateInstance(user.FieldType)) ' no one logged in, as before the start
-        RemoveHandler SystemEvents.UserChanged, AddressOf HisabGST.LocalUsrRole.ResetByUser
-        RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        TestCompany.Delete(Co) : Co = Nothing
-        Threading.Thread.CurrentThread.CurrentCulture = Culture
+        TestMain.Close(Co, Main) : Co = Nothing
     End Sub
 
     Private Shared Function Item(name As String, Optional items As ToolStripItemCollection = Nothing) As ToolStripMenuItem
@@ -63,11 +28,6 @@ Public Class MenuTests
             If found IsNot Nothing Then Return found
         Next
         Return Nothing
-    End Function
-
-    Private Shared Function Shows(f As Form) As String
-        Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
-        Return If(CStr(text), String.Join(" / ", f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Append(c)).Select(Function(c) c.Text).Where(Function(x) x <> "")))
     End Function
 
     ''' <summary>Clicks the item (a hidden one through its Click, as its shortcut key runs it) and answers the window
@@ -89,23 +49,20 @@ Public Class MenuTests
             Function(f)
                 Dim e = If(expect, "").Split({":"c}, 2)
                 If opened AndAlso f.GetType.Name = "frmMSG" AndAlso If(yes, {}).Any(Function(y) Shows(f).Contains(y)) Then ' a message the drive expects: OK (Yes)
-                    f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                    f.ClickLater("btnOK")
                     Return True
                 End If
                 If opened OrElse f.GetType.Name <> e(0) OrElse (e.Length > 1 AndAlso Not Shows(f).Contains(e(1))) Then Return False
                 opened = True
                 Select Case e(0)
                     Case "frmLOGIN"
-                        f.Controls.Find("txtUSR_NM1", True)(0).Text = "admin"
-                        CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 1 ' System
-                        f.Controls.Find("txtPWD1", True)(0).Text = "<admin-password>"
-                        f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK1", True)(0), Button).PerformClick))
+                        TestMain.Admin(f)
                     Case "frmPERIODx" ' the user types the company's year from its second month
                         CType(f.Controls.Find("TxtBoxDt1", True)(0), Object).Value = BusinessData.Options.Company.OpeningDt.AddMonths(1)
                         CType(f.Controls.Find("TxtBoxDt2", True)(0), Object).Value = BusinessData.Options.Company.ClosingDt
-                        f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                        f.ClickLater("btnOK")
                     Case "frmMSG", "frmQUIT"
-                        f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick))
+                        f.ClickLater("btnOK")
                     Case Else ' what the user does in it, then until it closes: a Close while it loads is lost
                         If drive IsNot Nothing Then f.Later(New MethodInvoker(Sub() drive(f)))
                         Dim t As New Timer With {.Interval = 300, .Enabled = True}
@@ -122,7 +79,7 @@ Public Class MenuTests
                 Return True
             End Function)
         If expect IsNot Nothing AndAlso Not opened Then failed.Insert(0, expect & " did not open")
-        If failed.Contains("timeout") Then ShowMain() ' the watch's time-out closed every window
+        If failed.Contains("timeout") Then Main = New HisabGST.aMDIParent_SQL : TestMain.Show(Main) ' the watch's time-out closed every window
         Return failed
     End Function
 
@@ -167,7 +124,7 @@ Public Class MenuTests
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Assert.AreEqual(Co, SystemData.Company.Master.CurCode)
         If name <> "ToolStripMenuSetPeriod" Then Return
-        Dim opt = CType(GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetField("oOPTION1").GetValue(Nothing), HisabGST.oOption)
+        Dim opt = TestMain.Options
         Assert.AreEqual({BusinessData.Options.Company.OpeningDt.AddMonths(1), BusinessData.Options.Company.ClosingDt}, {opt.MyFromDt, opt.MyToDt}) ' the working period set
         opt.SetMyPeriod(BusinessData.Options.Company.OpeningDt, BusinessData.Options.Company.ClosingDt)
     End Sub

@@ -15,9 +15,7 @@ Public Class OptionsTests
 
     <OneTimeTearDown>
     Public Sub DeleteCompany()
-        HisabSys.SystemData.MainForm.WallColorsOn = False
-        GetType(HisabSys.SystemData.WallColors).GetField("BackPanel_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
-        EntryTests.DeleteCompany()
+        EntryTests.DeleteCompany() ' the wall panel with it (TestMain.Close)
     End Sub
 
     ' General/Options: Max Item in a Bill, the bill prefix and the business type changed and saved
@@ -35,7 +33,7 @@ Public Class OptionsTests
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual(25, oSQL.Run.GetValue("SELECT max_bill FROM GeneralOptions"))
         Assert.AreEqual("HB/", CStr(oSQL.Run.GetValue("SELECT BillPrefix FROM GeneralOptions")).Trim)
-        Dim opt = CType(GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetField("oOPTION1").GetValue(Nothing), HisabGST.oOption)
+        Dim opt = TestMain.Options
         Assert.AreEqual(25, opt.max_bill)
         Assert.AreEqual("HB/", opt.BillPrefix.Trim)
         Assert.AreEqual(6, opt.BusinessType)
@@ -55,7 +53,7 @@ Public Class OptionsTests
                                  End Sub}})
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual({3, 1, 1}, {oSQL.Run.GetValue("SELECT ItemScreen FROM GeneralOptions"), oSQL.Run.GetValue("SELECT SalesScreen FROM GeneralOptions"), oSQL.Run.GetValue("SELECT PurchaseDetailsScreen FROM GeneralOptions")})
-        Dim opt = CType(GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("HisabGST.ModuleMain1").GetField("oOPTION1").GetValue(Nothing), HisabGST.oOption)
+        Dim opt = TestMain.Options
         Assert.AreEqual({3, 1, 1}, {opt.ItemScreen, opt.SalesScreen, opt.PurchaseDetailsScreen})
     End Sub
 End Class

@@ -8,7 +8,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 ' looked for. The hidden Final Reports and the hidden View-level menu have no shortcut: no user reaches them.
 <TestFixture>
 Public Class ReportMenuTests
-    Private Shared Co As String, Main As Form, Culture As Globalization.CultureInfo
+    Private Shared Co As String, Main As Form
     Private Shared ReadOnly Docs As New List(Of ReportDocument)
     Private Shared ReadOnly Saved As New Dictionary(Of String, Object) ' the program's culture and entry date, set again as they were
 
@@ -36,13 +36,10 @@ Public Class ReportMenuTests
 
     <OneTimeSetUp>
     Public Sub OpenCompanyAndMainWindow()
-        Culture = Threading.Thread.CurrentThread.CurrentCulture
         For Each f In {"IsSetCulture", "Culture_v", "Default_dt_v"}
             Saved(f) = GetType(SystemData.Master).GetField(f, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
         Next
-        oLIB.CULTURE.SetHisabCulture() ' as Config.Init.Submit
-        AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged ' as Sub Main
-        Co = TestCompany.Open("Report Menu Traders")
+        Co = TestMain.Open("Report Menu Traders", AddressOf oLIB.CULTURE.SetHisabCulture, False) ' the culture as Config.Init.Submit sets it; of Sub Main's handlers, the company options' only
         Proc("usp_InsertAcclist", "@nm", SqlDbType.NVarChar, "Ram Traders", "@underGroupID", SqlDbType.Int, 35, "@is_ledger", SqlDbType.Int, 1, "@PrimaryLavelID", SqlDbType.Int, 35)
         Dim customer = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM acclist")
         DataMaster.oSQL.Run.NonQuery("INSERT INTO items (nm) VALUES ('Test item')")
@@ -59,27 +56,16 @@ Public Class ReportMenuTests
         If Main IsNot Nothing AndAlso Not Main.IsDisposed Then Return
         Dim forms = GetType(HisabGST.aMDIParent_SQL).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
         Main = CType(forms.GetType.GetProperty("aMDIParent_SQL").GetValue(forms), Form)
-        SystemData.MainForm.SetStripMenu(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip))
-        SystemData.Master.SetMainForm(Main)
-        Main.Show()
+        Assert.IsEmpty(TestMain.Show(Main, False)) ' no wall colours
         Application.DoEvents()
     End Sub
 
     <OneTimeTearDown>
     Public Sub CloseAll()
-        Main?.Dispose() : Main = Nothing
-        SystemData.MainForm.SetStripMenu(Nothing)
-        RemoveHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged
-        TestCompany.Delete(Co) : Co = Nothing
-        Threading.Thread.CurrentThread.CurrentCulture = Culture ' and the program's culture is set again at the next start
+        TestMain.Close(Co, Main) : Co = Nothing ' and the program's culture is set again at the next start
         For Each f In {"IsSetCulture", "Culture_v", "Default_dt_v"}
             GetType(SystemData.Master).GetField(f, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Saved(f))
         Next
-    End Sub
-
-    Private Shared Sub Click(f As Form, button As String)
-        Dim b = CType(f.Controls.Find(button, True)(0), Button)
-        f.Later(New MethodInvoker(AddressOf b.PerformClick))
     End Sub
 
     ' Closes a report window as its user does; under Mono, Close also validates the controls that never had the focus
@@ -100,7 +86,7 @@ Public Class ReportMenuTests
         Dim mi = Items(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = item)
         failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
             Function(f)
-                If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then Click(f, "btnOK") : Return True
+                If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then f.ClickLater("btnOK") : Return True
                 If f.GetType Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Return True ' InputBox's default
                 If f.Name = "frmLOOKList" Then ' a lookup: the first entry
                     CType(f.Controls.Find("LstView1", True)(0), ListView).Items(0).Selected = True
@@ -108,9 +94,9 @@ Public Class ReportMenuTests
                 End If
                 If f.Name = "MonthPicker" Then ' the month of the vouchers: the default (today) lies beyond the company's year
                     CType(f.Controls.Find("dtExpDt", True)(0), Controls.TxtBoxMYr).Value = New Date(2024, 5, 1)
-                    Click(f, "btnExit") : Return True
+                    f.ClickLater("btnExit") : Return True
                 End If
-                If message <> "" AndAlso message.Split("|"c).Contains(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f))) Then
+                If message <> "" AndAlso message.Split("|"c).Contains(BoxText(f)) Then
                     f.Later(New MethodInvoker(AddressOf f.Close)) : Return True
                 End If
                 If TypeOf f Is HisabSAP.frmCRYSTAL_SAP_VIEWER Then Take(CType(f, HisabSAP.frmCRYSTAL_SAP_VIEWER), opened) : Return True

@@ -14,11 +14,6 @@ Public Class StartTests
         Return f.Controls.Find(name, True).FirstOrDefault()
     End Function
 
-    Private Shared Sub Click(f As Form, name As String)
-        Dim b = CType(Find(f, name), Button)
-        f.Later(New MethodInvoker(AddressOf b.PerformClick))
-    End Sub
-
     Private Shared Function Handlers(evt As String) As String
         Dim d = CType(GetType(SystemEvents).GetField(evt & "Event", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), [Delegate])
         Return String.Join(",", d.GetInvocationList().Select(Function(h) h.Method.DeclaringType.Name & "." & h.Method.Name))
@@ -49,30 +44,26 @@ Public Class StartTests
                     Select Case f.GetType.Name
                         Case "frmHISLOCK"
                             trialLeft = Find(f, "lblAmtRemain").Text
-                            seen.Add("frmHISLOCK " & Find(f, "cmdTrial1").Text) : Click(f, "cmdTrial1")
+                            seen.Add("frmHISLOCK " & Find(f, "cmdTrial1").Text) : f.ClickLater("cmdTrial1")
                         Case "frmMsgSplash"
                             seen.Add("splash " & Find(f, "lblMessage").Text.Trim)
                         Case "frmLOGIN"
-                            Find(f, "txtUSR_NM1").Text = "admin"
-                            CType(Find(f, "cboGRP1"), ComboBox).SelectedIndex = 1 ' System
-                            Find(f, "txtPWD1").Text = "<admin-password>" ' the admin row the start writes (oSQL.DDL.InsertAdminUser55)
-                            seen.Add("frmLOGIN") : Click(f, "btnOK1")
+                            seen.Add("frmLOGIN") : TestMain.Admin(f)
                         Case "frmCREATECO"
                             Find(f, "txtCO_NM1").Text = "Start Test Traders"
-                            seen.Add("frmCREATECO") : Click(f, "btnAdd")
+                            seen.Add("frmCREATECO") : f.ClickLater("btnAdd")
                         Case "frmMSG"
-                            seen.Add("frmMSG " & f.Text) : Click(f, "btnOK")
+                            seen.Add("frmMSG " & f.Text) : f.ClickLater("btnOK")
                         Case "frmQUIT"
-                            seen.Add("frmQUIT") : Click(f, "btnOK")
+                            seen.Add("frmQUIT") : f.ClickLater("btnOK")
                         Case "frmGeneralOptions"
-                            seen.Add(f.GetType.Name) : Click(f, "btnExit")
+                            seen.Add(f.GetType.Name) : f.ClickLater("btnExit")
                         Case "frmBACKUP"
                             seen.Add(f.GetType.Name) : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case "frmErrorBox" ' HisabGST's error box: its Cancel ends the UI thread, so it is closed
                             seen.Add("frmErrorBox " & Find(f, "txtError").Text.Trim & " @ " & String.Join(" < ", Find(f, "txtStack").Text.Split(CChar(vbLf)).Where(Function(l) l.Contains("Hisab")).Take(4).Select(Function(l) l.Trim.Split(" "c)(1)))) : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case "MessageBoxForm"
-                            Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)
-                            seen.Add("MessageBox " & f.Text & ": " & CStr(text)) : f.Later(New MethodInvoker(AddressOf f.Close))
+                            seen.Add("MessageBox " & f.Text & ": " & BoxText(f)) : f.Later(New MethodInvoker(AddressOf f.Close))
                         Case "aMDIParent_SQL"
                             title = f.Text
                             menus = String.Join(",", f.MainMenuStrip.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available).Select(Function(i) i.Text.Replace("&", "")))
