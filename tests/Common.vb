@@ -135,6 +135,11 @@ Friend Module Ui
         f.Later(New MethodInvoker(AddressOf CType(f.Controls.Find(button, True)(0), Button).PerformClick))
     End Sub
 
+    ''' <summary>The items of a menu and of all its submenus, each before its own.</summary>
+    Friend Function MenuItems(c As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        Return c.Cast(Of ToolStripItem).SelectMany(Function(i) If(TypeOf i Is ToolStripMenuItem, MenuItems(CType(i, ToolStripMenuItem).DropDownItems), {}).Prepend(i))
+    End Function
+
     ''' <summary>A message box's text (MessageBoxForm's msgbox_text); Nothing for other windows.</summary>
     Friend Function BoxText(f As Form) As String
         Return CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f))

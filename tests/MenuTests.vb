@@ -22,18 +22,10 @@ Public Class MenuTests
         TestMain.Close(Co, Main) : Co = Nothing
     End Sub
 
-    Private Shared Function Item(name As String, Optional items As ToolStripItemCollection = Nothing) As ToolStripMenuItem
-        For Each i In If(items, CType(Main.Controls("My_MenuStrip"), MenuStrip).Items).OfType(Of ToolStripMenuItem)
-            Dim found = If(i.Name = name, i, Item(name, i.DropDownItems))
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>Clicks the item (a hidden one through its Click, as its shortcut key runs it) and answers the window
     ''' <paramref name="expect"/> names (type, and text start after ':') as the user would; returns the failures.</summary>
     Private Shared Function Run(name As String, expect As String, Optional work As Action = Nothing, Optional drive As Action(Of Form) = Nothing, Optional yes As String() = Nothing) As List(Of String)
-        Dim mi = Item(name), opened = False
+        Dim mi = MenuItems(CType(Main.Controls("My_MenuStrip"), MenuStrip).Items).OfType(Of ToolStripMenuItem).FirstOrDefault(Function(i) i.Name = name), opened = False
         Dim failed = FormsTests.WithWatch(
             Sub()
                 If work IsNot Nothing Then

@@ -83,7 +83,7 @@ Public Class ReportMenuTests
         Dim opened As New List(Of String)
         Docs.Clear()
         ShowMain() ' again after a timeout closed every window
-        Dim mi = Items(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = item)
+        Dim mi = MenuItems(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = item)
         failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
             Function(f)
                 If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then f.ClickLater("btnOK") : Return True
@@ -127,10 +127,6 @@ Public Class ReportMenuTests
         Docs.Add(CType(v.ViewerRef1.ReportSource, ReportDocument))
         Shut(v)
     End Sub
-
-    Private Shared Function Items(c As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
-        Return c.Cast(Of ToolStripItem).SelectMany(Function(i) If(TypeOf i Is ToolStripMenuItem, Items(CType(i, ToolStripMenuItem).DropDownItems), {}).Prepend(i))
-    End Function
 
     <TestCase("LedgerToolStripMenuItem", "PrintLedger", "btnPrint", "RepoAccountsLedgerSummaryByVoucherID.rpt")>
     <TestCase("ItemLedgerToolStripMenuItem", "frmPrintItemLedger", "btnPrint", "ReportItemsLedgerValidStock.rpt")>
