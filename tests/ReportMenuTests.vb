@@ -27,7 +27,7 @@ Public Class ReportMenuTests
                                 "@entryScreen", SqlDbType.Char, entry, "@DrAccID", SqlDbType.Int, dr, "@CrAccID", SqlDbType.Int, cr, "@dr_amt", SqlDbType.Decimal, amt,
                                 "@dr_side", SqlDbType.Int, side, "@create_user", SqlDbType.Int, 1)
         If item Is Nothing Then Return
-        Dim j = DataMaster.oSQL.openQuery("SELECT TOP 1 hID, journalGUID FROM journal ORDER BY hID DESC").Rows(0)
+        Dim j = DataMaster.oSQL.openQuery("SELECT TOP 2 hID, journalGUID FROM journal ORDER BY hID DESC").Rows(1) ' the bill's own row, written before its other side
         Proc("usp_InsertItemTran", "@JournalID", SqlDbType.Int, j("hID"), "@journalGUID", SqlDbType.Char, j("journalGUID"), "@ItemID", SqlDbType.Int, item,
              "@batch", SqlDbType.NVarChar, "B1", "@qty", SqlDbType.Decimal, qty, "@totqty", SqlDbType.Decimal, qty, "@totSaleQty", SqlDbType.Decimal, qty,
              "@billRate", SqlDbType.Decimal, amt / qty, "@prate", SqlDbType.Decimal, 60D, "@TaxableAmt", SqlDbType.Decimal, amt, "@NetAmt", SqlDbType.Decimal, amt,
@@ -43,6 +43,7 @@ Public Class ReportMenuTests
         oLIB.CULTURE.SetHisabCulture() ' as Config.Init.Submit
         AddHandler SystemEvents.CompanyCodeChanged, AddressOf HisabGST.LocalUsrRole.ResetByCompanyChanged ' as Sub Main
         Co = TestCompany.Open("Report Menu Traders")
+        IO.Directory.CreateDirectory(SystemData.Master.HisabHome & "Reports\EXPORTS") ' as the build ships it beside HisabGST.exe; here the program's folder is the runner's
         Proc("usp_InsertAcclist", "@nm", SqlDbType.NVarChar, "Ram Traders", "@underGroupID", SqlDbType.Int, 35, "@is_ledger", SqlDbType.Int, 1, "@PrimaryLavelID", SqlDbType.Int, 35)
         Dim customer = DataMaster.oSQL.Run.GetValue("SELECT MAX(hID) FROM acclist")
         DataMaster.oSQL.Run.NonQuery("INSERT INTO items (nm) VALUES ('Test item')")
@@ -101,7 +102,7 @@ Public Class ReportMenuTests
         failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
             Function(f)
                 If f.Name = "frmPERIODx" OrElse f.Name = "frmPERIOD" Then Click(f, "btnOK") : Return True
-                If f.GetType Is GetType(Form) AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Return True ' InputBox's default
+                If (f.GetType Is GetType(Form) OrElse f.GetType.Name = "DialogForm") AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Return True ' InputBox's default, a file dialog's Save
                 If f.Name = "frmLOOKList" Then ' a lookup: the first entry
                     CType(f.Controls.Find("LstView1", True)(0), ListView).Items(0).Selected = True
                     opened.Add(f.Name) : f.Later(New MethodInvoker(AddressOf f.Close)) : Return True
@@ -194,7 +195,10 @@ Public Class ReportMenuTests
                     End Sub, "Completed|Want to see report group by Manufacturer?")
                 If entry = "" Then Exit For
                 If entry = "Manufacture wise profit" Then Continue For ' a stub by design: it shows the manufacturer picked
-                If entry = "HSN wise Purchase" Then Continue For ' a CSV file in the program folder's Reports\EXPORTS, which the test runner's folder lacks
+                If entry = "HSN wise Purchase" Then ' no viewer: a CSV in Reports\EXPORTS with the purchase's line (no HSN, 10 for 600)
+                    Assert.AreEqual({"hsn,Qty,Unit,Taxpercent,TaxableAmt,TaxAmt,CGST,SGST,IGST,TotalAmt", ",10,UNIT,0,600,0,0,0,0,600"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNwiseb2b.csv"))
+                    opened.Add("HSNwiseb2b.csv")
+                End If
                 If failed.Count > 0 OrElse opened.Count < 2 Then bad.Add(t(0) & "(" & i & ") " & entry & ": " & String.Join(" | ", opened) & " " & String.Join(vbLf, failed))
             Next
         Next
