@@ -834,6 +834,12 @@ Public Class Translator
             If x(i).Kind = TK.Op AndAlso x(i).Text = "!>" Then x(i) = New Tok(TK.Op, "<=")
             If x(i).Kind = TK.Var AndAlso x(i).Text.StartsWith("@") Then x(i) = New Tok(TK.Var, x(i).Text.ToLowerInvariant)
         Next
+        ' (SELECT ...) UNION (SELECT ...): SQLite takes the operands of a set operation without parentheses
+        For i = x.Count - 2 To 0 Step -1
+            If x(i).Kind <> TK.LP OrElse Not x(i + 1).Is1("SELECT") Then Continue For
+            Dim c = Close(x, i)
+            If (i > 0 AndAlso x(i - 1).Is1("UNION", "ALL", "EXCEPT", "INTERSECT")) OrElse (c + 1 < x.Count AndAlso x(c + 1).Is1("UNION", "EXCEPT", "INTERSECT") AndAlso (i = 0 OrElse x(i - 1).Kind = TK.LP)) Then x.RemoveAt(c) : x.RemoveAt(i)
+        Next
         ' DELETE FROM t FROM t JOIN ... : keep the first only
         If x.Count > 3 AndAlso x(0).Is1("DELETE") AndAlso x(1).Is1("FROM") Then
             Dim f2 = -1, d = 0
