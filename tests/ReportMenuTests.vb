@@ -187,6 +187,16 @@ Public Class ReportMenuTests
         Assert.IsEmpty(bad, String.Join(vbLf, bad))
     End Sub
 
+    ' GST Reports > Export to CSV for the sale's month, and Periodic Sale Purchase to CSV: the returns' files, the HSN summary with the sale
+    <TestCase("btnExportCSV")>
+    <TestCase("btnPeriodicGST")>
+    Public Sub GstExportWritesTheReturnFiles(button As String)
+        Dim failed As New List(Of String)
+        Run("GSTReportsToolStripMenuItem", failed, button, Sub(f) CType(f.Controls.Find("cboCrAc", True)(0), ComboBox).SelectedIndex = 0, "Completed successfully")
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual({"HSN,Description,UQC,Total Quantity,Total Value,Taxable Value,Integrated Tax Amount,Central Tax Amount,State/UT Tax Amount,Cess Amount,Rate", ",,UNT-UNITS,4,400,400,0,0,0,0,0.00"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNComb.csv"))
+    End Sub
+
     ' Ledger (F10) for an account with a voucher: the account searched by name, Summary unchecked, Print, the period OK'd:
     ' the detailed ledger gets the account's selection formula, the period and the balances.
     <Test>

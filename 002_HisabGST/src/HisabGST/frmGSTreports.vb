@@ -393,7 +393,7 @@ Public Class frmGSTreports
                 Dim tmp1 As String = ""
                 Dim tmp2 As String = ""
                 For A As Integer = 0 To datatableMain.Rows.Count - 1
-                    tmp1 = datatableMain.Rows(A).Item("hsn")
+                    tmp1 = datatableMain.Rows(A).Item("hsn").ToString
                     tmp2 = oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn=" & oLIB.Strings.ToSave(tmp1.ToString), eConnString.BussinessOrData)
                     datatableMain.Rows(A).Item("Description") = tmp2
                 Next
@@ -562,7 +562,7 @@ Public Class frmGSTreports
                 Dim tmp1 As String = ""
                 Dim tmp2 As String = ""
                 For A As Integer = 0 To datatableMain.Rows.Count - 1
-                    tmp1 = datatableMain.Rows(A).Item("hsn")
+                    tmp1 = datatableMain.Rows(A).Item("hsn").ToString
                     tmp2 = oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn=" & oLIB.Strings.ToSave(tmp1.ToString), eConnString.BussinessOrData)
                     datatableMain.Rows(A).Item("Description") = tmp2
                 Next
