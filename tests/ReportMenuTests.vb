@@ -192,6 +192,7 @@ Public Class ReportMenuTests
     <TestCase("btnPeriodicGST")>
     Public Sub GstExportWritesTheReturnFiles(button As String)
         Dim failed As New List(Of String)
+        If IO.Directory.Exists(SystemData.Master.ExportsPath) Then IO.Directory.Delete(SystemData.Master.ExportsPath, True) ' the form clears HisabHome's Reports\EXPORTS; here it writes to the server's, where a file left is asked over
         Run("GSTReportsToolStripMenuItem", failed, button, Sub(f) CType(f.Controls.Find("cboCrAc", True)(0), ComboBox).SelectedIndex = 0, "Completed successfully")
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Assert.AreEqual({"HSN,Description,UQC,Total Quantity,Total Value,Taxable Value,Integrated Tax Amount,Central Tax Amount,State/UT Tax Amount,Cess Amount,Rate", ",,UNT-UNITS,4,400,400,0,0,0,0,0.00"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNComb.csv"))
