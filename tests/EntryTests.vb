@@ -76,7 +76,7 @@ Public Class EntryTests
     End Sub
 
     ''' <summary>A row picked in a list window (its BindingSource obs, read as the window is disposed).</summary>
-    Friend Shared Sub Row(f As Form, column As String, value As String)
+    Private Shared Sub Row(f As Form, column As String, value As String)
         Dim obs = CType(f.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), BindingSource)
         obs.Position = obs.List.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r(column)).Trim = value)
         Assert.AreEqual(value, CStr(CType(obs.Current, DataRowView)(column)).Trim)
@@ -267,6 +267,31 @@ Public Class EntryTests
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM PurchaseOrder WHERE entryScreen = 'PurchaseOrder' AND dr_side = 1 AND CrAccID = 36")
         Assert.AreEqual("Test Soap|5|40", oSQL.Run.GetValue("SELECT nm + '|' + CONVERT(varchar(20), CONVERT(int, qty)) + '|' + CONVERT(varchar(20), CONVERT(int, billRate)) FROM PurchaseOrderDetails WHERE journalGUID = '" & CStr(guid).Trim & "'"))
         Assert.AreEqual(200, oSQL.Run.GetValue("SELECT dr_amt FROM PurchaseOrder WHERE journalGUID = '" & CStr(guid).Trim & "'"))
+    End Sub
+
+    ' Sales Order: Add, the template's customer account picked from the list that opens as the date is left, Save, and a
+    ' line of the item bought above entered through Open Details: the order and its line are stored as Convert Sales
+    ' Order reads them (SalesOrder, SalesOrderItemTran).
+    <Test>
+    Public Sub SalesOrderIsSavedWithItsLine()
+        Menu("SalesOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSalesOrder", Sub(f)
+                                   Click(f, "btnAdd")
+                                   Ctl(Of Control)(f, "dtJournalDt").Focus()
+                                   Click(f, "btnEdit")
+                                   Click(f, "btnOpenDetails")
+                               End Sub},
+             {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", "Test Soap")},
+             {"SalesOrderTranGST", Sub(f)
+                                       Click(f, "btnAdd")
+                                       Type(f, "txtQty", "5")
+                                       Type(f, "txtBillRate", "30")
+                                       Click(f, "btnEdit")
+                                   End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(150, oSQL.Run.GetValue("SELECT NetAmt FROM SalesOrderItemTran WHERE ItemNm = 'Test Soap' AND qty = 5 AND T1 = 'Customer' AND voucher_id = '1'"))
+        Assert.AreEqual(150, oSQL.Run.GetValue("SELECT dr_amt FROM SalesOrder WHERE EntryType = 'SalesOrder' AND dr_side = 0 AND T1 = 'Customer'")) ' its total, kept as the details close
     End Sub
 
     ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.
