@@ -1707,16 +1707,12 @@ SELECT p.hID, p.journalGUID, p.voucher_no, p.journal_dt, a.nm AS Nm
 FROM PurchaseOrder p
 	LEFT OUTER JOIN acclist a ON p.CrAccID = a.hID
 GO
--- Purchase order fill (frmFillPO): item lines with the voucher's parties (a sale's DrParty is 'Sales Accounts')
+-- Purchase order fill (frmFillPO): the item ledger's lines with the voucher's parties (a sale's DrParty is 'Sales Accounts')
 -- and the item's manufacturer.
 CREATE VIEW [dbo].[StockSaleByManufacturer] AS
-SELECT t.ItemID, i.nm, i.mfgID, m.nm AS Mfgby, t.SignedSaleQty, j.journal_dt, dr.nm AS DrParty, cr.nm AS CrParty
-FROM ItemTran t
-	INNER JOIN journal j ON t.JournalID = j.hID
-	LEFT OUTER JOIN items i ON t.ItemID = i.hID
-	LEFT OUTER JOIN ListMaster m ON i.mfgID = m.hID
-	LEFT OUTER JOIN acclist dr ON j.DrAccID = dr.hID
-	LEFT OUTER JOIN acclist cr ON j.CrAccID = cr.hID
+SELECT l.ItemID, l.nm, i.mfgID, l.Mfgby, l.SignedSaleQty, l.journal_dt, l.DrParty, l.CrParty
+FROM ItemLedger l
+	LEFT OUTER JOIN items i ON l.ItemID = i.hID
 GO
 -- The items of each party (CrAccID) of this year's item lines, with the average purchase rate and the stock.
 CREATE VIEW [dbo].[PurchaseOrderListCurrent] AS
