@@ -366,6 +366,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 c.AppearanceHeader.ApplyTo(dc.HeaderCell.Style)
                 _grid.Columns.Add(dc)
             Next
+            ' Rows as high as their tallest font, as the real grid sizes them (a cell lower than its font shows no text under Mono).
+            Dim fonts = _grid.Columns.Cast(Of DataGridViewColumn).Select(Function(dc) dc.DefaultCellStyle.Font).Append(If(_grid.DefaultCellStyle.Font, _grid.Font))
+            _grid.RowTemplate.Height = fonts.Where(Function(f) f IsNot Nothing).Max(Function(f) f.Height) + 9
             _grid.DataSource = ds
         End Sub
 
