@@ -20,6 +20,7 @@ Partial Class ImportPurchaseBill
         Me.lblFile = New System.Windows.Forms.Label()
         Me.btnOpen = New System.Windows.Forms.Button()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.btnImport = New System.Windows.Forms.Button()
         Me.btnExit = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -52,13 +53,22 @@ Partial Class ImportPurchaseBill
         Me.DataGridView1.AllowUserToDeleteRows = False
         Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         '
+        'btnImport
+        '
+        Me.btnImport.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.btnImport.Location = New System.Drawing.Point(442, 380)
+        Me.btnImport.Name = "btnImport"
+        Me.btnImport.Size = New System.Drawing.Size(90, 28)
+        Me.btnImport.TabIndex = 3
+        Me.btnImport.Text = "&Import"
+        '
         'btnExit
         '
         Me.btnExit.Anchor = CType(System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.btnExit.Location = New System.Drawing.Point(538, 380)
         Me.btnExit.Name = "btnExit"
         Me.btnExit.Size = New System.Drawing.Size(90, 28)
-        Me.btnExit.TabIndex = 3
+        Me.btnExit.TabIndex = 4
         Me.btnExit.Text = "E&xit"
         '
         'ImportPurchaseBill
@@ -67,6 +77,7 @@ Partial Class ImportPurchaseBill
         Me.Controls.Add(Me.lblFile)
         Me.Controls.Add(Me.btnOpen)
         Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.btnImport)
         Me.Controls.Add(Me.btnExit)
         Me.Name = "ImportPurchaseBill"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -79,6 +90,7 @@ Partial Class ImportPurchaseBill
     Friend WithEvents lblFile As System.Windows.Forms.Label
     Friend WithEvents btnOpen As System.Windows.Forms.Button
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents btnImport As System.Windows.Forms.Button
     Friend WithEvents btnExit As System.Windows.Forms.Button
 End Class
 End Namespace
