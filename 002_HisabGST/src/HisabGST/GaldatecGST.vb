@@ -631,7 +631,7 @@ Partial Public Class GaldatecGST
         Me.LabelBatch.Name = "LabelBatch"
         Me.LabelBatch.Size = New System.Drawing.Size(110, 20)
         Me.LabelBatch.TabIndex = 53
-        Me.LabelBatch.Text = "Label Batch"
+        Me.LabelBatch.Text = "Batch"
         '
         'Label29
         '
@@ -639,7 +639,7 @@ Partial Public Class GaldatecGST
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(110, 20)
         Me.Label29.TabIndex = 54
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = "My Batch"
         '
         'Label8
         '
@@ -647,7 +647,7 @@ Partial Public Class GaldatecGST
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(110, 20)
         Me.Label8.TabIndex = 55
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = "Free"
         '
         'Label32
         '
@@ -655,7 +655,7 @@ Partial Public Class GaldatecGST
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(110, 20)
         Me.Label32.TabIndex = 56
-        Me.Label32.Text = "Label32"
+        Me.Label32.Text = "MRP"
         '
         'Label7
         '
@@ -663,7 +663,7 @@ Partial Public Class GaldatecGST
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 20)
         Me.Label7.TabIndex = 57
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = "Quantity"
         '
         'Label13
         '
@@ -671,7 +671,7 @@ Partial Public Class GaldatecGST
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(110, 20)
         Me.Label13.TabIndex = 58
-        Me.Label13.Text = "Label13"
+        Me.Label13.Text = "Extra Disc"
         '
         'lblRemarks
         '
@@ -687,7 +687,7 @@ Partial Public Class GaldatecGST
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(110, 20)
         Me.Label38.TabIndex = 60
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "Item"
         '
         'Label10
         '
@@ -695,7 +695,7 @@ Partial Public Class GaldatecGST
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(110, 20)
         Me.Label10.TabIndex = 61
-        Me.Label10.Text = "Label10"
+        Me.Label10.Text = "Expiry"
         '
         'Label39
         '
@@ -703,7 +703,7 @@ Partial Public Class GaldatecGST
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(110, 20)
         Me.Label39.TabIndex = 62
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = "Tax Suff"
         '
         'Label9
         '
@@ -711,7 +711,7 @@ Partial Public Class GaldatecGST
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 20)
         Me.Label9.TabIndex = 63
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = "Item Disc %"
         '
         'Label40
         '
@@ -719,7 +719,7 @@ Partial Public Class GaldatecGST
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(110, 20)
         Me.Label40.TabIndex = 64
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = "Total Purchase"
         '
         'Label5
         '
@@ -727,7 +727,7 @@ Partial Public Class GaldatecGST
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(110, 20)
         Me.Label5.TabIndex = 65
-        Me.Label5.Text = "Label5"
+        Me.Label5.Text = "NCCD %"
         '
         'Label26
         '
@@ -735,7 +735,7 @@ Partial Public Class GaldatecGST
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(110, 20)
         Me.Label26.TabIndex = 66
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = "Cess %"
         '
         'lblBillRate
         '
@@ -759,7 +759,7 @@ Partial Public Class GaldatecGST
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(110, 20)
         Me.Label6.TabIndex = 69
-        Me.Label6.Text = "Label6"
+        Me.Label6.Text = "Taxable"
         '
         'Label2
         '
@@ -767,7 +767,7 @@ Partial Public Class GaldatecGST
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(110, 20)
         Me.Label2.TabIndex = 70
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = "Gross Amount"
         '
         'Label20
         '
@@ -775,7 +775,7 @@ Partial Public Class GaldatecGST
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(110, 20)
         Me.Label20.TabIndex = 71
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = "Net Rate"
         '
         'Label23
         '
@@ -783,7 +783,7 @@ Partial Public Class GaldatecGST
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(110, 20)
         Me.Label23.TabIndex = 72
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = "Lot"
         '
         'Label4
         '
@@ -791,7 +791,7 @@ Partial Public Class GaldatecGST
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.TabIndex = 73
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "GST %"
         '
         'Label1
         '
@@ -799,7 +799,7 @@ Partial Public Class GaldatecGST
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.TabIndex = 74
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = "Net Trade Rate"
         '
         'Label24
         '
@@ -807,7 +807,7 @@ Partial Public Class GaldatecGST
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(110, 20)
         Me.Label24.TabIndex = 75
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = "NCCD Amount"
         '
         'Label12
         '
@@ -815,7 +815,7 @@ Partial Public Class GaldatecGST
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(110, 20)
         Me.Label12.TabIndex = 76
-        Me.Label12.Text = "Label12"
+        Me.Label12.Text = "GST Amount"
         '
         'Label25
         '
@@ -823,7 +823,7 @@ Partial Public Class GaldatecGST
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(110, 20)
         Me.Label25.TabIndex = 77
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = "Net Amount"
         '
         'Label17
         '
@@ -831,7 +831,7 @@ Partial Public Class GaldatecGST
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(110, 20)
         Me.Label17.TabIndex = 78
-        Me.Label17.Text = "Label17"
+        Me.Label17.Text = "Disc Amount"
         '
         'Label18
         '
@@ -839,7 +839,7 @@ Partial Public Class GaldatecGST
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 20)
         Me.Label18.TabIndex = 79
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = "Item Disc"
         '
         'Label30
         '
@@ -847,7 +847,7 @@ Partial Public Class GaldatecGST
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.TabIndex = 80
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = "Trade Disc %"
         '
         'Label11
         '
@@ -855,7 +855,7 @@ Partial Public Class GaldatecGST
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(110, 20)
         Me.Label11.TabIndex = 81
-        Me.Label11.Text = "Label11"
+        Me.Label11.Text = "Amount"
         '
         'Label19
         '
@@ -863,7 +863,7 @@ Partial Public Class GaldatecGST
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(110, 20)
         Me.Label19.TabIndex = 82
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = "Pur. Trade Disc %"
         '
         'Label16
         '
@@ -871,7 +871,7 @@ Partial Public Class GaldatecGST
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(110, 20)
         Me.Label16.TabIndex = 83
-        Me.Label16.Text = "Label16"
+        Me.Label16.Text = "Trade Disc"
         '
         'Label21
         '
@@ -879,7 +879,7 @@ Partial Public Class GaldatecGST
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(110, 20)
         Me.Label21.TabIndex = 84
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = "Max Disc %"
         '
         'Label34
         '
@@ -887,7 +887,7 @@ Partial Public Class GaldatecGST
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(110, 20)
         Me.Label34.TabIndex = 85
-        Me.Label34.Text = "Label34"
+        Me.Label34.Text = "Pur. Item Disc %"
         '
         'Label15
         '
@@ -895,7 +895,7 @@ Partial Public Class GaldatecGST
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(110, 20)
         Me.Label15.TabIndex = 86
-        Me.Label15.Text = "Label15"
+        Me.Label15.Text = "Purchase Rate"
         '
         'Label3
         '
@@ -903,7 +903,7 @@ Partial Public Class GaldatecGST
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(110, 20)
         Me.Label3.TabIndex = 87
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = "Total Profit"
         '
         'Label14
         '
@@ -911,7 +911,7 @@ Partial Public Class GaldatecGST
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(110, 20)
         Me.Label14.TabIndex = 88
-        Me.Label14.Text = "Label14"
+        Me.Label14.Text = "Profit"
         '
         'Label22
         '
@@ -919,7 +919,7 @@ Partial Public Class GaldatecGST
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(110, 20)
         Me.Label22.TabIndex = 89
-        Me.Label22.Text = "Label22"
+        Me.Label22.Text = "Total Net"
         '
         'Label36
         '
@@ -927,7 +927,7 @@ Partial Public Class GaldatecGST
         Me.Label36.Name = "Label36"
         Me.Label36.Size = New System.Drawing.Size(110, 20)
         Me.Label36.TabIndex = 90
-        Me.Label36.Text = "Label36"
+        Me.Label36.Text = "Cess Amount"
         '
         'Label27
         '
@@ -935,7 +935,7 @@ Partial Public Class GaldatecGST
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(110, 20)
         Me.Label27.TabIndex = 91
-        Me.Label27.Text = "Label27"
+        Me.Label27.Text = "Total Trade"
         '
         'Label31
         '
@@ -943,7 +943,7 @@ Partial Public Class GaldatecGST
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(110, 20)
         Me.Label31.TabIndex = 92
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = "Total MRP"
         '
         'Label28
         '
@@ -951,7 +951,7 @@ Partial Public Class GaldatecGST
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(110, 20)
         Me.Label28.TabIndex = 93
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = "Total Qty"
         '
         'Label35
         '
@@ -959,7 +959,7 @@ Partial Public Class GaldatecGST
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(110, 20)
         Me.Label35.TabIndex = 94
-        Me.Label35.Text = "Label35"
+        Me.Label35.Text = "GST"
         '
         'lblBin
         '
@@ -982,7 +982,7 @@ Partial Public Class GaldatecGST
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(110, 20)
         Me.Label33.TabIndex = 97
-        Me.Label33.Text = "Label33"
+        Me.Label33.Text = "Net Purchase Rate"
         '
         'Label37
         '
@@ -990,7 +990,7 @@ Partial Public Class GaldatecGST
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(110, 20)
         Me.Label37.TabIndex = 98
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Addl Cess Amount"
         '
         'txtAddlCessAmt
         '
@@ -1005,7 +1005,7 @@ Partial Public Class GaldatecGST
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(110, 20)
         Me.Label41.TabIndex = 100
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = "Addl Cess Rate"
         '
         'txtAddlCessRt
         '

@@ -247,7 +247,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(110, 20)
         Me.Label3.TabIndex = 2
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = "Total Profit"
         '
         'txtTotProfit
         '
@@ -262,7 +262,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(110, 20)
         Me.Label14.TabIndex = 4
-        Me.Label14.Text = "Label14"
+        Me.Label14.Text = "Profit"
         '
         'txtGrossProfit
         '
@@ -277,7 +277,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(110, 20)
         Me.Label15.TabIndex = 6
-        Me.Label15.Text = "Label15"
+        Me.Label15.Text = "Purchase Rate"
         '
         'RecNavigator1
         '
@@ -339,7 +339,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(110, 20)
         Me.Label22.TabIndex = 14
-        Me.Label22.Text = "Label22"
+        Me.Label22.Text = "Total Net"
         '
         'txtTotNet
         '
@@ -354,7 +354,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(110, 20)
         Me.Label27.TabIndex = 16
-        Me.Label27.Text = "Label27"
+        Me.Label27.Text = "Total Trade"
         '
         'txtTotTrade
         '
@@ -369,7 +369,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(110, 20)
         Me.Label31.TabIndex = 18
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = "Total MRP"
         '
         'txtTotMRP
         '
@@ -384,7 +384,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(110, 20)
         Me.Label35.TabIndex = 20
-        Me.Label35.Text = "Label35"
+        Me.Label35.Text = "GST"
         '
         'cboTaxPercent
         '
@@ -406,7 +406,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(110, 20)
         Me.Label34.TabIndex = 23
-        Me.Label34.Text = "Label34"
+        Me.Label34.Text = "Pur. Item Disc %"
         '
         'txtIdisP
         '
@@ -428,7 +428,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(110, 20)
         Me.Label21.TabIndex = 26
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = "Max Disc %"
         '
         'txtLotP
         '
@@ -443,7 +443,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(110, 20)
         Me.Label19.TabIndex = 28
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = "Pur. Trade Disc %"
         '
         'txtTdisP
         '
@@ -458,7 +458,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(110, 20)
         Me.Label16.TabIndex = 30
-        Me.Label16.Text = "Label16"
+        Me.Label16.Text = "Trade Disc"
         '
         'Panel3
         '
@@ -487,7 +487,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(110, 20)
         Me.Label11.TabIndex = 34
-        Me.Label11.Text = "Label11"
+        Me.Label11.Text = "Amount"
         '
         'Label23
         '
@@ -495,7 +495,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(110, 20)
         Me.Label23.TabIndex = 35
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = "Lot"
         '
         'Label17
         '
@@ -503,7 +503,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(110, 20)
         Me.Label17.TabIndex = 36
-        Me.Label17.Text = "Label17"
+        Me.Label17.Text = "Disc Amount"
         '
         'txtTotDiscAmt
         '
@@ -518,7 +518,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 20)
         Me.Label18.TabIndex = 38
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = "Item Disc"
         '
         'txtIDiscAmt
         '
@@ -533,7 +533,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(110, 20)
         Me.Label25.TabIndex = 40
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = "Net Amount"
         '
         'Label12
         '
@@ -541,7 +541,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(110, 20)
         Me.Label12.TabIndex = 41
-        Me.Label12.Text = "Label12"
+        Me.Label12.Text = "GST Amount"
         '
         'txtTaxAmt
         '
@@ -563,7 +563,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(110, 20)
         Me.Label20.TabIndex = 44
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = "Net Rate"
         '
         'Label1
         '
@@ -571,7 +571,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.TabIndex = 45
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = "Net Trade Rate"
         '
         'txtNetTradeRate
         '
@@ -593,7 +593,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.TabIndex = 48
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "GST %"
         '
         'TxtTaxPercent
         '
@@ -615,7 +615,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(110, 20)
         Me.Label2.TabIndex = 51
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = "Gross Amount"
         '
         'Label6
         '
@@ -623,7 +623,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(110, 20)
         Me.Label6.TabIndex = 52
-        Me.Label6.Text = "Label6"
+        Me.Label6.Text = "Taxable"
         '
         'TxtTaxableAmt
         '
@@ -645,7 +645,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(110, 20)
         Me.Label33.TabIndex = 55
-        Me.Label33.Text = "Label33"
+        Me.Label33.Text = "Remarks"
         '
         'btnPurchase
         '
@@ -698,7 +698,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(110, 20)
         Me.Label13.TabIndex = 62
-        Me.Label13.Text = "Label13"
+        Me.Label13.Text = "Extra Disc"
         '
         'txtTDiscPer
         '
@@ -713,7 +713,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 20)
         Me.Label9.TabIndex = 64
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = "Item Disc %"
         '
         'txtIDiscPer
         '
@@ -728,7 +728,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(110, 20)
         Me.Label10.TabIndex = 66
-        Me.Label10.Text = "Label10"
+        Me.Label10.Text = "Expiry"
         '
         'dtExpDt
         '
@@ -743,7 +743,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(110, 20)
         Me.Label8.TabIndex = 68
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = "Free"
         '
         'txtFree
         '
@@ -758,7 +758,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 20)
         Me.Label7.TabIndex = 70
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = "Quantity"
         '
         'txtQty
         '
@@ -780,7 +780,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(110, 20)
         Me.Label32.TabIndex = 73
-        Me.Label32.Text = "Label32"
+        Me.Label32.Text = "MRP"
         '
         'txtBillRate
         '
@@ -803,7 +803,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.TabIndex = 76
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = "Trade Disc %"
         '
         'Label28
         '
@@ -811,7 +811,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(110, 20)
         Me.Label28.TabIndex = 77
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = "Total Qty"
         '
         'lblUnit
         '
@@ -827,7 +827,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(110, 20)
         Me.Label29.TabIndex = 79
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = "Batch"
         '
         'txtBatch
         '
@@ -856,7 +856,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(110, 20)
         Me.Label24.TabIndex = 83
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = "NCCD Amount"
         '
         'txtNccdAmt
         '
@@ -871,7 +871,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label36.Name = "Label36"
         Me.Label36.Size = New System.Drawing.Size(110, 20)
         Me.Label36.TabIndex = 85
-        Me.Label36.Text = "Label36"
+        Me.Label36.Text = "Cess Amount"
         '
         'Label5
         '
@@ -879,7 +879,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(110, 20)
         Me.Label5.TabIndex = 86
-        Me.Label5.Text = "Label5"
+        Me.Label5.Text = "NCCD %"
         '
         'txtNccdPercent
         '
@@ -909,7 +909,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(110, 20)
         Me.Label26.TabIndex = 90
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = "Cess %"
         '
         'txtCessPercent
         '
@@ -924,7 +924,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(110, 20)
         Me.Label37.TabIndex = 92
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Total Purchase"
         '
         'txtTotPrate
         '
@@ -955,7 +955,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(110, 20)
         Me.Label38.TabIndex = 96
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "Net Purchase Rate"
         '
         'TxtNetPurchaseRate
         '
@@ -970,7 +970,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(110, 20)
         Me.Label39.TabIndex = 98
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = "Item"
         '
         'Label40
         '
@@ -978,7 +978,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(110, 20)
         Me.Label40.TabIndex = 99
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = "Addl Cess Amount"
         '
         'txtAddlCessAmt
         '
@@ -1000,7 +1000,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(110, 20)
         Me.Label41.TabIndex = 102
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = "Addl Cess Rate"
         '
         'dgvPreviousSales
         '

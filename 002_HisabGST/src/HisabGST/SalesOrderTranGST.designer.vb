@@ -419,7 +419,7 @@ Partial Class SalesOrderTranGST
         Me.LabelBatch.Name = "LabelBatch"
         Me.LabelBatch.Size = New System.Drawing.Size(110, 20)
         Me.LabelBatch.TabIndex = 39
-        Me.LabelBatch.Text = "Label Batch"
+        Me.LabelBatch.Text = "Batch"
         '
         'Label29
         '
@@ -427,7 +427,7 @@ Partial Class SalesOrderTranGST
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(110, 20)
         Me.Label29.TabIndex = 40
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = "Trade Disc"
         '
         'Label8
         '
@@ -435,7 +435,7 @@ Partial Class SalesOrderTranGST
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(110, 20)
         Me.Label8.TabIndex = 41
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = "Free"
         '
         'Label32
         '
@@ -443,7 +443,7 @@ Partial Class SalesOrderTranGST
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(110, 20)
         Me.Label32.TabIndex = 42
-        Me.Label32.Text = "Label32"
+        Me.Label32.Text = "MRP"
         '
         'Label7
         '
@@ -451,7 +451,7 @@ Partial Class SalesOrderTranGST
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 20)
         Me.Label7.TabIndex = 43
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = "Quantity"
         '
         'Label13
         '
@@ -459,7 +459,7 @@ Partial Class SalesOrderTranGST
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(110, 20)
         Me.Label13.TabIndex = 44
-        Me.Label13.Text = "Label13"
+        Me.Label13.Text = "Extra Disc"
         '
         'lblRemarks
         '
@@ -475,7 +475,7 @@ Partial Class SalesOrderTranGST
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(110, 20)
         Me.Label38.TabIndex = 46
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "My Batch"
         '
         'Label10
         '
@@ -483,7 +483,7 @@ Partial Class SalesOrderTranGST
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(110, 20)
         Me.Label10.TabIndex = 47
-        Me.Label10.Text = "Label10"
+        Me.Label10.Text = "Expiry"
         '
         'Label39
         '
@@ -491,7 +491,7 @@ Partial Class SalesOrderTranGST
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(110, 20)
         Me.Label39.TabIndex = 48
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = "Item"
         '
         'Label9
         '
@@ -499,7 +499,7 @@ Partial Class SalesOrderTranGST
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 20)
         Me.Label9.TabIndex = 49
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = "Item Disc %"
         '
         'Label40
         '
@@ -507,7 +507,7 @@ Partial Class SalesOrderTranGST
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(110, 20)
         Me.Label40.TabIndex = 50
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = "Cess Amount"
         '
         'Label5
         '
@@ -515,7 +515,7 @@ Partial Class SalesOrderTranGST
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(110, 20)
         Me.Label5.TabIndex = 51
-        Me.Label5.Text = "Label5"
+        Me.Label5.Text = "NCCD %"
         '
         'Label26
         '
@@ -523,7 +523,7 @@ Partial Class SalesOrderTranGST
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(110, 20)
         Me.Label26.TabIndex = 52
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = "Cess %"
         '
         'lblBillRate
         '
@@ -547,7 +547,7 @@ Partial Class SalesOrderTranGST
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(110, 20)
         Me.Label6.TabIndex = 55
-        Me.Label6.Text = "Label6"
+        Me.Label6.Text = "Taxable"
         '
         'Label2
         '
@@ -555,7 +555,7 @@ Partial Class SalesOrderTranGST
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(110, 20)
         Me.Label2.TabIndex = 56
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = "Gross Amount"
         '
         'Label20
         '
@@ -563,7 +563,7 @@ Partial Class SalesOrderTranGST
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(110, 20)
         Me.Label20.TabIndex = 57
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = "Net Rate"
         '
         'Label23
         '
@@ -571,7 +571,7 @@ Partial Class SalesOrderTranGST
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(110, 20)
         Me.Label23.TabIndex = 58
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = "Tax Suff"
         '
         'Label4
         '
@@ -579,7 +579,7 @@ Partial Class SalesOrderTranGST
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.TabIndex = 59
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "GST %"
         '
         'Label1
         '
@@ -587,7 +587,7 @@ Partial Class SalesOrderTranGST
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.TabIndex = 60
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = "Net Trade Rate"
         '
         'Label24
         '
@@ -595,7 +595,7 @@ Partial Class SalesOrderTranGST
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(110, 20)
         Me.Label24.TabIndex = 61
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = "NCCD Amount"
         '
         'Label12
         '
@@ -603,7 +603,7 @@ Partial Class SalesOrderTranGST
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(110, 20)
         Me.Label12.TabIndex = 62
-        Me.Label12.Text = "Label12"
+        Me.Label12.Text = "GST Amount"
         '
         'Label25
         '
@@ -611,7 +611,7 @@ Partial Class SalesOrderTranGST
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(110, 20)
         Me.Label25.TabIndex = 63
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = "Net Amount"
         '
         'Label17
         '
@@ -619,7 +619,7 @@ Partial Class SalesOrderTranGST
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(110, 20)
         Me.Label17.TabIndex = 64
-        Me.Label17.Text = "Label17"
+        Me.Label17.Text = "Disc Amount"
         '
         'Label18
         '
@@ -627,7 +627,7 @@ Partial Class SalesOrderTranGST
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 20)
         Me.Label18.TabIndex = 65
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = "Item Disc"
         '
         'Label30
         '
@@ -635,7 +635,7 @@ Partial Class SalesOrderTranGST
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.TabIndex = 66
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = "Trade Disc %"
         '
         'Label11
         '
@@ -643,7 +643,7 @@ Partial Class SalesOrderTranGST
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(110, 20)
         Me.Label11.TabIndex = 67
-        Me.Label11.Text = "Label11"
+        Me.Label11.Text = "Amount"
         '
         'Label28
         '
@@ -651,7 +651,7 @@ Partial Class SalesOrderTranGST
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(110, 20)
         Me.Label28.TabIndex = 68
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = "Total Qty"
         '
         'Label35
         '
@@ -659,7 +659,7 @@ Partial Class SalesOrderTranGST
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(110, 20)
         Me.Label35.TabIndex = 69
-        Me.Label35.Text = "Label35"
+        Me.Label35.Text = "GST"
         '
         'lblBin
         '
@@ -675,7 +675,7 @@ Partial Class SalesOrderTranGST
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(110, 20)
         Me.Label37.TabIndex = 71
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Addl Cess Amount"
         '
         'txtAddlCessAmt
         '
@@ -690,7 +690,7 @@ Partial Class SalesOrderTranGST
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(110, 20)
         Me.Label41.TabIndex = 73
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = "Addl Cess Rate"
         '
         'txtAddlCessRt
         '

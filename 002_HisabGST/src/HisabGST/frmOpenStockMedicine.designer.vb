@@ -170,7 +170,7 @@ Partial Class frmOpenStockMedicine
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(110, 20)
         Me.Label28.TabIndex = 2
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = "Batch"
         '
         'Label30
         '
@@ -178,7 +178,7 @@ Partial Class frmOpenStockMedicine
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.TabIndex = 3
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = "Quantity"
         '
         'txtQty
         '
@@ -193,7 +193,7 @@ Partial Class frmOpenStockMedicine
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(110, 20)
         Me.Label29.TabIndex = 5
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = "MRP"
         '
         'txtMrpAll
         '
@@ -215,7 +215,7 @@ Partial Class frmOpenStockMedicine
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(110, 20)
         Me.Label5.TabIndex = 8
-        Me.Label5.Text = "Label5"
+        Me.Label5.Text = "Rate"
         '
         'Label32
         '
@@ -223,7 +223,7 @@ Partial Class frmOpenStockMedicine
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(110, 20)
         Me.Label32.TabIndex = 9
-        Me.Label32.Text = "Label32"
+        Me.Label32.Text = "Special Disc"
         '
         'txtSplDiscAmt
         '
@@ -245,7 +245,7 @@ Partial Class frmOpenStockMedicine
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(110, 20)
         Me.Label21.TabIndex = 12
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = "Trade Rate"
         '
         'Panel13
         '
@@ -316,7 +316,7 @@ Partial Class frmOpenStockMedicine
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(110, 20)
         Me.Label3.TabIndex = 21
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = "Sale Unit"
         '
         'Label7
         '
@@ -324,7 +324,7 @@ Partial Class frmOpenStockMedicine
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 20)
         Me.Label7.TabIndex = 22
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = "Trade Disc"
         '
         'btnFind
         '
@@ -348,7 +348,7 @@ Partial Class frmOpenStockMedicine
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(110, 20)
         Me.Label8.TabIndex = 25
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = "Free"
         '
         'txtFree
         '
@@ -363,7 +363,7 @@ Partial Class frmOpenStockMedicine
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 20)
         Me.Label9.TabIndex = 27
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = "Total Qty"
         '
         'txtTotQty
         '
@@ -378,7 +378,7 @@ Partial Class frmOpenStockMedicine
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(110, 20)
         Me.Label13.TabIndex = 29
-        Me.Label13.Text = "Label13"
+        Me.Label13.Text = "Trade Disc %"
         '
         'txtTDiscPer
         '
@@ -393,7 +393,7 @@ Partial Class frmOpenStockMedicine
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(110, 20)
         Me.Label12.TabIndex = 31
-        Me.Label12.Text = "Label12"
+        Me.Label12.Text = "Item Disc %"
         '
         'txtIDiscPer
         '
@@ -408,7 +408,7 @@ Partial Class frmOpenStockMedicine
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(110, 20)
         Me.Label14.TabIndex = 33
-        Me.Label14.Text = "Label14"
+        Me.Label14.Text = "Tax Suff"
         '
         'txtTaxSuff
         '
@@ -423,7 +423,7 @@ Partial Class frmOpenStockMedicine
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(110, 20)
         Me.Label31.TabIndex = 35
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = "Item"
         '
         'Label15
         '
@@ -431,7 +431,7 @@ Partial Class frmOpenStockMedicine
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(110, 20)
         Me.Label15.TabIndex = 36
-        Me.Label15.Text = "Label15"
+        Me.Label15.Text = "GST"
         '
         'cboTaxPercent
         '
@@ -467,7 +467,7 @@ Partial Class frmOpenStockMedicine
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(110, 20)
         Me.Label16.TabIndex = 41
-        Me.Label16.Text = "Label16"
+        Me.Label16.Text = "Disc Amount"
         '
         'txtTotDiscAmt
         '
@@ -489,7 +489,7 @@ Partial Class frmOpenStockMedicine
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(110, 20)
         Me.Label19.TabIndex = 44
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = "Item Disc"
         '
         'Label20
         '
@@ -497,7 +497,7 @@ Partial Class frmOpenStockMedicine
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(110, 20)
         Me.Label20.TabIndex = 45
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = "Purchase Rate"
         '
         'txtPrate
         '
@@ -512,7 +512,7 @@ Partial Class frmOpenStockMedicine
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(110, 20)
         Me.Label22.TabIndex = 47
-        Me.Label22.Text = "Label22"
+        Me.Label22.Text = "Gross Amount"
         '
         'txtGrossAmt
         '
@@ -527,7 +527,7 @@ Partial Class frmOpenStockMedicine
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(110, 20)
         Me.Label33.TabIndex = 49
-        Me.Label33.Text = "Label33"
+        Me.Label33.Text = "Taxable"
         '
         'txtTaxableAmt
         '
@@ -542,7 +542,7 @@ Partial Class frmOpenStockMedicine
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(110, 20)
         Me.Label34.TabIndex = 51
-        Me.Label34.Text = "Label34"
+        Me.Label34.Text = "Net Amount"
         '
         'txtNetAmt
         '
@@ -571,7 +571,7 @@ Partial Class frmOpenStockMedicine
         Me.Label36.Name = "Label36"
         Me.Label36.Size = New System.Drawing.Size(110, 20)
         Me.Label36.TabIndex = 55
-        Me.Label36.Text = "Label36"
+        Me.Label36.Text = "GST Amount"
         '
         'Label37
         '
@@ -579,7 +579,7 @@ Partial Class frmOpenStockMedicine
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(110, 20)
         Me.Label37.TabIndex = 56
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Net Rate"
         '
         'Label38
         '
@@ -587,7 +587,7 @@ Partial Class frmOpenStockMedicine
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(110, 20)
         Me.Label38.TabIndex = 57
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "Amount"
         '
         'txtBillAmount
         '
@@ -602,7 +602,7 @@ Partial Class frmOpenStockMedicine
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(110, 20)
         Me.Label39.TabIndex = 59
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = "Expiry"
         '
         'TxtBoxMYr1
         '
@@ -632,7 +632,7 @@ Partial Class frmOpenStockMedicine
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.TabIndex = 63
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = "Cess %"
         '
         'txtCessPercent
         '
@@ -647,7 +647,7 @@ Partial Class frmOpenStockMedicine
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(110, 20)
         Me.Label2.TabIndex = 65
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = "GST %"
         '
         'TxtTaxPercent
         '
@@ -662,7 +662,7 @@ Partial Class frmOpenStockMedicine
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(110, 20)
         Me.Label35.TabIndex = 67
-        Me.Label35.Text = "Label35"
+        Me.Label35.Text = "Cess Amount"
         '
         'txtCessAmt
         '
@@ -677,7 +677,7 @@ Partial Class frmOpenStockMedicine
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.TabIndex = 69
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "NCCD %"
         '
         'txtNCCDpercent
         '
@@ -692,7 +692,7 @@ Partial Class frmOpenStockMedicine
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(110, 20)
         Me.Label6.TabIndex = 71
-        Me.Label6.Text = "Label6"
+        Me.Label6.Text = "NCCD Amount"
         '
         'Label41
         '
@@ -700,7 +700,7 @@ Partial Class frmOpenStockMedicine
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(110, 20)
         Me.Label41.TabIndex = 72
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = "Addl Cess Rate"
         '
         'txtAddlCessRt
         '
@@ -715,7 +715,7 @@ Partial Class frmOpenStockMedicine
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(110, 20)
         Me.Label10.TabIndex = 74
-        Me.Label10.Text = "Label10"
+        Me.Label10.Text = "Addl Cess Amount"
         '
         'txtAddlCessAmt
         '
@@ -730,7 +730,7 @@ Partial Class frmOpenStockMedicine
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(110, 20)
         Me.Label11.TabIndex = 76
-        Me.Label11.Text = "Label11"
+        Me.Label11.Text = "Bin"
         '
         'CboBin
         '

@@ -186,7 +186,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(110, 20)
         Me.Label28.TabIndex = 1
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = "Batch"
         '
         'Label30
         '
@@ -194,7 +194,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.TabIndex = 2
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = "Total Qty"
         '
         'txtTotQty
         '
@@ -209,7 +209,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(110, 20)
         Me.Label29.TabIndex = 4
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = "Rate"
         '
         'txtBillRate
         '
@@ -224,7 +224,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(110, 20)
         Me.Label5.TabIndex = 6
-        Me.Label5.Text = "Label5"
+        Me.Label5.Text = "GST %"
         '
         'Panel13
         '
@@ -308,7 +308,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.TabIndex = 17
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = "Net Rate"
         '
         'txtNetRate
         '
@@ -330,7 +330,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(110, 20)
         Me.Label25.TabIndex = 20
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = "GST Amount"
         '
         'Label18
         '
@@ -338,7 +338,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 20)
         Me.Label18.TabIndex = 21
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = "Net Amount"
         '
         'Label17
         '
@@ -346,7 +346,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(110, 20)
         Me.Label17.TabIndex = 22
-        Me.Label17.Text = "Label17"
+        Me.Label17.Text = "Amount"
         '
         'txtBillAmount
         '
@@ -361,7 +361,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(110, 20)
         Me.Label23.TabIndex = 24
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = "Taxable"
         '
         'TxtTaxableAmt
         '
@@ -376,7 +376,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(110, 20)
         Me.Label2.TabIndex = 26
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = "Gross Amount"
         '
         'txtGrossAmt
         '
@@ -391,7 +391,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(110, 20)
         Me.Label6.TabIndex = 28
-        Me.Label6.Text = "Label6"
+        Me.Label6.Text = "MRP"
         '
         'txtMrpAll
         '
@@ -406,7 +406,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(110, 20)
         Me.Label32.TabIndex = 30
-        Me.Label32.Text = "Label32"
+        Me.Label32.Text = "Net Trade Rate"
         '
         'txtNetTradeRate
         '
@@ -421,7 +421,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.TabIndex = 32
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "Disc Amount"
         '
         'Label7
         '
@@ -429,7 +429,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 20)
         Me.Label7.TabIndex = 33
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = "Quantity"
         '
         'txtQty
         '
@@ -444,7 +444,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(110, 20)
         Me.Label8.TabIndex = 35
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = "Free"
         '
         'txtFree
         '
@@ -466,7 +466,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(110, 20)
         Me.Label20.TabIndex = 38
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = "Expiry"
         '
         'dtExpDt
         '
@@ -481,7 +481,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(110, 20)
         Me.Label12.TabIndex = 40
-        Me.Label12.Text = "Label12"
+        Me.Label12.Text = "Item Disc"
         '
         'txtIDiscAmt
         '
@@ -503,7 +503,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(110, 20)
         Me.Label10.TabIndex = 43
-        Me.Label10.Text = "Label10"
+        Me.Label10.Text = "Trade Disc"
         '
         'txtTdiscAmt
         '
@@ -518,7 +518,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(110, 20)
         Me.Label11.TabIndex = 45
-        Me.Label11.Text = "Label11"
+        Me.Label11.Text = "Trade Disc %"
         '
         'txtTDiscPer
         '
@@ -533,7 +533,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 20)
         Me.Label9.TabIndex = 47
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = "Extra Disc"
         '
         'TxtExtraDiscount
         '
@@ -548,7 +548,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(110, 20)
         Me.Label13.TabIndex = 49
-        Me.Label13.Text = "Label13"
+        Me.Label13.Text = "Item"
         '
         'txtProductName
         '
@@ -600,7 +600,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(110, 20)
         Me.Label16.TabIndex = 56
-        Me.Label16.Text = "Label16"
+        Me.Label16.Text = "Pur. Trade Disc %"
         '
         'Label19
         '
@@ -608,7 +608,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(110, 20)
         Me.Label19.TabIndex = 57
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = "Pur. Item Disc %"
         '
         'txtIdisP
         '
@@ -623,7 +623,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(110, 20)
         Me.Label21.TabIndex = 59
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = "Lot"
         '
         'txtLotP
         '
@@ -638,7 +638,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(110, 20)
         Me.Label27.TabIndex = 61
-        Me.Label27.Text = "Label27"
+        Me.Label27.Text = "GST"
         '
         'cboTaxPercent
         '
@@ -653,7 +653,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(110, 20)
         Me.Label31.TabIndex = 63
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = "Remarks"
         '
         'cboRemarks
         '
@@ -743,7 +743,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label36.Name = "Label36"
         Me.Label36.Size = New System.Drawing.Size(110, 20)
         Me.Label36.TabIndex = 75
-        Me.Label36.Text = "Label36"
+        Me.Label36.Text = "Invoice No"
         '
         'Label38
         '
@@ -751,7 +751,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(110, 20)
         Me.Label38.TabIndex = 76
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "Invoice Date"
         '
         'dtJournalDt
         '
@@ -766,7 +766,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(110, 20)
         Me.Label37.TabIndex = 78
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Pre GST"
         '
         'cboPreGST
         '
@@ -781,7 +781,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(110, 20)
         Me.Label22.TabIndex = 80
-        Me.Label22.Text = "Label22"
+        Me.Label22.Text = "Cess %"
         '
         'txtCessPercent
         '
@@ -818,7 +818,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(110, 20)
         Me.Label24.TabIndex = 85
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = "NCCD Amount"
         '
         'txtNccdAmt
         '
@@ -833,7 +833,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(110, 20)
         Me.Label26.TabIndex = 87
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = "Cess Amount"
         '
         'txtCessAmt
         '
@@ -848,7 +848,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(110, 20)
         Me.Label39.TabIndex = 89
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = "Tax Suff"
         '
         'Panel1
         '
@@ -863,7 +863,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(110, 20)
         Me.Label3.TabIndex = 91
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = "Total Net"
         '
         'txtTotNet
         '
@@ -878,7 +878,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(110, 20)
         Me.Label14.TabIndex = 93
-        Me.Label14.Text = "Label14"
+        Me.Label14.Text = "Total Trade"
         '
         'txtTotTrade
         '
@@ -893,7 +893,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(110, 20)
         Me.Label15.TabIndex = 95
-        Me.Label15.Text = "Label15"
+        Me.Label15.Text = "Total MRP"
         '
         'txtTotMRP
         '
@@ -915,7 +915,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(110, 20)
         Me.Label40.TabIndex = 98
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = "Purchase Rate"
         '
         'LabelSp1
         '
@@ -923,7 +923,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.LabelSp1.Name = "LabelSp1"
         Me.LabelSp1.Size = New System.Drawing.Size(110, 20)
         Me.LabelSp1.TabIndex = 99
-        Me.LabelSp1.Text = "Label Sp1"
+        Me.LabelSp1.Text = "Conversion"
         '
         'TxtConvertion
         '
@@ -946,7 +946,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(110, 20)
         Me.Label41.TabIndex = 102
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = "Addl Cess Rate"
         '
         'txtAddlCessRt
         '
@@ -961,7 +961,7 @@ Partial Class frmPurRetuTranWholesaleGST
         Me.Label42.Name = "Label42"
         Me.Label42.Size = New System.Drawing.Size(110, 20)
         Me.Label42.TabIndex = 104
-        Me.Label42.Text = "Label42"
+        Me.Label42.Text = "Addl Cess Amount"
         '
         'txtAddlCessAmt
         '

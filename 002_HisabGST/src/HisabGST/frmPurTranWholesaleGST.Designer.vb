@@ -470,7 +470,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(110, 20)
         Me.Label34.TabIndex = 42
-        Me.Label34.Text = "Label34"
+        Me.Label34.Text = "Total Disc"
         '
         'lblExpDt
         '
@@ -486,7 +486,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(110, 20)
         Me.Label28.TabIndex = 44
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = "Batch"
         '
         'Label32
         '
@@ -494,7 +494,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label32.Name = "Label32"
         Me.Label32.Size = New System.Drawing.Size(110, 20)
         Me.Label32.TabIndex = 45
-        Me.Label32.Text = "Label32"
+        Me.Label32.Text = "Total Qty"
         '
         'Label29
         '
@@ -502,7 +502,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(110, 20)
         Me.Label29.TabIndex = 46
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = "Rate"
         '
         'Label7
         '
@@ -510,7 +510,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 20)
         Me.Label7.TabIndex = 47
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = "Quantity"
         '
         'Label8
         '
@@ -518,7 +518,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(110, 20)
         Me.Label8.TabIndex = 48
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = "Free"
         '
         'Label5
         '
@@ -526,7 +526,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(110, 20)
         Me.Label5.TabIndex = 49
-        Me.Label5.Text = "Label5"
+        Me.Label5.Text = "GST %"
         '
         'Label24
         '
@@ -534,7 +534,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(110, 20)
         Me.Label24.TabIndex = 50
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = "Trade Rate"
         '
         'Label10
         '
@@ -542,7 +542,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(110, 20)
         Me.Label10.TabIndex = 51
-        Me.Label10.Text = "Label10"
+        Me.Label10.Text = "Trade Disc"
         '
         'Label9
         '
@@ -550,7 +550,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 20)
         Me.Label9.TabIndex = 52
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = "GST Amount"
         '
         'Label15
         '
@@ -558,7 +558,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(110, 20)
         Me.Label15.TabIndex = 53
-        Me.Label15.Text = "Label15"
+        Me.Label15.Text = "Total MRP"
         '
         'Label21
         '
@@ -566,7 +566,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(110, 20)
         Me.Label21.TabIndex = 54
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = "Previous Rate"
         '
         'Label3
         '
@@ -574,7 +574,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(110, 20)
         Me.Label3.TabIndex = 55
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = "Purchase Rate"
         '
         'lblTaxSuff
         '
@@ -590,7 +590,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(110, 20)
         Me.Label2.TabIndex = 57
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = "Gross Amount"
         '
         'Label19
         '
@@ -598,7 +598,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(110, 20)
         Me.Label19.TabIndex = 58
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = "NCCD %"
         '
         'Label16
         '
@@ -606,7 +606,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(110, 20)
         Me.Label16.TabIndex = 59
-        Me.Label16.Text = "Label16"
+        Me.Label16.Text = "Item Disc %"
         '
         'Label37
         '
@@ -614,7 +614,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(110, 20)
         Me.Label37.TabIndex = 60
-        Me.Label37.Text = "Label37"
+        Me.Label37.Text = "Special Disc"
         '
         'Label36
         '
@@ -622,7 +622,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label36.Name = "Label36"
         Me.Label36.Size = New System.Drawing.Size(110, 20)
         Me.Label36.TabIndex = 61
-        Me.Label36.Text = "Label36"
+        Me.Label36.Text = "Total Addition"
         '
         'Label13
         '
@@ -630,7 +630,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(110, 20)
         Me.Label13.TabIndex = 62
-        Me.Label13.Text = "Label13"
+        Me.Label13.Text = "Item"
         '
         'Label35
         '
@@ -638,7 +638,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(110, 20)
         Me.Label35.TabIndex = 63
-        Me.Label35.Text = "Label35"
+        Me.Label35.Text = "Total GST"
         '
         'Label14
         '
@@ -646,7 +646,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(110, 20)
         Me.Label14.TabIndex = 64
-        Me.Label14.Text = "Label14"
+        Me.Label14.Text = "Total Trade"
         '
         'Label12
         '
@@ -654,7 +654,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(110, 20)
         Me.Label12.TabIndex = 65
-        Me.Label12.Text = "Label12"
+        Me.Label12.Text = "Item Disc"
         '
         'Label23
         '
@@ -662,7 +662,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(110, 20)
         Me.Label23.TabIndex = 66
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = "Taxable"
         '
         'Label27
         '
@@ -670,7 +670,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(110, 20)
         Me.Label27.TabIndex = 67
-        Me.Label27.Text = "Label27"
+        Me.Label27.Text = "GST"
         '
         'Label4
         '
@@ -678,7 +678,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.TabIndex = 68
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "Disc Amount"
         '
         'Label11
         '
@@ -686,7 +686,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(110, 20)
         Me.Label11.TabIndex = 69
-        Me.Label11.Text = "Label11"
+        Me.Label11.Text = "Trade Disc %"
         '
         'Label26
         '
@@ -694,7 +694,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(110, 20)
         Me.Label26.TabIndex = 70
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = "Cess Amount"
         '
         'Label6
         '
@@ -702,7 +702,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(110, 20)
         Me.Label6.TabIndex = 71
-        Me.Label6.Text = "Label6"
+        Me.Label6.Text = "MRP"
         '
         'Label20
         '
@@ -710,7 +710,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(110, 20)
         Me.Label20.TabIndex = 72
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = "Sale Qty"
         '
         'Label1
         '
@@ -718,7 +718,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.TabIndex = 73
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = "Net Rate"
         '
         'Label17
         '
@@ -726,7 +726,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(110, 20)
         Me.Label17.TabIndex = 74
-        Me.Label17.Text = "Label17"
+        Me.Label17.Text = "Amount"
         '
         'Label18
         '
@@ -734,7 +734,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 20)
         Me.Label18.TabIndex = 75
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = "Net Amount"
         '
         'Label25
         '
@@ -742,7 +742,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(110, 20)
         Me.Label25.TabIndex = 76
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = "HSN"
         '
         'txtHSN
         '
@@ -757,7 +757,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.TabIndex = 78
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = "Cess %"
         '
         'txtCessPercent
         '
@@ -779,7 +779,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(110, 20)
         Me.Label31.TabIndex = 81
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = "NCCD Amount"
         '
         'Label22
         '
@@ -787,7 +787,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(110, 20)
         Me.Label22.TabIndex = 82
-        Me.Label22.Text = "Label22"
+        Me.Label22.Text = "Total Net"
         '
         'txtTotNet
         '
@@ -809,7 +809,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(110, 20)
         Me.Label33.TabIndex = 85
-        Me.Label33.Text = "Label33"
+        Me.Label33.Text = "Total Cess"
         '
         'txtTotCess
         '
@@ -863,7 +863,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(110, 20)
         Me.Label41.TabIndex = 92
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = "Addl Cess Rate"
         '
         'txtAddlCessRt
         '
@@ -878,7 +878,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label38.Name = "Label38"
         Me.Label38.Size = New System.Drawing.Size(110, 20)
         Me.Label38.TabIndex = 94
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "Addl Cess Amount"
         '
         'txtAddlCessAmt
         '
@@ -900,7 +900,7 @@ Partial Class frmPurTranWholesaleGST
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(110, 20)
         Me.Label39.TabIndex = 97
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = "Bin"
         '
         'DataGridView1
         '
