@@ -107,6 +107,10 @@ Public Class ImportPurchaseBill
             End If
             Dim qty As Decimal = CDec(it.Qty), free As Decimal = CDec(it.FreeQty), rate As Decimal = CDec(it.UnitPrice), ratio As Decimal = item("ConversionRatio")
             Dim totQty As Decimal = qty + free, disc As Decimal = -Math.Abs(CDec(it.Discount))
+            If totQty <= 0 OrElse rate <= 0 Then ' the line window's own checks
+                MessageBox.Show(If(totQty <= 0, "Blank quantity: ", "Blank Rate: ") & it.PrdDesc)
+                Exit Sub
+            End If
             Dim taxable As Decimal = If(ModuleMain1.oOPTION1.TaxonFreePurchase, totQty, qty) * rate + If(ModuleMain1.oOPTION1.TaxAfterDiscPurchase, disc, 0)
             Dim taxAmt As Decimal = taxable * pct * 0.01D
             Dim netAmt As Decimal = qty * rate + taxAmt + disc
