@@ -1119,7 +1119,7 @@ CREATE TABLE [dbo].[gstinfo](
 	[Addr2] [nvarchar](200) NULL,
 	[Loc] [nvarchar](200) NULL,
 	[Pin] [nvarchar](200) NULL,
-	[Stcd] [nvarchar](200) NULL,
+	[Stcd] [int] NULL,
 	[Ph] [nvarchar](200) NULL,
 	[Em] [nvarchar](200) NULL,
 	[ExportPath] [nvarchar](200) NULL
