@@ -1202,7 +1202,7 @@ FROM acclist a
 WHERE a.is_ledger < 2 AND a.hID <> 6
 GO
 CREATE VIEW [dbo].[CustomerList] AS
-SELECT a.hID, a.hID AS CrAccID, a.accGUID, a.nm, a.identifier, a.PrimaryLavelID, d.T6, d.id1 AS ID1
+SELECT a.hID, a.hID AS CrAccID, a.accGUID, a.nm, a.identifier, a.PrimaryLavelID, d.T3, d.T6, d.id1 AS ID1, d.N1
 FROM acclist a
 	LEFT OUTER JOIN accdetails d ON d.accID = a.hID
 WHERE a.PrimaryLavelID = 35
