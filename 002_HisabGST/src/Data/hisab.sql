@@ -1141,6 +1141,7 @@ CREATE TABLE [dbo].[documents](
 GO
 CREATE TABLE [dbo].[exportoption](
 	[DataFrequency] [nvarchar](200) NULL,
+	[SAS] [nvarchar](200) NULL,
 	[Sale] [nvarchar](200) NULL,
 	[Purchase] [nvarchar](200) NULL,
 	[RetailerID] [nvarchar](100) NULL,

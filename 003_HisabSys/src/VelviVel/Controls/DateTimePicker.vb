@@ -606,13 +606,14 @@ Namespace HisabSys.Controls
             End Select
         End Sub
         ''' <summary>
-        ''' Keeps oldValue, the Escape target, in step with navigation. With no rows, oldValue is
+        ''' Keeps oldValue, the Escape target, in step with navigation. With no current row (no rows,
+        ''' or a new source's rows before its position is set, as Mono reports them), oldValue is
         ''' left unchanged.
         ''' </summary>
         Private Sub oBS_v_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles oBS_v.PositionChanged
             If oBS_v IsNot Nothing And oBS_Field IsNot Nothing Then
 
-                If oBS_v.Count > 0 Then
+                If oBS_v.Position >= 0 Then
                     If oBS_v.Current.Item(oBS_Field) Is Nothing OrElse oBS_v.Current.Item(oBS_Field) Is DBNull.Value Then
                         oldValue_v = oLIB.Dates.DateNull
                     Else
