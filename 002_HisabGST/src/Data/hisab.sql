@@ -1361,6 +1361,12 @@ SELECT t.ItemID, MAX(t.ItemGUID) AS ItemGUID, t.referance, MAX(t.batch) AS batch
 FROM ItemTran t
 GROUP BY t.ItemID, t.referance
 GO
+-- A batch's stock with its expiry, which the expiry write-off (frmExpiryAdjustmant) lists up to a date.
+CREATE VIEW [dbo].[ExpiryStockAll] AS
+SELECT t.ItemID, t.referance, MAX(t.batch) AS batch, MAX(t.expdt) AS ExpDt, MAX(t.mrpall) AS mrpall, SUM(t.SignedSaleQty) AS SaleQty
+FROM ItemTran t
+GROUP BY t.ItemID, t.referance
+GO
 CREATE VIEW [dbo].[BatchStockDetails] AS
 SELECT t.ItemID, t.ItemGUID, t.referance, t.batch, t.expdt AS ExpDt, t.mrpall, t.TradeRate, t.idiscPercent, t.TradeDiscPercent, t.LotPercent,
 	t.SignedSaleQty AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
