@@ -963,6 +963,48 @@ CREATE TABLE [dbo].[itemhsn](
 	[gstpercent] [decimal](18, 4) NULL
 )
 GO
+-- Other names of an item; Year Ending carries them to the new year whole (SELECT *), so no identity.
+CREATE TABLE [dbo].[ItemAlias](
+	[itemID] [int] NULL,
+	[itemAlias] [nvarchar](100) NULL
+)
+GO
+-- Layouts of purchase bill files to import: the title and data lines, and the column of each field. Year Ending
+-- carries them to the new year, each with a new hID.
+CREATE TABLE [dbo].[ImportMaster](
+	[hID] [int] IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[ImportType] [nvarchar](50) NULL,
+	[ImportStyle] [nvarchar](50) NULL,
+	[FileType] [nvarchar](20) NULL,
+	[DateFormatChar] [nvarchar](20) NULL,
+	[TitleLineNumber] [int] NULL,
+	[DataStartFrom] [int] NULL,
+	[DataEndSpecifier] [nvarchar](50) NULL,
+	[InvoiceNumberRow] [int] NULL,
+	[InvoiceNumberCol] [int] NULL,
+	[InvoiceDateRow] [int] NULL,
+	[InvoiceDateCol] [int] NULL,
+	[ItemName] [int] NULL,
+	[ItemPacking] [int] NULL,
+	[Hsn] [int] NULL,
+	[Batch] [int] NULL,
+	[Expiry] [int] NULL,
+	[MRP] [int] NULL,
+	[Qty] [int] NULL,
+	[Freeqty] [int] NULL,
+	[TaxRate] [int] NULL,
+	[sgst] [int] NULL,
+	[BillRate] [int] NULL,
+	[IDisc] [int] NULL,
+	[TDisc] [int] NULL,
+	[CessPercent] [int] NULL,
+	[NccdPercent] [int] NULL,
+	[SpecialDiscAmt] [int] NULL,
+	[ExtraAddAmt] [int] NULL,
+	[ExtraDiscAmt] [int] NULL,
+	[SaleRate] [int] NULL
+)
+GO
 CREATE TABLE [dbo].[waybill_invoice](
 	[Supply] [nvarchar](200) NULL,
 	[Type] [nvarchar](200) NULL,
@@ -1729,6 +1771,11 @@ SELECT t.referance, MAX(t.ItemID) AS ItemID, MAX(t.expdt) AS ExpDt, SUM(t.Signed
 FROM ItemTran t
 GROUP BY t.referance
 HAVING SUM(t.SignedSaleQty) > 0
+GO
+-- The item lines with their signed stock and purchase rate, which Year Ending nets per item and referance.
+CREATE VIEW [dbo].[ItemStockByReferance] AS
+SELECT t.ItemID, t.SignedSaleQty, t.prate, t.referance
+FROM ItemTran t
 GO
 CREATE VIEW [dbo].[RouteMfgItemSales] AS
 SELECT t.hID, t.JournalID, j.journal_dt, j.voucher_id AS Voucher_id, a.nm AS CrParty, r.nm AS Route, r.hGUID AS RouteGUID, d.id1 AS RouteID,
