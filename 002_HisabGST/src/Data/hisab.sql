@@ -297,6 +297,9 @@ CREATE TABLE [dbo].[journal](
 	[entryScreen] [nvarchar](50) NULL,
 	[is_memo] [bit] NULL DEFAULT (0),
 	[isprinted] [bit] NULL DEFAULT (0),
+	[ItemsConsume] [decimal](18, 4) NULL DEFAULT (0),
+	[ItemsProduce] [decimal](18, 4) NULL DEFAULT (0),
+	[ManufacuringExpense] [decimal](18, 4) NULL DEFAULT (0),
 	[create_user] [int] NULL,
 	[createTime] [datetime] NULL DEFAULT (getdate()),
 	[edit_user] [int] NULL,
@@ -2117,6 +2120,9 @@ CREATE PROCEDURE [dbo].[usp_AddManufacturing]
 	@dr_amt decimal(18, 4) = NULL,
 	@isprinted bit = NULL,
 	@edit_user int = NULL,
+	@ItemsConsume decimal(18, 4) = NULL,
+	@ItemsProduce decimal(18, 4) = NULL,
+	@ManufacuringExpense decimal(18, 4) = NULL,
 	@IS_SUCCESS bit = 0 OUTPUT,
 	@ERROR_CODE int = 0 OUTPUT,
 	@ERROR_MSG varchar(100) = '' OUTPUT
@@ -2202,17 +2208,19 @@ BEGIN
 	IF @dr_side IS NULL SET @dr_side = 1
 	IF @journalGUID IS NULL OR LTRIM(RTRIM(@journalGUID)) = '' SET @journalGUID = CONVERT(varchar(36), NEWID())
 	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
-		dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
+		dr_amt, dr_side, entryScreen, is_memo, isprinted, ItemsConsume, ItemsProduce, ManufacuringExpense, create_user, createTime)
 	VALUES (@journalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @DrAccID, @CrAccID,
 		(SELECT accGUID FROM acclist WHERE hID = @DrAccID), (SELECT accGUID FROM acclist WHERE hID = @CrAccID),
-		ISNULL(@dr_amt, 0), @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
+		ISNULL(@dr_amt, 0), @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0),
+		ISNULL(@ItemsConsume, 0), ISNULL(@ItemsProduce, 0), ISNULL(@ManufacuringExpense, 0), @create_user, GETDATE())
 	DECLARE @jid int
 	SET @jid = @@IDENTITY
 	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
-		dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
+		dr_amt, dr_side, entryScreen, is_memo, isprinted, ItemsConsume, ItemsProduce, ManufacuringExpense, create_user, createTime)
 	VALUES (@journalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @CrAccID, @DrAccID,
 		(SELECT accGUID FROM acclist WHERE hID = @CrAccID), (SELECT accGUID FROM acclist WHERE hID = @DrAccID),
-		ISNULL(@dr_amt, 0), 1 - @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
+		ISNULL(@dr_amt, 0), 1 - @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0),
+		ISNULL(@ItemsConsume, 0), ISNULL(@ItemsProduce, 0), ISNULL(@ManufacuringExpense, 0), @create_user, GETDATE())
 	SET @IS_SUCCESS = 1
 	SET @ERROR_CODE = 0
 	SET @ERROR_MSG = 'Saved'
@@ -3013,6 +3021,9 @@ CREATE PROCEDURE [dbo].[usp_EditManufacturing]
 	@voucher_no int = NULL,
 	@dr_amt decimal(18, 4) = NULL,
 	@create_user int = NULL,
+	@ItemsConsume decimal(18, 4) = NULL,
+	@ItemsProduce decimal(18, 4) = NULL,
+	@ManufacuringExpense decimal(18, 4) = NULL,
 	@IS_SUCCESS bit = 0 OUTPUT,
 	@ERROR_CODE int = 0 OUTPUT,
 	@ERROR_MSG varchar(100) = '' OUTPUT
@@ -3035,6 +3046,8 @@ BEGIN
 		journal_dt = ISNULL(@journal_dt, journal_dt), voucher_id = ISNULL(@voucher_id, voucher_id), voucher_no = ISNULL(@voucher_no, voucher_no),
 		EntryType = ISNULL(@EntryType, EntryType), entryScreen = ISNULL(@entryScreen, entryScreen), journal_remarks = ISNULL(@journal_remarks, journal_remarks),
 		dr_amt = ISNULL(@dr_amt, dr_amt), is_memo = ISNULL(@is_memo, is_memo),
+		ItemsConsume = ISNULL(@ItemsConsume, ItemsConsume), ItemsProduce = ISNULL(@ItemsProduce, ItemsProduce),
+		ManufacuringExpense = ISNULL(@ManufacuringExpense, ManufacuringExpense),
 		edit_user = @edit_user, editTime = GETDATE()
 	WHERE journalGUID = @journalGUID
 	UPDATE journal SET DrAccGUID = (SELECT accGUID FROM acclist WHERE acclist.hID = journal.DrAccID),
