@@ -91,9 +91,27 @@ CREATE TABLE [dbo].[accdetails](
 	[id1] [int] NULL,
 	[id2] [int] NULL,
 	[id3] [int] NULL,
+	[ID4] [int] NULL,
+	[ID5] [int] NULL,
 	[N1] [int] NULL,
 	[N2] [int] NULL,
-	[N3] [int] NULL
+	[N3] [int] NULL,
+	[N4] [int] NULL,
+	[N5] [int] NULL,
+	[D1] [datetime] NULL,
+	[D2] [datetime] NULL,
+	[D3] [datetime] NULL,
+	[D4] [datetime] NULL,
+	[D5] [datetime] NULL,
+	[YN1] [bit] NULL,
+	[YN2] [bit] NULL,
+	[YN3] [bit] NULL,
+	[YN4] [bit] NULL,
+	[YN5] [bit] NULL,
+	[create_user] [int] NULL,
+	[createTime] [datetime] NULL DEFAULT (getdate()),
+	[edit_user] [int] NULL,
+	[editTime] [datetime] NULL
 )
 GO
 CREATE TABLE [dbo].[ListGroup](
@@ -121,7 +139,9 @@ CREATE TABLE [dbo].[ListMaster](
 	[is_inactive] [bit] NULL DEFAULT (0),
 	[isReadonly] [bit] NULL DEFAULT (0),
 	[create_user] [int] NULL,
-	[createTime] [datetime] NULL DEFAULT (getdate())
+	[createTime] [datetime] NULL DEFAULT (getdate()),
+	[edit_user] [int] NULL,
+	[editTime] [datetime] NULL
 )
 GO
 CREATE TABLE [dbo].[Units](
@@ -184,7 +204,55 @@ CREATE TABLE [dbo].[itemdetails](
 	[LastTradeRate] [decimal](18, 4) NULL,
 	[LastMRP] [decimal](18, 4) NULL,
 	[LastIdisPer] [decimal](6, 2) NULL,
-	[YN1] [bit] NULL DEFAULT (0)
+	[YN1] [bit] NULL DEFAULT (0),
+	[create_user] [int] NULL,
+	[createTime] [datetime] NULL DEFAULT (getdate()),
+	[edit_user] [int] NULL,
+	[editTime] [datetime] NULL,
+	[LastExcise] [decimal](18, 4) NULL,
+	[LastIssue] [datetime] NULL,
+	[ABC_Cat] [nvarchar](10) NULL,
+	[HML_Cat] [nvarchar](10) NULL,
+	[VED_Cat] [nvarchar](10) NULL,
+	[Catg] [nvarchar](50) NULL,
+	[Rank_Val] [decimal](18, 4) NULL,
+	[Ranking] [int] NULL,
+	[Cum_VAL] [decimal](18, 4) NULL,
+	[Cum_Per] [decimal](18, 4) NULL,
+	[T1] [nvarchar](200) NULL,
+	[T2] [nvarchar](200) NULL,
+	[T3] [nvarchar](200) NULL,
+	[T4] [nvarchar](200) NULL,
+	[T5] [nvarchar](200) NULL,
+	[T6] [nvarchar](200) NULL,
+	[T7] [nvarchar](200) NULL,
+	[T8] [nvarchar](200) NULL,
+	[T9] [nvarchar](200) NULL,
+	[T10] [nvarchar](200) NULL,
+	[N1] [decimal](18, 4) NULL,
+	[N2] [decimal](18, 4) NULL,
+	[N3] [decimal](18, 4) NULL,
+	[N4] [decimal](18, 4) NULL,
+	[N5] [decimal](18, 4) NULL,
+	[N6] [decimal](18, 4) NULL,
+	[N7] [decimal](18, 4) NULL,
+	[N8] [decimal](18, 4) NULL,
+	[N9] [decimal](18, 4) NULL,
+	[N10] [decimal](18, 4) NULL,
+	[id1] [int] NULL,
+	[id2] [int] NULL,
+	[id3] [int] NULL,
+	[id4] [int] NULL,
+	[id5] [int] NULL,
+	[D1] [datetime] NULL,
+	[D2] [datetime] NULL,
+	[D3] [datetime] NULL,
+	[D4] [datetime] NULL,
+	[D5] [datetime] NULL,
+	[YN2] [bit] NULL,
+	[YN3] [bit] NULL,
+	[YN4] [bit] NULL,
+	[YN5] [bit] NULL
 )
 GO
 CREATE TABLE [dbo].[VoucherSerial](
@@ -229,6 +297,9 @@ CREATE TABLE [dbo].[journal](
 	[entryScreen] [nvarchar](50) NULL,
 	[is_memo] [bit] NULL DEFAULT (0),
 	[isprinted] [bit] NULL DEFAULT (0),
+	[ItemsConsume] [decimal](18, 4) NULL DEFAULT (0),
+	[ItemsProduce] [decimal](18, 4) NULL DEFAULT (0),
+	[ManufacuringExpense] [decimal](18, 4) NULL DEFAULT (0),
 	[create_user] [int] NULL,
 	[createTime] [datetime] NULL DEFAULT (getdate()),
 	[edit_user] [int] NULL,
@@ -895,6 +966,48 @@ CREATE TABLE [dbo].[itemhsn](
 	[gstpercent] [decimal](18, 4) NULL
 )
 GO
+-- Other names of an item; Year Ending carries them to the new year whole (SELECT *), so no identity.
+CREATE TABLE [dbo].[ItemAlias](
+	[itemID] [int] NULL,
+	[itemAlias] [nvarchar](100) NULL
+)
+GO
+-- Layouts of purchase bill files to import: the title and data lines, and the column of each field. Year Ending
+-- carries them to the new year, each with a new hID.
+CREATE TABLE [dbo].[ImportMaster](
+	[hID] [int] IDENTITY(1,1) NOT NULL PRIMARY KEY,
+	[ImportType] [nvarchar](50) NULL,
+	[ImportStyle] [nvarchar](50) NULL,
+	[FileType] [nvarchar](20) NULL,
+	[DateFormatChar] [nvarchar](20) NULL,
+	[TitleLineNumber] [int] NULL,
+	[DataStartFrom] [int] NULL,
+	[DataEndSpecifier] [nvarchar](50) NULL,
+	[InvoiceNumberRow] [int] NULL,
+	[InvoiceNumberCol] [int] NULL,
+	[InvoiceDateRow] [int] NULL,
+	[InvoiceDateCol] [int] NULL,
+	[ItemName] [int] NULL,
+	[ItemPacking] [int] NULL,
+	[Hsn] [int] NULL,
+	[Batch] [int] NULL,
+	[Expiry] [int] NULL,
+	[MRP] [int] NULL,
+	[Qty] [int] NULL,
+	[Freeqty] [int] NULL,
+	[TaxRate] [int] NULL,
+	[sgst] [int] NULL,
+	[BillRate] [int] NULL,
+	[IDisc] [int] NULL,
+	[TDisc] [int] NULL,
+	[CessPercent] [int] NULL,
+	[NccdPercent] [int] NULL,
+	[SpecialDiscAmt] [int] NULL,
+	[ExtraAddAmt] [int] NULL,
+	[ExtraDiscAmt] [int] NULL,
+	[SaleRate] [int] NULL
+)
+GO
 CREATE TABLE [dbo].[waybill_invoice](
 	[Supply] [nvarchar](200) NULL,
 	[Type] [nvarchar](200) NULL,
@@ -1051,7 +1164,7 @@ CREATE TABLE [dbo].[gstinfo](
 	[Addr2] [nvarchar](200) NULL,
 	[Loc] [nvarchar](200) NULL,
 	[Pin] [nvarchar](200) NULL,
-	[Stcd] [nvarchar](200) NULL,
+	[Stcd] [int] NULL,
 	[Ph] [nvarchar](200) NULL,
 	[Em] [nvarchar](200) NULL,
 	[ExportPath] [nvarchar](200) NULL
@@ -1073,6 +1186,7 @@ CREATE TABLE [dbo].[documents](
 GO
 CREATE TABLE [dbo].[exportoption](
 	[DataFrequency] [nvarchar](200) NULL,
+	[SAS] [nvarchar](200) NULL,
 	[Sale] [nvarchar](200) NULL,
 	[Purchase] [nvarchar](200) NULL,
 	[RetailerID] [nvarchar](100) NULL,
@@ -1134,7 +1248,7 @@ FROM acclist a
 WHERE a.is_ledger < 2 AND a.hID <> 6
 GO
 CREATE VIEW [dbo].[CustomerList] AS
-SELECT a.hID, a.hID AS CrAccID, a.accGUID, a.nm, a.identifier, a.PrimaryLavelID, d.T6, d.id1 AS ID1
+SELECT a.hID, a.hID AS CrAccID, a.accGUID, a.nm, a.identifier, a.PrimaryLavelID, d.T3, d.T6, d.id1 AS ID1, d.N1
 FROM acclist a
 	LEFT OUTER JOIN accdetails d ON d.accID = a.hID
 WHERE a.PrimaryLavelID = 35
@@ -1289,6 +1403,12 @@ GO
 CREATE VIEW [dbo].[BatchStockAll] AS
 SELECT t.ItemID, MAX(t.ItemGUID) AS ItemGUID, t.referance, MAX(t.batch) AS batch, MAX(t.expdt) AS ExpDt, MAX(t.mrpall) AS mrpall,
 	MAX(t.TradeRate) AS TradeRate, SUM(t.SignedSaleQty) AS SaleQty
+FROM ItemTran t
+GROUP BY t.ItemID, t.referance
+GO
+-- A batch's stock with its expiry, which the expiry write-off (frmExpiryAdjustmant) lists up to a date.
+CREATE VIEW [dbo].[ExpiryStockAll] AS
+SELECT t.ItemID, t.referance, MAX(t.batch) AS batch, MAX(t.expdt) AS ExpDt, MAX(t.mrpall) AS mrpall, SUM(t.SignedSaleQty) AS SaleQty
 FROM ItemTran t
 GROUP BY t.ItemID, t.referance
 GO
@@ -1655,6 +1775,11 @@ FROM ItemTran t
 GROUP BY t.referance
 HAVING SUM(t.SignedSaleQty) > 0
 GO
+-- The item lines with their signed stock and purchase rate, which Year Ending nets per item and referance.
+CREATE VIEW [dbo].[ItemStockByReferance] AS
+SELECT t.ItemID, t.SignedSaleQty, t.prate, t.referance
+FROM ItemTran t
+GO
 CREATE VIEW [dbo].[RouteMfgItemSales] AS
 SELECT t.hID, t.JournalID, j.journal_dt, j.voucher_id AS Voucher_id, a.nm AS CrParty, r.nm AS Route, r.hGUID AS RouteGUID, d.id1 AS RouteID,
 	m.nm AS MFG, i.mfgID, i.nm, t.totqty AS TotQty, t.NetAmt
@@ -1995,6 +2120,9 @@ CREATE PROCEDURE [dbo].[usp_AddManufacturing]
 	@dr_amt decimal(18, 4) = NULL,
 	@isprinted bit = NULL,
 	@edit_user int = NULL,
+	@ItemsConsume decimal(18, 4) = NULL,
+	@ItemsProduce decimal(18, 4) = NULL,
+	@ManufacuringExpense decimal(18, 4) = NULL,
 	@IS_SUCCESS bit = 0 OUTPUT,
 	@ERROR_CODE int = 0 OUTPUT,
 	@ERROR_MSG varchar(100) = '' OUTPUT
@@ -2080,17 +2208,19 @@ BEGIN
 	IF @dr_side IS NULL SET @dr_side = 1
 	IF @journalGUID IS NULL OR LTRIM(RTRIM(@journalGUID)) = '' SET @journalGUID = CONVERT(varchar(36), NEWID())
 	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
-		dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
+		dr_amt, dr_side, entryScreen, is_memo, isprinted, ItemsConsume, ItemsProduce, ManufacuringExpense, create_user, createTime)
 	VALUES (@journalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @DrAccID, @CrAccID,
 		(SELECT accGUID FROM acclist WHERE hID = @DrAccID), (SELECT accGUID FROM acclist WHERE hID = @CrAccID),
-		ISNULL(@dr_amt, 0), @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
+		ISNULL(@dr_amt, 0), @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0),
+		ISNULL(@ItemsConsume, 0), ISNULL(@ItemsProduce, 0), ISNULL(@ManufacuringExpense, 0), @create_user, GETDATE())
 	DECLARE @jid int
 	SET @jid = @@IDENTITY
 	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
-		dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
+		dr_amt, dr_side, entryScreen, is_memo, isprinted, ItemsConsume, ItemsProduce, ManufacuringExpense, create_user, createTime)
 	VALUES (@journalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @CrAccID, @DrAccID,
 		(SELECT accGUID FROM acclist WHERE hID = @CrAccID), (SELECT accGUID FROM acclist WHERE hID = @DrAccID),
-		ISNULL(@dr_amt, 0), 1 - @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
+		ISNULL(@dr_amt, 0), 1 - @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0),
+		ISNULL(@ItemsConsume, 0), ISNULL(@ItemsProduce, 0), ISNULL(@ManufacuringExpense, 0), @create_user, GETDATE())
 	SET @IS_SUCCESS = 1
 	SET @ERROR_CODE = 0
 	SET @ERROR_MSG = 'Saved'
@@ -2891,6 +3021,9 @@ CREATE PROCEDURE [dbo].[usp_EditManufacturing]
 	@voucher_no int = NULL,
 	@dr_amt decimal(18, 4) = NULL,
 	@create_user int = NULL,
+	@ItemsConsume decimal(18, 4) = NULL,
+	@ItemsProduce decimal(18, 4) = NULL,
+	@ManufacuringExpense decimal(18, 4) = NULL,
 	@IS_SUCCESS bit = 0 OUTPUT,
 	@ERROR_CODE int = 0 OUTPUT,
 	@ERROR_MSG varchar(100) = '' OUTPUT
@@ -2913,6 +3046,8 @@ BEGIN
 		journal_dt = ISNULL(@journal_dt, journal_dt), voucher_id = ISNULL(@voucher_id, voucher_id), voucher_no = ISNULL(@voucher_no, voucher_no),
 		EntryType = ISNULL(@EntryType, EntryType), entryScreen = ISNULL(@entryScreen, entryScreen), journal_remarks = ISNULL(@journal_remarks, journal_remarks),
 		dr_amt = ISNULL(@dr_amt, dr_amt), is_memo = ISNULL(@is_memo, is_memo),
+		ItemsConsume = ISNULL(@ItemsConsume, ItemsConsume), ItemsProduce = ISNULL(@ItemsProduce, ItemsProduce),
+		ManufacuringExpense = ISNULL(@ManufacuringExpense, ManufacuringExpense),
 		edit_user = @edit_user, editTime = GETDATE()
 	WHERE journalGUID = @journalGUID
 	UPDATE journal SET DrAccGUID = (SELECT accGUID FROM acclist WHERE acclist.hID = journal.DrAccID),
