@@ -12,8 +12,13 @@ Public Class DbTests
 
     ' Business and system data on SQL Server, catalog hisab, as MainSql.Config sets them.
     Friend Shared Sub UseCatalog(db As String)
+        With New Config.Init(Sec) ' the licence settings of the start (MainSql.Config)
+            .SetAuthentication(eAuthoringMode.HisabKeyGen, "20271231", "<KEY_VALUE>")
+            .SetAppLockData("HisabGSTV1.NET.4.5.2", "PUT-APP-LOCK-PASSWORD-HERE", 56478)
+        End With
         SystemData.Master.InitProductName(Sec, SqlServerStandIn.Home & "\", "Hisab GST") ' install folder (DATA\, BIN\)
         SystemData.Master.InitSysDatabaseType(Sec, eDataBaseTyp.SQLServer)
+        GetType(SystemData.Master).GetMethod("GetTcpIpFromTxtFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing) ' the server's address (tcpip.txt), as Config.Init.Submit reads it
         Dim d As New DataManager.SQL(SystemData.Master.LoginNm, db, SystemData.Master.LoginPwd(Sec), True)
     End Sub
 
