@@ -1,7 +1,7 @@
 ' Stand-in for the WMI provider behind System.Management: builds the Win32_* instances the
 ' program asks for from Linux sources (/proc/cpuinfo, /sys/class/dmi/id, /sys/block,
-' /dev/disk/by-uuid, /etc/machine-id, the network interfaces). A value that cannot be read is
-' Nothing, as an empty WMI property is.
+' /dev/disk/by-uuid, /etc/machine-id, the network interfaces, CUPS's printers). A value that
+' cannot be read is Nothing, as an empty WMI property is.
 Imports System.IO
 Imports System.Net.NetworkInformation
 
@@ -256,6 +256,12 @@ Namespace System.Management
                     list.Add(New ManagementObject(cls, Pairs(
                         "SerialNumber", MachineId(),
                         "Version", Environment.OSVersion.Version.ToString())))
+                Case "win32_printer"
+                    ' CUPS's printers, as System.Drawing lists them; CUPS has no offline switch as Windows has
+                    Dim defaultName As String = New Drawing.Printing.PrinterSettings().PrinterName
+                    For Each p As String In Drawing.Printing.PrinterSettings.InstalledPrinters
+                        list.Add(New ManagementObject(cls, Pairs("Name", p, "Default", p = defaultName, "WorkOffline", False)))
+                    Next
                 Case Else
                     Throw New ManagementException("Invalid class")
             End Select

@@ -156,7 +156,8 @@ Namespace System.Management
 
     Public Class SelectQuery
         Private ReadOnly className_v As String
-        ''' <summary>Takes a class name, or a "SELECT * FROM class" query.</summary>
+        Private ReadOnly condition_v As String = ""
+        ''' <summary>Takes a class name, or a "SELECT * FROM class [WHERE condition]" query.</summary>
         Public Sub New(ByVal queryOrClassName As String)
             Dim q As String = If(queryOrClassName, "").Trim()
             Dim words() As String = q.Split(New Char() {" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
@@ -164,7 +165,19 @@ Namespace System.Management
             For i As Integer = 0 To words.Length - 2
                 If String.Equals(words(i), "FROM", StringComparison.OrdinalIgnoreCase) Then className_v = words(i + 1)
             Next
+            Dim w As Integer = q.IndexOf(" WHERE ", StringComparison.OrdinalIgnoreCase)
+            If w >= 0 Then condition_v = q.Substring(w + 7)
         End Sub
+        ''' <summary>Whether an instance meets the condition: property = value terms joined by AND, a value
+        ''' quoted ('...', \' for a quote) or TRUE/FALSE, compared without case as WQL does.</summary>
+        Friend Function Matches(ByVal mo As ManagementObject) As Boolean
+            For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(condition_v, "(\w+)\s*=\s*('(?:\\'|''|[^'])*'|\w+)")
+                Dim value As String = m.Groups(2).Value
+                If value.StartsWith("'") Then value = value.Substring(1, value.Length - 2).Replace("\'", "'").Replace("''", "'")
+                If Not String.Equals(Convert.ToString(mo(m.Groups(1).Value)), value, StringComparison.OrdinalIgnoreCase) Then Return False
+            Next
+            Return True
+        End Function
         Public ReadOnly Property ClassName As String
             Get
                 Return className_v
@@ -182,7 +195,7 @@ Namespace System.Management
             query_v = New SelectQuery(queryString)
         End Sub
         Public Function [Get]() As ManagementObjectCollection
-            Return New ManagementObjectCollection(MachineInfo.Instances(query_v.ClassName))
+            Return New ManagementObjectCollection(MachineInfo.Instances(query_v.ClassName).Where(AddressOf query_v.Matches).ToList())
         End Function
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub

@@ -46,7 +46,7 @@ Namespace HisabSys.Reports
 
             ' Queries WMI, so an unknown printer name also yields False. True needs at least one
             ' matching printer that is not marked WorkOffline.
-            Return GetObject("winmgmts:\\.\root\CIMV2").ExecQuery("SELECT * FROM Win32_Printer WHERE " & strQuery & " AND WorkOffline = FALSE").Count <> 0 'True: specific printer is online, False: specific printer is offline
+            Return New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_Printer WHERE " & strQuery & " AND WorkOffline = FALSE").Get().Count <> 0 'True: specific printer is online, False: specific printer is offline
         End Function
 
         Public Shared Function IsPrinterON() As Boolean
