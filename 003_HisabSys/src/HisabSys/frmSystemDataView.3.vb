@@ -6,7 +6,7 @@ Partial Class frmSystemDataView
     ''' Fills the header with product, framework, runtime and Windows versions, lists module
     ''' versions and file dates, then fills the option tabs and the permit data.
     ''' </summary>
-    Private Sub frmSystemDataView_Load(sender As Object, e As EventArgs)
+    Private Sub frmSystemDataView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         btnProjCodeGenerator.Visible = oLIB.IsDelopingMode
         btnThememaker.Visible = oLIB.IsDelopingMode
         PictureBox1.image = SystemData.Master.Logo : Label2.Text = "[" & SystemData.Master.ProductName & "] " & My.Application.Info.Title & ", v " & My.Application.Info.Version.ToString

@@ -1,0 +1,41 @@
+Imports NUnit.Framework
+Imports HisabSys
+Imports HisabSys.DataMaster
+
+''' <summary>Jobs of the masters, entries and system menus run to their result as a user runs them, through the main
+''' window's menu handler (EntryTests.Menu) in a company as the entry tests make it, with the item bought and sold there.</summary>
+<TestFixture>
+Public Class FormJobTests
+    Private Shared Item As Object
+
+    <OneTimeSetUp>
+    Public Shared Sub OpenCompany()
+        EntryTests.OpenCompany()
+        Call New EntryTests().ItemIsBoughtAndSoldWithItsLinesAndLedgers() ' Test Soap, bought on bill P-1 and sold
+        Item = oSQL.Run.GetValue("SELECT hID FROM ItemsList WHERE nm = 'Test Soap'")
+    End Sub
+
+    <OneTimeTearDown>
+    Public Shared Sub DeleteCompany()
+        EntryTests.DeleteCompany()
+    End Sub
+
+    ' Utility > View Options: the viewer shows the system, database and licence values (not its designer texts), the
+    ' project code and theme makers stay hidden outside developing mode, and the Win and Dos report makers open.
+    <Test>
+    Public Sub ViewOptionsShowsTheValuesAndOpensTheReportMakers()
+        Dim seen As New List(Of String), opened As New List(Of String), mark As Action(Of Form) = Sub(f) opened.Add(f.GetType.Name)
+        EntryTests.Menu("ViewOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSystemDataView", Sub(f)
+                                       seen.AddRange({"LabelSp8", "LabelSp131", "LabelSp4", "LabelSp2", "LabelSp285"}.Select(Function(n) EntryTests.Ctl(Of Control)(f, n).Text))
+                                       seen.AddRange({"btnProjCodeGenerator", "btnThememaker"}.Select(Function(n) EntryTests.Ctl(Of Control)(f, n).Visible.ToString))
+                                       EntryTests.Click(f, "btnWinRepo")
+                                       EntryTests.Click(f, "btnDosRepo")
+                                   End Sub},
+             {"frmWinReport", mark}, {"frmDosReport", mark}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        ' product, business catalog, the start's licence mode and permit date, the backup file (the last part the window fills)
+        Assert.AreEqual({"Hisab GST", "hisab", "HisabKeyGen", "20271231", "hisab.bak", "False", "False"}, seen)
+        Assert.AreEqual({"frmWinReport", "frmDosReport"}, opened)
+    End Sub
+End Class
