@@ -38,4 +38,22 @@ Public Class FormJobTests
         Assert.AreEqual({"Hisab GST", "hisab", "HisabKeyGen", "20271231", "hisab.bak", "False", "False"}, seen)
         Assert.AreEqual({"frmWinReport", "frmDosReport"}, opened)
     End Sub
+
+    ' List-tables > Customers: a customer added, then Edit, a new contact, Save: the edit is stored and the route, group
+    ' and state the customer had stay.
+    <Test>
+    Public Sub CustomerEditIsSaved()
+        EntryTests.Menu("ToolStripMenuItemCustomer_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmCustomer", Sub(f)
+                                 EntryTests.Click(f, "btnAdd")
+                                 EntryTests.Type(f, "txtNM", "Ravi Medicals")
+                                 EntryTests.Click(f, "btnEdit")
+                                 EntryTests.Click(f, "btnEdit") ' Edit
+                                 EntryTests.Type(f, "txtContact", "9830012345")
+                                 EntryTests.Click(f, "btnEdit") ' Save
+                             End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual("9830012345|77|35|19", oSQL.Run.GetValue("SELECT RTRIM(d.T1) + '|' + CONVERT(varchar(9), d.id1) + '|' + CONVERT(varchar(9), a.underGroupID) + '|' + CONVERT(varchar(9), a.StateCode)" &
+                                                               " FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = 'Ravi Medicals'"))
+    End Sub
 End Class

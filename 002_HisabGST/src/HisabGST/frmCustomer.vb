@@ -55,9 +55,9 @@ Public Class frmCustomer
             txtContact.SetBindTrim(obs1, "T1")
             txtCrPeriod.SetBindTrim(obs1, "N1")
             txtCreditAmt.SetBindTrim(obs1, "N2")
-            cboRoute.SetBind(obs1, "id1")
+            cboRoute.SetBind(obs1, "id1", "SelectedValue")
 
-            cboUnderGroup.SetBind(obs, "underGroupID")
+            cboUnderGroup.SetBind(obs, "underGroupID", "SelectedValue")
 
             txtBank.SetBindTrim(obs1, "T2")
             txtVAT.SetBindTrim(obs1, "T3")
@@ -65,7 +65,7 @@ Public Class frmCustomer
             txtRegNo.SetBindTrim(obs1, "T4")
             txtPIN.SetBindTrim(obs1, "T5")
             txtTCS.SetBindTrim(obs1, "T6")
-            cboState.SetBind(obs, "StateCode")
+            cboState.SetBind(obs, "StateCode", "SelectedValue")
             txtSecurity.SetBindTrim(obs1, "T7")
             txtEmail.SetBindTrim(obs1, "T8")
             txtCountry.SetBindTrim(obs1, "T9")
