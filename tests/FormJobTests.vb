@@ -56,4 +56,40 @@ Public Class FormJobTests
         Assert.AreEqual("9830012345|77|35|19", oSQL.Run.GetValue("SELECT RTRIM(d.T1) + '|' + CONVERT(varchar(9), d.id1) + '|' + CONVERT(varchar(9), a.underGroupID) + '|' + CONVERT(varchar(9), a.StateCode)" &
                                                                " FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = 'Ravi Medicals'"))
     End Sub
+
+    ' Entry-level > Service > Service Provide: a bill to the customer with a line of 2 x 150 entered in its details; as
+    ' the details close, the bill's total is posted to the journal.
+    <Test>
+    Public Sub ServiceBillPostsItsTotal()
+        EntryTests.Menu("ServiceProvideToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmServiceProvide", Sub(f)
+                                       EntryTests.Click(f, "btnAdd")
+                                       EntryTests.Pick(f, "cboCrAc", "Customer")
+                                       EntryTests.Click(f, "btnEdit")
+                                       EntryTests.Click(f, "btnOpenDetails")
+                                   End Sub},
+             {"frmServiceTran", Sub(f)
+                                    EntryTests.Pick(f, "cboItem", "Test Soap")
+                                    EntryTests.Type(f, "txtQty", "2")
+                                    EntryTests.Type(f, "txtRate", "150")
+                                    EntryTests.Click(f, "btnAdd")
+                                End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(300, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'ServiceOutward' AND CrAccID = 35"))
+    End Sub
+
+    ' Entry-level > Purchase Register: the saved bill P-1 shown as the window opens, Open Details lists its line, and
+    ' closing the details saves the bill again without an error.
+    <Test>
+    Public Sub SavedPurchaseReopensItsLines()
+        Dim bill = "", lines = ""
+        EntryTests.Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmPurchaseMedicineWholesale", Sub(f)
+                                                  bill = EntryTests.Ctl(Of Control)(f, "txtVouNum").Text.Trim
+                                                  EntryTests.Click(f, "btnOpenDetails")
+                                              End Sub},
+             {"frmPurTranWholesaleGST", Sub(f) lines = String.Join(";", EntryTests.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).FormattedValue & "," & r.Cells(1).FormattedValue).Where(Function(l) l <> ","))}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual({"P-1", "Test Soap,10.00"}, {bill, lines})
+    End Sub
 End Class

@@ -62,7 +62,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             Me.dtJournalDt.SetBind(Me.obs, "journal_dt")
             Me.txtVouNum.SetBind(Me.obs, "voucher_id")
             Me.txtDrAmt.SetBind(Me.obs, "dr_amt")
-            Me.cboCrAc.SetBind(Me.obs, "CrAccID")
+            Me.cboCrAc.SetBind(Me.obs, "CrAccID", "SelectedValue")
             Me.txtNarration.SetBind(Me.obs, "journal_remarks")
             Me.txtAddDescription.SetBind(Me.obs1, "AddDescription")
             Me.txtAddAmt.SetBind(Me.obs1, "AddAmt")

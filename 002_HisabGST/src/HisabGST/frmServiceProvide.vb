@@ -56,7 +56,7 @@ Partial Public Class frmServiceProvide
             dtJournalDt.SetBind(obs, "journal_dt")
             txtVouNum.SetBind(obs, "voucher_id")
             txtDrAmt.SetBind(obs, "dr_amt")
-            cboCrAc.SetBind(obs, "CrAccID")
+            cboCrAc.SetBind(obs, "CrAccID", "SelectedValue")
             txtNarration.SetBind(obs, "journal_remarks")
 
 
