@@ -92,4 +92,25 @@ Public Class FormJobTests
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual({"P-1", "Test Soap,10.00"}, {bill, lines})
     End Sub
+
+    ' Entry-level > Stock Journal: a new voucher saved, then its first production line: Test Soap and its purchased batch
+    ' picked (its rates come in), 3 of it, Save: the line is stored under the voucher.
+    <Test>
+    Public Sub StockJournalTakesItsFirstProductionLine()
+        EntryTests.Menu("StockJournalToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmStockJournal", Sub(f)
+                                     EntryTests.Click(f, "btnAdd")
+                                     EntryTests.Click(f, "btnEdit")
+                                     EntryTests.Click(f, "btnProduction")
+                                 End Sub},
+             {"frmItemsProduction", Sub(f)
+                                        EntryTests.Click(f, "btnAdd")
+                                        EntryTests.Type(f, "txtQty", "3")
+                                        EntryTests.Click(f, "btnEdit")
+                                    End Sub},
+             {"frmItemListGrid", Sub(l) EntryTests.Row(l, "nm", "Test Soap")},
+             {"frmLOOKList", AddressOf EntryTests.Batch}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(3, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE journalGUID IN (SELECT journalGUID FROM journal WHERE entryScreen = 'StockJournal') AND ItemID = " & Item))
+    End Sub
 End Class

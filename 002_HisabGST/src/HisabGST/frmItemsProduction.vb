@@ -937,8 +937,10 @@ Public Class frmItemsProduction
     ''' </summary>
     Private Sub oAEM1_BeforeAdd(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.BeforeAdd
         Try
-            lnItemID = obs.Current("ItemID")
-            tmpHID = obs.Current("hID")
+            If obs.Count > 0 Then
+                lnItemID = obs.Current("ItemID")
+                tmpHID = obs.Current("hID")
+            End If
         Catch ex As Exception
             clsCommon.ShowError(ex)
         End Try
