@@ -1,0 +1,116 @@
+Imports NUnit.Framework
+Imports HisabSys
+Imports HisabSys.DataMaster
+
+''' <summary>Jobs of the masters, entries and system menus run to their result as a user runs them, through the main
+''' window's menu handler (EntryTests.Menu) in a company as the entry tests make it, with the item bought and sold there.</summary>
+<TestFixture>
+Public Class FormJobTests
+    Private Shared Item As Object
+
+    <OneTimeSetUp>
+    Public Shared Sub OpenCompany()
+        EntryTests.OpenCompany()
+        Call New EntryTests().ItemIsBoughtAndSoldWithItsLinesAndLedgers() ' Test Soap, bought on bill P-1 and sold
+        Item = oSQL.Run.GetValue("SELECT hID FROM ItemsList WHERE nm = 'Test Soap'")
+    End Sub
+
+    <OneTimeTearDown>
+    Public Shared Sub DeleteCompany()
+        EntryTests.DeleteCompany()
+    End Sub
+
+    ' Utility > View Options: the viewer shows the system, database and licence values (not its designer texts), the
+    ' project code and theme makers stay hidden outside developing mode, and the Win and Dos report makers open.
+    <Test>
+    Public Sub ViewOptionsShowsTheValuesAndOpensTheReportMakers()
+        Dim seen As New List(Of String), opened As New List(Of String), mark As Action(Of Form) = Sub(f) opened.Add(f.GetType.Name)
+        EntryTests.Menu("ViewOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSystemDataView", Sub(f)
+                                       seen.AddRange({"LabelSp8", "LabelSp131", "LabelSp4", "LabelSp2", "LabelSp285"}.Select(Function(n) EntryTests.Ctl(Of Control)(f, n).Text))
+                                       seen.AddRange({"btnProjCodeGenerator", "btnThememaker"}.Select(Function(n) EntryTests.Ctl(Of Control)(f, n).Visible.ToString))
+                                       EntryTests.Click(f, "btnWinRepo")
+                                       EntryTests.Click(f, "btnDosRepo")
+                                   End Sub},
+             {"frmWinReport", mark}, {"frmDosReport", mark}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        ' product, business catalog, the start's licence mode and permit date, the backup file (the last part the window fills)
+        Assert.AreEqual({"Hisab GST", "hisab", "HisabKeyGen", "20271231", "hisab.bak", "False", "False"}, seen)
+        Assert.AreEqual({"frmWinReport", "frmDosReport"}, opened)
+    End Sub
+
+    ' List-tables > Customers: a customer added, then Edit, a new contact, Save: the edit is stored and the route, group
+    ' and state the customer had stay.
+    <Test>
+    Public Sub CustomerEditIsSaved()
+        EntryTests.Menu("ToolStripMenuItemCustomer_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmCustomer", Sub(f)
+                                 EntryTests.Click(f, "btnAdd")
+                                 EntryTests.Type(f, "txtNM", "Ravi Medicals")
+                                 EntryTests.Click(f, "btnEdit")
+                                 EntryTests.Click(f, "btnEdit") ' Edit
+                                 EntryTests.Type(f, "txtContact", "9830012345")
+                                 EntryTests.Click(f, "btnEdit") ' Save
+                             End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual("9830012345|77|35|19", oSQL.Run.GetValue("SELECT RTRIM(d.T1) + '|' + CONVERT(varchar(9), d.id1) + '|' + CONVERT(varchar(9), a.underGroupID) + '|' + CONVERT(varchar(9), a.StateCode)" &
+                                                               " FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = 'Ravi Medicals'"))
+    End Sub
+
+    ' Entry-level > Service > Service Provide: a bill to the customer with a line of 2 x 150 entered in its details; as
+    ' the details close, the bill's total is posted to the journal.
+    <Test>
+    Public Sub ServiceBillPostsItsTotal()
+        EntryTests.Menu("ServiceProvideToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmServiceProvide", Sub(f)
+                                       EntryTests.Click(f, "btnAdd")
+                                       EntryTests.Pick(f, "cboCrAc", "Customer")
+                                       EntryTests.Click(f, "btnEdit")
+                                       EntryTests.Click(f, "btnOpenDetails")
+                                   End Sub},
+             {"frmServiceTran", Sub(f)
+                                    EntryTests.Pick(f, "cboItem", "Test Soap")
+                                    EntryTests.Type(f, "txtQty", "2")
+                                    EntryTests.Type(f, "txtRate", "150")
+                                    EntryTests.Click(f, "btnAdd")
+                                End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(300, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'ServiceOutward' AND CrAccID = 35"))
+    End Sub
+
+    ' Entry-level > Purchase Register: the saved bill P-1 shown as the window opens, Open Details lists its line, and
+    ' closing the details saves the bill again without an error.
+    <Test>
+    Public Sub SavedPurchaseReopensItsLines()
+        Dim bill = "", lines = ""
+        EntryTests.Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmPurchaseMedicineWholesale", Sub(f)
+                                                  bill = EntryTests.Ctl(Of Control)(f, "txtVouNum").Text.Trim
+                                                  EntryTests.Click(f, "btnOpenDetails")
+                                              End Sub},
+             {"frmPurTranWholesaleGST", Sub(f) lines = String.Join(";", EntryTests.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).FormattedValue & "," & r.Cells(1).FormattedValue).Where(Function(l) l <> ","))}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual({"P-1", "Test Soap,10.00"}, {bill, lines})
+    End Sub
+
+    ' Entry-level > Stock Journal: a new voucher saved, then its first production line: Test Soap and its purchased batch
+    ' picked (its rates come in), 3 of it, Save: the line is stored under the voucher.
+    <Test>
+    Public Sub StockJournalTakesItsFirstProductionLine()
+        EntryTests.Menu("StockJournalToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmStockJournal", Sub(f)
+                                     EntryTests.Click(f, "btnAdd")
+                                     EntryTests.Click(f, "btnEdit")
+                                     EntryTests.Click(f, "btnProduction")
+                                 End Sub},
+             {"frmItemsProduction", Sub(f)
+                                        EntryTests.Click(f, "btnAdd")
+                                        EntryTests.Type(f, "txtQty", "3")
+                                        EntryTests.Click(f, "btnEdit")
+                                    End Sub},
+             {"frmItemListGrid", Sub(l) EntryTests.Row(l, "nm", "Test Soap")},
+             {"frmLOOKList", AddressOf EntryTests.Batch}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(3, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE journalGUID IN (SELECT journalGUID FROM journal WHERE entryScreen = 'StockJournal') AND ItemID = " & Item))
+    End Sub
+End Class
