@@ -620,9 +620,17 @@ Partial Public Class Session
         If type IsNot Nothing AndAlso Not CStr(o(1)).Equals(type.Trim, StringComparison.OrdinalIgnoreCase) Then Return Nothing
         Return Catalog.Oid(CStr(o(0)))
     End Function
+    ''' <summary>The names of main's objects by id, read once a statement (OBJECT_NAME runs on each row of a catalog view).</summary>
+    Friend NamesById As Dictionary(Of Integer, Object)
     Public Function ObjectName(id As Integer) As Object
-        Dim o = ObjectsOf("main").FirstOrDefault(Function(r) Catalog.Oid(CStr(r(0))) = id)
-        Return If(o Is Nothing, Nothing, o(0))
+        If NamesById Is Nothing Then
+            NamesById = New Dictionary(Of Integer, Object)
+            For Each r In ObjectsOf("main")
+                If Not NamesById.ContainsKey(Catalog.Oid(CStr(r(0)))) Then NamesById(Catalog.Oid(CStr(r(0)))) = r(0)
+            Next
+        End If
+        Dim o As Object = Nothing
+        Return If(NamesById.TryGetValue(id, o), o, Nothing)
     End Function
     Public Function ObjectDefinition(id As Integer) As Object
         Dim o = Server.Query(Conn, "SELECT name, definition FROM __objects").FirstOrDefault(Function(r) Catalog.Oid(CStr(r(0))) = id)
@@ -633,6 +641,20 @@ Partial Public Class Session
         If o Is Nothing Then Return Nothing
         Dim cols = Server.Query(Conn, "PRAGMA table_xinfo(" & Q(CStr(o)) & ")")
         Return If(colId >= 1 AndAlso colId <= cols.Count, cols(colId - 1)(1), Nothing)
+    End Function
+    Public Function IdentityProperty(id As Integer, prop As String) As Object
+        Dim o = ObjectName(id)
+        If o Is Nothing Then Return Nothing
+        Dim r = Server.Query(Conn, "SELECT seed, inc FROM __ident WHERE tbl=@p0", o)
+        Return If(r.Count = 0, Nothing, r(0)(If(prop.Equals("IncrementValue", StringComparison.OrdinalIgnoreCase), 1, 0)))
+    End Function
+    Public Function ColLength(tbl As String, col As String) As Object
+        Dim j = 0
+        Dim nm = SplitName(Lex(tbl), j)
+        Dim sch As String
+        Try : sch = SchemaOf(nm.Item1) : Catch : Return Nothing : End Try
+        Dim r = Server.Query(Conn, "SELECT type FROM pragma_table_xinfo(@p0, @p1) WHERE name=@p2 COLLATE NOCASE", nm.Item2, sch, col)
+        Return If(r.Count = 0, Nothing, CObj(CLng(Catalog.MaxLength(If(Catalog.PragmaType(ToStr(r(0)(0))), New ColInfo With {.Type = "sql_variant"})))))
     End Function
     Public Function IdentCurrent(tbl As String) As Object
         Dim j = 0
@@ -702,7 +724,7 @@ Public Module Catalog
             Case Else : Return c.Type
         End Select
     End Function
-    Private Function MaxLength(c As ColInfo) As Integer
+    Friend Function MaxLength(c As ColInfo) As Integer
         Select Case c.Type
             Case "int", "real", "smallmoney", "smalldatetime" : Return 4
             Case "bigint", "float", "money", "datetime", "timestamp" : Return 8
@@ -811,10 +833,10 @@ Public Module Catalog
             Case "sys.identity_columns"
                 cols = ColCols : rows = colRows(True)
             Case "sys.types", "sys.systypes"
-                cols = "name nvarchar(128) COLLATE CI, system_type_id tinyint, user_type_id int, xtype tinyint, max_length smallint, precision tinyint, scale tinyint, is_nullable bit, is_user_defined bit, is_table_type bit, schema_id int"
+                cols = "name nvarchar(128) COLLATE CI, system_type_id tinyint, user_type_id int, xtype tinyint, max_length smallint, precision tinyint, scale tinyint, is_nullable bit, is_user_defined bit, is_table_type bit, schema_id int, is_assembly_type bit"
                 For Each kv In TypeIds
                     Dim ct = ParseType(kv.Key)
-                    rows.Add(New Object() {kv.Key, kv.Value, kv.Value, kv.Value, If(ct Is Nothing, 8000, MaxLength(ct)), If(ct Is Nothing, 0, DefaultPrec(ct)), 0L, 1L, 0L, 0L, 4L})
+                    rows.Add(New Object() {kv.Key, kv.Value, kv.Value, kv.Value, If(ct Is Nothing, 8000, MaxLength(ct)), If(ct Is Nothing, 0, DefaultPrec(ct)), 0L, 1L, 0L, 0L, 4L, 0L})
                 Next
             Case "sys.server_principals", "sys.syslogins", "sys.sql_logins"
                 cols = "name nvarchar(128) COLLATE CI, principal_id int, sid varbinary(85), type char(1), type_desc nvarchar(60), is_disabled bit, create_date datetime, default_database_name nvarchar(128), loginname nvarchar(128) COLLATE CI"

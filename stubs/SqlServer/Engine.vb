@@ -556,6 +556,7 @@ Partial Public Class Session
     ''' <summary>Translates a statement, attaches the databases it names, builds the catalog tables it reads.</summary>
     Private Function Prepare(t As List(Of Tok)) As SqliteCommand
         Dim tr = NewTranslator()
+        NamesById = Nothing
         Dim sql = tr.Translate(t)
         For Each db In tr.Databases
             SchemaOf(db)
@@ -616,7 +617,8 @@ Partial Public Class Session
                 Dim c = Catalog.ParseType(decl(i))
                 If c Is Nothing Then c = InferType(rows, i)
                 c.Name = rd.GetName(i)
-                If Not PlainName.IsMatch(c.Name) AndAlso Not cmd.CommandText.Contains("""" & c.Name.Replace("""", """""") & """") Then c.Name = ""
+                ' SQLite names a column with no alias by its expression's text, which SQL Server leaves unnamed (a view's named column keeps its name)
+                If Not PlainName.IsMatch(c.Name) AndAlso Not cmd.CommandText.Contains("""" & c.Name.Replace("""", """""") & """") AndAlso Literal.Replace(cmd.CommandText, "''").Contains(Literal.Replace(c.Name, "''")) Then c.Name = ""
                 If baseTbl(i) IsNot Nothing AndAlso baseCol(i) IsNot Nothing Then
                     c.Identity = IsIdentity(If(baseDb(i), "main"), baseTbl(i), baseCol(i))
                     If NoBrowse OrElse FmtOnly Then
@@ -649,6 +651,7 @@ Partial Public Class Session
         Return ic.Equals(col, StringComparison.OrdinalIgnoreCase)
     End Function
     Private Shared ReadOnly PlainName As New Regex("^[A-Za-z_@#][\w@#$]*$")
+    Private Shared ReadOnly Literal As New Regex("'(?:[^']|'')*'")
     Private Shared ReadOnly CanonDate As New Regex("^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}(\.\d{3})?$")
     Private Shared Function InferType(rows As List(Of Object()), i As Integer) As ColInfo
         Dim hasL = False, hasD = False, hasS = False, hasB = False, allDate = True, maxLen = 0, scale = 0
@@ -851,12 +854,21 @@ Partial Public Class Session
         Dim j = intoI + 1
         Dim nm = SplitName(t, j)
         Dim sel = t.Take(intoI).Concat(t.Skip(j)).ToList()
-        Dim r = Query(sel)
+        ' read from one table (SELECT ... INTO t2 FROM t1 [WHERE ...]), a column keeps its NOT NULL, as SQL Server keeps it
+        Dim nb = NoBrowse, f = IndexAtDepth0(sel, "FROM"), e = f + 1
+        Dim src = If(f > 0, SplitName(sel, e), Nothing)
+        NoBrowse = src IsNot Nothing AndAlso (e = sel.Count OrElse sel(e).Is1("WHERE")) AndAlso ObjectId(Join(sel.GetRange(f + 1, e - f - 1)), "U") IsNot Nothing
+        Dim r As Tuple(Of List(Of ColInfo), List(Of Object()))
+        Try
+            r = Query(sel)
+        Finally
+            NoBrowse = nb
+        End Try
         Dim sch = SchemaOf(If(nm.Item2.StartsWith("#"), "tempdb", nm.Item1))
         Dim defs As New List(Of String)
         Dim ident As Tuple(Of String, Long, Long) = Nothing
         For Each c In r.Item1
-            defs.Add(Q(c.Name) & " " & Catalog.TypeDecl(c) & If(c.Type.Contains("char") OrElse c.Type.Contains("text"), " COLLATE CI", ""))
+            defs.Add(Q(c.Name) & " " & Catalog.TypeDecl(c) & If(c.Type.Contains("char") OrElse c.Type.Contains("text"), " COLLATE CI", "") & If(c.Nullable, "", " NOT NULL"))
             If c.Identity AndAlso ident Is Nothing Then ident = Tuple.Create(c.Name, 1L, 1L)
         Next
         Server.Exec(Conn, "CREATE TABLE " & Q(sch) & "." & Q(nm.Item2) & " (" & String.Join(", ", defs) & ")")

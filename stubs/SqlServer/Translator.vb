@@ -295,6 +295,7 @@ Public Class Translator
         ForXml(x)
         Funcs(x)
         Top(x)
+        CaseTerms(x)
         Plus(x, 0, x.Count - 1)
         UpdateFrom(x)
         Misc(x)
@@ -529,7 +530,8 @@ Public Class Translator
         {"USER_NAME", "t_suser"}, {"HOST_NAME", "t_host"}, {"OBJECTPROPERTY", "t_objprop"}, {"OBJECT_DEFINITION", "t_object_definition"},
         {"FILE_NAME", "t_file_name"}, {"COL_NAME", "t_col_name"}, {"SCOPE_IDENTITY", "t_identity"}, {"IDENT_CURRENT", "t_ident_current"},
         {"ERROR_MESSAGE", "t_error_message"}, {"ERROR_NUMBER", "t_error_number"}, {"ERROR_LINE", "t_zero"}, {"ERROR_SEVERITY", "t_zero"}, {"ERROR_STATE", "t_zero"}, {"ERROR_PROCEDURE", "t_null"},
-        {"SERVERPROPERTY", "t_serverproperty"}, {"SQUARE", "t_square"}, {"POWER", "t_power"}, {"ASCII", "unicode"}, {"UNICODE", "unicode"}, {"NCHAR", "char"}, {"CHAR", "char"}, {"SIGN", "sign"}, {"REVERSE", "t_reverse"}, {"PATINDEX", "t_patindex"}, {"QUOTENAME", "t_quotename"}, {"EOMONTH", "t_eomonth"}}
+        {"SERVERPROPERTY", "t_serverproperty"}, {"SQUARE", "t_square"}, {"POWER", "t_power"}, {"ASCII", "unicode"}, {"UNICODE", "unicode"}, {"NCHAR", "char"}, {"CHAR", "char"}, {"SIGN", "sign"}, {"REVERSE", "t_reverse"}, {"PATINDEX", "t_patindex"}, {"QUOTENAME", "t_quotename"}, {"EOMONTH", "t_eomonth"},
+        {"IDENTITYPROPERTY", "t_identityproperty"}, {"COL_LENGTH", "t_col_length"}}
 
     ''' <summary>Built-in functions, CONVERT/CAST, DATE* parts, @@ globals.</summary>
     Private Sub Funcs(x As List(Of Tok))
@@ -602,6 +604,20 @@ Public Class Translator
         "SELECT", "FROM", "WHERE", "AND", "OR", "NOT", "THEN", "ELSE", "WHEN", "END", "AS", "ON", "BETWEEN", "LIKE", "IS", "IN", "CASE",
         "ORDER", "GROUP", "BY", "HAVING", "SET", "VALUES", "UNION", "ALL", "DISTINCT", "TOP", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "FULL", "CROSS",
         "INTO", "UPDATE", "DELETE", "INSERT", "ASC", "DESC", "EXISTS", "RETURN", "LIMIT", "WHILE", "IF", "PRINT", "ESCAPE", "OVER", "PARTITION", "EXEC", "EXECUTE", "DECLARE"}
+
+    ''' <summary>CASE ... END beside an arithmetic operator -> (CASE ... END), so that Plus takes it whole as one term.</summary>
+    Private Sub CaseTerms(x As List(Of Tok))
+        Dim arith = Function(j As Integer) j >= 0 AndAlso j < x.Count AndAlso x(j).Kind = TK.Op AndAlso "+-*/%".Contains(x(j).Text)
+        For i = x.Count - 1 To 0 Step -1
+            If Not x(i).Is1("CASE") Then Continue For
+            Dim d = 0, e = i
+            For e = i To x.Count - 1
+                If x(e).Is1("CASE") Then d += 1
+                If x(e).Is1("END") Then d -= 1 : If d = 0 Then Exit For
+            Next
+            If e < x.Count AndAlso (arith(i - 1) OrElse arith(e + 1)) Then x.Insert(e + 1, New Tok(TK.RP, ")")) : x.Insert(i, New Tok(TK.LP, "("))
+        Next
+    End Sub
 
     ''' <summary>Rewrites a + b chains into t_add(a, b) so that strings concatenate and numbers add.</summary>
     Private Sub Plus(x As List(Of Tok), from As Integer, [to] As Integer)
@@ -738,7 +754,7 @@ Public Class Translator
             If x(j).Kind = TK.RP Then d -= 1
             If d = 0 AndAlso x(j).Is1("FROM") Then f = j : Exit For
         Next
-        If f < 0 Then Return
+        If f < 0 Then SetNames(x) : Return
         ' find the target in the FROM list: a table whose alias or name is target
         Dim tStart = -1, tEnd = -1, tableToks As List(Of Tok) = Nothing
         d = 0
@@ -761,7 +777,7 @@ Public Class Translator
             End If
             k += 1
         End While
-        If tStart < 0 Then Return
+        If tStart < 0 Then SetNames(x) : Return
         ' remove target from FROM; if it was followed by JOIN, turn the first JOIN's ON into WHERE condition
         Dim onCond As List(Of Tok) = Nothing
         If tStart = f + 1 Then
@@ -775,8 +791,12 @@ Public Class Translator
                 x.RemoveRange(tStart, nx - tStart + 1)
             ElseIf jw > nx Then
                 ' the joined table keeps its place; its ON condition moves to WHERE
-                Dim tblEnd = jw
-                While tblEnd < x.Count AndAlso Not x(tblEnd).Is1("ON") : tblEnd += 1 : End While
+                Dim tblEnd = jw : d = 0
+                While tblEnd < x.Count AndAlso Not (d = 0 AndAlso x(tblEnd).Is1("ON")) ' the ON of the join, not one inside a joined (subquery)
+                    If x(tblEnd).Kind = TK.LP Then d += 1
+                    If x(tblEnd).Kind = TK.RP Then d -= 1
+                    tblEnd += 1
+                End While
                 Dim cEnd = tblEnd + 1 : d = 0
                 While cEnd < x.Count
                     If x(cEnd).Kind = TK.LP Then d += 1
@@ -814,13 +834,18 @@ Public Class Translator
         Dim head As New List(Of Tok)(tableToks)
         If Not tableToks.Last().Text.Equals(target, StringComparison.OrdinalIgnoreCase) Then head.Add(New Tok(TK.Word, "AS")) : head.Add(New Tok(TK.Ident, target))
         x.RemoveRange(1, tk1) : x.InsertRange(1, head)
-        ' SET a.col = -> SET col =
+        SetNames(x)
+    End Sub
+    ''' <summary>SET a.col = / SET db.dbo.T.col = -> SET col = (SQLite names the column alone).</summary>
+    Private Sub SetNames(x As List(Of Tok))
         Dim setI = x.FindIndex(Function(z) z.Is1("SET"))
-        Dim q = setI + 1 : d = 0
-        While q + 2 < x.Count AndAlso Not (d = 0 AndAlso x(q).Is1("FROM", "WHERE"))
+        Dim q = setI + 1, d = 0
+        While setI > 0 AndAlso q + 2 < x.Count AndAlso Not (d = 0 AndAlso x(q).Is1("FROM", "WHERE"))
             If x(q).Kind = TK.LP Then d += 1
             If x(q).Kind = TK.RP Then d -= 1
-            If d = 0 AndAlso (q = setI + 1 OrElse x(q - 1).Kind = TK.Comma) AndAlso x(q + 1).Kind = TK.Dot AndAlso x(q).IsName Then x.RemoveRange(q, 2)
+            While d = 0 AndAlso q + 1 < x.Count AndAlso (q = setI + 1 OrElse x(q - 1).Kind = TK.Comma) AndAlso x(q + 1).Kind = TK.Dot AndAlso x(q).IsName
+                x.RemoveRange(q, 2)
+            End While
             q += 1
         End While
     End Sub
@@ -1162,6 +1187,8 @@ Public Module SqlFuncs
         F(c, "t_schema_name", Function(a) "dbo")
         F(c, "t_col_name", Function(a) If(N(a(0)), Nothing, s.ColName(CInt(ToLong(a(0))), CInt(ToLong(a(1))))), False)
         F(c, "t_file_name", Function(a) If(N(a(0)), Nothing, s.Database & If(ToLong(a(0)) = 1, "_dat", "_log")), False)
+        F(c, "t_identityproperty", Function(a) If(N(a(0)) OrElse N(a(1)), Nothing, s.IdentityProperty(CInt(ToLong(a(0))), ToStr(a(1)))), False)
+        F(c, "t_col_length", Function(a) If(N(a(0)) OrElse N(a(1)), Nothing, s.ColLength(ToStr(a(0)), ToStr(a(1)))), False)
         F(c, "t_ident_current", Function(a) If(N(a(0)), Nothing, s.IdentCurrent(ToStr(a(0)))), False)
         F(c, "t_dbprop", Function(a) If(N(a(0)), Nothing, Server.DbProperty(ToStr(a(0)), ToStr(a(1)))), False)
         F(c, "t_serverproperty", Function(a)
