@@ -14,6 +14,7 @@ Public Class DbTests
     Friend Shared Sub UseCatalog(db As String)
         SystemData.Master.InitProductName(Sec, SqlServerStandIn.Home & "\", "Hisab GST") ' install folder (DATA\, BIN\)
         SystemData.Master.InitSysDatabaseType(Sec, eDataBaseTyp.SQLServer)
+        GetType(SystemData.Master).GetMethod("GetTcpIpFromTxtFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing) ' the server's address (tcpip.txt), as Config.Init.Submit reads it
         Dim d As New DataManager.SQL(SystemData.Master.LoginNm, db, SystemData.Master.LoginPwd(Sec), True)
     End Sub
 
@@ -99,7 +100,7 @@ Public Class DbTests
     ' A voucher saved as the entry screens save it (SalesGST, frmPurchaseMedicineWholesale, CashbookPaymentNew); returns
     ' the row the screen shows (hID, journalGUID), which its item lines point at.
     Private Shared ReadOnly Dt As New Date(2024, 5, 10) ' sent as the screens' ToLongDateString text in the program's culture
-    Private Shared Function Voucher(sp As String, entry As String, dr As Integer, cr As Integer, amt As Decimal, side As Integer) As DataRow
+    Friend Shared Function Voucher(sp As String, entry As String, dr As Integer, cr As Integer, amt As Decimal, side As Integer) As DataRow
         Dim ps = Proc(sp, "@journal_dt", SqlDbType.NVarChar, Dt.ToString("D", oLIB.CULTURE.GetIndia), "@EntryType", SqlDbType.Char, entry, "@entryScreen", SqlDbType.Char, entry,
                       "@DrAccID", SqlDbType.Int, dr, "@CrAccID", SqlDbType.Int, cr, "@dr_amt", SqlDbType.Decimal, amt, "@dr_side", SqlDbType.Int, side,
                       "@create_user", SqlDbType.Int, 1)
@@ -108,7 +109,7 @@ Public Class DbTests
     End Function
 
     ' An item line as GaldatecGST (sale) and frmPurTranWholesaleGST (purchase) save it.
-    Private Shared Sub Line(j As DataRow, item As Object, qty As Decimal, rate As Decimal, side As Integer, ref As String)
+    Friend Shared Sub Line(j As DataRow, item As Object, qty As Decimal, rate As Decimal, side As Integer, ref As String)
         Dim ps = Proc("usp_InsertItemTran", "@JournalID", SqlDbType.Int, j("hID"), "@journalGUID", SqlDbType.Char, j("journalGUID"), "@ItemID", SqlDbType.Int, item,
                       "@batch", SqlDbType.NVarChar, "B1", "@qty", SqlDbType.Decimal, qty, "@totqty", SqlDbType.Decimal, qty, "@totSaleQty", SqlDbType.Decimal, qty,
                       "@billRate", SqlDbType.Decimal, rate, "@prate", SqlDbType.Decimal, 60D, "@TaxPercent", SqlDbType.Decimal, 0D, "@TaxableAmt", SqlDbType.Decimal, qty * rate,

@@ -1,0 +1,122 @@
+Imports NUnit.Framework
+Imports HisabSys
+Imports HisabSys.DataMaster
+
+''' <summary>Jobs whose own T-SQL the SQL Server stand-in must run as SQL Server does (x + CASE ... END, UPDATE ... SET
+''' db.dbo.T.col = ... FROM, UPDATE ... FROM ... JOIN (subquery) ON, COL_LENGTH, a view's spaced column names), run as a
+''' user runs them in a company open with an item bought and sold; last year's company holds the same item under
+''' another id.</summary>
+<TestFixture>
+Public Class SqlTests
+    Private Shared Co, Last As String, Item As Object, Ref As String
+
+    <OneTimeSetUp>
+    Public Sub OpenCompanies()
+        DbTests.UseCatalog("hisab")
+        Assert.IsTrue(SystemData.Master.IsValidCompanyTableSure)
+        Last = SystemData.Company.Master.CreateNewCompanyThermo("Last Year Traders", New Date(2023, 4, 1))
+        DbTests.UseCatalog("hisab" & Last)
+        oSQL.Run.NonQuery("INSERT INTO items (nm) VALUES ('Old Filler')")
+        Dim old = Bought("Test Soap", 10D)
+        Co = TestMain.Open("Sql Test Traders")
+        TestMain.LogIn()
+        EntryTests.Main = New HisabGST.aMDIParent_SQL ' the main window whose menu handlers EntryTests.Menu runs
+        Item = Bought("Test Soap", 10D)
+        Assert.AreNotEqual(old, Item)
+        DbTests.Line(DbTests.Voucher("usp_AddPurchaseSale", "Sales", 29, 27, 400D, 0), Item, 4D, 100D, 0, Ref) ' cash sale
+    End Sub
+
+    ''' <summary>An item made and bought for cash (Ref its batch); its id.</summary>
+    Private Shared Function Bought(name As String, qty As Decimal) As Object
+        oSQL.Run.NonQuery("INSERT INTO items (nm) VALUES ('" & name & "')")
+        Dim id = oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = '" & name & "'")
+        Ref = Guid.NewGuid.ToString
+        DbTests.Line(DbTests.Voucher("usp_AddPurchaseSale", "Purchase", 30, 27, qty * 60D, 1), id, qty, 60D, 1, Ref)
+        Return id
+    End Function
+
+    <OneTimeTearDown>
+    Public Sub DeleteCompanies()
+        TestMain.Close(Co, EntryTests.Main) : Co = Nothing
+        TestCompany.Delete(Last) : Last = Nothing
+    End Sub
+
+    ' Utility > Update Database, Mismatch Table (jobs 6, 120): each table's script is read from the catalog views with
+    ' x + CASE ... END; a column added to the company's ListGroup is its one mismatch against the catalog hisab. The form is
+    ' built as Catalog.ModifyStructure builds it: that menu refuses a server's database, as the tests' tcpip.txt names one.
+    <Test>
+    Public Sub TableCompareListsTheChangedTable()
+        oSQL.Run.NonQuery("ALTER TABLE ListGroup ADD Remark nvarchar(20)")
+        Dim report = "", mismatched As New List(Of String), own As New HashSet(Of Form)
+        Dim failed = FormsTests.WithWatch(
+            Sub()
+                Using f As New frmTableCompare With {.cSourceDb = "hisab", .cTargetDb = "hisab" & Co}
+                    own.Add(f)
+                    f.Show()
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EntryTests.Ctl(Of Control)(f, "lblMismatchTable"), {EventArgs.Empty})
+                    mismatched.AddRange(EntryTests.Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object).Select(Function(i) i.ToString))
+                End Using
+            End Sub, own,
+            Function(w)
+                If w.GetType.Name <> "frmActionReport" Then Return False
+                report = Shows(w)
+                w.Later(New MethodInvoker(AddressOf w.Close))
+                Return True
+            End Function)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        CollectionAssert.AreEqual({"ListGroup"}, mismatched, report)
+        StringAssert.Contains("Mismatched tables : 1", report)
+        StringAssert.Contains("Mis-match due to extra field(s) in target table.", report)
+    End Sub
+
+    ' System > Previous Company (job 24): last year's code saved, then the take-over (4th Last Year Company, code 080):
+    ' last year's item lines are copied into the combined database hisab080 with their item ids matched by name to
+    ' this year's (UPDATE db.dbo.T SET db.dbo.T.col = ... FROM).
+    <Test>
+    Public Sub PreviousCompanyTakeOverMatchesTheItemIds()
+        Try
+            EntryTests.Menu("mnuPreviousCompany_Click", New Dictionary(Of String, Action(Of Form)) From {
+                {"frmPreviousCompany", Sub(f)
+                                           EntryTests.Click(f, "btnEdit")
+                                           EntryTests.Type(f, "txtYear1", Last)
+                                           EntryTests.Click(f, "btnEdit") ' Save
+                                           GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EntryTests.Ctl(Of Control)(f, "Label3"), {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+                                       End Sub},
+                {"Form", Sub(f) ' the InputBox of the combined database's code: OK to 080
+                             f.AcceptButton.PerformClick()
+                             f.Hide()
+                         End Sub}})
+            Assert.AreEqual({"New database created successfully. Now import records.", "Records taken from last year successfully", "ID matched completed"}, EntryTests.Said)
+            Assert.AreEqual(Item, oSQL.Run.GetValue("SELECT ItemID FROM hisab080.dbo.CurrentItemTran WHERE dr_side = 1"))
+        Finally
+            oSQL.Run.NonQuery("DROP DATABASE hisab080")
+        End Try
+    End Sub
+
+    ' Utility > Run Programs, Very & Rectify Data (job 122): it ends "Completed Successfully" with no error; the lines of
+    ' an item and batch that came back damaged on a sales return are made invalid (UPDATE ... FROM ... JOIN (subquery)
+    ' ON), others are left valid; COL_LENGTH finds no CompanyGUID column to drop.
+    <Test>
+    Public Sub RunProgramsVerifyAndRectifyCompletes()
+        Dim ret = DbTests.Voucher("usp_AddPurchaseSale", "SalesReturn", 29, 27, 100D, 1), back = Guid.NewGuid.ToString
+        DbTests.Line(ret, Item, 1D, 100D, 1, back)
+        oSQL.Run.NonQuery("UPDATE ItemTran SET remarks = 'Damage' WHERE referance = '" & back & "'")
+        EntryTests.Menu("ToolStripMenuItem2_Click", New Dictionary(Of String, Action(Of Form)) From {
+            {"frmRunPrograms", Sub(f)
+                                   EntryTests.Ctl(Of ListBox)(f, "ListBox1").SelectedIndex = 0
+                                   EntryTests.Click(f, "btnRun")
+                               End Sub}})
+        Assert.AreEqual({"Completed Successfully"}, EntryTests.Said)
+        Assert.AreEqual(0, oSQL.Run.GetValue("SELECT COUNT(*) FROM ItemTran WHERE referance = '" & back & "' AND isvalid = 1"))
+        Assert.AreEqual(2, oSQL.Run.GetValue("SELECT COUNT(*) FROM ItemTran WHERE referance = '" & Ref & "' AND isvalid = 1"))
+    End Sub
+
+    ' Inventory Wise Profit (job 97): the grid shows the view InventoryProfit's columns by their names, spaces and all.
+    <Test>
+    Public Sub InventoryProfitGridShowsTheViewsColumnNames()
+        Dim columns As String = Nothing
+        EntryTests.Menu("InventoryWiseProfitToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+            {"frmInventoryProfit", Sub(f) columns = String.Join("|", EntryTests.Ctl(Of Control)(f, "GridControl1").Controls.OfType(Of DataGridView).Single.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText))}})
+        Assert.AreEqual("Date|Bill No|Party|Item Name|Batch|Qty|Sale Value|Purchase Value|Profit|Profit Percent", columns)
+    End Sub
+End Class
