@@ -69,21 +69,21 @@ Public Class EntryTests
         Assert.GreaterOrEqual(c.SelectedIndex, 0, account)
     End Sub
 
-    Private Shared Sub Choose(f As Form, list As String, item As String)
+    Friend Shared Sub Choose(f As Form, list As String, item As String)
         Dim l = Ctl(Of ListBox)(f, list)
         l.SelectedIndex = l.FindStringExact(item)
         Assert.GreaterOrEqual(l.SelectedIndex, 0, item)
     End Sub
 
     ''' <summary>A row picked in a list window (its BindingSource obs, read as the window is disposed).</summary>
-    Private Shared Sub Row(f As Form, column As String, value As String)
+    Friend Shared Sub Row(f As Form, column As String, value As String)
         Dim obs = CType(f.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), BindingSource)
         obs.Position = obs.List.Cast(Of DataRowView).ToList.FindIndex(Function(r) CStr(r(column)).Trim = value)
         Assert.AreEqual(value, CStr(CType(obs.Current, DataRowView)(column)).Trim)
     End Sub
 
     ''' <summary>The first batch in a batch list (frmLOOKList), double-clicked.</summary>
-    Private Shared Sub Batch(l As Form)
+    Friend Shared Sub Batch(l As Form)
         Dim lv = Ctl(Of ListView)(l, "LstView1")
         lv.Items(0).Selected = True : lv.FocusedItem = lv.Items(0)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})

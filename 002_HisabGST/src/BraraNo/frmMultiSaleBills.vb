@@ -547,8 +547,8 @@ Public Class frmMultiSaleBills
             Dim strFilter As String = ""
             strFilter = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where journal_dt " &
                         "between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
-            ' Len returns 0 for Nothing as well as for empty text.
-            If Len(cboCrAc.Text) > 0 Then
+            ' Len returns 0 for Nothing as well as for empty text; the hint shown while no customer is chosen names none.
+            If Len(cboCrAc.Text) > 0 AndAlso Not cboCrAc.IsShownHint Then
                 strFilter = "select journal_dt,voucher_id,GrossAmt,nm,identifier,journalID from SalesWithJournalID where nm = '" & cboCrAc.Text.Trim.Replace("'", "''") & "' and journal_dt " &
                         "between '" & _DateFrom.ToString.Trim & "'" & " And " & "'" & _DateTo.ToString.Trim & "' ORDER BY journal_dt, voucher_no"
             End If

@@ -236,7 +236,7 @@ Partial Class aMDIParent_SQL
     Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
     Friend WithEvents TaskManagerToolStripMenuItem As ToolStripMenuItem
 
-    Private ReadOnly oACC1 As oAccounts
+    Private ReadOnly oACC1 As New oAccounts
     Private DClock As HisabSys.ZENVAREX.Threaded.Clock
     Private ReadOnly ProcID_calc As Integer
 End Class

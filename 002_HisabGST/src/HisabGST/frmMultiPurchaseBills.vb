@@ -151,7 +151,7 @@ Public Class frmMultiPurchaseBills
 
             ' Matches on the supplier name, trimmed on both sides, not on hID; an empty box lists
             ' all suppliers.
-            If Len(Me.cboCrAc.Text) > 0 Then
+            If Len(Me.cboCrAc.Text) > 0 AndAlso Not Me.cboCrAc.IsShownHint Then
                 Condition = "select journal_dt,voucher_id,GrossAmt,nm,identifier,voucher_no from Purchase where journal_dt between '" & (_DateFrom.ToString.Trim).Replace("'", "''") & "' And '" & (_DateTo.ToString.Trim).Replace("'", "''") & "' And ltrim(rtrim(nm)) = '" & (Me.cboCrAc.Text.Trim).Replace("'", "''") & "'ORDER BY journal_dt, voucher_no"
             End If
 

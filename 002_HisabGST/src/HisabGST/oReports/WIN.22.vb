@@ -298,7 +298,7 @@ Partial Public Class WIN
                     ' prints bold. Otherwise SubHead is indented four spaces, and a row with
                     ' neither prints only the spaces.
                     If Len(MainHead.ToString) > 0 Then .Cols(0).Text = MainHead : .Cols(0).Bold = True _
-                    Else : .Cols(0).Text = "    " & SubHead : .Cols(0).Bold = False
+                    Else .Cols(0).Text = "    " & SubHead : .Cols(0).Bold = False
                     ' Columns 1 and 2 share 140 units. A sub-amount takes the 120-wide column 1,
                     ' and a head total takes the 120-wide column 2. If a row has both, the head
                     ' total widths are set last and win, which leaves the sub-amount in a 20-wide
@@ -320,7 +320,7 @@ Partial Public Class WIN
                     .Cols(3).Text = CreditNote
 
                     If Len(MainHeadAlt.ToString) > 0 Then .Cols(4).Text = MainHeadAlt : .Cols(4).Bold = True _
-                    Else : .Cols(4).Text = "    " & SubHeadAlt : .Cols(4).Bold = False
+                    Else .Cols(4).Text = "    " & SubHeadAlt : .Cols(4).Bold = False
                     If Len(SubHeadValueAlt.ToString) > 0 Then
                         .Cols(5).Width = 120 : .Cols(6).Width = 20
                         .Cols(5).Text = SubHeadValueAlt.ToString
@@ -420,7 +420,7 @@ Partial Public Class WIN
 
                 With Th_A
                     If Len(MainHead.ToString) > 0 Then .Cols(0).Text = MainHead : .Cols(0).Bold = True _
-                    Else : .Cols(0).Text = "    " & SubHead : .Cols(0).Bold = False
+                    Else .Cols(0).Text = "    " & SubHead : .Cols(0).Bold = False
                     If Len(SubHeadValue.ToString) > 0 Then
                         .Cols(1).Width = 120 : .Cols(2).Width = 20
                         .Cols(1).Text = SubHeadValue.ToString
@@ -436,7 +436,7 @@ Partial Public Class WIN
                     .Cols(3).Text = CreditNote
 
                     If Len(MainHeadAlt.ToString) > 0 Then .Cols(4).Text = MainHeadAlt : .Cols(4).Bold = True _
-                    Else : .Cols(4).Text = "    " & SubHeadAlt : .Cols(4).Bold = False
+                    Else .Cols(4).Text = "    " & SubHeadAlt : .Cols(4).Bold = False
                     If Len(SubHeadValueAlt.ToString) > 0 Then
                         .Cols(5).Width = 120 : .Cols(6).Width = 20
                         .Cols(5).Text = SubHeadValueAlt.ToString

@@ -1,0 +1,278 @@
+Imports NUnit.Framework
+Imports HisabSys
+Imports HisabSys.DataMaster
+
+''' <summary>The reports and utilities that need figures, over a company whose data a user made through the program's
+''' own forms: a unit, two items (GST 12 % and 18 %), a supplier and a customer, a purchase and a sale of both items, a
+''' payment to the supplier and a receipt from the customer; beside it a second company with a receipt of its own. Each
+''' job is run from the main window's menu handler (the hidden ones' too), as EntryTests runs the entry jobs.</summary>
+<TestFixture>
+Public Class FinalReportTests
+    Private Shared Co, Co2 As String, Main As HisabGST.aMDIParent_SQL
+    Private Shared ReadOnly Said As List(Of String) = EntryTests.Said
+
+    Private Shared Sub Menu(handler As String, drive As Dictionary(Of String, Action(Of Form)))
+        EntryTests.Menu(handler, drive)
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
+        Return EntryTests.Ctl(Of T)(f, name)
+    End Function
+
+    ''' <summary>Each time a list window opens, the next of the names is picked in it.</summary>
+    Private Shared Function Rows(ParamArray names As String()) As Action(Of Form)
+        Dim q As New Queue(Of String)(names)
+        Return Sub(l) EntryTests.Row(l, "nm", q.Dequeue())
+    End Function
+
+    Private Shared Sub Item(name As String, hsn As String, rate As String)
+        Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               EntryTests.Click(f, "btnAdd")
+                               EntryTests.Type(f, "txtNM", name)
+                               EntryTests.Type(f, "txtHSN", hsn)
+                               EntryTests.Pick(f, "cboUnit", "PCS")
+                               Dim c = Ctl(Of ComboBox)(f, "cboTaxType")
+                               c.SelectedIndex = c.Items.Cast(Of Object).ToList.FindIndex(Function(i) c.GetItemText(i).Contains(rate))
+                               EntryTests.Click(f, "btnEdit")
+                           End Sub}})
+    End Sub
+
+    ''' <summary>A supplier or customer of West Bengal (the company's state) with its GSTIN.</summary>
+    Private Shared Function Party(name As String, gstn As String) As Action(Of Form)
+        Return Sub(f)
+                   EntryTests.Click(f, "btnAdd")
+                   EntryTests.Type(f, "txtNM", name)
+                   EntryTests.Type(f, "TxtAddress", "Kolkata")
+                   EntryTests.Type(f, "txtGSTN", gstn)
+                   Ctl(Of ComboBox)(f, "cboState").SelectedValue = 19
+                   EntryTests.Click(f, "btnEdit")
+               End Sub
+    End Function
+
+    ''' <summary>The lines of an entry's details window: for each, Add (which opens the item list), quantity, rate, Save.</summary>
+    Private Shared Function Lines(ParamArray qtyRate As String()) As Action(Of Form)
+        Return Sub(f)
+                   For i = 0 To qtyRate.Length - 1 Step 2
+                       EntryTests.Click(f, "btnAdd")
+                       EntryTests.Type(f, "txtQty", qtyRate(i))
+                       EntryTests.Type(f, "txtBillRate", qtyRate(i + 1))
+                       If f.GetType.Name = "frmPurTranWholesaleGST" Then
+                           EntryTests.Type(f, "txtTradeRate", qtyRate(i + 1))
+                           EntryTests.Type(f, "txtMrpAll", CStr(CDec(qtyRate(i + 1)) * 2))
+                           CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, 12, 31)
+                       End If
+                       EntryTests.Click(f, "btnEdit")
+                   Next
+               End Sub
+    End Function
+
+    ''' <summary>A cash book voucher: Add, Dr account, Cr account, amount, Save.</summary>
+    Private Shared Function Voucher(dr As String, cr As String, amount As Decimal) As Action(Of Form)
+        Return Sub(f)
+                   EntryTests.Click(f, "btnAdd")
+                   EntryTests.Pick(f, "cboDrAc", dr)
+                   EntryTests.Pick(f, "cboCrAc", cr)
+                   EntryTests.Type(f, "txtDrAmt", amount.ToString)
+                   EntryTests.Click(f, "btnEdit")
+               End Sub
+    End Function
+
+    <OneTimeSetUp>
+    Public Shared Sub MakeCompanyData()
+        Co2 = TestMain.Open("Branch Traders")
+        TestMain.LogIn()
+        Main = New HisabGST.aMDIParent_SQL
+        EntryTests.Main = Main
+        Menu("ReceiptToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookReceiveNew", Voucher("Cash", "Customer", 250D)}})
+        Co = TestCompany.Open("Final Report Traders")
+        IO.Directory.CreateDirectory(SystemData.Master.HisabHome & "Reports\EXPORTS") ' as the build ships it beside HisabGST.exe
+        Menu("SimpleToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"Units_Simple", Sub(f)
+                                  EntryTests.Click(f, "btnAdd")
+                                  EntryTests.Type(f, "txtNM", "Pieces")
+                                  EntryTests.Type(f, "txtSymbol", "PCS")
+                                  EntryTests.Click(f, "btnEdit")
+                              End Sub}})
+        Item("Widget A", "8471", "12%")
+        Item("Gadget B", "8517", "18%")
+        Menu("ToolStripMenuItemSupplier_Click", New Dictionary(Of String, Action(Of Form)) From {{"frmVendor", Party("Sun Suppliers", "19AAACS1234A1Z5")}})
+        Menu("ToolStripMenuItemCustomer_Click", New Dictionary(Of String, Action(Of Form)) From {{"frmCustomer", Party("Moon Retail", "19AABCM5678B1Z2")}})
+        Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"VendorList", Rows("Sun Suppliers")},
+             {"frmPurchaseMedicineWholesale", Sub(f)
+                                                  EntryTests.Click(f, "btnAdd")
+                                                  Ctl(Of Control)(f, "dtJournalDt").Focus() ' the supplier list opens as the date is left
+                                                  EntryTests.Type(f, "txtVouNum", "P-1")
+                                                  EntryTests.Click(f, "btnEdit")
+                                                  EntryTests.Click(f, "btnOpenDetails")
+                                              End Sub},
+             {"frmItemListGrid", Rows("Widget A", "Gadget B")},
+             {"frmPurTranWholesaleGST", Lines("10", "100", "5", "200")}})
+        Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"SalesGST", Sub(f)
+                              EntryTests.Click(f, "btnAdd") ' the customer list opens as the date is left
+                              EntryTests.Pick(f, "cboCrAc", "Moon Retail")
+                              EntryTests.Click(f, "btnEdit")
+                              EntryTests.Click(f, "btnOpenDetails")
+                          End Sub},
+             {"CustomerListRoute", Rows("Moon Retail")},
+             {"frmItemListsStockGrid", Rows("Widget A", "Gadget B")},
+             {"frmLOOKList", AddressOf EntryTests.Batch},
+             {"GaldatecGST", Lines("4", "150", "2", "300")}})
+        Menu("PaymentToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookPaymentNew", Voucher("Sun Suppliers", "Cash", 500D)},
+             {"frmPayableAccountsList", Sub(l) EntryTests.Choose(l, "AccountsList", "Sun Suppliers")}})
+        Menu("ReceiptToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookReceiveNew", Voucher("Cash", "Moon Retail", 300D)}})
+        Assert.AreEqual(8, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal"))
+    End Sub
+
+    <OneTimeTearDown>
+    Public Shared Sub DeleteCompanies()
+        TestMain.Close(Co, Main) : Co = Nothing
+        TestCompany.Delete(Co2) : Co2 = Nothing
+    End Sub
+
+    ''' <summary>The period window answered with the dates it offers.</summary>
+    Private Shared Sub Period(f As Form)
+        EntryTests.Click(f, "btnOK")
+    End Sub
+
+    ''' <summary>The rows of a WinTable preview (frmPRINT_PREVIEW), each its cells' texts joined by |.</summary>
+    Private Shared Function Table(p As Form) As List(Of String)
+        Dim printer = p.GetType.GetField("pdPRINTER", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p)
+        Dim rows = CType(printer.GetType.GetField("pdDocuTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(printer), List(Of Reports.tDocuTbl))
+        Return rows.Select(Function(r) If(r.Cols.Count = 0, r.Text, String.Join("|", r.Cols.Select(Function(c) c.Text.Trim)))).ToList()
+    End Function
+
+    ''' <summary>A report viewer's report name and parameter values, joined by commas.</summary>
+    Private Shared Function Report(v As Form) As String
+        Dim d = CType(CType(v, HisabSAP.frmCRYSTAL_SAP_VIEWER).ViewerRef1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+        Return String.Join(",", d.DataDefinition.ParameterFields.Cast(Of CrystalDecisions.CrystalReports.Engine.ParameterFieldDefinition).Select(Function(x) CStr(x.CurrentValues.Cast(Of CrystalDecisions.Shared.ParameterDiscreteValue).Single.Value)).Prepend(CType(v, HisabSAP.frmCRYSTAL_SAP_VIEWER).myReportName))
+    End Function
+
+    ''' <summary>The report viewers a menu job left open (it shows them, not as dialogs); closed.</summary>
+    Private Shared Function Viewers() As List(Of String)
+        Dim open = Application.OpenForms.OfType(Of HisabSAP.frmCRYSTAL_SAP_VIEWER).ToList(), shown = open.Select(AddressOf Report).ToList()
+        open.ForEach(Sub(v) v.Dispose())
+        Return shown
+    End Function
+
+    ''' <summary>Raises a control's event as the user's mouse or key does (its protected On... method).</summary>
+    Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
+        c.GetType.GetMethod("On" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>A form's grid's rows (its DataTable, or a BindingSource's), each its values joined by |.</summary>
+    Private Shared Function Listed(f As Form, grid As String) As String()
+        Dim source = CType(Ctl(Of Control)(f, grid), Object).DataSource
+        Dim t = If(TypeOf source Is BindingSource, CType(CType(source, BindingSource).DataSource, DataTable), CType(source, DataTable))
+        Return t.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("dd-MM-yyyy"), CStr(v).Trim)))).ToArray()
+    End Function
+
+    ' Print-level > Final Reports > Trial Balance (a hidden menu): the period's end goes to the trial balance report.
+    <Test>
+    Public Sub TrialBalanceReportGetsThePeriodEnd()
+        Menu("TrialBalanceToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}})
+        Assert.AreEqual({"TrialBalance.rpt,31-03-2025"}, Viewers())
+    End Sub
+
+    ' Final Reports > Profit & Loss and Balance Sheet for the company's year: the WinTable preview's rows with the
+    ' trading account (purchase, sales, closing stock at cost, gross profit), the net profit and the balance sheet's
+    ' sides, which agree with the vouchers.
+    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1200.00", "Gross Profit c/o||400.00||Closing Stock||1200.00", "Net Profit c/o||400.00||Gross Profit b/f||400.00")>
+    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1500.00|||Current Assets||1900.00", "Sundry Creditors|1500.00||||Closing Stock|1200.00|", "Profit & Loss Current||400.00|||Sundry Debtors|900.00|", "|||||Cash-in-hand|-200.00|", "Total||1900.00|||Total||1900.00")>
+    Public Sub FinalReportShowsTheYearsFigures(handler As String, ParamArray rows As String())
+        Dim shown As List(Of String) = Nothing
+        Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmPRINT_PREVIEW", Sub(p) shown = Table(p)}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.IsEmpty(rows.Except(shown), String.Join(vbLf, shown))
+    End Sub
+
+    ' Print-level > Multiple Bill Print and Purchase wise Sales for the day of the bills: Find with no party chosen lists
+    ' the day's sale (the e-mail filter off) or purchase; the bill picked is printed as its GST invoice, or the report
+    ' of the sales against the purchase is shown for its voucher.
+    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1200|Moon Retail|Kolkata|3")>
+    <TestCase("PurchaseWiseSalesToolStripMenuItem_Click", "frmMultiPurchaseBills", "31-03-2025|P-1|2000|Sun Suppliers|Kolkata|1", "repoSalesPerPurchase.rpt,1")>
+    Public Sub BillsOfThePeriodAreListedAndPrinted(handler As String, form As String, bill As String, Optional viewer As String = Nothing)
+        Dim rows As String() = Nothing, shown As New List(Of String)
+        Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmCRYSTAL_SAP_VIEWER", Sub(v) shown.Add(Report(v))},
+             {form, Sub(f)
+                        For Each c In f.Controls.Find("ChkFilterValidEmail", True).OfType(Of CheckBox) : c.Checked = False : Next
+                        EntryTests.Click(f, "btnFind")
+                        rows = Listed(f, "GridControl1")
+                        CObj(f.GetType.GetProperty("GridView1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).SelectRow(0)
+                        EntryTests.Click(f, "btnPrint")
+                    End Sub}})
+        Assert.AreEqual({"Completed"}, Said)
+        Assert.AreEqual({bill}, rows)
+        Assert.AreEqual(If(viewer Is Nothing, {}, {viewer}), shown)
+    End Sub
+
+    ' Print-level > Batch Search: the item, its batch and the batch's purchase line opened in its details window, whose
+    ' Open Entry Screen (a hidden button, run by its handler) tells the voucher.
+    <Test>
+    Public Sub BatchSearchFindsThePurchaseOfTheBatch()
+        Dim lines As String() = Nothing, details As String = ""
+        Menu("BatchSearchToolStripMenuItem1_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmBatchSearchNew", Sub(f)
+                                       Dim items = Ctl(Of ListBox)(f, "ItemList1")
+                                       items.SelectedIndex = items.FindStringExact("Widget A")
+                                       Raise(items, "DoubleClick", EventArgs.Empty)
+                                       Dim batches = Ctl(Of ListBox)(f, "BatchList1")
+                                       batches.SelectedIndex = 0
+                                       Raise(batches, "DoubleClick", EventArgs.Empty)
+                                       Dim g = Ctl(Of DataGridView)(f, "DataGridView1")
+                                       lines = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(5).Select(Function(c) c.FormattedValue))).ToArray()
+                                       g.CurrentCell = g.Rows(0).Cells(0)
+                                       Raise(g, "KeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
+                                   End Sub},
+             {"BatchSearchDetails", Sub(f)
+                                        details = Ctl(Of Control)(f, "txtProductName").Text & "|" & Ctl(Of Control)(f, "txtQty").Text & "|" & Ctl(Of Control)(f, "txtBillRate").Text
+                                        f.GetType.GetMethod("btnOpenBatchDetails_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                                    End Sub}})
+        Assert.AreEqual({"31-03-2025|P-1|Sun Suppliers|10.0000|1", "31-03-2025|1|Moon Retail|4.0000|0"}, lines)
+        Assert.AreEqual("Widget A|10.0|100.00", details)
+        Assert.AreEqual({"It is Purchase Voucher No : P-1"}, Said)
+    End Sub
+
+    ' Utility > Expiry Analysis: the stock that expires within the days asked (both items' batches, at their MRP) is
+    ' listed with its purchase, and Export to Excel writes it through Excel to the file the user saves.
+    <Test>
+    Public Sub ExpiryAnalysisListsAndExportsTheStock()
+        Dim rows As String() = Nothing
+        Menu("ExpiryAnalysisToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmFillExpiry", Sub(f)
+                                   EntryTests.Type(f, "txtDays", "1000")
+                                   EntryTests.Click(f, "btnFillItems")
+                                   rows = Listed(f, "dgvExpiryStock")
+                                   EntryTests.Click(f, "btnSaveDetails")
+                               End Sub},
+             {"DialogForm", Sub(d) ' the file window: Save, which closes it as its loop comes back (no Esc after)
+                                d.AcceptButton.PerformClick()
+                                d.CancelButton = Nothing
+                            End Sub}})
+        Assert.AreEqual({"Completed"}, Said)
+        Assert.AreEqual({"Gadget B|.|400|01-12-2027|3|31-03-2025|P-1|Sun Suppliers", "Widget A|.|200|01-12-2027|6|31-03-2025|P-1|Sun Suppliers"}, rows)
+        Dim file = IO.File.ReadAllLines(SystemData.Master.ExportsPath & "Expiry.xlsx")
+        Assert.AreEqual({"ItemName", "Batch", "MRP", "Expiry", "Qty", "BillDt", "Invoice", "Supplier"}, file(0).Split(ControlChars.Tab))
+        Assert.AreEqual({"Gadget B", "Widget A"}, file.Skip(1).Select(Function(l) l.Split(ControlChars.Tab)(0)))
+    End Sub
+
+    ' Print-level > Multicompany Ledger: the customer's ledger in this company (the sale and the receipt) and the
+    ' template customer's in the other company (its receipt), together.
+    <Test>
+    Public Sub MulticompanyLedgerJoinsTheCompaniesLedgers()
+        Dim rows As String() = Nothing
+        Menu("MulticompanyLedgerToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmCombindAccountsAnalysis", Sub(f)
+                                                EntryTests.Type(f, "CompID1", Co)
+                                                EntryTests.Type(f, "AccID1", "102")
+                                                EntryTests.Type(f, "CompID2", Co2)
+                                                EntryTests.Type(f, "AccID2", "35")
+                                                EntryTests.Click(f, "btnSearch")
+                                                rows = Listed(f, "GridControl1")
+                                            End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1200", "31-03-2025|1|Moon Retail|Cash|-300", "31-03-2025|1|Customer|Cash|-250"}, rows)
+    End Sub
+End Class
