@@ -275,4 +275,92 @@ Public Class FinalReportTests
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1200", "31-03-2025|1|Moon Retail|Cash|-300", "31-03-2025|1|Customer|Cash|-250"}, rows)
     End Sub
+
+    ''' <summary>Runs work as EntryTests.Menu runs a menu handler: each window named in drive is worked once shown, then
+    ''' closed; a message box is answered Yes where it asks (else closed), a frmMSG with its first button, their texts
+    ''' kept in Said.</summary>
+    Private Shared Sub Run(work As Action, drive As Dictionary(Of String, Action(Of Form)))
+        Said.Clear()
+        Dim failed = FormsTests.WithWatch(work, Nothing,
+            Function(f)
+                Dim text = BoxText(f)
+                If text IsNot Nothing Then
+                    Said.Add(text)
+                    Dim yes = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                    f.Later(If(yes Is Nothing, New MethodInvoker(AddressOf f.Close), New MethodInvoker(AddressOf yes.PerformClick)))
+                ElseIf f.GetType.Name = "frmMSG" Then
+                    Said.Add(f.Controls.Find("Label1", True)(0).Text)
+                    f.ClickLater("btnOK")
+                ElseIf drive.ContainsKey(f.GetType.Name) Then
+                    f.Later(New MethodInvoker(Sub()
+                                                  drive(f.GetType.Name)(f)
+                                                  If f.Visible Then f.Close()
+                                              End Sub))
+                Else
+                    Return False
+                End If
+                Return True
+            End Function)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed) & vbLf & String.Join(vbLf, Said))
+    End Sub
+
+    Private Shared Sub Link(f As Form, name As String)
+        Dim l = Ctl(Of LinkLabel)(f, name)
+        Raise(l, "LinkClicked", New LinkLabelLinkClickedEventArgs(l.Links(0)))
+    End Sub
+
+    ' The power-user console (job 4) and SQL Server maintenance (job 5), behind their gate: with the super-user file the
+    ' code looks for ("G:\A_SUPER_USER\su.txt": under Mono a name in the current folder) a login in group Developer is a
+    ' power user, and the start's company step shows the console. Each link opens its tool: the maintenance compares this
+    ' company with the other (no table absent or different), finds items already there, removes and copies it with its
+    ' rows and opens the table compare; the catalog is updated from its backup; the application server, the system info,
+    ' the structure compare and the property view open.
+    <Test>
+    Public Sub PowerUserConsoleOpensItsToolsBehindTheSuperUserFile()
+        Const SuperUser = "G:\A_SUPER_USER\su.txt"
+        IO.File.WriteAllText("su.tmp", "") : IO.File.Move("su.tmp", SuperUser) ' File.Move keeps the name as File.Exists reads it
+        Dim seen As New List(Of String), Options = GetType(SystemData.Options).GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Try
+            Dim failed = FormsTests.WithWatch(Sub() Options.First(Function(p) p.Name = "SupportLogin").SetValue(Nothing, True, {"<security-code>"}), Nothing,
+                Function(f)
+                    If f.GetType.Name <> "frmLOGIN" Then Return False
+                    f.Controls.Find("txtUSR_NM1", True)(0).Text = "dev"
+                    CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 2 ' Developer
+                    f.ClickLater("btnOK1")
+                    Return True
+                End Function)
+            Assert.IsEmpty(failed, String.Join(vbLf, failed))
+            Run(Sub() Options.First(Function(p) p.Name = "SupportCompanyOpen" AndAlso p.GetIndexParameters.Length = 1).SetValue(Nothing, True, {"<security-code>"}),
+                New Dictionary(Of String, Action(Of Form)) From {
+                {"frmPowerUser", Sub(f)
+                                     For Each l In {"LinkLabel1", "LinkLabel2", "LinkLabel4", "LinkLabel5", "LinkLabel6", "LinkLabel7"}
+                                         Link(f, l)
+                                     Next
+                                     seen.Add(Ctl(Of Control)(f, "TxtBox1").Text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).First(Function(x) x.StartsWith("DataCatalog")).Trim)
+                                 End Sub},
+                {"frmSqlServerMaintain", Sub(f)
+                                             EntryTests.Type(f, "txtSourceDb", "hisab" & Co)
+                                             EntryTests.Type(f, "txtTargetDb", "hisab" & Co2)
+                                             EntryTests.Click(f, "btnMkMisMachList")
+                                             seen.Add(Ctl(Of Control)(f, "txtOperation").Text.Split(ControlChars.Lf).Last())
+                                             EntryTests.Type(f, "txtTableNm", "items")
+                                             EntryTests.Click(f, "btnCopy")
+                                             seen.Add(Ctl(Of Control)(f, "lblStatus").Text)
+                                             EntryTests.Click(f, "btnCopyData")
+                                             seen.Add(Ctl(Of Control)(f, "lblStatus").Text)
+                                             EntryTests.Click(f, "btnTablesCompare")
+                                         End Sub},
+                {"frmTableCompare", Sub(f) seen.Add(f.GetType.Name & " " & Ctl(Of Control)(f, "Label16").Text)},
+                {"frmAppServer", Sub(f) seen.Add(f.GetType.Name)},
+                {"frmSystemDataView", Sub(f) seen.Add(f.GetType.Name)}})
+        Finally
+            IO.File.Move(SuperUser, "su.tmp") : IO.File.Delete("su.tmp")
+            GetType(SystemData.Options).GetField("SupportCompanyOpen_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
+            TestMain.LogIn() ' admin again, no power user
+        End Try
+        Assert.AreEqual({"Absents = 0 + Miss-match = 0", "The target table: items already Present.", "Successfully copied table items From hisab" & Co & " To hisab" & Co2,
+                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab"}, seen)
+        Assert.AreEqual({"At target the table: items already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
+        Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
 End Class

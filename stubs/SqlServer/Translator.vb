@@ -348,7 +348,8 @@ Public Class Translator
                     repl.Add(New Tok(TK.Dot, ".")) : repl.Add(New Tok(TK.Ident, parts(k)))
                 Next
             ElseIf parts.Count >= 2 AndAlso parts(0).Equals("dbo", StringComparison.OrdinalIgnoreCase) Then
-                repl = New List(Of Tok) From {New Tok(TK.Ident, parts(1))}
+                repl = New List(Of Tok) From {New Tok(TK.Ident, If(CatalogNames.Contains(parts(1)), "sys." & parts(1).ToLower, parts(1)))}
+                If CatalogNames.Contains(parts(1)) Then Catalogs.Add("sys." & parts(1).ToLower) ' dbo.sysobjects, as SQL Server resolves it
                 For k = 2 To parts.Count - 1
                     repl.Add(New Tok(TK.Dot, ".")) : repl.Add(New Tok(TK.Ident, parts(k)))
                 Next
