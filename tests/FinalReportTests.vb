@@ -364,3 +364,86 @@ Public Class FinalReportTests
         Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 End Class
+
+''' <summary>Utility > Import: the old programs' data brought into the open company, from source tables of the layout the
+''' import code reads, made here as the old program left them.</summary>
+<TestFixture>
+Public Class OldDataImportTests
+    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL
+
+    <OneTimeSetUp>
+    Public Shared Sub OpenCompany()
+        Co = TestMain.Open("Import Traders")
+        TestMain.LogIn()
+        Main = New HisabGST.aMDIParent_SQL
+        EntryTests.Main = Main
+    End Sub
+
+    <OneTimeTearDown>
+    Public Shared Sub DeleteCompany()
+        TestMain.Close(Co, Main) : Co = Nothing
+    End Sub
+
+    ''' <summary>The staging tables old HISAB's data is loaded into, in the open company: a unit, a manufacturer, a
+    ''' customer (with its details), another named as a template account, an item, its opening stock, a
+    ''' manufacturer discount and a sale of the old year; all but the one left out.</summary>
+    Private Shared Sub OldHisabTables(Optional without As String = "")
+        Dim sql As New Dictionary(Of String, String) From {
+            {"Units1", "SELECT hID, UnitName, UnitSymbol, UnitType, IsCompound, FirstUnit, ConversionRatio, SecondUnit INTO Units1 FROM Units WHERE 1 = 0;
+                        INSERT INTO Units1 VALUES (901, 'Box', 'BOX', 'Simple', 0, 901, 1, 901)"},
+            {"ListMaster1", "SELECT hID, underGroupID, nm, listValue INTO ListMaster1 FROM ListMaster WHERE 1 = 0;
+                             INSERT INTO ListMaster1 VALUES (901, 3, 'Acme Pharma', 0)"},
+            {"acclist1", "SELECT hID, nm, identifier, GSTN, GSTNDT, underGroupID, StateCode, is_ledger, PrimaryLavelID INTO acclist1 FROM acclist WHERE 1 = 0;
+                          INSERT INTO acclist1 VALUES (901, 'Old Customer', 'Howrah', '19AAAAO1111A1Z1', NULL, 35, 19, 1, 35);
+                          INSERT INTO acclist1 VALUES (902, 'Customer', 'Old town', '', NULL, 35, 19, 1, 35)"},
+            {"accDetails1", "SELECT accID, id1, T4, N1, N2 INTO accDetails1 FROM accdetails WHERE 1 = 0;
+                             INSERT INTO accDetails1 VALUES (901, 77, 'REG-9', 30, 5000)"},
+            {"items1", "SELECT hID, nm, underGroupID, unitID, hsn, DrugType, mfgID, taxID, BinID, maintainBatch, is_ledger, PrimaryLavelID INTO items1 FROM items WHERE 1 = 0;
+                        INSERT INTO items1 VALUES (901, 'Old Tonic', 2, 901, '3004', 'Syrup', 901, 43, 78, 1, 1, 2)"},
+            {"ItemTran1", "SELECT * INTO ItemTran1 FROM ItemTran WHERE 1 = 0;
+                           INSERT INTO ItemTran1 (hID, journalGUID, ItemID, batch, expdt, qty, freeqty, totqty, totSaleQty, billRate, prate, mrpall, TaxPercent, TaxAmt, NetRate, TaxableAmt, NetAmt, dr_side)
+                           VALUES (901, 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d', 901, 'OB1', '2026-06-30', 12, 0, 12, 12, 50, 50, 118, 18, 0, 50, 600, 600, 1)"},
+            {"disc_rt1", "CREATE TABLE disc_rt1 (ebavid int, ebacid int, mfgid int, disc_rt decimal(18, 4));
+                          INSERT INTO disc_rt1 VALUES (0, 901, 901, 5)"},
+            {"OldItemTran1", "SELECT * INTO OldItemTran1 FROM OldItemTran WHERE 1 = 0;
+                              INSERT INTO OldItemTran1 (hID, journal_dt, voucher_id, DrAccID, CrAccID, itemid, batch, qty, totqty, totsaleqty, billrate, netamt, dr_side, Party, EntryType)
+                              VALUES (901, '2024-02-10', 'S-77', 29, 901, 901, 'OB1', 3, 3, 3, 60, 180, 0, 'Old Customer', 'Sales')"}}
+        For Each kv In sql.Where(Function(t) t.Key <> without)
+            oSQL.Run.NonQuery(kv.Value)
+        Next
+    End Sub
+
+    Private Shared Function Rows(sql As String) As String()
+        Return oSQL.openQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
+
+    ' Utility > Import > Import From Old HISAB, Do All: the old masters (an account whose name the template has marked
+    ' X_), the item's opening stock on the opening-stock voucher with its value, the discount and the old year's sale
+    ' arrive in the open company, and the staging tables are gone.
+    <Test>
+    Public Sub ImportFromOldHisabBringsTheOldData()
+        OldHisabTables()
+        EntryTests.Menu("ImportFromOldHISABToolStripMenuItem1_Click", New Dictionary(Of String, Action(Of Form)) From {
+                        {"frmImportOldHisab", Sub(f) EntryTests.Click(f, "btnSubmit")}})
+        Assert.AreEqual({"Completed Successfully"}, EntryTests.Said)
+        Assert.AreEqual({"901|Old Customer|19AAAAO1111A1Z1|35", "902|X_Customer||35"}, Rows("SELECT hID, nm, GSTN, PrimaryLavelID FROM acclist WHERE hID > 900"))
+        Assert.AreEqual({"901|REG-9|30|5000|False"}, Rows("SELECT accID, T4, N1, N2, YN1 FROM accdetails WHERE accID > 900"))
+        Assert.AreEqual({"901|Old Tonic|Box|Acme Pharma|43"}, Rows("SELECT i.hID, i.nm, u.UnitName, m.nm, i.taxID FROM items i JOIN Units u ON i.unitID = u.hID JOIN ListMaster m ON i.mfgID = m.hID WHERE i.hID > 900"))
+        Assert.AreEqual({"901|12.0000|600.0000|Opening Stock|600.0000"}, Rows("SELECT t.hID, t.qty, t.gross_amt, j.voucher_id, j.dr_amt FROM ItemTran t JOIN journal j ON t.JournalID = j.hID"))
+        Assert.AreEqual({"0|901|901|5.0000"}, Rows("SELECT VendorID, customerID, mfgID, TradeDiscPercent FROM mfg_discount"))
+        Assert.AreEqual({"901|S-77|Old Customer|180.0000"}, Rows("SELECT hID, voucher_id, Party, netamt FROM OldItemTran"))
+        Assert.AreEqual({"0"}, Rows("SELECT COUNT(*) FROM sys.tables WHERE name LIKE '%1'"))
+    End Sub
+
+    ' Import From Old HISAB from a source that lacks its discount table: the code's error (twice: the step's and the
+    ' program's box) for the table's step and for dropping it; the rest is imported.
+    <Test>
+    Public Sub ImportFromOldHisabWithoutATableSaysSo()
+        OldHisabTables("disc_rt1")
+        EntryTests.Menu("ImportFromOldHISABToolStripMenuItem1_Click", New Dictionary(Of String, Action(Of Form)) From {
+                        {"frmImportOldHisab", Sub(f) EntryTests.Click(f, "btnSubmit")}})
+        Dim missing = "Invalid object name 'disc_rt1'.", notDropped = "Cannot drop the table 'disc_rt1', because it does not exist or you do not have permission."
+        Assert.AreEqual({missing, missing, notDropped, notDropped, "Completed Successfully"}, EntryTests.Said.Select(Function(x) x.Split(ControlChars.Lf, ControlChars.Cr)(0)))
+        Assert.AreEqual({"901|S-77|Old Customer|180.0000"}, Rows("SELECT hID, voucher_id, Party, netamt FROM OldItemTran"))
+    End Sub
+End Class

@@ -93,7 +93,8 @@ CREATE TABLE [dbo].[accdetails](
 	[id3] [int] NULL,
 	[N1] [int] NULL,
 	[N2] [int] NULL,
-	[N3] [int] NULL
+	[N3] [int] NULL,
+	[YN1] [bit] NULL
 )
 GO
 CREATE TABLE [dbo].[ListGroup](
