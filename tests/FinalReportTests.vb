@@ -369,11 +369,14 @@ End Class
 ''' import code reads, made here as the old program left them.</summary>
 <TestFixture>
 Public Class OldDataImportTests
-    Private Shared Co As String, Main As HisabGST.aMDIParent_SQL
+    Private Shared Co, Eba As String, Main As HisabGST.aMDIParent_SQL
 
+    ''' <summary>A company for the old EBA books (its tables reshaped by the EBA test), then the company imported into,
+    ''' left open.</summary>
     <OneTimeSetUp>
     Public Shared Sub OpenCompany()
-        Co = TestMain.Open("Import Traders")
+        Eba = TestMain.Open("Old EBA Books")
+        Co = TestCompany.Open("Import Traders")
         TestMain.LogIn()
         Main = New HisabGST.aMDIParent_SQL
         EntryTests.Main = Main
@@ -382,6 +385,17 @@ Public Class OldDataImportTests
     <OneTimeTearDown>
     Public Shared Sub DeleteCompany()
         TestMain.Close(Co, Main) : Co = Nothing
+        TestCompany.Delete(Eba) : Eba = Nothing
+    End Sub
+
+    ''' <summary>Runs SQL in a company's catalog as the old program left it (errors thrown, not shown).</summary>
+    Private Shared Sub Sql(co As String, text As String)
+        Using cn As New System.Data.SqlClient.SqlConnection(oSQL.mkConnString("hisab" & co, SystemData.Master.LoginNm, SystemData.Master.LoginPwd("<security-code>")))
+            cn.Open()
+            Using cmd As New System.Data.SqlClient.SqlCommand(text, cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
     End Sub
 
     ''' <summary>The staging tables old HISAB's data is loaded into, in the open company: a unit, a manufacturer, a
@@ -413,6 +427,48 @@ Public Class OldDataImportTests
         Next
     End Sub
 
+    ' Utility > Import > Import from Old EBA, from the old EBA books (their tables linked by GUIDs: account details by
+    ' the account's, journal details and item lines by the journal row's, purchase details by the item line's) into the
+    ' open company: the customer with its details and group, the item with its unit, manufacturer and tax, the
+    ' discounts, the sale with its details, item line and purchase details arrive.
+    <Test>
+    Public Sub ImportFromOldEbaBringsTheOldBooks()
+        For Each v As DataRow In oSQL.openQuery("SELECT name FROM [hisab" & Eba & "].sys.views").Rows ' the new program's views, of tables the old books lay out otherwise
+            Sql(Eba, "DROP VIEW [" & CStr(v(0)) & "]")
+        Next
+        Sql(Eba, "DROP TABLE accdetails; CREATE TABLE accDetails (hID int IDENTITY(1,1) PRIMARY KEY, accGUID char(36), id1 char(36), T1 nvarchar(200), T2 nvarchar(200), T3 nvarchar(200), T4 nvarchar(200), T5 nvarchar(200), T6 nvarchar(200), T7 nvarchar(200), T8 nvarchar(200), T9 nvarchar(200), T10 nvarchar(200), T11 nvarchar(200), T12 nvarchar(200), T13 nvarchar(200), T14 nvarchar(200), T15 nvarchar(200), N1 int, N2 int, N3 int, N4 int, N5 int, D1 datetime, D2 datetime, D3 datetime, D4 datetime, D5 datetime, YN1 bit, YN2 bit, YN3 bit, YN4 bit, YN5 bit, create_user int);
+                  DROP TABLE itemdetails; CREATE TABLE ItemDetails (itemGUID char(36), T1 nvarchar(50));
+                  ALTER TABLE item_discount ADD vendorguid char(36); ALTER TABLE mfg_discount ADD vendorguid char(36); ALTER TABLE trade_discount ADD customerguid char(36), vendorguid char(36);
+                  DROP TABLE journalDetails; CREATE TABLE journalDetails (hID int IDENTITY(1,1) PRIMARY KEY, JournalhGUID char(36), journalGUID char(36), create_user int, createTime datetime, edit_user int, editTime datetime, EffectDate datetime, EffectReferance nvarchar(50), AddDescription nvarchar(100), AddAmt decimal(18,4), LessDescription nvarchar(100), LessAmt decimal(18,4), RoundOffAmt decimal(18,4), GrossAmt decimal(18,4), AdjDescription nvarchar(100), AdjAmt decimal(18,4), AdjReferance nvarchar(50), T1 nvarchar(200), T2 nvarchar(200), T3 nvarchar(200), T4 nvarchar(200), T5 nvarchar(200), T6 nvarchar(200), T7 nvarchar(200), T8 nvarchar(200), T9 nvarchar(200), T10 nvarchar(200), T11 nvarchar(200), T12 nvarchar(200), T13 nvarchar(200), T14 nvarchar(200), T15 nvarchar(200), N1 decimal(18,4), N2 decimal(18,4), N3 decimal(18,4), N4 decimal(18,4), N5 decimal(18,4), D1 datetime, D2 datetime, D3 datetime, D4 datetime, D5 datetime, YN1 bit, YN2 bit, YN3 bit, YN4 bit, YN5 bit, id1 char(36));
+                  DROP TABLE itrandetails; CREATE TABLE ItranDetails (hID int IDENTITY(1,1) PRIMARY KEY, hGUID char(36), JournalhGUID char(36), journalGUID char(36), T1 nvarchar(50), D1 datetime, YN1 bit, create_user int, createTime datetime, edit_user int, editTime datetime)")
+        Sql(Eba, "INSERT INTO acclist (accGUID, nm, identifier, GSTN, underGroupGUID, underGroupID, PrimaryLavelID, is_ledger, StateCode, create_user) SELECT 'A0000000-0000-0000-0000-000000000001', 'Eba Customer', 'Siliguri', '19AAAAE2222B1Z2', accGUID, 35, 35, 1, 19, 1 FROM acclist WHERE hID = 35;
+                  INSERT INTO accDetails (accGUID, id1, T1, T4, N1, YN1, create_user) SELECT 'A0000000-0000-0000-0000-000000000001', hGUID, '98300 00000', 'REG-EBA', 15, 0, 1 FROM ListMaster WHERE hID = 77;
+                  INSERT INTO Units (UnitGUID, UnitName, UnitSymbol, UnitType, IsCompound, ConversionRatio) VALUES ('B0000000-0000-0000-0000-000000000001', 'Strip', 'STP', 'Simple', 0, 10);
+                  INSERT INTO items (itemGUID, itemcode, nm, packing, unitGUID, mfgGUID, taxGUID, PrimaryLavelID, maintainBatch, is_ledger, create_user) SELECT 'C0000000-0000-0000-0000-000000000001', '30049099XX', 'Eba Syrup', '100 ml', 'B0000000-0000-0000-0000-000000000001', hGUID, '8CEDC53F-B753-4D87-915F-EEF1B682966F', 2, 1, 1, 1 FROM ListMaster WHERE hID = 79;
+                  INSERT INTO ItemDetails VALUES ('C0000000-0000-0000-0000-000000000001', 'Syrup');
+                  INSERT INTO item_discount (customerguid, ItemGUID, TradeDiscPercent, idiscPercent) VALUES ('A0000000-0000-0000-0000-000000000001', 'C0000000-0000-0000-0000-000000000001', 2, 0);
+                  INSERT INTO journal (hGUID, journalGUID, journal_dt, voucher_no, voucher_id, EntryType, DrAccGUID, CrAccGUID, dr_amt, dr_side, entryScreen, create_user) SELECT 'D0000000-0000-0000-0000-000000000001', 'E0000000-0000-0000-0000-000000000001', '2024-06-15', 5, 'E-5', 'Sales', s.accGUID, 'A0000000-0000-0000-0000-000000000001', 236, 0, 'Sales', 1 FROM acclist s WHERE s.hID = 29;
+                  INSERT INTO journal (hGUID, journalGUID, journal_dt, voucher_no, voucher_id, EntryType, DrAccGUID, CrAccGUID, dr_amt, dr_side, entryScreen, create_user) SELECT 'D0000000-0000-0000-0000-000000000002', 'E0000000-0000-0000-0000-000000000001', '2024-06-15', 5, 'E-5', 'Sales', 'A0000000-0000-0000-0000-000000000001', s.accGUID, 236, 1, 'Sales', 1 FROM acclist s WHERE s.hID = 29;
+                  INSERT INTO journalDetails (JournalhGUID, journalGUID, GrossAmt, T1, id1, create_user) SELECT 'D0000000-0000-0000-0000-000000000001', 'E0000000-0000-0000-0000-000000000001', 236, 'Eba Customer', hGUID, 1 FROM ListMaster WHERE hID = 77;
+                  INSERT INTO ItemTran (hGUID, JournalID, JournalhGUID, journalGUID, ItemID, ItemGUID, batch, expdt, qty, totqty, totSaleQty, SaleUnitGuid, billUnitGuid, billRate, TaxGUID, TaxPercent, TaxAmt, TaxableAmt, NetAmt, gross_amt, dr_side, create_user)
+                  VALUES ('F0000000-0000-0000-0000-000000000001', 0, 'D0000000-0000-0000-0000-000000000001', 'E0000000-0000-0000-0000-000000000001', 0, 'C0000000-0000-0000-0000-000000000001', 'E1', '2026-05-31', 4, 4, 4, 'B0000000-0000-0000-0000-000000000001', 'B0000000-0000-0000-0000-000000000001', 50, '8CEDC53F-B753-4D87-915F-EEF1B682966F', 18, 36, 200, 236, 200, 0, 1);
+                  INSERT INTO ItranDetails (hGUID, JournalhGUID, journalGUID, T1, D1, YN1, create_user) VALUES ('F0000000-0000-0000-0000-000000000001', 'D0000000-0000-0000-0000-000000000001', 'E0000000-0000-0000-0000-000000000001', 'PINV-1', '2024-06-01', 0, 1)")
+        EntryTests.Menu("ImportFromOldEBAToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                        {"frmImportFromOldEBA", Sub(f)
+                                                    EntryTests.Type(f, "txtSourceDatabase", Eba)
+                                                    EntryTests.Type(f, "txtTargetDatabase", Co)
+                                                    EntryTests.Click(f, "btnSubmit")
+                                                End Sub}})
+        Assert.AreEqual("Source Database of " & Eba, EntryTests.Said.First.Split(ControlChars.Cr)(0)) ' the question, answered Yes
+        Assert.AreEqual("Completed Successfully", EntryTests.Said.Last)
+        Assert.AreEqual({"Eba Customer|Customer|19AAAAE2222B1Z2|98300 00000|REG-EBA|COUNTER"}, Rows("SELECT a.nm, g.nm, a.GSTN, d.T1, d.T4, r.nm FROM acclist a JOIN acclist g ON a.underGroupID = g.hID JOIN accdetails d ON d.accID = a.hID JOIN ListMaster r ON d.id1 = r.hID WHERE a.hID > 100"))
+        Assert.AreEqual({"Eba Syrup|30049099|Strip|Self|44|Syrup"}, Rows("SELECT i.nm, i.hsn, u.UnitName, m.nm, i.taxID, i.DrugType FROM items i JOIN Units u ON i.unitID = u.hID JOIN ListMaster m ON i.mfgID = m.hID"))
+        Assert.AreEqual({"Eba Customer|Eba Syrup|2.0000"}, Rows("SELECT a.nm, i.nm, d.TradeDiscPercent FROM item_discount d JOIN acclist a ON d.customerid = a.hID JOIN items i ON d.itemID = i.hID"))
+        Assert.AreEqual({"E-5|Sales|236.0000|0|Eba Customer", "E-5|Sales|236.0000|1|Sales Accounts"}, Rows("SELECT j.voucher_id, j.EntryType, j.dr_amt, j.dr_side, a.nm FROM journal j JOIN acclist a ON j.CrAccID = a.hID WHERE j.voucher_id = 'E-5' ORDER BY j.dr_side"))
+        Assert.AreEqual({"E-5|236.0000|COUNTER"}, Rows("SELECT j.voucher_id, d.GrossAmt, r.nm FROM journalDetails d JOIN journal j ON d.JournalID = j.hID JOIN ListMaster r ON d.id1 = r.hID"))
+        Assert.AreEqual({"E-5|Eba Syrup|Strip|44|4.0000|236.0000|PINV-1"}, Rows("SELECT j.voucher_id, i.nm, u.UnitName, t.TaxID, t.qty, t.NetAmt, p.PurchaseInvoice FROM ItemTran t JOIN journal j ON t.JournalID = j.hID JOIN items i ON t.ItemID = i.hID JOIN Units u ON t.SaleUnitID = u.hID JOIN ItranDetails p ON p.ItranID = t.hID"))
+    End Sub
+
     Private Shared Function Rows(sql As String) As String()
         Return oSQL.openQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
     End Function
@@ -429,7 +485,7 @@ Public Class OldDataImportTests
         Assert.AreEqual({"901|Old Customer|19AAAAO1111A1Z1|35", "902|X_Customer||35"}, Rows("SELECT hID, nm, GSTN, PrimaryLavelID FROM acclist WHERE hID > 900"))
         Assert.AreEqual({"901|REG-9|30|5000|False"}, Rows("SELECT accID, T4, N1, N2, YN1 FROM accdetails WHERE accID > 900"))
         Assert.AreEqual({"901|Old Tonic|Box|Acme Pharma|43"}, Rows("SELECT i.hID, i.nm, u.UnitName, m.nm, i.taxID FROM items i JOIN Units u ON i.unitID = u.hID JOIN ListMaster m ON i.mfgID = m.hID WHERE i.hID > 900"))
-        Assert.AreEqual({"901|12.0000|600.0000|Opening Stock|600.0000"}, Rows("SELECT t.hID, t.qty, t.gross_amt, j.voucher_id, j.dr_amt FROM ItemTran t JOIN journal j ON t.JournalID = j.hID"))
+        Assert.AreEqual({"901|12.0000|600.0000|Opening Stock|600.0000"}, Rows("SELECT t.hID, t.qty, t.gross_amt, j.voucher_id, j.dr_amt FROM ItemTran t JOIN journal j ON t.JournalID = j.hID WHERE t.hID > 900"))
         Assert.AreEqual({"0|901|901|5.0000"}, Rows("SELECT VendorID, customerID, mfgID, TradeDiscPercent FROM mfg_discount"))
         Assert.AreEqual({"901|S-77|Old Customer|180.0000"}, Rows("SELECT hID, voucher_id, Party, netamt FROM OldItemTran"))
         Assert.AreEqual({"0"}, Rows("SELECT COUNT(*) FROM sys.tables WHERE name LIKE '%1'"))

@@ -94,7 +94,19 @@ CREATE TABLE [dbo].[accdetails](
 	[N1] [int] NULL,
 	[N2] [int] NULL,
 	[N3] [int] NULL,
-	[YN1] [bit] NULL
+	[N4] [int] NULL,
+	[N5] [int] NULL,
+	[D1] [datetime] NULL,
+	[D2] [datetime] NULL,
+	[D3] [datetime] NULL,
+	[D4] [datetime] NULL,
+	[D5] [datetime] NULL,
+	[YN1] [bit] NULL,
+	[YN2] [bit] NULL,
+	[YN3] [bit] NULL,
+	[YN4] [bit] NULL,
+	[YN5] [bit] NULL,
+	[create_user] [int] NULL
 )
 GO
 CREATE TABLE [dbo].[ListGroup](
