@@ -91,6 +91,8 @@ CREATE TABLE [dbo].[accdetails](
 	[id1] [int] NULL,
 	[id2] [int] NULL,
 	[id3] [int] NULL,
+	[ID4] [int] NULL,
+	[ID5] [int] NULL,
 	[N1] [int] NULL,
 	[N2] [int] NULL,
 	[N3] [int] NULL,
@@ -106,7 +108,10 @@ CREATE TABLE [dbo].[accdetails](
 	[YN3] [bit] NULL,
 	[YN4] [bit] NULL,
 	[YN5] [bit] NULL,
-	[create_user] [int] NULL
+	[create_user] [int] NULL,
+	[createTime] [datetime] NULL DEFAULT (getdate()),
+	[edit_user] [int] NULL,
+	[editTime] [datetime] NULL
 )
 GO
 CREATE TABLE [dbo].[ListGroup](
