@@ -137,6 +137,12 @@ Public Class FinalReportTests
         EntryTests.Click(f, "btnOK")
     End Sub
 
+    ''' <summary>A file window answered Save, which closes it as its loop comes back (no Esc after).</summary>
+    Private Shared Sub Save(d As Form)
+        d.AcceptButton.PerformClick()
+        d.CancelButton = Nothing
+    End Sub
+
     ''' <summary>The rows of a WinTable preview (frmPRINT_PREVIEW), each its cells' texts joined by |.</summary>
     Private Shared Function Table(p As Form) As List(Of String)
         Dim printer = p.GetType.GetField("pdPRINTER", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p)
@@ -144,10 +150,10 @@ Public Class FinalReportTests
         Return rows.Select(Function(r) If(r.Cols.Count = 0, r.Text, String.Join("|", r.Cols.Select(Function(c) c.Text.Trim)))).ToList()
     End Function
 
-    ''' <summary>A report viewer's report name and parameter values, joined by commas.</summary>
+    ''' <summary>A report viewer's report name and parameter values, joined by commas, and its selection formula.</summary>
     Private Shared Function Report(v As Form) As String
         Dim d = CType(CType(v, HisabSAP.frmCRYSTAL_SAP_VIEWER).ViewerRef1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-        Return String.Join(",", d.DataDefinition.ParameterFields.Cast(Of CrystalDecisions.CrystalReports.Engine.ParameterFieldDefinition).Select(Function(x) CStr(x.CurrentValues.Cast(Of CrystalDecisions.Shared.ParameterDiscreteValue).Single.Value)).Prepend(CType(v, HisabSAP.frmCRYSTAL_SAP_VIEWER).myReportName))
+        Return (String.Join(",", d.DataDefinition.ParameterFields.Cast(Of CrystalDecisions.CrystalReports.Engine.ParameterFieldDefinition).Select(Function(x) CStr(x.CurrentValues.Cast(Of CrystalDecisions.Shared.ParameterDiscreteValue).Single.Value)).Prepend(CType(v, HisabSAP.frmCRYSTAL_SAP_VIEWER).myReportName)) & " " & d.RecordSelectionFormula).Trim
     End Function
 
     ''' <summary>The report viewers a menu job left open (it shows them, not as dialogs); closed.</summary>
@@ -247,10 +253,7 @@ Public Class FinalReportTests
                                    rows = Listed(f, "dgvExpiryStock")
                                    EntryTests.Click(f, "btnSaveDetails")
                                End Sub},
-             {"DialogForm", Sub(d) ' the file window: Save, which closes it as its loop comes back (no Esc after)
-                                d.AcceptButton.PerformClick()
-                                d.CancelButton = Nothing
-                            End Sub}})
+             {"DialogForm", AddressOf Save}})
         Assert.AreEqual({"Completed"}, Said)
         Assert.AreEqual({"Gadget B|.|400|01-12-2027|3|31-03-2025|P-1|Sun Suppliers", "Widget A|.|200|01-12-2027|6|31-03-2025|P-1|Sun Suppliers"}, rows)
         Dim file = IO.File.ReadAllLines(SystemData.Master.ExportsPath & "Expiry.xlsx")
