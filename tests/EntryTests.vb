@@ -69,7 +69,7 @@ Public Class EntryTests
         Assert.GreaterOrEqual(c.SelectedIndex, 0, account)
     End Sub
 
-    Private Shared Sub Choose(f As Form, list As String, item As String)
+    Friend Shared Sub Choose(f As Form, list As String, item As String)
         Dim l = Ctl(Of ListBox)(f, list)
         l.SelectedIndex = l.FindStringExact(item)
         Assert.GreaterOrEqual(l.SelectedIndex, 0, item)
