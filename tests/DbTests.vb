@@ -14,6 +14,7 @@ Public Class DbTests
     Friend Shared Sub UseCatalog(db As String)
         SystemData.Master.InitProductName(Sec, SqlServerStandIn.Home & "\", "Hisab GST") ' install folder (DATA\, BIN\)
         SystemData.Master.InitSysDatabaseType(Sec, eDataBaseTyp.SQLServer)
+        GetType(SystemData.Master).GetMethod("GetTcpIpFromTxtFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing) ' the server's address (tcpip.txt), as Config.Init.Submit reads it
         Dim d As New DataManager.SQL(SystemData.Master.LoginNm, db, SystemData.Master.LoginPwd(Sec), True)
     End Sub
 
