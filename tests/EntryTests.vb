@@ -25,9 +25,13 @@ Public Class EntryTests
     ''' <summary>Runs a menu handler of the main window; each form it opens whose type is named in drive is worked by
     ''' that action once shown, then closed. Message boxes are answered OK and their texts kept in Said.</summary>
     Friend Shared Sub Menu(handler As String, drive As Dictionary(Of String, Action(Of Form)))
+        Run(Sub() GetType(HisabGST.aMDIParent_SQL).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main, EventArgs.Empty}), drive)
+    End Sub
+
+    ''' <summary>As Menu, for work that opens the window itself.</summary>
+    Friend Shared Sub Run(work As Action, drive As Dictionary(Of String, Action(Of Form)))
         Said.Clear()
-        Dim failed = FormsTests.WithWatch(
-            Sub() GetType(HisabGST.aMDIParent_SQL).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Main, EventArgs.Empty}), Nothing,
+        Dim failed = FormsTests.WithWatch(work, Nothing,
             Function(f)
                 Dim text = BoxText(f)
                 If text IsNot Nothing Then
@@ -99,6 +103,35 @@ Public Class EntryTests
         Return If(v Is Nothing OrElse IsDBNull(v), 0D, CDec(v))
     End Function
 
+    ''' <summary>The texts a sale bill prints, as its preview (frmPRINT_PREVIEW) holds them in its tables.</summary>
+    Private Shared Function Printed(p As Form) As List(Of String)
+        Dim texts As New List(Of String), pr = p.GetType.GetField("pdPRINTER", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p)
+        Dim add As Action(Of Reports.tDocuTbl) = Nothing
+        add = Sub(t)
+                  texts.Add(t.Text)
+                  t.Cols.ForEach(add)
+              End Sub
+        For Each l In {"pdRepeat", "pdDocuTable", "pdSummary"}
+            CType(pr.GetType.GetField(l, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pr), List(Of Reports.tDocuTbl)).ForEach(add)
+        Next
+        Return texts
+    End Function
+
+    ''' <summary>The item lines of a voucher (of an order in SalesOrderDetails): item, GST % and GST amount of each.</summary>
+    Private Shared Function Gst(journalGUID As Object, Optional lines As String = "ItemTran") As String()
+        Return oSQL.openQuery("SELECT i.nm, t.TaxPercent, t.TaxAmt FROM " & lines & " t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & CStr(journalGUID).Trim & "' ORDER BY t.hID").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CDec(r(1)).ToString("0") & "% " & CDec(r(2)).ToString("0.00")).ToArray()
+    End Function
+
+    ''' <summary>A ledger under a group, as the chart of accounts adds it (usp_InsertAcclist).</summary>
+    Private Shared Sub Ledger(nm As String, group As Integer)
+        Dim ps = oSQL.Paramertic.MkParam3Collection(100)
+        For Each p In {oSQL.Paramertic.MkParam("@nm", SqlDbType.NVarChar, nm), oSQL.Paramertic.MkParam("@underGroupID", SqlDbType.Int, group), oSQL.Paramertic.MkParam("@is_ledger", SqlDbType.Int, 1), oSQL.Paramertic.MkParam("@PrimaryLavelID", SqlDbType.Int, group)}
+            ps.Add(p)
+        Next
+        oSQL.Paramertic.RunStored("usp_InsertAcclist", eConnString.BussinessOrData, ps, -100)
+        Assert.AreEqual(True, ps(0).Value, CStr(ps(2).Value))
+    End Sub
+
     ''' <summary>A two-account voucher as a user makes it: Add, Dr account, Cr account, amount, Save.</summary>
     Private Shared Function Voucher(dr As String, cr As String, amount As Decimal) As Action(Of Form)
         Return Sub(f)
@@ -143,7 +176,7 @@ Public Class EntryTests
                                Click(f, "btnAdd") ' manufacturer Self, bin General and the options' tax come preset
                                Type(f, "txtNM", "Test Soap")
                                Pick(f, "cboUnit", "PCS")
-                               Ctl(Of ComboBox)(f, "cboTaxType").SelectedIndex = Ctl(Of ComboBox)(f, "cboTaxType").FindStringExact("GST 0%")
+                               Ctl(Of ComboBox)(f, "cboTaxType").SelectedIndex = Ctl(Of ComboBox)(f, "cboTaxType").FindStringExact("0% GST")
                                Click(f, "btnEdit")
                            End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
@@ -196,6 +229,107 @@ Public Class EntryTests
         Assert.AreEqual(4, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 0"))
         Assert.AreEqual(240, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND CrAccID = 35"))
         Assert.AreEqual(cus0 + 240, Balance(35))
+    End Sub
+
+    ' Items/Products: two items at the GST rates 12 % and 18 % are made in the item master of the new company, each shown
+    ' in it once saved (the item windows list items past the reserved ids only).
+    <Test>
+    Public Sub ItemsMadeInTheItemMasterShowInIt()
+        Dim listed As New List(Of String)
+        Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               Dim obs = CType(f.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), BindingSource)
+                               For Each it In {"Pain Tablet|12% GST", "Cough Syrup|18% GST"}
+                                   Click(f, "btnAdd")
+                                   Type(f, "txtNM", it.Split("|"c)(0))
+                                   Pick(f, "cboUnit", "PCS")
+                                   Pick(f, "cboTaxType", it.Split("|"c)(1))
+                                   Click(f, "btnEdit")
+                                   listed.Add(If(obs.Count = 0, "", CStr(obs.Current("nm")).Trim)) ' the item the window shows after the save
+                               Next
+                           End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual({"Pain Tablet", "Cough Syrup"}, listed)
+    End Sub
+
+    ' Purchase Register (F9) and Sales Register (F8): the two items are bought and sold, each bill with a line at 12 % and
+    ' one at 18 %; the lines store their GST, the bills their GST total, and the sale bill (Laser, SaleBill1) prints it.
+    <Test>
+    Public Sub ItemsOfTwoGstRatesAreBoughtAndSoldWithTheirGst()
+        Dim picks As New Queue(Of String), lines = {"Pain Tablet|10|100", "Cough Syrup|10|50"}
+        Ledger("GST Supplier", 36) ' a supplier of its own: the template supplier's purchase order lists its one item only
+        Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
+             {"frmPurchaseMedicineWholesale", Sub(f)
+                                                  Click(f, "btnAdd")
+                                                  Ctl(Of Control)(f, "dtJournalDt").Focus()
+                                                  Type(f, "txtVouNum", "P-GST")
+                                                  Click(f, "btnEdit")
+                                                  Click(f, "btnOpenDetails")
+                                              End Sub},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
+             {"frmPurTranWholesaleGST", Sub(f)
+                                            For Each ln In lines
+                                                Dim v = ln.Split("|"c)
+                                                picks.Enqueue(v(0))
+                                                Click(f, "btnAdd")
+                                                Type(f, "txtQty", v(1))
+                                                Type(f, "txtBillRate", v(2))
+                                                Type(f, "txtTradeRate", v(2))
+                                                Type(f, "txtMrpAll", CStr(2 * CInt(v(2))))
+                                                CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, 12, 31)
+                                                Click(f, "btnEdit")
+                                            Next
+                                        End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1 AND voucher_id = 'P-GST'")
+        Assert.AreEqual({"Pain Tablet 12% 120.00", "Cough Syrup 18% 90.00"}, Gst(bill))
+        Assert.AreEqual(210, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+
+        lines = {"Pain Tablet|2|125", "Cough Syrup|5|60"}
+        Dim onBill As List(Of String) = Nothing, opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
+        Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
+        was(0).SetValue(opt, "Laser") : was(1).SetValue(opt, "SaleBill1") ' the printer type and sale bill chosen in the options
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Pick(f, "cboCrAc", "Customer")
+                                  Click(f, "btnEdit")
+                                  Click(f, "btnOpenDetails")
+                                  Click(f, "btnPrint")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"GaldatecGST", Sub(f)
+                                     For Each ln In lines
+                                         Dim v = ln.Split("|"c)
+                                         picks.Enqueue(v(0))
+                                         Click(f, "btnAdd")
+                                         Type(f, "txtQty", v(1))
+                                         Type(f, "txtBillRate", v(2))
+                                         Click(f, "btnEdit")
+                                     Next
+                                 End Sub},
+                 {"frmPRINT_PREVIEW", Sub(p) onBill = Printed(p)}})
+        Finally
+            was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        bill = oSQL.Run.GetValue("SELECT MAX(journalGUID) FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND dr_amt = 550")
+        Assert.AreEqual({"Pain Tablet 12% 30.00", "Cough Syrup 18% 54.00"}, Gst(bill))
+        Assert.AreEqual(84, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+        CollectionAssert.IsSubsetOf({"Tot CGST", "42.00", "Tot SGST", "84.00"}, onBill) ' the customer is in the company's state
+    End Sub
+
+    ' List-tables > Others > Create Supplier Wise Manufacturer: the item of manufacturer Self bought from the supplier above
+    ' gives the supplier's row with the manufacturer Self (not the doctor of the same list).
+    <Test>
+    Public Sub SupplierWiseManufacturerTakesTheManufacturer()
+        Menu("CreateSupplierWiseManufacturerToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)))
+        Assert.AreEqual({"Completed Successfully"}, Said)
+        Assert.AreEqual(79, oSQL.Run.GetValue("SELECT MfgID FROM SupplierWiseMfg WHERE VendorName = 'Supplier' AND MfgName = 'Self'"))
     End Sub
 
     ' The other Entry-level jobs: each menu handler opens its form, which is shown and closed with Esc without an error.
@@ -294,6 +428,50 @@ Public Class EntryTests
         Assert.AreEqual(150, oSQL.Run.GetValue("SELECT dr_amt FROM SalesOrder WHERE EntryType = 'SalesOrder' AND dr_side = 0 AND T1 = 'Customer'")) ' its total, kept as the details close
     End Sub
 
+    ' Sales Order, then Utility > Convert Sales Order to Sales: an order of the two GST items is saved with the GST of its
+    ' lines, listed once among the orders to convert, picked and converted to a sale bill with both lines and their GST.
+    <Test>
+    Public Sub SalesOrderOfTwoGstItemsIsConvertedToABill()
+        Dim picks As New Queue(Of String)
+        Menu("SalesOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSalesOrder", Sub(f)
+                                   Click(f, "btnAdd")
+                                   Ctl(Of Control)(f, "dtJournalDt").Focus()
+                                   Click(f, "btnEdit")
+                                   Click(f, "btnOpenDetails")
+                               End Sub},
+             {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
+             {"SalesOrderTranGST", Sub(f)
+                                       For Each it In {"Pain Tablet", "Cough Syrup"}
+                                           picks.Enqueue(it)
+                                           Click(f, "btnAdd")
+                                           Type(f, "txtQty", "1")
+                                           Type(f, "txtBillRate", "100")
+                                           Click(f, "btnEdit")
+                                       Next
+                                   End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim order = oSQL.openQuery("SELECT journalGUID, voucher_no FROM SalesOrder WHERE dr_side = 0 AND dr_amt = 200").Rows(0)
+        Assert.AreEqual({"Pain Tablet 12% 12.00", "Cough Syrup 18% 18.00"}, Gst(order(0), "SalesOrderDetails"))
+
+        Dim listed As New List(Of Object)
+        Menu("ConvertSalesOrderToSalesToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSaleOrderList", Sub(f)
+                                      Dim g = CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl)
+                                      listed = CType(g.Controls(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)("voucher_no")).ToList()
+                                      CType(g.MainView, DevExpress.XtraGrid.Views.Grid.GridView).SelectRow(listed.IndexOf(order(1)))
+                                      Click(f, "btnSaveDetails")
+                                  End Sub},
+             {"frmLOOKList", AddressOf Batch}})
+        Assert.AreEqual({"Completed successfully"}, Said)
+        Assert.AreEqual(1, listed.LongCount(Function(v) v.Equals(order(1)))) ' one row an order, whatever its lines
+        Assert.AreEqual(True, oSQL.Run.GetValue("SELECT is_memo FROM SalesOrder WHERE journalGUID = '" & CStr(order(0)).Trim & "'"))
+        Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND journal_remarks = 'Sales from online order no " & CStr(order(1)) & "'")
+        Assert.AreEqual({"Pain Tablet 12% 12.00", "Cough Syrup 18% 9.00"}, Gst(bill)) ' one each at the trade rate of its batch
+        Assert.AreEqual(21, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+    End Sub
+
     ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.
     <Test>
     Public Sub SalesReturnVoucherIsSaved()
@@ -306,5 +484,39 @@ Public Class EntryTests
                                                  End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'SalesReturn' AND dr_side = 1 AND CrAccID = 35"))
+    End Sub
+
+    ' Entry-level > Stock Transfer / Binning (frmStockTransfer as its menu item opens it past the developer's file it asks
+    ' for): a transfer from one branch to another is saved and a line of an item in stock is entered through Open Details;
+    ' its tax comes from the item's rate in the transfer's own tax list.
+    <Test>
+    Public Sub StockTransferLineIsSaved()
+        Ledger("Godown Branch", 13) ' a second branch
+        Run(Sub()
+                Using f As New HisabGST.frmStockTransfer : f.ShowDialog() : End Using
+            End Sub, New Dictionary(Of String, Action(Of Form)) From {
+             {"frmStockTransfer", Sub(f)
+                                      Click(f, "btnAdd")
+                                      Pick(f, "cboCrAc", "Branch / Divisions")
+                                      Pick(f, "cboDrAc", "Godown Branch")
+                                      Click(f, "btnEdit")
+                                      Click(f, "btnOpenDetails")
+                                  End Sub},
+             {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Pain Tablet")},
+             {"frmLOOKList", AddressOf Batch},
+             {"frmStockTransferDetails", Sub(f)
+                                             Click(f, "btnAdd")
+                                             Type(f, "txtTotSaleQty", "3")
+                                             Click(f, "btnEdit")
+                                         End Sub},
+             {"frmErrorBox", Sub(b)
+                                 Said.Add(Ctl(Of Control)(b, "txtError").Text.Trim)
+                                 b.Close()
+                             End Sub}})
+        ' as the details close, frmStockTransfer hands MakeBillWiseDue the From branch's GUID: its error box, left as it is
+        Assert.AreEqual(1, Said.Count, String.Join(vbLf, Said))
+        StringAssert.StartsWith("Conversion from string", Said(0))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE entryScreen = 'StockTransfer' AND dr_side = 1")
+        Assert.AreEqual("Pain Tablet|3|12", oSQL.Run.GetValue("SELECT i.nm + '|' + CONVERT(varchar(20), CONVERT(int, t.totSaleQty)) + '|' + CONVERT(varchar(20), CONVERT(int, t.TaxPercent)) FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & CStr(guid).Trim & "'"))
     End Sub
 End Class

@@ -59,7 +59,7 @@ Public Class GridTests
         Assert.AreEqual(expected.Rows(1)("hID").ToString, frm.myChoice)
     End Sub
 
-    ' List-tables > Others > Activate Tax (frmTax): the template's GST rates; Right, Right, Space ticks Inactive on GST 28%, Save Details.
+    ' List-tables > Others > Activate Tax (frmTax): the template's GST rates; Right, Right, Space ticks Inactive on 28% GST, Save Details.
     <Test>
     Public Sub ActivateTaxShowsTheRatesAndSavesTheTickedInactiveCell()
         Dim rows As List(Of String) = Nothing, v As GridView = Nothing, g As DataGridView = Nothing
@@ -70,7 +70,7 @@ Public Class GridTests
             Function(f)
                 If f.GetType.Name = "frmTax" Then
                     rows = Shown(f, v, g)
-                    v.FocusedRowHandle = v.LocateByDisplayText(0, v.Columns("nm"), "GST 28%")
+                    v.FocusedRowHandle = v.LocateByDisplayText(0, v.Columns("nm"), "28% GST")
                     g.Focus()
                     Press(g, Keys.Right) : Press(g, Keys.Right) ' to Inactive
                     Press(g, Keys.Space, " "c)
@@ -86,7 +86,7 @@ Public Class GridTests
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Dim saved = Query("SELECT nm, listValue, is_inactive FROM ListMaster WHERE underGroupID=8 ORDER BY nm").Rows.Cast(Of DataRow)
         CollectionAssert.AreEqual(saved.Select(Function(r) r(0).ToString & "|" & CDec(r(1)).ToString("N2") & "|False"), rows) ' as the template has them
-        CollectionAssert.AreEqual(saved.Select(Function(r) r(0).ToString = "GST 28%"), saved.Select(Function(r) CBool(r(2))))
+        CollectionAssert.AreEqual(saved.Select(Function(r) r(0).ToString = "28% GST"), saved.Select(Function(r) CBool(r(2))))
     End Sub
 
 End Class

@@ -18,6 +18,15 @@ Public Class OptionsTests
         EntryTests.DeleteCompany() ' the wall panel with it (TestMain.Close)
     End Sub
 
+    ' General/Options of the new company: its business type (the template's 1, General GST) shows in its list
+    <Test>
+    Public Sub BusinessTypeOfTheNewCompanyShowsInItsOptions()
+        Dim shown = ""
+        EntryTests.Menu("GeneralOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmGeneralOptions", Sub(f) shown = EntryTests.Ctl(Of ComboBox)(f, "cboBusinessType").Text}})
+        Assert.AreEqual("General GST", shown)
+    End Sub
+
     ' General/Options: Max Item in a Bill, the bill prefix and the business type changed and saved
     <Test>
     Public Sub GeneralOptionsSaveMaxBill()

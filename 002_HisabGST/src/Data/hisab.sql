@@ -1357,8 +1357,8 @@ FROM items i
 GO
 CREATE VIEW [dbo].[SalesOrderItemTran] AS
 SELECT d.hID, d.JournalID, d.journalGUID, d.ItemID, i.nm AS ItemNm, u.UnitSymbol, d.batch, d.qty, d.freeqty, d.totqty, d.billRate, d.mrpall,
-	d.idiscPercent, d.TradeDiscPercent, d.TaxPercent, d.NetAmt, d.gross_amt AS GrossAmt, d.dr_side, d.is_memo,
-	s.journal_dt, s.voucher_no, s.voucher_id, s.CrAccID, s.T1, r.nm AS Route
+	d.idiscPercent, d.TradeDiscPercent, d.TaxPercent, d.NetAmt, s.GrossAmt, d.dr_side, d.is_memo,
+	s.journal_dt, s.voucher_no, s.voucher_id, s.CrAccID, s.T1, s.T11, s.ID1, r.nm AS Route
 FROM SalesOrderDetails d
 	INNER JOIN SalesOrder s ON d.journalGUID = s.journalGUID
 	LEFT OUTER JOIN items i ON d.ItemID = i.hID
@@ -1460,14 +1460,18 @@ GROUP BY t.JournalID
 GO
 -- Bill printing: one row a line of the voucher, with the voucher's totals and the party's details
 -- (accdetails T1 = phone, T5 = PIN; the party's state is its ListMaster row "NN-Name").
+-- The sale bill's own print also reads the line's remarks and drug type, the bill's route and the name and address
+-- on it (journalDetails id1, T1, T11), the party's registration no (accdetails T4, as the party windows keep it) and
+-- OtherState: 1 where the party's state is not the company's (GSTinfo.Stcd; the code's own default 19 where unset).
 CREATE VIEW [dbo].[ItemLedgerForSaleBillPrint] AS
 SELECT t.hID, t.JournalID, j.journalGUID, j.voucher_no, j.voucher_id, j.journal_dt, j.EntryType, j.entryScreen, j.is_memo, j.CrAccID,
-	t.ItemID, i.itemGUID, i.nm, i.packing, i.hsn, i.mfgID, m.nm AS MFG, u.UnitSymbol,
+	t.ItemID, i.itemGUID, i.nm, i.packing, i.hsn, i.mfgID, m.nm AS MFG, u.UnitSymbol, i.DrugType,
 	t.batch, t.mybatch, t.expdt, t.qty, t.freeqty, t.totqty, t.totSaleQty, t.billRate, t.mrpall, t.idiscPercent, t.TradeDiscPercent, t.SplDiscAmt,
-	t.TaxRate, t.TaxPercent, t.TaxAmt, t.CessPercent, t.CessAmt, t.AddlCessAmt, t.gross_amt, t.TaxableAmt, t.NetAmt, t.NetRate, t.LotPercent,
+	t.TaxRate, t.TaxPercent, t.TaxAmt, t.CessPercent, t.CessAmt, t.AddlCessAmt, t.gross_amt, t.TaxableAmt, t.NetAmt, t.NetRate, t.LotPercent, t.remarks,
 	d.AddDescription, d.AddAmt, d.LessDescription, d.LessAmt, d.AdjDescription, d.AdjAmt, d.AdjReferance, d.RoundOffAmt, d.TCSamount,
-	d.GrossAmt AS GrossTotal, d.T1, d.T2, d.T3, d.id1,
-	a.nm AS CrAcNm, a.identifier AS CrAcAddress, a.GSTN AS CrAcGSTN, st.nm AS CrAcStateCode, ad.T5 AS PIN, ad.T1 AS Phone
+	d.GrossAmt AS GrossTotal, d.T1, d.T2, d.T3, d.id1, d.id1 AS RouteID, ISNULL(r.nm, '') AS RouteName, d.T1 AS NameAtBill, d.T11 AS AddressAtBill,
+	a.nm AS CrAcNm, a.identifier AS CrAcAddress, a.GSTN AS CrAcGSTN, st.nm AS CrAcStateCode, ad.T5 AS PIN, ad.T1 AS Phone, ISNULL(ad.T4, '') AS RegNo,
+	CASE WHEN a.StateCode <> ISNULL((SELECT TOP 1 g.Stcd FROM GSTinfo g), 19) THEN 1 ELSE 0 END AS OtherState
 FROM ItemTran t
 	INNER JOIN journal j ON t.JournalID = j.hID
 	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
@@ -1477,6 +1481,7 @@ FROM ItemTran t
 	LEFT OUTER JOIN acclist a ON j.CrAccID = a.hID
 	LEFT OUTER JOIN accdetails ad ON ad.accID = j.CrAccID
 	LEFT OUTER JOIN ListMaster st ON a.StateCode = st.hID
+	LEFT OUTER JOIN ListMaster r ON d.id1 = r.hID
 WHERE (j.DrAccID = 29 OR j.DrAccID = 47) AND j.dr_side = 0
 GO
 CREATE VIEW [dbo].[ItemLedgerForSaleReturnPrint] AS
@@ -3846,6 +3851,8 @@ BEGIN
 	SET @ERROR_MSG = 'Saved'
 END
 GO
+-- A sales order's bill (Convert Sales Order to Sales): on success @ERROR_MSG is the new bill's journalGUID, which
+-- frmSaleOrderList.AddToSales takes to add the order's lines to it.
 CREATE PROCEDURE [dbo].[usp_SalesOrderToSales]
 	@journal_dt datetime = NULL,
 	@voucher_id nvarchar(50) = NULL,
@@ -3983,7 +3990,7 @@ BEGIN
 	VALUES (@jid, @journalGUID, @create_user, GETDATE(), ISNULL(@dr_amt, 0), @AddDescription, @LessDescription, ISNULL(@AddAmt, 0), ISNULL(@LessAmt, 0), ISNULL(@RoundOffAmt, 0), ISNULL(@tax_amt, 0), @ID1, @T1, @T11, @AdjDescription, ISNULL(@AdjAmt, 0), @AdjReferance, ISNULL(@CessAmt, 0), @T2, @T3, @D2, ISNULL(@N2, 0), @ID2, @ID3, ISNULL(@TCSamount, 0), ISNULL(@AddlCessAmt, 0))
 	SET @IS_SUCCESS = 1
 	SET @ERROR_CODE = 0
-	SET @ERROR_MSG = 'Saved'
+	SET @ERROR_MSG = @journalGUID
 	END
 END
 GO
@@ -4994,6 +5001,9 @@ INSERT INTO accdetails (accID, accGUID, N1, N2, N3) SELECT hID, accGUID, 0, 0, 0
 GO
 DBCC CHECKIDENT ('acclist', RESEED, 100)
 GO
+-- items 1-20 are reserved as the item windows list hID > 20 only
+DBCC CHECKIDENT ('items', RESEED, 100)
+GO
 -- List groups the code addresses by id: 2 route, 3 manufacturer, 4 bin, 6 business type (listValue =
 -- GeneralOptions.BusinessType), 7 doctor, 8 tax (listValue = percent), 9 state, 12 sales man.
 SET IDENTITY_INSERT ListGroup ON
@@ -5010,8 +5020,10 @@ SET IDENTITY_INSERT ListGroup OFF
 GO
 DBCC CHECKIDENT ('ListGroup', RESEED, 100)
 GO
--- List rows the code addresses by id: states 1-37 ("NN-Name", hID = GST state code), taxes, business
--- types 70-76, route 77 COUNTER, bin 78, manufacturer 79 (manufactured items), doctors 80 and 90 N/A.
+-- List rows the code addresses by id: states 1-37 ("NN-Name", hID = GST state code), taxes (named rate first: the
+-- line windows take the rate as Val of the name), business types 69-76 (69 the new company's type 1), route 77
+-- COUNTER, bin 78, manufacturer 79 (manufactured items), doctors 80 and 90 N/A (names apart from the manufacturers',
+-- which Create Supplier Wise Manufacturer matches by name).
 SET IDENTITY_INSERT ListMaster ON
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (1, '01-Jammu and Kashmir', 0, 9, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (2, '02-Himachal Pradesh', 0, 9, NULL, 0, 1)
@@ -5050,11 +5062,12 @@ INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_ina
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (35, '35-Andaman and Nicobar Islands', 0, 9, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (36, '36-Telangana', 0, 9, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (37, '37-Andhra Pradesh', 0, 9, NULL, 0, 1)
-INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (38, 'GST 0%', 0, 8, NULL, 0, 1)
-INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (42, 'GST 5%', 5, 8, NULL, 0, 1)
-INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (43, 'GST 12%', 12, 8, NULL, 0, 1)
-INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (44, 'GST 18%', 18, 8, NULL, 0, 1)
-INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (45, 'GST 28%', 28, 8, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (38, '0% GST', 0, 8, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (42, '5% GST', 5, 8, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (43, '12% GST', 12, 8, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (44, '18% GST', 18, 8, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (45, '28% GST', 28, 8, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (69, 'General GST', 1, 6, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (70, 'Nursing Home', 6, 6, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (71, 'General Wholsale With Positive Discount', 7, 6, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (72, 'General Wholsale With Unsigned Discount', 8, 6, NULL, 0, 1)
@@ -5065,9 +5078,11 @@ INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_ina
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (77, 'COUNTER', 0, 2, 'AF45DB2F-E505-436D-B139-3127D931BBB1', 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (78, 'General', 0, 4, '55554536-465D-4094-BBBF-C877F2B1E9C0', 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (79, 'Self', 0, 3, 'EA2D36E9-0F58-4569-95A5-F68B23313526', 0, 1)
-INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (80, 'Self', 0, 7, NULL, 0, 1)
+INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (80, 'Self Referred', 0, 7, NULL, 0, 1)
 INSERT INTO ListMaster (hID, nm, listValue, underGroupID, underGroupGUID, is_inactive, isReadonly) VALUES (90, 'N/A', 0, 7, NULL, 0, 1)
 SET IDENTITY_INSERT ListMaster OFF
+-- the stock transfer's tax list: each rate (N1) with the tax row's hGUID (an item's taxGUID)
+INSERT INTO taxtype (N1, accGUID, nm) SELECT listValue, hGUID, nm FROM ListMaster WHERE underGroupID = 8
 GO
 DBCC CHECKIDENT ('ListMaster', RESEED, 100)
 GO
