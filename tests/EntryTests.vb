@@ -253,7 +253,8 @@ Public Class EntryTests
     End Sub
 
     ' Purchase Register (F9) and Sales Register (F8): the two items are bought and sold, each bill with a line at 12 % and
-    ' one at 18 %; the lines store their GST, the bills their GST total, and the sale bill (Laser, SaleBill1) prints it.
+    ' one at 18 %; the lines store their GST, the bills their GST total, the purchase bill's report view holds it and the
+    ' sale bill (Laser, SaleBill1) prints it.
     <Test>
     Public Sub ItemsOfTwoGstRatesAreBoughtAndSoldWithTheirGst()
         Dim picks As New Queue(Of String), lines = {"Pain Tablet|10|100", "Cough Syrup|10|50"}
@@ -285,6 +286,8 @@ Public Class EntryTests
         Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1 AND voucher_id = 'P-GST'")
         Assert.AreEqual({"Pain Tablet 12% 120.00", "Cough Syrup 18% 90.00"}, Gst(bill))
         Assert.AreEqual(210, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+        ' the rows its Print hands the report ({ItemLedgerForPurchaseBillPrint.journalID} = the bill's hID)
+        Assert.AreEqual(210, oSQL.Run.GetValue("SELECT SUM(p.TaxAmt) FROM ItemLedgerForPurchaseBillPrint p INNER JOIN journal j ON p.journalID = j.hID WHERE j.journalGUID = '" & CStr(bill).Trim & "'"))
 
         lines = {"Pain Tablet|2|125", "Cough Syrup|5|60"}
         Dim onBill As List(Of String) = Nothing, opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
