@@ -13,8 +13,6 @@ Public Class ImportTests
         EntryTests.OpenCompany()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), "hisab-import-" & Process.GetCurrentProcess().Id)
         IO.Directory.CreateDirectory(Folder)
-        ' the template's tax names as its rates read ("12% GST"), which the template is getting
-        oSQL.Run.NonQuery("UPDATE ListMaster SET nm = CONVERT(varchar(10), CONVERT(int, listValue)) + '% GST' WHERE underGroupID = 8")
     End Sub
 
     <OneTimeTearDown>
