@@ -428,12 +428,12 @@ Public Class frmFillPO
             Dim tot As Decimal = Nothing
             Dim myorderqty As String = ""
 
-            ' Walks backwards because RemoveAt shifts every later row down by one. Rows with a
-            ' blank Order cell are dropped from the grid before totalling.
+            ' Walks backwards because each drop shifts every later row down by one. Rows with a
+            ' blank Order cell are dropped from the grid's table before totalling.
             For x = dgvPurchaseOrder.Rows.Count() - 1 To 0 Step -1
                 myorderqty = dgvPurchaseOrder.Rows(x).Cells(4).Value.ToString()
                 If Len(myorderqty) = 0 Then
-                    dgvPurchaseOrder.Rows.RemoveAt(x)
+                    CType(dgvPurchaseOrder.Rows(x).DataBoundItem, DataRowView).Delete()
                 End If
             Next
             For mi = 0 To dgvPurchaseOrder.RowCount - 1
@@ -469,7 +469,7 @@ Public Class frmFillPO
             For x = dgvPurchaseOrder.Rows.Count() - 1 To 0 Step -1
                 myorderqty = dgvPurchaseOrder.Rows(x).Cells(4).Value.ToString()
                 If Len(myorderqty) = 0 Then
-                    dgvPurchaseOrder.Rows.RemoveAt(x)
+                    CType(dgvPurchaseOrder.Rows(x).DataBoundItem, DataRowView).Delete()
                 End If
             Next
             For mi = 0 To dgvPurchaseOrder.RowCount - 1
@@ -553,8 +553,9 @@ Public Class frmFillPO
         ' Runs only when the grid has more than one row; the first row is handled by the Click
         ' handler below.
         If dgvPurchaseOrder.Rows.Count > 1 Then
-            ' Column 9 is the hidden itemID, and SelectedRows(0) needs a selected row.
-            Dim selItem As Integer = CInt(dgvPurchaseOrder.SelectedRows(0).Cells(9).Value.ToString)
+            ' Column 9 is the hidden itemID of the row entered. A row that Mono enters while it
+            ' drops the row holds none, which reads as 0.
+            Dim selItem As Integer = CInt(dgvPurchaseOrder.Rows(e.RowIndex).Cells(9).Value)
             ' Shows this item's six latest purchase entries, newest date first. Entries with no
             ' EntryType count as purchases.
             DataGridView1.DataSource = openQuery("SELECT TOP 6 FORMAT(journal_dt,'dd/MM/yy') as journal_dt,voucher_id,RTRIM(Party) as Party,RTRIM(batch) as Batch,FORMAT(ExpDt,'MM/yy') AS ExpDt,format(mrpall,'N2') AS MRP,format(prate,'N2') AS PRATE,format(TradeRate,'N2'),format(idiscPercent,'N2') AS IDIS,format(TradeDiscPercent,'N2') AS TDIS,format(TotQty,'N1') AS QTY,format(LotPercent,'N2') AS LOT,LotPercentTxt, hID FROM CurrentItemTran WHERE (EntryType='Purchase' OR EntryType IS NULL) AND dr_side=1 " _
