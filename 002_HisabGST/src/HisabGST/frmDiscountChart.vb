@@ -137,11 +137,12 @@ Public Class frmDiscountChart
             Dim TDis As String = ""
             Dim RDis As String = ""
             'remove the empty entry in dgvMFGdiscount
+            dgvMFGdiscount.CurrentCell = Nothing
             For i = dgvMFGdiscount.Rows.Count - 1 To 0 Step -1
                 TDis = dgvMFGdiscount.Rows(i).Cells(1).Value.ToString
                 RDis = dgvMFGdiscount.Rows(i).Cells(2).Value.ToString
                 If Len(TDis) = 0 And Len(RDis) = 0 Then
-                    dgvMFGdiscount.Rows.RemoveAt(i)
+                    CType(dgvMFGdiscount.Rows(i).DataBoundItem, DataRowView).Delete()
                 End If
             Next
             dgvMFGdiscount.Refresh()
@@ -354,6 +355,7 @@ Public Class frmDiscountChart
             Dim i As Integer
             Dim RtIDis As String = ""
             'remove the empty entry in dgvItemDiscount
+            dgvItemDiscount.CurrentCell = Nothing
             For i = dgvItemDiscount.Rows.Count - 1 To 0 Step -1
                 TDis = dgvItemDiscount.Rows(i).Cells(1).Value.ToString
                 RDis = dgvItemDiscount.Rows(i).Cells(2).Value.ToString
@@ -362,7 +364,7 @@ Public Class frmDiscountChart
                 ' A row is dropped only when all four discount cells are empty. A row with any
                 ' value is saved, and its empty cells are saved as 0.
                 If Len(TDis) = 0 And Len(RDis) = 0 And Len(IDis) = 0 And Len(RtIDis) = 0 Then
-                    dgvItemDiscount.Rows.RemoveAt(i)
+                    CType(dgvItemDiscount.Rows(i).DataBoundItem, DataRowView).Delete()
                 End If
             Next
             dgvItemDiscount.Refresh()
