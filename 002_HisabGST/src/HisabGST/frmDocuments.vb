@@ -287,7 +287,7 @@ Public Class frmDocuments
                     Finally
                         ' Placed in Finally, so the server copy is written even when deleting the
                         ' picked file throws. An existing file with the same name is overwritten.
-                        bmp.Save(strServerPath & picname & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        bmp.Save(System.IO.Path.GetFullPath(strServerPath & picname & ".jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
                     End Try
 
                 End If
@@ -333,7 +333,7 @@ Public Class frmDocuments
                     Catch ex As Exception
 
                     Finally
-                        bmp.Save(strServerPath & picname & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                        bmp.Save(System.IO.Path.GetFullPath(strServerPath & picname & ".jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
                         save_document(picname)
                     End Try
 
