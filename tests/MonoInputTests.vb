@@ -31,7 +31,7 @@ Public Class MonoInputTests
                                    EntryTests.Click(f, "btnAdd")
                                    EntryTests.Type(f, "txtNM", nm)
                                    EntryTests.Pick(f, "cboUnit", "PCS")
-                                   EntryTests.Pick(f, "cboTaxType", "GST 12%")
+                                   EntryTests.Pick(f, "cboTaxType", "12% GST")
                                    EntryTests.Click(f, "btnEdit")
                                End Sub}})
         Next
@@ -138,9 +138,9 @@ Public Class MonoInputTests
     Public Sub ItemMasterTakesAnItemMadeByKeysAndMouse()
         Run("ItemsProductsToolStripMenuItem_Click_1", "frmItems1",
             Click("btnAdd").Append(Typed("Key Soap")).Concat(Arrow("cboUnit")).Concat(Item("cboUnit", "PCS")).
-            Concat(Arrow("cboTaxType")).Concat(Item("cboTaxType", "GST 18%")).Concat(Click("btnEdit")).ToArray())
+            Concat(Arrow("cboTaxType")).Concat(Item("cboTaxType", "18% GST")).Concat(Click("btnEdit")).ToArray())
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
-        Assert.AreEqual("PCS|GST 18%", oSQL.Run.GetValue("SELECT u.UnitSymbol + '|' + t.nm FROM items i JOIN Units u ON u.hID = i.unitID JOIN ListMaster t ON t.hID = i.taxID WHERE i.nm = 'Key Soap'"))
+        Assert.AreEqual("PCS|18% GST", oSQL.Run.GetValue("SELECT u.UnitSymbol + '|' + t.nm FROM items i JOIN Units u ON u.hID = i.unitID JOIN ListMaster t ON t.hID = i.taxID WHERE i.nm = 'Key Soap'"))
     End Sub
     ' Customer Discount Chart: the item chart recreated, a discount typed into the second item's row (its current row),
     ' Save: under Mono removing the empty rows from the bound grid took the current row instead; the chart keeps the

@@ -24,9 +24,6 @@ Public Class SqlServerStandIn
         Home = Path.Combine(Tmp, "hisab") : DataDir = Path.Combine(Tmp, "sql")
         Directory.CreateDirectory(Path.Combine(Home, "DATA")) : Directory.CreateDirectory(Path.Combine(Home, "BIN"))
         If Port <> 1433 Then File.WriteAllText(Path.Combine(Home, "tcpip.txt"), "127.0.0.1," & Port)
-        ' the program reads that address at its start (Config.Init, from its data location): so do the fixtures that start
-        ' no program, else they would reach for a server on 1433
-        If Port <> 1433 Then HisabSys.SystemData.Master.InitProductName("<security-code>", Home & "\", "Hisab GST") : GetType(HisabSys.SystemData.Master).GetMethod("GetTcpIpFromTxtFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
         ' as the start script does: the template catalog and its backup, then master's own tables
         RunStandIn(exe, "--script", DataDir, "hisab", Path.Combine(Root, "002_HisabGST", "src", "Data", "hisab.sql"), Path.Combine(Home, "DATA", "hisab.bak"))
         RunStandIn(exe, "--script", DataDir, "master", Path.Combine(Root, "003_HisabSys", "src", "Data", "master.sql"))
