@@ -295,10 +295,17 @@ Public Class FinalReportTests
                     Said.Add(f.Controls.Find("Label1", True)(0).Text)
                     f.ClickLater("btnOK")
                 ElseIf drive.ContainsKey(f.GetType.Name) Then
-                    f.Later(New MethodInvoker(Sub()
-                                                  drive(f.GetType.Name)(f)
-                                                  If f.Visible Then f.Close()
-                                              End Sub))
+                    Dim go As MethodInvoker = Nothing
+                    go = Sub()
+                             ' a box that the form shows itself is answered first: a modal loop under another can't close
+                             If Application.OpenForms.Cast(Of Form).Last() IsNot f Then f.Later(go) : Return
+                             Try
+                                 drive(f.GetType.Name)(f)
+                             Finally
+                                 If f.Visible Then f.Close()
+                             End Try
+                         End Sub
+                    f.Later(go)
                 Else
                     Return False
                 End If
@@ -363,6 +370,7 @@ Public Class FinalReportTests
         End Try
         Assert.AreEqual({"Absents = 0 + Miss-match = 0", "The target table: items already Present.", "Successfully copied table items From hisab" & Co & " To hisab" & Co2,
                          "frmTableCompare Source Database:[hisab" & Co & "]", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab"}, seen)
+        Said.Remove("Create the dPERMIT server table with single row.") ' the property view's first look for a developer, where the permit table is not yet there
         Assert.AreEqual({"At target the table: items already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
         Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub

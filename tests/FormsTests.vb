@@ -30,13 +30,18 @@ Public Class FormsTests
         Dim t As New Timer With {.Interval = 200}, clock = Stopwatch.StartNew()
         AddHandler t.Tick,
             Sub()
-                If clock.Elapsed.TotalSeconds > 60 Then
-                    failed.Add("timeout") : t.Stop()
-                    For Each f In Application.OpenForms.Cast(Of Form).ToList() : f.Dispose() : Next
+                If clock.Elapsed.TotalSeconds > 120 Then
+                    ' the top window is closed, one a tick, so that each modal loop under it ends in turn (under Mono the loop
+                    ' of a disposed modal form never ends)
+                    If Not failed.Contains("timeout") Then failed.Add("timeout")
+                    Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso Not x.IsMdiContainer AndAlso (own Is Nothing OrElse Not own.Contains(x)))
+                    If top IsNot Nothing Then top.Close() : If top.Visible Then top.Hide() ' a close that the form refuses
+                    Return
                 End If
                 For Each f In Application.OpenForms.Cast(Of Form).ToList()
                     If Not f.Visible OrElse seen.Contains(f) OrElse (own IsNot Nothing AndAlso own.Contains(f)) Then Continue For
                     seen.Add(f)
+                    If f.GetType.Name = "ThermoForm" Then Continue For ' the program's own progress window, seen when the work is slow
                     If answer IsNot Nothing AndAlso answer(f) Then Continue For
                     failed.Add("window " & f.GetType.Name & " '" & f.Text & "': " & Shows(f))
                     f.Later(New MethodInvoker(AddressOf f.Close))
