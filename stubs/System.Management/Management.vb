@@ -1,6 +1,6 @@
 ' Stand-in for System.Management (WMI): ManagementClass, ManagementObject, ManagementObjectSearcher,
 ' SelectQuery and their collections, answering the Win32_* classes from this machine's own
-' identifiers on Linux (see MachineInfo.vb).
+' identifiers and printers on Linux (see MachineInfo.vb), filtered by a query's WHERE terms.
 Imports System.Collections
 
 Namespace System.Management
