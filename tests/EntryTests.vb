@@ -326,6 +326,46 @@ Public Class EntryTests
         CollectionAssert.IsSubsetOf({"Tot CGST", "42.00", "Tot SGST", "84.00"}, onBill) ' the customer is in the company's state
     End Sub
 
+    ' Sales Register [F8] with Print: one of each item above, at 105 (12 %) and 50 (18 %), is billed at its total with the
+    ' GST, rounded off as the options' sal_round does: 155 + 21.60 = 176.60, round-off 0.40; the bill prints NETT 177.00
+    ' and the customer's ledger rises by 177.
+    <Test>
+    Public Sub ItemsOfTwoGstRatesSoldAreChargedWithTheirGst()
+        Dim picks As New Queue(Of String)({"Pain Tablet", "Cough Syrup"}), onBill As List(Of String) = Nothing, cus0 = Balance(35)
+        Dim opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
+        Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
+        was(0).SetValue(opt, "Laser") : was(1).SetValue(opt, "SaleBill1")
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Pick(f, "cboCrAc", "Customer")
+                                  Click(f, "btnEdit")
+                                  Click(f, "btnOpenDetails")
+                                  Click(f, "btnPrint")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"GaldatecGST", Sub(f)
+                                     For Each billRate In {"105", "50"}
+                                         Click(f, "btnAdd")
+                                         Type(f, "txtQty", "1")
+                                         Type(f, "txtBillRate", billRate)
+                                         Click(f, "btnEdit")
+                                     Next
+                                 End Sub},
+                 {"frmPRINT_PREVIEW", Sub(p) onBill = Printed(p)}})
+        Finally
+            was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim bill = oSQL.Run.GetValue("SELECT MAX(journalGUID) FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND dr_amt = 155")
+        Assert.AreEqual(177, oSQL.Run.GetValue("SELECT MAX(GrossTotal) FROM ItemLedgerForSaleBillPrint WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+        CollectionAssert.IsSubsetOf({"NETT (Round)", "177.00"}, onBill, String.Join("|", onBill))
+        Assert.AreEqual(cus0 + 177, Balance(35))
+    End Sub
+
     ' List-tables > Others > Create Supplier Wise Manufacturer: the item of manufacturer Self bought from the supplier above
     ' gives the supplier's row with the manufacturer Self (not the doctor of the same list).
     <Test>

@@ -123,7 +123,7 @@ Public Class FinalReportTests
         Menu("PaymentToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookPaymentNew", Voucher("Sun Suppliers", "Cash", 500D)},
              {"frmPayableAccountsList", Sub(l) EntryTests.Choose(l, "AccountsList", "Sun Suppliers")}})
         Menu("ReceiptToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookReceiveNew", Voucher("Cash", "Moon Retail", 300D)}})
-        Assert.AreEqual(8, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal"))
+        Assert.AreEqual(12, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal"))
     End Sub
 
     <OneTimeTearDown>
@@ -185,8 +185,8 @@ Public Class FinalReportTests
     ' Final Reports > Profit & Loss and Balance Sheet for the company's year: the WinTable preview's rows with the
     ' trading account (purchase, sales, closing stock at cost, gross profit), the net profit and the balance sheet's
     ' sides, which agree with the vouchers.
-    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1200.00", "Gross Profit c/o||400.00||Closing Stock||1200.00", "Net Profit c/o||400.00||Gross Profit b/f||400.00")>
-    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1500.00|||Current Assets||1900.00", "Sundry Creditors|1500.00||||Closing Stock|1200.00|", "Profit & Loss Current||400.00|||Sundry Debtors|900.00|", "|||||Cash-in-hand|-200.00|", "Total||1900.00|||Total||1900.00")>
+    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1200.00", "To GST||300.00||By GST||180.00", "Gross Profit c/o||280.00||Closing Stock||1200.00", "Net Profit c/o||400.00||Gross Profit b/f||280.00", "||||GST Recivable||120.00")>
+    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1800.00|||Current Assets||2080.00", "Sundry Creditors|1800.00||||Closing Stock|1200.00|", "Profit & Loss Current||400.00|||Sundry Debtors|1080.00|", "|||||Cash-in-hand|-200.00|", "Total||2200.00|||Total||2200.00")>
     Public Sub FinalReportShowsTheYearsFigures(handler As String, ParamArray rows As String())
         Dim shown As List(Of String) = Nothing
         Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmPRINT_PREVIEW", Sub(p) shown = Table(p)}})
@@ -197,8 +197,8 @@ Public Class FinalReportTests
     ' Print-level > Multiple Bill Print and Purchase wise Sales for the day of the bills: Find with no party chosen lists
     ' the day's sale (the e-mail filter off) or purchase; the bill picked is printed as its GST invoice, or the report
     ' of the sales against the purchase is shown for its voucher.
-    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1200|Moon Retail|Kolkata|3")>
-    <TestCase("PurchaseWiseSalesToolStripMenuItem_Click", "frmMultiPurchaseBills", "31-03-2025|P-1|2000|Sun Suppliers|Kolkata|1", "repoSalesPerPurchase.rpt,1")>
+    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1380|Moon Retail|Kolkata|5")>
+    <TestCase("PurchaseWiseSalesToolStripMenuItem_Click", "frmMultiPurchaseBills", "31-03-2025|P-1|2300|Sun Suppliers|Kolkata|1", "repoSalesPerPurchase.rpt,1")>
     Public Sub BillsOfThePeriodAreListedAndPrinted(handler As String, form As String, bill As String, Optional viewer As String = Nothing)
         Dim rows As String() = Nothing, shown As New List(Of String)
         Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmCRYSTAL_SAP_VIEWER", Sub(v) shown.Add(Report(v))},
@@ -276,7 +276,7 @@ Public Class FinalReportTests
                                                 rows = Listed(f, "GridControl1")
                                             End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1200", "31-03-2025|1|Moon Retail|Cash|-300", "31-03-2025|1|Customer|Cash|-250"}, rows)
+        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1200", "31-03-2025|1|Moon Retail|VAT|180", "31-03-2025|1|Moon Retail|Cash|-300", "31-03-2025|1|Customer|Cash|-250"}, rows)
     End Sub
 
     ''' <summary>Runs work as EntryTests.Menu runs a menu handler: each window named in drive is worked once shown, then

@@ -278,6 +278,7 @@ GO
 -- One voucher is two rows with the same journalGUID: the row as entered (DrAccID, CrAccID,
 -- dr_side) and its mirror (accounts swapped, dr_side flipped). amount is signed for DrAccID,
 -- so SUM(amount) WHERE DrAccID = x is the balance of x.
+-- A bill (usp_AddPurchaseSale) has such a pair more for its GST (EntryType TAX) and one for its round-off (ROUNDOFF).
 CREATE TABLE [dbo].[journal](
 	[hID] [int] IDENTITY(1,1) NOT NULL PRIMARY KEY,
 	[hGUID] [char](36) NULL DEFAULT (newid()),
@@ -1666,15 +1667,17 @@ GO
 -- Sales bills by customer: the customer's row of the voucher (DrAccID = customer).
 CREATE VIEW [dbo].[BillDueList] AS
 SELECT j.hID, j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_id, j.DrAccID, j.dr_amt,
-	j.dr_amt - ISNULL((SELECT SUM(b.AdjAmount) FROM BillWisePayments b WHERE b.AdjJournalGUId = j.journalGUID), 0) AS due
+	ISNULL(d.GrossAmt, j.dr_amt) - ISNULL((SELECT SUM(b.AdjAmount) FROM BillWisePayments b WHERE b.AdjJournalGUId = j.journalGUID), 0) AS due
 FROM journal j
+	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
 WHERE j.CrAccID = 29 AND j.dr_side = 1
 GO
 -- Purchase bills by supplier (CrAccID = supplier).
 CREATE VIEW [dbo].[BillPaymentList] AS
 SELECT j.hID, j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_id, j.CrAccID, j.dr_amt,
-	j.dr_amt - ISNULL((SELECT SUM(b.AdjAmount) FROM BillWisePayments b WHERE b.AdjJournalGUId = j.journalGUID), 0) AS due
+	ISNULL(d.GrossAmt, j.dr_amt) - ISNULL((SELECT SUM(b.AdjAmount) FROM BillWisePayments b WHERE b.AdjJournalGUId = j.journalGUID), 0) AS due
 FROM journal j
+	LEFT OUTER JOIN journalDetails d ON d.journalGUID = j.journalGUID
 WHERE j.DrAccID = 30 AND j.dr_side = 1
 GO
 -- The bills a payment/receipt (journalGUID) was adjusted against.
@@ -2640,7 +2643,19 @@ BEGIN
 		(SELECT accGUID FROM acclist WHERE hID = @CrAccID), (SELECT accGUID FROM acclist WHERE hID = @DrAccID),
 		ISNULL(@dr_amt, 0), 1 - @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
 	INSERT INTO journalDetails (JournalID, journalGUID, create_user, createTime, GrossAmt, AddDescription, LessDescription, AddAmt, LessAmt, RoundOffAmt, tax_amt, id1, T1, T11, AdjDescription, AdjAmt, AdjReferance, CessAmt, T2, T3, D2, N2, id2, id3, TCSamount, AddlCessAmt)
-	VALUES (@jid, @journalGUID, @create_user, GETDATE(), ISNULL(@dr_amt, 0), @AddDescription, @LessDescription, ISNULL(@AddAmt, 0), ISNULL(@LessAmt, 0), ISNULL(@RoundOffAmt, 0), ISNULL(@tax_amt, 0), @ID1, @T1, @T11, @AdjDescription, ISNULL(@AdjAmt, 0), @AdjReferance, ISNULL(@CessAmt, 0), @T2, @T3, @D2, ISNULL(@N2, 0), @ID2, @ID3, ISNULL(@TCSamount, 0), ISNULL(@AddlCessAmt, 0))
+	VALUES (@jid, @journalGUID, @create_user, GETDATE(), ISNULL(@dr_amt, 0) + ISNULL(@tax_amt, 0) + ISNULL(@CessAmt, 0) + ISNULL(@AddAmt, 0) + ISNULL(@LessAmt, 0)
+		+ ISNULL(@AdjAmt, 0) + ISNULL(@RoundOffAmt, 0) + ISNULL(@TCSamount, 0) + CASE WHEN @EntryType = 'Purchase' THEN ISNULL(@AddlCessAmt, 0) ELSE 0 END, @AddDescription, @LessDescription, ISNULL(@AddAmt, 0), ISNULL(@LessAmt, 0), ISNULL(@RoundOffAmt, 0), ISNULL(@tax_amt, 0), @ID1, @T1, @T11, @AdjDescription, ISNULL(@AdjAmt, 0), @AdjReferance, ISNULL(@CessAmt, 0), @T2, @T3, @D2, ISNULL(@N2, 0), @ID2, @ID3, ISNULL(@TCSamount, 0), ISNULL(@AddlCessAmt, 0))
+	-- The bill's GST and round-off reach the party as pairs of the voucher of their own, EntryType TAX on the VAT account
+	-- (51, AC_VAT) and ROUNDOFF on Round Off (37), which the bill windows and the audit list tell apart by EntryType.
+	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
+	SELECT j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_id, x.EntryType, j.journal_remarks, CASE WHEN j.dr_side = @dr_side THEN x.acc ELSE j.DrAccID END,
+		CASE WHEN j.dr_side = @dr_side THEN j.CrAccID ELSE x.acc END, x.amt, j.dr_side, j.entryScreen, j.is_memo, j.isprinted, j.create_user, GETDATE()
+	FROM journal j, (SELECT 'TAX' AS EntryType, 51 AS acc, tax_amt AS amt FROM journalDetails WHERE journalGUID = @journalGUID
+		UNION ALL SELECT 'ROUNDOFF', 37, RoundOffAmt FROM journalDetails WHERE journalGUID = @journalGUID) x
+	WHERE j.journalGUID = @journalGUID AND x.amt <> 0
+	UPDATE journal SET DrAccGUID = (SELECT accGUID FROM acclist WHERE acclist.hID = journal.DrAccID),
+		CrAccGUID = (SELECT accGUID FROM acclist WHERE acclist.hID = journal.CrAccID)
+	WHERE journalGUID = @journalGUID AND DrAccGUID IS NULL
 	SET @IS_SUCCESS = 1
 	SET @ERROR_CODE = 0
 	SET @ERROR_MSG = 'Saved'
@@ -3170,6 +3185,7 @@ BEGIN
 	ELSE
 	BEGIN
 	IF @edit_user IS NULL SET @edit_user = @create_user
+	DELETE FROM journal WHERE journalGUID = @journalGUID AND EntryType IN ('TAX', 'ROUNDOFF')
 	DECLARE @side int
 	SET @side = @dr_side
 	IF @side IS NULL SET @side = (SELECT MIN(dr_side) FROM journal WHERE journalGUID = @journalGUID AND hID = (SELECT MIN(hID) FROM journal WHERE journalGUID = @journalGUID))
@@ -3191,8 +3207,21 @@ BEGIN
 		AdjDescription = ISNULL(@AdjDescription, AdjDescription), AdjAmt = ISNULL(@AdjAmt, AdjAmt), AdjReferance = ISNULL(@AdjReferance, AdjReferance),
 		CessAmt = ISNULL(@CessAmt, CessAmt), T2 = ISNULL(@T2, T2), T3 = ISNULL(@T3, T3), D2 = ISNULL(@D2, D2), N2 = ISNULL(@N2, N2),
 		id2 = ISNULL(@ID2, id2), id3 = ISNULL(@ID3, id3), TCSamount = ISNULL(@TCSamount, TCSamount), AddlCessAmt = ISNULL(@AddlCessAmt, AddlCessAmt),
-		GrossAmt = ISNULL(@dr_amt, GrossAmt), edit_user = @edit_user, editTime = GETDATE()
+		GrossAmt = (SELECT dr_amt FROM journal WHERE journal.hID = journalDetails.JournalID) + ISNULL(@tax_amt, tax_amt) + ISNULL(@CessAmt, CessAmt) + ISNULL(@AddAmt, AddAmt)
+			+ ISNULL(@LessAmt, LessAmt) + ISNULL(@AdjAmt, AdjAmt) + ISNULL(@RoundOffAmt, RoundOffAmt) + ISNULL(@TCSamount, TCSamount)
+			+ CASE WHEN @EntryType = 'Purchase' THEN ISNULL(@AddlCessAmt, AddlCessAmt) ELSE 0 END, edit_user = @edit_user, editTime = GETDATE()
 	WHERE journalGUID = @journalGUID
+	-- The bill's GST and round-off reach the party as pairs of the voucher of their own, EntryType TAX on the VAT account
+	-- (51, AC_VAT) and ROUNDOFF on Round Off (37), which the bill windows and the audit list tell apart by EntryType.
+	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
+	SELECT j.journalGUID, j.journal_dt, j.voucher_no, j.voucher_id, x.EntryType, j.journal_remarks, CASE WHEN j.dr_side = @side THEN x.acc ELSE j.DrAccID END,
+		CASE WHEN j.dr_side = @side THEN j.CrAccID ELSE x.acc END, x.amt, j.dr_side, j.entryScreen, j.is_memo, j.isprinted, j.create_user, GETDATE()
+	FROM journal j, (SELECT 'TAX' AS EntryType, 51 AS acc, tax_amt AS amt FROM journalDetails WHERE journalGUID = @journalGUID
+		UNION ALL SELECT 'ROUNDOFF', 37, RoundOffAmt FROM journalDetails WHERE journalGUID = @journalGUID) x
+	WHERE j.journalGUID = @journalGUID AND x.amt <> 0
+	UPDATE journal SET DrAccGUID = (SELECT accGUID FROM acclist WHERE acclist.hID = journal.DrAccID),
+		CrAccGUID = (SELECT accGUID FROM acclist WHERE acclist.hID = journal.CrAccID)
+	WHERE journalGUID = @journalGUID AND DrAccGUID IS NULL
 	SET @IS_SUCCESS = 1
 	SET @ERROR_CODE = 0
 	SET @ERROR_MSG = 'Saved'
