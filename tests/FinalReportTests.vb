@@ -175,6 +175,47 @@ Public Class FinalReportTests
         Return t.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("dd-MM-yyyy"), CStr(v).Trim)))).ToArray()
     End Function
 
+    ' GST Reports (Ctrl+F12) for the month of the bills: Export to CSV (GSTR-1), Periodic Sale Purchase to CSV (with
+    ' GSTR-2's purchases) and the print list's HSN-wise purchase write the returns' files, each rate (12 % and 18 %) with
+    ' its taxable value and central and state tax; the GSTR-2 and sales reports get the month and their selection;
+    ' Periodic Waybill to CSV writes the sale's e-invoice bill and lines; the GSTIN check finds the customer's OK.
+    <Test>
+    Public Sub GstReportsHoldTheBillsTaxByRate()
+        Dim shown As New List(Of String), files As New Dictionary(Of String, String()), checked As String() = Nothing
+        For Each b In {"btnExportCSV", "btnPeriodicGST", "5", "1", "3", "btnPreriodicWaybill", "btnCheck"}
+            If IO.Directory.Exists(SystemData.Master.ExportsPath) Then IO.Directory.Delete(SystemData.Master.ExportsPath, True) ' no file left to be asked over
+            Menu("GSTReportsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmGSTreports", Sub(f)
+                                       Dim months = Ctl(Of ComboBox)(f, "cboCrAc")
+                                       months.SelectedIndex = months.FindStringExact("Mar 2025")
+                                       If IsNumeric(b) Then Ctl(Of ListBox)(f, "ListBoxGstr1").SelectedIndex = CInt(b) : b = "btnPrintGSTR1"
+                                       EntryTests.Click(f, b)
+                                   End Sub},
+                 {"MonthPicker", Sub(f)
+                                     CType(f.Controls.Find("dtExpDt", True)(0), Controls.TxtBoxMYr).Value = New Date(2025, 3, 1)
+                                     EntryTests.Click(f, "btnExit")
+                                 End Sub},
+                 {"frmPERIODx", AddressOf Period}, {"DialogForm", AddressOf Save},
+                 {"CheckGSTN", Sub(c) checked = CType(c.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c), BindingSource).List.Cast(Of DataRowView).Select(Function(r) CStr(r("Name")) & " " & CStr(r("remarks"))).ToArray()},
+                 {"frmCRYSTAL_SAP_VIEWER", Sub(v) shown.Add(Report(v))}})
+            shown.AddRange(Viewers())
+            For Each f In If(IO.Directory.Exists(SystemData.Master.ExportsPath), IO.Directory.GetFiles(SystemData.Master.ExportsPath), {})
+                files(IO.Path.GetFileName(f)) = IO.File.ReadAllLines(f)
+            Next
+        Next
+        Dim columns = Function(file As String, c As Integer()) files(file).Skip(1).Select(Function(l) String.Join(",", c.Select(Function(i) l.Split(","c)(i)))).ToArray()
+        Assert.AreEqual({"Moon Retail,12.00,600", "Moon Retail,18.00,600"}, columns("b2b.csv", {1, 10, 11}))
+        Assert.AreEqual({"8471,4,672,600,0,36,36,12.00", "8517,2,708,600,0,54,54,18.00"}, columns("HSNComb.csv", {0, 3, 4, 5, 6, 7, 8, 10}))
+        Assert.AreEqual({"Sun Suppliers,P-1,12.00,1000,0,60,60", "Sun Suppliers,P-1,18.00,1000,0,90,90"}, columns("b2bpurchase.csv", {1, 2, 8, 9, 10, 11, 12}))
+        Assert.AreEqual({"8471,10,12,1000,120,60,60,0,1120", "8517,5,18,1000,180,90,90,0,1180"}, columns("HSNwiseb2b.csv", {0, 1, 3, 4, 5, 6, 7, 8, 9}))
+        Assert.AreEqual({"1,19AABCM5678B1Z2,Moon Retail,1200,90,90,0,1380"}, columns("eInvoice.csv", {3, 5, 6, 16, 17, 18, 19, 25}))
+        Assert.AreEqual({"Widget A,8471,600.0000,12.00,36,36,672", "Gadget B,8517,600.0000,18.00,54,54,708"}, columns("eItems.csv", {4, 5, 12, 13, 14, 15, 24}))
+        CollectionAssert.Contains(checked, "Moon Retail OK")
+        Dim month = "DateTime('2025-03-01') AND {Bill_Wise_TAX_Details.journal_dt} <= DateTime('2025-03-31') AND {Bill_Wise_TAX_Details.EntryType}="
+        Assert.AreEqual({"GSTR3B.rpt,31-03-2025,31-03-2025", "GSTR2.rpt,01-03-2025,31-03-2025 {Bill_Wise_TAX_Details.journal_dt} >= " & month & "'Purchase'",
+                         "GSTR1SalesDetails.rpt,01-03-2025,31-03-2025 {Bill_Wise_TAX_Details.journal_dt} >= " & month & "'Sales'"}, shown)
+    End Sub
+
     ' Print-level > Final Reports > Trial Balance (a hidden menu): the period's end goes to the trial balance report.
     <Test>
     Public Sub TrialBalanceReportGetsThePeriodEnd()

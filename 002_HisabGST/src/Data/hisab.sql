@@ -1008,72 +1008,6 @@ CREATE TABLE [dbo].[ImportMaster](
 	[SaleRate] [int] NULL
 )
 GO
-CREATE TABLE [dbo].[waybill_invoice](
-	[Supply] [nvarchar](200) NULL,
-	[Type] [nvarchar](200) NULL,
-	[Code] [nvarchar](200) NULL,
-	[IGST] [decimal](18, 4) NULL DEFAULT (0),
-	[Intra] [nvarchar](200) NULL,
-	[Number] [nvarchar](200) NULL,
-	[Buyer] [nvarchar](200) NULL,
-	[Legal] [nvarchar](200) NULL,
-	[Name] [nvarchar](200) NULL,
-	[Trade] [nvarchar](200) NULL,
-	[Addr1] [nvarchar](200) NULL,
-	[Addr2] [nvarchar](200) NULL,
-	[Location] [nvarchar](200) NULL,
-	[Pin] [nvarchar](200) NULL,
-	[State] [nvarchar](200) NULL,
-	[Phone] [nvarchar](200) NULL,
-	[Email] [nvarchar](200) NULL,
-	[Id] [int] NULL,
-	[Total] [decimal](18, 4) NULL DEFAULT (0),
-	[Taxable] [nvarchar](200) NULL,
-	[Value] [decimal](18, 4) NULL DEFAULT (0),
-	[Sgst] [decimal](18, 4) NULL DEFAULT (0),
-	[Amt] [decimal](18, 4) NULL DEFAULT (0),
-	[Cgst] [decimal](18, 4) NULL DEFAULT (0),
-	[Cess] [decimal](18, 4) NULL DEFAULT (0),
-	[Amount] [decimal](18, 4) NULL DEFAULT (0),
-	[Discount] [decimal](18, 4) NULL DEFAULT (0),
-	[Other] [nvarchar](200) NULL,
-	[Charges] [nvarchar](200) NULL
-)
-GO
-CREATE TABLE [dbo].[waybill_items](
-	[Type] [nvarchar](200) NULL,
-	[Number] [nvarchar](200) NULL,
-	[Sl] [nvarchar](200) NULL,
-	[Product] [nvarchar](200) NULL,
-	[Description] [nvarchar](200) NULL,
-	[HSN] [nvarchar](200) NULL,
-	[Code] [nvarchar](200) NULL,
-	[Quantity] [nvarchar](200) NULL,
-	[Unit] [nvarchar](200) NULL,
-	[Price] [decimal](18, 4) NULL DEFAULT (0),
-	[Gross] [decimal](18, 4) NULL DEFAULT (0),
-	[Amount] [decimal](18, 4) NULL DEFAULT (0),
-	[Discount] [decimal](18, 4) NULL DEFAULT (0),
-	[Pre] [nvarchar](200) NULL,
-	[Value] [decimal](18, 4) NULL DEFAULT (0),
-	[Taxable] [nvarchar](200) NULL,
-	[GST] [decimal](18, 4) NULL DEFAULT (0),
-	[Rate] [decimal](18, 4) NULL DEFAULT (0),
-	[Sgst] [decimal](18, 4) NULL DEFAULT (0),
-	[Amt] [decimal](18, 4) NULL DEFAULT (0),
-	[Cgst] [decimal](18, 4) NULL DEFAULT (0),
-	[Igst] [decimal](18, 4) NULL DEFAULT (0),
-	[Cess] [decimal](18, 4) NULL DEFAULT (0),
-	[Non] [nvarchar](200) NULL,
-	[Adval] [nvarchar](200) NULL,
-	[State] [nvarchar](200) NULL,
-	[Other] [nvarchar](200) NULL,
-	[Charges] [nvarchar](200) NULL,
-	[Item] [nvarchar](200) NULL,
-	[Total] [decimal](18, 4) NULL DEFAULT (0),
-	[Buyer] [nvarchar](200) NULL
-)
-GO
 CREATE TABLE [dbo].[marg_sales](
 	[journalGUID] [char](36) NULL,
 	[journal_dt] [datetime] NULL,
@@ -1749,6 +1683,32 @@ FROM ItemTran t
 	LEFT OUTER JOIN acclist a ON j.CrAccID = a.hID
 	LEFT OUTER JOIN ListMaster st ON a.StateCode = st.hID
 WHERE j.DrAccID = 30 AND j.dr_side = 0
+GO
+-- GST Reports' Periodic Waybill to CSV: the sale bills of GSTR1, a bill a row, and their lines, in the columns of
+-- the e-invoice upload; what the books do not hold (pin, phone, state cess ...) is blank or 0.
+CREATE VIEW [dbo].[WayBill_Invoice] AS
+SELECT 'B2B' AS [Supply Type Code], 'No' AS [IGST on Intra], 'INV' AS [Document Type], g.voucher_id AS [Document Number], g.journal_dt AS [Document Date],
+	g.GSTN AS [Buyer GSTIN], g.nm AS [Buyer Legal Name], g.nm AS [Buyer Trade Name], a.StateCode AS [Buyer POS], a.identifier AS [Buyer Addr1], '' AS [Buyer Addr2],
+	'' AS [Buyer Location], '' AS [Buyer Pin code], a.StateCode AS [Buyer State], '' AS [Buyer Phone Number], '' AS [Buyer Email Id],
+	SUM(g.TaxableAmt) AS [Total Taxable Value], SUM(g.SGST) AS [Sgst Amt], SUM(g.CGST) AS [Cgst Amt], SUM(g.IGST) AS [Igst Amt],
+	SUM(g.CessAmt + g.AddlCessAmt) AS [Cess Amount], 0 AS [State Cess Amt], 0 AS Discount, 0 AS [Other Charges], MAX(d.RoundOffAmt) AS [Round Off],
+	SUM(g.TaxableAmt + g.TaxAmt + g.CessAmt + g.AddlCessAmt) + MAX(d.RoundOffAmt) AS [Total Invoice value]
+FROM GSTR1 g
+	INNER JOIN journal j ON j.hID = g.JournalID
+	LEFT OUTER JOIN journalDetails d ON d.journalGUID = g.journalGUID
+	LEFT OUTER JOIN acclist a ON a.hID = j.CrAccID
+GROUP BY g.JournalID, g.voucher_id, g.journal_dt, g.GSTN, g.nm, a.StateCode, a.identifier
+GO
+CREATE VIEW [dbo].[WayBill_Items] AS
+SELECT 'INV' AS [Document Type], g.voucher_id AS [Document Number], g.journal_dt AS [Document Date], i.nm AS [Product Description], g.HSN AS [HSN Code],
+	t.billqty AS Quantity, u.UnitSymbol AS Unit, t.billRate AS [Unit Price], t.gross_amt AS [Gross Amount], t.gross_amt - t.TaxableAmt AS Discount,
+	t.TaxableAmt AS [Pre Tax Value], t.TaxableAmt AS [Taxable Value], t.TaxPercent AS [GST Rate%], g.SGST AS [Sgst Amt], g.CGST AS [Cgst Amt], g.IGST AS [Igst Amt],
+	t.CessPercent AS [Cess Rate], t.CessAmt AS [Cess Amt], t.AddlCessAmt AS [Non Adval], 0 AS [State Cess Rate], 0 AS [State Cess Amt], 0 AS [State Non Adval],
+	0 AS [Other Charges], t.TaxableAmt + t.TaxAmt + t.CessAmt + t.AddlCessAmt AS [Item Total], g.GSTN AS [Buyer GSTIN]
+FROM GSTR1 g
+	INNER JOIN ItemTran t ON t.hID = g.hID
+	LEFT OUTER JOIN items i ON i.hID = t.ItemID
+	LEFT OUTER JOIN Units u ON u.hID = t.billUnitID
 GO
 -- Stock valuation: average purchase rate of an item per sale unit over its inward lines.
 CREATE VIEW [dbo].[PurchaseRates] AS
