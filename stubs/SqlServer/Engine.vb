@@ -24,7 +24,7 @@ Public Class Server
     Public Shared Function Open(file1 As String) As SqliteConnection
         Dim c As New SqliteConnection("Data Source=" & file1 & ";Pooling=False")
         c.Open()
-        c.CreateCollation("CI", Function(a, b) String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase))
+        c.CreateCollation("CI", AddressOf CompareCI)
         c.CreateFunction(Of Object)("t_nextts", Function(a) Threading.Interlocked.Increment(Timestamp), False)
         Return c
     End Function

@@ -215,6 +215,19 @@ Public Module Conv
         End If
         Return True
     End Function
+    Private ReadOnly StoredDate As New Regex("^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}(\.\d{3})?$")
+    ''' <summary>The collation of string literals (LiteralCollation): case and trailing spaces ignored, as *_CI_AS; a
+    ''' datetime (its stored text) compared with a literal that reads as a date ('31 March 2025') compares with that
+    ''' date, as SQL Server converts the literal to the column's datetime.</summary>
+    Public Function CompareCI(a As String, b As String) As Integer
+        Dim d As DateTime
+        If Stored(a) AndAlso Not Stored(b) AndAlso ParseDate(b, d) Then b = DateText(d)
+        If Stored(b) AndAlso Not Stored(a) AndAlso ParseDate(a, d) Then a = DateText(d)
+        Return String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase)
+    End Function
+    Private Function Stored(s As String) As Boolean
+        Return (s.Length = 19 OrElse s.Length = 23) AndAlso StoredDate.IsMatch(s)
+    End Function
     Public Function DateText(d As DateTime) As String
         Return d.ToString(If(d.Millisecond = 0, "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd HH:mm:ss.fff"), Inv)
     End Function
@@ -859,6 +872,8 @@ Public Class Translator
             If x(i).Kind = TK.Op AndAlso x(i).Text = "!<" Then x(i) = New Tok(TK.Op, ">=")
             If x(i).Kind = TK.Op AndAlso x(i).Text = "!>" Then x(i) = New Tok(TK.Op, "<=")
             If x(i).Kind = TK.Var AndAlso x(i).Text.StartsWith("@") Then x(i) = New Tok(TK.Var, x(i).Text.ToLowerInvariant)
+            ' f(...) = 19: SQL Server converts the function's text ('19') to the number; the CAST's numeric affinity makes SQLite do so
+            If x(i).Kind = TK.Num AndAlso i >= 2 AndAlso x(i - 2).Kind = TK.RP AndAlso x(i - 1).Kind = TK.Op AndAlso {"=", "<>", "!=", "<", ">", "<=", ">="}.Contains(x(i - 1).Text) Then x(i) = New Tok(TK.Word, "CAST(" & x(i).Text & " AS NUMERIC)")
         Next
         ' (SELECT ...) UNION (SELECT ...): SQLite takes the operands of a set operation without parentheses
         For i = x.Count - 2 To 0 Step -1
@@ -1034,7 +1049,7 @@ Public Module SqlFuncs
     End Function
 
     Public Sub Register(c As SqliteConnection, s As Session)
-        c.CreateCollation("CI", Function(a, b) String.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), StringComparison.OrdinalIgnoreCase))
+        c.CreateCollation("CI", AddressOf CompareCI)
         F(c, "t_add", Function(a) AddValues(a(0), a(1)))
         F(c, "getdate", Function(a) DateText(DateTime.Now), False)
         F(c, "newid", Function(a) Guid.NewGuid().ToString.ToUpper, False)
