@@ -241,6 +241,37 @@ Public Class FinalReportTests
         Assert.AreEqual({"It is Purchase Voucher No : P-1"}, Said)
     End Sub
 
+    ' List-tables > Others > GST Information, then Utility > Create E-Invoice JSON: the company's GSTIN and the folder of
+    ' the e-invoice preparation workbook saved; the day of the sale, then Excel (no bill picked: all the day's bills): the
+    ' workbook's B2B sheet gets the sale's lines with their tax, halved into CGST and SGST (the customer's state is the
+    ' company's).
+    <Test>
+    Public Sub EInvoiceWorkbookGetsTheSalesLinesAndTax()
+        Dim dir = IO.Path.Combine(SqlServerStandIn.Home, "EINV") & "/", book = "JSON_preperation_FormA(version1.01).xlsm"
+        IO.Directory.CreateDirectory(dir)
+        Using zip As New IO.Compression.ZipArchive(IO.File.Create(dir & book), IO.Compression.ZipArchiveMode.Create)
+            Using w As New IO.StreamWriter(zip.CreateEntry("xl/workbook.xml").Open())
+                w.Write("<workbook><sheets><sheet name=""Help""/><sheet name=""Masters""/><sheet name=""B2B""/></sheets></workbook>")
+            End Using
+        End Using
+        Menu("GSTInformationToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmGstInfo", Sub(f)
+                                EntryTests.Type(f, "TxtGstNo", "19AAAAF1111F1Z1")
+                                EntryTests.Type(f, "TxtPath", dir)
+                                EntryTests.Click(f, "btnSave")
+                            End Sub}})
+        Menu("CreateEInvoiceJSONToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"FrmCreateJson", Sub(f)
+                                   Dim d = Ctl(Of Control)(f, "TxtBoxDtFrom")
+                                   d.Focus() : CObj(d).Value = New Date(2025, 3, 31)
+                                   EntryTests.Click(f, "BtnExcel")
+                               End Sub}})
+        Assert.AreEqual({"Completed Successfully"}, Said)
+        Dim lines = IO.File.ReadAllLines(dir & book & ".txt").Where(Function(l) l.StartsWith("B2B" & vbTab)).Select(Function(l) String.Join("|", {6, 8, 34, 36, 38, 41, 45, 46, 47, 48, 49, 57}.Select(Function(c) l.Split(ControlChars.Tab)(c - 1))))
+        Assert.AreEqual({"1|19AABCM5678B1Z2|Widget A|8471|4.00|150.00|600.00|12.00|36.00|36.00|0.00|672.00",
+                         "1|19AABCM5678B1Z2|Gadget B|8517|2.00|300.00|600.00|18.00|54.00|54.00|0.00|708.00"}, lines)
+    End Sub
+
     ' Utility > Expiry Analysis: the stock that expires within the days asked (both items' batches, at their MRP) is
     ' listed with its purchase, and Export to Excel writes it through Excel to the file the user saves.
     <Test>
