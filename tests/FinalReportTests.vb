@@ -183,7 +183,7 @@ Public Class FinalReportTests
     Public Sub GstReportsHoldTheBillsTaxByRate()
         Dim shown As New List(Of String), files As New Dictionary(Of String, String()), checked As String() = Nothing
         For Each b In {"btnExportCSV", "btnPeriodicGST", "5", "1", "3", "btnPreriodicWaybill", "btnCheck"}
-            If IO.Directory.Exists(SystemData.Master.ExportsPath) Then IO.Directory.Delete(SystemData.Master.ExportsPath, True) ' no file left to be asked over
+            If IO.Directory.Exists(SystemData.Master.ExportsPath) Then Array.ForEach(IO.Directory.GetFiles(SystemData.Master.ExportsPath), AddressOf IO.File.Delete) ' no file left to be asked over; the folder stays, as later file windows open in the last one used
             Menu("GSTReportsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"frmGSTreports", Sub(f)
                                        Dim months = Ctl(Of ComboBox)(f, "cboCrAc")
