@@ -3,7 +3,7 @@ Imports HisabSys
 Imports HisabSys.DataMaster
 
 ''' <summary>The List-tables, Entry-level and Utility jobs that rest on the template's own tables, views and procedures, as
-''' a user runs them (EntryTests' company and menu driver, admin logged in): List Master, GST Information, Discharge,
+''' a user runs them (EntryTests' company and menu driver, admin logged in): List Master, GST Information, the retail sale, Discharge,
 ''' Manufacturing Journal, Expiry Adjust, Year Ending, the imports from another company and Export to IQVIA. The company
 ''' holds an item bought in two batches, one of them part sold, a customer with details and a purchase return voucher.</summary>
 <TestFixture>
@@ -28,7 +28,7 @@ Public Class UtilityTests
         Dim j = oSQL.openQuery("SELECT TOP 2 hID, journalGUID FROM journal ORDER BY hID DESC").Rows(1)
         Proc("usp_InsertItemTran", "@JournalID", SqlDbType.Int, j("hID"), "@journalGUID", SqlDbType.Char, j("journalGUID"), "@ItemID", SqlDbType.Int, Item,
              "@batch", SqlDbType.NVarChar, batch, "@expdt", SqlDbType.Date, expiry, "@qty", SqlDbType.Decimal, qty, "@totqty", SqlDbType.Decimal, qty,
-             "@totSaleQty", SqlDbType.Decimal, qty, "@billRate", SqlDbType.Decimal, amt / qty, "@prate", SqlDbType.Decimal, 40D, "@gross_amt", SqlDbType.Decimal, amt,
+             "@totSaleQty", SqlDbType.Decimal, qty, "@billRate", SqlDbType.Decimal, amt / qty, "@prate", SqlDbType.Decimal, 40D, "@mrpall", SqlDbType.Decimal, 150D, "@gross_amt", SqlDbType.Decimal, amt,
              "@TaxableAmt", SqlDbType.Decimal, amt, "@NetAmt", SqlDbType.Decimal, amt, "@dr_side", SqlDbType.Int, side, "@referance", SqlDbType.VarChar, batch,
              "@isvalid", SqlDbType.Bit, 1, "@itemtype", SqlDbType.Int, 2, "@create_user", SqlDbType.Int, 1)
     End Sub
@@ -44,10 +44,12 @@ Public Class UtilityTests
     End Sub
 
     Private Shared Sub Stock()
-        Proc("usp_AddItems", "@nm", SqlDbType.NVarChar, "Utility Syrup", "@mfgID", SqlDbType.Int, 79, "@taxID", SqlDbType.Int, 38, "@create_user", SqlDbType.Int, 1)
+        ' the item and the customer as their windows make them: unit, bin General, 12 % GST; credit limit 0
+        Proc("usp_AddSimpleUnit", "@UnitName", SqlDbType.NVarChar, "Bottle", "@UnitSymbol", SqlDbType.NVarChar, "BTL", "@create_user", SqlDbType.Int, 1) ' unit 1
+        Proc("usp_AddItems", "@nm", SqlDbType.NVarChar, "Utility Syrup", "@unitID", SqlDbType.Int, 1, "@mfgID", SqlDbType.Int, 79, "@BinID", SqlDbType.Int, 78, "@taxID", SqlDbType.Int, 43, "@create_user", SqlDbType.Int, 1)
         Item = CInt(oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = 'Utility Syrup'"))
         Proc("usp_AddCustomerVendor", "@nm", SqlDbType.NVarChar, "Utility Customer", "@underGroupID", SqlDbType.Int, 35, "@PrimaryLavelID", SqlDbType.Int, 35,
-             "@is_ledger", SqlDbType.Int, 1, "@T1", SqlDbType.VarChar, "98300 12345", "@N1", SqlDbType.Int, 0, "@id1", SqlDbType.Int, 77)
+             "@is_ledger", SqlDbType.Int, 1, "@T1", SqlDbType.VarChar, "98300 12345", "@N1", SqlDbType.Int, 0, "@N2", SqlDbType.Int, 0, "@id1", SqlDbType.Int, 77)
         Bill("Purchase", "P-1", 30, 36, 200D, 1, "EXP-A", 5D, New Date(2024, 6, 30)) ' a batch that expires within the year
         Bill("Purchase", "P-2", 30, 36, 400D, 1, "LIVE-B", 10D, New Date(2026, 12, 31))
         Bill("Sales", "S-1", 29, 35, 240D, 0, "LIVE-B", 4D, New Date(2026, 12, 31)) ' 6 of it left
@@ -127,7 +129,8 @@ Public Class UtilityTests
     End Sub
 
     ' Entry-level > Manufacturing Journal, once System > General/Options has the business type Manufacturing: a voucher
-    ' is added and saved; opened again it shows, its narration is edited and saved again.
+    ' is added and saved; opened again it shows, its narration is edited and saved again, and an Additional Cost of 73
+    ' shows in its expenses and its expense total.
     <Test>
     Public Sub ManufacturingVoucherIsSavedAndReopened()
         EntryTests.Menu("GeneralOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
@@ -146,19 +149,66 @@ Public Class UtilityTests
                                              EntryTests.Click(f, "btnEdit") ' Save
                                          End Sub}})
         Assert.IsEmpty(Said, Said)
-        Dim shown = ""
+        Dim shown = "", cost = ""
         EntryTests.Menu("ManufacturingJournalToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"frmManufacturingJournal", Sub(f)
                                              shown = EntryTests.Ctl(Of Control)(f, "txtNarration").Text
                                              EntryTests.Click(f, "btnEdit") ' Edit
                                              EntryTests.Type(f, "txtNarration", "Batch 1 packed")
                                              EntryTests.Click(f, "btnEdit") ' Save
-                                         End Sub}})
+                                             EntryTests.Click(f, "btnAdditionalCost")
+                                             cost = EntryTests.Ctl(Of DataGridView)(f, "DataGridView3").Rows.Count & "|" & EntryTests.Ctl(Of Control)(f, "TxtTotalExpense").Text
+                                         End Sub},
+             {"frmAddlExp", Sub(f)
+                                EntryTests.Click(f, "btnAdd")
+                                EntryTests.Pick(f, "cboDrAc", "Manufacturing Expences")
+                                EntryTests.Type(f, "txtDrAmt", "73")
+                                EntryTests.Click(f, "btnEdit") ' Save
+                            End Sub}})
         Assert.IsEmpty(Said, Said)
         Assert.AreEqual("Batch 1", shown.Trim)
+        Assert.AreEqual("1|73.00", cost)
         Dim dt = oSQL.openQuery("SELECT journal_remarks, DrAccID, voucher_no, ItemsConsume, ItemsProduce, ManufacuringExpense FROM journal WHERE entryScreen = 'Manufacturing' AND EntryType = 'Manufacturing' ORDER BY dr_side")
         Assert.AreEqual(2, dt.Rows.Count)
-        Assert.AreEqual({"Batch 1 packed", "50", "1", "0", "0", "0"}, dt.Rows(0).ItemArray.Select(Function(v) CStr(If(TypeOf v Is Decimal, CDec(v).ToString("0"), v)).Trim).ToArray())
+        Assert.AreEqual({"Batch 1 packed", "50", "1", "0", "0", "73"}, dt.Rows(0).ItemArray.Select(Function(v) CStr(If(TypeOf v Is Decimal, CDec(v).ToString("0"), v)).Trim).ToArray())
+    End Sub
+
+    ' Entry-level > Sales Register, once System > General/Options has the business type Nursing Home: the retail medicine
+    ' window; a bill to Utility Customer with a line of 2 x 100 of the batch LIVE-B (12 % GST) entered in its details; as
+    ' the details close, the bill's total 200 and GST 24 are posted and the customer's balance rises by 224.
+    <Test>
+    Public Sub RetailMedicineBillPostsItsTotalAndGst()
+        EntryTests.Menu("GeneralOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmGeneralOptions", Sub(f)
+                                       EntryTests.Click(f, "btnEdit")
+                                       EntryTests.Pick(f, "cboBusinessType", "Nursing Home")
+                                       EntryTests.Ctl(Of Control)(f, "txtBillSuffix").Focus()
+                                       EntryTests.Click(f, "btnEdit") ' Save
+                                   End Sub}})
+        Assert.IsEmpty(Said, Said)
+        Dim cus = oSQL.Run.GetValue("SELECT hID FROM acclist WHERE nm = 'Utility Customer'"), balance = Function() CDec(oSQL.Run.GetValue("SELECT ISNULL(SUM(NetBalance), 0) FROM AccBal WHERE accID = " & cus))
+        Dim cus0 = balance()
+        EntryTests.Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSalesMedicineRetail", Sub(f)
+                                            EntryTests.Click(f, "btnAdd")
+                                            EntryTests.Pick(f, "cboCrAc", "Utility Customer")
+                                            EntryTests.Click(f, "btnEdit") ' Save
+                                            EntryTests.Click(f, "btnOpenDetails")
+                                        End Sub},
+             {"frmItemListsStockGrid", Sub(l) EntryTests.Row(l, "nm", "Utility Syrup")},
+             {"frmLOOKList", Sub(l) Look(l, "LIVE-B")},
+             {"GaldatecMedicineRetailGST", Sub(f)
+                                               EntryTests.Click(f, "btnAdd")
+                                               GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EntryTests.Ctl(Of Control)(f, "lblBillRate"), {EventArgs.Empty}) ' opens the rate box
+                                               EntryTests.Type(f, "txtBillRate", "100")
+                                               EntryTests.Type(f, "txtQty", "2")
+                                               EntryTests.Click(f, "btnEdit") ' Save
+                                           End Sub}})
+        ' the admin holds every right, the bound to today's date too: a bill in this past year warns as its date is left
+        EntryTests.Said.RemoveAll(Function(m) m = "You are not authorised to add sales other than system date")
+        Assert.IsEmpty(Said, Said)
+        Dim bill = oSQL.openQuery("SELECT j.dr_amt, d.tax_amt FROM journal j INNER JOIN journalDetails d ON d.journalGUID = j.journalGUID WHERE j.EntryType = 'Sales' AND j.dr_side = 0 AND j.CrAccID = " & cus).Rows(0)
+        Assert.AreEqual({200D, 24D, cus0 + 224D}, {CDec(bill(0)), CDec(bill(1)), balance()})
     End Sub
 
     ' Entry-level > Discharge for a patient made in List-tables > Patient: the first certificate with its number typed,
@@ -250,7 +300,8 @@ Public Class UtilityTests
         Assert.AreEqual(oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran"), oSQL.Run.GetValue("SELECT SUM(qty) FROM " & db & "ItemTran"))
     End Sub
 
-    ' Utility > Import > Import New Transaction after a sale made since the import above: the sale and its line arrive.
+    ' Utility > Import > Import New Transaction after a sale made since the import above: the sale and its line arrive,
+    ' and with the target opened (Company > Open) its Sales Register shows the sale with its total.
     <Test, Order(2)>
     Public Sub ImportNewTransactionBringsTheLaterSale()
         If Import Is Nothing Then Assert.Ignore("needs the company the import above made")
@@ -266,6 +317,21 @@ Public Class UtilityTests
         Dim db = "hisab" & Import & ".dbo."
         Assert.AreEqual(2, oSQL.Run.GetValue("SELECT COUNT(*) FROM " & db & "journal WHERE voucher_id = 'S-2'"))
         Assert.AreEqual(2, oSQL.Run.GetValue("SELECT SUM(t.qty) FROM " & db & "ItemTran t INNER JOIN " & db & "journal j ON t.JournalID = j.hID WHERE j.voucher_id = 'S-2'"))
+        Dim open = Sub(co As String) EntryTests.Menu("OpenCompanyToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmOPENCO", Sub(f)
+                               EntryTests.Ctl(Of ListView)(f, "lstViewCO1").Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text.Trim = co).Selected = True
+                               EntryTests.Click(f, "btnOK1")
+                           End Sub}})
+        Dim shown = ""
+        open(Import)
+        Try
+            Assert.AreEqual(Import, SystemData.Company.Master.CurCode)
+            EntryTests.Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f) shown = EntryTests.Ctl(Of Control)(f, "txtVouNum").Text.Trim & "|" & EntryTests.Ctl(Of Control)(f, "txtGrossSales").Text}})
+        Finally
+            open(EntryTests.Co)
+        End Try
+        Assert.AreEqual("S-2|120.00", shown)
     End Sub
 
     ' Utility > Import > Export to IQVIA: the settings saved, then Generate Txt writes the company (D) and product (P)

@@ -2331,16 +2331,16 @@ BEGIN
 		SET @voucher_id = CONVERT(varchar(20), @vno)
 	IF @dr_side IS NULL SET @dr_side = 1
 	IF @journalGUID IS NULL OR LTRIM(RTRIM(@journalGUID)) = '' SET @journalGUID = CONVERT(varchar(36), NEWID())
-	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
+	INSERT INTO journal (journalGUID, GroupJournalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
 		dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
-	VALUES (@journalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @DrAccID, @CrAccID,
+	VALUES (@journalGUID, @GroupjournalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @DrAccID, @CrAccID,
 		(SELECT accGUID FROM acclist WHERE hID = @DrAccID), (SELECT accGUID FROM acclist WHERE hID = @CrAccID),
 		ISNULL(@dr_amt, 0), @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
 	DECLARE @jid int
 	SET @jid = @@IDENTITY
-	INSERT INTO journal (journalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
+	INSERT INTO journal (journalGUID, GroupJournalGUID, journal_dt, voucher_no, voucher_id, EntryType, journal_remarks, DrAccID, CrAccID, DrAccGUID, CrAccGUID,
 		dr_amt, dr_side, entryScreen, is_memo, isprinted, create_user, createTime)
-	VALUES (@journalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @CrAccID, @DrAccID,
+	VALUES (@journalGUID, @GroupjournalGUID, @journal_dt, @vno, @voucher_id, @EntryType, @journal_remarks, @CrAccID, @DrAccID,
 		(SELECT accGUID FROM acclist WHERE hID = @CrAccID), (SELECT accGUID FROM acclist WHERE hID = @DrAccID),
 		ISNULL(@dr_amt, 0), 1 - @dr_side, ISNULL(@entryScreen, @EntryType), ISNULL(@is_memo, 0), ISNULL(@isprinted, 0), @create_user, GETDATE())
 	SET @IS_SUCCESS = 1

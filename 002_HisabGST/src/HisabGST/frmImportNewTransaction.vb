@@ -201,24 +201,7 @@ Public Class frmImportNewTransaction
     ''' </summary>
     Private Sub ImportTransaction()
         Try
-            ' Only journal rows with an hID above the target's current highest are copied. For
-            ' example, with a target maximum of 1500 and a source maximum of 1620, rows 1501 to
-            ' 1620 arrive with their source IDs kept. Source rows at or below 1500, edited or not,
-            ' are left alone. On an empty target journal, MAX(hID) is NULL, no comparison is true,
-            ' and nothing is copied.
-            DataMaster.oSQL.Run.NonQuery("set identity_insert " + TargetDb + ".dbo.journal on " +
-                                    "INSERT into " + TargetDb + ".dbo.journal ([hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID]," +
-                                            "[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo]," +
-                                            "[isprinted],[create_user],[createTime],[edit_user],[editTime]) " +
-                                            "SELECT [hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID]," +
-                                            "[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo]," +
-                                            "[isprinted],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.journal " +
-                                                        "WHERE " + SourceDb + ".dbo.journal.hID > (select MAX(hID) from " + TargetDb + ".dbo.journal)" +
-                                            " set identity_insert " + TargetDb + ".dbo.journal off", eConnString.MasterBusiness, 1000)
-
-            ProgressBarControl1.PerformStep()
-            ProgressBarControl1.Update()
-
+            ' The details go first: they take the rows above the target's highest journal hID before its copy.
             DataMaster.oSQL.Run.NonQuery("INSERT into " + TargetDb + ".dbo.journalDetails " +
                                             "([JournalID],[journalGUID],[create_user],[createTime],[edit_user],[editTime],[EffectDate],[EffectReferance]," +
                                             "[AddDescription],[AddAmt]," +
@@ -246,6 +229,37 @@ Public Class frmImportNewTransaction
                                              "[YN1],[YN2],[YN3],[YN4],[YN5] from " + SourceDb + ".dbo.journalDetails" +
                                             " WHERE " + SourceDb + ".dbo.journalDetails.JournalID > (select MAX(hID) from " + TargetDb + ".dbo.journal)" +
                                             " AND " + SourceDb + ".dbo.journalDetails.JournalID not in (select JournalID from " + TargetDb + ".dbo.journalDetails)", eConnString.MasterBusiness, 1000)
+
+            ProgressBarControl1.PerformStep()
+            ProgressBarControl1.Update()
+
+            ' Only journal rows with an hID above the target's current highest are copied. For
+            ' example, with a target maximum of 1500 and a source maximum of 1620, rows 1501 to
+            ' 1620 arrive with their source IDs kept. Source rows at or below 1500, edited or not,
+            ' are left alone. On an empty target journal, MAX(hID) is NULL, no comparison is true,
+            ' and nothing is copied.
+            DataMaster.oSQL.Run.NonQuery("set identity_insert " + TargetDb + ".dbo.journal on " +
+                                    "INSERT into " + TargetDb + ".dbo.journal ([hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID]," +
+                                            "[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo]," +
+                                            "[isprinted],[create_user],[createTime],[edit_user],[editTime]) " +
+                                            "SELECT [hID],[journalGUID],[journal_dt],[voucher_no],[voucher_id],[EntryType],[journal_remarks],[DrAccID]," +
+                                            "[CrAccID],[dr_amt],[dr_side],[entryScreen],[is_memo]," +
+                                            "[isprinted],[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.journal " +
+                                                        "WHERE " + SourceDb + ".dbo.journal.hID > (select MAX(hID) from " + TargetDb + ".dbo.journal)" +
+                                            " set identity_insert " + TargetDb + ".dbo.journal off", eConnString.MasterBusiness, 1000)
+
+            ProgressBarControl1.PerformStep()
+            ProgressBarControl1.Update()
+
+            DataMaster.oSQL.Run.NonQuery("INSERT into " + TargetDb + ".dbo.ItranDetails ([ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate]," +
+                                            "[brforegst]," +
+                                            "[vendorid]," +
+                                            "[create_user],[createTime],[edit_user],[editTime]) " +
+                                            "SELECT [ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate]," +
+                                            "[brforegst]," +
+                                            "[vendorid]," +
+                                            "[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.ItranDetails " +
+                                                  "WHERE " + SourceDb + ".dbo.ItranDetails.ItranID > (select MAX(hID) from " + TargetDb + ".dbo.ItemTran) and " + SourceDb + ".dbo.ItranDetails.ItranID not in (select ItranID from " + TargetDb + ".dbo.ItranDetails)", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
@@ -299,19 +313,6 @@ Public Class frmImportNewTransaction
                                             "[binID],[itemtype],[Excise],[EDamt] from " + SourceDb + ".dbo.ItemTran " +
                                                   "WHERE " + SourceDb + ".dbo.ItemTran.hID > (select MAX(hID) from " + TargetDb + ".dbo.ItemTran)" +
                                             " set identity_insert " + TargetDb + ".dbo.ItemTran off", eConnString.MasterBusiness, 1000)
-
-            ProgressBarControl1.PerformStep()
-            ProgressBarControl1.Update()
-
-            DataMaster.oSQL.Run.NonQuery("INSERT into " + TargetDb + ".dbo.ItranDetails ([ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate]," +
-                                            "[brforegst]," +
-                                            "[vendorid]," +
-                                            "[create_user],[createTime],[edit_user],[editTime]) " +
-                                            "SELECT [ItranID],[JournalID],[journalGUID],[PurchaseInvoice],[PurchaseDate]," +
-                                            "[brforegst]," +
-                                            "[vendorid]," +
-                                            "[create_user],[createTime],[edit_user],[editTime] from " + SourceDb + ".dbo.ItranDetails " +
-                                                  "WHERE " + SourceDb + ".dbo.ItranDetails.ItranID > (select MAX(hID) from " + TargetDb + ".dbo.ItemTran) and " + SourceDb + ".dbo.ItranDetails.ItranID not in (select ItranID from " + TargetDb + ".dbo.ItranDetails)", eConnString.MasterBusiness, -100)
 
             ProgressBarControl1.PerformStep()
             ProgressBarControl1.Update()
