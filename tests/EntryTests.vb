@@ -472,7 +472,8 @@ Public Class EntryTests
     End Sub
 
     ' Sales Order, then Utility > Convert Sales Order to Sales: an order of the two GST items is saved with the GST of its
-    ' lines, listed once among the orders to convert, picked and converted to a sale bill with both lines and their GST.
+    ' lines, listed once among the orders to convert, picked and converted to a sale bill with both lines and their GST,
+    ' and leaves the list.
     <Test>
     Public Sub SalesOrderOfTwoGstItemsIsConvertedToABill()
         Dim picks As New Queue(Of String)
@@ -498,18 +499,21 @@ Public Class EntryTests
         Dim order = oSQL.openQuery("SELECT journalGUID, voucher_no FROM SalesOrder WHERE dr_side = 0 AND dr_amt = 200").Rows(0)
         Assert.AreEqual({"Pain Tablet 12% 12.00", "Cough Syrup 18% 18.00"}, Gst(order(0), "SalesOrderDetails"))
 
-        Dim listed As New List(Of Object)
+        Dim listed As New List(Of Object), left As New List(Of Object)
         Menu("ConvertSalesOrderToSalesToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"frmSaleOrderList", Sub(f)
                                       Dim g = CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl)
-                                      listed = CType(g.Controls(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)("voucher_no")).ToList()
+                                      Dim shown = Function() CType(g.Controls(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)("voucher_no")).ToList()
+                                      listed = shown()
                                       CType(g.MainView, DevExpress.XtraGrid.Views.Grid.GridView).SelectRow(listed.IndexOf(order(1)))
                                       Click(f, "btnSaveDetails")
+                                      left = shown() ' the list as it is read again
                                   End Sub},
              {"frmLOOKList", AddressOf Batch}})
         Assert.AreEqual({"Completed successfully"}, Said)
         Assert.AreEqual(1, listed.LongCount(Function(v) v.Equals(order(1)))) ' one row an order, whatever its lines
         Assert.AreEqual(True, oSQL.Run.GetValue("SELECT is_memo FROM SalesOrder WHERE journalGUID = '" & CStr(order(0)).Trim & "'"))
+        CollectionAssert.DoesNotContain(left, order(1)) ' converted, it leaves the list
         Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND journal_remarks = 'Sales from online order no " & CStr(order(1)) & "'")
         Assert.AreEqual({"Pain Tablet 12% 12.00", "Cough Syrup 18% 9.00"}, Gst(bill)) ' one each at the trade rate of its batch
         Assert.AreEqual(21, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))

@@ -39,10 +39,14 @@ Public Class FormJobTests
         Assert.AreEqual({"frmWinReport", "frmDosReport"}, opened)
     End Sub
 
-    ' List-tables > Customers: a customer added, then Edit, a new contact, Save: the edit is stored and the route, group
-    ' and state the customer had stay.
+    ' List-tables > Customers: a customer added, then Edit, a new contact and a PDF document picked in the file dialog,
+    ' Save: the edit is stored, the route, group and state the customer had stay, and the document is copied into the
+    ' install folder's Documents.
     <Test>
     Public Sub CustomerEditIsSaved()
+        Dim pdf = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(SqlServerStandIn.Home, "papers")).FullName, "gst cert.pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4")
+        IO.Directory.CreateDirectory(SystemData.Master.HisabHome & "Documents") ' as ./hisab makes it beside HisabGST.exe; here the program's folder is the runner's
         EntryTests.Menu("ToolStripMenuItemCustomer_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"frmCustomer", Sub(f)
                                  EntryTests.Click(f, "btnAdd")
@@ -50,11 +54,20 @@ Public Class FormJobTests
                                  EntryTests.Click(f, "btnEdit")
                                  EntryTests.Click(f, "btnEdit") ' Edit
                                  EntryTests.Type(f, "txtContact", "9830012345")
+                                 EntryTests.Click(f, "btnOpenFile")
                                  EntryTests.Click(f, "btnEdit") ' Save
-                             End Sub}})
+                             End Sub},
+             {"DialogForm", Sub(d) ' Mono's file dialog: the file name typed, Open
+                                d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = pdf
+                                d.CancelButton = Nothing ' not pressed after Open as the window closes
+                                d.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                            End Sub}})
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual("9830012345|77|35|19", oSQL.Run.GetValue("SELECT RTRIM(d.T1) + '|' + CONVERT(varchar(9), d.id1) + '|' + CONVERT(varchar(9), a.underGroupID) + '|' + CONVERT(varchar(9), a.StateCode)" &
                                                                " FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = 'Ravi Medicals'"))
+        Dim doc = CStr(oSQL.Run.GetValue("SELECT d.T7 FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = 'Ravi Medicals'")).Trim
+        Dim copy = SystemData.Master.HisabHome & "Documents\" & doc
+        Assert.IsTrue(IO.File.Exists(copy), doc) : IO.File.Delete(copy) ' the runner's folder keeps no copy
     End Sub
 
     ' Entry-level > Service > Service Provide: a bill to the customer with a line of 2 x 150 entered in its details; as

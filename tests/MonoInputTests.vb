@@ -30,6 +30,7 @@ Public Class MonoInputTests
                  {"frmItems1", Sub(f)
                                    EntryTests.Click(f, "btnAdd")
                                    EntryTests.Type(f, "txtNM", nm)
+                                   EntryTests.Type(f, "txtHSN", If(nm = "Bath Soap", "3401", "3402"))
                                    EntryTests.Pick(f, "cboUnit", "PCS")
                                    EntryTests.Pick(f, "cboTaxType", "12% GST")
                                    EntryTests.Click(f, "btnEdit")
@@ -131,6 +132,27 @@ Public Class MonoInputTests
                          Return New Point(10, c.FindStringExact(text) * c.ItemHeight + c.ItemHeight \ 2)
                      End Function)
     End Function
+
+    ''' <summary>A click on the HSN Description cell of a row of the grid of HSN and Description.</summary>
+    Private Shared Function Description(row As Integer) As Action(Of Form)()
+        Dim grid As Func(Of Form, Control) = Function(f) EntryTests.Ctl(Of Control)(f, "GridControl1").Controls(0)
+        Return Mouse(grid, Function(f)
+                               Dim r = CType(grid(f), DataGridView).GetCellDisplayRectangle(3, row, False)
+                               Return New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
+                           End Function)
+    End Function
+
+    ' HSN and Description: Fill Items, a description typed into the first item code's row, Save; opened again, one typed
+    ' into the second's, Save: each description stays in its own row (the grid's incremental search took the "P" of the
+    ' second for a search and moved to the row described "Paracetamol ...": the rest of the text left its row).
+    <Test>
+    Public Sub HsnDescriptionsTypedStayInTheirRows()
+        Run("HSNAndDescriptionToolStripMenuItem_Click", "frmItemHSN",
+            {CType(Sub(f) EntryTests.Click(f, "btnFillItems"), Action(Of Form))}.Concat(Description(0)).Append(Typed("Paracetamol tablets")).Concat(Click("btnSaveDetails")).ToArray())
+        Run("HSNAndDescriptionToolStripMenuItem_Click", "frmItemHSN", Description(1).Append(Typed("Pathology collection services")).Concat(Click("btnSaveDetails")).ToArray())
+        Assert.AreEqual({"Completed Successfully"}, EntryTests.Said)
+        Assert.AreEqual({"Paracetamol tablets", "Pathology collection services"}, {"3401", "3402"}.Select(Function(h) CStr(oSQL.Run.GetValue("SELECT description FROM ItemHSN WHERE hsn = '" & h & "'")).Trim))
+    End Sub
 
     ' Items/Products with keys and the mouse: Add, the name typed, the unit and the tax rate each picked from its list by
     ' mouse, Save clicked: the item is stored with them.

@@ -567,9 +567,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return False
         End Function
 
-        ''' <summary>Typing finds the first row whose text in the focused column starts with what was typed.</summary>
+        ''' <summary>Typing finds the first row whose text in the focused column starts with what was typed, where the
+        ''' key does not edit the cell (a read-only cell, column or view).</summary>
         Friend Sub OnGridKeyPress(e As KeyPressEventArgs)
             If Not _optionsBehavior.AllowIncrementalSearch Then Return
+            If _grid.CurrentCell IsNot Nothing AndAlso Not _grid.CurrentCell.ReadOnly Then Return
             Dim column As GridColumn = Nothing
             If _grid.CurrentCell IsNot Nothing Then column = TryCast(_grid.CurrentCell.OwningColumn.Tag, GridColumn)
             If column Is Nothing Then column = _columns.Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex).FirstOrDefault()

@@ -1412,7 +1412,7 @@ FROM items i
 GO
 CREATE VIEW [dbo].[SalesOrderItemTran] AS
 SELECT d.hID, d.JournalID, d.journalGUID, d.ItemID, i.nm AS ItemNm, u.UnitSymbol, d.batch, d.qty, d.freeqty, d.totqty, d.billRate, d.mrpall,
-	d.idiscPercent, d.TradeDiscPercent, d.TaxPercent, d.NetAmt, s.GrossAmt, d.dr_side, d.is_memo,
+	d.idiscPercent, d.TradeDiscPercent, d.TaxPercent, d.NetAmt, s.GrossAmt, d.dr_side, s.is_memo,
 	s.journal_dt, s.voucher_no, s.voucher_id, s.CrAccID, s.T1, s.T11, s.ID1, r.nm AS Route
 FROM SalesOrderDetails d
 	INNER JOIN SalesOrder s ON d.journalGUID = s.journalGUID
