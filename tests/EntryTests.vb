@@ -122,6 +122,17 @@ Public Class EntryTests
         Return oSQL.openQuery("SELECT i.nm, t.TaxPercent, t.TaxAmt FROM " & lines & " t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & CStr(journalGUID).Trim & "' ORDER BY t.hID").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CDec(r(1)).ToString("0") & "% " & CDec(r(2)).ToString("0.00")).ToArray()
     End Function
 
+    ''' <summary>The taxable amount of each item line of a voucher, to the paisa.</summary>
+    Private Shared Function Taxable(journalGUID As Object) As String()
+        Return oSQL.openQuery("SELECT TaxableAmt FROM ItemTran WHERE journalGUID = '" & CStr(journalGUID).Trim & "' ORDER BY hID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00")).ToArray()
+    End Function
+
+    ''' <summary>A bill's GST total, round-off and total as its window stores them (journalDetails).</summary>
+    Private Shared Function Totals(journalGUID As Object) As String
+        Dim r = oSQL.openQuery("SELECT tax_amt, RoundOffAmt, GrossAmt FROM journalDetails WHERE journalGUID = '" & CStr(journalGUID).Trim & "'").Rows(0)
+        Return String.Join("|", r.ItemArray.Select(Function(v) CDec(v).ToString("0.00")))
+    End Function
+
     ''' <summary>A ledger under a group, as the chart of accounts adds it (usp_InsertAcclist).</summary>
     Private Shared Sub Ledger(nm As String, group As Integer)
         Dim ps = oSQL.Paramertic.MkParam3Collection(100)
@@ -254,10 +265,11 @@ Public Class EntryTests
 
     ' Purchase Register (F9) and Sales Register (F8): the two items are bought and sold, each bill with a line at 12 % and
     ' one at 18 %; the lines store their GST, the bills their GST total, the purchase bill's report view holds it and the
-    ' sale bill (Laser, SaleBill1) prints it.
+    ' sale bill (Laser, SaleBill1) prints it. The purchase at 45.50 keeps its paise: 11 x 45.50 = 500.50 taxable, GST 60.06,
+    ' and the bill rounds once, in its round-off: 1000.50 + 150.06 = 1150.56, round-off 0.44, the supplier credited 1151.
     <Test>
     Public Sub ItemsOfTwoGstRatesAreBoughtAndSoldWithTheirGst()
-        Dim picks As New Queue(Of String), lines = {"Pain Tablet|10|100", "Cough Syrup|10|50"}
+        Dim picks As New Queue(Of String), lines = {"Pain Tablet|11|100|45.50", "Cough Syrup|10|50|50"}
         Ledger("GST Supplier", 36) ' a supplier of its own: the template supplier's purchase order lists its one item only
         Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
@@ -275,7 +287,7 @@ Public Class EntryTests
                                                 picks.Enqueue(v(0))
                                                 Click(f, "btnAdd")
                                                 Type(f, "txtQty", v(1))
-                                                Type(f, "txtBillRate", v(2))
+                                                Type(f, "txtBillRate", v(3))
                                                 Type(f, "txtTradeRate", v(2))
                                                 Type(f, "txtMrpAll", CStr(2 * CInt(v(2))))
                                                 CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, 12, 31)
@@ -284,10 +296,11 @@ Public Class EntryTests
                                         End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1 AND voucher_id = 'P-GST'")
-        Assert.AreEqual({"Pain Tablet 12% 120.00", "Cough Syrup 18% 90.00"}, Gst(bill))
-        Assert.AreEqual(210, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+        Assert.AreEqual({"Pain Tablet 12% 60.06", "Cough Syrup 18% 90.00"}, Gst(bill))
+        Assert.AreEqual({"500.50", "500.00"}, Taxable(bill))
+        Assert.AreEqual("150.06|0.44|1151.00", Totals(bill))
         ' the rows its Print hands the report ({ItemLedgerForPurchaseBillPrint.journalID} = the bill's hID)
-        Assert.AreEqual(210, oSQL.Run.GetValue("SELECT SUM(p.TaxAmt) FROM ItemLedgerForPurchaseBillPrint p INNER JOIN journal j ON p.journalID = j.hID WHERE j.journalGUID = '" & CStr(bill).Trim & "'"))
+        Assert.AreEqual(150.06D, oSQL.Run.GetValue("SELECT SUM(p.TaxAmt) FROM ItemLedgerForPurchaseBillPrint p INNER JOIN journal j ON p.journalID = j.hID WHERE j.journalGUID = '" & CStr(bill).Trim & "'"))
 
         lines = {"Pain Tablet|2|125", "Cough Syrup|5|60"}
         Dim onBill As List(Of String) = Nothing, opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
@@ -393,31 +406,160 @@ Public Class EntryTests
         Assert.AreEqual(says, String.Join(vbLf, Said))
     End Sub
 
-    ' Purchase Return: part of the item bought above goes back to the supplier, its line entered through Open Details
-    ' from the batch in stock; the return's line is stored and the supplier's balance rises by the return amount.
+    ' Service > Service Provide Return (credit note) and Service Receive Return (debit note): the two services made in
+    ' List-tables > Items > Services at 12 % and 18 % come back in the note's details at 45.50 and 50, their GST picked as
+    ' the option to take it from the item is off in a new company; the lines store 45.50 and 5.46, 50 and 9, and the note
+    ' rounds once, in its round-off. The MRP box, left empty as the details close, says so (the goods return's check).
+    <TestCase("ServiceReturnToolStripMenuItem_Click", "frmSerViceReturn", "Customer", "SalesReturn")>
+    <TestCase("ServiceReceiveReturnToolStripMenuItem_Click", "frmServiceReturnDrNote", "Supplier", "PurchaseReturn")>
+    Public Sub ServiceReturnLinesKeepTheirPaise(handler As String, form As String, party As String, entry As String)
+        If CInt(oSQL.Run.GetValue("SELECT COUNT(*) FROM items WHERE nm = 'Repair Service'")) = 0 Then
+            Menu("ServicesToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmService", Sub(f)
+                                    For Each sv In {"Repair Service|12% GST", "Transport Service|18% GST"}
+                                        Click(f, "btnAdd")
+                                        Type(f, "txtNM", sv.Split("|"c)(0))
+                                        Pick(f, "cboUnit", "PCS")
+                                        Pick(f, "cboTaxType", sv.Split("|"c)(1))
+                                        Click(f, "btnEdit")
+                                    Next
+                                End Sub}})
+            Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        End If
+        Dim picks As New Queue(Of String), before = oSQL.Run.GetValue("SELECT MAX(hID) FROM journal")
+        Menu(handler, New Dictionary(Of String, Action(Of Form)) From {
+             {"CustomerListRoute", Sub(l) Row(l, "nm", party)},
+             {form, Sub(f)
+                        Click(f, "btnAdd")
+                        Pick(f, "cboCrAc", party)
+                        Click(f, "btnEdit")
+                        Click(f, "btnOpenDetails")
+                    End Sub},
+             {"frmServiceList", Sub(l) Row(l, "nm", picks.Dequeue())},
+             {"frmServiceRetuTran", Sub(f)
+                                        For Each ln In {"Repair Service|45.50|12% GST", "Transport Service|50|18% GST"}
+                                            Dim v = ln.Split("|"c)
+                                            picks.Enqueue(v(0))
+                                            Click(f, "btnAdd")
+                                            Type(f, "txtQty", "1")
+                                            Type(f, "txtBillRate", v(1))
+                                            Pick(f, "cboTaxPercent", v(2))
+                                            Click(f, "btnEdit")
+                                        Next
+                                    End Sub}})
+        Assert.AreEqual({"MRP blank"}, Said)
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = '" & entry & "' AND hID > " & CStr(before))
+        Assert.AreEqual({"Repair Service 12% 5.46", "Transport Service 18% 9.00"}, Gst(guid))
+        Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
+        Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
+    End Sub
+
+    ' List-tables > Opening Stock: one of each GST item at 45.50 (12 %) and 50 (18 %), each picked in the item search as the
+    ' line is added: the lines store 45.50 and 5.46, 50 and 9, and the opening stock voucher their value, 95.50. (Named to
+    ' run after the jobs above that take the first batch in stock: the opening stock's batch is listed first.)
     <Test>
-    Public Sub PurchaseReturnOfPartOfTheItemIsSavedWithItsLine()
-        Dim sup0 = Balance(36)
+    Public Sub TwoItemsOfOpeningStockKeepTheirPaise()
+        Dim picks As New Queue(Of String)
+        Menu("OpeningStockToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSEARCH_List", Sub(l)
+                                    Dim lb = Ctl(Of ListBox)(l, "ListBox1")
+                                    lb.SelectedIndex = lb.FindStringExact(picks.Dequeue())
+                                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lb, {EventArgs.Empty})
+                                End Sub},
+             {"frmOpenStockMedicine", Sub(f)
+                                          For Each ln In {"Pain Tablet|45.50", "Cough Syrup|50"}
+                                              picks.Enqueue(ln.Split("|"c)(0))
+                                              Click(f, "btnAdd")
+                                              Type(f, "txtQty", "1")
+                                              Type(f, "txtBillRate", ln.Split("|"c)(1))
+                                              Click(f, "btnEdit")
+                                          Next
+                                      End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE entryScreen = 'OpenStock' AND dr_side = 1")
+        Assert.AreEqual({"Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(guid))
+        Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
+        Assert.AreEqual(95.5D, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE journalGUID = '" & CStr(guid).Trim & "' AND dr_side = 1"))
+    End Sub
+
+    ' Entry-level > Manufacturing Journal, with the options' business type Manufacturing: a voucher consumes 1.1 of each GST
+    ' item from the batch bought above at its trade rate (Production Input: 110 and 13.20 at 12 %, 55 and 9.90 at 18 %) and
+    ' produces one of each (Production Output) at 45.50 and 50: 45.50 and 5.46, 50 and 9, each line to the paisa. (Named to
+    ' run after the jobs above that take the first batch in stock.)
+    <Test>
+    Public Sub TwoItemsMadeInAManufacturingVoucherKeepTheirPaise()
+        Dim picks As New Queue(Of String), opt = TestMain.Options, was = GetType(HisabGST.oOption).GetField("_BusinessType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim old = was.GetValue(opt)
+        was.SetValue(opt, 11D) ' Manufacturing, as chosen in the options
+        Try
+            Menu("ManufacturingJournalToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmManufacturingJournal", Sub(f)
+                                                 Click(f, "btnAdd")
+                                                 Type(f, "txtNarration", "Two GST items")
+                                                 Click(f, "btnEdit") ' Save
+                                                 Click(f, "btnConsumption")
+                                                 Click(f, "btnCoProduct")
+                                             End Sub},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
+                 {"frmItemListGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"frmMfgInput", Sub(f)
+                                     For Each it In {"Pain Tablet", "Cough Syrup"}
+                                         picks.Enqueue(it)
+                                         Click(f, "btnAdd")
+                                         Type(f, "txtQty", "1.1")
+                                         Click(f, "btnEdit")
+                                     Next
+                                 End Sub},
+                 {"frmMfgOutput", Sub(f)
+                                      For Each ln In {"Pain Tablet|45.50", "Cough Syrup|50"}
+                                          picks.Enqueue(ln.Split("|"c)(0))
+                                          Click(f, "btnAdd")
+                                          Type(f, "txtQty", "1")
+                                          Type(f, "txtBillRate", ln.Split("|"c)(1))
+                                          Click(f, "btnEdit")
+                                      Next
+                                  End Sub}})
+        Finally
+            was.SetValue(opt, old)
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE entryScreen = 'Manufacturing' AND journal_remarks = 'Two GST items' AND dr_side = 1")
+        Assert.AreEqual({"Pain Tablet 12% 13.20", "Cough Syrup 18% 9.90", "Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(guid))
+        Assert.AreEqual({"110.00", "55.00", "45.50", "50.00"}, Taxable(guid))
+    End Sub
+
+    ' Purchase Return: one of each GST item bought above goes back to their supplier, the lines entered through Open Details
+    ' from the batch in stock at its purchase rate; the lines store their taxable amount and GST to the paisa (45.50 and
+    ' 5.46 at 12 %, 50 and 9 at 18 %), the return rounds once, in its round-off, and the supplier's balance rises by it.
+    <Test>
+    Public Sub PurchaseReturnOfPartOfTheItemsIsSavedWithItsLines()
+        Dim sup = CInt(oSQL.Run.GetValue("SELECT hID FROM acclist WHERE nm = 'GST Supplier'")), sup0 = Balance(sup), picks As New Queue(Of String)
         Menu("PurchaseReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"frmPurchaseReturn", Sub(f)
                                        Click(f, "btnAdd")
-                                       Pick(f, "cboCrAc", "Supplier")
+                                       Pick(f, "cboCrAc", "GST Supplier")
                                        Type(f, "txtVouNum", "PR-1")
                                        Click(f, "btnEdit")
                                        Click(f, "btnOpenDetails")
                                    End Sub},
-             {"frmItemListGrid", Sub(l) Row(l, "nm", "Test Soap")},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
              {"frmLOOKList", AddressOf Batch},
              {"frmPurRetuTranWholesaleGST", Sub(f)
-                                                Click(f, "btnAdd")
-                                                Type(f, "txtQty", "2")
-                                                Click(f, "btnEdit")
+                                                For Each it In {"Pain Tablet", "Cough Syrup"}
+                                                    picks.Enqueue(it)
+                                                    Click(f, "btnAdd")
+                                                    Type(f, "txtQty", "1")
+                                                    Click(f, "btnEdit")
+                                                Next
                                             End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'PurchaseReturn' AND voucher_id = 'PR-1'")
-        Assert.AreEqual(2, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE journalGUID = '" & CStr(guid).Trim & "'"))
-        Assert.AreEqual(80, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE journalGUID = '" & CStr(guid).Trim & "'"))
-        Assert.AreEqual(sup0 + 80, Balance(36))
+        Assert.AreEqual({"Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(guid))
+        Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
+        Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
+        Assert.AreEqual(95.5D, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE journalGUID = '" & CStr(guid).Trim & "'"))
+        Assert.AreEqual(sup0 + 110, Balance(sup))
     End Sub
 
     ' Purchase Order: an order to the supplier is saved and stored as the supplier's order; its line window lists the item
@@ -515,23 +657,46 @@ Public Class EntryTests
         Assert.AreEqual(21, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
     End Sub
 
-    ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return.
+    ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return; in its details one of
+    ' each GST item sold to the customer comes back (the customer's sale of it picked as the MRP box is left), at 45.50 with
+    ' 12 % GST and at 50 with 18 %, the GST picked as the option to take it from the item is off in a new company: the lines
+    ' store 45.50 and 5.46, 50 and 9, and the note rounds once, in its round-off.
     <Test>
     Public Sub SalesReturnVoucherIsSaved()
+        Dim picks As New Queue(Of String)
         Menu("SalesReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
              {"frmSalesReturnMedicineWholeSale", Sub(f)
                                                      Click(f, "btnAdd")
                                                      Pick(f, "cboCrAc", "Customer")
                                                      Click(f, "btnEdit")
-                                                 End Sub}})
+                                                     Click(f, "btnOpenDetails")
+                                                 End Sub},
+             {"frmItemList", Sub(l) Row(l, "nm", picks.Dequeue())},
+             {"frmLOOKList", AddressOf Batch},
+             {"frmSalesRetuTranWholesale", Sub(f)
+                                               For Each ln In {"Pain Tablet|45.50|12% GST", "Cough Syrup|50|18% GST"}
+                                                   Dim v = ln.Split("|"c)
+                                                   picks.Enqueue(v(0))
+                                                   Click(f, "btnAdd")
+                                                   Type(f, "txtQty", "1")
+                                                   Type(f, "txtBillRate", v(1))
+                                                   Pick(f, "cboTaxPercent", v(2))
+                                                   Click(f, "btnEdit")
+                                               Next
+                                           End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'SalesReturn' AND dr_side = 1 AND CrAccID = 35"))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'SalesReturn' AND dr_side = 1 AND CrAccID = 35")
+        Assert.AreEqual({"Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(guid))
+        Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
+        Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
     End Sub
 
     ' Entry-level > Stock Transfer / Binning (frmStockTransfer as its menu item opens it past the developer's file it asks
     ' for): a transfer from one branch to another is saved and a line of an item in stock is entered through Open Details;
-    ' its tax comes from the item's rate in the transfer's own tax list.
+    ' its tax comes from the item's rate in the transfer's own tax list, its rate from the batch's net rate (560.56 / 11 =
+    ' 50.96, bought above) and its amount keeps the paise: 3 x 50.96 = 152.88.
     <Test>
     Public Sub StockTransferLineIsSaved()
         Ledger("Godown Branch", 13) ' a second branch
@@ -561,5 +726,6 @@ Public Class EntryTests
         StringAssert.StartsWith("Conversion from string", Said(0))
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE entryScreen = 'StockTransfer' AND dr_side = 1")
         Assert.AreEqual("Pain Tablet|3|12", oSQL.Run.GetValue("SELECT i.nm + '|' + CONVERT(varchar(20), CONVERT(int, t.totSaleQty)) + '|' + CONVERT(varchar(20), CONVERT(int, t.TaxPercent)) FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & CStr(guid).Trim & "'"))
+        Assert.AreEqual(152.88D, oSQL.Run.GetValue("SELECT NetAmt FROM ItemTran WHERE journalGUID = '" & CStr(guid).Trim & "'"))
     End Sub
 End Class

@@ -57,8 +57,8 @@ Public Class FormJobTests
                                                                " FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = 'Ravi Medicals'"))
     End Sub
 
-    ' Entry-level > Service > Service Provide: a bill to the customer with a line of 2 x 150 entered in its details; as
-    ' the details close, the bill's total is posted to the journal.
+    ' Entry-level > Service > Service Provide: a bill to the customer with a line of 1 x 45.50 entered in its details; as
+    ' the details close, the bill's total is posted to the journal, to the paisa.
     <Test>
     Public Sub ServiceBillPostsItsTotal()
         EntryTests.Menu("ServiceProvideToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
@@ -70,12 +70,12 @@ Public Class FormJobTests
                                    End Sub},
              {"frmServiceTran", Sub(f)
                                     EntryTests.Pick(f, "cboItem", "Test Soap")
-                                    EntryTests.Type(f, "txtQty", "2")
-                                    EntryTests.Type(f, "txtRate", "150")
+                                    EntryTests.Type(f, "txtQty", "1")
+                                    EntryTests.Type(f, "txtRate", "45.50")
                                     EntryTests.Click(f, "btnAdd")
                                 End Sub}})
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
-        Assert.AreEqual(300, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'ServiceOutward' AND CrAccID = 35"))
+        Assert.AreEqual(45.5D, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'ServiceOutward' AND CrAccID = 35"))
     End Sub
 
     ' Entry-level > Purchase Register: the saved bill P-1 shown as the window opens, Open Details lists its line, and

@@ -175,6 +175,7 @@ Partial Class frmMfgInput
         '
         'TxtPrate
         '
+        Me.TxtPrate.EntryNumber.DecimalLength = 2
         Me.TxtPrate.Location = New System.Drawing.Point(170, 12)
         Me.TxtPrate.Name = "TxtPrate"
         Me.TxtPrate.Size = New System.Drawing.Size(110, 22)
@@ -182,6 +183,7 @@ Partial Class frmMfgInput
         '
         'txtTotProfit
         '
+        Me.txtTotProfit.EntryNumber.DecimalLength = 2
         Me.txtTotProfit.Location = New System.Drawing.Point(288, 12)
         Me.txtTotProfit.Name = "txtTotProfit"
         Me.txtTotProfit.Size = New System.Drawing.Size(110, 22)
@@ -189,6 +191,7 @@ Partial Class frmMfgInput
         '
         'txtGrossProfit
         '
+        Me.txtGrossProfit.EntryNumber.DecimalLength = 2
         Me.txtGrossProfit.Location = New System.Drawing.Point(406, 12)
         Me.txtGrossProfit.Name = "txtGrossProfit"
         Me.txtGrossProfit.Size = New System.Drawing.Size(110, 22)
@@ -250,6 +253,7 @@ Partial Class frmMfgInput
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(268, 80)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -257,6 +261,7 @@ Partial Class frmMfgInput
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(386, 80)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -264,6 +269,7 @@ Partial Class frmMfgInput
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(504, 80)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -285,6 +291,7 @@ Partial Class frmMfgInput
         '
         'txtIdisP
         '
+        Me.txtIdisP.EntryNumber.DecimalLength = 2
         Me.txtIdisP.Location = New System.Drawing.Point(170, 114)
         Me.txtIdisP.Name = "txtIdisP"
         Me.txtIdisP.Size = New System.Drawing.Size(110, 22)
@@ -292,6 +299,7 @@ Partial Class frmMfgInput
         '
         'txtMaxPercent
         '
+        Me.txtMaxPercent.EntryNumber.DecimalLength = 2
         Me.txtMaxPercent.Location = New System.Drawing.Point(288, 114)
         Me.txtMaxPercent.Name = "txtMaxPercent"
         Me.txtMaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -306,6 +314,7 @@ Partial Class frmMfgInput
         '
         'txtTdisP
         '
+        Me.txtTdisP.EntryNumber.DecimalLength = 2
         Me.txtTdisP.Location = New System.Drawing.Point(574, 114)
         Me.txtTdisP.Name = "txtTdisP"
         Me.txtTdisP.Size = New System.Drawing.Size(110, 22)
@@ -320,6 +329,7 @@ Partial Class frmMfgInput
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(170, 148)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -327,6 +337,7 @@ Partial Class frmMfgInput
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(288, 148)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -334,6 +345,7 @@ Partial Class frmMfgInput
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(406, 148)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -341,6 +353,7 @@ Partial Class frmMfgInput
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(524, 148)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -348,6 +361,7 @@ Partial Class frmMfgInput
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(642, 148)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -355,6 +369,7 @@ Partial Class frmMfgInput
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(12, 182)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -362,6 +377,7 @@ Partial Class frmMfgInput
         '
         'txtNetTradeRate
         '
+        Me.txtNetTradeRate.EntryNumber.DecimalLength = 2
         Me.txtNetTradeRate.Location = New System.Drawing.Point(130, 182)
         Me.txtNetTradeRate.Name = "txtNetTradeRate"
         Me.txtNetTradeRate.Size = New System.Drawing.Size(110, 22)
@@ -369,6 +385,7 @@ Partial Class frmMfgInput
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(248, 182)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -376,6 +393,7 @@ Partial Class frmMfgInput
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(366, 182)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -383,6 +401,7 @@ Partial Class frmMfgInput
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(484, 182)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -390,6 +409,7 @@ Partial Class frmMfgInput
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(602, 182)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -434,6 +454,7 @@ Partial Class frmMfgInput
         '
         'TxtExtraDiscount
         '
+        Me.TxtExtraDiscount.EntryNumber.DecimalLength = 2
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(592, 216)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
         Me.TxtExtraDiscount.Size = New System.Drawing.Size(110, 22)
@@ -441,6 +462,7 @@ Partial Class frmMfgInput
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 250)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -448,6 +470,7 @@ Partial Class frmMfgInput
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(130, 250)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -476,6 +499,7 @@ Partial Class frmMfgInput
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(602, 250)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -504,6 +528,7 @@ Partial Class frmMfgInput
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(416, 284)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -511,6 +536,7 @@ Partial Class frmMfgInput
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(534, 284)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -518,6 +544,7 @@ Partial Class frmMfgInput
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(652, 284)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -525,6 +552,7 @@ Partial Class frmMfgInput
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(12, 318)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -532,6 +560,7 @@ Partial Class frmMfgInput
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(130, 318)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -539,6 +568,7 @@ Partial Class frmMfgInput
         '
         'txtTotPrate
         '
+        Me.txtTotPrate.EntryNumber.DecimalLength = 2
         Me.txtTotPrate.Location = New System.Drawing.Point(248, 318)
         Me.txtTotPrate.Name = "txtTotPrate"
         Me.txtTotPrate.Size = New System.Drawing.Size(110, 22)
@@ -890,6 +920,7 @@ Partial Class frmMfgInput
         '
         'TxtNetPurchaseRate
         '
+        Me.TxtNetPurchaseRate.EntryNumber.DecimalLength = 2
         Me.TxtNetPurchaseRate.Location = New System.Drawing.Point(484, 556)
         Me.TxtNetPurchaseRate.Name = "TxtNetPurchaseRate"
         Me.TxtNetPurchaseRate.Size = New System.Drawing.Size(110, 22)
@@ -913,6 +944,7 @@ Partial Class frmMfgInput
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(130, 590)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -928,6 +960,7 @@ Partial Class frmMfgInput
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(366, 590)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)
@@ -935,6 +968,7 @@ Partial Class frmMfgInput
         '
         'TxtHiddenDiscount
         '
+        Me.TxtHiddenDiscount.EntryNumber.DecimalLength = 2
         Me.TxtHiddenDiscount.Location = New System.Drawing.Point(484, 590)
         Me.TxtHiddenDiscount.Name = "TxtHiddenDiscount"
         Me.TxtHiddenDiscount.Size = New System.Drawing.Size(110, 22)

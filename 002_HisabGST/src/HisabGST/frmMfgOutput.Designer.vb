@@ -244,6 +244,7 @@ Partial Class frmMfgOutput
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(12, 80)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -251,6 +252,7 @@ Partial Class frmMfgOutput
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(130, 80)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -258,6 +260,7 @@ Partial Class frmMfgOutput
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(248, 80)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -265,6 +268,7 @@ Partial Class frmMfgOutput
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(366, 80)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -272,6 +276,7 @@ Partial Class frmMfgOutput
         '
         'txtPreviousRate
         '
+        Me.txtPreviousRate.EntryNumber.DecimalLength = 2
         Me.txtPreviousRate.Location = New System.Drawing.Point(484, 80)
         Me.txtPreviousRate.Name = "txtPreviousRate"
         Me.txtPreviousRate.Size = New System.Drawing.Size(110, 22)
@@ -279,6 +284,7 @@ Partial Class frmMfgOutput
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(602, 80)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -286,6 +292,7 @@ Partial Class frmMfgOutput
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(12, 114)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -293,6 +300,7 @@ Partial Class frmMfgOutput
         '
         'txtPrate
         '
+        Me.txtPrate.EntryNumber.DecimalLength = 2
         Me.txtPrate.Location = New System.Drawing.Point(130, 114)
         Me.txtPrate.Name = "txtPrate"
         Me.txtPrate.Size = New System.Drawing.Size(110, 22)
@@ -314,6 +322,7 @@ Partial Class frmMfgOutput
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(484, 114)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -328,6 +337,7 @@ Partial Class frmMfgOutput
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(12, 148)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -335,6 +345,7 @@ Partial Class frmMfgOutput
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(130, 148)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -342,6 +353,7 @@ Partial Class frmMfgOutput
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(248, 148)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -349,6 +361,7 @@ Partial Class frmMfgOutput
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(366, 148)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -356,6 +369,7 @@ Partial Class frmMfgOutput
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(484, 148)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -363,6 +377,7 @@ Partial Class frmMfgOutput
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(602, 148)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -370,6 +385,7 @@ Partial Class frmMfgOutput
         '
         'txtSplDiscAmt
         '
+        Me.txtSplDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtSplDiscAmt.Location = New System.Drawing.Point(12, 182)
         Me.txtSplDiscAmt.Name = "txtSplDiscAmt"
         Me.txtSplDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -377,6 +393,7 @@ Partial Class frmMfgOutput
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(130, 182)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -406,6 +423,7 @@ Partial Class frmMfgOutput
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(612, 182)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -413,6 +431,7 @@ Partial Class frmMfgOutput
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(12, 216)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -420,6 +439,7 @@ Partial Class frmMfgOutput
         '
         'txtTotAddition
         '
+        Me.txtTotAddition.EntryNumber.DecimalLength = 2
         Me.txtTotAddition.Location = New System.Drawing.Point(130, 216)
         Me.txtTotAddition.Name = "txtTotAddition"
         Me.txtTotAddition.Size = New System.Drawing.Size(110, 22)
@@ -427,6 +447,7 @@ Partial Class frmMfgOutput
         '
         'txtTotTax
         '
+        Me.txtTotTax.EntryNumber.DecimalLength = 2
         Me.txtTotTax.Location = New System.Drawing.Point(248, 216)
         Me.txtTotTax.Name = "txtTotTax"
         Me.txtTotTax.Size = New System.Drawing.Size(110, 22)
@@ -434,6 +455,7 @@ Partial Class frmMfgOutput
         '
         'txtTotDisc
         '
+        Me.txtTotDisc.EntryNumber.DecimalLength = 2
         Me.txtTotDisc.Location = New System.Drawing.Point(366, 216)
         Me.txtTotDisc.Name = "txtTotDisc"
         Me.txtTotDisc.Size = New System.Drawing.Size(110, 22)
@@ -521,6 +543,7 @@ Partial Class frmMfgOutput
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(248, 284)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -535,6 +558,7 @@ Partial Class frmMfgOutput
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(534, 284)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -757,6 +781,7 @@ Partial Class frmMfgOutput
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(298, 454)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -764,6 +789,7 @@ Partial Class frmMfgOutput
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(416, 454)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -787,6 +813,7 @@ Partial Class frmMfgOutput
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(12, 488)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -809,6 +836,7 @@ Partial Class frmMfgOutput
         '
         'txtTotCess
         '
+        Me.txtTotCess.EntryNumber.DecimalLength = 2
         Me.txtTotCess.Location = New System.Drawing.Point(406, 488)
         Me.txtTotCess.Name = "txtTotCess"
         Me.txtTotCess.Size = New System.Drawing.Size(110, 22)
@@ -863,6 +891,7 @@ Partial Class frmMfgOutput
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(484, 522)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)
@@ -878,6 +907,7 @@ Partial Class frmMfgOutput
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(12, 556)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)

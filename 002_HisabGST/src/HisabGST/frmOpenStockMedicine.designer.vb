@@ -197,6 +197,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(130, 46)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -227,6 +228,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtSplDiscAmt
         '
+        Me.txtSplDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtSplDiscAmt.Location = New System.Drawing.Point(602, 46)
         Me.txtSplDiscAmt.Name = "txtSplDiscAmt"
         Me.txtSplDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -382,6 +384,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 182)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -397,6 +400,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(248, 182)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -412,6 +416,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(484, 182)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -456,6 +461,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(624, 216)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -471,6 +477,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(130, 250)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -478,6 +485,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(248, 250)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -501,6 +509,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtPrate
         '
+        Me.txtPrate.EntryNumber.DecimalLength = 2
         Me.txtPrate.Location = New System.Drawing.Point(602, 250)
         Me.txtPrate.Name = "txtPrate"
         Me.txtPrate.Size = New System.Drawing.Size(110, 22)
@@ -516,6 +525,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(130, 284)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -531,6 +541,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtTaxableAmt
         '
+        Me.txtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxableAmt.Location = New System.Drawing.Point(366, 284)
         Me.txtTaxableAmt.Name = "txtTaxableAmt"
         Me.txtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -546,6 +557,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(602, 284)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -553,6 +565,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(12, 318)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -560,6 +573,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(130, 318)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -591,6 +605,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(602, 318)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -621,6 +636,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtNCCDAmt
         '
+        Me.txtNCCDAmt.EntryNumber.DecimalLength = 2
         Me.txtNCCDAmt.Location = New System.Drawing.Point(346, 352)
         Me.txtNCCDAmt.Name = "txtNCCDAmt"
         Me.txtNCCDAmt.Size = New System.Drawing.Size(110, 22)
@@ -636,6 +652,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(582, 352)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -651,6 +668,7 @@ Partial Class frmOpenStockMedicine
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(130, 386)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -666,6 +684,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(366, 386)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -681,6 +700,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtNCCDpercent
         '
+        Me.txtNCCDpercent.EntryNumber.DecimalLength = 2
         Me.txtNCCDpercent.Location = New System.Drawing.Point(602, 386)
         Me.txtNCCDpercent.Name = "txtNCCDpercent"
         Me.txtNCCDpercent.Size = New System.Drawing.Size(110, 22)
@@ -704,6 +724,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(248, 420)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)
@@ -719,6 +740,7 @@ Partial Class frmOpenStockMedicine
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(484, 420)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)

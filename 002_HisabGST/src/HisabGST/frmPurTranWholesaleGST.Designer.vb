@@ -248,6 +248,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(12, 80)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -255,6 +256,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(130, 80)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -262,6 +264,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(248, 80)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -269,6 +272,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(366, 80)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -276,6 +280,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(484, 80)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -283,6 +288,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtPreviousRate
         '
+        Me.txtPreviousRate.EntryNumber.DecimalLength = 2
         Me.txtPreviousRate.Location = New System.Drawing.Point(602, 80)
         Me.txtPreviousRate.Name = "txtPreviousRate"
         Me.txtPreviousRate.Size = New System.Drawing.Size(110, 22)
@@ -290,6 +296,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(12, 114)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -297,6 +304,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(130, 114)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -304,6 +312,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtPrate
         '
+        Me.txtPrate.EntryNumber.DecimalLength = 2
         Me.txtPrate.Location = New System.Drawing.Point(248, 114)
         Me.txtPrate.Name = "txtPrate"
         Me.txtPrate.Size = New System.Drawing.Size(110, 22)
@@ -325,6 +334,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(602, 114)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -339,6 +349,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(130, 148)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -346,6 +357,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(248, 148)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -353,6 +365,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(366, 148)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -360,6 +373,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(484, 148)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -367,6 +381,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(602, 148)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -374,6 +389,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 182)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -381,6 +397,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtSplDiscAmt
         '
+        Me.txtSplDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtSplDiscAmt.Location = New System.Drawing.Point(130, 182)
         Me.txtSplDiscAmt.Name = "txtSplDiscAmt"
         Me.txtSplDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -388,6 +405,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(248, 182)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -410,6 +428,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(572, 182)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -431,6 +450,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(338, 216)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -438,6 +458,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(456, 216)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -445,6 +466,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotAddition
         '
+        Me.txtTotAddition.EntryNumber.DecimalLength = 2
         Me.txtTotAddition.Location = New System.Drawing.Point(574, 216)
         Me.txtTotAddition.Name = "txtTotAddition"
         Me.txtTotAddition.Size = New System.Drawing.Size(110, 22)
@@ -452,6 +474,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotTax
         '
+        Me.txtTotTax.EntryNumber.DecimalLength = 2
         Me.txtTotTax.Location = New System.Drawing.Point(12, 250)
         Me.txtTotTax.Name = "txtTotTax"
         Me.txtTotTax.Size = New System.Drawing.Size(110, 22)
@@ -459,6 +482,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotDisc
         '
+        Me.txtTotDisc.EntryNumber.DecimalLength = 2
         Me.txtTotDisc.Location = New System.Drawing.Point(130, 250)
         Me.txtTotDisc.Name = "txtTotDisc"
         Me.txtTotDisc.Size = New System.Drawing.Size(110, 22)
@@ -761,6 +785,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(416, 454)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -768,6 +793,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(534, 454)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -791,6 +817,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(130, 488)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -813,6 +840,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtTotCess
         '
+        Me.txtTotCess.EntryNumber.DecimalLength = 2
         Me.txtTotCess.Location = New System.Drawing.Point(524, 488)
         Me.txtTotCess.Name = "txtTotCess"
         Me.txtTotCess.Size = New System.Drawing.Size(110, 22)
@@ -867,6 +895,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(612, 522)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)
@@ -882,6 +911,7 @@ Partial Class frmPurTranWholesaleGST
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(130, 556)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)

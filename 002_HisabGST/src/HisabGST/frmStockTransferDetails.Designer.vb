@@ -198,6 +198,7 @@ Partial Class frmStockTransferDetails
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(12, 80)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -213,6 +214,7 @@ Partial Class frmStockTransferDetails
         '
         'txtTaxPercent
         '
+        Me.txtTaxPercent.EntryNumber.DecimalLength = 2
         Me.txtTaxPercent.Location = New System.Drawing.Point(248, 80)
         Me.txtTaxPercent.Name = "txtTaxPercent"
         Me.txtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -220,6 +222,7 @@ Partial Class frmStockTransferDetails
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(366, 80)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -273,6 +276,7 @@ Partial Class frmStockTransferDetails
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(484, 114)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -288,6 +292,7 @@ Partial Class frmStockTransferDetails
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(12, 148)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -303,6 +308,7 @@ Partial Class frmStockTransferDetails
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(248, 148)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -318,6 +324,7 @@ Partial Class frmStockTransferDetails
         '
         'txtSplDiscAmt
         '
+        Me.txtSplDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtSplDiscAmt.Location = New System.Drawing.Point(484, 148)
         Me.txtSplDiscAmt.Name = "txtSplDiscAmt"
         Me.txtSplDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -401,6 +408,7 @@ Partial Class frmStockTransferDetails
         '
         'TxtNetTradeRate
         '
+        Me.TxtNetTradeRate.EntryNumber.DecimalLength = 2
         Me.TxtNetTradeRate.Location = New System.Drawing.Point(534, 216)
         Me.TxtNetTradeRate.Name = "TxtNetTradeRate"
         Me.TxtNetTradeRate.Size = New System.Drawing.Size(110, 22)
@@ -416,6 +424,7 @@ Partial Class frmStockTransferDetails
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(12, 250)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
