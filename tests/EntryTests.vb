@@ -257,7 +257,7 @@ Public Class EntryTests
     ' sale bill (Laser, SaleBill1) prints it.
     <Test>
     Public Sub ItemsOfTwoGstRatesAreBoughtAndSoldWithTheirGst()
-        Dim picks As New Queue(Of String), lines = {"Pain Tablet|10|100", "Cough Syrup|10|50"}
+        Dim picks As New Queue(Of String), lines = {"Pain Tablet|20|100", "Cough Syrup|20|50"} ' 20 of each: the sale tests below sell from these batches
         Ledger("GST Supplier", 36) ' a supplier of its own: the template supplier's purchase order lists its one item only
         Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
@@ -284,10 +284,10 @@ Public Class EntryTests
                                         End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1 AND voucher_id = 'P-GST'")
-        Assert.AreEqual({"Pain Tablet 12% 120.00", "Cough Syrup 18% 90.00"}, Gst(bill))
-        Assert.AreEqual(210, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+        Assert.AreEqual({"Pain Tablet 12% 240.00", "Cough Syrup 18% 180.00"}, Gst(bill))
+        Assert.AreEqual(420, oSQL.Run.GetValue("SELECT tax_amt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'"))
         ' the rows its Print hands the report ({ItemLedgerForPurchaseBillPrint.journalID} = the bill's hID)
-        Assert.AreEqual(210, oSQL.Run.GetValue("SELECT SUM(p.TaxAmt) FROM ItemLedgerForPurchaseBillPrint p INNER JOIN journal j ON p.journalID = j.hID WHERE j.journalGUID = '" & CStr(bill).Trim & "'"))
+        Assert.AreEqual(420, oSQL.Run.GetValue("SELECT SUM(p.TaxAmt) FROM ItemLedgerForPurchaseBillPrint p INNER JOIN journal j ON p.journalID = j.hID WHERE j.journalGUID = '" & CStr(bill).Trim & "'"))
 
         lines = {"Pain Tablet|2|125", "Cough Syrup|5|60"}
         Dim onBill As List(Of String) = Nothing, opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
@@ -326,15 +326,21 @@ Public Class EntryTests
         CollectionAssert.IsSubsetOf({"Tot CGST", "42.00", "Tot SGST", "84.00"}, onBill) ' the customer is in the company's state
     End Sub
 
-    ' Sales Register [F8] with Print: one of each item above, at 105 (12 %) and 50 (18 %), is billed at its total with the
-    ' GST, rounded off as the options' sal_round does: 155 + 21.60 = 176.60, round-off 0.40; the bill prints NETT 177.00
-    ' and the customer's ledger rises by 177.
-    <Test>
-    Public Sub ItemsOfTwoGstRatesSoldAreChargedWithTheirGst()
-        Dim picks As New Queue(Of String)({"Pain Tablet", "Cough Syrup"}), onBill As List(Of String) = Nothing, cus0 = Balance(35)
-        Dim opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
+    ' Sales Register [F8] with Print, in each sale line window that the options' business type (or barcode billing) opens:
+    ' one of each item above, at 45.50 (12 %) and 50 (18 %), is billed with the taxable amount and GST of each line to the
+    ' paisa, shown and stored: 95.50 + 14.46 = 109.96, rounded off once as the options' sal_round does, round-off 0.04;
+    ' the bill prints NETT 110.00 and the customer's ledger rises by 110.
+    <TestCase(1, False, "GaldatecGST")>
+    <TestCase(3, False, "GaldatecGeneralWholeSaleGST")>
+    <TestCase(7, False, "GaldatecPositiveDiscount")>
+    <TestCase(8, False, "GaldatecUnsignedDiscount")>
+    <TestCase(9, False, "GaldatecGeneralTradingGST")>
+    <TestCase(1, True, "GaldatecBarcode")>
+    Public Sub ItemsOfTwoGstRatesSoldAreChargedWithTheirGst(business As Integer, barcode As Boolean, window As String)
+        Dim picks As New Queue(Of String)({"Pain Tablet", "Cough Syrup"}), onBill As List(Of String) = Nothing, cus0 = Balance(35), shown As New List(Of String)
+        Dim opt = TestMain.Options, was = {"_PrinterType", "_SaleBill", "_BusinessType", "_UseBarcodeBilling"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
         Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
-        was(0).SetValue(opt, "Laser") : was(1).SetValue(opt, "SaleBill1")
+        was(0).SetValue(opt, "Laser") : was(1).SetValue(opt, "SaleBill1") : was(2).SetValue(opt, CDec(business)) : was(3).SetValue(opt, barcode)
         Try
             Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"SalesGST", Sub(f)
@@ -347,23 +353,27 @@ Public Class EntryTests
                  {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
                  {"frmItemListsStockGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
                  {"frmLOOKList", AddressOf Batch},
-                 {"GaldatecGST", Sub(f)
-                                     For Each billRate In {"105", "50"}
-                                         Click(f, "btnAdd")
-                                         Type(f, "txtQty", "1")
-                                         Type(f, "txtBillRate", billRate)
-                                         Click(f, "btnEdit")
-                                     Next
-                                 End Sub},
+                 {window, Sub(f)
+                              For Each billRate In {"45.50", "50"}
+                                  Click(f, "btnAdd")
+                                  Type(f, "txtQty", "1")
+                                  Type(f, "txtBillRate", billRate)
+                                  Click(f, "btnEdit")
+                                  shown.Add(Ctl(Of Control)(f, "TxtTaxableAmt").Text & " " & Ctl(Of Control)(f, "txtTaxAmt").Text)
+                              Next
+                          End Sub},
                  {"frmPRINT_PREVIEW", Sub(p) onBill = Printed(p)}})
         Finally
-            was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
+            For i = 0 To was.Length - 1 : was(i).SetValue(opt, old(i)) : Next
         End Try
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Dim bill = oSQL.Run.GetValue("SELECT MAX(journalGUID) FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND dr_amt = 155")
-        Assert.AreEqual(177, oSQL.Run.GetValue("SELECT MAX(GrossTotal) FROM ItemLedgerForSaleBillPrint WHERE journalGUID = '" & CStr(bill).Trim & "'"))
-        CollectionAssert.IsSubsetOf({"NETT (Round)", "177.00"}, onBill, String.Join("|", onBill))
-        Assert.AreEqual(cus0 + 177, Balance(35))
+        Assert.AreEqual({"45.50 5.46", "50.00 9.00"}, shown)
+        Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = (SELECT MAX(hID) FROM journal WHERE EntryType = 'Sales' AND dr_side = 0)")
+        Assert.AreEqual({"45.50 5.46", "50.00 9.00"}, oSQL.openQuery("SELECT TaxableAmt, TaxAmt FROM ItemTran WHERE journalGUID = '" & CStr(bill).Trim & "' ORDER BY hID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00") & " " & CDec(r(1)).ToString("0.00")).ToArray())
+        Assert.AreEqual({14.46D, 0.04D}, oSQL.openQuery("SELECT tax_amt, RoundOffAmt FROM journalDetails WHERE journalGUID = '" & CStr(bill).Trim & "'").Rows(0).ItemArray)
+        Assert.AreEqual(110, oSQL.Run.GetValue("SELECT MAX(GrossTotal) FROM ItemLedgerForSaleBillPrint WHERE journalGUID = '" & CStr(bill).Trim & "'"))
+        CollectionAssert.IsSubsetOf({"NETT (Round)", "110.00"}, onBill, String.Join("|", onBill))
+        Assert.AreEqual(cus0 + 110, Balance(35))
     End Sub
 
     ' List-tables > Others > Create Supplier Wise Manufacturer: the item of manufacturer Self bought from the supplier above
@@ -471,8 +481,9 @@ Public Class EntryTests
         Assert.AreEqual(150, oSQL.Run.GetValue("SELECT dr_amt FROM SalesOrder WHERE EntryType = 'SalesOrder' AND dr_side = 0 AND T1 = 'Customer'")) ' its total, kept as the details close
     End Sub
 
-    ' Sales Order, then Utility > Convert Sales Order to Sales: an order of the two GST items is saved with the GST of its
-    ' lines, listed once among the orders to convert, picked and converted to a sale bill with both lines and their GST.
+    ' Sales Order, then Utility > Convert Sales Order to Sales: an order of the two GST items, at 45.50 (12 %) and 50 (18 %),
+    ' is saved with the GST of its lines to the paisa and the total rounded off once (95.50 + 14.46, round-off 0.04), listed
+    ' once among the orders to convert, picked and converted to a sale bill with both lines and their GST.
     <Test>
     Public Sub SalesOrderOfTwoGstItemsIsConvertedToABill()
         Dim picks As New Queue(Of String)
@@ -486,17 +497,18 @@ Public Class EntryTests
              {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
              {"frmItemListGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
              {"SalesOrderTranGST", Sub(f)
-                                       For Each it In {"Pain Tablet", "Cough Syrup"}
-                                           picks.Enqueue(it)
+                                       For Each it In {"Pain Tablet|45.50", "Cough Syrup|50"}
+                                           picks.Enqueue(it.Split("|"c)(0))
                                            Click(f, "btnAdd")
                                            Type(f, "txtQty", "1")
-                                           Type(f, "txtBillRate", "100")
+                                           Type(f, "txtBillRate", it.Split("|"c)(1))
                                            Click(f, "btnEdit")
                                        Next
                                    End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Dim order = oSQL.openQuery("SELECT journalGUID, voucher_no FROM SalesOrder WHERE dr_side = 0 AND dr_amt = 200").Rows(0)
-        Assert.AreEqual({"Pain Tablet 12% 12.00", "Cough Syrup 18% 18.00"}, Gst(order(0), "SalesOrderDetails"))
+        Dim order = oSQL.openQuery("SELECT journalGUID, voucher_no, dr_amt, tax_amt, RoundOffAmt FROM SalesOrder WHERE hID = (SELECT MAX(hID) FROM SalesOrder WHERE dr_side = 0)").Rows(0)
+        Assert.AreEqual({"Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(order(0), "SalesOrderDetails"))
+        Assert.AreEqual({95.5D, 14.46D, 0.04D}, {order(2), order(3), order(4)})
 
         Dim listed As New List(Of Object)
         Menu("ConvertSalesOrderToSalesToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {

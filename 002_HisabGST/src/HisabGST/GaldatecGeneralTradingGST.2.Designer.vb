@@ -190,6 +190,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'TxtPrate
         '
+        Me.TxtPrate.EntryNumber.DecimalLength = 2
         Me.TxtPrate.Location = New System.Drawing.Point(170, 12)
         Me.TxtPrate.Name = "TxtPrate"
         Me.TxtPrate.Size = New System.Drawing.Size(110, 22)
@@ -205,6 +206,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTotProfit
         '
+        Me.txtTotProfit.EntryNumber.DecimalLength = 2
         Me.txtTotProfit.Location = New System.Drawing.Point(406, 12)
         Me.txtTotProfit.Name = "txtTotProfit"
         Me.txtTotProfit.Size = New System.Drawing.Size(110, 22)
@@ -220,6 +222,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtGrossProfit
         '
+        Me.txtGrossProfit.EntryNumber.DecimalLength = 2
         Me.txtGrossProfit.Location = New System.Drawing.Point(642, 12)
         Me.txtGrossProfit.Name = "txtGrossProfit"
         Me.txtGrossProfit.Size = New System.Drawing.Size(110, 22)
@@ -297,6 +300,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(484, 80)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -312,6 +316,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(12, 114)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -327,6 +332,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(248, 114)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -364,6 +370,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtIdisP
         '
+        Me.txtIdisP.EntryNumber.DecimalLength = 2
         Me.txtIdisP.Location = New System.Drawing.Point(288, 148)
         Me.txtIdisP.Name = "txtIdisP"
         Me.txtIdisP.Size = New System.Drawing.Size(110, 22)
@@ -371,6 +378,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtMaxPercent
         '
+        Me.txtMaxPercent.EntryNumber.DecimalLength = 2
         Me.txtMaxPercent.Location = New System.Drawing.Point(406, 148)
         Me.txtMaxPercent.Name = "txtMaxPercent"
         Me.txtMaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -401,6 +409,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTdisP
         '
+        Me.txtTdisP.EntryNumber.DecimalLength = 2
         Me.txtTdisP.Location = New System.Drawing.Point(298, 182)
         Me.txtTdisP.Name = "txtTdisP"
         Me.txtTdisP.Size = New System.Drawing.Size(110, 22)
@@ -423,6 +432,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(12, 216)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -430,6 +440,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(130, 216)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -461,6 +472,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(602, 216)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -476,6 +488,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(130, 250)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -499,6 +512,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(484, 250)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -506,6 +520,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(602, 250)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -529,6 +544,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtNetTradeRate
         '
+        Me.txtNetTradeRate.EntryNumber.DecimalLength = 2
         Me.txtNetTradeRate.Location = New System.Drawing.Point(248, 284)
         Me.txtNetTradeRate.Name = "txtNetTradeRate"
         Me.txtNetTradeRate.Size = New System.Drawing.Size(110, 22)
@@ -536,6 +552,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(366, 284)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -551,6 +568,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(602, 284)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -558,6 +576,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(12, 318)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -581,6 +600,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(366, 318)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -641,6 +661,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'TxtExtraDiscount
         '
+        Me.TxtExtraDiscount.EntryNumber.DecimalLength = 2
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(504, 352)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
         Me.TxtExtraDiscount.Size = New System.Drawing.Size(110, 22)
@@ -656,6 +677,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 386)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -671,6 +693,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(248, 386)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -723,6 +746,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(366, 420)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -799,6 +823,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(130, 488)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -814,6 +839,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(366, 488)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -837,6 +863,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(12, 522)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -852,6 +879,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(248, 522)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -867,6 +895,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(484, 522)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -882,6 +911,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtTotPrate
         '
+        Me.txtTotPrate.EntryNumber.DecimalLength = 2
         Me.txtTotPrate.Location = New System.Drawing.Point(12, 556)
         Me.txtTotPrate.Name = "txtTotPrate"
         Me.txtTotPrate.Size = New System.Drawing.Size(110, 22)
@@ -913,6 +943,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'TxtNetPurchaseRate
         '
+        Me.TxtNetPurchaseRate.EntryNumber.DecimalLength = 2
         Me.TxtNetPurchaseRate.Location = New System.Drawing.Point(464, 556)
         Me.TxtNetPurchaseRate.Name = "TxtNetPurchaseRate"
         Me.TxtNetPurchaseRate.Size = New System.Drawing.Size(110, 22)
@@ -936,6 +967,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(130, 590)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -951,6 +983,7 @@ Partial Class GaldatecGeneralTradingGST
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(366, 590)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)

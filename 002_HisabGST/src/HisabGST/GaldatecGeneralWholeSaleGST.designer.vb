@@ -236,6 +236,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'TxtPrate
         '
+        Me.TxtPrate.EntryNumber.DecimalLength = 2
         Me.TxtPrate.Location = New System.Drawing.Point(170, 12)
         Me.TxtPrate.Name = "TxtPrate"
         Me.TxtPrate.Size = New System.Drawing.Size(110, 22)
@@ -251,6 +252,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTotProfit
         '
+        Me.txtTotProfit.EntryNumber.DecimalLength = 2
         Me.txtTotProfit.Location = New System.Drawing.Point(406, 12)
         Me.txtTotProfit.Name = "txtTotProfit"
         Me.txtTotProfit.Size = New System.Drawing.Size(110, 22)
@@ -266,6 +268,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtGrossProfit
         '
+        Me.txtGrossProfit.EntryNumber.DecimalLength = 2
         Me.txtGrossProfit.Location = New System.Drawing.Point(642, 12)
         Me.txtGrossProfit.Name = "txtGrossProfit"
         Me.txtGrossProfit.Size = New System.Drawing.Size(110, 22)
@@ -343,6 +346,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(484, 80)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -358,6 +362,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(12, 114)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -373,6 +378,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(248, 114)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -410,6 +416,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtIdisP
         '
+        Me.txtIdisP.EntryNumber.DecimalLength = 2
         Me.txtIdisP.Location = New System.Drawing.Point(288, 148)
         Me.txtIdisP.Name = "txtIdisP"
         Me.txtIdisP.Size = New System.Drawing.Size(110, 22)
@@ -417,6 +424,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtMaxPercent
         '
+        Me.txtMaxPercent.EntryNumber.DecimalLength = 2
         Me.txtMaxPercent.Location = New System.Drawing.Point(406, 148)
         Me.txtMaxPercent.Name = "txtMaxPercent"
         Me.txtMaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -447,6 +455,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTdisP
         '
+        Me.txtTdisP.EntryNumber.DecimalLength = 2
         Me.txtTdisP.Location = New System.Drawing.Point(298, 182)
         Me.txtTdisP.Name = "txtTdisP"
         Me.txtTdisP.Size = New System.Drawing.Size(110, 22)
@@ -469,6 +478,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(12, 216)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -476,6 +486,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(130, 216)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -507,6 +518,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(602, 216)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -522,6 +534,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(130, 250)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -545,6 +558,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(484, 250)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -552,6 +566,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(602, 250)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -575,6 +590,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtNetTradeRate
         '
+        Me.txtNetTradeRate.EntryNumber.DecimalLength = 2
         Me.txtNetTradeRate.Location = New System.Drawing.Point(248, 284)
         Me.txtNetTradeRate.Name = "txtNetTradeRate"
         Me.txtNetTradeRate.Size = New System.Drawing.Size(110, 22)
@@ -582,6 +598,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(366, 284)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -597,6 +614,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(602, 284)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -604,6 +622,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(12, 318)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -627,6 +646,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(366, 318)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -687,6 +707,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'TxtExtraDiscount
         '
+        Me.TxtExtraDiscount.EntryNumber.DecimalLength = 2
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(504, 352)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
         Me.TxtExtraDiscount.Size = New System.Drawing.Size(110, 22)
@@ -702,6 +723,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 386)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -717,6 +739,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(248, 386)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -769,6 +792,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(366, 420)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -845,6 +869,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(130, 488)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -860,6 +885,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(366, 488)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -883,6 +909,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(12, 522)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -898,6 +925,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(248, 522)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -913,6 +941,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(484, 522)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -928,6 +957,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtTotPrate
         '
+        Me.txtTotPrate.EntryNumber.DecimalLength = 2
         Me.txtTotPrate.Location = New System.Drawing.Point(12, 556)
         Me.txtTotPrate.Name = "txtTotPrate"
         Me.txtTotPrate.Size = New System.Drawing.Size(110, 22)
@@ -959,6 +989,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'TxtNetPurchaseRate
         '
+        Me.TxtNetPurchaseRate.EntryNumber.DecimalLength = 2
         Me.TxtNetPurchaseRate.Location = New System.Drawing.Point(464, 556)
         Me.TxtNetPurchaseRate.Name = "TxtNetPurchaseRate"
         Me.TxtNetPurchaseRate.Size = New System.Drawing.Size(110, 22)
@@ -982,6 +1013,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(130, 590)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -989,6 +1021,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(248, 590)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)

@@ -187,6 +187,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'TxtPrate
         '
+        Me.TxtPrate.EntryNumber.DecimalLength = 2
         Me.TxtPrate.Location = New System.Drawing.Point(170, 12)
         Me.TxtPrate.Name = "TxtPrate"
         Me.TxtPrate.Size = New System.Drawing.Size(110, 22)
@@ -202,6 +203,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTotProfit
         '
+        Me.txtTotProfit.EntryNumber.DecimalLength = 2
         Me.txtTotProfit.Location = New System.Drawing.Point(406, 12)
         Me.txtTotProfit.Name = "txtTotProfit"
         Me.txtTotProfit.Size = New System.Drawing.Size(110, 22)
@@ -217,6 +219,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtGrossProfit
         '
+        Me.txtGrossProfit.EntryNumber.DecimalLength = 2
         Me.txtGrossProfit.Location = New System.Drawing.Point(642, 12)
         Me.txtGrossProfit.Name = "txtGrossProfit"
         Me.txtGrossProfit.Size = New System.Drawing.Size(110, 22)
@@ -294,6 +297,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(484, 80)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -309,6 +313,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(12, 114)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -324,6 +329,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(248, 114)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -361,6 +367,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtIdisP
         '
+        Me.txtIdisP.EntryNumber.DecimalLength = 2
         Me.txtIdisP.Location = New System.Drawing.Point(288, 148)
         Me.txtIdisP.Name = "txtIdisP"
         Me.txtIdisP.Size = New System.Drawing.Size(110, 22)
@@ -368,6 +375,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtMaxPercent
         '
+        Me.txtMaxPercent.EntryNumber.DecimalLength = 2
         Me.txtMaxPercent.Location = New System.Drawing.Point(406, 148)
         Me.txtMaxPercent.Name = "txtMaxPercent"
         Me.txtMaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -398,6 +406,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTdisP
         '
+        Me.txtTdisP.EntryNumber.DecimalLength = 2
         Me.txtTdisP.Location = New System.Drawing.Point(298, 182)
         Me.txtTdisP.Name = "txtTdisP"
         Me.txtTdisP.Size = New System.Drawing.Size(110, 22)
@@ -420,6 +429,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(12, 216)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -427,6 +437,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(130, 216)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -458,6 +469,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(602, 216)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -473,6 +485,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(130, 250)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -496,6 +509,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(484, 250)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -503,6 +517,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(602, 250)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -526,6 +541,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtNetTradeRate
         '
+        Me.txtNetTradeRate.EntryNumber.DecimalLength = 2
         Me.txtNetTradeRate.Location = New System.Drawing.Point(248, 284)
         Me.txtNetTradeRate.Name = "txtNetTradeRate"
         Me.txtNetTradeRate.Size = New System.Drawing.Size(110, 22)
@@ -533,6 +549,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(366, 284)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -548,6 +565,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(602, 284)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -555,6 +573,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(12, 318)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -578,6 +597,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(366, 318)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -638,6 +658,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'TxtExtraDiscount
         '
+        Me.TxtExtraDiscount.EntryNumber.DecimalLength = 2
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(504, 352)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
         Me.TxtExtraDiscount.Size = New System.Drawing.Size(110, 22)
@@ -653,6 +674,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 386)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -668,6 +690,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(248, 386)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -720,6 +743,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(366, 420)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -796,6 +820,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(130, 488)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -811,6 +836,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(366, 488)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -834,6 +860,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(12, 522)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -849,6 +876,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(248, 522)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -864,6 +892,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(484, 522)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -879,6 +908,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtTotPrate
         '
+        Me.txtTotPrate.EntryNumber.DecimalLength = 2
         Me.txtTotPrate.Location = New System.Drawing.Point(12, 556)
         Me.txtTotPrate.Name = "txtTotPrate"
         Me.txtTotPrate.Size = New System.Drawing.Size(110, 22)
@@ -910,6 +940,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(484, 556)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)
@@ -925,6 +956,7 @@ Partial Class GaldatecMedicineRetailGST
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(12, 590)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)

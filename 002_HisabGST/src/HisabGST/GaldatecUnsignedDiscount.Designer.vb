@@ -185,6 +185,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'TxtPrate
         '
+        Me.TxtPrate.EntryNumber.DecimalLength = 2
         Me.TxtPrate.Location = New System.Drawing.Point(170, 12)
         Me.TxtPrate.Name = "TxtPrate"
         Me.TxtPrate.Size = New System.Drawing.Size(110, 22)
@@ -200,6 +201,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTotProfit
         '
+        Me.txtTotProfit.EntryNumber.DecimalLength = 2
         Me.txtTotProfit.Location = New System.Drawing.Point(406, 12)
         Me.txtTotProfit.Name = "txtTotProfit"
         Me.txtTotProfit.Size = New System.Drawing.Size(110, 22)
@@ -215,6 +217,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtGrossProfit
         '
+        Me.txtGrossProfit.EntryNumber.DecimalLength = 2
         Me.txtGrossProfit.Location = New System.Drawing.Point(642, 12)
         Me.txtGrossProfit.Name = "txtGrossProfit"
         Me.txtGrossProfit.Size = New System.Drawing.Size(110, 22)
@@ -292,6 +295,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTotNet
         '
+        Me.txtTotNet.EntryNumber.DecimalLength = 2
         Me.txtTotNet.Location = New System.Drawing.Point(484, 80)
         Me.txtTotNet.Name = "txtTotNet"
         Me.txtTotNet.Size = New System.Drawing.Size(110, 22)
@@ -307,6 +311,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTotTrade
         '
+        Me.txtTotTrade.EntryNumber.DecimalLength = 2
         Me.txtTotTrade.Location = New System.Drawing.Point(12, 114)
         Me.txtTotTrade.Name = "txtTotTrade"
         Me.txtTotTrade.Size = New System.Drawing.Size(110, 22)
@@ -322,6 +327,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTotMRP
         '
+        Me.txtTotMRP.EntryNumber.DecimalLength = 2
         Me.txtTotMRP.Location = New System.Drawing.Point(248, 114)
         Me.txtTotMRP.Name = "txtTotMRP"
         Me.txtTotMRP.Size = New System.Drawing.Size(110, 22)
@@ -359,6 +365,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtIdisP
         '
+        Me.txtIdisP.EntryNumber.DecimalLength = 2
         Me.txtIdisP.Location = New System.Drawing.Point(288, 148)
         Me.txtIdisP.Name = "txtIdisP"
         Me.txtIdisP.Size = New System.Drawing.Size(110, 22)
@@ -366,6 +373,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtMaxPercent
         '
+        Me.txtMaxPercent.EntryNumber.DecimalLength = 2
         Me.txtMaxPercent.Location = New System.Drawing.Point(406, 148)
         Me.txtMaxPercent.Name = "txtMaxPercent"
         Me.txtMaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -396,6 +404,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTdisP
         '
+        Me.txtTdisP.EntryNumber.DecimalLength = 2
         Me.txtTdisP.Location = New System.Drawing.Point(298, 182)
         Me.txtTdisP.Name = "txtTdisP"
         Me.txtTdisP.Size = New System.Drawing.Size(110, 22)
@@ -418,6 +427,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTdiscAmt
         '
+        Me.txtTdiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTdiscAmt.Location = New System.Drawing.Point(12, 216)
         Me.txtTdiscAmt.Name = "txtTdiscAmt"
         Me.txtTdiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -425,6 +435,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtBillAmount
         '
+        Me.txtBillAmount.EntryNumber.DecimalLength = 2
         Me.txtBillAmount.Location = New System.Drawing.Point(130, 216)
         Me.txtBillAmount.Name = "txtBillAmount"
         Me.txtBillAmount.Size = New System.Drawing.Size(110, 22)
@@ -456,6 +467,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTotDiscAmt
         '
+        Me.txtTotDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtTotDiscAmt.Location = New System.Drawing.Point(602, 216)
         Me.txtTotDiscAmt.Name = "txtTotDiscAmt"
         Me.txtTotDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -471,6 +483,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtIDiscAmt
         '
+        Me.txtIDiscAmt.EntryNumber.DecimalLength = 2
         Me.txtIDiscAmt.Location = New System.Drawing.Point(130, 250)
         Me.txtIDiscAmt.Name = "txtIDiscAmt"
         Me.txtIDiscAmt.Size = New System.Drawing.Size(110, 22)
@@ -494,6 +507,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTaxAmt
         '
+        Me.txtTaxAmt.EntryNumber.DecimalLength = 2
         Me.txtTaxAmt.Location = New System.Drawing.Point(484, 250)
         Me.txtTaxAmt.Name = "txtTaxAmt"
         Me.txtTaxAmt.Size = New System.Drawing.Size(110, 22)
@@ -501,6 +515,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtNetRate
         '
+        Me.txtNetRate.EntryNumber.DecimalLength = 2
         Me.txtNetRate.Location = New System.Drawing.Point(602, 250)
         Me.txtNetRate.Name = "txtNetRate"
         Me.txtNetRate.Size = New System.Drawing.Size(110, 22)
@@ -524,6 +539,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtNetTradeRate
         '
+        Me.txtNetTradeRate.EntryNumber.DecimalLength = 2
         Me.txtNetTradeRate.Location = New System.Drawing.Point(248, 284)
         Me.txtNetTradeRate.Name = "txtNetTradeRate"
         Me.txtNetTradeRate.Size = New System.Drawing.Size(110, 22)
@@ -531,6 +547,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtNetAmt
         '
+        Me.txtNetAmt.EntryNumber.DecimalLength = 2
         Me.txtNetAmt.Location = New System.Drawing.Point(366, 284)
         Me.txtNetAmt.Name = "txtNetAmt"
         Me.txtNetAmt.Size = New System.Drawing.Size(110, 22)
@@ -546,6 +563,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'TxtTaxPercent
         '
+        Me.TxtTaxPercent.EntryNumber.DecimalLength = 2
         Me.TxtTaxPercent.Location = New System.Drawing.Point(602, 284)
         Me.TxtTaxPercent.Name = "TxtTaxPercent"
         Me.TxtTaxPercent.Size = New System.Drawing.Size(110, 22)
@@ -553,6 +571,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtGrossAmt
         '
+        Me.txtGrossAmt.EntryNumber.DecimalLength = 2
         Me.txtGrossAmt.Location = New System.Drawing.Point(12, 318)
         Me.txtGrossAmt.Name = "txtGrossAmt"
         Me.txtGrossAmt.Size = New System.Drawing.Size(110, 22)
@@ -576,6 +595,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'TxtTaxableAmt
         '
+        Me.TxtTaxableAmt.EntryNumber.DecimalLength = 2
         Me.TxtTaxableAmt.Location = New System.Drawing.Point(366, 318)
         Me.TxtTaxableAmt.Name = "TxtTaxableAmt"
         Me.TxtTaxableAmt.Size = New System.Drawing.Size(110, 22)
@@ -636,6 +656,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'TxtExtraDiscount
         '
+        Me.TxtExtraDiscount.EntryNumber.DecimalLength = 2
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(504, 352)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
         Me.TxtExtraDiscount.Size = New System.Drawing.Size(110, 22)
@@ -651,6 +672,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTDiscPer
         '
+        Me.txtTDiscPer.EntryNumber.DecimalLength = 2
         Me.txtTDiscPer.Location = New System.Drawing.Point(12, 386)
         Me.txtTDiscPer.Name = "txtTDiscPer"
         Me.txtTDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -666,6 +688,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtIDiscPer
         '
+        Me.txtIDiscPer.EntryNumber.DecimalLength = 2
         Me.txtIDiscPer.Location = New System.Drawing.Point(248, 386)
         Me.txtIDiscPer.Name = "txtIDiscPer"
         Me.txtIDiscPer.Size = New System.Drawing.Size(110, 22)
@@ -718,6 +741,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtMrpAll
         '
+        Me.txtMrpAll.EntryNumber.DecimalLength = 2
         Me.txtMrpAll.Location = New System.Drawing.Point(366, 420)
         Me.txtMrpAll.Name = "txtMrpAll"
         Me.txtMrpAll.Size = New System.Drawing.Size(110, 22)
@@ -794,6 +818,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtCessAmt
         '
+        Me.txtCessAmt.EntryNumber.DecimalLength = 2
         Me.txtCessAmt.Location = New System.Drawing.Point(130, 488)
         Me.txtCessAmt.Name = "txtCessAmt"
         Me.txtCessAmt.Size = New System.Drawing.Size(110, 22)
@@ -809,6 +834,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtNccdAmt
         '
+        Me.txtNccdAmt.EntryNumber.DecimalLength = 2
         Me.txtNccdAmt.Location = New System.Drawing.Point(366, 488)
         Me.txtNccdAmt.Name = "txtNccdAmt"
         Me.txtNccdAmt.Size = New System.Drawing.Size(110, 22)
@@ -832,6 +858,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtNccdPercent
         '
+        Me.txtNccdPercent.EntryNumber.DecimalLength = 2
         Me.txtNccdPercent.Location = New System.Drawing.Point(12, 522)
         Me.txtNccdPercent.Name = "txtNccdPercent"
         Me.txtNccdPercent.Size = New System.Drawing.Size(110, 22)
@@ -847,6 +874,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTaxSuff
         '
+        Me.txtTaxSuff.EntryNumber.DecimalLength = 2
         Me.txtTaxSuff.Location = New System.Drawing.Point(248, 522)
         Me.txtTaxSuff.Name = "txtTaxSuff"
         Me.txtTaxSuff.Size = New System.Drawing.Size(110, 22)
@@ -862,6 +890,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtCessPercent
         '
+        Me.txtCessPercent.EntryNumber.DecimalLength = 2
         Me.txtCessPercent.Location = New System.Drawing.Point(484, 522)
         Me.txtCessPercent.Name = "txtCessPercent"
         Me.txtCessPercent.Size = New System.Drawing.Size(110, 22)
@@ -877,6 +906,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtTotPrate
         '
+        Me.txtTotPrate.EntryNumber.DecimalLength = 2
         Me.txtTotPrate.Location = New System.Drawing.Point(12, 556)
         Me.txtTotPrate.Name = "txtTotPrate"
         Me.txtTotPrate.Size = New System.Drawing.Size(110, 22)
@@ -892,6 +922,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtAddlCessRt
         '
+        Me.txtAddlCessRt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessRt.Location = New System.Drawing.Point(248, 556)
         Me.txtAddlCessRt.Name = "txtAddlCessRt"
         Me.txtAddlCessRt.Size = New System.Drawing.Size(110, 22)
@@ -907,6 +938,7 @@ Partial Class GaldatecUnsignedDiscount
         '
         'txtAddlCessAmt
         '
+        Me.txtAddlCessAmt.EntryNumber.DecimalLength = 2
         Me.txtAddlCessAmt.Location = New System.Drawing.Point(484, 556)
         Me.txtAddlCessAmt.Name = "txtAddlCessAmt"
         Me.txtAddlCessAmt.Size = New System.Drawing.Size(110, 22)
