@@ -174,8 +174,9 @@ Public Class UtilityTests
     End Sub
 
     ' Entry-level > Sales Register, once System > General/Options has the business type Nursing Home: the retail medicine
-    ' window; a bill to Utility Customer with a line of 2 x 100 of the batch LIVE-B (12 % GST) entered in its details; as
-    ' the details close, the bill's total 200 and GST 24 are posted and the customer's balance rises by 224.
+    ' window; a bill to Utility Customer with a line of 3 x 45.50 of the batch LIVE-B (12 % GST) entered in its details; as
+    ' the details close, the bill's amount 136.50 and GST 16.38 are posted to the paisa and the customer's balance rises by
+    ' 153, the bill rounded once.
     <Test>
     Public Sub RetailMedicineBillPostsItsTotalAndGst()
         EntryTests.Menu("GeneralOptionsToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
@@ -200,15 +201,15 @@ Public Class UtilityTests
              {"GaldatecMedicineRetailGST", Sub(f)
                                                EntryTests.Click(f, "btnAdd")
                                                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EntryTests.Ctl(Of Control)(f, "lblBillRate"), {EventArgs.Empty}) ' opens the rate box
-                                               EntryTests.Type(f, "txtBillRate", "100")
-                                               EntryTests.Type(f, "txtQty", "2")
+                                               EntryTests.Type(f, "txtBillRate", "45.50")
+                                               EntryTests.Type(f, "txtQty", "3")
                                                EntryTests.Click(f, "btnEdit") ' Save
                                            End Sub}})
         ' the admin holds every right, the bound to today's date too: a bill in this past year warns as its date is left
         EntryTests.Said.RemoveAll(Function(m) m = "You are not authorised to add sales other than system date")
         Assert.IsEmpty(Said, Said)
         Dim bill = oSQL.openQuery("SELECT j.dr_amt, d.tax_amt FROM journal j INNER JOIN journalDetails d ON d.journalGUID = j.journalGUID WHERE j.EntryType = 'Sales' AND j.dr_side = 0 AND j.CrAccID = " & cus).Rows(0)
-        Assert.AreEqual({200D, 24D, cus0 + 224D}, {CDec(bill(0)), CDec(bill(1)), balance()})
+        Assert.AreEqual({136.5D, 16.38D, cus0 + 153D}, {CDec(bill(0)), CDec(bill(1)), balance()}) ' 3 x 45.50 + 12 %, rounded once
     End Sub
 
     ' Entry-level > Discharge for a patient made in List-tables > Patient: the first certificate with its number typed,
