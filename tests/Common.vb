@@ -14,6 +14,12 @@ Friend Class TestCompany
         NUnit.Framework.Assert.IsTrue(HisabSys.SystemData.Master.IsValidCompanyTableSure)
         Dim co = HisabSys.SystemData.Company.Master.CreateNewCompanyThermo(name, New Date(2024, 4, 1))
         NUnit.Framework.Assert.IsNotEmpty(co)
+        OpenAgain(co)
+        Return co
+    End Function
+
+    ''' <summary>Company > Open, frmOPENCO answered with the company.</summary>
+    Friend Shared Sub OpenAgain(co As String)
         Dim failed = FormsTests.WithWatch(Sub() HisabSys.SystemData.Company.Dialogs.CompanyOpen(), Nothing,
                                Function(f)
                                    If f.GetType.Name = "frmMSG" Then ' e.g. the catalog update from the backup on the first open
@@ -28,8 +34,7 @@ Friend Class TestCompany
                                End Function)
         NUnit.Framework.Assert.IsEmpty(failed, String.Join(vbLf, failed))
         NUnit.Framework.Assert.AreEqual(co, HisabSys.SystemData.Company.Master.CurCode)
-        Return co
-    End Function
+    End Sub
 
     Friend Shared Sub Delete(co As String)
         If String.IsNullOrEmpty(co) Then Return

@@ -392,28 +392,41 @@ Public Class FinalReportTests
     End Sub
 
     ' The power-user console (job 4) and SQL Server maintenance (job 5), behind their gate: with the super-user file the
-    ' code looks for ("G:\A_SUPER_USER\su.txt": under Mono a name in the current folder) a login in group Developer is a
-    ' power user, and the start's company step shows the console. Each link opens its tool: the maintenance compares this
-    ' company with the other (no table absent or different), finds items already there, removes and copies it with its
-    ' rows and opens the table compare; the catalog is updated from its backup; the application server, the system info,
-    ' the structure compare and the property view open.
+    ' code looks for ("G:\A_SUPER_USER\su.txt": under Mono a name in the current folder) the start (MainSql.Config, Submit)
+    ' takes a login in group Developer as admin, with admin's password read back, and its company step shows the console.
+    ' Each link opens its tool: the maintenance finds the one table that differs in the other company, finds items already
+    ' there, removes and copies it with its rows and opens the table compare; the catalog is updated from its backup; the
+    ' application server, the system info, the structure compare and the property view open. The start ends with the
+    ' main window closed.
     <Test>
     Public Sub PowerUserConsoleOpensItsToolsBehindTheSuperUserFile()
         Const SuperUser = "G:\A_SUPER_USER\su.txt"
         IO.File.WriteAllText("su.tmp", "") : IO.File.Move("su.tmp", SuperUser) ' File.Move keeps the name as File.Exists reads it
-        Dim seen As New List(Of String), Options = GetType(SystemData.Options).GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        oSQL.Run.NonQuery("ALTER TABLE ListGroup ADD Remark nvarchar(20)", oSQL.mkConnString("hisab" & Co2, SystemData.Master.LoginNm, SystemData.Master.LoginPwd("<security-code>")))
+        Dim seen As New List(Of String), main = SystemData.Master.MainForm
         Try
-            Dim failed = FormsTests.WithWatch(Sub() Options.First(Function(p) p.Name = "SupportLogin").SetValue(Nothing, True, {"<security-code>"}), Nothing,
-                Function(f)
-                    If f.GetType.Name <> "frmLOGIN" Then Return False
-                    f.Controls.Find("txtUSR_NM1", True)(0).Text = "dev"
-                    CType(f.Controls.Find("cboGRP1", True)(0), ComboBox).SelectedIndex = 2 ' Developer
-                    f.ClickLater("btnOK1")
-                    Return True
-                End Function)
-            Assert.IsEmpty(failed, String.Join(vbLf, failed))
-            Run(Sub() Options.First(Function(p) p.Name = "SupportCompanyOpen" AndAlso p.GetIndexParameters.Length = 1).SetValue(Nothing, True, {"<security-code>"}),
-                New Dictionary(Of String, Action(Of Form)) From {
+            SystemData.Master.SetMainForm(New HisabGST.aMDIParent_SQL) ' as Sub Main sets it
+            GetType(SystemData.User.Master).GetField("ValidLogin_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False) ' no login yet, as at a start
+            Run(Sub()
+                    With New Config.Init("<security-code>") ' as MainSql.Config, with the fixture's install folder for the runner's
+                        .SetProductName(SqlServerStandIn.Home & "\", "Hisab GST")
+                        .SetAuthentication(eAuthoringMode.HisabKeyGen, "20271231", "<KEY_VALUE>")
+                        .SetAppLockData("HisabGSTV1.NET.4.5.2", "PUT-APP-LOCK-PASSWORD-HERE", 56478)
+                        .SetSysDatabaseType(eDataBaseTyp.SQLServer)
+                        .SetBusinessServer(eDataBaseTyp.SQLServer, "hisab")
+                        .Submit(True, True, True)
+                    End With
+                End Sub, New Dictionary(Of String, Action(Of Form)) From {
+                {"frmHISLOCK", Sub(f)
+                                   seen.Add(f.GetType.Name)
+                                   EntryTests.Click(f, "cmdTrial1")
+                               End Sub},
+                {"frmMsgSplash", Sub(f) seen.Add(Ctl(Of Control)(f, "lblMessage").Text.Trim)},
+                {"frmLOGIN", Sub(f)
+                                 EntryTests.Type(f, "txtUSR_NM1", "dev")
+                                 Ctl(Of ComboBox)(f, "cboGRP1").SelectedIndex = 2 ' Developer
+                                 EntryTests.Click(f, "btnOK1")
+                             End Sub},
                 {"frmPowerUser", Sub(f)
                                      For Each l In {"LinkLabel1", "LinkLabel2", "LinkLabel4", "LinkLabel5", "LinkLabel6", "LinkLabel7"}
                                          Link(f, l)
@@ -424,7 +437,7 @@ Public Class FinalReportTests
                                              EntryTests.Type(f, "txtSourceDb", "hisab" & Co)
                                              EntryTests.Type(f, "txtTargetDb", "hisab" & Co2)
                                              EntryTests.Click(f, "btnMkMisMachList")
-                                             seen.Add(Ctl(Of Control)(f, "txtOperation").Text.Split(ControlChars.Lf).Last())
+                                             seen.AddRange(Ctl(Of Control)(f, "txtOperation").Text.Split(ControlChars.Lf).Select(Function(l) l.Trim).Where(Function(l) l.Contains(":Miss") OrElse l.StartsWith("Absents")))
                                              EntryTests.Type(f, "txtTableNm", "items")
                                              EntryTests.Click(f, "btnCopy")
                                              seen.Add(Ctl(Of Control)(f, "lblStatus").Text)
@@ -434,14 +447,18 @@ Public Class FinalReportTests
                                          End Sub},
                 {"frmTableCompare", Sub(f) seen.Add(f.GetType.Name & " " & Ctl(Of Control)(f, "Label16").Text)},
                 {"frmAppServer", Sub(f) seen.Add(f.GetType.Name)},
-                {"frmSystemDataView", Sub(f) seen.Add(f.GetType.Name)}})
+                {"frmSystemDataView", Sub(f) seen.Add(f.GetType.Name)},
+                {"aMDIParent_SQL", Sub(f) seen.Add("main")},
+                {"frmQUIT", Sub(f) EntryTests.Click(f, "btnOK")}})
         Finally
             IO.File.Move(SuperUser, "su.tmp") : IO.File.Delete("su.tmp")
+            If main IsNot Nothing Then SystemData.Master.SetMainForm(main)
             GetType(SystemData.Options).GetField("SupportCompanyOpen_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
             TestMain.LogIn() ' admin again, no power user
+            TestCompany.OpenAgain(Co) ' which the main window's close closed
         End Try
-        Assert.AreEqual({"Absents = 0 + Miss-match = 0", "The target table: items already Present.", "Successfully copied table items From hisab" & Co & " To hisab" & Co2,
-                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab"}, seen)
+        Assert.AreEqual({"frmHISLOCK", "The software is in trial.", "ListGroup :Missmatch in Target Table", "Absents = 0 + Miss-match = 1", "The target table: items already Present.", "Successfully copied table items From hisab" & Co & " To hisab" & Co2,
+                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen)
         Said.Remove("Create the dPERMIT server table with single row.") ' the property view's first look for a developer, where the permit table is not yet there
         Assert.AreEqual({"At target the table: items already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
         Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))

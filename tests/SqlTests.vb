@@ -42,12 +42,14 @@ Public Class SqlTests
     End Sub
 
     ' Utility > Update Database, Mismatch Table (jobs 6, 120): each table's script is read from the catalog views with
-    ' x + CASE ... END; a column added to the company's ListGroup is its one mismatch against the catalog hisab. The form is
-    ' built as Catalog.ModifyStructure builds it: that menu refuses a server's database, as the tests' tcpip.txt names one.
+    ' x + CASE ... END; a column added to the company's ListGroup is its one mismatch against the catalog hisab. Then Modify
+    ' Table(s) Structure drops the company's stored procedures and makes them again from the catalog's text (syscomments,
+    ' ordered by its procedure number). The form is built as Catalog.ModifyStructure builds it: that menu refuses a
+    ' server's database, as the tests' tcpip.txt names one.
     <Test>
     Public Sub TableCompareListsTheChangedTable()
         oSQL.Run.NonQuery("ALTER TABLE ListGroup ADD Remark nvarchar(20)")
-        Dim report = "", mismatched As New List(Of String), own As New HashSet(Of Form)
+        Dim reports As New List(Of String), mismatched As New List(Of String), own As New HashSet(Of Form), procs = "SELECT COUNT(*) FROM sys.objects WHERE type = 'P'"
         Dim failed = FormsTests.WithWatch(
             Sub()
                 Using f As New frmTableCompare With {.cSourceDb = "hisab", .cTargetDb = "hisab" & Co}
@@ -55,18 +57,23 @@ Public Class SqlTests
                     f.Show()
                     GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(EntryTests.Ctl(Of Control)(f, "lblMismatchTable"), {EventArgs.Empty})
                     mismatched.AddRange(EntryTests.Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object).Select(Function(i) i.ToString))
+                    EntryTests.Ctl(Of Button)(f, "btnModiTableStruct").PerformClick() ' its work runs on a thread of its own and ends in its report
+                    Dim clock = Stopwatch.StartNew()
+                    Do While reports.Count < 2 AndAlso clock.Elapsed.TotalSeconds < 120 : Application.DoEvents() : Loop
                 End Using
             End Sub, own,
             Function(w)
                 If w.GetType.Name <> "frmActionReport" Then Return False
-                report = Shows(w)
+                reports.Add(Shows(w))
                 w.Later(New MethodInvoker(AddressOf w.Close))
                 Return True
             End Function)
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        CollectionAssert.AreEqual({"ListGroup"}, mismatched, report)
-        StringAssert.Contains("Mismatched tables : 1", report)
-        StringAssert.Contains("Mis-match due to extra field(s) in target table.", report)
+        CollectionAssert.AreEqual({"ListGroup"}, mismatched, reports(0))
+        StringAssert.Contains("Mismatched tables : 1", reports(0))
+        StringAssert.Contains("Mis-match due to extra field(s) in target table.", reports(0))
+        StringAssert.Contains("usp_AddPurchaseSale : Creating ... : OK", reports(1))
+        Assert.AreEqual(oSQL.Run.GetValue(procs.Replace("sys.", "hisab.sys.")), oSQL.Run.GetValue(procs), reports(1))
     End Sub
 
     ' System > Previous Company (job 24): last year's code saved, then the take-over (4th Last Year Company, code 080):

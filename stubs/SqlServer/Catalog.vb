@@ -885,17 +885,17 @@ Public Module Catalog
                 rows.Add(New Object() {1L, 1L, 0L, "ROWS", If(getv("logical_dat"), canonDb & "_dat"), f, f, 1024L, "ONLINE"})
                 rows.Add(New Object() {2L, 2L, 1L, "LOG", If(getv("logical_log"), canonDb & "_log"), f & "-journal", f & "-journal", 128L, "ONLINE"})
             Case "sys.sql_modules", "sys.syscomments", "sys.all_sql_modules"
-                cols = "object_id int, id int, definition nvarchar(-1), text nvarchar(4000), colid smallint, encrypted bit, uses_ansi_nulls bit, uses_quoted_identifier bit"
+                cols = "object_id int, id int, number smallint, definition nvarchar(-1), text nvarchar(4000), colid smallint, encrypted bit, uses_ansi_nulls bit, uses_quoted_identifier bit"
                 For Each m In modules
                     Dim def = CStr(m(2))
                     If view.ToLowerInvariant = "sys.syscomments" Then
                         Dim part = 1L
                         For p = 0 To def.Length - 1 Step 4000
-                            rows.Add(New Object() {Oid(CStr(m(0))), Oid(CStr(m(0))), def, def.Substring(p, Math.Min(4000, def.Length - p)), part, 0L, 1L, 1L})
+                            rows.Add(New Object() {Oid(CStr(m(0))), Oid(CStr(m(0))), If(CStr(m(1)) = "P", 1L, 0L), def, def.Substring(p, Math.Min(4000, def.Length - p)), part, 0L, 1L, 1L})
                             part += 1
                         Next
                     Else
-                        rows.Add(New Object() {Oid(CStr(m(0))), Oid(CStr(m(0))), def, Nothing, 1L, 0L, 1L, 1L})
+                        rows.Add(New Object() {Oid(CStr(m(0))), Oid(CStr(m(0))), If(CStr(m(1)) = "P", 1L, 0L), def, Nothing, 1L, 0L, 1L, 1L})
                     End If
                 Next
             Case "sys.schemas"

@@ -216,7 +216,6 @@ Public Class TdsWriter
                 If isNull Then VarBytes(c, Nothing) : Return
                 Dim s = Conv.ToStr(v)
                 If (c.Type = "char" OrElse c.Type = "nchar") AndAlso c.Length > 0 AndAlso s.Length < c.Length Then s = s.PadRight(c.Length)
-                If (c.Type = "char" OrElse c.Type = "nchar") AndAlso c.Length > 0 AndAlso s.Length > c.Length Then s = s.Substring(0, c.Length)
                 Dim isAnsi = c.Type = "varchar" OrElse c.Type = "char" OrElse c.Type = "text"
                 VarBytes(c, If(isAnsi, Ansi.GetBytes(s), Encoding.Unicode.GetBytes(s)))
         End Select
@@ -229,10 +228,6 @@ Public Class TdsWriter
             I32(0)
         Else
             If bs Is Nothing Then U16(&HFFFF) : Return
-            If c.Type <> "timestamp" AndAlso c.Length > 0 Then
-                Dim maxB = If(c.Type.StartsWith("n"), c.Length * 2, c.Length)
-                If bs.Length > maxB Then ReDim Preserve bs(maxB - 1)
-            End If
             U16(bs.Length) : Bytes(bs)
         End If
     End Sub

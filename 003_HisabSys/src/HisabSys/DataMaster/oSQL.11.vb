@@ -343,7 +343,7 @@ Partial Public NotInheritable Class oSQL
                 bs_tbl = GetTableListBs(conString)
                 Dim bs_sch As New BindingSource
                 bs_sch = GetSchemaBs(eSchemaTyp.Columns, conString)
-                bs_sch.Sort = "table_name,ordinal_position"
+                bs_sch.Sort = "TABLE_NAME,ORDINAL_POSITION"
 
                 For Each dr_tbl As DataRowView In bs_tbl
                     Dim tblNm As String = dr_tbl.Item(0).ToString.Trim
@@ -405,7 +405,7 @@ Partial Public NotInheritable Class oSQL
                 Dim bsSchema As New BindingSource
                 bsSchema = GetSchemaBs(eSchemaTyp.Columns, conString)
                 bsSchema.Filter = "table_name=" & oLIB.Strings.ToSave(tblNm)
-                bsSchema.Sort = "table_name,ordinal_position"
+                bsSchema.Sort = "TABLE_NAME,ORDINAL_POSITION"
                 bsSchema.MoveFirst()
                 Dim cVarschema As String = ""
                 Dim cVarCols As String = ""
