@@ -116,10 +116,10 @@ Public Class FinalReportTests
                               EntryTests.Click(f, "btnEdit")
                               EntryTests.Click(f, "btnOpenDetails")
                           End Sub},
-             {"CustomerListRoute", Rows("Moon Retail")},
+             {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Moon Retail")}, ' again as the window closes: Mono validates all its boxes, the route's too
              {"frmItemListsStockGrid", Rows("Widget A", "Gadget B")},
              {"frmLOOKList", AddressOf EntryTests.Batch},
-             {"GaldatecGST", Lines("4", "150", "2", "300")}})
+             {"GaldatecGST", Lines("4", "140", "2", "300")}})
         Menu("PaymentToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookPaymentNew", Voucher("Sun Suppliers", "Cash", 500D)},
              {"frmPayableAccountsList", Sub(l) EntryTests.Choose(l, "AccountsList", "Sun Suppliers")}})
         Menu("ReceiptToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"CashbookReceiveNew", Voucher("Cash", "Moon Retail", 300D)}})
@@ -177,8 +177,9 @@ Public Class FinalReportTests
 
     ' GST Reports (Ctrl+F12) for the month of the bills: Export to CSV (GSTR-1), Periodic Sale Purchase to CSV (with
     ' GSTR-2's purchases) and the print list's HSN-wise purchase write the returns' files, each rate (12 % and 18 %) with
-    ' its taxable value and central and state tax; the GSTR-2 and sales reports get the month and their selection;
-    ' Periodic Waybill to CSV writes the sale's e-invoice bill and lines; the GSTIN check finds the customer's OK.
+    ' its taxable value and central and state tax (each half the line's GST to the paisa: 67 gives 33.50); the GSTR-2
+    ' and sales reports get the month and their selection; Periodic Waybill to CSV writes the sale's e-invoice bill and
+    ' lines; the GSTIN check finds the customer's OK.
     <Test>
     Public Sub GstReportsHoldTheBillsTaxByRate()
         Dim shown As New List(Of String), files As New Dictionary(Of String, String()), checked As String() = Nothing
@@ -204,12 +205,12 @@ Public Class FinalReportTests
             Next
         Next
         Dim columns = Function(file As String, c As Integer()) files(file).Skip(1).Select(Function(l) String.Join(",", c.Select(Function(i) l.Split(","c)(i)))).ToArray()
-        Assert.AreEqual({"Moon Retail,12.00,600", "Moon Retail,18.00,600"}, columns("b2b.csv", {1, 10, 11}))
-        Assert.AreEqual({"8471,4,672,600,0,36,36,12.00", "8517,2,708,600,0,54,54,18.00"}, columns("HSNComb.csv", {0, 3, 4, 5, 6, 7, 8, 10}))
-        Assert.AreEqual({"Sun Suppliers,P-1,12.00,1000,0,60,60", "Sun Suppliers,P-1,18.00,1000,0,90,90"}, columns("b2bpurchase.csv", {1, 2, 8, 9, 10, 11, 12}))
-        Assert.AreEqual({"8471,10,12,1000,120,60,60,0,1120", "8517,5,18,1000,180,90,90,0,1180"}, columns("HSNwiseb2b.csv", {0, 1, 3, 4, 5, 6, 7, 8, 9}))
-        Assert.AreEqual({"1,19AABCM5678B1Z2,Moon Retail,1200,90,90,0,1380"}, columns("eInvoice.csv", {3, 5, 6, 16, 17, 18, 19, 25}))
-        Assert.AreEqual({"Widget A,8471,600.0000,12.00,36,36,672", "Gadget B,8517,600.0000,18.00,54,54,708"}, columns("eItems.csv", {4, 5, 12, 13, 14, 15, 24}))
+        Assert.AreEqual({"Moon Retail,12.00,560.00", "Moon Retail,18.00,600.00"}, columns("b2b.csv", {1, 10, 11}))
+        Assert.AreEqual({"8471,4.00,627.00,560.00,0,33.50,33.50,12.00", "8517,2.00,708.00,600.00,0,54.00,54.00,18.00"}, columns("HSNComb.csv", {0, 3, 4, 5, 6, 7, 8, 10}))
+        Assert.AreEqual({"Sun Suppliers,P-1,12.00,1000.00,0,60.00,60.00", "Sun Suppliers,P-1,18.00,1000.00,0,90.00,90.00"}, columns("b2bpurchase.csv", {1, 2, 8, 9, 10, 11, 12}))
+        Assert.AreEqual({"8471,10.00,12.00,1000.00,120.00,60.00,60.00,0,1120.00", "8517,5.00,18.00,1000.00,180.00,90.00,90.00,0,1180.00"}, columns("HSNwiseb2b.csv", {0, 1, 3, 4, 5, 6, 7, 8, 9}))
+        Assert.AreEqual({"1,19AABCM5678B1Z2,Moon Retail,1160.00,87.50,87.50,0,1335.00"}, columns("eInvoice.csv", {3, 5, 6, 16, 17, 18, 19, 25}))
+        Assert.AreEqual({"Widget A,8471,560.0000,12.00,33.50,33.50,627.00", "Gadget B,8517,600.0000,18.00,54.00,54.00,708.00"}, columns("eItems.csv", {4, 5, 12, 13, 14, 15, 24}))
         CollectionAssert.Contains(checked, "Moon Retail OK")
         Dim month = "DateTime('2025-03-01') AND {Bill_Wise_TAX_Details.journal_dt} <= DateTime('2025-03-31') AND {Bill_Wise_TAX_Details.EntryType}="
         Assert.AreEqual({"GSTR3B.rpt,31-03-2025,31-03-2025", "GSTR2.rpt,01-03-2025,31-03-2025 {Bill_Wise_TAX_Details.journal_dt} >= " & month & "'Purchase'",
@@ -226,8 +227,8 @@ Public Class FinalReportTests
     ' Final Reports > Profit & Loss and Balance Sheet for the company's year: the WinTable preview's rows with the
     ' trading account (purchase, sales, closing stock at cost, gross profit), the net profit and the balance sheet's
     ' sides, which agree with the vouchers.
-    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1200.00", "To GST||300.00||By GST||180.00", "Gross Profit c/o||280.00||Closing Stock||1200.00", "Net Profit c/o||400.00||Gross Profit b/f||280.00", "||||GST Recivable||120.00")>
-    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1800.00|||Current Assets||2080.00", "Sundry Creditors|1800.00||||Closing Stock|1200.00|", "Profit & Loss Current||400.00|||Sundry Debtors|1080.00|", "|||||Cash-in-hand|-200.00|", "Total||2200.00|||Total||2200.00")>
+    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1160.00", "To GST||300.00||By GST||175.00", "Gross Profit c/o||235.00||Closing Stock||1200.00", "Net Profit c/o||360.00||Gross Profit b/f||235.00", "||||GST Recivable||125.00")>
+    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1800.00|||Current Assets||2035.00", "Sundry Creditors|1800.00||||Closing Stock|1200.00|", "Profit & Loss Current||360.00|||Sundry Debtors|1035.00|", "|||||Cash-in-hand|-200.00|", "Total||2160.00|||Total||2160.00")>
     Public Sub FinalReportShowsTheYearsFigures(handler As String, ParamArray rows As String())
         Dim shown As List(Of String) = Nothing
         Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmPRINT_PREVIEW", Sub(p) shown = Table(p)}})
@@ -238,8 +239,8 @@ Public Class FinalReportTests
     ' Print-level > Multiple Bill Print and Purchase wise Sales for the day of the bills: Find with no party chosen lists
     ' the day's sale (the e-mail filter off) or purchase; the bill picked is printed as its GST invoice, or the report
     ' of the sales against the purchase is shown for its voucher.
-    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1380|Moon Retail|Kolkata|5")>
-    <TestCase("PurchaseWiseSalesToolStripMenuItem_Click", "frmMultiPurchaseBills", "31-03-2025|P-1|2300|Sun Suppliers|Kolkata|1", "repoSalesPerPurchase.rpt,1")>
+    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1335.00|Moon Retail|Kolkata|5")>
+    <TestCase("PurchaseWiseSalesToolStripMenuItem_Click", "frmMultiPurchaseBills", "31-03-2025|P-1|2300.00|Sun Suppliers|Kolkata|1", "repoSalesPerPurchase.rpt,1")>
     Public Sub BillsOfThePeriodAreListedAndPrinted(handler As String, form As String, bill As String, Optional viewer As String = Nothing)
         Dim rows As String() = Nothing, shown As New List(Of String)
         Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmCRYSTAL_SAP_VIEWER", Sub(v) shown.Add(Report(v))},
@@ -284,8 +285,8 @@ Public Class FinalReportTests
 
     ' List-tables > Others > GST Information, then Utility > Create E-Invoice JSON: the company's GSTIN and the folder of
     ' the e-invoice preparation workbook saved; the day of the sale, then Excel (no bill picked: all the day's bills): the
-    ' workbook's B2B sheet gets the sale's lines with their tax, halved into CGST and SGST (the customer's state is the
-    ' company's).
+    ' workbook's B2B sheet gets the sale's lines with their tax, halved into CGST and SGST to the paisa (the customer's
+    ' state is the company's).
     <Test>
     Public Sub EInvoiceWorkbookGetsTheSalesLinesAndTax()
         Dim dir = IO.Path.Combine(SqlServerStandIn.Home, "EINV") & "/", book = "JSON_preperation_FormA(version1.01).xlsm"
@@ -309,7 +310,7 @@ Public Class FinalReportTests
                                End Sub}})
         Assert.AreEqual({"Completed Successfully"}, Said)
         Dim lines = IO.File.ReadAllLines(dir & book & ".txt").Where(Function(l) l.StartsWith("B2B" & vbTab)).Select(Function(l) String.Join("|", {6, 8, 34, 36, 38, 41, 45, 46, 47, 48, 49, 57}.Select(Function(c) l.Split(ControlChars.Tab)(c - 1))))
-        Assert.AreEqual({"1|19AABCM5678B1Z2|Widget A|8471|4.00|150.00|600.00|12.00|36.00|36.00|0.00|672.00",
+        Assert.AreEqual({"1|19AABCM5678B1Z2|Widget A|8471|4.00|140.00|560.00|12.00|33.50|33.50|0.00|627.00",
                          "1|19AABCM5678B1Z2|Gadget B|8517|2.00|300.00|600.00|18.00|54.00|54.00|0.00|708.00"}, lines)
     End Sub
 
@@ -327,7 +328,7 @@ Public Class FinalReportTests
                                End Sub},
              {"DialogForm", AddressOf Save}})
         Assert.AreEqual({"Completed"}, Said)
-        Assert.AreEqual({"Gadget B|.|400|01-12-2027|3|31-03-2025|P-1|Sun Suppliers", "Widget A|.|200|01-12-2027|6|31-03-2025|P-1|Sun Suppliers"}, rows)
+        Assert.AreEqual({"Gadget B|.|400.00|01-12-2027|3.00|31-03-2025|P-1|Sun Suppliers", "Widget A|.|200.00|01-12-2027|6.00|31-03-2025|P-1|Sun Suppliers"}, rows)
         Dim file = IO.File.ReadAllLines(SystemData.Master.ExportsPath & "Expiry.xlsx")
         Assert.AreEqual({"ItemName", "Batch", "MRP", "Expiry", "Qty", "BillDt", "Invoice", "Supplier"}, file(0).Split(ControlChars.Tab))
         Assert.AreEqual({"Gadget B", "Widget A"}, file.Skip(1).Select(Function(l) l.Split(ControlChars.Tab)(0)))
@@ -348,7 +349,7 @@ Public Class FinalReportTests
                                                 rows = Listed(f, "GridControl1")
                                             End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1200", "31-03-2025|1|Moon Retail|VAT|180", "31-03-2025|1|Moon Retail|Cash|-300", "31-03-2025|1|Customer|Cash|-250"}, rows)
+        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1160.00", "31-03-2025|1|Moon Retail|VAT|175.00", "31-03-2025|1|Moon Retail|Cash|-300.00", "31-03-2025|1|Customer|Cash|-250.00"}, rows)
     End Sub
 
     ''' <summary>Runs work as EntryTests.Menu runs a menu handler: each window named in drive is worked once shown, then
@@ -499,7 +500,7 @@ Public Class OldDataImportTests
                         INSERT INTO items1 VALUES (901, 'Old Tonic', 2, 901, '3004', 'Syrup', 901, 43, 78, 1, 1, 2)"},
             {"ItemTran1", "SELECT * INTO ItemTran1 FROM ItemTran WHERE 1 = 0;
                            INSERT INTO ItemTran1 (hID, journalGUID, ItemID, batch, expdt, qty, freeqty, totqty, totSaleQty, billRate, prate, mrpall, TaxPercent, TaxAmt, NetRate, TaxableAmt, NetAmt, dr_side)
-                           VALUES (901, 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d', 901, 'OB1', '2026-06-30', 12, 0, 12, 12, 50, 50, 118, 18, 0, 50, 600, 600, 1)"},
+                           VALUES (901, 'bfa6b923-4e67-4b0c-9e3d-da592ddfca7d', 901, 'OB1', '2026-06-30', 12, 0, 12, 12, 50, 50, 90, 18, 0, 50, 600, 600, 1)"},
             {"disc_rt1", "CREATE TABLE disc_rt1 (ebavid int, ebacid int, mfgid int, disc_rt decimal(18, 4));
                           INSERT INTO disc_rt1 VALUES (0, 901, 901, 5)"},
             {"OldItemTran1", "SELECT * INTO OldItemTran1 FROM OldItemTran WHERE 1 = 0;
@@ -557,8 +558,8 @@ Public Class OldDataImportTests
     End Function
 
     ' Utility > Import > Import From Old HISAB, Do All: the old masters (an account whose name the template has marked
-    ' X_), the item's opening stock on the opening-stock voucher with its value, the discount and the old year's sale
-    ' arrive in the open company, and the staging tables are gone.
+    ' X_), the item's opening stock on the opening-stock voucher with its value and its MRP before tax (90 * 100 / 118,
+    ' with its fraction), the discount and the old year's sale arrive in the open company, and the staging tables are gone.
     <Test>
     Public Sub ImportFromOldHisabBringsTheOldData()
         OldHisabTables()
@@ -568,7 +569,7 @@ Public Class OldDataImportTests
         Assert.AreEqual({"901|Old Customer|19AAAAO1111A1Z1|35", "902|X_Customer||35"}, Rows("SELECT hID, nm, GSTN, PrimaryLavelID FROM acclist WHERE hID > 900"))
         Assert.AreEqual({"901|REG-9|30|5000|False"}, Rows("SELECT accID, T4, N1, N2, YN1 FROM accdetails WHERE accID > 900"))
         Assert.AreEqual({"901|Old Tonic|Box|Acme Pharma|43"}, Rows("SELECT i.hID, i.nm, u.UnitName, m.nm, i.taxID FROM items i JOIN Units u ON i.unitID = u.hID JOIN ListMaster m ON i.mfgID = m.hID WHERE i.hID > 900"))
-        Assert.AreEqual({"901|12.0000|600.0000|Opening Stock|600.0000"}, Rows("SELECT t.hID, t.qty, t.gross_amt, j.voucher_id, j.dr_amt FROM ItemTran t JOIN journal j ON t.JournalID = j.hID WHERE t.hID > 900"))
+        Assert.AreEqual({"901|12.0000|600.0000|Opening Stock|600.0000|76.2712"}, Rows("SELECT t.hID, t.qty, t.gross_amt, j.voucher_id, j.dr_amt, t.mrpbeforetax FROM ItemTran t JOIN journal j ON t.JournalID = j.hID WHERE t.hID > 900"))
         Assert.AreEqual({"0|901|901|5.0000"}, Rows("SELECT VendorID, customerID, mfgID, TradeDiscPercent FROM mfg_discount"))
         Assert.AreEqual({"901|S-77|Old Customer|180.0000"}, Rows("SELECT hID, voucher_id, Party, netamt FROM OldItemTran"))
         Assert.AreEqual({"0"}, Rows("SELECT COUNT(*) FROM sys.tables WHERE name LIKE '%1'"))

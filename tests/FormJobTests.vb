@@ -73,7 +73,8 @@ Public Class FormJobTests
                                     EntryTests.Type(f, "txtQty", "2")
                                     EntryTests.Type(f, "txtRate", "150")
                                     EntryTests.Click(f, "btnAdd")
-                                End Sub}})
+                                End Sub},
+             {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Customer")}}) ' as the bill's window closes: Mono validates all its boxes, the route's too
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual(300, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'ServiceOutward' AND CrAccID = 35"))
     End Sub

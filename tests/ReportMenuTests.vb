@@ -178,7 +178,7 @@ Public Class ReportMenuTests
                 If entry = "" Then Exit For
                 If entry = "Manufacture wise profit" Then Continue For ' a stub by design: it shows the manufacturer picked
                 If entry = "HSN wise Purchase" Then ' no viewer: a CSV in Reports\EXPORTS with the purchase's line (no HSN, 10 for 600)
-                    Assert.AreEqual({"hsn,Qty,Unit,Taxpercent,TaxableAmt,TaxAmt,CGST,SGST,IGST,TotalAmt", ",10,UNIT,0,600,0,0,0,0,600"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNwiseb2b.csv"))
+                    Assert.AreEqual({"hsn,Qty,Unit,Taxpercent,TaxableAmt,TaxAmt,CGST,SGST,IGST,TotalAmt", ",10.00,UNIT,0.00,600.00,0.00,0.00,0.00,0,600.00"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNwiseb2b.csv"))
                     opened.Add("HSNwiseb2b.csv")
                 End If
                 If failed.Count > 0 OrElse opened.Count < 2 Then bad.Add(t(0) & "(" & i & ") " & entry & ": " & String.Join(" | ", opened) & " " & String.Join(vbLf, failed))
@@ -195,7 +195,7 @@ Public Class ReportMenuTests
         If IO.Directory.Exists(SystemData.Master.ExportsPath) Then IO.Directory.Delete(SystemData.Master.ExportsPath, True) ' the form clears HisabHome's Reports\EXPORTS; here it writes to the server's, where a file left is asked over
         Run("GSTReportsToolStripMenuItem", failed, button, Sub(f) CType(f.Controls.Find("cboCrAc", True)(0), ComboBox).SelectedIndex = 0, "Completed successfully")
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
-        Assert.AreEqual({"HSN,Description,UQC,Total Quantity,Total Value,Taxable Value,Integrated Tax Amount,Central Tax Amount,State/UT Tax Amount,Cess Amount,Rate", ",,UNT-UNITS,4,400,400,0,0,0,0,0.00"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNComb.csv"))
+        Assert.AreEqual({"HSN,Description,UQC,Total Quantity,Total Value,Taxable Value,Integrated Tax Amount,Central Tax Amount,State/UT Tax Amount,Cess Amount,Rate", ",,UNT-UNITS,4.00,400.00,400.00,0,0.00,0.00,0.00,0.00"}, IO.File.ReadAllLines(SystemData.Master.ExportsPath & "HSNComb.csv"))
     End Sub
 
     ' Ledger (F10) for an account with a voucher: the account searched by name, Summary unchecked, Print, the period OK'd:

@@ -23,7 +23,7 @@ Public Class SqlTests
         EntryTests.Main = New HisabGST.aMDIParent_SQL ' the main window whose menu handlers EntryTests.Menu runs
         Item = Bought("Test Soap", 10D)
         Assert.AreNotEqual(old, Item)
-        DbTests.Line(DbTests.Voucher("usp_AddPurchaseSale", "Sales", 29, 27, 400D, 0), Item, 4D, 100D, 0, Ref) ' cash sale
+        DbTests.Line(DbTests.Voucher("usp_AddPurchaseSale", "Sales", 29, 27, 336D, 0), Item, 4D, 84D, 0, Ref) ' cash sale
     End Sub
 
     ''' <summary>An item made and bought for cash (Ref its batch); its id.</summary>
@@ -111,12 +111,18 @@ Public Class SqlTests
         Assert.AreEqual(2, oSQL.Run.GetValue("SELECT COUNT(*) FROM ItemTran WHERE referance = '" & Ref & "' AND isvalid = 1"))
     End Sub
 
-    ' Inventory Wise Profit (job 97): the grid shows the view InventoryProfit's columns by their names, spaces and all.
+    ' Inventory Wise Profit (job 97): the grid shows the view InventoryProfit's columns by their names, spaces and all;
+    ' the sale's Profit Percent keeps its fraction (96 * 100 / 336 of decimal amounts: 28.57, not 28).
     <Test>
     Public Sub InventoryProfitGridShowsTheViewsColumnNames()
-        Dim columns As String = Nothing
+        Dim columns As String = Nothing, percent As Object = Nothing
         EntryTests.Menu("InventoryWiseProfitToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
-            {"frmInventoryProfit", Sub(f) columns = String.Join("|", EntryTests.Ctl(Of Control)(f, "GridControl1").Controls.OfType(Of DataGridView).Single.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText))}})
+            {"frmInventoryProfit", Sub(f)
+                                       Dim g = EntryTests.Ctl(Of Control)(f, "GridControl1").Controls.OfType(Of DataGridView).Single
+                                       columns = String.Join("|", g.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText))
+                                       percent = g.Rows(0).Cells(9).Value
+                                   End Sub}})
         Assert.AreEqual("Date|Bill No|Party|Item Name|Batch|Qty|Sale Value|Purchase Value|Profit|Profit Percent", columns)
+        Assert.AreEqual(28.57D, Math.Round(CDec(percent), 2))
     End Sub
 End Class

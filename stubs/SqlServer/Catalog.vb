@@ -103,7 +103,9 @@ Partial Public Class Session
         End If
         If ty = "rowversion" Then ty = "timestamp"
         If ty = "sysname" Then ty = "nvarchar" : args = "(128)"
-        sb.Append(" " & ty & args)
+        ' decimal, numeric and money: "real" in the declared type gives the column SQLite's REAL affinity, so that a whole
+        ' amount is kept as a REAL and divides with its fraction, as SQL Server divides a decimal
+        sb.Append(" " & ty & If(ty = "decimal" OrElse ty = "numeric" OrElse ty.EndsWith("money"), " real", "") & args)
         Dim isIdent = False
         While i < c.Count
             Dim x = c(i)
@@ -694,7 +696,7 @@ Public Module Catalog
     ''' <summary>Reads a declared SQLite column type written as the SQL Server type.</summary>
     Public Function ParseType(decl As String) As ColInfo
         If String.IsNullOrEmpty(decl) OrElse {"TEXT", "REAL", "INT", "NUM", "INTEGER", "BLOB", "NUMERIC"}.Contains(decl, StringComparer.Ordinal) Then Return Nothing
-        Dim m = Regex.Match(decl.ToLowerInvariant.Trim, "^([a-z_0-9]+)\s*(?:\(\s*(-?\d+|max)\s*(?:,\s*(\d+))?\s*\))?")
+        Dim m = Regex.Match(decl.ToLowerInvariant.Trim, "^([a-z_0-9]+)(?: real)?\s*(?:\(\s*(-?\d+|max)\s*(?:,\s*(\d+))?\s*\))?")
         If Not m.Success Then Return Nothing
         Dim t = m.Groups(1).Value
         Dim a1 = If(m.Groups(2).Success, If(m.Groups(2).Value = "max", -1, CInt(m.Groups(2).Value)), -2)
@@ -719,7 +721,8 @@ Public Module Catalog
     ''' <summary>The declared type text for a column of a result.</summary>
     Public Function TypeDecl(c As ColInfo) As String
         Select Case c.Type
-            Case "decimal", "numeric" : Return c.Type & "(" & c.Prec & "," & c.Scale & ")"
+            Case "decimal", "numeric" : Return c.Type & " real(" & c.Prec & "," & c.Scale & ")"
+            Case "money", "smallmoney" : Return c.Type & " real"
             Case "char", "varchar", "nchar", "nvarchar", "binary", "varbinary" : Return c.Type & "(" & c.Length & ")"
             Case Else : Return c.Type
         End Select
