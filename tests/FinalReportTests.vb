@@ -177,7 +177,7 @@ Public Class FinalReportTests
 
     ' GST Reports (Ctrl+F12) for the month of the bills: Export to CSV (GSTR-1), Periodic Sale Purchase to CSV (with
     ' GSTR-2's purchases) and the print list's HSN-wise purchase write the returns' files, each rate (12 % and 18 %) with
-    ' its taxable value and central and state tax (each half the line's GST to the paisa: 67 gives 33.50); the GSTR-2
+    ' its taxable value and central and state tax (each half the line's GST to the paisa: 67.20 gives 33.60); the GSTR-2
     ' and sales reports get the month and their selection; Periodic Waybill to CSV writes the sale's e-invoice bill and
     ' lines; the GSTIN check finds the customer's OK.
     <Test>
@@ -206,11 +206,11 @@ Public Class FinalReportTests
         Next
         Dim columns = Function(file As String, c As Integer()) files(file).Skip(1).Select(Function(l) String.Join(",", c.Select(Function(i) l.Split(","c)(i)))).ToArray()
         Assert.AreEqual({"Moon Retail,12.00,560.00", "Moon Retail,18.00,600.00"}, columns("b2b.csv", {1, 10, 11}))
-        Assert.AreEqual({"8471,4.00,627.00,560.00,0,33.50,33.50,12.00", "8517,2.00,708.00,600.00,0,54.00,54.00,18.00"}, columns("HSNComb.csv", {0, 3, 4, 5, 6, 7, 8, 10}))
+        Assert.AreEqual({"8471,4.00,627.20,560.00,0,33.60,33.60,12.00", "8517,2.00,708.00,600.00,0,54.00,54.00,18.00"}, columns("HSNComb.csv", {0, 3, 4, 5, 6, 7, 8, 10}))
         Assert.AreEqual({"Sun Suppliers,P-1,12.00,1000.00,0,60.00,60.00", "Sun Suppliers,P-1,18.00,1000.00,0,90.00,90.00"}, columns("b2bpurchase.csv", {1, 2, 8, 9, 10, 11, 12}))
         Assert.AreEqual({"8471,10.00,12.00,1000.00,120.00,60.00,60.00,0,1120.00", "8517,5.00,18.00,1000.00,180.00,90.00,90.00,0,1180.00"}, columns("HSNwiseb2b.csv", {0, 1, 3, 4, 5, 6, 7, 8, 9}))
-        Assert.AreEqual({"1,19AABCM5678B1Z2,Moon Retail,1160.00,87.50,87.50,0,1335.00"}, columns("eInvoice.csv", {3, 5, 6, 16, 17, 18, 19, 25}))
-        Assert.AreEqual({"Widget A,8471,560.0000,12.00,33.50,33.50,627.00", "Gadget B,8517,600.0000,18.00,54.00,54.00,708.00"}, columns("eItems.csv", {4, 5, 12, 13, 14, 15, 24}))
+        Assert.AreEqual({"1,19AABCM5678B1Z2,Moon Retail,1160.00,87.60,87.60,0,1335.20"}, columns("eInvoice.csv", {3, 5, 6, 16, 17, 18, 19, 25}))
+        Assert.AreEqual({"Widget A,8471,560.0000,12.00,33.60,33.60,627.20", "Gadget B,8517,600.0000,18.00,54.00,54.00,708.00"}, columns("eItems.csv", {4, 5, 12, 13, 14, 15, 24}))
         CollectionAssert.Contains(checked, "Moon Retail OK")
         Dim month = "DateTime('2025-03-01') AND {Bill_Wise_TAX_Details.journal_dt} <= DateTime('2025-03-31') AND {Bill_Wise_TAX_Details.EntryType}="
         Assert.AreEqual({"GSTR3B.rpt,31-03-2025,31-03-2025", "GSTR2.rpt,01-03-2025,31-03-2025 {Bill_Wise_TAX_Details.journal_dt} >= " & month & "'Purchase'",
@@ -227,8 +227,8 @@ Public Class FinalReportTests
     ' Final Reports > Profit & Loss and Balance Sheet for the company's year: the WinTable preview's rows with the
     ' trading account (purchase, sales, closing stock at cost, gross profit), the net profit and the balance sheet's
     ' sides, which agree with the vouchers.
-    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1160.00", "To GST||300.00||By GST||175.00", "Gross Profit c/o||235.00||Closing Stock||1200.00", "Net Profit c/o||360.00||Gross Profit b/f||235.00", "||||GST Recivable||125.00")>
-    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1800.00|||Current Assets||2035.00", "Sundry Creditors|1800.00||||Closing Stock|1200.00|", "Profit & Loss Current||360.00|||Sundry Debtors|1035.00|", "|||||Cash-in-hand|-200.00|", "Total||2160.00|||Total||2160.00")>
+    <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1160.00", "To GST||300.00||By GST||175.20", "Gross Profit c/o||235.20||Closing Stock||1200.00", "Net Profit c/o||360.00||Gross Profit b/f||235.20", "||||GST Recivable||124.80")>
+    <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1800.00|||Current Assets||2035.20", "Sundry Creditors|1800.00||||Closing Stock|1200.00|", "Profit & Loss Current||360.00|||Sundry Debtors|1035.20|", "|||||Cash-in-hand|-200.00|", "Total||2160.00|||Total||2160.00")>
     Public Sub FinalReportShowsTheYearsFigures(handler As String, ParamArray rows As String())
         Dim shown As List(Of String) = Nothing
         Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period}, {"frmPRINT_PREVIEW", Sub(p) shown = Table(p)}})
@@ -239,7 +239,7 @@ Public Class FinalReportTests
     ' Print-level > Multiple Bill Print and Purchase wise Sales for the day of the bills: Find with no party chosen lists
     ' the day's sale (the e-mail filter off) or purchase; the bill picked is printed as its GST invoice, or the report
     ' of the sales against the purchase is shown for its voucher.
-    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1335.00|Moon Retail|Kolkata|5")>
+    <TestCase("MultipleBillPrintToolStripMenuItem_Click", "frmMultiSaleBills", "31-03-2025|1|1335.20|Moon Retail|Kolkata|5")>
     <TestCase("PurchaseWiseSalesToolStripMenuItem_Click", "frmMultiPurchaseBills", "31-03-2025|P-1|2300.00|Sun Suppliers|Kolkata|1", "repoSalesPerPurchase.rpt,1")>
     Public Sub BillsOfThePeriodAreListedAndPrinted(handler As String, form As String, bill As String, Optional viewer As String = Nothing)
         Dim rows As String() = Nothing, shown As New List(Of String)
@@ -310,7 +310,7 @@ Public Class FinalReportTests
                                End Sub}})
         Assert.AreEqual({"Completed Successfully"}, Said)
         Dim lines = IO.File.ReadAllLines(dir & book & ".txt").Where(Function(l) l.StartsWith("B2B" & vbTab)).Select(Function(l) String.Join("|", {6, 8, 34, 36, 38, 41, 45, 46, 47, 48, 49, 57}.Select(Function(c) l.Split(ControlChars.Tab)(c - 1))))
-        Assert.AreEqual({"1|19AABCM5678B1Z2|Widget A|8471|4.00|140.00|560.00|12.00|33.50|33.50|0.00|627.00",
+        Assert.AreEqual({"1|19AABCM5678B1Z2|Widget A|8471|4.00|140.00|560.00|12.00|33.60|33.60|0.00|627.20",
                          "1|19AABCM5678B1Z2|Gadget B|8517|2.00|300.00|600.00|18.00|54.00|54.00|0.00|708.00"}, lines)
     End Sub
 
@@ -349,7 +349,7 @@ Public Class FinalReportTests
                                                 rows = Listed(f, "GridControl1")
                                             End Sub}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1160.00", "31-03-2025|1|Moon Retail|VAT|175.00", "31-03-2025|1|Moon Retail|Cash|-300.00", "31-03-2025|1|Customer|Cash|-250.00"}, rows)
+        Assert.AreEqual({"31-03-2025|1|Moon Retail|Sales Accounts|1160.00", "31-03-2025|1|Moon Retail|VAT|175.20", "31-03-2025|1|Moon Retail|Cash|-300.00", "31-03-2025|1|Customer|Cash|-250.00"}, rows)
     End Sub
 
     ''' <summary>Runs work as EntryTests.Menu runs a menu handler: each window named in drive is worked once shown, then
