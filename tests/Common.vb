@@ -42,8 +42,7 @@ Friend Class TestCompany
         If HisabSys.SystemData.Master.MainForm IsNot Nothing AndAlso HisabSys.SystemData.Master.MainForm.IsDisposed Then HisabSys.SystemData.Master.SetMainForm(New Form)
         HisabSys.SystemData.Company.Master.Co_Close()
         DbTests.UseCatalog("hisab")
-        ' tried once more when it fails, as it now and then does in a full run under Mono
-        If Not HisabSys.SystemData.Company.Master.del(co, True) Then NUnit.Framework.Assert.IsTrue(HisabSys.SystemData.Company.Master.del(co, True))
+        NUnit.Framework.Assert.IsTrue(HisabSys.SystemData.Company.Master.del(co, True))
         ' the program asks once per run whether any company exists (frmSystemDataView did, with this one present)
         GetType(HisabSys.SystemData.Company.Status).GetField("isAnyCompanyPresent_v", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
     End Sub

@@ -47,13 +47,6 @@ Public Class ThermoForm
             _Parent.m_WorkerMethod.Invoke(Me, E)
         End If
 
-        If Timer1 IsNot Nothing Then
-            If Timer1.Enabled Then
-                Timer1.Enabled = False
-            End If
-            Timer1.Dispose()
-        End If
-
         DoWork = E.Result
     End Function
 
@@ -64,6 +57,14 @@ Public Class ThermoForm
             ' before touching any control.
             Me.Invoke(New HisabSys.ZENVAREX.Thermo.MethodInvokerDelegate(Of IAsyncResult)(AddressOf WorkComplete), results)
         Else
+            ' The form's timer is stopped here, on its own thread: stopped from the worker's thread it
+            ' changed the timer list that the dialog's message loop was reading.
+            If Timer1 IsNot Nothing Then
+                If Timer1.Enabled Then
+                    Timer1.Enabled = False
+                End If
+                Timer1.Dispose()
+            End If
 
             Try
                 Dim fu As ThermoForm.FunctionInvoker(Of Object) = DirectCast(results.AsyncState, ThermoForm.FunctionInvoker(Of Object))
