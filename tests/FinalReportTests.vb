@@ -395,10 +395,12 @@ Public Class FinalReportTests
     ' The power-user console (job 4) and SQL Server maintenance (job 5), behind their gate: with the super-user file the
     ' code looks for ("G:\A_SUPER_USER\su.txt": under Mono a name in the current folder) the start (MainSql.Config, Submit)
     ' takes a login in group Developer as admin, with admin's password read back, and its company step shows the console.
-    ' Each link opens its tool: the maintenance finds the one table that differs in the other company, finds items already
-    ' there, removes and copies it with its rows and opens the table compare; the catalog is updated from its backup; the
-    ' application server, the system info, the structure compare and the property view open. The start ends with the
-    ' main window closed.
+    ' Each link opens its tool: the maintenance finds the one table that differs in the other company, copies all tables
+    ' over (Copy All), finds acclist already there, removes and copies it, finds no table differing, and its table compare
+    ' lists only the tables whose computed columns SELECT INTO makes plain ones (as on SQL Server); the catalog is updated
+    ' from its backup; the application server, the system info, the structure compare and the property view open. The
+    ' start ends with the main window closed. In the other company an employee then saved takes the next number in the
+    ' copied accounts, with their defaults.
     <Test>
     Public Sub PowerUserConsoleOpensItsToolsBehindTheSuperUserFile()
         Const SuperUser = "G:\A_SUPER_USER\su.txt"
@@ -437,16 +439,20 @@ Public Class FinalReportTests
                 {"frmSqlServerMaintain", Sub(f)
                                              EntryTests.Type(f, "txtSourceDb", "hisab" & Co)
                                              EntryTests.Type(f, "txtTargetDb", "hisab" & Co2)
-                                             EntryTests.Click(f, "btnMkMisMachList")
-                                             seen.AddRange(Ctl(Of Control)(f, "txtOperation").Text.Split(ControlChars.Lf).Select(Function(l) l.Trim).Where(Function(l) l.Contains(":Miss") OrElse l.StartsWith("Absents")))
-                                             EntryTests.Type(f, "txtTableNm", "items")
-                                             EntryTests.Click(f, "btnCopy")
-                                             seen.Add(Ctl(Of Control)(f, "lblStatus").Text)
-                                             EntryTests.Click(f, "btnCopyData")
-                                             seen.Add(Ctl(Of Control)(f, "lblStatus").Text)
+                                             For Each b In {"btnMkMisMachList", "btnCopyAll", "txtTableNm", "btnCopy", "btnCopyData", "btnMkMisMachList"}
+                                                 If b = "txtTableNm" Then EntryTests.Type(f, b, "acclist") Else EntryTests.Click(f, b)
+                                                 seen.AddRange(Ctl(Of Control)(f, "txtOperation").Text.Split(ControlChars.Lf).Select(Function(l) l.Trim).Where(Function(l) l.Contains(":Miss") OrElse l.StartsWith("Absents")))
+                                                 If b.StartsWith("btnCopy") Then seen.Add(Ctl(Of Control)(f, "lblStatus").Text)
+                                             Next
                                              EntryTests.Click(f, "btnTablesCompare")
                                          End Sub},
-                {"frmTableCompare", Sub(f) seen.Add(f.GetType.Name & " " & Ctl(Of Control)(f, "Label16").Text)},
+                {"frmTableCompare", Sub(f)
+                                        seen.Add(f.GetType.Name & " " & Ctl(Of Control)(f, "Label16").Text)
+                                        If Not Ctl(Of Control)(f, "Label16").Text.EndsWith(Co & "]") Then Return
+                                        Raise(Ctl(Of Control)(f, "lblMismatchTable"), "Click", EventArgs.Empty)
+                                        seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
+                                    End Sub},
+                {"frmActionReport", Sub(f) seen.Add(f.GetType.Name)},
                 {"frmAppServer", Sub(f) seen.Add(f.GetType.Name)},
                 {"frmSystemDataView", Sub(f) seen.Add(f.GetType.Name)},
                 {"aMDIParent_SQL", Sub(f) seen.Add("main")},
@@ -458,11 +464,22 @@ Public Class FinalReportTests
             TestMain.LogIn() ' admin again, no power user
             TestCompany.OpenAgain(Co) ' which the main window's close closed
         End Try
-        Assert.AreEqual({"frmHISLOCK", "The software is in trial.", "ListGroup :Missmatch in Target Table", "Absents = 0 + Miss-match = 1", "The target table: items already Present.", "Successfully copied table items From hisab" & Co & " To hisab" & Co2,
-                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen)
+        Assert.AreEqual({"frmHISLOCK", "The software is in trial.", "ListGroup :Missmatch in Target Table", "Absents = 0 + Miss-match = 1", "Start copying absent objects From hisab" & Co & " To hisab" & Co2,
+                         "The target table: acclist already Present.", "Successfully copied table acclist From hisab" & Co & " To hisab" & Co2, "Absents = 0 + Miss-match = 0",
+                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmActionReport", "ItemTran journal SalesOrderDetails", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen)
         Said.Remove("Create the dPERMIT server table with single row.") ' the property view's first look for a developer, where the permit table is not yet there
-        Assert.AreEqual({"At target the table: items already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
+        Assert.AreEqual({"Copy all objects (tables,views,constraints,etc.): " & vbCrLf & "From Database: hisab" & Co & " into Database:hisab" & Co2, "At target the table: acclist already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
         Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        TestCompany.OpenAgain(Co2)
+        Menu("ToolStripMenuItem2_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmEmployee", Sub(f)
+                                 EntryTests.Click(f, "btnAdd")
+                                 EntryTests.Type(f, "txtNM", "Suresh Pal")
+                                 EntryTests.Click(f, "btnEdit")
+                             End Sub}})
+        TestCompany.OpenAgain(Co)
+        Dim acc = oSQL.openQuery("SELECT hID - (SELECT MAX(hID) FROM acclist), accGUID, is_inactive FROM [hisab" & Co2 & "].dbo.acclist WHERE nm = 'Suresh Pal'").Rows(0)
+        Assert.AreEqual({"1", "36", "False"}, {CStr(acc(0)), CStr(acc(1)).Length.ToString, CStr(acc(2))}, String.Join(vbLf, Said))
     End Sub
 End Class
 

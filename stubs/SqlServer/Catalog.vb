@@ -236,6 +236,20 @@ Partial Public Class Session
                         Dim lp = t.FindIndex(i, Function(z) z.Kind = TK.LP)
                         Dim e = Close(t, lp)
                         Dim cols = SplitCommas(t, lp + 1, e - 1).Select(Function(cc) Q(cc(0).Text))
+                        Dim tb = Server.Query(Conn, "SELECT name, sql FROM " & Q(sch) & ".sqlite_master WHERE type='table' AND name=@p0 COLLATE NOCASE", nm.Item2)
+                        Dim own = Server.Query(Conn, "SELECT origin FROM pragma_index_list(@p0, @p1) WHERE origin <> 'c'", nm.Item2, sch)
+                        If t(i).Is1("PRIMARY") AndAlso tb.Count > 0 AndAlso Not own.Any(Function(r) CStr(r(0)) = "pk") Then
+                            ' a primary key joins the table's definition, its index made first and kept as SQLite keeps the
+                            ' one that CREATE TABLE makes for it (sqlite_autoindex_<table>_<n>, no text)
+                            Server.Exec(Conn, "CREATE UNIQUE INDEX " & Q(sch) & ".""__pk"" ON " & Q(nm.Item2) & " (" & String.Join(", ", cols) & ")")
+                            Dim ver = CLng(Server.Query(Conn, "PRAGMA " & Q(sch) & ".schema_version")(0)(0))
+                            Server.Exec(Conn, "PRAGMA writable_schema=ON")
+                            Server.Exec(Conn, "UPDATE " & Q(sch) & ".sqlite_master SET name=@p0, sql=NULL WHERE name='__pk'", "sqlite_autoindex_" & CStr(tb(0)(0)) & "_" & (own.Count + 1))
+                            Server.Exec(Conn, "UPDATE " & Q(sch) & ".sqlite_master SET sql=@p0 WHERE type='table' AND name=@p1", Regex.Replace(CStr(tb(0)(1)), "\)\s*$", ", PRIMARY KEY (" & String.Join(", ", cols) & "))"), tb(0)(0))
+                            Server.Exec(Conn, "PRAGMA " & Q(sch) & ".schema_version=" & (ver + 1))
+                            Server.Exec(Conn, "PRAGMA writable_schema=OFF")
+                            Return
+                        End If
                         If cname = "" Then cname = "UQ_" & nm.Item2
                         Server.Exec(Conn, "CREATE UNIQUE INDEX IF NOT EXISTS " & Q(sch) & "." & Q(cname) & " ON " & Q(nm.Item2) & " (" & String.Join(", ", cols) & ")")
                     End If
@@ -904,16 +918,38 @@ Public Module Catalog
             Case "sys.schemas"
                 cols = "name nvarchar(128) COLLATE CI, schema_id int, principal_id int"
                 rows.Add(New Object() {"dbo", 1L, 1L}) : rows.Add(New Object() {"sys", 4L, 4L}) : rows.Add(New Object() {"INFORMATION_SCHEMA", 3L, 3L})
-            Case "sys.indexes", "sys.sysindexes"
-                cols = "object_id int, id int, name nvarchar(128) COLLATE CI, index_id int, indid smallint, type tinyint, type_desc nvarchar(60), is_unique bit, is_primary_key bit, is_unique_constraint bit"
+            Case "sys.indexes", "sys.sysindexes", "sys.index_columns"
+                Dim ic = view.ToLowerInvariant = "sys.index_columns"
+                cols = If(ic, "object_id int, index_id int, column_id int, key_ordinal int, is_descending_key bit, is_included_column bit",
+                    "object_id int, id int, name nvarchar(128) COLLATE CI, index_id int, indid smallint, type tinyint, type_desc nvarchar(60), is_unique bit, is_primary_key bit, is_unique_constraint bit")
                 For Each tb In tables
                     If CStr(tb(1)) <> "table" Then Continue For
                     Dim id = Oid(CStr(tb(0)))
-                    rows.Add(New Object() {id, id, Nothing, 0L, 0L, 0L, "HEAP", 0L, 0L, 0L})
+                    If Not ic Then rows.Add(New Object() {id, id, Nothing, 0L, 0L, 0L, "HEAP", 0L, 0L, 0L})
                     Dim n = 1L
                     For Each ix In Server.Query(c, "PRAGMA " & Q(sch) & ".index_list(" & Q(CStr(tb(0))) & ")")
                         n += 1
-                        rows.Add(New Object() {id, id, ix(1), n, n, 2L, "NONCLUSTERED", ix(2), If(CStr(ix(3)) = "pk", 1L, 0L), 0L})
+                        If Not ic Then rows.Add(New Object() {id, id, ix(1), n, n, 2L, "NONCLUSTERED", ix(2), If(CStr(ix(3)) = "pk", 1L, 0L), 0L}) : Continue For
+                        ' the index's key columns (seqno, cid, name, desc, coll, key), as sys.columns numbers them
+                        For Each k In Server.Query(c, "PRAGMA " & Q(sch) & ".index_xinfo(" & Q(CStr(ix(1))) & ")").Where(Function(x) CLng(x(5)) = 1)
+                            rows.Add(New Object() {id, n, CLng(k(1)) + 1, CLng(k(0)) + 1, k(3), 0L})
+                        Next
+                    Next
+                Next
+            Case "sys.default_constraints"
+                ' a column's DEFAULT in its table, as DF_<table>_<column>, and one added by ALTER TABLE (its trigger)
+                cols = "name nvarchar(128) COLLATE CI, object_id int, parent_object_id int, parent_column_id int, definition nvarchar(-1), type char(2), type_desc nvarchar(60)"
+                For Each tb In tables
+                    If CStr(tb(1)) <> "table" Then Continue For
+                    Dim id = Oid(CStr(tb(0))), ci = Server.Query(c, "PRAGMA " & Q(sch) & ".table_xinfo(" & Q(CStr(tb(0))) & ")")
+                    For Each x In ci.Where(Function(z) z(4) IsNot DBNull.Value)
+                        Dim nm = "DF_" & CStr(tb(0)) & "_" & CStr(x(1))
+                        rows.Add(New Object() {nm, Oid(nm), id, CLng(x(0)) + 1, "(" & ToStr(x(4)) & ")", "D", "DEFAULT_CONSTRAINT"})
+                    Next
+                    For Each tr In Server.Query(c, "SELECT name, sql FROM " & Q(sch) & ".sqlite_master WHERE type='trigger' AND tbl_name=@p0 AND name NOT LIKE '\_\_%' ESCAPE '\'", tb(0))
+                        Dim m = Regex.Match(CStr(tr(1)), "WHEN NEW\.""(.+?)"" IS NULL BEGIN UPDATE .+? SET "".+?"" = \((.*)\) WHERE rowid = NEW\.rowid; END$", RegexOptions.Singleline)
+                        Dim col = ci.FindIndex(Function(z) CStr(z(1)).Equals(m.Groups(1).Value, StringComparison.OrdinalIgnoreCase))
+                        If col >= 0 Then rows.Add(New Object() {tr(0), Oid(CStr(tr(0))), id, CLng(col) + 1, m.Groups(2).Value, "D", "DEFAULT_CONSTRAINT"})
                     Next
                 Next
             Case "sys.triggers"
@@ -921,8 +957,8 @@ Public Module Catalog
                 For Each m In modules
                     If CStr(m(1)) = "TR" Then rows.Add(New Object() {m(0), Oid(CStr(m(0))), 0L, 0L, 0L})
                 Next
-            Case "sys.foreign_keys", "sys.foreign_key_columns", "sys.default_constraints", "sys.key_constraints", "sys.check_constraints",
-                 "sys.sql_expression_dependencies", "sys.table_types", "sys.parameters", "sys.index_columns", "sys.synonyms", "sys.sequences",
+            Case "sys.foreign_keys", "sys.foreign_key_columns", "sys.key_constraints", "sys.check_constraints",
+                 "sys.sql_expression_dependencies", "sys.table_types", "sys.parameters", "sys.synonyms", "sys.sequences",
                  "sys.xml_schema_collections", "sys.internal_tables", "sys.partition_schemes", "sys.plan_guides", "sys.extended_properties"
                 ' constraints the stand-in does not keep: empty, with the columns callers read
                 cols = "name nvarchar(128) COLLATE CI, object_id int, parent_object_id int, parent_column_id int, referenced_object_id int, referenced_column_id int, constraint_object_id int, constraint_column_id int, index_id int, column_id int, key_ordinal int, is_included_column bit, definition nvarchar(-1), type char(2), type_desc nvarchar(60), delete_referential_action tinyint, update_referential_action tinyint, delete_referential_action_desc nvarchar(60), update_referential_action_desc nvarchar(60), is_disabled bit, is_not_trusted bit, referencing_id int, referenced_id int, referenced_entity_name nvarchar(128), user_type_id int, system_type_id int, is_descending_key bit, unique_index_id int, is_system_named bit, schema_id int, parameter_id int, max_length int, is_output bit"

@@ -858,6 +858,8 @@ Partial Public Class Session
         Dim nb = NoBrowse, f = IndexAtDepth0(sel, "FROM"), e = f + 1
         Dim src = If(f > 0, SplitName(sel, e), Nothing)
         NoBrowse = src IsNot Nothing AndAlso (e = sel.Count OrElse sel(e).Is1("WHERE")) AndAlso ObjectId(Join(sel.GetRange(f + 1, e - f - 1)), "U") IsNot Nothing
+        ' a computed column comes over as a plain one, typed as its source is (no type declared: sql_variant in the catalog views)
+        Dim computed = If(NoBrowse, Server.Query(Conn, "SELECT name FROM pragma_table_xinfo(@p0, @p1) WHERE hidden >= 2", src.Item2, SchemaOf(src.Item1)).Select(Function(z) CStr(z(0))).ToList(), New List(Of String))
         Dim r As Tuple(Of List(Of ColInfo), List(Of Object()))
         Try
             r = Query(sel)
@@ -868,7 +870,8 @@ Partial Public Class Session
         Dim defs As New List(Of String)
         Dim ident As Tuple(Of String, Long, Long) = Nothing
         For Each c In r.Item1
-            defs.Add(Q(c.Name) & " " & Catalog.TypeDecl(c) & If(c.Type.Contains("char") OrElse c.Type.Contains("text"), " COLLATE CI", "") & If(c.Nullable, "", " NOT NULL"))
+            ' an identity column is filled after the insert (AddTableExtras' trigger), so it is left nullable here
+            defs.Add(Q(c.Name) & If(computed.Contains(c.Name, StringComparer.OrdinalIgnoreCase), "", " " & Catalog.TypeDecl(c) & If(c.Type.Contains("char") OrElse c.Type.Contains("text"), " COLLATE CI", "")) & If(c.Nullable OrElse c.Identity, "", " NOT NULL"))
             If c.Identity AndAlso ident Is Nothing Then ident = Tuple.Create(c.Name, 1L, 1L)
         Next
         Server.Exec(Conn, "CREATE TABLE " & Q(sch) & "." & Q(nm.Item2) & " (" & String.Join(", ", defs) & ")")
