@@ -389,6 +389,69 @@ Public Class EntryTests
         Assert.AreEqual(cus0 + 110, Balance(35))
     End Sub
 
+    ' Purchase Register and Sales Register: an item bought in two batches, 20 of A and 30 of B (expiring later), is sold
+    ' 10, 10 and 5, each line from the first batch of the sale window's batch list: the list shows each batch's stock left
+    ' (A 20, then A 10) and no longer lists A once sold out, so the next line takes B; 26 more of B are refused.
+    <Test>
+    Public Sub ItemsSoldLeaveTheStockOfTheirBatchInTheBatchList()
+        Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               Click(f, "btnAdd")
+                               Type(f, "txtNM", "Batch Balm")
+                               Pick(f, "cboUnit", "PCS")
+                               Pick(f, "cboTaxType", "0% GST")
+                               Click(f, "btnEdit")
+                           End Sub}})
+        Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
+             {"frmPurchaseMedicineWholesale", Sub(f)
+                                                  Click(f, "btnAdd")
+                                                  Ctl(Of Control)(f, "dtJournalDt").Focus()
+                                                  Type(f, "txtVouNum", "P-BAT")
+                                                  Click(f, "btnEdit")
+                                                  Click(f, "btnOpenDetails")
+                                              End Sub},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", "Batch Balm")},
+             {"frmLOOKList", AddressOf Batch}, ' the item's purchase so far, for its rates
+             {"frmPurTranWholesaleGST", Sub(f)
+                                            For Each b In {"A|20|6", "B|30|12"}
+                                                Click(f, "btnAdd")
+                                                Type(f, "txtBatch", b.Split("|"c)(0))
+                                                Type(f, "txtQty", b.Split("|"c)(1))
+                                                Type(f, "txtBillRate", "10")
+                                                Type(f, "txtTradeRate", "10")
+                                                Type(f, "txtMrpAll", "20")
+                                                CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, CInt(b.Split("|"c)(2)), 28)
+                                                Click(f, "btnEdit")
+                                            Next
+                                        End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim lists As New List(Of String)
+        Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"SalesGST", Sub(f)
+                              Click(f, "btnAdd")
+                              Pick(f, "cboCrAc", "Customer")
+                              Click(f, "btnEdit")
+                              Click(f, "btnOpenDetails")
+                          End Sub},
+             {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+             {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Batch Balm")},
+             {"frmLOOKList", Sub(l)
+                                 lists.Add(String.Join("|", Ctl(Of ListView)(l, "LstView1").Items.Cast(Of ListViewItem).Select(Function(r) r.Text.Trim & " " & r.SubItems(1).Text)))
+                                 Batch(l)
+                             End Sub},
+             {"GaldatecGST", Sub(f)
+                                 For Each q In {"10", "10", "5", "26"}
+                                     Click(f, "btnAdd")
+                                     Type(f, "txtQty", q)
+                                     Click(f, "btnEdit")
+                                 Next
+                             End Sub}})
+        Assert.AreEqual({"A 20|B 30", "A 10|B 30", "B 30", "B 25"}, lists)
+        Assert.AreEqual({"Adequete stock not available"}, Said)
+        Assert.AreEqual({"A 10", "A 10", "B 5"}, oSQL.openQuery("SELECT t.batch, t.qty FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE i.nm = 'Batch Balm' AND t.dr_side = 0 ORDER BY t.hID").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CDec(r(1)).ToString("0")).ToArray())
+    End Sub
+
     ' List-tables > Others > Create Supplier Wise Manufacturer: the item of manufacturer Self bought from the supplier above
     ' gives the supplier's row with the manufacturer Self (not the doctor of the same list).
     <Test>

@@ -1347,32 +1347,37 @@ SELECT t.ItemID, t.referance, MAX(t.batch) AS batch, MAX(t.expdt) AS ExpDt, MAX(
 FROM ItemTran t
 GROUP BY t.ItemID, t.referance
 GO
+-- One row a batch (ItemID, referance): its stock left, with the batch, rates, date, bill, party and bin of the line that
+-- brought it in (its first purchase-side line). The same for BatchStockAllDetails and BatchStockBinDetails.
 CREATE VIEW [dbo].[BatchStockDetails] AS
 SELECT t.ItemID, t.ItemGUID, t.referance, t.batch, t.expdt AS ExpDt, t.mrpall, t.TradeRate, t.idiscPercent, t.TradeDiscPercent, t.LotPercent,
-	t.SignedSaleQty AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
+	(SELECT SUM(x.SignedSaleQty) FROM ItemTran x WHERE x.ItemID = t.ItemID AND x.referance = t.referance) AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
 FROM ItemTran t
 	INNER JOIN journal j ON t.JournalID = j.hID
 	LEFT OUTER JOIN acclist cr ON j.CrAccID = cr.hID
 	LEFT OUTER JOIN ListMaster b ON t.binID = b.hID
 	LEFT OUTER JOIN items i ON t.ItemID = i.hID
+WHERE t.hID = (SELECT ISNULL(MIN(CASE WHEN x.dr_side = 1 THEN x.hID END), MIN(x.hID)) FROM ItemTran x WHERE x.ItemID = t.ItemID AND x.referance = t.referance)
 GO
 CREATE VIEW [dbo].[BatchStockAllDetails] AS
 SELECT t.ItemID, t.ItemGUID, t.referance, t.batch, t.expdt AS ExpDt, t.mrpall, t.TradeRate, t.idiscPercent, t.TradeDiscPercent, t.LotPercent,
-	t.SignedSaleQty AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
+	(SELECT SUM(x.SignedSaleQty) FROM ItemTran x WHERE x.ItemID = t.ItemID AND x.referance = t.referance) AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
 FROM ItemTran t
 	INNER JOIN journal j ON t.JournalID = j.hID
 	LEFT OUTER JOIN acclist cr ON j.CrAccID = cr.hID
 	LEFT OUTER JOIN ListMaster b ON t.binID = b.hID
 	LEFT OUTER JOIN items i ON t.ItemID = i.hID
+WHERE t.hID = (SELECT ISNULL(MIN(CASE WHEN x.dr_side = 1 THEN x.hID END), MIN(x.hID)) FROM ItemTran x WHERE x.ItemID = t.ItemID AND x.referance = t.referance)
 GO
 CREATE VIEW [dbo].[BatchStockBinDetails] AS
 SELECT t.ItemID, t.ItemGUID, t.referance, t.batch, t.expdt AS ExpDt, t.mrpall, t.TradeRate, t.idiscPercent, t.TradeDiscPercent, t.LotPercent,
-	t.SignedSaleQty AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
+	(SELECT SUM(x.SignedSaleQty) FROM ItemTran x WHERE x.ItemID = t.ItemID AND x.referance = t.referance) AS SaleQty, t.remarks, j.journal_dt, j.voucher_id, cr.nm AS crParty, b.nm AS BinName, b.nm AS bin, i.hID AS ChildItemHID
 FROM ItemTran t
 	INNER JOIN journal j ON t.JournalID = j.hID
 	LEFT OUTER JOIN acclist cr ON j.CrAccID = cr.hID
 	LEFT OUTER JOIN ListMaster b ON t.binID = b.hID
 	LEFT OUTER JOIN items i ON t.ItemID = i.hID
+WHERE t.hID = (SELECT ISNULL(MIN(CASE WHEN x.dr_side = 1 THEN x.hID END), MIN(x.hID)) FROM ItemTran x WHERE x.ItemID = t.ItemID AND x.referance = t.referance)
 GO
 CREATE VIEW [dbo].[ItemStock] AS
 SELECT i.hID, i.itemGUID, i.nm, i.packing, i.itemAlias, i.itemcode, m.nm AS mfg,
