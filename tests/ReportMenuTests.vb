@@ -218,4 +218,34 @@ Public Class ReportMenuTests
                         Docs(0).DataDefinition.ParameterFields.Cast(Of ParameterFieldDefinition).Select(Function(p) p.CurrentValues.Cast(Of CrystalDecisions.Shared.ParameterDiscreteValue).Single.Value).ToArray())
     End Sub
 
+    ' Batch Search closed by Esc (a key press posted to the focused control, as Mono's X driver posts it), with the item's
+    ' batch picked by Enter (the lines' grid has the focus) and with nothing picked: the window closes, and the main
+    ' window's menu opens it again (in the grid, Esc went round between its key handling and Mono's until the stack
+    ' overflowed, and the program ended).
+    <Test>
+    Public Sub BatchSearchClosesOnEsc()
+        Dim failed As New List(Of String), closed As New List(Of Boolean), x = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        ShowMain()
+        For Each pick In {True, False}
+            Dim mi = MenuItems(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = "BatchSearchToolStripMenuItem1")
+            failed.AddRange(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
+                Function(f)
+                    If f.Name <> "frmBatchSearchNew" Then Return False
+                    AddHandler f.FormClosed, Sub() closed.Add(pick)
+                    f.Later(Sub()
+                                For Each l In If(pick, {"ItemList1", "BatchList1"}, {})
+                                    Dim c = CType(f.Controls.Find(l, True)(0), ListBox)
+                                    c.SelectedIndex = Math.Max(0, c.FindStringExact("Test item")) ' the item, then its one batch
+                                    c.GetType.GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New KeyPressEventArgs(ChrW(13))})
+                                Next
+                                x.GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing).Invoke(Nothing, {f.ActiveControl.Handle, [Enum].ToObject(msg, &H100), New IntPtr(Keys.Escape), IntPtr.Zero})
+                            End Sub)
+                    Return True
+                End Function))
+        Next
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual({True, False}, closed.ToArray())
+        Assert.IsTrue(Main.Visible)
+    End Sub
+
 End Class

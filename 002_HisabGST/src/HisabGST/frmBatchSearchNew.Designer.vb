@@ -258,6 +258,7 @@ Partial Class frmBatchSearchNew
         Me.Controls.Add(Me.ItemList1)
         Me.Controls.Add(Me.BatchList1)
         Me.FillColor.FillColor = System.Drawing.Color.Empty
+        Me.HisabForm.EscCloseSupport = True
         Me.HisabForm.ImageCloseBox = CType(resources.GetObject("resource.ImageCloseBox"), System.Drawing.Image)
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)

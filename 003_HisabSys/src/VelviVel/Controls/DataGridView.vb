@@ -197,13 +197,14 @@ Namespace HisabSys.Controls
         ''' else goes to this class's ProcessDialogKey.
         ''' </summary>
         Protected Overrides Function ProcessDataGridViewKey(e As System.Windows.Forms.KeyEventArgs) As Boolean
+            If InBaseDialogKey Then Return MyBase.ProcessDataGridViewKey(e)
             If Me.ReadOnly Then
                 If e.KeyData = Keys.Escape Then
                     'Call base.ProcessDialogKey to change focus to prev-control(Control.WndProc).
-                    Return MyBase.ProcessDialogKey(e.KeyData)
+                    Return BaseDialogKey(e.KeyData)
                 ElseIf Me.MoveByENTER = eGridMoveByENTER.NextRow Then
                     'Call base.ProcessDialogKey to change focus to next/prev-control(Control.WndProc).
-                    Return MyBase.ProcessDialogKey(e.KeyData)
+                    Return BaseDialogKey(e.KeyData)
                 Else
                     'Call Me.ProcessDialogKey.
                     Return ProcessDialogKey(CType(e.KeyValue, Keys))
@@ -211,15 +212,30 @@ Namespace HisabSys.Controls
             Else
                 If Me.MoveByENTER = eGridMoveByENTER.NextRow Then
                     'Call base.ProcessDialogKey to change focus to next/prev-control(Control.WndProc).
-                    Return MyBase.ProcessDialogKey(e.KeyData)
+                    Return BaseDialogKey(e.KeyData)
                 ElseIf e.KeyData = Keys.Escape AndAlso Me.EditingControl Is Nothing Then
-                    Return MyBase.ProcessDialogKey(e.KeyData)
+                    Return BaseDialogKey(e.KeyData)
                 Else
                     ' KeyValue carries only the key code, so modifiers are dropped here:
                     ' Shift+Enter and Ctrl+Enter both reach EnterKeyProc as plain Enter.
                     Return ProcessDialogKey(CType(e.KeyValue, Keys))
                 End If
             End If
+        End Function
+
+        Dim InBaseDialogKey As Boolean
+        ''' <summary>
+        ''' The base grid's ProcessDialogKey, for the keys handed on above. Under Mono it passes Enter, Escape and Tab back
+        ''' to ProcessDataGridViewKey (.NET's does not); meanwhile that gives them the base grid's own key handling, so they
+        ''' do not go round until the stack overflows.
+        ''' </summary>
+        Private Function BaseDialogKey(keyData As Keys) As Boolean
+            InBaseDialogKey = True
+            Try
+                Return MyBase.ProcessDialogKey(keyData)
+            Finally
+                InBaseDialogKey = False
+            End Try
         End Function
 
         Dim ColHeades_v As New ColHeader
