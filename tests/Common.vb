@@ -20,7 +20,7 @@ Friend Class TestCompany
 
     ''' <summary>Company > Open, frmOPENCO answered with the company.</summary>
     Friend Shared Sub OpenAgain(co As String)
-        Dim failed = FormsTests.WithWatch(Sub() HisabSys.SystemData.Company.Dialogs.CompanyOpen(), Nothing,
+        Dim failed = FormsTests.WithWatch(Sub() HisabSys.SystemData.Company.Dialogs.CompanyOpen(), New HashSet(Of Form)({HisabSys.SystemData.Master.MainForm}),
                                Function(f)
                                    If f.GetType.Name = "frmMSG" Then ' e.g. the catalog update from the backup on the first open
                                        f.ClickLater("btnOK")

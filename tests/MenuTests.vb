@@ -71,7 +71,7 @@ Public Class MenuTests
                 Return True
             End Function)
         If expect IsNot Nothing AndAlso Not opened Then failed.Insert(0, expect & " did not open")
-        If failed.Contains("timeout") Then Main = New HisabGST.aMDIParent_SQL : TestMain.Show(Main) ' the watch's time-out closed every window
+        If failed.Contains("timeout") Then Main.Dispose() : Main = New HisabGST.aMDIParent_SQL : TestMain.Show(Main) ' the watch's time-out closed every other window
         Return failed
     End Function
 
@@ -186,6 +186,28 @@ Public Class MenuTests
         Assert.AreEqual(co2, deleted)
         Assert.IsFalse(DataMaster.oSQL.IsDatabaseExist5(db))
         Assert.AreEqual(0, DataMaster.oSQL.openQuery("SELECT co_code FROM company WHERE co_code = " & oLIB.Strings.ToSave(co2), eConnString.Company).Rows.Count)
+    End Sub
+
+    ' System > Create New Company, Create and Yes with the X input focus put on the create-company window (xdotool
+    ' windowfocus, a window manager): the progress window ends, the success box and General Options follow (Sub Main's
+    ' AfterCreateCompany handler); the new company is deleted after.
+    <Test, Order(1)>
+    Public Sub CreateNewCompanyWithTheFocusOnItsWindowEndsItsProgressWindow()
+        Const H = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim x11 = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11"), hwnd = x11.Assembly.GetType("System.Windows.Forms.Hwnd").GetMethod("ObjectFromHandle")
+        AddHandler SystemEvents.AfterCreateCompany, AddressOf HisabGST.LocalUsrRole.CompanyOptionOpen
+        Dim failed = Run("CreateNewCompanyToolStripMenuItem", "frmCREATECO", yes:={"Want to create", "Successfully created"}, drive:=
+            Sub(f)
+                Dim w = hwnd.Invoke(Nothing, {f.Handle})
+                x11.GetMethod("XSetInputFocus", H).Invoke(Nothing, {x11.GetField("DisplayHandle", H).GetValue(Nothing), w.GetType.GetProperty("WholeWindow").GetValue(w), 2, IntPtr.Zero})
+                f.ClickLater("btnAdd")
+            End Sub)
+        RemoveHandler SystemEvents.AfterCreateCompany, AddressOf HisabGST.LocalUsrRole.CompanyOptionOpen
+        Dim co2 = SystemData.Company.Master.CurCode
+        If co2 <> Co Then TestCompany.Delete(co2) : TestCompany.OpenAgain(Co)
+        Assert.AreEqual(1, failed.Count, String.Join(vbLf, failed))
+        StringAssert.StartsWith("window frmGeneralOptions", failed(0))
+        Assert.AreNotEqual(Co, co2)
     End Sub
 
     <Test, Ignore("Utility > Calculator (System) starts the system's calc program (Process.Start)")>

@@ -82,7 +82,9 @@ Public Class ThermoForm
                 Me.CancelPWButton.Enabled = False
                 Me.Text = "FINISHED!"
             Else
-                Me.Close()
+                ' The dialog's result ends it: under Mono a Close is refused while another modal window holds
+                ' the X focus.
+                Me.DialogResult = DialogResult.OK
 
             End If
         End If
@@ -205,7 +207,7 @@ Public Class ThermoForm
 
     Friend Sub Cancel()
         ' Invoke lets the worker's thread call this. Closing does not stop the worker.
-        Me.Invoke(New MethodInvoker(AddressOf Close), Nothing)
+        Me.Invoke(New MethodInvoker(Sub() Me.DialogResult = DialogResult.Cancel), Nothing)
     End Sub
 
     Private Sub CancelPWButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelPWButton.Click
