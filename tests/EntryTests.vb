@@ -98,6 +98,17 @@ Public Class EntryTests
         b.Focus() : b.Text = text
     End Sub
 
+    ''' <summary>The purchase window: a new bill with its number (the supplier list opens as the date is left), saved, its details opened.</summary>
+    Friend Shared Function NewPurchase(vou As String) As Action(Of Form)
+        Return Sub(f)
+                   Click(f, "btnAdd")
+                   Ctl(Of Control)(f, "dtJournalDt").Focus()
+                   Type(f, "txtVouNum", vou)
+                   Click(f, "btnEdit")
+                   Click(f, "btnOpenDetails")
+               End Sub
+    End Function
+
     Private Shared Function Balance(acc As Integer) As Decimal
         Dim v = oSQL.Run.GetValue("SELECT NetBalance FROM AccBal WHERE accID = " & acc)
         Return If(v Is Nothing OrElse IsDBNull(v), 0D, CDec(v))
@@ -197,13 +208,7 @@ Public Class EntryTests
         Dim sup0 = Balance(36)
         Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Sub(l) Row(l, "nm", "Supplier")},
-             {"frmPurchaseMedicineWholesale", Sub(f)
-                                                  Click(f, "btnAdd")
-                                                  Ctl(Of Control)(f, "dtJournalDt").Focus() ' the supplier list opens as the date is left
-                                                  Type(f, "txtVouNum", "P-1")
-                                                  Click(f, "btnEdit")
-                                                  Click(f, "btnOpenDetails")
-                                              End Sub},
+             {"frmPurchaseMedicineWholesale", NewPurchase("P-1")},
              {"frmItemListGrid", Sub(l) Row(l, "nm", "Test Soap")},
              {"frmPurTranWholesaleGST", Sub(f)
                                             Click(f, "btnAdd")
@@ -273,13 +278,7 @@ Public Class EntryTests
         Ledger("GST Supplier", 36) ' a supplier of its own: the template supplier's purchase order lists its one item only
         Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
-             {"frmPurchaseMedicineWholesale", Sub(f)
-                                                  Click(f, "btnAdd")
-                                                  Ctl(Of Control)(f, "dtJournalDt").Focus()
-                                                  Type(f, "txtVouNum", "P-GST")
-                                                  Click(f, "btnEdit")
-                                                  Click(f, "btnOpenDetails")
-                                              End Sub},
+             {"frmPurchaseMedicineWholesale", NewPurchase("P-GST")},
              {"frmItemListGrid", Sub(l) Row(l, "nm", picks.Dequeue())},
              {"frmPurTranWholesaleGST", Sub(f)
                                             For Each ln In lines
@@ -404,13 +403,7 @@ Public Class EntryTests
                            End Sub}})
         Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
-             {"frmPurchaseMedicineWholesale", Sub(f)
-                                                  Click(f, "btnAdd")
-                                                  Ctl(Of Control)(f, "dtJournalDt").Focus()
-                                                  Type(f, "txtVouNum", "P-BAT")
-                                                  Click(f, "btnEdit")
-                                                  Click(f, "btnOpenDetails")
-                                              End Sub},
+             {"frmPurchaseMedicineWholesale", NewPurchase("P-BAT")},
              {"frmItemListGrid", Sub(l) Row(l, "nm", "Batch Balm")},
              {"frmLOOKList", AddressOf Batch}, ' the item's purchase so far, for its rates
              {"frmPurTranWholesaleGST", Sub(f)

@@ -100,13 +100,7 @@ Public Class FinalReportTests
         Menu("ToolStripMenuItemCustomer_Click", New Dictionary(Of String, Action(Of Form)) From {{"frmCustomer", Party("Moon Retail", "19AABCM5678B1Z2")}})
         Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Rows("Sun Suppliers")},
-             {"frmPurchaseMedicineWholesale", Sub(f)
-                                                  EntryTests.Click(f, "btnAdd")
-                                                  Ctl(Of Control)(f, "dtJournalDt").Focus() ' the supplier list opens as the date is left
-                                                  EntryTests.Type(f, "txtVouNum", "P-1")
-                                                  EntryTests.Click(f, "btnEdit")
-                                                  EntryTests.Click(f, "btnOpenDetails")
-                                              End Sub},
+             {"frmPurchaseMedicineWholesale", EntryTests.NewPurchase("P-1")},
              {"frmItemListGrid", Rows("Widget A", "Gadget B")},
              {"frmPurTranWholesaleGST", Lines("10", "100", "5", "200")}})
         Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {

@@ -39,13 +39,7 @@ Public Class MonoInputTests
         Dim items As New Queue(Of String)({"Bath Soap", "Hand Wash"})
         EntryTests.Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"VendorList", Sub(l) Row(l, "Supplier")},
-             {"frmPurchaseMedicineWholesale", Sub(f)
-                                                  EntryTests.Click(f, "btnAdd")
-                                                  EntryTests.Ctl(Of Control)(f, "dtJournalDt").Focus() ' the supplier list opens as the date is left
-                                                  EntryTests.Type(f, "txtVouNum", "P-1")
-                                                  EntryTests.Click(f, "btnEdit")
-                                                  EntryTests.Click(f, "btnOpenDetails")
-                                              End Sub},
+             {"frmPurchaseMedicineWholesale", EntryTests.NewPurchase("P-1")},
              {"frmItemListGrid", Sub(l) Row(l, items.Dequeue())},
              {"frmPurTranWholesaleGST", Sub(f)
                                             For i = 1 To 2

@@ -59,12 +59,7 @@ Public Class ThermoForm
         Else
             ' The form's timer is stopped here, on its own thread: stopped from the worker's thread it
             ' changed the timer list that the dialog's message loop was reading.
-            If Timer1 IsNot Nothing Then
-                If Timer1.Enabled Then
-                    Timer1.Enabled = False
-                End If
-                Timer1.Dispose()
-            End If
+            If Timer1 IsNot Nothing Then Timer1.Stop() ' the designer's Dispose releases it
 
             Try
                 Dim fu As ThermoForm.FunctionInvoker(Of Object) = DirectCast(results.AsyncState, ThermoForm.FunctionInvoker(Of Object))
