@@ -391,10 +391,12 @@ Public Class FinalReportTests
     ' takes a login in group Developer as admin, with admin's password read back, and its company step shows the console.
     ' Each link opens its tool: the maintenance finds the one table that differs in the other company, copies all tables
     ' over (Copy All), finds acclist already there, removes and copies it, finds no table differing, and its table compare
-    ' lists only the tables whose computed columns SELECT INTO makes plain ones (as on SQL Server); the catalog is updated
-    ' from its backup; the application server, the system info, the structure compare and the property view open. The
-    ' start ends with the main window closed. In the other company an employee then saved takes the next number in the
-    ' copied accounts, with their defaults.
+    ' lists only the tables whose computed columns SELECT INTO makes plain ones (as on SQL Server), then none once Modify
+    ' Table(s) Structure has made them again (no error box); the catalog is updated from its backup; the application
+    ' server, the system info, the structure compare and the property view open. The start ends with the main window
+    ' closed. In the other company an employee then saved takes the next number in the copied accounts, with their
+    ' defaults; a service bill to the customer (1 x 100 at 12 %) adds its 112.00 to the copied bills' 1035.20 due in the
+    ' Sales Order window (whole rupees), and the copied item lines and the service's have their signed quantity and value.
     <Test>
     Public Sub PowerUserConsoleOpensItsToolsBehindTheSuperUserFile()
         Const SuperUser = "G:\A_SUPER_USER\su.txt"
@@ -443,8 +445,16 @@ Public Class FinalReportTests
                 {"frmTableCompare", Sub(f)
                                         seen.Add(f.GetType.Name & " " & Ctl(Of Control)(f, "Label16").Text)
                                         If Not Ctl(Of Control)(f, "Label16").Text.EndsWith(Co & "]") Then Return
-                                        Raise(Ctl(Of Control)(f, "lblMismatchTable"), "Click", EventArgs.Empty)
-                                        seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
+                                        For Each b In {"lblMismatchTable", "btnModiTableStruct", "lblMismatchTable"}
+                                            If b.StartsWith("btn") Then
+                                                EntryTests.Click(f, b) ' its work runs on a thread of its own and ends in its report
+                                                Dim clock = Stopwatch.StartNew()
+                                                Do Until seen.Last = "frmActionReport" OrElse clock.Elapsed.TotalSeconds > 60 : Application.DoEvents() : Loop
+                                            Else
+                                                Raise(Ctl(Of Control)(f, b), "Click", EventArgs.Empty)
+                                                seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
+                                            End If
+                                        Next
                                     End Sub},
                 {"frmActionReport", Sub(f) seen.Add(f.GetType.Name)},
                 {"frmAppServer", Sub(f) seen.Add(f.GetType.Name)},
@@ -460,7 +470,7 @@ Public Class FinalReportTests
         End Try
         Assert.AreEqual({"frmHISLOCK", "The software is in trial.", "ListGroup :Missmatch in Target Table", "Absents = 0 + Miss-match = 1", "Start copying absent objects From hisab" & Co & " To hisab" & Co2,
                          "The target table: acclist already Present.", "Successfully copied table acclist From hisab" & Co & " To hisab" & Co2, "Absents = 0 + Miss-match = 0",
-                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmActionReport", "ItemTran journal SalesOrderDetails", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen)
+                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmActionReport", "ItemTran journal SalesOrderDetails", "frmActionReport", "frmActionReport", "", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen, String.Join(vbLf, Said))
         Said.Remove("Create the dPERMIT server table with single row.") ' the property view's first look for a developer, where the permit table is not yet there
         Assert.AreEqual({"Copy all objects (tables,views,constraints,etc.): " & vbCrLf & "From Database: hisab" & Co & " into Database:hisab" & Co2, "At target the table: acclist already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
         Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
@@ -471,6 +481,31 @@ Public Class FinalReportTests
                                  EntryTests.Type(f, "txtNM", "Suresh Pal")
                                  EntryTests.Click(f, "btnEdit")
                              End Sub}})
+        Menu("ServiceProvideToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmServiceProvide", Sub(f)
+                                       EntryTests.Click(f, "btnAdd")
+                                       EntryTests.Pick(f, "cboCrAc", "Moon Retail")
+                                       EntryTests.Click(f, "btnEdit")
+                                       EntryTests.Click(f, "btnOpenDetails")
+                                   End Sub},
+             {"frmServiceTran", Sub(f)
+                                    EntryTests.Pick(f, "cboItem", "Widget A")
+                                    EntryTests.Type(f, "txtQty", "1")
+                                    EntryTests.Type(f, "txtRate", "100")
+                                    EntryTests.Click(f, "btnAdd")
+                                End Sub},
+             {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Moon Retail")}})
+        Dim ledger = ""
+        Menu("SalesOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmSalesOrder", Sub(f)
+                                   EntryTests.Click(f, "btnAdd")
+                                   Ctl(Of Control)(f, "dtJournalDt").Focus()
+                                   EntryTests.Click(f, "btnEdit")
+                                   ledger = Ctl(Of Control)(f, "lblLedger").Text
+                               End Sub},
+             {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Moon Retail")}})
+        Assert.AreEqual("Due Ledger Balance : 1147 /-", ledger, String.Join(vbLf, Said))
+        Assert.AreEqual({"10.00|1000.00", "5.00|1000.00", "-4.00|-400.00", "-2.00|-400.00", "-1.00|0.00"}, oSQL.openQuery("SELECT SignedSaleQty, prodval FROM ItemTran ORDER BY hID").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
         TestCompany.OpenAgain(Co)
         Dim acc = oSQL.openQuery("SELECT hID - (SELECT MAX(hID) FROM acclist), accGUID, is_inactive FROM [hisab" & Co2 & "].dbo.acclist WHERE nm = 'Suresh Pal'").Rows(0)
         Assert.AreEqual({"1", "36", "False"}, {CStr(acc(0)), CStr(acc(1)).Length.ToString, CStr(acc(2))}, String.Join(vbLf, Said))
