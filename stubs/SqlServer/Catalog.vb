@@ -84,7 +84,8 @@ Partial Public Class Session
             Dim persisted = c.Any(Function(z) z.Is1("PERSISTED"))
             Dim exprToks = c.Skip(2).Where(Function(z) Not z.Is1("PERSISTED")).ToList()
             If exprToks.Count > 0 AndAlso exprToks.Last().Is1("NULL") Then exprToks.RemoveAt(exprToks.Count - 1) : If exprToks.Count > 0 AndAlso exprToks.Last().Is1("NOT") Then exprToks.RemoveAt(exprToks.Count - 1)
-            sb.Append(" AS (" & Tr(exprToks) & ")")
+            ' its T-SQL text follows in a comment, which SQLite keeps in the table's text, for OBJECT_DEFINITION to read back
+            sb.Append(" AS (" & Tr(exprToks) & " /*" & Join(exprToks) & "*/)")
             If persisted Then sb.Append(" STORED")
             Return sb.ToString
         End If
@@ -286,10 +287,22 @@ Partial Public Class Session
                     Return
                 End If
                 If t(i).Is1("COLUMN") Then i += 1
-                For Each item In SplitCommas(t, i, t.Count - 1)
-                    If item.Count = 0 Then Continue For
-                    Server.Exec(Conn, "ALTER TABLE " & tq & " DROP COLUMN " & Q(item(item.Count - 1).Text))
+                ' SQL Server drops a column that views name (not schema-bound), which fail until it is back; SQLite refuses
+                ' while a view names it, so the catalog's views are dropped around the drop and made again as they were
+                Dim views = Server.Query(Conn, "SELECT name, sql FROM " & Q(sch) & ".sqlite_master WHERE type='view'")
+                For Each v In views
+                    Server.Exec(Conn, "DROP VIEW " & Q(sch) & "." & Q(CStr(v(0))))
                 Next
+                Try
+                    For Each item In SplitCommas(t, i, t.Count - 1)
+                        If item.Count = 0 Then Continue For
+                        Server.Exec(Conn, "ALTER TABLE " & tq & " DROP COLUMN " & Q(item(item.Count - 1).Text))
+                    Next
+                Finally
+                    For Each v In views
+                        Server.Exec(Conn, "CREATE VIEW " & Q(sch) & "." & CStr(v(1)).Substring("CREATE VIEW ".Length))
+                    Next
+                End Try
             Case "ALTER"
                 ' ALTER COLUMN c newtype: the declared type is rewritten in the stored schema
                 i += 1
@@ -648,7 +661,12 @@ Partial Public Class Session
         Dim o As Object = Nothing
         Return If(NamesById.TryGetValue(id, o), o, Nothing)
     End Function
-    Public Function ObjectDefinition(id As Integer) As Object
+    Public Function ObjectDefinition(id As Integer, colId As Integer) As Object
+        If colId > 0 Then ' a computed column's, as ColumnDef keeps it
+            Dim tb = Server.Query(Conn, "SELECT sql FROM sqlite_master WHERE type='table' AND name=@p0", ObjectName(id))
+            Dim m = Regex.Match(If(tb.Count = 0, "", CStr(tb(0)(0))), Regex.Escape(Q(CStr(ColName(id, colId)))) & " AS \(.*? /\*(.*?)\*/\)")
+            Return If(m.Success, m.Groups(1).Value, Nothing)
+        End If
         Dim o = Server.Query(Conn, "SELECT name, definition FROM __objects").FirstOrDefault(Function(r) Catalog.Oid(CStr(r(0))) = id)
         Return If(o Is Nothing, Nothing, o(1))
     End Function

@@ -1197,7 +1197,7 @@ Public Module SqlFuncs
         F(c, "t_db_id", Function(a) If(a.Length = 0 OrElse N(a(0)), CObj(Server.DbId(s.Database)), CObj(Server.DbId(ToStr(a(0))))), False)
         F(c, "t_object_id", Function(a) If(N(a(0)), Nothing, s.ObjectId(ToStr(a(0)), If(a.Length > 1 AndAlso Not N(a(1)), ToStr(a(1)), Nothing))), False)
         F(c, "t_object_name", Function(a) If(N(a(0)), Nothing, s.ObjectName(CInt(ToLong(a(0))))), False)
-        F(c, "t_object_definition", Function(a) If(N(a(0)), Nothing, s.ObjectDefinition(CInt(ToLong(a(0))))), False)
+        F(c, "t_object_definition", Function(a) If(N(a(0)), Nothing, s.ObjectDefinition(CInt(ToLong(a(0))), If(a.Length > 1 AndAlso Not N(a(1)), CInt(ToLong(a(1))), 0))), False)
         F(c, "t_objprop", Function(a) 0L)
         F(c, "t_type_name", Function(a) If(N(a(0)), Nothing, Catalog.TypeName(CInt(ToLong(a(0))))))
         F(c, "t_schema_name", Function(a) "dbo")
