@@ -391,12 +391,14 @@ Public Class FinalReportTests
     ' takes a login in group Developer as admin, with admin's password read back, and its company step shows the console.
     ' Each link opens its tool: the maintenance finds the one table that differs in the other company, copies all tables
     ' over (Copy All), finds acclist already there, removes and copies it, finds no table differing, and its table compare
-    ' lists only the tables whose computed columns SELECT INTO makes plain ones (as on SQL Server), then none once Modify
-    ' Table(s) Structure has made them again (no error box); the catalog is updated from its backup; the application
-    ' server, the system info, the structure compare and the property view open. The start ends with the main window
-    ' closed. In the other company an employee then saved takes the next number in the copied accounts, with their
-    ' defaults; a service bill to the customer (1 x 100 at 12 %) adds its 112.00 to the copied bills' 1035.20 due in the
-    ' Sales Order window (whole rupees), and the copied item lines and the service's have their signed quantity and value.
+    ' lists only the tables whose computed columns SELECT INTO makes plain ones (as on SQL Server); Modify Table(s)
+    ' Structure makes them computed again (no error box), after which only the two whose re-added columns now come last
+    ' (as SQL Server's ADD puts them) are listed, for their column order alone; the catalog is updated from its backup;
+    ' the application server, the system info, the structure compare and the property view open. The start ends with the
+    ' main window closed. In the other company an employee then saved takes the next number in the copied accounts, with
+    ' their defaults; a service bill to the customer (1 x 100 at 12 %) adds its 112.00 to the copied bills' 1035.20 due
+    ' in the Sales Order window (whole rupees); the copied item lines and the service's have their signed quantity and
+    ' value, and every computed column is one again.
     <Test>
     Public Sub PowerUserConsoleOpensItsToolsBehindTheSuperUserFile()
         Const SuperUser = "G:\A_SUPER_USER\su.txt"
@@ -453,6 +455,7 @@ Public Class FinalReportTests
                                             Else
                                                 Raise(Ctl(Of Control)(f, b), "Click", EventArgs.Empty)
                                                 seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
+                                                seen.AddRange(oSQL.DDL.MetaData.ActionReport.jo.Split(ControlChars.Lf).Select(Function(l) l.Trim).Where(Function(l) l.Contains("Mis-match")).Distinct)
                                             End If
                                         Next
                                     End Sub},
@@ -470,7 +473,8 @@ Public Class FinalReportTests
         End Try
         Assert.AreEqual({"frmHISLOCK", "The software is in trial.", "ListGroup :Missmatch in Target Table", "Absents = 0 + Miss-match = 1", "Start copying absent objects From hisab" & Co & " To hisab" & Co2,
                          "The target table: acclist already Present.", "Successfully copied table acclist From hisab" & Co & " To hisab" & Co2, "Absents = 0 + Miss-match = 0",
-                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmActionReport", "ItemTran journal SalesOrderDetails", "frmActionReport", "frmActionReport", "", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen, String.Join(vbLf, Said))
+                         "frmTableCompare Source Database:[hisab" & Co & "]", "frmActionReport", "ItemTran journal SalesOrderDetails", "frmActionReport", "frmActionReport", "ItemTran SalesOrderDetails",
+                         "SignedSaleQty - Mis-match due to field order diff.", "EDamt - Mis-match due to field order diff.", "frmAppServer", "frmTableCompare Source Database:[hisab]", "frmSystemDataView", "DataCatalog = hisab", "main"}, seen, String.Join(vbLf, Said))
         Said.Remove("Create the dPERMIT server table with single row.") ' the property view's first look for a developer, where the permit table is not yet there
         Assert.AreEqual({"Copy all objects (tables,views,constraints,etc.): " & vbCrLf & "From Database: hisab" & Co & " into Database:hisab" & Co2, "At target the table: acclist already Present." & vbCrLf & vbCrLf & "Removing first and then copy table from source ?", "Update DataCatalog from Bak", "Restoration completed successfully.", "Completed update DataCatalog."}, Said)
         Assert.AreEqual({"Gadget B", "Widget A"}, oSQL.openQuery("SELECT nm FROM [hisab" & Co2 & "].dbo.items ORDER BY nm").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
@@ -506,6 +510,8 @@ Public Class FinalReportTests
              {"CustomerListRoute", Sub(l) EntryTests.Row(l, "nm", "Moon Retail")}})
         Assert.AreEqual("Due Ledger Balance : 1147 /-", ledger, String.Join(vbLf, Said))
         Assert.AreEqual({"10.00|1000.00", "5.00|1000.00", "-4.00|-400.00", "-2.00|-400.00", "-1.00|0.00"}, oSQL.openQuery("SELECT SignedSaleQty, prodval FROM ItemTran ORDER BY hID").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+        CollectionAssert.AreEquivalent({"ItemTran.prodval", "ItemTran.LotPercent", "ItemTran.LotPercentTxt", "ItemTran.SignedSaleQty", "journal.amount", "SalesOrderDetails.LotPercent", "SalesOrderDetails.SignedSaleQty"},
+                                       oSQL.openQuery("SELECT OBJECT_NAME(object_id) + '.' + name FROM sys.columns WHERE is_computed = 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
         TestCompany.OpenAgain(Co)
         Dim acc = oSQL.openQuery("SELECT hID - (SELECT MAX(hID) FROM acclist), accGUID, is_inactive FROM [hisab" & Co2 & "].dbo.acclist WHERE nm = 'Suresh Pal'").Rows(0)
         Assert.AreEqual({"1", "36", "False"}, {CStr(acc(0)), CStr(acc(1)).Length.ToString, CStr(acc(2))}, String.Join(vbLf, Said))
