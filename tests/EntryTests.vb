@@ -388,6 +388,39 @@ Public Class EntryTests
         Assert.AreEqual(cus0 + 110, Balance(35))
     End Sub
 
+    ' Sales Register [F8] with the options' printer type DMP80: the saved bill the window opens on (the last sale) is
+    ' printed twice as a text bill; each preview's text view holds the bill's items and its NET.
+    <TestCase("SaleBill1")>
+    <TestCase("SaleBill16")>
+    Public Sub SavedSaleBillPrintsAsTextForADotMatrixPrinter(layout As String)
+        Dim texts As New List(Of String), opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
+        Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
+        was(0).SetValue(opt, "DMP80") : was(1).SetValue(opt, layout)
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnPrint")
+                                  Click(f, "btnPrint")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")}, ' the window's boxes are checked as it closes
+                 {"frmPRINT_PREVIEW", Sub(p)
+                                          p.Refresh() ' the pages drawn, as the text is written
+                                          Ctl(Of CheckBox)(p, "chkDvg").Checked = True ' the preview's text view
+                                          texts.Add(String.Join(vbLf, Ctl(Of DataGridView)(p, "tDosDVG").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+                                      End Sub}})
+        Finally
+            was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim bill = CStr(oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = (SELECT MAX(hID) FROM journal WHERE dr_side = 0 AND entryScreen = 'Sales' AND EntryType = 'Sales')")).Trim
+        Dim items = oSQL.openQuery("SELECT i.nm FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & bill & "'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray()
+        Dim net = CDec(oSQL.Run.GetValue("SELECT GrossAmt FROM journalDetails WHERE journalGUID = '" & bill & "'")).ToString("0.00")
+        Assert.AreEqual(2, texts.Count)
+        For Each t In texts
+            Assert.IsTrue(items.All(Function(i) t.Contains(i)) AndAlso Text.RegularExpressions.Regex.IsMatch(t, "NET +" & net), String.Join("|", items) & " NET " & net & vbLf & t)
+        Next
+    End Sub
+
     ' Purchase Register and Sales Register: an item bought in two batches, 20 of A and 30 of B (expiring later), is sold
     ' 10, 10 and 5, each line from the first batch of the sale window's batch list: the list shows each batch's stock left
     ' (A 20, then A 10) and no longer lists A once sold out, so the next line takes B; 26 more of B are refused.
