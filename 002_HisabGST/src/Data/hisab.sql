@@ -1520,14 +1520,15 @@ GROUP BY t.JournalID
 GO
 -- Bill printing: one row a line of the voucher, with the voucher's totals and the party's details
 -- (accdetails T1 = phone, T5 = PIN; the party's state is its ListMaster row "NN-Name").
--- The sale bill's own print also reads the line's remarks and drug type, the bill's route and the name and address
--- on it (journalDetails id1, T1, T11), the party's registration no (accdetails T4, as the party windows keep it) and
+-- The sale bill's own print also reads the line's remarks, drug type, Excise and MultiMRP, the bill's route and the
+-- name and address on it (journalDetails id1, T1, T11), the party's registration no (accdetails T4, as the party
+-- windows keep it) and
 -- OtherState: 1 where the party's state is not the company's (GSTinfo.Stcd; the code's own default 19 where unset).
 CREATE VIEW [dbo].[ItemLedgerForSaleBillPrint] AS
 SELECT t.hID, t.JournalID, j.journalGUID, j.voucher_no, j.voucher_id, j.journal_dt, j.EntryType, j.entryScreen, j.is_memo, j.CrAccID,
 	t.ItemID, i.itemGUID, i.nm, i.packing, i.hsn, i.mfgID, m.nm AS MFG, u.UnitSymbol, i.DrugType,
 	t.batch, t.mybatch, t.expdt, t.qty, t.freeqty, t.totqty, t.totSaleQty, t.billRate, t.mrpall, t.idiscPercent, t.TradeDiscPercent, t.SplDiscAmt,
-	t.TaxRate, t.TaxPercent, t.TaxAmt, t.CessPercent, t.CessAmt, t.AddlCessAmt, t.gross_amt, t.TaxableAmt, t.NetAmt, t.NetRate, t.LotPercent, t.remarks,
+	t.TaxRate, t.TaxPercent, t.TaxAmt, t.CessPercent, t.CessAmt, t.AddlCessAmt, t.gross_amt, t.TaxableAmt, t.NetAmt, t.NetRate, t.LotPercent, t.remarks, t.Excise, t.MultiMRP,
 	d.AddDescription, d.AddAmt, d.LessDescription, d.LessAmt, d.AdjDescription, d.AdjAmt, d.AdjReferance, d.RoundOffAmt, d.TCSamount,
 	d.GrossAmt AS GrossTotal, d.T1, d.T2, d.T3, d.id1, d.id1 AS RouteID, ISNULL(r.nm, '') AS RouteName, d.T1 AS NameAtBill, d.T11 AS AddressAtBill,
 	a.nm AS CrAcNm, a.identifier AS CrAcAddress, a.GSTN AS CrAcGSTN, st.nm AS CrAcStateCode, ad.T5 AS PIN, ad.T1 AS Phone, ISNULL(ad.T4, '') AS RegNo,

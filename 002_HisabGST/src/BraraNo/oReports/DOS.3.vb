@@ -19,7 +19,7 @@ Partial Public Class DOS
                 End With
             End With
 
-            Dim d As New Reports.DosTable(journalID.ToString, o)
+            Dim d As New Reports.DosTable(journalID.ToString, o, eDotPitch.CPI12)
             With d
                 .ShowMarginBoundsInPreview = True
 

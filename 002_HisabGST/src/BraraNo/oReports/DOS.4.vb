@@ -25,7 +25,7 @@ Partial Public Class DOS
                     .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
-            With New Reports.DosTable(journalID.ToString(), setts, eDotPitch.CPI10, nCustomRptWidth:=0, nEjector:=0)
+            With New Reports.DosTable(journalID.ToString(), setts, eDotPitch.CPI12, nCustomRptWidth:=0, nEjector:=0)
                 .ShowMarginBoundsInPreview = True
                 '---------------------------------------------------------------------
                 '...Definition

@@ -30,7 +30,7 @@ Namespace HisabGST.oReports
                 End With
 
                 'Create a report
-                Dim TBL As New HisabSys.Reports.DosTable(journalID.ToString, oPgProps)
+                Dim TBL As New HisabSys.Reports.DosTable(journalID.ToString, oPgProps, HisabSys.eDotPitch.CPI12)
                 With TBL
                     .ShowMarginBoundsInPreview = True
                     Dim rowTemplate As HisabSys.Reports.tDosTbl = .GetNew

@@ -25,7 +25,7 @@ Namespace HisabGST.oReports
                         .Align = HisabSys.eAutoPgnoAlign.TopCenter
                     End With
                 End With
-                Dim oRepo As New DosTable(journalID.ToString, oPgSettings, eDotPitch.CPI10, 0, 0)
+                Dim oRepo As New DosTable(journalID.ToString, oPgSettings, eDotPitch.CPI12, 0, 0)
                 With oRepo
                     .ShowMarginBoundsInPreview = True
                     Dim IsOtherState As Boolean = False

@@ -25,7 +25,7 @@ Partial Public Class DOS
             End With
             ' journalID is passed as text to name the table. The pitch of 16.8 cpi is what the
             ' 95-character rows are laid out for.
-            Dim orpt As New DosTable(journalID.ToString, oPaper, eDotPitch.CPI10, 0, 0)
+            Dim orpt As New DosTable(journalID.ToString, oPaper, eDotPitch.CPI17, 0, 0)
             Dim dl As DosTable = orpt
             dl.ShowMarginBoundsInPreview = True
             'col attributes

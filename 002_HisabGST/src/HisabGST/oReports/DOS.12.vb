@@ -23,7 +23,7 @@ Namespace HisabGST.oReports
                         .Align = eAutoPgnoAlign.BottomCenter
                     End With
                 End With
-                Dim oT As New DosTable(journalID.ToString, oPage)
+                Dim oT As New DosTable(journalID.ToString, oPage, eDotPitch.CPI12)
                 With oT
                     '-------define your repeatativ table headers for this report
                     .ShowMarginBoundsInPreview = True

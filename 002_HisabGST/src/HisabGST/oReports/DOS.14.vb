@@ -29,7 +29,7 @@ Partial Public Class DOS
                     .Align = eAutoPgnoAlign.topRight
                 End With
             End With
-            Dim DO_Bill As New Reports.DosTable(journalID.ToString, PgSettings,, 0, 0)
+            Dim DO_Bill As New Reports.DosTable(journalID.ToString, PgSettings, eDotPitch.CPI12, 0, 0)
             With DO_Bill
                 .ShowMarginBoundsInPreview = True
                 Dim thdr As Reports.tDosTbl = .GetNew

@@ -29,7 +29,7 @@ Partial Public Class DOS
                     .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
-            Dim oBillReport As New Reports.DosTable(journalID.ToString, oPgSettings)
+            Dim oBillReport As New Reports.DosTable(journalID.ToString, oPgSettings, eDotPitch.CPI12)
             With oBillReport
                 .ShowMarginBoundsInPreview = True
                 Dim obVoucherTitle As Reports.tDosTbl

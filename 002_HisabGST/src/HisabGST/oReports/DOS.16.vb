@@ -26,7 +26,7 @@ Partial Public Class DOS
                     .Align = eAutoPgnoAlign.BottomRight
                 End With
             End With
-            Dim DOT As New DosTable(journalID.ToString, PgOpt, , , 0)
+            Dim DOT As New DosTable(journalID.ToString, PgOpt, eDotPitch.CPI12, , 0)
 
             With DOT
                 .ShowMarginBoundsInPreview = True

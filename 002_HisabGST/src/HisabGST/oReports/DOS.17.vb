@@ -30,7 +30,7 @@ Partial Public Class DOS
                 End With
             End With
 
-            Dim oDOS As New DosTable(journalID.ToString(), pgSettings, eDotPitch.CPI10, 0, 0)
+            Dim oDOS As New DosTable(journalID.ToString(), pgSettings, eDotPitch.CPI12, 0, 0)
             With oDOS
 
                 .ShowMarginBoundsInPreview = True 'Set to hide/show the margin bounds in Print Preview

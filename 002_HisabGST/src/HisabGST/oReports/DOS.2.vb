@@ -23,7 +23,7 @@ Namespace HisabGST.oReports
                 End With
 
 
-                Dim PreviewDos = New HisabSys.Reports.DosTable(journalGUID.ToString, PgSettings)
+                Dim PreviewDos = New HisabSys.Reports.DosTable(journalGUID.ToString, PgSettings, HisabSys.eDotPitch.CPI15)
 
                 With PreviewDos
                     .ShowMarginBoundsInPreview = True

@@ -21,7 +21,7 @@ Partial Public Class DOS
                 End With
             End With
 
-            Dim DOS As New DosTable(journalID.ToString, Pg, eDotPitch.CPI10, 0, 0)
+            Dim DOS As New DosTable(journalID.ToString, Pg, eDotPitch.CPI12, 0, 0)
             With DOS
                 .ShowMarginBoundsInPreview = True
 
