@@ -404,7 +404,7 @@ Public Class EntryTests
                               End Sub},
                  {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")}, ' the window's boxes are checked as it closes
                  {"frmPRINT_PREVIEW", Sub(p)
-                                          p.Refresh() ' the pages drawn, as the text is written
+                                          Do While p.Visible AndAlso Said.Count = 0 AndAlso Ctl(Of Control)(p, "Label1").Text = "" : Application.DoEvents() : Loop ' till the pages are drawn ("1 of 1"), the text written as they are, or a box is said
                                           Ctl(Of CheckBox)(p, "chkDvg").Checked = True ' the preview's text view
                                           texts.Add(String.Join(vbLf, Ctl(Of DataGridView)(p, "tDosDVG").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                       End Sub}})
@@ -417,7 +417,7 @@ Public Class EntryTests
         Dim net = CDec(oSQL.Run.GetValue("SELECT GrossAmt FROM journalDetails WHERE journalGUID = '" & bill & "'")).ToString("0.00")
         Assert.AreEqual(2, texts.Count)
         For Each t In texts
-            Assert.IsTrue(items.All(Function(i) t.Contains(i)) AndAlso Text.RegularExpressions.Regex.IsMatch(t, "NET +" & net), String.Join("|", items) & " NET " & net & vbLf & t)
+            Assert.IsTrue(items.Any AndAlso items.All(Function(i) t.Contains(i)) AndAlso Text.RegularExpressions.Regex.IsMatch(t, "NET +" & net), String.Join("|", items) & " NET " & net & vbLf & t)
         Next
     End Sub
 
