@@ -412,9 +412,9 @@ Public Class EntryTests
             was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
         End Try
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
-        Dim bill = CStr(oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = (SELECT MAX(hID) FROM journal WHERE dr_side = 0 AND entryScreen = 'Sales' AND EntryType = 'Sales')")).Trim
-        Dim items = oSQL.openQuery("SELECT i.nm FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & bill & "'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray()
-        Dim net = CDec(oSQL.Run.GetValue("SELECT GrossAmt FROM journalDetails WHERE journalGUID = '" & bill & "'")).ToString("0.00")
+        Const Bill = "(SELECT journalGUID FROM journal WHERE hID = (SELECT MAX(hID) FROM journal WHERE dr_side = 0 AND entryScreen = 'Sales' AND EntryType = 'Sales'))"
+        Dim items = oSQL.openQuery("SELECT i.nm FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = " & Bill).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim).ToArray()
+        Dim net = CDec(oSQL.Run.GetValue("SELECT GrossAmt FROM journalDetails WHERE journalGUID = " & Bill)).ToString("0.00")
         Assert.AreEqual(2, texts.Count)
         For Each t In texts
             Assert.IsTrue(items.Any AndAlso items.All(Function(i) t.Contains(i)) AndAlso Text.RegularExpressions.Regex.IsMatch(t, "NET +" & net), String.Join("|", items) & " NET " & net & vbLf & t)

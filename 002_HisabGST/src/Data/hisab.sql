@@ -1522,8 +1522,8 @@ GO
 -- (accdetails T1 = phone, T5 = PIN; the party's state is its ListMaster row "NN-Name").
 -- The sale bill's own print also reads the line's remarks, drug type, Excise and MultiMRP, the bill's route and the
 -- name and address on it (journalDetails id1, T1, T11), the party's registration no (accdetails T4, as the party
--- windows keep it) and
--- OtherState: 1 where the party's state is not the company's (GSTinfo.Stcd; the code's own default 19 where unset).
+-- windows keep it) and OtherState: 1 where the party's state is not the company's (GSTinfo.Stcd; the code's own
+-- default 19 where unset).
 CREATE VIEW [dbo].[ItemLedgerForSaleBillPrint] AS
 SELECT t.hID, t.JournalID, j.journalGUID, j.voucher_no, j.voucher_id, j.journal_dt, j.EntryType, j.entryScreen, j.is_memo, j.CrAccID,
 	t.ItemID, i.itemGUID, i.nm, i.packing, i.hsn, i.mfgID, m.nm AS MFG, u.UnitSymbol, i.DrugType,
