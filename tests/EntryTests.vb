@@ -109,6 +109,16 @@ Public Class EntryTests
                End Sub
     End Function
 
+    ''' <summary>Sets oOption's fields (name, value, name, value ...) as the options window chooses them; the action returned puts them back.</summary>
+    Private Shared Function ChooseOptions(ParamArray chosen As Object()) As Action
+        Dim opt = TestMain.Options, fields = Enumerable.Range(0, chosen.Length \ 2).Select(Function(i) GetType(HisabGST.oOption).GetField(CStr(chosen(2 * i)), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
+        Dim old = fields.Select(Function(f) f.GetValue(opt)).ToArray()
+        For i = 0 To fields.Length - 1 : fields(i).SetValue(opt, chosen(2 * i + 1)) : Next
+        Return Sub()
+                   For i = 0 To fields.Length - 1 : fields(i).SetValue(opt, old(i)) : Next
+               End Sub
+    End Function
+
     Private Shared Function Balance(acc As Integer) As Decimal
         Dim v = oSQL.Run.GetValue("SELECT NetBalance FROM AccBal WHERE accID = " & acc)
         Return If(v Is Nothing OrElse IsDBNull(v), 0D, CDec(v))
@@ -302,9 +312,7 @@ Public Class EntryTests
         Assert.AreEqual(327.42D, oSQL.Run.GetValue("SELECT SUM(p.TaxAmt) FROM ItemLedgerForPurchaseBillPrint p INNER JOIN journal j ON p.journalID = j.hID WHERE j.journalGUID = '" & CStr(bill).Trim & "'"))
 
         lines = {"Pain Tablet|2|125", "Cough Syrup|5|60"}
-        Dim onBill As List(Of String) = Nothing, opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
-        Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
-        was(0).SetValue(opt, "Laser") : was(1).SetValue(opt, "SaleBill1") ' the printer type and sale bill chosen in the options
+        Dim onBill As List(Of String) = Nothing, restore = ChooseOptions("_PrinterType", "Laser", "_SaleBill", "SaleBill1") ' the printer type and sale bill
         Try
             Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"SalesGST", Sub(f)
@@ -329,7 +337,7 @@ Public Class EntryTests
                                  End Sub},
                  {"frmPRINT_PREVIEW", Sub(p) onBill = Printed(p)}})
         Finally
-            was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
+            restore()
         End Try
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         bill = oSQL.Run.GetValue("SELECT MAX(journalGUID) FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND dr_amt = 550")
@@ -350,9 +358,7 @@ Public Class EntryTests
     <TestCase(1, True, "GaldatecBarcode")>
     Public Sub ItemsOfTwoGstRatesSoldAreChargedWithTheirGst(business As Integer, barcode As Boolean, window As String)
         Dim picks As New Queue(Of String)({"Pain Tablet", "Cough Syrup"}), onBill As List(Of String) = Nothing, cus0 = Balance(35), shown As New List(Of String)
-        Dim opt = TestMain.Options, was = {"_PrinterType", "_SaleBill", "_BusinessType", "_UseBarcodeBilling"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
-        Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
-        was(0).SetValue(opt, "Laser") : was(1).SetValue(opt, "SaleBill1") : was(2).SetValue(opt, CDec(business)) : was(3).SetValue(opt, barcode)
+        Dim restore = ChooseOptions("_PrinterType", "Laser", "_SaleBill", "SaleBill1", "_BusinessType", CDec(business), "_UseBarcodeBilling", barcode)
         Try
             Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"SalesGST", Sub(f)
@@ -376,7 +382,7 @@ Public Class EntryTests
                           End Sub},
                  {"frmPRINT_PREVIEW", Sub(p) onBill = Printed(p)}})
         Finally
-            For i = 0 To was.Length - 1 : was(i).SetValue(opt, old(i)) : Next
+            restore()
         End Try
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Assert.AreEqual({"45.50 5.46", "50.00 9.00"}, shown)
@@ -393,9 +399,7 @@ Public Class EntryTests
     <TestCase("SaleBill1")>
     <TestCase("SaleBill16")>
     Public Sub SavedSaleBillPrintsAsTextForADotMatrixPrinter(layout As String)
-        Dim texts As New List(Of String), opt = TestMain.Options, was = {"_PrinterType", "_SaleBill"}.Select(Function(n) GetType(HisabGST.oOption).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
-        Dim old = was.Select(Function(w) w.GetValue(opt)).ToArray()
-        was(0).SetValue(opt, "DMP80") : was(1).SetValue(opt, layout)
+        Dim texts As New List(Of String), restore = ChooseOptions("_PrinterType", "DMP80", "_SaleBill", layout)
         Try
             Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"SalesGST", Sub(f)
@@ -409,7 +413,7 @@ Public Class EntryTests
                                           texts.Add(String.Join(vbLf, Ctl(Of DataGridView)(p, "tDosDVG").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value))))
                                       End Sub}})
         Finally
-            was(0).SetValue(opt, old(0)) : was(1).SetValue(opt, old(1))
+            restore()
         End Try
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Const Bill = "(SELECT journalGUID FROM journal WHERE hID = (SELECT MAX(hID) FROM journal WHERE dr_side = 0 AND entryScreen = 'Sales' AND EntryType = 'Sales'))"
@@ -587,9 +591,7 @@ Public Class EntryTests
     ' run after the jobs above that take the first batch in stock.)
     <Test>
     Public Sub TwoItemsMadeInAManufacturingVoucherKeepTheirPaise()
-        Dim picks As New Queue(Of String), opt = TestMain.Options, was = GetType(HisabGST.oOption).GetField("_BusinessType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim old = was.GetValue(opt)
-        was.SetValue(opt, 11D) ' Manufacturing, as chosen in the options
+        Dim picks As New Queue(Of String), restore = ChooseOptions("_BusinessType", 11D) ' Manufacturing
         Try
             Menu("ManufacturingJournalToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"frmManufacturingJournal", Sub(f)
@@ -620,7 +622,7 @@ Public Class EntryTests
                                       Next
                                   End Sub}})
         Finally
-            was.SetValue(opt, old)
+            restore()
         End Try
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE entryScreen = 'Manufacturing' AND journal_remarks = 'Two GST items' AND dr_side = 1")
