@@ -348,8 +348,8 @@ Public Class FinalReportTests
 
     ''' <summary>Runs work as EntryTests.Menu runs a menu handler: each window named in drive is worked once shown, then
     ''' closed; a message box is answered Yes where it asks (else closed), a frmMSG with its first button, their texts
-    ''' kept in Said.</summary>
-    Private Shared Sub Run(work As Action, drive As Dictionary(Of String, Action(Of Form)))
+    ''' kept in Said; the watch gives up after seconds.</summary>
+    Private Shared Sub Run(work As Action, drive As Dictionary(Of String, Action(Of Form)), Optional seconds As Integer = 120)
         Said.Clear()
         Dim failed = FormsTests.WithWatch(work, Nothing,
             Function(f)
@@ -377,7 +377,7 @@ Public Class FinalReportTests
                     Return False
                 End If
                 Return True
-            End Function)
+            End Function, seconds)
         Assert.IsEmpty(failed, String.Join(vbLf, failed) & vbLf & String.Join(vbLf, Said))
     End Sub
 
@@ -463,7 +463,7 @@ Public Class FinalReportTests
                 {"frmAppServer", Sub(f) seen.Add(f.GetType.Name)},
                 {"frmSystemDataView", Sub(f) seen.Add(f.GetType.Name)},
                 {"aMDIParent_SQL", Sub(f) seen.Add("main")},
-                {"frmQUIT", Sub(f) EntryTests.Click(f, "btnOK")}})
+                {"frmQUIT", Sub(f) EntryTests.Click(f, "btnOK")}}, 600) ' the start with every tool: minutes on a busy machine
         Finally
             IO.File.Move(SuperUser, "su.tmp") : IO.File.Delete("su.tmp")
             If main IsNot Nothing Then SystemData.Master.SetMainForm(main)

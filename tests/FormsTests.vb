@@ -21,8 +21,9 @@ Public Class FormsTests
     ''' <summary>Runs work on the UI thread while a timer answers the windows that <paramref name="answer"/> knows and
     ''' records every other window that opens beside <paramref name="own"/>, and each exception the message loop reports.
     ''' HisabSys's own handler (MyError, an error window) is set aside meanwhile: under Mono a second exception while that
-    ''' window is open ends the process.</summary>
-    Friend Shared Function WithWatch(work As Action, own As HashSet(Of Form), answer As Func(Of Form, Boolean)) As List(Of String)
+    ''' window is open ends the process. After <paramref name="seconds"/> the watch records "timeout" and closes the windows
+    ''' left, and hides the main window where the work shows it modally (the start's), so that the work always returns.</summary>
+    Friend Shared Function WithWatch(work As Action, own As HashSet(Of Form), answer As Func(Of Form, Boolean), Optional seconds As Integer = 120) As List(Of String)
         Dim failed As New List(Of String), seen As New HashSet(Of Form)(If(own, New HashSet(Of Form)))
         Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) failed.Add(Describe(e.Exception))
         Dim myError = CType([Delegate].CreateDelegate(GetType(Threading.ThreadExceptionEventHandler), GetType(oLIB).Assembly.GetType("HisabSys.MyError"), "MYThreadHandler"), Threading.ThreadExceptionEventHandler)
@@ -30,12 +31,16 @@ Public Class FormsTests
         Dim t As New Timer With {.Interval = 200}, clock = Stopwatch.StartNew()
         AddHandler t.Tick,
             Sub()
-                If clock.Elapsed.TotalSeconds > 120 Then
+                If clock.Elapsed.TotalSeconds > seconds Then
                     ' the top window is closed, one a tick, so that each modal loop under it ends in turn (under Mono the loop
                     ' of a disposed modal form never ends)
                     If Not failed.Contains("timeout") Then failed.Add("timeout")
-                    Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso Not x.IsMdiContainer AndAlso (own Is Nothing OrElse Not own.Contains(x)))
-                    If top IsNot Nothing Then top.Close() : If top.Visible Then top.Hide() ' a close that the form refuses
+                    Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso (Not x.IsMdiContainer OrElse x.Modal) AndAlso (own Is Nothing OrElse Not own.Contains(x)))
+                    If top IsNot Nothing AndAlso top.IsMdiContainer Then
+                        top.Hide() ' the start's main window asks before it closes, which this tick can't answer from inside its Close
+                    ElseIf top IsNot Nothing Then
+                        top.Close() : If top.Visible Then top.Hide() ' a close that the form refuses
+                    End If
                     Return
                 End If
                 For Each f In Application.OpenForms.Cast(Of Form).ToList()
