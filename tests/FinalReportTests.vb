@@ -449,9 +449,8 @@ Public Class FinalReportTests
                                         If Not Ctl(Of Control)(f, "Label16").Text.EndsWith(Co & "]") Then Return
                                         For Each b In {"lblMismatchTable", "btnModiTableStruct", "lblMismatchTable"}
                                             If b.StartsWith("btn") Then
-                                                EntryTests.Click(f, b) ' its work runs on a thread of its own and ends in its report
-                                                Dim clock = Stopwatch.StartNew()
-                                                Do Until seen.Last = "frmActionReport" OrElse clock.Elapsed.TotalSeconds > 60 : Application.DoEvents() : Loop
+                                                EntryTests.Click(f, b) ' its work runs on a thread of its own, with the window disabled (a close is refused), and ends in its report
+                                                Do Until seen.Last = "frmActionReport" OrElse Not f.Visible : Application.DoEvents() : Loop ' or the watch gives up
                                             Else
                                                 Raise(Ctl(Of Control)(f, b), "Click", EventArgs.Empty)
                                                 seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
