@@ -447,16 +447,15 @@ Public Class FinalReportTests
                 {"frmTableCompare", Sub(f)
                                         seen.Add(f.GetType.Name & " " & Ctl(Of Control)(f, "Label16").Text)
                                         If Not Ctl(Of Control)(f, "Label16").Text.EndsWith(Co & "]") Then Return
-                                        For Each b In {"lblMismatchTable", "btnModiTableStruct", "lblMismatchTable"}
-                                            If b.StartsWith("btn") Then
-                                                EntryTests.Click(f, b) ' its work runs on a thread of its own, with the window disabled (a close is refused), and ends in its report
-                                                Do Until seen.Last = "frmActionReport" OrElse Not f.Visible : Application.DoEvents() : Loop ' or the watch gives up
-                                            Else
-                                                Raise(Ctl(Of Control)(f, b), "Click", EventArgs.Empty)
-                                                seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
-                                                seen.AddRange(oSQL.DDL.MetaData.ActionReport.jo.Split(ControlChars.Lf).Select(Function(l) l.Trim).Where(Function(l) l.Contains("Mis-match")).Distinct)
-                                            End If
-                                        Next
+                                        Dim mismatch = Sub()
+                                                           Raise(Ctl(Of Control)(f, "lblMismatchTable"), "Click", EventArgs.Empty)
+                                                           seen.Add(String.Join(" ", Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object)))
+                                                           seen.AddRange(oSQL.DDL.MetaData.ActionReport.jo.Split(ControlChars.Lf).Select(Function(l) l.Trim).Where(Function(l) l.Contains("Mis-match")).Distinct)
+                                                       End Sub
+                                        mismatch()
+                                        EntryTests.Click(f, "btnModiTableStruct") ' its work runs on a thread of its own, with the window disabled (a close is refused), and ends in its report
+                                        Do Until seen.Last = "frmActionReport" OrElse Not f.Visible : Application.DoEvents() : Loop ' or the watch gives up
+                                        mismatch()
                                     End Sub},
                 {"frmActionReport", Sub(f) seen.Add(f.GetType.Name)},
                 {"frmAppServer", Sub(f) seen.Add(f.GetType.Name)},
