@@ -57,7 +57,7 @@ Public Class AutoUpdate
                 End If
                 Status = True
             Catch ex As Exception
-                Status = True
+                Status = False
                 MsgBox("There was a problem runing the Auto Update." & Chr(13) & "Please Contact Support Desk Mobile 0000000000" & vbCr & ex.Message, MsgBoxStyle.Critical)
             End Try
             Return Status
@@ -78,7 +78,7 @@ Public Class AutoUpdate
     End Sub
     Private Sub Download_files()
         Try
-            Dim client As New System.Net.WebClient
+            Using client As New System.Net.WebClient
             Dim updateWebSite As String = "http://www.updates-server.example/updates/SoldalixEBA/"
             If My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\updates\downloaded") = True Then
                 My.Computer.FileSystem.DeleteDirectory(Application.StartupPath & "\updates\downloaded", FileIO.DeleteDirectoryOption.DeleteAllContents)
@@ -89,6 +89,7 @@ Public Class AutoUpdate
             client.DownloadFile(updateWebSite & "SoldalixEBA.zip", Application.StartupPath & "\updates\downloaded\SoldalixEBA.zip")
             client.DownloadFile(updateWebSite & "Reports.zip", Application.StartupPath & "\updates\downloaded\Reports.zip")
             client.Dispose()
+            End Using
 
             System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath & "\updates\downloaded\hisab.zip", Application.StartupPath & "\updates\downloaded")
             System.IO.Compression.ZipFile.ExtractToDirectory(Application.StartupPath & "\updates\downloaded\SoldalixEBA.zip", Application.StartupPath & "\updates\downloaded")
@@ -97,6 +98,7 @@ Public Class AutoUpdate
 
         Catch ex As Exception
             MessageBox.Show("Download failed")
+            Throw
         End Try
     End Sub
 
@@ -106,7 +108,7 @@ Public Class AutoUpdate
                 FileCompare = True
                 Exit Function
             End If
-            Dim fs1 As New System.IO.FileStream(file1, IO.FileMode.Open), fs2 As New System.IO.FileStream(file2, IO.FileMode.Open)
+            Using fs1 As New System.IO.FileStream(file1, IO.FileMode.Open), fs2 As New System.IO.FileStream(file2, IO.FileMode.Open)
 
             'Check the file sizes. If they are not the same, the files are not the same.
             If fs1.Length <> fs2.Length Then
@@ -132,6 +134,7 @@ Public Class AutoUpdate
             ' equal to "byte2" at this point only if the files are 
             ' the same.
             Return ((byte1 - byte2) = 0)
+            End Using
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
         End Try
