@@ -45,7 +45,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             ' N treats the typed value as an amount and turns it into a percent of rate times qty.
             ' For example, 50 on 10 at 50 becomes 10.
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     txtIDiscPer.Text = ((txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value))
                     txtIDiscPer.Select(Len(txtIDiscPer.Text), 0)
                     txtTDiscPer.Focus()
@@ -126,7 +126,8 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 End Select
 
                 ' In exclusive mode the base is qty, or total qty with free when TaxonFreeSales is
-                ' set, times the bill rate. Discounts, NCCD and txtTaxSuff are then added to it.
+                ' set, times the bill rate. NCCD and txtTaxSuff are then added to it, and the
+                ' discounts too when TaxAfterDiscSales is set.
                 If oOPTION1.SaleTaxType = 0 Then         '------ NOT INCLUSIVE OF TAX
                     If oOPTION1.TaxAfterDiscSales = True Then
                         If oOPTION1.TaxonFreeSales = True Then
@@ -136,9 +137,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                         End If
                     Else
                         If oOPTION1.TaxonFreeSales = True Then
-                            TxtTaxableAmt.Text = CDec(txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = CDec(txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            TxtTaxableAmt.Text = CDec(txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = CDec(txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
                     txtTaxAmt.Text = Convert.ToDouble(TxtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01
