@@ -144,6 +144,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             ' the grid, totals and discount charts are left as they were.
             If oParam(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam(2).Value.ToString)
+                e.Cancel = True
                 Exit Sub
             Else
             End If
