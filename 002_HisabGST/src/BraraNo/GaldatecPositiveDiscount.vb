@@ -10,10 +10,10 @@ Partial Public Class GaldatecPositiveDiscount
     Private Sub txtIDiscPer_KeyDown(sender As Object, e As KeyEventArgs) Handles txtIDiscPer.KeyDown
         Try
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     ' Treats the typed value as a discount amount and turns it into a percent of
-                    ' the bill, e.g. 50 off 10 units at 100 gives 5. Runs only when both the
-                    ' percent and the bill rate are positive.
+                    ' the bill, e.g. 50 off 10 units at 100 gives 5. Runs only when the
+                    ' percent, the bill rate and the quantity are positive.
                     txtIDiscPer.Text = ((txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value))
                     ' Puts the caret at the end of the new text.
                     txtIDiscPer.Select(Len(txtIDiscPer.Text), 0)
@@ -116,9 +116,9 @@ Partial Public Class GaldatecPositiveDiscount
                         End If
                     Else
                         If oOPTION1.TaxonFreeSales = True Then
-                            TxtTaxableAmt.Text = txtTotQty.Value * txtBillRate.Value + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = txtTotQty.Value * txtBillRate.Value + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            TxtTaxableAmt.Text = txtQty.Value * txtBillRate.Value + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = txtQty.Value * txtBillRate.Value + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
                     ' Tax is a percentage of the taxable amount, e.g. 18% of 1000 is 180.
@@ -186,7 +186,7 @@ Partial Public Class GaldatecPositiveDiscount
                 End If
 
                 'NetAmount calculatation
-                txtNetAmt.Text = (txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value)
+                txtNetAmt.Text = (txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtAddlCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value)
 
 
                 'NetRate Calculate here
@@ -211,12 +211,14 @@ Partial Public Class GaldatecPositiveDiscount
 
                 'Calculate Net Trade Rate
                 If oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
-                    ' If neither branch applies, net trade rate keeps its earlier value, and gross
-                    ' profit below uses it.
+                    ' If neither branch applies, net trade rate is reset to zero, and gross profit
+                    ' below uses it.
                     txtNetTradeRate.Text = txtGrossAmt.Value / txtTotQty.Value
 
                 ElseIf oOPTION1.SaleTaxType = 1 And txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = txtNetAmt.Value / txtTotQty.Value
+                Else
+                    txtNetTradeRate.Text = 0
                 End If
 
                 'Gross Profit Calculate here
