@@ -14,7 +14,7 @@ Inherits HisabSys.oFormBase
             If obs.Count > 0 Then
                 ' Pending return memos are picked by the invoice's customer (CrAccID), not by the
                 ' invoice. Every invoice of the same customer shows the same list.
-                obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT hID,journal_dt,voucher_id,dr_amt FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt<>0 AND is_memo=1 AND CrAccID = " & CInt(obs.Current("CrAccID")).ToString, -100)
+                obsPendingCrNote.DataSource = DataMaster.oSQL.openQuery("SELECT hID,journal_dt,voucher_id,dr_amt,journalGUID FROM journal WHERE EntryType='SalesReturn' AND dr_side=1 AND dr_amt<>0 AND is_memo=1 AND CrAccID = " & CInt(obs.Current("CrAccID")).ToString, -100)
                 obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM journalDetails WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
                 DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString) & " order by hid", eConnString.BussinessOrData, -100)
                 obsTotal.DataSource = DataMaster.oSQL.openQuery("SELECT TotGross,TotTax,TotCess,TotAddlCess FROM ItemTranGroupByJournalGUID WHERE journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), -100)
@@ -168,7 +168,7 @@ Inherits HisabSys.oFormBase
                 Me.Opacity = 1
                 ' The list is reloaded so a customer added or changed in the dialog appears. The
                 ' earlier selection is then put back by ID.
-                cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 If selectedID = Nothing Then cboCrAc.SelectedIndex = -1 Else Me.cboCrAc.SelectedValue = selectedID
                 cboCrAc.SelectedValue = selectedID
                 Me.Refresh()
@@ -205,7 +205,7 @@ Inherits HisabSys.oFormBase
             ' An invoice that already carries a credit note reference keeps it. A fresh reference
             ' is only considered when adjustment text was entered. With no adjustment text, the
             ' reference is saved blank.
-            If Len(Trim(myCrNote.ToString)) > 0 Then
+            If myCrNote IsNot Nothing AndAlso Len(Trim(myCrNote.ToString)) > 0 Then
                 lsCrNoteGUID = myCrNote
             Else
                 If Len(txtAdjustment.Text.Trim) > 0 Then
@@ -253,9 +253,8 @@ Inherits HisabSys.oFormBase
                 If obsGSTinfo.Current("Gstin").ToString.Trim <> "" Then
                     ' The invoice reference is the SHA-256 of the trimmed GSTIN, the financial
                     ' year of the journal date, the literal "INV" and the trimmed voucher number.
-                    ' CStr of the date must come out in dd-MM-yy form for ParseExact. Any other
-                    ' form throws, the catch shows the error, and the edit is not saved.
-                    lsIRN = SHA256(obsGSTinfo.Current("Gstin").ToString.Trim & GetFinancialYear(DateTime.ParseExact(CStr(dtJournalDt.Value), "dd-MM-yy", Nothing)).ToString.Trim & "INV" & txtVouNum.Text.Trim)
+                    ' Only the date part of the journal date is used.
+                    lsIRN = SHA256(obsGSTinfo.Current("Gstin").ToString.Trim & GetFinancialYear(dtJournalDt.Value.Date).ToString.Trim & "INV" & txtVouNum.Text.Trim)
                 End If
             End If
             ' The QR image is written before the stored procedure runs, so it exists even if the
