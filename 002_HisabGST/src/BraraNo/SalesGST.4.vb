@@ -105,6 +105,9 @@ Partial Public Class SalesGST
                         ' bill's QR image.
                         bkImage = Master.HisabHome & "photos\zenlalor.png"
                         bitmap.Save(bkImage, Imaging.ImageFormat.Png)
+                        g.Dispose()
+                        bitmap.Dispose()
+                        barCodeText.Dispose()
                         arylist.Add(bkImage)
 
                         Dim E_Invoice_QR As String
@@ -172,6 +175,10 @@ Partial Public Class SalesGST
                                 lastReceivedDt = tbl_lastReceipt.Rows(0)!journal_dt.ToString
                                 lastReceiveAmt = Val(tbl_lastReceipt.Rows(0)!dr_amt.ToString)
                                 journalRemarks = tbl_lastReceipt.Rows(0)!journal_remarks.ToString
+                            Else
+                                lastReceivedDt = Now
+                                lastReceiveAmt = 0D
+                                journalRemarks = ""
                             End If
                         End Using
                         arylist.Add(lastReceivedDt)
@@ -264,6 +271,9 @@ Partial Public Class SalesGST
         ' image file.
         bkImage = Master.HisabHome & "photos\" & IRN.Trim & ".png"
         bitmap.Save(bkImage, Imaging.ImageFormat.Png)
+        g.Dispose()
+        bitmap.Dispose()
+        barCodeText.Dispose()
         Return bkImage.Trim
     End Function
 
