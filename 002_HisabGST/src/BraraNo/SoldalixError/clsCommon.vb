@@ -41,12 +41,13 @@ Public Class clsCommon
             Using bitErrorImage As New Bitmap(Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height, PixelFormat.Format32bppArgb)
                 Using g As Graphics = Graphics.FromImage(bitErrorImage)
                     g.CopyFromScreen(Screen.PrimaryScreen.Bounds.X, Screen.PrimaryScreen.Bounds.Y, 0, 0, Screen.PrimaryScreen.Bounds.Size, CopyPixelOperation.SourceCopy)
-                    Dim bmOutput As Bitmap = New Bitmap(bitErrorImage)
-                    bmOutput.Save(Path.Combine(strLocation, "screen.jpg"), ImageFormat.Jpeg)
+                    Using bmOutput As Bitmap = New Bitmap(bitErrorImage)
+                        bmOutput.Save(Path.Combine(strLocation, "screen.jpg"), ImageFormat.Jpeg)
+                    End Using
                 End Using
             End Using
         Catch
-            Application.ExitThread()
+            ' A failed capture is skipped so the error box can still show.
         End Try
 
 
