@@ -16,6 +16,8 @@ Public Class frmBillWiseDue
             MessageBox.Show("Completed Successfully")
             Me.Close()
         Catch ex As Exception
+            ZENVAREX.WaitWind.Stop(Nothing)
+            Me.Enabled = True
             clsCommon.ShowError(ex)
         End Try
     End Sub
@@ -35,7 +37,7 @@ Public Class frmBillWiseDue
             End If
             dtAccounts.Dispose()
         Catch ex As Exception
-            clsCommon.ShowError(ex)
+            Throw
         End Try
     End Sub
 End Class
