@@ -9,9 +9,12 @@ Public Class frmErrorBox
     Private _LocationPath As String
 
     Private Sub btnSend_Click(sender As Object, e As EventArgs) Handles btnSend.Click
+        Dim oSmtp As SmtpClient = Nothing
+        Dim o As MailMessage = Nothing
+        Dim fileAttach As Attachment = Nothing
+        Dim fileAttach1 As Attachment = Nothing
         Try
-            Dim oSmtp As SmtpClient = New SmtpClient
-            Dim o As MailMessage = New MailMessage
+            oSmtp = New SmtpClient
             oSmtp.UseDefaultCredentials = False
             oSmtp.Credentials = New System.Net.NetworkCredential("support@mailhost.example", "YOUR_SMTP_PASSWORD") ' Enter seders User name and password
             oSmtp.Port = 587 ' Specify the Port Details
@@ -27,8 +30,8 @@ Public Class frmErrorBox
             o.Body = Me.ErrorMessage.Message + vbCrLf + Me.ErrorMessage.StackTrace + vbCrLf + Me.ErrorMessage.Source
             ' Both files must already exist under LocationPath; a missing one throws, which is
             ' reported as a failed send.
-            Dim fileAttach As New Attachment(Path.Combine(LocationPath, "log.txt"), Mime.MediaTypeNames.Application.Octet)
-            Dim fileAttach1 As New Attachment(Path.Combine(LocationPath, "screen.jpg"), Mime.MediaTypeNames.Application.Octet)
+            fileAttach = New Attachment(Path.Combine(LocationPath, "log.txt"), Mime.MediaTypeNames.Application.Octet)
+            fileAttach1 = New Attachment(Path.Combine(LocationPath, "screen.jpg"), Mime.MediaTypeNames.Application.Octet)
             o.Attachments.Add(fileAttach)
             o.Attachments.Add(fileAttach1)
             oSmtp.Send(o)
@@ -36,6 +39,10 @@ Public Class frmErrorBox
         Catch ex As Exception
             MessageBox.Show("Error in sending log report, please contact administraton.")
         Finally
+            If fileAttach IsNot Nothing Then fileAttach.Dispose()
+            If fileAttach1 IsNot Nothing Then fileAttach1.Dispose()
+            If o IsNot Nothing Then o.Dispose()
+            If oSmtp IsNot Nothing Then oSmtp.Dispose()
             ' Runs on success and failure alike, ending this thread's message loop so the
             ' application closes after any send attempt.
             Application.ExitThread()
