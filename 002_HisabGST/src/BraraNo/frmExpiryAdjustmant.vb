@@ -61,7 +61,7 @@ Public Class frmExpiryAdjustmant
         Dim myReferance As String = ""
         Dim myQty As Decimal = 0D
         WaitWind.Start()
-        If txtVoucherID.ToString.Trim <> "" Then
+        If txtVoucherID.Text.Trim <> "" Then
             ' Only PurchaseReturn journal rows with dr_side = 0 qualify. If several match, the
             ' first row's hID and journalGUID are used for every line.
             tmpJournalBs.DataSource = oSQL.openQuery("select * from journal where EntryType = 'PurchaseReturn' and dr_side = 0 and voucher_id = " & oLIB.Strings.ToSave(txtVoucherID.Text.ToString.Trim), -100)
@@ -73,6 +73,7 @@ Public Class frmExpiryAdjustmant
                 ' after the return.
                 WaitWind.Stop(Nothing)
                 MessageBox.Show("Voucher not found")
+                btnCancel.Enabled = True
                 Return
             End If
         End If
