@@ -33,7 +33,7 @@ Partial Public Class frmMfgInput
     Private Sub txtIDiscPer_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIDiscPer.KeyDown
         Try
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     ' Pressing N treats the typed figure as an amount and turns it into a percent
                     ' of rate times quantity. For example, 50 on 5 units at 100 gives 10.
                     txtIDiscPer.Text = ((txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value))
@@ -118,9 +118,9 @@ Partial Public Class frmMfgInput
                         End If
                     Else
                         If (oOPTION1.TaxonFreeSales = True) Then
-                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
 
@@ -204,9 +204,9 @@ Partial Public Class frmMfgInput
                     txtNetRate.Text = 0
                 End If
                 If oOPTION1.SaleTaxType = 0 Then
-                    ' For tax type 0 the gross amount is the net amount minus tax and both cesses.
+                    ' For tax type 0 the gross amount is the net amount minus tax and cess.
                     ' For type 1 the gross equals the net.
-                    txtGrossAmt.Text = txtNetAmt.Value - txtTaxAmt.Value - txtCessAmt.Value - txtAddlCessAmt.Value
+                    txtGrossAmt.Text = txtNetAmt.Value - txtTaxAmt.Value - txtCessAmt.Value
                 ElseIf oOPTION1.SaleTaxType = 1 Then
                     txtGrossAmt.Text = txtNetAmt.Value
                 End If
