@@ -145,7 +145,7 @@ Namespace HisabGST
                             r("TaxRate") = dtStk.Rows(0)("TradeRate").ToString
                             r("MRP") = dtStk.Rows(0)("mrpall").ToString
                             ' Tax per unit on the trade rate, e.g. 200 × 5 / 100 = 10.
-                            r("TaxAmt") = (dtStk.Rows(0)("TradeRate") * obs1.Current("taxpercent")) / 100
+                            If obs1.Count > 0 Then r("TaxAmt") = (dtStk.Rows(0)("TradeRate") * obs1.Current("taxpercent")) / 100
 
                             ' Shows Prate from the latest dr_side = 1 ledger entry for this batch
                             ' reference.
@@ -196,6 +196,7 @@ Namespace HisabGST
                             GrossAmount = GrossAmount + CDec(dgvSaleBundle(7, i).Value)
 
                         Catch ex As Exception
+                            HisabError.clsCommon.ShowError(ex)
                         End Try
                     End If
                 Next
