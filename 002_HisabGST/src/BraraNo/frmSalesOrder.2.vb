@@ -69,37 +69,25 @@ Partial Public Class frmSalesOrder
             End If
             Dim prmBuyerOrderNo As SqlParameter = oSQL.Paramertic.MkParam("@BuyerOrderNo", SqlDbType.NVarChar, TxtBuyerOrderNo.Text.Trim(), ParameterDirection.Input)
             Dim prmBuyerOrderDate As SqlParameter = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-            If DtBuyerOrderDate.IsEmpty Then
+            If Not DtBuyerOrderDate.IsEmpty Then
 
-                If Me.cboCostCentre.SelectedValue < 1 Then
-                    prmBuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-                Else
-                    prmBuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, Me.DtBuyerOrderDate.Value.ToLongDateString, ParameterDirection.Input)
-                End If
+                prmBuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, Me.DtBuyerOrderDate.Value.ToLongDateString, ParameterDirection.Input)
 
             End If
             Dim prmBuyerRefNo As SqlParameter = oSQL.Paramertic.MkParam("@BuyerRefNo", SqlDbType.NVarChar, Me.TxtBuyerRefNo.Text.Trim(), ParameterDirection.Input)
             Dim prmDeliveryDate As SqlParameter = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-            If DtDeliveryDate.IsEmpty Then
+            If Not DtDeliveryDate.IsEmpty Then
 
-                If Me.cboCostCentre.SelectedValue < 1 Then
-                    prmDeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-                Else
-                    prmDeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, Me.DtDeliveryDate.Value.ToLongDateString, ParameterDirection.Input)
-                End If
+                prmDeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, Me.DtDeliveryDate.Value.ToLongDateString, ParameterDirection.Input)
 
             End If
 
             Dim prmOurRefNo As SqlParameter = oSQL.Paramertic.MkParam("@OurRefNo", SqlDbType.NVarChar, Me.TxtOurRefNo.Text.Trim(), ParameterDirection.Input)
             Dim prmApprovedBy As SqlParameter = oSQL.Paramertic.MkParam("@ApprovedBy", SqlDbType.NVarChar, Me.CboApprovedBy.Text.Trim(), ParameterDirection.Input)
             Dim prmApprovedDate As SqlParameter = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-            If DtApprovedDate.IsEmpty Then
+            If Not DtApprovedDate.IsEmpty Then
 
-                If Me.cboCostCentre.SelectedValue < 1 Then
-                    prmApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, System.Data.SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-                Else
-                    prmApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, Me.DtApprovedDate.Value.ToLongDateString, ParameterDirection.Input)
-                End If
+                prmApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, Me.DtApprovedDate.Value.ToLongDateString, ParameterDirection.Input)
 
             End If
 
@@ -163,6 +151,11 @@ Partial Public Class frmSalesOrder
     End Sub
 
     Private Sub oAEM1_BeforeEdit(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeEdit
+        If obs.Count = 0 Then
+            MessageBox.Show("No record")
+            e.Cancel = True
+            Exit Sub
+        End If
 
         lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM SalesOrder WHERE EntryType='SalesOrder' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
         Dim diffDays As Integer = 0
@@ -289,7 +282,7 @@ Partial Public Class frmSalesOrder
             oForm.ShowDialog()
             oForm.Dispose()
             oForm = Nothing
-            Me.cboCrAc.DataSource = oSQL.openQuery("Select nm, hID from accList WHERE is_ledger<2 And is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+            Me.cboCrAc.DataSource = oSQL.openQuery("Select nm, hID from accList WHERE is_ledger<2 And is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
             If WhomNm = 0 Then
                 Me.cboCrAc.SelectedIndex = -1
             Else
