@@ -17,7 +17,7 @@ Partial Public Class frmSalesOrder
             ' Opening needs a current order with a positive CrAccID. With no rows or no customer
             ' set, the click does nothing and shows no message.
             If (obs.Count > 0) Then
-                If (obs.Current("CrAccID") <= 0) Then
+                If IsDBNull(obs.Current("CrAccID")) OrElse (obs.Current("CrAccID") <= 0) Then
                     Return
                 End If
             Else
@@ -210,7 +210,7 @@ Partial Public Class frmSalesOrder
                 frm = Nothing
                 Me.Opacity = 1
                 ' The list is reloaded so customers added or renamed in the customer form appear.
-                cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 If id = 0 Then
                     Me.cboCrAc.SelectedIndex = -1
                 Else
