@@ -258,10 +258,10 @@ Partial Public Class frmSalesOrder
                                                           "totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%'," &
                                                           "idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from SalesOrderItemTran WHERE 1 = 0", eConnString.BussinessOrData, -100)
 
-                ' A default date strictly inside the company year is used as is. One before the
+                ' A default date inside the company year, ends included, is used as is. One before the
                 ' opening date is moved to the opening date, and one after the closing date is
                 ' moved to the closing date.
-                If Master.Default_dt > BusinessData.Options.Company.OpeningDt And Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                If Master.Default_dt >= BusinessData.Options.Company.OpeningDt And Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = Master.Default_dt
                 ElseIf Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
