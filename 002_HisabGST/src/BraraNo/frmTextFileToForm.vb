@@ -3,6 +3,7 @@ Namespace HisabGST
 Public Class frmTextFileToForm
     Property myJHguid As String = ""
     Private Sub frmTextFileToForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Try
             ' ReportsDosPath is joined by plain concatenation, so it must end with a path
             ' separator. If the file is missing, the box stays empty.
@@ -13,8 +14,8 @@ Public Class frmTextFileToForm
                         Me.TestBox1.Text = contents
                     End Using
                 Catch ex As Exception
-                    ' Read errors are swallowed here, so the form still opens with an empty box.
-                    Console.WriteLine("The file could not be read:")
+                    ' Read errors are shown here, and the form still opens with an empty box.
+                    Call HisabError.clsCommon.ShowError(ex)
                 End Try
             End If
         Catch ex As Exception
