@@ -59,11 +59,11 @@ Partial Public Class DOS
 
                 ' N1 of the credited account is used as a number of days. A value of 30 makes the
                 ' due date 30 days after the journal date.
-                creditlimit = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
                 ' Memo number, dates, amount and phone are filled only when the master has a row;
                 ' otherwise they print blank or zero.
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
+                        creditlimit = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
                         Mamt = BsMaster.Current("dr_amt")
                         Mbillid = BsMaster.Current("voucher_id")
                         billdate = .Tools.DateAny(BsMaster.Current("journal_dt"))
@@ -246,9 +246,9 @@ Partial Public Class DOS
                         ' GSTN and a 10-character one PAN; any other length falls back to the
                         ' customer's phone number.
                         If Len(gstn.ToString.Trim) = 15 Then
-                            .Item(1).Text = "GSTN : " & gstn & BusinessData.Options.Company.reg_no
+                            .Item(1).Text = "GSTN : " & gstn
                         ElseIf Len(gstn.ToString.Trim) = 10 Then
-                            .Item(1).Text = "PAN : " & gstn & BusinessData.Options.Company.reg_no
+                            .Item(1).Text = "PAN : " & gstn
                         Else
                             .Item(1).Text = "GSTN : N/A: Contact No- " & ClientContact
                         End If
@@ -598,8 +598,8 @@ Partial Public Class DOS
 
                         End If
 
-                        ' If the balance is zero and there are no remarks, no branch sets column
-                        ' 0, so it still holds the amount in words from the row above.
+                        ' If the balance is zero and there are no remarks, column 0 is cleared so
+                        ' the amount in words from the row above is not repeated.
                         If ledgerBalance = 0 And Len(Remarks) > 0 Then
                             .Cols(0).Text = Remarks
 
@@ -607,6 +607,8 @@ Partial Public Class DOS
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(ledgerBalance, 2).ToString
                         ElseIf ledgerBalance <> 0 And Len(Remarks) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(ledgerBalance, 2).ToString & " :: " & Remarks
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         If Len(Remarks) > 0 Then
