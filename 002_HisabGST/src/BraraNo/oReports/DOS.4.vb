@@ -344,7 +344,7 @@ Partial Public Class DOS
                     End If
 
                     'MFG
-                    If Len(ln("MFG").ToString()) > 4 Then
+                    If Len(ln("MFG").ToString()) > 3 Then
                         MFG = ln("MFG").ToString().Substring(0, 3)
                     Else
                         MFG = ln("MFG").ToString()
@@ -572,6 +572,8 @@ Partial Public Class DOS
                             .Cols(0).Text = "Last ledger Balance is " & balance1.ToString()
                         ElseIf balance1 <> 0 And Len(printAccountRemarks) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & balance1.ToString() & " :: " & printAccountRemarks
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         ' Without the balance option only the account remarks are shown here.
