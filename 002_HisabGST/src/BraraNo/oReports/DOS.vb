@@ -31,9 +31,10 @@ Namespace HisabGST.oReports
                     Dim NxtBilldt As String = ""
                     Dim AccDaysNo As Integer = 0
 
-                    AccDaysNo = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(BsMaster.Current("CrAccID")).ToString)
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
+                            Dim accDaysValue As Object = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(BsMaster.Current("CrAccID")).ToString)
+                            If accDaysValue IsNot Nothing AndAlso Not IsDBNull(accDaysValue) Then AccDaysNo = CInt(accDaysValue)
                             ' DueDT holds the voucher id and is printed after "Memo No:" in the
                             ' title.
                             CrAmt = CDec(BsMaster.Current("dr_amt"))
@@ -370,7 +371,7 @@ Namespace HisabGST.oReports
                         ' HSN codes longer than six characters print as their first four. Shorter
                         ' codes print as stored.
                         If Len(drTran("hsn").ToString.Trim) > 6 Then
-                            hsnHead = drTran("hsn").ToString.Substring(0, 4)
+                            hsnHead = drTran("hsn").ToString.Trim.Substring(0, 4)
                         Else
                             hsnHead = drTran("hsn").ToString
                         End If
@@ -576,8 +577,7 @@ Namespace HisabGST.oReports
                             ' Closing line choices when balance printing is on: a zero balance
                             ' with remarks shows the remarks, a nonzero balance without remarks
                             ' shows the balance, and both together are joined with " :: ". With a
-                            ' zero balance and no remarks, column 0 keeps the amount in words set
-                            ' above.
+                            ' zero balance and no remarks, column 0 is cleared.
                             If LastballedgerBalance = 0 And Len(remarks) > 0 Then
 
                                 .Cols(0).Text = remarks
@@ -588,6 +588,8 @@ Namespace HisabGST.oReports
 
                             ElseIf LastballedgerBalance <> 0 And Len(remarks) > 0 Then
                                 .Cols(0).Text = "Last ledger Balance is " & .FormatDec(LastballedgerBalance, 2).ToString & " :: " & remarks
+                            Else
+                                .Cols(0).Text = ""
                             End If
                         Else
                             ' With balance printing off, only the journal remarks are shown, or
