@@ -55,13 +55,12 @@ Partial Public Class DOS
                 Dim dueDt As String = ""
                 Dim dueDays As Integer = 0
                 ' dueDays is the credit account's N1, added as days to the journal date to give
-                ' dueDt. This line reads BsMaster.Current before the Nothing check below, so it
-                ' needs a current master row.
-                dueDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current!CrAccID.ToString)
+                ' dueDt. It is read only when a current master row exists; a null N1 gives 0.
 
                 ' With no master row, the invoice number and date print blank and Taxable shows 0.
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
+                        dueDays = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current!CrAccID.ToString)))
                         vDrAmt = BsMaster.Current!dr_amt
                         vInvNo = BsMaster.Current!voucher_id
                         vInvDt = .Tools.DateAny(BsMaster.Current!journal_dt)
