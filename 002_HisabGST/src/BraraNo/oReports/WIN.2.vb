@@ -895,7 +895,7 @@ Namespace HisabGST.oReports
             Else
                 If lastPay > 0 Then
                     If String.IsNullOrEmpty(tmpUser) Then
-                        coTerms.Text = "[Powered by Soldalix] ::  " + oOPTION1.billRemarks
+                        coTerms.Text = "[Powered by Soldalix] :: " + "Last payment received " + coTerms.RsSymbol.ToString + " " + lastPay.ToString + "  Date : " + TotPriorDue.ToString("dd-MM-yyyy") + " " + lastPayRem
                     Else
                         ' The payment date prints as day-month-year and is followed by that
                         ' entry's remarks.
