@@ -91,11 +91,11 @@ Namespace HisabGST.oReports
                         T11 = BsTran.Current("T11")
 
                         ' This aggregate returns one row for the whole memo. COUNT gives 0 when
-                        ' there are no rows, but each SUM gives NULL, and converting NULL to
-                        ' Decimal below throws. So the journal needs at least one itemtran row.
-                        Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP," _
-                            & "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED," _
-                            & "SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
+                        ' there are no rows, and each SUM is wrapped in ISNULL so it gives 0
+                        ' in place of NULL.
+                        Dim sql As String = "SELECT COUNT(ItemID) as totCount,ISNULL(SUM(mrpall*totqty),0) as totMRP," _
+                            & "ISNULL(SUM(NetAmt),0) as totAmount,ISNULL(SUM(billRate*qty),0) as totTrade,ISNULL(SUM(EDamt*qty),0) as totED," _
+                            & "ISNULL(SUM(mrpall*freeqty),0) as totFree,ISNULL(SUM(TaxAmt),0) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
                         ' The aggregate query returns a single row, so the loop body runs once.
                         Using dr As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sql, eConnString.BussinessOrData)
                             If dr.HasRows Then
