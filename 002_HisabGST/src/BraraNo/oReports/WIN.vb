@@ -38,7 +38,7 @@ Partial Public Class WIN
                     NET = BsMaster.Current("dr_amt")
                     InvoiceNo = BsMaster.Current("voucher_id")
                     InvoiceDate = .Tools.DateAny(BsMaster.Current("journal_dt"))
-                    Remark1 = BsMaster.Current("journal_remarks")
+                    Remark1 = BsMaster.Current("journal_remarks").ToString()
                 End If
             End If
             Dim OtherState As Boolean = False
@@ -105,12 +105,12 @@ Partial Public Class WIN
                             ' this loop assigns the totals once.
                             Do Until myCommand.Read = False
                                 Totcount = myCommand("totCount")
-                                totMRP = myCommand("totMRP")
-                                totGross = myCommand("totAmount")
-                                totAfterTax = myCommand("totTrade")
-                                totED = myCommand("totED")
-                                totFREE = myCommand("totFree")
-                                totTAX = myCommand("totTax")
+                                totMRP = If(IsDBNull(myCommand("totMRP")), 0D, CDec(myCommand("totMRP")))
+                                totGross = If(IsDBNull(myCommand("totAmount")), 0D, CDec(myCommand("totAmount")))
+                                totAfterTax = If(IsDBNull(myCommand("totTrade")), 0D, CDec(myCommand("totTrade")))
+                                totED = If(IsDBNull(myCommand("totED")), 0D, CDec(myCommand("totED")))
+                                totFREE = If(IsDBNull(myCommand("totFree")), 0D, CDec(myCommand("totFree")))
+                                totTAX = If(IsDBNull(myCommand("totTax")), 0D, CDec(myCommand("totTax")))
                             Loop
                         End If
                     End Using
@@ -404,7 +404,7 @@ Partial Public Class WIN
                 Dim Col11Text As String = .FormatDec(ROW("qty"), 1)
                 Dim col22 As String = ""
                 If ROW("DrugType").ToString.Trim <> "" Then
-                    col22 = "  " & ROW("nm").ToString.Trim() & " (" & ROW("DrugType").ToString.Trim & Left(")", 32)
+                    col22 = "  " & Left(ROW("nm").ToString.Trim() & " (" & ROW("DrugType").ToString.Trim & ")", 32)
                 Else
                     ' Without a drug type, the trimmed name is cut to 32 characters.
                     col22 = "  " & Left(ROW("nm").ToString.Trim, 32)
