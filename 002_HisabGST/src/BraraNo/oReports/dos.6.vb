@@ -109,11 +109,15 @@ Namespace HisabGST.oReports
                     End Using
 
 
-                    ' Both discount totals use (billRate - EDamt) as the base. The per-line
-                    ' figures in the loop below use qty * billrate. For example, billRate 100,
-                    ' EDamt 10, qty 2 and 5% gives 5 * 90 * 2 * 0.01 = 9.
-                    _total_itemdis = DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString)
-                    _total_tradedisc = DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString)
+                    ' Both discount totals use qty * billRate as the base, as the per-line
+                    ' figures in the loop below do. For example, billRate 100, qty 2 and 5%
+                    ' gives 5 * 100 * 2 * 0.01 = 10.
+                    _total_itemdis = DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*billRate*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString)
+                    If ModuleMain1.oOPTION1.TradeDisAfterIdisSales = True Then
+                        _total_tradedisc = DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate*qty+idiscPercent*billRate*qty*0.01)*0.01) FROM itemtran WHERE journalID = " + journalID.ToString)
+                    Else
+                        _total_tradedisc = DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*billRate*qty*0.01) FROM itemtran WHERE journalID = " + journalID.ToString)
+                    End If
                     ' The sum of both discounts is printed negated under Discount in the
                     ' adjustments row.
                     _total_totaldisc = _total_itemdis + _total_tradedisc
@@ -710,6 +714,8 @@ Namespace HisabGST.oReports
                                 .Cols(0).Text = "Last ledger Balance is " & .FormatDec(_bal, 2).ToString
                             ElseIf _bal <> 0 And Len(NTremarks) > 0 Then
                                 .Cols(0).Text = "Last ledger Balance is " & .FormatDec(_bal, 2).ToString & " :: " + NTremarks
+                            Else
+                                .Cols(0).Text = ""
                             End If
                         Else
                             If Len(NTremarks) > 0 Then
