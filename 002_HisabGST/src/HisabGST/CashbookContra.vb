@@ -98,9 +98,9 @@ Public Class CashbookContra
         Try
             If Me.oAEM1.addmode Then
 
-                ' The inner test is strict. A default date equal to OpeningDt or ClosingDt matches
-                ' no branch, so the date field keeps its current value.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                ' The inner test is inclusive. A default date equal to OpeningDt or ClosingDt is
+                ' used as the voucher date.
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     Me.dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     Me.dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
@@ -176,6 +176,7 @@ Public Class CashbookContra
             ' added below are not at those positions.
             If CType(oParam.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam.Item(2).Value.ToString)
+                e.Cancel = True
             End If
             ' Balances are refreshed after an add whether or not the procedure reported success.
             showBal()
@@ -220,6 +221,7 @@ Public Class CashbookContra
             oSQL.Paramertic.RunStored("usp_UpdateJournal", eConnString.BussinessOrData, oParam, -100)
             If CType(oParam.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam.Item(2).Value.ToString)
+                e.Cancel = True
             Else
                 ' Unlike add, balances are refreshed only when the update reports success.
                 showBal()
