@@ -105,9 +105,6 @@ Public Class CheckGSTN
 
             If Len(gstn) = 0 Then
                 GridView1.SetRowCellValue(i, "remarks", "Blank ID")
-                ' This colour applies to every selected row in the view, not just this one.
-                GridView1.SelectRow(i)
-                GridView1.Appearance.SelectedRow.BackColor = Color.Black
             Else
                 ' Accepts exactly 15 characters: "19", five capital letters, four digits, a
                 ' letter, a digit, a literal "Z", then any one character. Rows that pass still
@@ -142,11 +139,8 @@ Public Class CheckGSTN
             If Len(gstn) = 0 Then
                 GridView1.SetRowCellValue(i, "remarks", "Blank ID")
             Else
-                ' This check is looser than the load-time one: only the length of 15 and the "19"
-                ' prefix are tested. A row marked "Not GSTN" when the form opened can become "OK"
-                ' here. OrElse stops before Substring, so values shorter than two characters
-                ' cannot throw.
-                If Not Len(gstn) = 15 OrElse gstn.Substring(0, 2) <> "19" Then
+                ' Uses the same pattern as the load-time check, so both give the same remark.
+                If Not gstn Like "19[A-Z][A-Z][A-Z][A-Z][A-Z]####[A-Z]#Z?" Then
                     GridView1.SetRowCellValue(i, "remarks", "Not GSTN")
                 Else
                     nDate = GridView1.GetRowCellValue(i, "GSTNDT").ToString.Trim
@@ -168,8 +162,8 @@ Public Class CheckGSTN
         ' Negative handles are not data rows, so they have no remarks cell to read.
         If e.RowHandle < 0 Then Return
 
-        ' Colours depend on the exact remark texts set by the checks. "Blank ID" rows get no
-        ' colour here, so renaming any remark changes which rows are coloured.
+        ' Colours depend on the exact remark texts set by the checks, so renaming any remark
+        ' changes which rows are coloured.
         Dim strText As String = view.GetRowCellDisplayText(e.RowHandle, view.Columns("remarks"))
         If strText = "Not GSTN" Then
             e.Appearance.BackColor = Color.Salmon
@@ -180,6 +174,9 @@ Public Class CheckGSTN
         ElseIf strText = "Blank GSTN Date" Then
             e.Appearance.BackColor = Color.DodgerBlue
             e.Appearance.BackColor2 = Color.LightPink
+        ElseIf strText = "Blank ID" Then
+            e.Appearance.BackColor = Color.Black
+            e.Appearance.ForeColor = Color.White
         End If
 
     End Sub
