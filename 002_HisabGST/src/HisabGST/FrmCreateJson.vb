@@ -21,8 +21,7 @@ Public Class FrmCreateJson
     Dim JsonList As New List(Of EinvoiceJson)
     ''' <summary>
     ''' Declared As Object, so the Fill methods set members by late binding and a wrong member name
-    ''' fails only at run time. These instances are created once with the form and reused for every
-    ''' row.
+    ''' fails only at run time. BtnSearch_Click gives each row its own new instances.
     ''' </summary>
     Dim JsonTrandtls As Object = New Trandtls
     Dim JsonDocdtls As Object = New Docdtls
@@ -86,7 +85,7 @@ inner join items on items.nm=ItemLedgerForSaleBillPrint.nm
 inner join journal on journal.hID=ItemLedgerForSaleBillPrint.JournalID
 inner join ItemTranSummary on ItemTranSummary.JournalID=ItemLedgerForSaleBillPrint.JournalID
 inner join Sales on Sales.voucher_id=ItemLedgerForSaleBillPrint.voucher_id
-where ItemLedgerForSaleBillPrint.journal_dt = '2023-08-01' and len(acclist.GSTN)=15
+where ItemLedgerForSaleBillPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15
 ORDER BY journal.voucher_no"
 
             myDT = DataMaster.oSQL.openQuery(CommandString, -100)
@@ -94,7 +93,14 @@ ORDER BY journal.voucher_no"
             If myDT Is Nothing Then Return
 
             If myDT.Rows.Count > 0 Then
+                JsonList.Clear()
                 For Each dr As DataRow In myDT.Rows
+                    JsonTrandtls = New Trandtls
+                    JsonDocdtls = New Docdtls
+                    JsonSellerdtls = New Sellerdtls
+                    JsonBuyerDtls = New Buyerdtls
+                    JsonValDtls = New Valdtls
+                    JsonItemlist = New Itemlist
                     JsonList.Add(New EinvoiceJson With {
                          .Version = "1.1",
                          .TranDtls = JsonTrandtls,
@@ -316,10 +322,14 @@ ORDER BY journal.voucher_no"
             End If
 
             Dim excel As New Microsoft.Office.Interop.Excel.Application
-            Dim workBooks As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(oFNm)
+            Dim workBooks As Microsoft.Office.Interop.Excel.Workbook = Nothing
+            Dim Sheets As Microsoft.Office.Interop.Excel.Worksheet = Nothing
+            Dim fillError As Exception = Nothing
+            Try
+            workBooks = excel.Workbooks.Open(oFNm)
             ' Worksheets is 1-based in Excel interop, so this is the third sheet of the workbook.
             ' Inserting or reordering sheets in the template moves where the data lands.
-            Dim Sheets As Microsoft.Office.Interop.Excel.Worksheet = workBooks.Worksheets(3)
+            Sheets = workBooks.Worksheets(3)
 
             ' Suppresses Excel prompts while the macro workbook is saved; it is turned back on
             ' before Close.
@@ -386,8 +396,11 @@ ORDER BY journal.voucher_no"
             ' Save, Close and Quit run before the COM references are released. The release goes
             ' sheet, workbook, application, innermost first.
             workBooks.Save()
+            Catch ex As Exception
+                fillError = ex
+            Finally
             excel.DisplayAlerts = True
-            workBooks.Close()
+            If workBooks IsNot Nothing Then workBooks.Close(False)
             excel.Quit()
             ' Release the Excel object to prevent memory leaks
             ReleaseObject(Sheets)
@@ -395,6 +408,11 @@ ORDER BY journal.voucher_no"
             ReleaseObject(excel)
 
             ZENVAREX.WaitWind.Stop(Nothing)
+            End Try
+            If fillError IsNot Nothing Then
+                HisabError.clsCommon.ShowError(fillError)
+                Exit Sub
+            End If
 
             MessageBox.Show("Completed Successfully")
             ' The form closes after a successful fill, so another fill needs the screen opened
@@ -639,7 +657,7 @@ ORDER BY journal.voucher_no"
     Private Sub TxtBoxDtFrom_Validated(sender As Object, e As EventArgs) Handles TxtBoxDtFrom.Validated
         Try
             ' BtnExcel is enabled again only after the grid is bound. If the query throws, the
-            ' empty Catch leaves it disabled until a later reload succeeds.
+            ' Catch leaves it disabled until a later reload succeeds.
             BtnExcel.Enabled = False
             ZENVAREX.WaitWind.Start()
             Bills.Clear()
@@ -664,7 +682,7 @@ ORDER BY journal.voucher_no"
             ZENVAREX.WaitWind.Stop(Nothing)
             BtnExcel.Enabled = True
         Catch ex As Exception
-
+            ZENVAREX.WaitWind.Stop(Nothing)
         End Try
         GridControl1.Focus()
     End Sub
@@ -695,7 +713,7 @@ ORDER BY journal.voucher_no"
             ZENVAREX.WaitWind.Stop(Nothing)
             BtnExcel.Enabled = True
         Catch ex As Exception
-
+            ZENVAREX.WaitWind.Stop(Nothing)
         End Try
         GridControl1.Focus()
     End Sub
