@@ -365,6 +365,7 @@ Partial Public Class GaldatecBarcode
             ' Any failed check leaves isValid False, so the save is cancelled.
             e.Cancel = Not isValid
         Catch ex As System.Exception
+            e.Cancel = True
             HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
