@@ -51,7 +51,7 @@ Partial Public Class GaldatecBarcode
         Try
 
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     ' N reads the typed figure as a discount amount and turns it into a percent of
                     ' qty times rate. For example, 50 on 5 units at 100 gives 50*100/500 = 10.
                     ' koto later makes it negative.
@@ -148,9 +148,9 @@ Partial Public Class GaldatecBarcode
                     Else
                         'If Tax Not after Discount is checked
                         If oOPTION1.TaxonFreeSales = True Then
-                            TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value)) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value)) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
 
                     End If
