@@ -80,9 +80,9 @@ Partial Public Class GaldatecBarcode
                 End If
                 ' Only batches with SaleQty above zero are considered, earliest ExpDt first, and
                 ' only the top one is taken. The whole component quantity is booked to that single
-                ' batch.
+                ' batch, so it must cover it.
                 Using dtBatch As DataTable = DataMaster.oSQL.openQuery("SELECT TOP(1) batch,SaleQty,ExpDt,mrpall,TradeRate,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & compRow("ChildItemHID").ToString() & " ORDER BY ExpDt", -100)
-                    If dtBatch.Rows.Count > 0 Then
+                    If dtBatch.Rows.Count > 0 AndAlso dtBatch.Rows(0)("SaleQty") >= compRow("qty") Then
                         newRow("referance") = dtBatch.Rows(0)("referance").ToString()
                         newRow("batch") = dtBatch.Rows(0)("batch").ToString()
                         ' The TaxRate column holds the batch trade rate. The insert below reuses
@@ -91,7 +91,9 @@ Partial Public Class GaldatecBarcode
                         newRow("MRP") = dtBatch.Rows(0)("mrpall").ToString()
                         ' Tax is computed on the full line: trade rate 50, qty 2 and 12 percent
                         ' give 50 × 2 × 12 / 100 = 12.
-                        newRow("TaxAmt") = dtBatch.Rows(0)("TradeRate") * compRow("qty") * obs1.Current("taxpercent") / 100
+                        If obs1.Count > 0 Then
+                            newRow("TaxAmt") = dtBatch.Rows(0)("TradeRate") * compRow("qty") * obs1.Current("taxpercent") / 100
+                        End If
                         ' The purchase rate comes from the newest dr_side=1 ledger row for the
                         ' same reference and item. If there is none, Prate stays DBNull.
                         Using dtLedger As DataTable = DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & oLIB.Strings.ToSave(dtBatch.Rows(0)("referance").ToString()) & " AND itemID =" & compRow("ChildItemHID").ToString() & " ORDER BY journal_dt DESC", eConnString.BussinessOrData, -100)
@@ -109,9 +111,9 @@ Partial Public Class GaldatecBarcode
                 dtItems.Rows.Add(newRow)
             Next
         Catch ex As Exception
-            ' After an error in the lookups, execution continues below and inserts whatever rows
-            ' were staged before it.
+            ' After an error in the lookups, the error is shown and nothing staged is inserted.
             HisabError.clsCommon.ShowError(ex)
+            Exit Sub
         End Try
         ' Each staged row is inserted by its own stored procedure call. A failing row is reported
         ' and the remaining rows are still tried.
@@ -159,7 +161,7 @@ Partial Public Class GaldatecBarcode
                 Dim pCessPercent As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@CessPercent", SqlDbType.Decimal, 0, ParameterDirection.Input)
                 Dim pTradeRate As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@TradeRate", SqlDbType.Decimal, itemRow("TaxRate"), ParameterDirection.Input)
                 Dim pNetTradeRate As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@NetTradeRate", SqlDbType.Decimal, itemRow("TaxRate"), ParameterDirection.Input)
-                Dim pNetRate As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, itemRow("TaxRate") + itemRow("TaxAmt"), ParameterDirection.Input)
+                Dim pNetRate As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, itemRow("TaxRate") * (100 + itemRow("TaxPercent")) / 100, ParameterDirection.Input)
                 Dim pPrevRate As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@PrevRate", SqlDbType.Decimal, itemRow("TaxRate"), ParameterDirection.Input)
                 Dim pTaxableAmt As SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@TaxableAmt", SqlDbType.Decimal, itemRow("TaxRate") * itemRow("qty"), ParameterDirection.Input)
                 ' Net amount is the taxable amount plus the line tax, so 100 + 12 = 112.
