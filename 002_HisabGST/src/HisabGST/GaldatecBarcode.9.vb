@@ -89,7 +89,7 @@ Partial Public Class GaldatecBarcode
                 ' expiry.
                 dtExpDt.Value = Nothing
 
-                If Len(lnSignedQty) = 0 Then
+                If lnTemp > 0 AndAlso lnSignedQty = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
