@@ -186,7 +186,7 @@ Partial Public Class GaldatecGST
                     Qty1 = oAL1(1)
                 End If
 
-                If Len(Qty1) = 0 Then
+                If ItemID1 > 0 AndAlso Qty1 = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
