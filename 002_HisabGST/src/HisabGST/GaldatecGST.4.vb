@@ -74,6 +74,7 @@ GOTO1:
             e.Cancel = Not bSave
         Catch ex As Exception
             MyError.ViewSingle(ex, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -84,12 +85,14 @@ GOTO1:
 
             ' This counts the distinct MRPs among the item's batches that still have a positive
             ' sale quantity, and the count is sent as @MultiMRP. If the query fails, the error is
-            ' swallowed and CountDifferentMREP keeps the value it already held.
+            ' shown and the line is not saved.
             CountDifferentMREP = oSQL.Run.GetValue("SELECT count(distinct(mrpall)) as CountDifferentMREP FROM BatchStockDetails WHERE ItemID = " & tmpItemID.ToString & "
                                                                     GROUP BY ItemID
                                                                     having SUM(SaleQty)>0")
         Catch ex As Exception
-
+            MyError.ViewSingle(ex, Nothing)
+            e.Cancel = True
+            Exit Sub
         End Try
 
         Try
@@ -220,6 +223,8 @@ GOTO1:
             ' Inserting parameters ahead of them would change what is read here.
             If CType(oprm(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(oprm(2).Value.ToString)
+                e.Cancel = True
+                Exit Sub
             Else
             End If
 
