@@ -31,7 +31,7 @@ Partial Public Class GaldatecGST
         Try
 
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value <> 0 Then
                     ' Pressing N turns an amount typed in the percent box into a percent of the
                     ' line value. Example: 50 with rate 50 and quantity 10 gives 50 * 100 / 500 =
                     ' 10.
@@ -118,7 +118,7 @@ Partial Public Class GaldatecGST
                     ' 0 = All values inclusive
                     ' 1 = MRP inclusive.
                     If oOPTION1.TaxAfterDiscSales Then
-                        ' Both TaxAfterDiscSales branches use the same formula here. Only
+                        ' Only with TaxAfterDiscSales do the discounts lower the taxable amount.
                         ' TaxonFreeSales decides whether free items join the quantity.
                         If oOPTION1.TaxonFreeSales Then
                             'oOPTION1.TaxonFreeSales = If Tax is to be calculated on Free items, then True
@@ -133,10 +133,10 @@ Partial Public Class GaldatecGST
                         If oOPTION1.TaxonFreeSales Then
                             'oOPTION1.TaxonFreeSales = If Tax is to be calculated on Free items, then True
                             TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) _
-                                + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                                + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
                             TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) _
-                                + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                                + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
 
@@ -144,9 +144,10 @@ Partial Public Class GaldatecGST
                 ElseIf oOPTION1.SaleTaxType = 1 Then
 
 
+                    TxtTaxableAmt.Text = 0
                     If oOPTION1.TaxAfterDiscSales Then
-                        ' With MRP 0 the taxable amount is not recomputed and keeps whatever it
-                        ' held before.
+                        ' With MRP 0 the taxable amount is not recomputed and stays at zero, so the
+                        ' tax below is zero as well.
                         If txtMrpAll.Value > 0 Then
                             If oOPTION1.TaxonFreeSales Then
                                 ' Under SaleTaxType 1 the taxable base starts from MRP per unit,
@@ -229,7 +230,7 @@ Partial Public Class GaldatecGST
 
 
                 ' Discount amounts are negative, so adding them here subtracts them.
-                txtNetAmt.Text = txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value
+                txtNetAmt.Text = txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtAddlCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value
 
                 If txtNetAmt.Value <> 0 And txtTotQty.Value <> 0 Then
                     ' Net rate is spread over total quantity, free items included. Example: net
