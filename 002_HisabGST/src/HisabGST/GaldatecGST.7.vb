@@ -283,6 +283,8 @@ Partial Public Class GaldatecGST
                         ' stay valid.
                         obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE 1=0", oOPTION1.ConnPreviousYear)
                     End If
+                Else
+                    obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE 1=0")
                 End If
 
             End If
