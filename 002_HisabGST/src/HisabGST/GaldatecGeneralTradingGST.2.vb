@@ -179,7 +179,7 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
                     myResult = lArrayList(0)
                     myAvlStock = lArrayList(1)
                 End If
-                If Len(myAvlStock) = 0 Then
+                If myResult > 0 AndAlso myAvlStock = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
@@ -348,11 +348,11 @@ Partial Public Class GaldatecGeneralTradingGST : Inherits oFormBase
                 IsPass = (txtTotQty.Value > 0)
             End If
 
-            ' Cancelling the event stops the save. An exception leaves Cancel at its incoming
-            ' value.
+            ' Cancelling the event stops the save, as an exception does too.
             e.Cancel = Not IsPass
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 
