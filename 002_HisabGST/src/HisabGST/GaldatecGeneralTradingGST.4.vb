@@ -139,6 +139,8 @@ Partial Public Class GaldatecGeneralTradingGST
             ' must stay first in the list. New parameters should only be appended after them.
             If CType(prm(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prm(2).Value.ToString)
+                e.Cancel = True
+                Exit Sub
             End If
             ' Replacing the DataSource loses the grid position. The grid is ordered by hID so the
             ' GoRow call below can find the current line again.
