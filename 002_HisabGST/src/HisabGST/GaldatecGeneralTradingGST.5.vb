@@ -39,7 +39,7 @@ Partial Public Class GaldatecGeneralTradingGST
 	Private Sub txtIDiscPer_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtIDiscPer.KeyDown
 		Try
 			If e.KeyCode = Keys.N Then
-				If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+				If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
 					' N turns a discount amount typed here into a percent of the bill amount. For
 					' example, 50 on rate 100 and quantity 5 gives 10.
 					txtIDiscPer.Text = ((txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value))
@@ -129,9 +129,9 @@ Partial Public Class GaldatecGeneralTradingGST
 
 					Else
 						If oOPTION1.TaxonFreeSales Then
-							TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
+							TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
 						Else
-							TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
+							TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
 						End If
 
 					End If
@@ -203,7 +203,7 @@ Partial Public Class GaldatecGeneralTradingGST
                 End If
 
                 ' The discount fields are negative, so adding them here reduces the net amount.
-                txtNetAmt.Text = (txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value)
+                txtNetAmt.Text = (txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtAddlCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value)
 				' Net rate is spread over total quantity including free units. Zero quantity or
 				' zero net amount gives a rate of 0.
 				If txtNetAmt.Value <> 0 And txtTotQty.Value <> 0 Then
