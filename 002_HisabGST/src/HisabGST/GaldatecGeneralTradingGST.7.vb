@@ -71,9 +71,9 @@ Partial Public Class GaldatecGeneralTradingGST
                 End If
 
                 ' TOP(1) ordered by ExpDt with SaleQty>0 takes the single earliest-expiring batch
-                ' that has stock. Its SaleQty is not compared with the component quantity.
+                ' that has stock. Its SaleQty is compared with the component quantity below.
                 Using BatchStock As DataTable = oSQL.openQuery("SELECT TOP(1) batch,SaleQty,ExpDt,mrpall,TradeRate,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & ButorNot("ChildItemHID").ToString & " ORDER BY ExpDt")
-                    If BatchStock.Rows.Count > 0 Then
+                    If BatchStock.Rows.Count > 0 AndAlso BatchStock.Rows(0)("SaleQty") >= ButorNot("qty") Then
                         orw("referance") = BatchStock.Rows(0)("referance").ToString
                         orw("batch") = BatchStock.Rows(0)("batch").ToString
                         ' Despite the column name, TaxRate holds the batch's trade rate, not a
@@ -149,7 +149,7 @@ Partial Public Class GaldatecGeneralTradingGST
                 Dim pCessPercent = oSQL.Paramertic.MkParam("@CessPercent", SqlDbType.Decimal, 0, ParameterDirection.Input)
                 Dim pTradeRaat = oSQL.Paramertic.MkParam("@TradeRate", SqlDbType.Decimal, dr("TaxRate"), ParameterDirection.Input)
                 Dim pNetTradeRaat = oSQL.Paramertic.MkParam("@NetTradeRate", SqlDbType.Decimal, dr("TaxRate"), ParameterDirection.Input)
-                Dim pNetRate = oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, dr("TaxRate") + dr("TaxAmt"), ParameterDirection.Input)
+                Dim pNetRate = oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, dr("TaxRate") + (dr("TaxRate") * dr("TaxPercent")) / 100, ParameterDirection.Input)
                 Dim pPrevRate = oSQL.Paramertic.MkParam("@PrevRate", SqlDbType.Decimal, dr("TaxRate"), ParameterDirection.Input)
                 Dim pTaxableAmt = oSQL.Paramertic.MkParam("@TaxableAmt", SqlDbType.Decimal, dr("TaxRate") * dr("qty"), ParameterDirection.Input)
                 ' Net amount adds the line tax to the taxable amount, e.g. 50 × 2 + 18 = 118.
