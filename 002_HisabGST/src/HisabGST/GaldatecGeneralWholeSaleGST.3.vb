@@ -239,7 +239,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     lnTotalStock = oarrList(1)
                 End If
 
-                If Len(lnTotalStock) = 0 Then
+                If lnItemID > 0 AndAlso lnTotalStock = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
@@ -461,6 +461,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
 
 
