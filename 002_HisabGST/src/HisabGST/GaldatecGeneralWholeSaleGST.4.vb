@@ -144,6 +144,8 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, list, -100)
             If CType(list(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(list(2).Value.ToString)
+                e.Cancel = True
+                Exit Sub
             End If
             ' The grid is reloaded for this journal only and ordered by hID, so the line just
             ' saved is the last row that GoRowBottom moves to.
@@ -190,8 +192,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             myReferance = DataMaster.oSQL.Run.GetValue("SELECT referance FROM ItemTran WHERE hID = " & obs.Current("hID").ToString)
 
         Catch ex As Exception
-            ' e.Cancel is not set here, so the edit still goes ahead after an error.
+            ' e.Cancel is set here, so the edit does not go ahead after an error.
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
 
     End Sub
