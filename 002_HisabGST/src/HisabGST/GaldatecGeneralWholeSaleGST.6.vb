@@ -57,9 +57,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     myRow("TaxPercent") = obs1.Current("taxpercent")
                 End If
                 ' Takes only the earliest-expiring batch that still has SaleQty above zero, and
-                ' the whole component quantity is booked to that one batch.
+                ' the whole component quantity is booked to that one batch, so it must cover it.
                 Using rstock As DataTable = oSQL.openQuery("SELECT TOP(1) batch,SaleQty,ExpDt,mrpall,TradeRate,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & r("ChildItemHID").ToString & " ORDER BY ExpDt", -100)
-                    If rstock.Rows.Count > 0 Then
+                    If rstock.Rows.Count > 0 AndAlso rstock.Rows(0).Item("SaleQty") >= r("qty") Then
                         myRow("referance") = rstock.Rows(0).Item("referance").ToString
                         myRow("batch") = rstock.Rows(0).Item("batch").ToString
                         ' The TaxRate column carries the batch's TradeRate. It later serves as the
@@ -89,6 +89,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
             Next
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            Exit Sub
         End Try
         ' Saving runs only after every component has been collected. Each line has its own Try, so
         ' one failed insert does not stop the rest.
@@ -137,7 +138,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 Dim CessPercentParam As SqlParameter = oSQL.Paramertic.MkParam("@CessPercent", SqlDbType.Decimal, 0, ParameterDirection.Input)
                 Dim TradeRateParam As SqlParameter = oSQL.Paramertic.MkParam("@TradeRate", SqlDbType.Decimal, rr("TaxRate"), ParameterDirection.Input)
                 Dim NetTradeRateParam As SqlParameter = oSQL.Paramertic.MkParam("@NetTradeRate", SqlDbType.Decimal, rr("TaxRate"), ParameterDirection.Input)
-                Dim NetRateParam As SqlParameter = oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, rr("TaxRate") + rr("TaxAmt"), ParameterDirection.Input)
+                Dim NetRateParam As SqlParameter = oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, rr("TaxRate") + rr("TaxRate") * rr("TaxPercent") / 100, ParameterDirection.Input)
                 Dim PrevRateParam As SqlParameter = oSQL.Paramertic.MkParam("@PrevRate", SqlDbType.Decimal, rr("TaxRate"), ParameterDirection.Input)
                 ' Equals gross because every discount parameter on this line is zero.
                 Dim TaxableAmtParam As SqlParameter = oSQL.Paramertic.MkParam("@TaxableAmt", SqlDbType.Decimal, rr("TaxRate") * rr("qty"), ParameterDirection.Input)
