@@ -57,7 +57,7 @@ Partial Public Class GaldatecMedicineRetailGST
 
             ' This starts empty with its column layout. It is filled per item once an item is
             ' picked.
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
 
             With Me.dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
@@ -158,7 +158,7 @@ Partial Public Class GaldatecMedicineRetailGST
                     newQty = CDec(myLI(1))
                 End If
 
-                If Len(newQty) = 0 Then
+                If lnItemID > 0 AndAlso newQty = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
@@ -372,6 +372,7 @@ Partial Public Class GaldatecMedicineRetailGST
 
         Catch ex As Exception
             MyError.ViewSingle(ex, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
