@@ -120,8 +120,7 @@ Partial Public Class GaldatecMedicineRetailGST
                 '--------------Taxable Amount & Tax Amount---------------
                 If oOPTION1.SaleTaxType = 0 Then
 
-                    ' Both TaxAfterDiscSales branches build the same taxable value here. Only
-                    ' TaxonFreeSales changes it.
+                    ' Discounts enter the taxable value only with TaxAfterDiscSales.
                     If oOPTION1.TaxAfterDiscSales = True Then
                         ' TaxonFreeSales also taxes free units at the bill rate. Example: qty 10,
                         ' free 2, rate 20 gives 240 before discounts instead of 200.
@@ -135,9 +134,9 @@ Partial Public Class GaldatecMedicineRetailGST
 
                     Else
                         If oOPTION1.TaxonFreeSales Then
-                            TxtTaxableAmt.Text = txtTotQty.Value * txtBillRate.Value + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = txtTotQty.Value * txtBillRate.Value + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            TxtTaxableAmt.Text = txtQty.Value * txtBillRate.Value + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = txtQty.Value * txtBillRate.Value + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
 
                     End If
@@ -195,9 +194,8 @@ Partial Public Class GaldatecMedicineRetailGST
                     txtAddlCessAmt.Text = 0
                 End If
 
-                ' Discounts are already negative here. The additional cess amount is not part of
-                ' net.
-                txtNetAmt.Text = txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value
+                ' Discounts are already negative here.
+                txtNetAmt.Text = txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtAddlCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value
 
                 ' Rate is zero unless both net and total qty are positive, which also avoids
                 ' dividing by zero.
@@ -215,12 +213,13 @@ Partial Public Class GaldatecMedicineRetailGST
                 End If
 
 
-                ' When neither condition holds, the net trade rate keeps its previous value.
+                ' When neither condition holds, the net trade rate is reset to zero.
                 If oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = txtGrossAmt.Value / txtTotQty.Value
                 ElseIf oOPTION1.SaleTaxType = 1 And txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = txtNetAmt.Value / txtTotQty.Value
-
+                Else
+                    txtNetTradeRate.Text = 0
                 End If
 
 
