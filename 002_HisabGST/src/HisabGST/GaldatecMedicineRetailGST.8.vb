@@ -59,7 +59,7 @@ Partial Public Class GaldatecMedicineRetailGST
                         strCo_Code = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
 
                         ' The previous-year lookup needs a company code of exactly three
-                        ' characters. Otherwise obsItemTran keeps its earlier rows.
+                        ' characters. Otherwise obsItemTran is emptied.
                         If Len(strCo_Code.Trim) = 3 Then
                             tmpPrevSaleID = oLookList1.lookList_PreviousSales(_myCustomerID, tmpItemID, strCo_Code, 6)
                             obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & tmpPrevSaleID.ToString, oOPTION1.ConnPreviousYear, Nothing, -100)
@@ -67,6 +67,8 @@ Partial Public Class GaldatecMedicineRetailGST
                     Else
                         obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE 1=0", oOPTION1.ConnPreviousYear, Nothing, -100)
                     End If
+                Else
+                    obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
                 End If
             End If
 
@@ -163,6 +165,8 @@ Partial Public Class GaldatecMedicineRetailGST
                         If Len(strCo_Code.Trim) = 3 Then
                             dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
                                                              "FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", oOPTION1.ConnPreviousYear, Nothing, -100)
+                        Else
+                            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", oOPTION1.ConnPreviousYear, Nothing, -100)
                         End If
                     Else
                         ' When there is no history, an empty query keeps the same columns so the
