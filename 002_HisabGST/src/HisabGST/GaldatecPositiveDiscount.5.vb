@@ -156,9 +156,11 @@ Partial Public Class GaldatecPositiveDiscount
             ' The result is read back by position, with parms(0) as a boolean success flag and
             ' parms(2) as the message text, so the order of the entries in this list matters.
             If CType(parms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
-                ' A failed insert only shows the message; it does not cancel the save, and the
-                ' grid and charts below are still reloaded.
+                ' A failed insert shows the message and cancels the save, so the grid and
+                ' charts below are not reloaded.
                 MessageBox.Show(parms(2).Value.ToString)
+                e.Cancel = True
+                Exit Sub
             End If
 
             ' The grid is reloaded from the database after the insert. Ordering by hID puts the
