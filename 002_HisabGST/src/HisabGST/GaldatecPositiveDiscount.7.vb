@@ -85,8 +85,7 @@ Partial Public Class GaldatecPositiveDiscount
                         Dim a1 As String = ""
                         a1 = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
                         ' Previous-year rows are shown only when co_code1 is exactly three
-                        ' characters after trimming. Otherwise the grid keeps whatever it showed
-                        ' before.
+                        ' characters after trimming. Otherwise the grid is emptied.
                         If Len(a1.Trim) = 3 Then
                             dgvPreviousSales.DataSource =
                         oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
@@ -97,6 +96,15 @@ Partial Public Class GaldatecPositiveDiscount
                                      Nothing,
                                      -100
                                      )
+                        Else
+                            dgvPreviousSales.DataSource =
+                                oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
+                                      "FROM CurrentItemTran " &
+                                      "WHERE 1 = 0",
+                                         oOPTION1.ConnPreviousYear,
+                                         Nothing,
+                                         -100
+                                         )
                         End If
 
                     Else
