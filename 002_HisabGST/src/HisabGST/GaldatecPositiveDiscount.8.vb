@@ -78,7 +78,7 @@ Partial Public Class GaldatecPositiveDiscount
                 ' TOP(1) ordered by ExpDt picks the earliest-expiring batch whose SaleQty is above
                 ' zero.
                 Using SDT2 As DataTable = oSQL.openQuery("SELECT TOP(1) batch,SaleQty,ExpDt,mrpall,TradeRate,referance FROM BatchStockDetails WHERE SaleQty>0 AND ItemID = " & DR4("ChildItemHID").ToString & " ORDER BY ExpDt", -100)
-                    If SDT2.Rows.Count > 0 Then
+                    If SDT2.Rows.Count > 0 AndAlso CDec(SDT2.Rows(0)("SaleQty")) >= CDec(DR4("qty")) Then
                         DR1("referance") = SDT2.Rows(0)("referance").ToString
                         DR1("batch") = SDT2.Rows(0)("batch").ToString
                         DR1("TaxRate") = SDT2.Rows(0)("TradeRate").ToString
@@ -107,6 +107,7 @@ Partial Public Class GaldatecPositiveDiscount
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            Exit Sub
         End Try
 
         ' Each row has its own Try, so a failed insert shows its error and the remaining
@@ -154,7 +155,7 @@ Partial Public Class GaldatecPositiveDiscount
                 Dim param2_26 = oSQL.Paramertic.MkParam("@CessPercent", SqlDbType.Decimal, 0, ParameterDirection.Input)
                 Dim param2_27 = oSQL.Paramertic.MkParam("@TradeRate", SqlDbType.Decimal, DR("TaxRate"), ParameterDirection.Input)
                 Dim param2_28 = oSQL.Paramertic.MkParam("@NetTradeRate", SqlDbType.Decimal, DR("TaxRate"), ParameterDirection.Input)
-                Dim param2_29 = oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, DR("TaxRate") + DR("TaxAmt"), ParameterDirection.Input)
+                Dim param2_29 = oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, DR("TaxRate") + (DR("TaxRate") * DR("TaxPercent") / 100), ParameterDirection.Input)
                 Dim param2_30 = oSQL.Paramertic.MkParam("@PrevRate", SqlDbType.Decimal, DR("TaxRate"), ParameterDirection.Input)
                 Dim param2_31 = oSQL.Paramertic.MkParam("@TaxableAmt", SqlDbType.Decimal, DR("TaxRate") * DR("qty"), ParameterDirection.Input)
                 ' Line value plus tax. With the numbers above this is 50 * 2 + 12 = 112.
