@@ -186,6 +186,7 @@ Partial Public Class GaldatecUnsignedDiscount
             ' here must be appended after them, never inserted in front.
             If CType(obr.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(obr.Item(2).Value.ToString)
+                e.Cancel = True
             End If
             ' Ordering by hID keeps the grid in the same order the navigator walks the lines.
             DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.BussinessOrData)
@@ -199,6 +200,7 @@ Partial Public Class GaldatecUnsignedDiscount
             btnAdd.Focus()
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub oAEM1_OnDel(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnDel
