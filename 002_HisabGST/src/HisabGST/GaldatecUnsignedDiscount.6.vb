@@ -19,7 +19,7 @@ Partial Public Class GaldatecUnsignedDiscount
     Private Sub txtIDiscPer_KeyDown(sender As Object, e As KeyEventArgs) Handles txtIDiscPer.KeyDown
         Try
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     ' Pressing N turns the figure typed here from an amount into a percentage of
                     ' rate times quantity. For example, 50 with rate 100 and quantity 5 gives 50 *
                     ' 100 / 500 = 10.
@@ -113,9 +113,9 @@ Partial Public Class GaldatecUnsignedDiscount
                         End If
                     Else
                         If ModuleMain1.oOPTION1.TaxonFreeSales = True Then
-                            TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
+                            TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
                         Else
-                            TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
+                            TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
                         End If
                     End If
                     ' Tax is the taxable value times the percentage / 100. For example, 1000 at 18
@@ -177,7 +177,7 @@ Partial Public Class GaldatecUnsignedDiscount
                 End If
 
                 ' Net amount adds the signed discount total, so negative discounts reduce it.
-                txtNetAmt.Text = (txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value)
+                txtNetAmt.Text = (txtBillAmount.Value + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtAddlCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value)
                 ' Both checks guard the division. With zero quantity or a non-positive net, the
                 ' net rate is set to 0.
                 If txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
@@ -194,12 +194,14 @@ Partial Public Class GaldatecUnsignedDiscount
                     txtGrossAmt.Text = txtNetAmt.Value
                 End If
 
-                ' When no branch matches, for example zero quantity, the net trade rate keeps its
-                ' previous value.
+                ' When no branch matches, for example zero quantity, the net trade rate is reset to
+                ' zero.
                 If ModuleMain1.oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = (txtGrossAmt.Value / txtTotQty.Value)
                 ElseIf ModuleMain1.oOPTION1.SaleTaxType = 1 And txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = (txtNetAmt.Value / txtTotQty.Value)
+                Else
+                    txtNetTradeRate.Text = 0
                 End If
 
                 ' Profit is the margin per unit over purchase rate times total quantity, free
