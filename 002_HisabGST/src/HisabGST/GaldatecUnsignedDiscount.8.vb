@@ -65,7 +65,7 @@ Partial Public Class GaldatecUnsignedDiscount
                     ' TOP(1) with SaleQty>0 and ORDER BY ExpDt gives the earliest-expiring batch
                     ' that still has stock. Only this one batch is used, and the whole part qty is
                     ' booked against it.
-                    If dt.Rows.Count > 0 Then
+                    If dt.Rows.Count > 0 AndAlso CDec(dt.Rows(0)("SaleQty")) >= CDec(r("qty")) Then
                         dr("referance") = dt.Rows(0)("referance").ToString
                         dr("batch") = dt.Rows(0)("batch").ToString
                         ' The TaxRate column holds the batch TradeRate. It is sent below as bill,
@@ -95,9 +95,9 @@ Partial Public Class GaldatecUnsignedDiscount
                 DtComposit.Rows.Add(dr)
             Next
         Catch ex As Exception
-            ' After an error here, the save loop still runs for the rows built so far, so only
-            ' some parts may be saved.
+            ' After an error here, the fill ends and none of the parts are saved.
             HisabGST.HisabError.clsCommon.ShowError(ex)
+            Exit Sub
         End Try
 
         'save each item  in trans
@@ -151,9 +151,9 @@ Partial Public Class GaldatecUnsignedDiscount
 
                 mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@TradeRate", SqlDbType.Decimal, r("TaxRate"), ParameterDirection.Input))
                 mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@NetTradeRate", SqlDbType.Decimal, r("TaxRate"), ParameterDirection.Input))
-                ' TaxAmt is for the whole qty, not per unit, and it is added to the unit rate
-                ' here.
-                mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, r("TaxRate") + r("TaxAmt"), ParameterDirection.Input))
+                ' TaxAmt is for the whole qty, so it is divided by qty before it is added to the
+                ' unit rate here.
+                mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, r("TaxRate") + r("TaxAmt") / r("qty"), ParameterDirection.Input))
                 mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@PrevRate", SqlDbType.Decimal, r("TaxRate"), ParameterDirection.Input))
                 mySaveParam.Add(DataMaster.oSQL.Paramertic.MkParam("@TaxableAmt", SqlDbType.Decimal, r("TaxRate") * r("qty"), ParameterDirection.Input))
                 ' Taxable amount plus tax, e.g. 50 × 2 + 12 = 112.
