@@ -61,7 +61,7 @@ Public Class ItemGroup
     Private Sub oAEM1_BeforeSave(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim BSflag As Boolean = False
-            If (txtNM.Text.ToString() = "") Then
+            If (txtNM.Text.Trim = "") Then
                 Call oLIB.Msg.Show("Name Blank", Me.Text, , oLIB.Msg.eMsgIcon.StopIcon)
                 BSflag = False
                 txtNM.Focus()
@@ -100,6 +100,7 @@ Public Class ItemGroup
             Me.Refresh()
 
         Catch ex As Exception
+            e.Cancel = True
             Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
@@ -137,6 +138,7 @@ Public Class ItemGroup
             Me.Refresh()
             strhGUID = ""
         Catch ex As Exception
+            e.Cancel = True
             Call HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
@@ -154,6 +156,7 @@ Public Class ItemGroup
                     oSQL.Run.DeleteCommand(tblName, strWhere)
                 Case Else
                     e.Cancel = True
+                    Exit Sub
             End Select
 
             strhGUID = ""
