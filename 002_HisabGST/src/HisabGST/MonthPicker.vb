@@ -45,13 +45,13 @@ Public Class MonthPicker
 
     Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
         ' The period must lie within the company's opening and closing dates.
-        If Date.Parse(dtExpDt.Value.ToString()) < HisabSys.BusinessData.Options.Company.OpeningDt Or Date.Parse(dtExpDt.Value.ToString()) > HisabSys.BusinessData.Options.Company.ClosingDt Then
-            MessageBox.Show("Date beyond limit")
+        If dtExpDt.IsEmpty Then
+            MessageBox.Show("Enter valid period")
             Me.dtExpDt.Focus()
         Else
 
-            If dtExpDt.IsEmpty Then
-                MessageBox.Show("Enter valid period")
+            If Date.Parse(dtExpDt.Value.ToString()) < HisabSys.BusinessData.Options.Company.OpeningDt Or Date.Parse(dtExpDt.Value.ToString()) > HisabSys.BusinessData.Options.Company.ClosingDt Then
+                MessageBox.Show("Date beyond limit")
                 Me.dtExpDt.Focus()
             Else
                 _myChoice = CType(Me.dtExpDt.Value, System.DateTime)
