@@ -113,10 +113,14 @@ Public Class OpenBal
                 oLIB.Msg.Show("Amount Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 V = False
                 txtDrAmt.Focus()
+            ElseIf cboDrSide.SelectedIndex = -1 Then
+                oLIB.Msg.Show("Dr Side Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
+                V = False
+                cboDrSide.Focus()
             Else
                 V = True
             End If
-            ' Cancelling here stops the save when no account is chosen or the amount is zero.
+            ' Cancelling here stops the save when no account or side is chosen or the amount is zero.
             e.Cancel = Not V
         Catch ex As Exception
             HisabGST.HisabError.clsCommon.ShowError(ex)
