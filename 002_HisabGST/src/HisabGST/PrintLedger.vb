@@ -252,6 +252,8 @@ Public Class PrintLedger
             MessageBox.Show("Completed Successfully")
             Close()
         Catch ex As Exception
+            WaitWind.Stop(Nothing)
+            Enabled = True
             clsCommon.ShowError(ex)
         End Try
     End Sub
@@ -273,7 +275,7 @@ Public Class PrintLedger
             oExeTbl.Dispose()
             oExeTbl = Nothing
         Catch ex As Exception
-            clsCommon.ShowError(ex)
+            Throw
         End Try
     End Sub
 
