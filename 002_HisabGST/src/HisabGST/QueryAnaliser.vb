@@ -1,4 +1,5 @@
 Imports HisabSys.DataMaster
+Imports System.Text.RegularExpressions
 
 Namespace HisabGST
 Public Class QueryAnaliser
@@ -42,29 +43,33 @@ Public Class QueryAnaliser
             sql = TextBoxQuery.Text.ToUpper
 
             Dim BlackOut As Integer = 1
-            If InStr(sql, "CREATE") Then
+            If HasWord(sql, "CREATE") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "DROP") Then
+            ElseIf HasWord(sql, "DROP") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "ALTER") Then
+            ElseIf HasWord(sql, "ALTER") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "TRUNCATE") Then
+            ElseIf HasWord(sql, "TRUNCATE") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "COMMENT") Then
+            ElseIf HasWord(sql, "COMMENT") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "RENAME") Then
+            ElseIf HasWord(sql, "RENAME") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "INSERT") Then
+            ElseIf HasWord(sql, "INSERT") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "UPDATE") Then
+            ElseIf HasWord(sql, "UPDATE") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "DELETE") Then
+            ElseIf HasWord(sql, "DELETE") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "LOCK") Then
+            ElseIf HasWord(sql, "LOCK") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "GRANT") Then
+            ElseIf HasWord(sql, "GRANT") Then
                 BlackOut = 1
-            ElseIf InStr(sql, "REVOKE") Then
+            ElseIf HasWord(sql, "REVOKE") Then
+                BlackOut = 1
+            ElseIf HasWord(sql, "EXEC") OrElse HasWord(sql, "EXECUTE") Then
+                BlackOut = 1
+            ElseIf HasWord(sql, "MERGE") Then
                 BlackOut = 1
             Else
                 BlackOut = 0
@@ -78,6 +83,10 @@ Public Class QueryAnaliser
             HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
+
+    Private Shared Function HasWord(ByVal sql As String, ByVal word As String) As Boolean
+        Return Regex.IsMatch(sql, "\b" & word & "\b")
+    End Function
 
     Private Sub btnOpenFile_Click(sender As Object, e As EventArgs) Handles btnOpenFile.Click
         Dim filepath As String = ""
