@@ -338,7 +338,7 @@ Partial Public Class SalesGST
                         Dim QRGenerator As DevExpress.XtraPrinting.BarCode.QRCodeGenerator
                         QRGenerator = New DevExpress.XtraPrinting.BarCode.QRCodeGenerator()
                         barcode.Symbology = QRGenerator
-                        QRGenerator.CompactionMode = QRCodeCompactionMode.Numeric
+                        QRGenerator.CompactionMode = QRCodeCompactionMode.Byte
                         ' Level Q lets a reader recover roughly a quarter of damaged codewords, at
                         ' the cost of a larger symbol.
                         QRGenerator.ErrorCorrectionLevel = QRCodeErrorCorrectionLevel.Q
@@ -358,6 +358,9 @@ Partial Public Class SalesGST
                         ' throws and the Catch below reports it.
                         sPath = HisabSys.SystemData.Master.HisabHome & "photos\" & "billqr.png"
                         bmp.Save(sPath, System.Drawing.Imaging.ImageFormat.Png)
+                        obg.Dispose()
+                        bmp.Dispose()
+                        barcode.Dispose()
                         obsDs.Add(sPath)
 
 
@@ -449,7 +452,7 @@ Partial Public Class SalesGST
                         Dim QRGenerator As DevExpress.XtraPrinting.BarCode.QRCodeGenerator
                         QRGenerator = New DevExpress.XtraPrinting.BarCode.QRCodeGenerator()
                         barcode.Symbology = QRGenerator
-                        QRGenerator.CompactionMode = QRCodeCompactionMode.Numeric
+                        QRGenerator.CompactionMode = QRCodeCompactionMode.Byte
                         QRGenerator.ErrorCorrectionLevel = QRCodeErrorCorrectionLevel.Q
                         QRGenerator.Version = QRCodeVersion.AutoVersion
                         Dim bmp As System.Drawing.Bitmap = New Drawing.Bitmap(barcode.Width, barcode.Height)
@@ -460,6 +463,9 @@ Partial Public Class SalesGST
                         Dim sPath As String = ""
                         sPath = HisabSys.SystemData.Master.HisabHome & "\photos\" & "billqr.png"
                         bmp.Save(sPath, System.Drawing.Imaging.ImageFormat.Png)
+                        obg.Dispose()
+                        bmp.Dispose()
+                        barcode.Dispose()
                         obsDs.Add(sPath)
 
                         Dim UsrID1 As Integer = 0
@@ -532,6 +538,9 @@ Partial Public Class SalesGST
                         Dim sPath As String = ""
                         sPath = HisabSys.SystemData.Master.HisabHome & "\photos\" & "billqr.png"
                         bmp.Save(sPath, System.Drawing.Imaging.ImageFormat.Png)
+                        obg.Dispose()
+                        bmp.Dispose()
+                        barcode.Dispose()
                         obsDs.Add(sPath)
 
                         Dim sNameA As String = ""
