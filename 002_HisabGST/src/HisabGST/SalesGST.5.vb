@@ -202,8 +202,9 @@ Partial Public Class SalesGST
                 frm.myEntryMode = "Sales"
                 Call frm.ShowDialog()
                 Call frm.Close()
-                ' myChoice is read after Close, and the form object still holds the value.
+                ' myChoice is read after Close and before Dispose, while the form object still holds the value.
                 ShowCustomerList = frm.myChoice
+                Call frm.Dispose()
             Catch ex As Exception
                 Call clsCommon.ShowError(ex)
                 ShowCustomerList = 0
@@ -216,6 +217,7 @@ Partial Public Class SalesGST
                 Call frm.ShowDialog()
                 Call frm.Close()
                 ShowCustomerList = frm.myChoice
+                Call frm.Dispose()
             Catch ex As Exception
                 Call clsCommon.ShowError(ex)
                 ShowCustomerList = 0
@@ -430,7 +432,7 @@ Partial Public Class SalesGST
                 ' The credit note's gross amount is negated so the adjustment reduces the invoice;
                 ' a note with grossamt 500 gives an adjustment of -500.
                 Me.txtAdjAmt.Text = -1 * result
-                Me.txtAdjustment.Text = "Adj. Cr Note " + Me.obsPendingCrNote.Current("voucher_id").ToString + " Dated : " + CStr(CType(Me.dtJournalDt.Value, Date))
+                Me.txtAdjustment.Text = "Adj. Cr Note " + Me.obsPendingCrNote.Current("voucher_id").ToString + " Dated : " + CStr(CType(Me.obsPendingCrNote.Current("journal_dt"), Date))
                 ' The chosen credit note's GUID is kept so the adjustment can be tied back to that
                 ' note.
                 Me.lsCrNoteGUID = Me.obsPendingCrNote.Current("JournalGUID").ToString
