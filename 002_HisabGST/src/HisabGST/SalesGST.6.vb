@@ -54,6 +54,8 @@ Partial Public Class SalesGST : Inherits oFormBase
                                 obs2.DataSource = DataMaster.oSQL.openQuery("select * from journal where 1=0", -100)
                             End If
                         Catch ex As Exception
+                            HisabError.clsCommon.ShowError(ex)
+                            Exit Sub
 
                         End Try
 
@@ -103,6 +105,8 @@ Partial Public Class SalesGST : Inherits oFormBase
 
 
                         Catch ex As Exception
+                            HisabError.clsCommon.ShowError(ex)
+                            Exit Sub
 
                         End Try
 
@@ -310,8 +314,8 @@ Partial Public Class SalesGST : Inherits oFormBase
             ldNetAmount = Decimal.Zero
             Dim ilRoundOfAmount As Decimal
             ilRoundOfAmount = Decimal.Zero
-            ' TCS is set only when T6 holds Y (trimmed, any case); it is cleared to 0 only when
-            ' the lookup returns Nothing.
+            ' TCS is set only when T6 holds Y (trimmed, any case); otherwise it is cleared to 0.
+            txttcs.Text = 0
             If Not lsCessApplicable Is Nothing Then
                 If Len(lsCessApplicable.ToString.Trim) > 0 Then
                     If lsCessApplicable.ToString.Trim.ToUpper = "Y" Then
