@@ -88,19 +88,20 @@ Partial Public Class SalesOrderTranGST
                     Else
                         If oOPTION1.TaxonFreeSales = True Then
                             'TaxOn Total Quanatity
-                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
                             'TaxOn Paid Quanatity
-                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
 
                     txtTaxAmt.Text = (TxtTaxableAmt.Value * TxtTaxPercent.Value) * CDbl(0.01)
                 ElseIf oOPTION1.SaleTaxType = 1 Then
                     '-------------------------TaxMrp Items---------------------------
+                    TxtTaxableAmt.Text = 0
                     If oOPTION1.TaxAfterDiscSales = True Then
-                        ' With an MRP of zero the taxable amount is not recomputed and keeps its
-                        ' last value, but the tax below is still worked from it.
+                        ' With an MRP of zero the taxable amount is not recomputed and stays at
+                        ' zero, so the tax below is zero as well.
                         If txtMrpAll.Value > 0 Then
                             If oOPTION1.TaxonFreeSales = True Then
                                 ' The MRP is divided by the item's ConversionRatio to get a
@@ -156,7 +157,7 @@ Partial Public Class SalesOrderTranGST
 
 
                 '<---------- Last Calculations -->
-                txtNetAmt.Text = CDbl(txtBillAmount.Value) + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value
+                txtNetAmt.Text = CDbl(txtBillAmount.Value) + txtTaxAmt.Value + txtTotDiscAmt.Value + txtCessAmt.Value + txtAddlCessAmt.Value + txtNccdAmt.Value + txtTaxSuff.Value
 
                 ' Returns zero instead of dividing when the net amount or the total quantity is
                 ' not positive.
