@@ -154,6 +154,7 @@ Namespace HisabGST
                 ' added below, or these indexes point at the wrong values.
                 If CType(oPara(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                     MessageBox.Show(oPara(2).Value.ToString)
+                    e.Cancel = True
                 Else
 
                 End If
@@ -162,6 +163,7 @@ Namespace HisabGST
                 btnAdd.Focus()
             Catch ex As Exception
                 MyError.ViewSingle(ex)
+                e.Cancel = True
             End Try
         End Sub
 
@@ -381,10 +383,10 @@ Namespace HisabGST
 
             Try
                 If e.KeyCode = Keys.N Then
-                    If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                    If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                         ' Pressing N turns an amount typed in the item discount box into a percent
                         ' of rate times quantity. For example, 50 on rate 100 and qty 10 gives 5.
-                        ' It runs only when both the typed value and the rate are positive.
+                        ' It runs only when the typed value, the rate and the quantity are positive.
                         txtIDiscPer.Text = ((txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value))
                         txtIDiscPer.Select(Len(txtIDiscPer.Text), 0)
                         txtTDiscPer.Focus()
