@@ -41,8 +41,7 @@ Public Class StockTransferDetails
     Dim lsBinGUID As String
     Dim lnDr_side, lncreate_user As Integer
     ''' <summary>
-    ''' Starts at 1 so the division in fillvalue has a divisor before tagItems sets the item's
-    ''' ratio.
+    ''' Starts at 1 until tagItems or fillvalue reads the item's ratio.
     ''' </summary>
     Dim lnConversionRatio As Decimal = 1D
     Dim lnTotProfit As Decimal = 0D
@@ -161,6 +160,7 @@ Public Class StockTransferDetails
                     obs1.DataSource = oSQL.openQuery("SELECT * FROM ItemsList WHERE 1 = 0", -100)
                     myitemGUid = ""
                     oAEM1.PerformCancel()
+                    Exit Sub
                 End If
                 ' Setting SelectedValue pushes the item into obs through the itemGUID binding,
                 ' even though the combo itself is disabled.
@@ -227,11 +227,12 @@ Public Class StockTransferDetails
                 fillvalue()
                 mysave = True
             End If
-            ' Cancels the save unless one branch set mysave. An exception before this line leaves
-            ' e.Cancel as it was.
+            ' Cancels the save unless one branch set mysave. An exception before this line cancels
+            ' the save in the Catch.
             e.Cancel = Not mysave
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -368,11 +369,11 @@ Public Class StockTransferDetails
     End Sub
 
     Private Sub lblItem_DoubleClick(sender As Object, e As EventArgs) Handles lblItem.DoubleClick
-        Dim myItemGUID As Integer = 0
+        Dim myItemGUID As String = ""
         If cboItem.SelectedItem Is Nothing Then
-            myItemGUID = 0
+            myItemGUID = ""
         Else
-            myItemGUID = cboItem.SelectedValue
+            myItemGUID = cboItem.SelectedValue.ToString()
         End If
 
         Try
@@ -383,8 +384,8 @@ Public Class StockTransferDetails
 
                 Case 1
                     Dim myform As New frmItems1()
-                    If myItemGUID > 0 Then
-                        myform.myItemid = myItemGUID
+                    If myItemGUID <> "" Then
+                        myform.myItemid = obs1.Current("hID")
                     End If
                     myform.ShowDialog()
                     myform.Dispose()
@@ -396,9 +397,9 @@ Public Class StockTransferDetails
 
             'populate combobox
             cboItem.DataSource = oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm")
-            ' Restores the earlier selection after the combo list is reloaded. 0 means no item was
-            ' selected.
-            If myItemGUID = 0 Then
+            ' Restores the earlier selection after the combo list is reloaded. An empty value means
+            ' no item was selected.
+            If myItemGUID = "" Then
                 cboItem.SelectedIndex = -1
             Else
                 cboItem.SelectedValue = myItemGUID
@@ -442,8 +443,9 @@ Public Class StockTransferDetails
             lsmybatch = txtMyBatch.Text.ToString()
             lnTotSaleQty = txtTotSaleQty.Value
             ' Converts the entered sale-unit quantity with the item's ratio. For example, 24 with
-            ' a ratio of 12 gives 2. A ratio of 0 throws, and the Catch reports it before the
-            ' remaining fields are set.
+            ' a ratio of 12 gives 2. A ratio of 0 throws before the remaining fields are set, and
+            ' BeforeSave reports it and cancels the save.
+            lnConversionRatio = obs1.Current("ConversionRatio")
             lnqty = lnTotSaleQty / lnConversionRatio
             lnfreeqty = 0
             lntotqty = lnqty
@@ -459,7 +461,7 @@ Public Class StockTransferDetails
             lnDr_side = 0
             lncreate_user = oLIB.update_by
         Catch ex As Exception
-            clsCommon.ShowError(ex)
+            Throw
         End Try
     End Sub
 
@@ -471,7 +473,9 @@ Public Class StockTransferDetails
             f.Close()
             ' myChoice is read after Close. A dialog closed without a choice yields its default
             ' value.
-            Return f.myChoice
+            Dim lnChoice As Integer = f.myChoice
+            f.Dispose()
+            Return lnChoice
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
