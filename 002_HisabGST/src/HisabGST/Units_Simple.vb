@@ -74,7 +74,7 @@ Public Class Units_Simple
 
             ' Name is checked before symbol, so only the first blank field is reported and
             ' focused. Either blank cancels the save.
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 tmpValid = False
                 txtNM.Focus()
@@ -116,12 +116,14 @@ Public Class Units_Simple
             Dim tmpSuccess As SqlTypes.SqlBoolean = pc(0).SqlValue
             If tmpSuccess = False Then
                 MessageBox.Show(pc(2).Value.ToString())
+                e.Cancel = True
             Else
 
             End If
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -156,6 +158,7 @@ Public Class Units_Simple
             Dim tmpSuccess As SqlTypes.SqlBoolean = pc(0).SqlValue
             If tmpSuccess = False Then
                 MessageBox.Show(pc(2).Value.ToString())
+                e.Cancel = True
             Else
 
             End If
@@ -163,6 +166,7 @@ Public Class Units_Simple
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -181,8 +185,9 @@ Public Class Units_Simple
                 DataMaster.oSQL.Run.DeleteCommand("Units", oLIB.GetExpr("hID", tmpID))
             Else
                 e.Cancel = True
+                Exit Sub
             End If
-            ' This runs after either answer, so a No also reloads the list and moves the selection
+            ' This runs only after a Yes, reloading the list and moving the selection
             ' to the last unit. tmpID is reset to 0 here.
             tmpID = Nothing
             RefreshList()
