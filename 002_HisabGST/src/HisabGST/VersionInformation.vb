@@ -32,7 +32,7 @@ Public Class VersionInformation
         Select Case str1
             Case "5.1"
                 Return "Windows XP"
-            Case "5.3"
+            Case "5.2"
                 Return "Windows 2003 (SERVER)"
             Case "6.0"
                 Return "Windows Vista"
