@@ -1677,7 +1677,7 @@ Partial Class aMDIParent_SQL
         'ViewOptionsToolStripMenuItem
         '
         Me.ViewOptionsToolStripMenuItem.Name = "ViewOptionsToolStripMenuItem"
-        Me.ViewOptionsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
+        Me.ViewOptionsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
         Me.ViewOptionsToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
         Me.ViewOptionsToolStripMenuItem.Text = "View Options..."
         '
