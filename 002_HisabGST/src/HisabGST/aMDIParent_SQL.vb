@@ -8,9 +8,10 @@ Partial Public Class aMDIParent_SQL
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close() : GC.Collect()
     End Sub
-    Private Sub aMDIParent_SQL_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The clock stops only when some other handler has already set Cancel to True.
-        If e.Cancel Then DClock.Stop()
+    Private Sub aMDIParent_SQL_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' The clock stops once the window has closed, so a close that is cancelled (the exit
+        ' question answered No) leaves it running.
+        DClock.Stop()
     End Sub
     Private Sub aMDIParent_MAIN_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
