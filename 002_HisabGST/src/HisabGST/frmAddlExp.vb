@@ -167,10 +167,10 @@ Public Class frmAddlExp
     Private Sub oAEM1_OnAddEdit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If (oAEM1.addmode) Then
-                ' All comparisons are strict. A default date equal to the opening or closing date
-                ' matches no branch, so the date control keeps its previous value. A default
+                ' The first check includes both boundaries. A default date equal to the opening or
+                ' closing date is used as is. A default
                 ' inside the period is used as is; one outside is clamped to the nearer boundary.
-                If (SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt) Then
+                If (SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt) Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf (SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt) Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
@@ -277,6 +277,7 @@ Public Class frmAddlExp
             ' be inserted ahead of those positions.
             If (CType(myparam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
                 MessageBox.Show(myparam(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
@@ -301,6 +302,7 @@ Public Class frmAddlExp
             RecNavigator1.DeRefresh()
         Catch ex As Exception
             ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub oAEM1_BeforeEdit(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.BeforeEdit
@@ -367,6 +369,7 @@ Public Class frmAddlExp
 
             If (CType(myparam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
                 MessageBox.Show(myparam(2).Value.ToString)
+                e.Cancel = True
             End If
             If obs.Count > 0 Then
 
