@@ -280,7 +280,7 @@ Public Class frmBACKUP
     Public Sub ChooseFolder()
         If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' txtSavePath is disabled, so this is the only way it changes from its load value.
-            txtSavePath.Text = oLIB.AddBs(FolderBrowserDialog1.SelectedPath.ToString & "BACKUP\" & SystemData.Company.Master.Info.Code)
+            txtSavePath.Text = oLIB.AddBs(oLIB.AddBs(FolderBrowserDialog1.SelectedPath.ToString) & "BACKUP\" & SystemData.Company.Master.Info.Code)
         End If
     End Sub
     Private Sub CButton1_Click(sender As System.Object, e As System.EventArgs) Handles CButton1.Click
