@@ -407,7 +407,7 @@ Public Class frmBalanceSheet
 
             If totalCurrentLiabilities <> 0 Then
                 Dim row As DataRow = dtTotalGroup.NewRow
-                row.Item("SubHead") = "Loans"
+                row.Item("SubHead") = "Current Liabilities"
                 row.Item("SubHeadValue") = totalCurrentLiabilities
                 dtTotalGroup.Rows.Add(row)
             End If
