@@ -415,7 +415,8 @@ Public Class frmBatchSearchNew
                         Next
                     End If
 
-                    DataGridView1.DataSource = dtblCurrentItemTranAll
+                    obsCurrentItemTran.DataSource = dtblCurrentItemTranAll
+                    DataGridView1.DataSource = obsCurrentItemTran
 
                     dtblCurrentItemTran.Dispose()
                     dtblCurrentItemTran = Nothing
@@ -435,7 +436,7 @@ Public Class frmBatchSearchNew
                     dtblCurrentItemTranAll.Dispose()
                     dtblCurrentItemTranAll = Nothing
                 Else
-                    ' Only this single-database path binds the grid through obsCurrentItemTran.
+                    ' Both paths bind the grid through obsCurrentItemTran.
                     ' The Enter and double-click handlers on the grid take hID and journalguid
                     ' from that source's current row.
                     obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", CType(5, HisabSys.eConnString), -100)
@@ -455,7 +456,7 @@ Public Class frmBatchSearchNew
             If e.KeyChar = ChrW(Keys.Enter) Then
                 If obsBatchList.Count > 0 Then
                     If ChkBox1.Checked = True Then
-                        obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,'olditemtran' as journalguid,hID from currentitemtran1 where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", oOPTION1.ConnPreviousYear, Nothing, -100)
+                        BatchList1_DoubleClick(sender, EventArgs.Empty)
                     Else
                         obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", CType(5, HisabSys.eConnString), -100)
                     End If
