@@ -192,6 +192,8 @@ Public Class frmBillDueList
             Label1.ForeColor = Color.Red
             If GridView1.RowCount > GridView1.SelectedRowsCount Then
                 btnExit.Enabled = False
+            Else
+                btnExit.Enabled = True
             End If
         Else
             Label1.ForeColor = Color.Green
