@@ -176,12 +176,13 @@ Public Class frmBillPaymentList
         End If
 
         ' The button is disabled while the ticked total is below the remainder. When every row is
-        ' ticked, its state is left as it was, so a payment larger than all dues can still be
-        ' saved.
+        ' ticked, it is enabled, so a payment larger than all dues can still be saved.
         If Amount_to_paid > amounttoSave Then
             Label1.ForeColor = System.Drawing.Color.Red
             If GridView1.RowCount > GridView1.SelectedRowsCount Then
                 btnExit.Enabled = False
+            Else
+                btnExit.Enabled = True
             End If
         Else
             Label1.ForeColor = System.Drawing.Color.Green
