@@ -14,10 +14,13 @@ Public Class frmDashBoard
 
     Private Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
         ' Every query feeds a label directly. If one query throws, the remaining queries do not
-        ' run. Labels already filled keep their new values, and the rest keep their old text.
+        ' run. Labels already filled keep their new values, and the rest show zero.
         Try
             Dim oData As DataTable = Nothing
             Dim sSql As String = ""
+            LabelSp2.Text = "0" : LabelSp3.Text = "0" : LabelSp4.Text = "0" : LabelSp5.Text = "0"
+            LabelSp7.Text = "0" : LabelSp8.Text = "0" : LabelSp9.Text = "0" : LabelSp19.Text = "0"
+            LabelSp13.Text = "0" : LabelSp14.Text = "0" : LabelSp15.Text = "0" : LabelSp17.Text = "0"
 
 
             'Sale Information TotalBill, GrossAmt, NetSales, NetPurchase
@@ -27,7 +30,7 @@ Public Class frmDashBoard
 
             ' Between is inclusive at both ends, and ToShortDateString drops the pickers' time of
             ' day, so whole days are compared. An aggregate over no rows gives one row of NULLs,
-            ' and a NULL leaves its label showing the earlier text.
+            ' and a NULL leaves its label at the zero set before the queries run.
             oData = oSQL.openQuery(sSql)
             If oData.Rows.Count > 0 Then
                 If Not IsDBNull(oData.Rows(0)("TotalBill")) Then
@@ -150,7 +153,7 @@ Public Class frmDashBoard
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
