@@ -214,7 +214,7 @@ Partial Public Class frmDischarge
         ' Nothing leaves the navigator where it was.
         If cboPatient.SelectedValue > 0 Then
             Dim R_ID As Object
-            R_ID = DataMaster.oSQL.Run.GetValue("SELECT hID FROM acclist where hID =" + _myAccID.ToString)
+            R_ID = DataMaster.oSQL.Run.GetValue("SELECT hID FROM discharge where accID =" + _myAccID.ToString)
             If R_ID IsNot Nothing Then
                 With RecNavigator1
                     .GotoID(R_ID)
