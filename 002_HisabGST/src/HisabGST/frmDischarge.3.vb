@@ -20,7 +20,10 @@ Partial Public Class frmDischarge
             ' Takes the certificate number of the most recently inserted row (highest hID) and
             ' adds one. If the last row holds 57, this one gets 58. Int drops any fraction before
             ' the addition.
-            txtCertificateNo.Text = Int(oSQL.Run.GetValue("SELECT TOP 1 CertificateNo FROM discharge ORDER BY hID DESC")) + 1
+            ' With no rows yet, counting starts from 0.
+            Dim _lastNo As Object = oSQL.Run.GetValue("SELECT TOP 1 CertificateNo FROM discharge ORDER BY hID DESC")
+            If _lastNo Is Nothing OrElse IsDBNull(_lastNo) Then _lastNo = 0
+            txtCertificateNo.Text = Int(_lastNo) + 1
 
         End If
 
@@ -117,9 +120,10 @@ Partial Public Class frmDischarge
             Dim _Liqu As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@Liqu", SqlDbType.NVarChar, TxtLiqu.Text.ToString, ParameterDirection.Input)
             Dim _Diet As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@Diet", SqlDbType.VarChar, cboDiet.Text.ToString, ParameterDirection.Input)
 
-            ' @Weeks is an Int built from the combo's text. Text that is not a whole number fails
-            ' when the command runs and ends up in the Catch below.
-            Dim _Weeks As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@Weeks", SqlDbType.Int, cboWeeks.Text.ToString, ParameterDirection.Input)
+            ' @Weeks is an Int built from the combo's text as a whole number, or NULL when the text
+            ' is empty or not a whole number.
+            Dim weeksValue As Integer
+            Dim _Weeks As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@Weeks", SqlDbType.Int, If(Integer.TryParse(cboWeeks.Text, weeksValue), CObj(weeksValue), DBNull.Value), ParameterDirection.Input)
             Dim _Review As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@Review", SqlDbType.VarChar, cboReview.Text.ToString, ParameterDirection.Input)
 
 
@@ -194,13 +198,15 @@ Partial Public Class frmDischarge
             ' to the user. A true flag needs no further action here.
             If CType(_Params(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(_Params(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
         Catch ex As Exception
             ' Any failure, from building a parameter through running the procedure, is reported
-            ' here rather than left to reach the caller.
+            ' here rather than left to reach the caller, and the save is cancelled.
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
 
     End Sub
