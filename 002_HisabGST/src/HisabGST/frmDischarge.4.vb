@@ -106,9 +106,10 @@ Partial Public Class frmDischarge
             Dim TxtLiqu_param As SqlParameter = oSQL.Paramertic.MkParam("@Liqu", SqlDbType.NVarChar, TxtLiqu.Text.ToString, ParameterDirection.Input)
             Dim cboDiet_param As SqlParameter = oSQL.Paramertic.MkParam("@Diet", SqlDbType.VarChar, cboDiet.Text.ToString, ParameterDirection.Input)
 
-            ' The weeks text is handed over unchanged to an Int parameter, so only numeric text
-            ' fits this slot.
-            Dim cboWeeks_param As SqlParameter = oSQL.Paramertic.MkParam("@Weeks", SqlDbType.Int, cboWeeks.Text.ToString, ParameterDirection.Input)
+            ' The weeks text goes to an Int parameter as a whole number, or as NULL when it is
+            ' empty or not a whole number.
+            Dim weeksValue As Integer
+            Dim cboWeeks_param As SqlParameter = oSQL.Paramertic.MkParam("@Weeks", SqlDbType.Int, If(Integer.TryParse(cboWeeks.Text, weeksValue), CObj(weeksValue), DBNull.Value), ParameterDirection.Input)
             Dim cboReview_param As SqlParameter = oSQL.Paramertic.MkParam("@Review", SqlDbType.VarChar, cboReview.Text.ToString, ParameterDirection.Input)
 
             oParam.Add(txtCertificateNo_param)
@@ -185,13 +186,15 @@ Partial Public Class frmDischarge
             ' is read from the third slot. On success nothing is shown.
             If CType(oParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam(2).Value.ToString)
+                e.Cancel = True
             Else
             End If
 
         Catch ex As Exception
-            ' Failures are reported here, but e.Cancel is left unset, unlike the No branch in
+            ' Failures are reported here, and e.Cancel is set, like the No branch in
             ' OnDel.
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
 
     End Sub
