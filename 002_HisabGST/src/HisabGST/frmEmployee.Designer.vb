@@ -72,7 +72,7 @@ Partial Class frmEmployee
         Me.Label5.AutoSize = True
         Me.Label5.FillColor.FillColor = System.Drawing.Color.Empty
         Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label5.Location = New System.Drawing.Point(7, 256)
+        Me.Label5.Location = New System.Drawing.Point(7, 42)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(156, 24)
         Me.Label5.StatusBarText.StatusBarText = Nothing
@@ -294,7 +294,7 @@ Partial Class frmEmployee
         Me.Label7.AutoSize = True
         Me.Label7.FillColor.FillColor = System.Drawing.Color.Empty
         Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label7.Location = New System.Drawing.Point(7, 42)
+        Me.Label7.Location = New System.Drawing.Point(7, 256)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(109, 24)
         Me.Label7.StatusBarText.StatusBarText = Nothing
