@@ -184,9 +184,8 @@ Public Class frmEmployee
     Private Sub oAEM1_BeforeSave(sender As Object, e As ComponentModel.CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim bIsReturn = False
-            ' Only an exactly empty name is rejected. A name made only of spaces gets through here
-            ' and is saved trimmed to empty.
-            If txtNM.Text.ToString = "" Then
+            ' A name that is empty or made only of spaces is rejected.
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Information)
                 bIsReturn = False
                 txtNM.Focus()
