@@ -126,8 +126,7 @@ Public Class frmFileBank
             objRow4.Item("DEL") = False
             dt.Rows.Add(objRow4)
             dt.AcceptChanges()
-            Dim connection As SqlConnection
-            connection = New SqlConnection(sconstr)
+            Using connection As New SqlConnection(sconstr)
             Dim parameters(3) As SqlParameter
             parameters(0) = New SqlParameter
             With parameters(0)
@@ -159,18 +158,20 @@ Public Class frmFileBank
                 .Size = 100
                 .Value = DBNull.Value
             End With
-            Dim command As New SqlCommand
+            Using command As New SqlCommand
             command.Parameters.AddRange(parameters)
             connection.Open()
             command.Connection = connection
             command.CommandText = "USP_FILE_INSER_DELETE"
             command.CommandType = CommandType.StoredProcedure
             command.ExecuteNonQuery()
+            End Using
             If parameters(1).Value = False Then
                 MessageBox.Show(parameters(3).Value, "Errpr", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Success")
             End If
+            End Using
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
