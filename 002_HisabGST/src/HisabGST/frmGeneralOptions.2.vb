@@ -135,7 +135,9 @@ Partial Public Class frmGeneralOptions
             cboLenearType.SetBind(obs, "bk_fillLinType", "SelectedIndex")
             ' This working colour set starts from the saved row. The colour buttons change this
             ' copy, and the stored options stay as they were until saved.
-            WallbackColor_v = New tWallColor(SystemData.Company.Master.CurCode, obs.Current("bk_fillType"), obs.Current("bk_fillLinType"), obs.Current("bk_coloSolid"), obs.Current("bk_coloA"), obs.Current("bk_coloB"), obs.Current("bk_coloC"))
+            If obs.Current IsNot Nothing Then
+                WallbackColor_v = New tWallColor(SystemData.Company.Master.CurCode, obs.Current("bk_fillType"), obs.Current("bk_fillLinType"), obs.Current("bk_coloSolid"), obs.Current("bk_coloA"), obs.Current("bk_coloB"), obs.Current("bk_coloC"))
+            End If
 
             btnWallPaper.FillColor.FillType = 0
             btnWallpaperRemove.FillColor.FillType = 0
