@@ -106,6 +106,7 @@ Partial Public Class frmGeneralOptions
             LocalUsrRole.ResetByCompanyChanged()
             Me.Refresh()
         Catch ex As Exception
+            e.Cancel = True
             MyError.Show(ex, True)
         End Try
     End Sub
