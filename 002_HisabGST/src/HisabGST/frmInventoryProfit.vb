@@ -38,7 +38,7 @@ Public Class frmInventoryProfit
             ' Lets Escape reach the form's KeyPress while the grid has focus.
             Me.KeyPreview = True
             ' Column names come from the view itself and become the grid captions.
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM InventoryProfit ORDER BY 'Item Name'", 5000)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM InventoryProfit ORDER BY [Item Name]", 5000)
             ' With no rows the grid keeps no data source, so the find panel and footer have
             ' nothing to work on.
             If obs.Count > 0 Then Me.GridControl1.DataSource = obs
