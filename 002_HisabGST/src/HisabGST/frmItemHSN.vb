@@ -70,19 +70,19 @@ Public Class frmItemHSN
                     oSQLu.SETc = GetExpr("HSN", dr("NewHSN").ToString().Trim)
                     ' Matching on TaxID as well means a code used under two rates is renamed
                     ' separately by each row.
-                    oSQLu.WHEREc = "ltrim(rtrim(hsn))=" & dr("hsn").ToString.Trim.ToSave & " And TaxID=" & dr("TaxID").ToString
+                    oSQLu.WHEREc = "ltrim(rtrim(hsn))=" & dr("hsn").ToString.Trim.ToSave & If(IsDBNull(dr("TaxID")), " And (TaxID is null or TaxID not in (select hID from ListMaster WHERE underGroupID=8 and hID is not null))", " And TaxID=" & dr("TaxID").ToString)
                     DataMaster.oSQL.Run.UpdateCommand(oSQLu.GetSql, eConnString.BussinessOrData)
                     Dim intCnt As Integer = DataMaster.oSQL.Run.GetCount("ItemHSN",
                                                           "hsn",
                                                           eConnString.BussinessOrData,
-                                                          "hsn= " & CStr(dr("hsn").ToString.Trim.ToSave))
+                                                          "hsn= " & CStr(dr("NewHSN").ToString.Trim.ToSave))
                     If intCnt > 0 Then
                         oSQLu.TABLEc = "ItemHSN"
-                        oSQLu.SETc = GetExpr("description", dr("nm").ToString.Trim) & "," & GetExpr("gstpercent", dr("TaxPercent").ToString.Trim, eDataType.Numeric)
+                        oSQLu.SETc = GetExpr("description", dr("nm").ToString.Trim) & "," & GetExpr("gstpercent", If(IsDBNull(dr("TaxPercent")), "NULL", dr("TaxPercent").ToString.Trim), eDataType.Numeric)
                         oSQLu.WHEREc = "ltrim(rtrim(hsn))=" & dr("NewHSN").ToString.Trim.ToSave
                         DataMaster.oSQL.Run.UpdateCommand(oSQLu.GetSql, eConnString.BussinessOrData)
                     Else
-                        DataMaster.oSQL.Run.InsertCommand("ItemHSN", "hsn,description,gstpercent", dr("NewHSN").ToString.Trim.ToSave & "," & dr("nm").ToString.Trim.ToSave & "," & dr("TaxPercent").ToString, eConnString.BussinessOrData)
+                        DataMaster.oSQL.Run.InsertCommand("ItemHSN", "hsn,description,gstpercent", dr("NewHSN").ToString.Trim.ToSave & "," & dr("nm").ToString.Trim.ToSave & "," & If(IsDBNull(dr("TaxPercent")), "NULL", dr("TaxPercent").ToString), eConnString.BussinessOrData)
                     End If
                 Next
 
