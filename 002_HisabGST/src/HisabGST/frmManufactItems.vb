@@ -120,11 +120,11 @@ Public Class frmManufactItems
         Try
             Dim bln As Boolean = False
 
-            If txtNM.Text.ToString() = "" Then
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 bln = False
                 txtNM.Focus()
-            ElseIf cboTaxType.SelectedValue < 0 Then
+            ElseIf cboTaxType.SelectedValue Is Nothing OrElse cboTaxType.SelectedValue < 0 Then
                 oLIB.Msg.Show("Taxtype Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 bln = False
                 cboTaxType.Focus()
@@ -312,7 +312,7 @@ Public Class frmManufactItems
         Try
             If obs.Count > 0 Then
                 ' CInt makes the id an integer before it is joined into the SQL text.
-                Dim recount As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE hID = " & CInt(obs.Current("hID")), CType(5, HisabSys.eConnString))
+                Dim recount As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE itemID = " & CInt(obs.Current("hID")), CType(5, HisabSys.eConnString))
                 If recount > 0 Then
                     oLIB.Msg.Show("Transaction present delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                     e.Cancel = True
