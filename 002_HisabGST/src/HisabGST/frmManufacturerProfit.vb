@@ -34,7 +34,7 @@ Public Class frmManufacturerProfit
             ' Lets the form see keys before the focused grid does, so Escape closes it even while
             ' the grid has focus.
             Me.KeyPreview = True
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM InventoryProfit ORDER BY 'Item Name'", 5000)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT * FROM InventoryProfit ORDER BY [Item Name]", 5000)
             ' With no rows the grid stays unbound, so no columns appear.
             If obs.Count > 0 Then GridControl1.DataSource = obs
 
