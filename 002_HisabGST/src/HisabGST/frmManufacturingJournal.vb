@@ -505,13 +505,9 @@ Public Class frmManufacturingJournal
     Private Sub RecNavigator1_AfterNavigation(e As CancelEventArgs) Handles RecNavigator1.AfterNavigation
         If obs.Count > 0 Then
             obsInputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 0 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.BussinessOrData, -100)
-            If obsInputItems.Count > 0 Then
-                DataGridView1.DataSource = obsInputItems
-            End If
+            DataGridView1.DataSource = obsInputItems
             obsOutputItems.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE dr_side = 1 and journalGUID = " & oLIB.Strings.ToSave(obs.Current("journalGUID")) & " Order By hID", eConnString.BussinessOrData, -100)
-            If obsOutputItems.Count > 0 Then
-                DataGridView2.DataSource = obsOutputItems
-            End If
+            DataGridView2.DataSource = obsOutputItems
             Dim strsql As String = ""
             strsql = "select rtrim(DebitAC.nm) as DebitAcName,amount,journal.hID 
                         from journal 
