@@ -53,7 +53,7 @@ Partial Public Class frmMfgInput
             DataGridView1.GoRowBottom()
             ' The grid starts empty with its column layout in place. ShowDgvPreviousSales fills it
             ' once an item is chosen.
-            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
+            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData, -100)
             With dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
                 .ReadOnly = True
@@ -173,7 +173,7 @@ Partial Public Class frmMfgInput
                     lnStock = alArrEditMode(1)
                 End If
 
-                If Len(lnStock) = 0 Then
+                If lnItemID > 0 AndAlso lnStock = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Focus()
