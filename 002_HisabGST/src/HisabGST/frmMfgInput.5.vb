@@ -14,11 +14,11 @@ Partial Public Class frmMfgInput
 
         Try
             Dim myDataTable As DataTable = Nothing
-            ' HAVING tests the item's total SaleQty, not each MRP's own stock, so an MRP whose
-            ' batches are all sold out is still counted while the item as a whole has stock left.
-            CountDifferentMREP = oSQL.Run.GetValue("SELECT count(distinct(mrpall)) as CountDifferentMREP FROM BatchStockDetails WHERE ItemID = " & tmpItemID.ToString & "
-                                                                    GROUP BY ItemID
-                                                                    having SUM(SaleQty)>0")
+            ' HAVING tests each MRP's own SaleQty, so an MRP whose batches are all sold out is
+            ' not counted.
+            CountDifferentMREP = oSQL.Run.GetValue("SELECT count(*) as CountDifferentMREP FROM (SELECT mrpall FROM BatchStockDetails WHERE ItemID = " & tmpItemID.ToString & "
+                                                                    GROUP BY mrpall
+                                                                    having SUM(SaleQty)>0) AS m")
 
         Catch ex As Exception
 
