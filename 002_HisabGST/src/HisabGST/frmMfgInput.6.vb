@@ -256,6 +256,7 @@ Partial Public Class frmMfgInput
 
                 obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE hID =" & ITranID.ToString, eConnString.BussinessOrData)
             Else
+                obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM CurrentItemTran WHERE 1=0", eConnString.BussinessOrData)
                 ' An empty previous-year connection string skips the previous-year lookup
                 ' entirely.
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
@@ -363,6 +364,7 @@ Partial Public Class frmMfgInput
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     tmpPrevItem = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
                     If tmpPrevItem > 0 Then
+                        dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", eConnString.BussinessOrData)
                         Dim tmpCoID As String = ""
                         tmpCoID = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
                         If Len(tmpCoID.Trim) = 3 Then
