@@ -184,7 +184,7 @@ Partial Public Class frmOpenStockMedicine
 
                 End If
 
-                Dim lnCurrentCount As Integer
+                Dim lnCurrentCount As Integer = ParamSql.OpenTable("SELECT COUNT(itemID) FROM CurrentItemTran WHERE dr_side=1 AND ItemID = @ItemID", oSQL.Paramertic.MkParam("@ItemID", SqlDbType.Int, lnItemID)).Rows(0)(0)
                 Dim lncount As Integer
                 Dim lnItemTranID As Integer
                 Dim lnbatch As String = ""
@@ -193,7 +193,9 @@ Partial Public Class frmOpenStockMedicine
                     lnItemTranID = oLookList1.lookList_CurrentPurchaseItemGUID(lnItemID, 6)
 
                     obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE hID =" & lnItemTranID.ToString)
-                    lnbatch = obsItemTran.Current("batch")
+                    If obsItemTran.Count > 0 Then
+                        lnbatch = obsItemTran.Current("batch")
+                    End If
 
                 Else
 
@@ -213,7 +215,9 @@ Partial Public Class frmOpenStockMedicine
                             End If
 
                             obsItemTran.DataSource = oSQL.openQuery("SELECT hID,batch,BillRate,tradeRate,mrpall,TradeDiscPercent,expdt,idiscPercent FROM CurrentItemTran WHERE hID =" & lnItemTranID.ToString, oOPTION1.ConnPreviousYear)
-                            lnbatch = obsItemTran.Current("batch")
+                            If obsItemTran.Count > 0 Then
+                                lnbatch = obsItemTran.Current("batch")
+                            End If
                         Else
                             ' WHERE 1 = 0 returns no rows but keeps the same columns.
                             ' obsItemTran.Count is then 0, and the batch falls back to "." below.
@@ -322,6 +326,7 @@ Partial Public Class frmOpenStockMedicine
             e.Cancel = lnFlag = False
 
         Catch ex As Exception
+            e.Cancel = True
             HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
