@@ -116,6 +116,7 @@ Partial Public Class frmOpenStockMedicine
         ' The button caption doubles as the filter state, so changing the caption text breaks the
         ' toggle.
         If btnFilter.Text = "Filter" Then
+            If obs.Current Is Nothing Then Exit Sub
             btnFilter.Text = "Remove Filter"
             With RecNavigator1
                 ' The journal condition is kept and the item condition added. The navigator is
