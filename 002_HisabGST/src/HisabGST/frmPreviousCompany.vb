@@ -307,7 +307,7 @@ Public Class frmPreviousCompany
         ' mapped again by a later year. This update stores the year number in IdReplaced, while
         ' the two account updates below overwrite it with 1.
         oSQL.Run.NonQuery("update " & TargetDb & ".dbo.CurrentItemTran set " & TargetDb & ".dbo.CurrentItemTran.itemid=" & TargetDb & ".dbo.ItemIdMatching.NewItemID," & TargetDb & ".dbo.CurrentItemTran.IdReplaced = " & prevyear.ToString & "
-                   from  " & TargetDb & ".dbo.ItemIdMatching where " & TargetDb & ".dbo.CurrentItemTran.IdReplaced is null and " & TargetDb & ".dbo.CurrentItemTran.itemid=" & TargetDb & ".dbo.ItemIdMatching.OldItemID and " & TargetDb & ".dbo.ItemIdMatching.NewItemID is not null", -100)
+                   from  " & TargetDb & ".dbo.ItemIdMatching where " & TargetDb & ".dbo.CurrentItemTran.IdReplaced is null and " & TargetDb & ".dbo.CurrentItemTran.itemid=" & TargetDb & ".dbo.ItemIdMatching.OldItemID and " & TargetDb & ".dbo.ItemIdMatching.NewItemID is not null and " & TargetDb & ".dbo.CurrentItemTran.PrevYear = " & prevyear.ToString, -100)
         oSQL.Run.NonQuery("Update " & TargetDb & ".dbo.CurrentItemTran set " & TargetDb & ".dbo.CurrentItemTran.DrAccID=" & TargetDb & ".dbo.AccIdMatching.NewAccID," & TargetDb & ".dbo.CurrentItemTran.IdReplaced = 1 
                     From " & TargetDb & ".dbo.AccIdMatching Where " & TargetDb & ".dbo.CurrentItemTran.DrAccID = " & TargetDb & ".dbo.AccIdMatching.OldAccID And " & TargetDb & ".dbo.AccIdMatching.NewAccID Is Not Null AND PrevYear = " & prevyear.ToString, 5000)
         oSQL.Run.NonQuery("Update " & TargetDb & ".dbo.CurrentItemTran set " & TargetDb & ".dbo.CurrentItemTran.CrAccID=" & TargetDb & ".dbo.AccIdMatching.NewAccID," & TargetDb & ".dbo.CurrentItemTran.IdReplaced = 1 
