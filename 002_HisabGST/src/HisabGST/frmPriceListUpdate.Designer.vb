@@ -81,7 +81,7 @@ Partial Class frmPriceListUpdate
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
         Me.btnExit.IsClicked = False
-        Me.btnExit.Location = New System.Drawing.Point(973, 443)
+        Me.btnExit.Location = New System.Drawing.Point(815, 388)
         Me.btnExit.Name = "btnExit"
         Me.btnExit.Size = New System.Drawing.Size(87, 33)
         Me.btnExit.TabIndex = 45
