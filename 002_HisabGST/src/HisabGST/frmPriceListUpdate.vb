@@ -40,9 +40,8 @@ where Items.hid>20 and Items.is_ledger<2 order by nm", CType(5, eConnString), -1
     End Sub
     Private Sub btnSaveDetails_Click(sender As Object, e As EventArgs) Handles btnSaveDetails.Click
         Try
-            ' Every stored price is removed first, so afterwards PriceList holds only the rows
-            ' written below, one per grid row. Items outside the load filter lose their prices.
-            DataMaster.oSQL.Run.NonQuery("delete from PriceList", -100)
+            ' Each grid row's stored price is replaced just before its new row is written, so
+            ' items outside the load filter keep their prices.
             If dt.Rows.Count > 0 Then
                 Dim tableName As String
                 Dim sColumnNames As String
@@ -81,6 +80,7 @@ where Items.hid>20 and Items.is_ledger<2 order by nm", CType(5, eConnString), -1
                     ' rate2, rate3.
                     sColumnValues = item("ItemID").ToString.Trim & "," & strMRP.ToString.Trim & "," & strRate1.ToString.Trim & "," & strRate2.ToString.Trim & "," & strRate3.ToString.Trim
 
+                    DataMaster.oSQL.Run.DeleteCommand(tableName, oLIB.GetExpr("ItemID", CInt(item("ItemID")), eDataType.Numeric), CType(5, eConnString))
                     DataMaster.oSQL.Run.InsertCommand(tableName, sColumnNames, sColumnValues, CType(5, eConnString))
                 Next
             End If
