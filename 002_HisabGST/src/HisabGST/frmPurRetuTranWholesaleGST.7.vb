@@ -66,8 +66,9 @@ Partial Public Class frmPurRetuTranWholesaleGST
                     txtCessAmt.Text = 0
                 End If
 
-                ' Taxable value is rate times quantity, plus the negative discounts, NCCD and
-                ' txtTaxSuff. TaxonFreeSales decides whether free units count. For example, qty
+                ' Taxable value is rate times quantity, plus the negative discounts when
+                ' TaxAfterDiscSales is on, NCCD and txtTaxSuff. TaxonFreeSales decides whether
+                ' free units count. For example, qty
                 ' 10, free 2, rate 100 and discounts -150 give 1050 with free units and 850
                 ' without. At 12% the first gives tax 126.
                 If oOPTION1.SaleTaxType = 0 Then
@@ -79,9 +80,9 @@ Partial Public Class frmPurRetuTranWholesaleGST
                         End If
                     Else
                         If (oOPTION1.TaxonFreeSales) Then
-                            TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
+                            TxtTaxableAmt.Text = ((txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
                         Else
-                            TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
+                            TxtTaxableAmt.Text = ((txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value)
                         End If
                     End If
                     txtTaxAmt.Text = ((TxtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01)
@@ -122,12 +123,14 @@ Partial Public Class frmPurRetuTranWholesaleGST
                     txtGrossAmt.Text = txtNetAmt.Value
                 End If
 
-                ' If neither condition holds, the net trade rate keeps its previous value. Only
-                ' the net rate is reset to zero.
+                ' If neither condition holds, the net trade rate is reset to zero, like the net
+                ' rate.
                 If oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = txtGrossAmt.Value / txtTotQty.Value
                 ElseIf oOPTION1.SaleTaxType = 1 And txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = txtNetAmt.Value / txtTotQty.Value
+                Else
+                    txtNetTradeRate.Text = 0
                 End If
             Catch ce As Exception
                 clsCommon.ShowError(ce)
@@ -253,7 +256,7 @@ Partial Public Class frmPurRetuTranWholesaleGST
 
                 Case 4
                     Dim myCount As Integer
-                    myCount = oSQL.Run.GetCount("trade_discount", "customerguid")
+                    myCount = oSQL.Run.GetValueCount("trade_discount", "customerguid", _myVendorID)
                     If myCount > 0 Then
                         'update sql
                         Dim oUSQL As New sUpdateSQL
