@@ -378,7 +378,7 @@ Partial Public Class frmPurTranWholesaleGST
                                e As System.Windows.Forms.KeyEventArgs) Handles txtIDiscPer.KeyDown
         Try
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     ' Pressing N turns an amount typed in the percent field into a percent of rate
                     ' times quantity. 50 on rate 100 and qty 10 gives 5.
                     txtIDiscPer.Text = (txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value)
