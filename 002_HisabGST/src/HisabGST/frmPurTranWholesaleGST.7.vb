@@ -133,7 +133,7 @@ Partial Public Class frmPurTranWholesaleGST
                     End If
                 Case 4
                     'vendor based discount
-                    Dim ItemCount As Integer = oSQL.Run.GetCount("trade_discount", "vendorid")
+                    Dim ItemCount As Integer = oSQL.Run.GetValueCount("trade_discount", "vendorid", _myVendorID)
                     If ItemCount > 0 Then
                         Dim Up As New sUpdateSQL
                         With Up
