@@ -480,7 +480,7 @@ Partial Public Class frmPurchaseJute
 
                 ' The vendor list is reloaded after the vendor form closes, so an account added
                 ' there can be picked. Only active accounts are listed.
-                Me.cboCrAc.DataSource = oSQL.openQuery("select nm,accID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm")
+                Me.cboCrAc.DataSource = oSQL.openQuery(If(ModuleMain1.oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm"))
                 Me.Refresh()
 
             End If
