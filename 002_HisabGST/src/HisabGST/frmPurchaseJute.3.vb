@@ -248,6 +248,7 @@ Partial Public Class frmPurchaseJute
         ' The button caption holds the toggle state, so renaming either caption breaks the switch
         ' between the two filters.
         If btnFilter.Text = "Filter" Then
+            If cboCrAc.SelectedValue Is Nothing Then Exit Sub
 
             btnFilter.Text = "Remove Filter"
 
