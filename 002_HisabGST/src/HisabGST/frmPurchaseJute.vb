@@ -192,7 +192,7 @@ Partial Public Class frmPurchaseJute
 
                 ' The default date is pulled into the company's opening-to-closing range: an
                 ' earlier date becomes the opening date and a later one becomes the closing date.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     Me.dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     Me.dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
@@ -260,7 +260,7 @@ Partial Public Class frmPurchaseJute
 
             Dim p = oSQL.Paramertic.MkParam3Collection
 
-            Dim p1 = oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, Me.strhID, ParameterDirection.Input)
+            Dim p1 = oSQL.Paramertic.MkParam("@journalGUID", SqlDbType.Char, Me.strjournalGUID, ParameterDirection.Input)
             Dim p2 = oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.DateTime, Me.dtJournalDt.Value.ToLongDateString, ParameterDirection.Input)
             Dim p3 = oSQL.Paramertic.MkParam("@voucher_no", SqlDbType.Int, Me.lnVoucherNo.ToString, ParameterDirection.Input)
             Dim p4 = oSQL.Paramertic.MkParam("@voucher_id", SqlDbType.VarChar, sVNo, ParameterDirection.Input)
@@ -295,6 +295,7 @@ Partial Public Class frmPurchaseJute
             ' third as the message to show when that flag is false.
             If CType(p(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(p(2).Value.ToString)
+                Exit Sub
             Else
             End If
 
@@ -445,13 +446,13 @@ Partial Public Class frmPurchaseJute
 
                 ' The supplier list is reloaded after the vendor dialog so newly added vendors can
                 ' be picked, then the navigator is sent back to the hID that was current.
-                Me.cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm")
+                Me.cboCrAc.DataSource = oSQL.openQuery(If(ModuleMain1.oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm"))
                 With Me.RecNavigator1
 
                     .GotoID(hid)
                 End With
             Else
-                Me.cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm")
+                Me.cboCrAc.DataSource = oSQL.openQuery(If(ModuleMain1.oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm"))
                 ' With no records, the reloaded list is left with no selection.
                 Me.cboCrAc.SelectedIndex = -1
             End If
