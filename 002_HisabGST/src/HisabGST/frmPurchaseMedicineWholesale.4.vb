@@ -149,7 +149,7 @@ Partial Public Class frmPurchaseMedicineWholesale
                 oFrm = Nothing
                 ' The list is reloaded because the supplier form may have added or changed
                 ' accounts.
-                cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                cboCrAc.DataSource = oSQL.openQuery(If(oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm"), -100)
                 If Selected = 0 Then
                     cboCrAc.SelectedIndex = -1
                 Else
@@ -253,7 +253,9 @@ Partial Public Class frmPurchaseMedicineWholesale
             oForm.Close()
             Me.Activate()
             ' myChoice is read after Close; the form object still holds the value.
-            Return oForm.myChoice
+            Dim choice = oForm.myChoice
+            oForm.Dispose()
+            Return choice
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
             Return Nothing
