@@ -35,6 +35,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             Me.Activate()
             Me.Refresh()
         Catch ex As Exception
+            Me.Opacity = 1
             Call clsCommon.ShowError(ex)
         End Try
     End Sub
