@@ -244,9 +244,9 @@ Public Class frmSaleBills
                     End If
                 Else
                     If oOPTION1.TaxonFreeSales Then
-                        iTaxableAmt = ((iTotQty * iBillRate) + (IDiscAmt + TradeDiscAmt + SplDiscAmt) + NCCDAmt) + iTradeRate
+                        iTaxableAmt = ((iTotQty * iBillRate) + NCCDAmt) + iTradeRate
                     Else
-                        iTaxableAmt = ((iQty * iBillRate) + (IDiscAmt + TradeDiscAmt + SplDiscAmt) + NCCDAmt) + iTradeRate
+                        iTaxableAmt = ((iQty * iBillRate) + NCCDAmt) + iTradeRate
                     End If
                 End If
 
@@ -287,7 +287,7 @@ Public Class frmSaleBills
                 TaxAmt = (iTaxableAmt * TaxPercent) * 0.01
             End If
 
-            iNetAmt = iGrossAmount + TaxAmt + TotSplDiscAmt + NCCDAmt + TradeDiscAmt
+            iNetAmt = iGrossAmount + TaxAmt + TotSplDiscAmt + NCCDAmt
 
 
             '----------------------------------------------------------
@@ -608,8 +608,8 @@ Public Class frmSaleBills
         If remindQualities.Count > 0 Then
             myitemTran = oSQL.openQuery(sQ, -100)
         End If
-        MessageBox.Show(myitemTran.Rows.Count.ToString)
         If myitemTran Is Nothing Then Return
+        MessageBox.Show(myitemTran.Rows.Count.ToString)
         If myitemTran.Rows.Count > 0 Then
             MessageBox.Show(myitemTran.Rows.Count.ToString)
             For Each row As System.Data.DataRow In myitemTran.Rows
