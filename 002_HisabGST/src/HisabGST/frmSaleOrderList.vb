@@ -117,8 +117,9 @@ Public Class frmSaleOrderList
                 For Each tmpRow As DataRow In tmpSalesOrder.Rows
                     ' AddToSales stores the new sales journal GUID in MyjournalGUID, and
                     ' AddToSaleDetails reads it, so this order of calls must be kept.
+                    MyjournalGUID = ""
                     AddToSales(tmpRow("journalGUID"))
-                    AddToSaleDetails(tmpRow("journalGUID"), MyjournalGUID)
+                    If MyjournalGUID <> "" Then AddToSaleDetails(tmpRow("journalGUID"), MyjournalGUID)
                 Next
                 tmpSalesOrder.Clear()
             End If
@@ -195,8 +196,9 @@ Public Class frmSaleOrderList
 
     Private Sub AddToSaleDetails(ByVal journalGUID As String, ByVal tmpjournalGUID As String)
         mySaleDetailsDT = oSQL.openQuery("select * from journal where dr_side=0 AND entryScreen='Sales' " & " AND EntryType='Sales' and journalGUID = " & oLIB.Strings.ToSave(tmpjournalGUID))
-        ' This expects the header that AddToSales just created. With no row, Rows(0) throws and
-        ' nothing in this method catches it.
+        ' This expects the header that AddToSales just created. With no row, the method returns
+        ' without converting the order.
+        If mySaleDetailsDT.Rows.Count = 0 Then Exit Sub
         myHguid = CStr(mySaleDetailsDT.Rows(0)("journalGUID"))
         myJournalID = CInt(mySaleDetailsDT.Rows(0)("hID"))
         myCustomerID = CInt(mySaleDetailsDT.Rows(0)("CrAccID"))
@@ -235,7 +237,7 @@ Public Class frmSaleOrderList
                 If obsItemLedger.Count > 0 Then
                     ' A missing expiry is sent as oLIB.Dates.DateNull.
                     expDt = IIf(IsDBNull(obsItemLedger.Current("expdt")), oLIB.Dates.DateNull, obsItemLedger.Current("expdt"))
-                    ' Calculation reads MyQty, both discount percents, obsItemLedger.Current and
+                    ' Calculation reads MyQty, both discount percents, the cess percent, obsItemLedger.Current and
                     ' obs1.Current. All of these must already hold this line's values.
                     Calculation()
                     DifferentMrpStock = IsThereDifferentMrpStock(itemID)
@@ -284,7 +286,7 @@ Public Class frmSaleOrderList
                         alParaList.Add(oSQL.Paramertic.MkParam("@gross_amt", SqlDbType.Decimal, MyGrossAmt, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@NCCDPercent", SqlDbType.Decimal, 0D, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@NCCDAmt", SqlDbType.Decimal, 0D, ParameterDirection.Input))
-                        alParaList.Add(oSQL.Paramertic.MkParam("@CessPercent", SqlDbType.Decimal, 0D, ParameterDirection.Input))
+                        alParaList.Add(oSQL.Paramertic.MkParam("@CessPercent", SqlDbType.Decimal, MyCessPercent, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@TradeRate", SqlDbType.Decimal, obsItemLedger.Current("TradeRate"), ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@NetTradeRate", SqlDbType.Decimal, MyNettTradeRate, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@NetRate", SqlDbType.Decimal, MyNettRate, ParameterDirection.Input))
@@ -295,7 +297,7 @@ Public Class frmSaleOrderList
                         alParaList.Add(oSQL.Paramertic.MkParam("@dr_side", SqlDbType.Int, 0, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, oLIB.update_by, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@is_memo", SqlDbType.Bit, 0, ParameterDirection.Input))
-                        alParaList.Add(oSQL.Paramertic.MkParam("@CessAmt", SqlDbType.Decimal, 0D, ParameterDirection.Input))
+                        alParaList.Add(oSQL.Paramertic.MkParam("@CessAmt", SqlDbType.Decimal, MyGrossAmt * MyCessPercent * 0.01D, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@remarks", SqlDbType.Char, DifferentMrpStock, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@referance", SqlDbType.Char, myReferance, ParameterDirection.Input))
                         alParaList.Add(oSQL.Paramertic.MkParam("@isvalid", SqlDbType.Bit, 1, ParameterDirection.Input))
@@ -375,8 +377,8 @@ Public Class frmSaleOrderList
     ''' Worked example: qty 10 at TradeRate 50 gives bill 500. Item discount 2% gives 10. Trade
     ''' discount 5% applies to the remaining 490 and gives 24.50. Gross is 465.50, tax at 18% is
     ''' 83.79 and net is 549.29. The net trade rate is 46.55 and the net rate is 54.929. The two
-    ''' discounts compound rather than add. A MyQty of 0 makes the Decimal divisions throw
-    ''' DivideByZeroException, and the caller does not catch it here.
+    ''' discounts compound rather than add. A MyQty of 0 gives a net trade rate and net rate of
+    ''' 0.
     ''' </summary>
     Private Sub Calculation()
         MyBillAmount = MyQty * obsItemLedger.Current("TradeRate")
@@ -384,9 +386,14 @@ Public Class frmSaleOrderList
         MyTradeDiscAmt = (MyBillAmount - MyIdiscAmt) * MyTdiscPercent * 0.01
         MyGrossAmt = MyBillAmount - MyIdiscAmt - MyTradeDiscAmt
         MyTaxAmt = MyGrossAmt * obs1.Current("taxpercent") * 0.01
-        MyNettAmt = MyGrossAmt + MyTaxAmt
-        MyNettTradeRate = MyGrossAmt / MyQty
-        MyNettRate = MyNettAmt / MyQty
+        MyNettAmt = MyGrossAmt + MyTaxAmt + MyGrossAmt * MyCessPercent * 0.01
+        If MyQty <> 0D Then
+            MyNettTradeRate = MyGrossAmt / MyQty
+            MyNettRate = MyNettAmt / MyQty
+        Else
+            MyNettTradeRate = 0D
+            MyNettRate = 0D
+        End If
     End Sub
 
     ''' <summary>
