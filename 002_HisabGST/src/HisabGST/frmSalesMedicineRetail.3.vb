@@ -150,6 +150,9 @@ Partial Public Class frmSalesMedicineRetail
                                         ' under the startup path, and only that path goes into
                                         ' oList. Saving fails if the folder does not exist.
                                         bm.Save(Application.StartupPath & "\photos\jdoe.png", System.Drawing.Imaging.ImageFormat.Png)
+                                        g.Dispose()
+                                        bm.Dispose()
+                                        bc.Dispose()
                                         Dim img As String = ""
                                         img = (Application.StartupPath & "\photos\jdoe.png")
                                         oList.Add(img)
@@ -230,7 +233,7 @@ Partial Public Class frmSalesMedicineRetail
             f0.Dispose()
             f0 = Nothing
             ' The list is reloaded so that changes made in the editor appear.
-            cboCrAc.DataSource = openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+            cboCrAc.DataSource = openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
 
             If i0 = 0 Then
                 ' With no earlier account, the combo is left with no selection.
