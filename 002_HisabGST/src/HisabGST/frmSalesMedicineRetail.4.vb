@@ -192,7 +192,7 @@ Partial Public Class frmSalesMedicineRetail
                 otran = Nothing
                 Me.Opacity = 1
 
-                cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 ' Reassigning DataSource changes the selection. The value captured before the
                 ' dialog is put back, or nothing stays selected when there was none.
                 If lnSelVal = 0 Then
