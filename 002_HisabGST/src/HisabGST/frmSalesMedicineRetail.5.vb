@@ -82,6 +82,7 @@ Partial Public Class frmSalesMedicineRetail
             Frm1.Close()
             ' myChoice is read after Close, so the form's choice must outlive closing.
             Str = Frm1.myChoice
+            Frm1.Dispose()
             Return Str
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
