@@ -88,32 +88,25 @@ Partial Public Class frmSalesOrder
             Dim BuyerOrderNo As SqlParameter = oSQL.Paramertic.MkParam("@BuyerOrderNo", SqlDbType.NVarChar, TxtBuyerOrderNo.Text.Trim(), ParameterDirection.Input)
             Dim BuyerOrderDate As SqlParameter = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
             If DtBuyerOrderDate.IsEmpty Then
-                If cboCostCentre.SelectedValue < 1 Then
-                    BuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-                Else
-                    BuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, DtBuyerOrderDate.Value.ToLongDateString(), ParameterDirection.Input)
-                End If
-
+                BuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
+            Else
+                BuyerOrderDate = oSQL.Paramertic.MkParam("@BuyerOrderDate", SqlDbType.NVarChar, DtBuyerOrderDate.Value.ToLongDateString(), ParameterDirection.Input)
             End If
 
             Dim BuyerRefNo As SqlParameter = oSQL.Paramertic.MkParam("@BuyerRefNo", SqlDbType.NVarChar, TxtBuyerRefNo.Text.Trim(), ParameterDirection.Input)
             Dim DeliveryDate As SqlParameter = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
             If DtDeliveryDate.IsEmpty Then
-                If cboCostCentre.SelectedValue < 1 Then
-                    DeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-                Else
-                    DeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, DtDeliveryDate.Value.ToLongDateString(), ParameterDirection.Input)
-                End If
+                DeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
+            Else
+                DeliveryDate = oSQL.Paramertic.MkParam("@DeliveryDate", SqlDbType.NVarChar, DtDeliveryDate.Value.ToLongDateString(), ParameterDirection.Input)
             End If
             Dim OurRefNo As SqlParameter = oSQL.Paramertic.MkParam("@OurRefNo", SqlDbType.NVarChar, TxtOurRefNo.Text.Trim(), ParameterDirection.Input)
             Dim ApprovedBy As SqlParameter = oSQL.Paramertic.MkParam("@ApprovedBy", SqlDbType.NVarChar, CboApprovedBy.Text.Trim(), ParameterDirection.Input)
             Dim ApprovedDate As SqlParameter = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
             If DtApprovedDate.IsEmpty Then
-                If cboCostCentre.SelectedValue < 1 Then
-                    ApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
-                Else
-                    ApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, DtApprovedDate.Value.ToLongDateString(), ParameterDirection.Input)
-                End If
+                ApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, SqlTypes.SqlDateTime.Null, ParameterDirection.Input)
+            Else
+                ApprovedDate = oSQL.Paramertic.MkParam("@ApprovedDate", SqlDbType.NVarChar, DtApprovedDate.Value.ToLongDateString(), ParameterDirection.Input)
             End If
 
             Dim grossAmt As SqlParameter = oSQL.Paramertic.MkParam("@GrossAmt", SqlDbType.Decimal, txtGrossSales.Value.ToString(), ParameterDirection.Input)
@@ -348,6 +341,10 @@ Partial Public Class frmSalesOrder
             ' A right click searches by voucher number instead of customer name and leaves out the
             ' address column.
             If e.Button = MouseButtons.Right Then
+                If LocalUsrRole.FindSales = False Then
+                    MessageBox.Show("You are not authorised to find sales")
+                    Exit Sub
+                End If
                 ZENVAREX.Dialogs.ListBrow.WindowSize = New System.Drawing.Size(620, 500)
                 ZENVAREX.Dialogs.ListBrow.CaptionList = "Voucher,Date,Amount,Name,ID"
                 ZENVAREX.Dialogs.ListBrow.WidthList = "100,100,100,300,0"
@@ -390,7 +387,9 @@ Partial Public Class frmSalesOrder
             CustomerList.myEntryMode = "Sales"
             CustomerList.ShowDialog()
             CustomerList.Close()
-            Return CustomerList.myChoice
+            Dim intChoice As Integer = CustomerList.myChoice
+            CustomerList.Dispose()
+            Return intChoice
         Catch ex As Exception
             MyError.Show(ex, True)
             Return 0
