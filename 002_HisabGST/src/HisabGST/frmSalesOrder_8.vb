@@ -112,6 +112,7 @@ Partial Public Class frmSalesOrder
             ' Receipts change the balance, so it is re-read after the cashbook closes.
             getLedgerBal()
         Catch ex As Exception
+            Me.Opacity = 1
             MyError.Show(ex, True)
         End Try
     End Sub
@@ -196,7 +197,7 @@ Partial Public Class frmSalesOrder
                                 oBsCrnoteDetails.DataSource = DataMaster.oSQL.openQuery("select * from journalDetails where 1=0", -100)
                             End If
                         Catch ex As Exception
-
+                            Throw
                         End Try
 
                         Dim o As New oReports.DOS
@@ -273,13 +274,16 @@ Partial Public Class frmSalesOrder
         If oOPTION1.sal_round Then
             Dim amt As Decimal = 0
             Dim deff As Decimal = 0
-            ' Only a missing T6 value resets TCS to 0. A value other than "Y" leaves txttcs
-            ' unchanged.
+            ' A missing or blank T6 value, or any value other than "Y", resets TCS to 0.
             If tcs IsNot Nothing Then
                 If Len(tcs.ToString.Trim) > 0 Then
                     If tcs.ToString.Trim.ToUpper = "Y" Then
                         txttcs.Text = (txtDrAmt.Value + txtVAT.Value + txtCess.Value + txtAddAmt.Value + txtLessAmt.Value + txtRoundOffAmt.Value) * oOPTION1.TCSpercent * 0.01
+                    Else
+                        txttcs.Text = 0
                     End If
+                Else
+                    txttcs.Text = 0
                 End If
             Else
                 txttcs.Text = 0
@@ -312,8 +316,8 @@ Partial Public Class frmSalesOrder
         btnLedger.Enabled = IIf(LocalUsrRole.PrintAcLedger, Not editing, False)
     End Sub
     Private Sub MakeBillWiseDue()
-        ' The work is posted to the UI thread only when InvokeRequired is true. A call made on the
-        ' UI thread does nothing.
+        ' The work is posted to the UI thread when InvokeRequired is true. A call made on the
+        ' UI thread runs it directly.
         If Me.RecNavigator1.InvokeRequired Then
             Me.RecNavigator1.BeginInvoke(New Action(Sub()
                                                         oACC1.MakeBillWiseDue(cboCrAc.SelectedValue)
@@ -324,6 +328,11 @@ Partial Public Class frmSalesOrder
                                                             oACC1.MakeBillWiseDue(lsCrAccGuid)
                                                         End If
                                                     End Sub))
+        Else
+            oACC1.MakeBillWiseDue(cboCrAc.SelectedValue)
+            If lsCrAccGuid <> cboCrAc.SelectedValue Then
+                oACC1.MakeBillWiseDue(lsCrAccGuid)
+            End If
         End If
     End Sub
     ''' <summary>
