@@ -104,6 +104,7 @@ Partial Public Class frmSalesRetuTranWholesale
             ' The save goes ahead only when SaveResult is True.
             e.Cancel = Not SaveResult
         Catch ex As System.Exception
+            e.Cancel = True
             clsCommon.ShowError(ex)
         End Try
     End Sub
@@ -248,6 +249,8 @@ Partial Public Class frmSalesRetuTranWholesale
             ' message. On success, entry 1 is passed on for the detail rows.
             If (CType(sqlparam(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = False) Then
                 MessageBox.Show(sqlparam(2).Value.ToString)
+                e.Cancel = True
+                Exit Sub
             Else
 
                 InsertUpdateItemtranDetails(sqlparam(1).Value)
