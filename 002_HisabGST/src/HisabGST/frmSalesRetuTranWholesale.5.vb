@@ -78,6 +78,8 @@ Partial Public Class frmSalesRetuTranWholesale
 
             If CType(prm(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prm(2).Value.ToString)
+                e.Cancel = True
+                Exit Sub
             Else
                 InsertUpdateItemtranDetails(obs.Current("hID"))
             End If
