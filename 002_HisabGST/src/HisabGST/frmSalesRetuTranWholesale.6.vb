@@ -104,9 +104,9 @@ Partial Public Class frmSalesRetuTranWholesale
                         End If
                     Else
                         If ModuleMain1.oOPTION1.TaxonFreeSales Then
-                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
                     txtTaxAmt.Text = (TxtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01
@@ -163,10 +163,12 @@ Partial Public Class frmSalesRetuTranWholesale
                 If ModuleMain1.oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
                     ' The net trade rate is per entered unit, not divided by ConversionRatio.
                     ' Example: 850 / 12 is about 70.83. If the amount or quantity is not positive,
-                    ' the previous value stays.
+                    ' it is reset to zero, like the net rate.
                     txtNetTradeRate.Text = txtGrossAmt.Value / txtTotQty.Value
                 ElseIf ModuleMain1.oOPTION1.SaleTaxType = 1 And txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
                     txtNetTradeRate.Text = txtNetAmt.Value / txtTotQty.Value
+                Else
+                    txtNetTradeRate.Text = 0
                 End If
 
 
