@@ -52,10 +52,10 @@ Partial Public Class frmSalesRetuTranWholesale
 
                             Dim s1 As String = "item_discount"
                             Dim s2 As String = "Customerid,itemID,ReturnIdiscPercent"
-                            ' NumSql throws on empty text. The outer handler then reports it, and
-                            ' the duty block is skipped.
-                            Dim s3 As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & NumSql(txtIDiscPer.Text)
+                            ' NumSql throws on empty text. The handler below then reports it, and
+                            ' the duty block still runs.
                             Try
+                                Dim s3 As String = _myCustomerID.ToString & "," & obs1.Current("hID").ToString & "," & NumSql(txtIDiscPer.Text)
                                 oSQL.Run.InsertCommand(s1, s2, s3, eConnString.BussinessOrData)
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message)
@@ -159,7 +159,7 @@ Partial Public Class frmSalesRetuTranWholesale
             ' Cleared first so that when no year matches, Count is 0 and fields from an earlier
             ' search are not filled in again.
             obsItemTran.DataSource = Nothing
-            Dim mrpAllSql As String = NumSql(txtMrpAll.Text)
+            Dim mrpAllSql As String = Convert.ToDecimal(txtMrpAll.Value).ToString(System.Globalization.CultureInfo.InvariantCulture)
             cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")")
 
             ' With a batch or MRP entered, a sale matching either one counts. With both empty, any
@@ -185,7 +185,7 @@ Partial Public Class frmSalesRetuTranWholesale
                     ' negative.
                     If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                         If txtBatch.Text <> "" Or txtMrpAll.Value > 0 Then
-                            cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear)
+                            cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear)
                             cou_CurrAmt_in_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear)
                         Else
                             cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
@@ -218,7 +218,7 @@ Partial Public Class frmSalesRetuTranWholesale
                                         ' reached only when the previous year had no match and a
                                         ' valid company code.
                                         If txtBatch.Text <> "" Or txtMrpAll.Value > 0 Then
-                                            cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear2)
+                                            cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear2)
                                             cou_CurrAmt_in_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear2)
                                         Else
                                             cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear2)
@@ -245,7 +245,7 @@ Partial Public Class frmSalesRetuTranWholesale
                                                         ' Repeats the search in the third previous year,
                                                         ' under the same conditions one year further back.
                                                         If txtBatch.Text <> "" Or txtMrpAll.Value > 0 Then
-                                                            cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear3)
+                                                            cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear3)
                                                             cou_CurrAmt_in_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & mrpAllSql & ")", oOPTION1.ConnPreviousYear3)
                                                         Else
                                                             cou_Pre = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear3)
