@@ -69,7 +69,7 @@ Public Class frmSerViceReturn
             With cboCrAc
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                .DataSource = openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27 ORDER BY nm")
+                .DataSource = openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27) ORDER BY nm")
                 .SelectedIndex = -1
 
             End With
@@ -243,7 +243,7 @@ Public Class frmSerViceReturn
                 lblAdjustedBill.Text = ""
                 DataGridView1.DataSource = openQuery("select nm AS 'Item',batch AS 'Batch',qty AS qty,freeqty AS free,totqty AS 'Tot Qty',UnitSymbol,mrpall AS MRP,billRate AS 'Rate',taxPercent AS 'Tax%',idiscPercent,TradeDiscPercent,netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
 
-                If Master.Default_dt > Company.OpeningDt And Master.Default_dt < Company.ClosingDt Then
+                If Master.Default_dt >= Company.OpeningDt And Master.Default_dt <= Company.ClosingDt Then
                     dtJournalDt.Value = Master.Default_dt
                 ElseIf Master.Default_dt < Company.OpeningDt Then
                     dtJournalDt.Value = Company.OpeningDt
@@ -423,6 +423,7 @@ Public Class frmSerViceReturn
             If obs.Count = 0 Then
                 MessageBox.Show("No record")
                 e.Cancel = True
+                Exit Sub
             End If
 
             If Run.IsValuePresent("journalDetails", "AdjReferance", obs.Current("JournalGUID").ToString) Then
@@ -646,7 +647,7 @@ Public Class frmSerViceReturn
             frm.ShowDialog()
             frm.Dispose()
             frm = Nothing
-            cboCrAc.DataSource = openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm")
+            cboCrAc.DataSource = openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27) ORDER BY nm")
             If cboVendorHid = 0 Then
                 cboCrAc.SelectedIndex = -1
             Else
@@ -669,6 +670,10 @@ Public Class frmSerViceReturn
                 End If
 
             Else
+                Exit Sub
+            End If
+            If Run.IsValuePresent("journalDetails", "AdjReferance", obs.Current("JournalGUID").ToString) Then
+                MessageBox.Show("Already adjusted edit not possible")
                 Exit Sub
             End If
             OpenDetails()
@@ -1114,6 +1119,9 @@ Public Class frmSerViceReturn
     ''' </summary>
     Private Sub btnFilter_Click(sender As System.Object, e As System.EventArgs) Handles btnFilter.Click
         If btnFilter.Text = "Filter" Then
+            If cboCrAc.SelectedValue Is Nothing Then
+                Exit Sub
+            End If
             btnFilter.Text = "Remove Filter"
             With RecNavigator1
                 .TableParent.Filter = "dr_side=1 AND entryScreen='SalesReturn'  AND EntryType='SalesReturn' AND crAccID=" + cboCrAc.SelectedValue.ToString
