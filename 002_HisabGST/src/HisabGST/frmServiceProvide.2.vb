@@ -80,6 +80,7 @@ Partial Public Class frmServiceProvide
                         Dim createGraph As Graphics = Graphics.FromImage(btmMap)
                         ' Every print overwrites the same file, and the report is given its path.
                         btmMap.Save(Application.StartupPath + "\photos\zenlalor.png", System.Drawing.Imaging.ImageFormat.Png)
+                        createGraph.Dispose() : btmMap.Dispose() : barcode.Dispose()
                         Dim strImagePath As String = ""
                         strImagePath = Application.StartupPath + "\photos\zenlalor.png"
                         oArray.Add(strImagePath)
@@ -120,7 +121,7 @@ Partial Public Class frmServiceProvide
             oFrm.ShowDialog()
             oFrm.Dispose()
             oFrm = Nothing
-            cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+            cboCrAc.DataSource = oSQL.openQuery(If(ModuleMain1.oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm"), -100)
             ' With no earlier choice the list is left blank, rather than selecting its first
             ' entry.
             If lnCrID = 0 Then
@@ -247,7 +248,7 @@ Partial Public Class frmServiceProvide
                 oFrm.ShowDialog()
                 oFrm.Dispose()
                 oFrm = Nothing
-                cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                cboCrAc.DataSource = oSQL.openQuery(If(ModuleMain1.oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm"), -100)
                 If lnCrID = 0 Then
                     cboCrAc.SelectedIndex = -1
                 Else
