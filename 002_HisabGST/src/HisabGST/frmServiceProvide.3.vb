@@ -230,7 +230,9 @@ Partial Public Class frmServiceProvide
             frm.ShowDialog()
             ' myChoice is still read after Close, from the same form object.
             frm.Close()
-            Return frm.myChoice
+            Dim strChoice As String = frm.myChoice
+            frm.Dispose()
+            Return strChoice
         Catch ex As Exception
             clsCommon.ShowError(ex)
             ' The caller converts this to Integer. Nothing becomes 0, which is handled as no
