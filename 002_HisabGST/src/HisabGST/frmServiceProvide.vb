@@ -34,7 +34,7 @@ Partial Public Class frmServiceProvide
                 If oOPTION1.SundryListType = True Then
                     .DataSource = SQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27 OR PrimaryLavelID=22) ORDER BY nm")
                 Else
-                    .DataSource = SQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm")
+                    .DataSource = SQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm")
                 End If
                 .SelectedIndex = -1
             End With
@@ -185,7 +185,7 @@ Partial Public Class frmServiceProvide
                 ' The default date is kept inside the financial year. A date before the opening
                 ' date becomes the opening date, and one after the closing date becomes the
                 ' closing date.
-                If SystemData.Master.Default_dt > (BusinessData.Options.Company.OpeningDt) And SystemData.Master.Default_dt < (BusinessData.Options.Company.ClosingDt) Then
+                If SystemData.Master.Default_dt >= (BusinessData.Options.Company.OpeningDt) And SystemData.Master.Default_dt <= (BusinessData.Options.Company.ClosingDt) Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < (BusinessData.Options.Company.OpeningDt) Then
                     dtJournalDt.Value = (BusinessData.Options.Company.OpeningDt)
