@@ -105,9 +105,10 @@ Partial Public Class frmServiceRetuTran
             Else
                 bln = True
             End If
-            ' The outcome is set only when no exception is raised above.
+            ' The outcome is set here when no exception is raised above. An exception cancels the save.
             e.Cancel = Not bln
         Catch ex As Exception
+            e.Cancel = True
             HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
