@@ -87,9 +87,9 @@ Partial Public Class frmServiceRetuTran
 
                     Else
                         If oOPTION1.TaxonFreeSales = True Then
-                            Me.TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            Me.TxtTaxableAmt.Text = (txtTotQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         Else
-                            Me.TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            Me.TxtTaxableAmt.Text = (txtQty.Value * txtBillRate.Value) + txtNccdAmt.Value + txtTaxSuff.Value
                         End If
                     End If
                     Me.txtTaxAmt.Text = ((TxtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01)
@@ -120,11 +120,14 @@ Partial Public Class frmServiceRetuTran
                     Me.txtGrossAmt.Text = txtNetAmt.Value
                 End If
                 ' These two rates are only updated when the amount and quantity are positive.
-                ' Otherwise they keep their earlier value.
+                ' Otherwise the net trade rate is reset to zero, like the net rate, and the
+                ' purchase rate keeps its earlier value.
                 If oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
                     Me.txtNetTradeRate.Text = txtGrossAmt.Value / txtTotQty.Value
                 ElseIf oOPTION1.SaleTaxType = 1 And txtNetAmt.Value > 0 And txtTotQty.Value > 0 Then
                     Me.txtNetTradeRate.Text = txtNetAmt.Value / txtTotQty.Value
+                Else
+                    Me.txtNetTradeRate.Text = 0
                 End If
                 If oOPTION1.SaleTaxType = 0 And txtGrossAmt.Value > 0 And txtTotQty.Value > 0 Then
                     Me.txtPrate.Text = txtGrossAmt.Value / (txtTotQty.Value * lnConversionRatio)
@@ -451,6 +454,7 @@ Partial Public Class frmServiceRetuTran
             frm.Close()
             ' The value is read after Close, so this is whatever the list held when it was closed.
             ShowItemList = frm.myChoice
+            frm.Dispose()
 
         Catch ex As Exception
             clsCommon.ShowError(ex)
