@@ -39,7 +39,7 @@ Partial Public Class frmServiceRetuTran
                     If txtBatch.Text <> "" Or txtMrpAll.Value > 0 Then
                         ' Until a lookup below overwrites it, _itmTRecPYID holds a row count here,
                         ' not a record ID.
-                        _itmTRecPYID = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear))
+                        _itmTRecPYID = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear))
                         _cnt = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear))
 
                     Else
@@ -71,7 +71,7 @@ Partial Public Class frmServiceRetuTran
                                 ' co_code2.
                                 If Len(oOPTION1.ConnPreviousYear2.Trim) > 0 Then
                                     If txtBatch.Text <> "" Or txtMrpAll.Value > 0 Then
-                                        _itmTRecPYID = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear2))
+                                        _itmTRecPYID = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear2))
                                         _cnt = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear2))
                                     Else
                                         _itmTRecPYID = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear2))
@@ -95,7 +95,7 @@ Partial Public Class frmServiceRetuTran
                                                 ' It uses ConnPreviousYear3 and co_code3.
                                                 If Len(oOPTION1.ConnPreviousYear3.Trim) > 0 Then
                                                     If txtBatch.Text <> "" Or txtMrpAll.Value > 0 Then
-                                                        _itmTRecPYID3 = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear3))
+                                                        _itmTRecPYID3 = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear3))
                                                         _cnt = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0 AND (batch =" & oLIB.Strings.ToSave(txtBatch.Text) & " OR mrpall = " & MrpAllValueSql() & ")", oOPTION1.ConnPreviousYear3))
                                                     Else
                                                         _itmTRecPYID3 = CInt(oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear3))
