@@ -51,7 +51,7 @@ Public Class frmServiceReturnDrNote
             ' The combo shows nm and stores hID. Its SelectedValue is bound to CrAccID below, so
             ' the query must keep returning hID.
             With cboCrAc
-                .DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID = 35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                .DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID = 35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
@@ -162,10 +162,9 @@ Public Class frmServiceReturnDrNote
                 ' WHERE 1 = 0 returns the grid's columns with no rows, so a new record starts with
                 ' an empty item list.
                 Me.DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData, -100)
-                ' Clamps the default date into the company year. If the default date equals the
-                ' opening or closing date exactly, no branch runs and the control keeps its
-                ' current value.
-                If SystemData.Master.Default_dt > Company.OpeningDt And SystemData.Master.Default_dt < Company.ClosingDt Then
+                ' Clamps the default date into the company year. A default date equal to the
+                ' opening or closing date is used as it is.
+                If SystemData.Master.Default_dt >= Company.OpeningDt And SystemData.Master.Default_dt <= Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < Company.OpeningDt Then
                     dtJournalDt.Value = Company.OpeningDt
@@ -218,7 +217,7 @@ Public Class frmServiceReturnDrNote
         Try
             Dim Prms As List(Of SqlClient.SqlParameter) = DataMaster.oSQL.Paramertic.MkParam3Collection(100)
 
-            Dim paramYear As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.NVarChar, dtJournalDt.Value.ToLongDateString, ParameterDirection.Input)
+            Dim paramYear As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.DateTime, dtJournalDt.Value, ParameterDirection.Input)
             Dim paramVoucherId As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@voucher_id", SqlDbType.VarChar, txtVouNum.Text, ParameterDirection.Input)
             Dim paramEntryType As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@EntryType", SqlDbType.Char, "PurchaseReturn", ParameterDirection.Input)
             Dim paramNarration As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@journal_remarks", SqlDbType.VarChar, txtNarration.Text.ToString, ParameterDirection.Input)
@@ -309,12 +308,14 @@ Public Class frmServiceReturnDrNote
             ' inserted ahead of those entries.
             If CType(Prms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 Windows.Forms.MessageBox.Show(Prms.Item(2).Value.ToString)
+                e.Cancel = True
             End If
             ' Moves the user straight to Open Details, since a new return has no items and no
             ' totals until lines are entered there.
             btnOpenDetails.Select()
         Catch ex As Exception
             clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 #End Region
@@ -483,12 +484,12 @@ Public Class frmServiceReturnDrNote
                 Dim CrHID As Integer = Me.obs.Current("hID")
                 ' Reloads vendors so one added or changed in the vendor screen can be picked at
                 ' once.
-                Me.cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                Me.cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID = 35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 With Me.RecNavigator1
                     .GotoID(CrHID)
                 End With
             Else
-                Me.cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                Me.cboCrAc.DataSource = DataMaster.oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID = 35 OR PrimaryLavelID = 36 OR PrimaryLavelID=38 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 Me.cboCrAc.SelectedIndex = -1
             End If
         Catch ex As Exception
@@ -796,6 +797,9 @@ Public Class frmServiceReturnDrNote
     ''' </summary>
     Private Sub btnFilter_Click(sender As Object, e As EventArgs) Handles btnFilter.Click
         If Me.btnFilter.Text = "Filter" Then
+            If Me.cboCrAc.SelectedValue Is Nothing Then
+                Exit Sub
+            End If
             Me.btnFilter.Text = "Remove Filter"
             With Me.RecNavigator1
                 ' Needs a vendor selected in cboCrAc. The base filter is repeated so only purchase
