@@ -24,9 +24,11 @@ Public Class frmStatistics
             ' the close request, so the label shows what remains.
             Dim oSQLString As String = "SELECT COUNT(dbid) as NumberOfConnections " & "FROM sys.sysprocesses WHERE dbid > 0 AND DB_NAME(dbid) = " & oLIB.Strings.ToSave(BusinessData.Master.DataFile.ToString()) & " AND loginame = " & oLIB.Strings.ToSave("admin") & "GROUP BY dbid, loginame"
             Dim GetNumberOfOpenSQLConnections As Object = DataMaster.oSQL.Run.GetValue(oSQLString)
-            ' With GROUP BY, no matching session gives no row rather than a count of 0, so the
-            ' label changes only when a value comes back.
-            If GetNumberOfOpenSQLConnections.ToString.Length > 0 Then
+            ' With GROUP BY, no matching session gives no row rather than a count of 0, so an
+            ' empty result is shown as 0.
+            If GetNumberOfOpenSQLConnections Is Nothing OrElse IsDBNull(GetNumberOfOpenSQLConnections) Then
+                Label1.Text = "Number of Open Sql Connection : 0"
+            ElseIf GetNumberOfOpenSQLConnections.ToString.Length > 0 Then
                 Label1.Text = "Number of Open Sql Connection : " & GetNumberOfOpenSQLConnections.ToString
             End If
         Catch ex As Exception
@@ -39,7 +41,9 @@ Public Class frmStatistics
         Try
             Dim oSQLString As String = "SELECT COUNT(dbid) as NumberOfConnections " & "FROM sys.sysprocesses WHERE dbid > 0 AND DB_NAME(dbid) = " & oLIB.Strings.ToSave(BusinessData.Master.DataFile.ToString()) & " AND loginame = " & oLIB.Strings.ToSave("admin") & "GROUP BY dbid, loginame"
             Dim GetNumberOfOpenSQLConnections As Object = DataMaster.oSQL.Run.GetValue(oSQLString)
-            If GetNumberOfOpenSQLConnections.ToString.Length > 0 Then
+            If GetNumberOfOpenSQLConnections Is Nothing OrElse IsDBNull(GetNumberOfOpenSQLConnections) Then
+                Label1.Text = "Number of Open Sql Connection : 0"
+            ElseIf GetNumberOfOpenSQLConnections.ToString.Length > 0 Then
                 Label1.Text = "Number of Open Sql Connection : " & GetNumberOfOpenSQLConnections.ToString
             End If
         Catch ex As Exception
