@@ -179,7 +179,7 @@ Partial Public Class frmStockTransferDetails
                     myitemHID = arr(0)
                     StockInHand = arr(1)
                 End If
-                If Len(StockInHand) = 0 Then
+                If myitemHID > 0 AndAlso StockInHand = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
@@ -195,6 +195,7 @@ Partial Public Class frmStockTransferDetails
                     obs1.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemsList WHERE 1 = 0", -100)
                     itemGUID = ""
                     oAEM1.PerformCancel()
+                    Exit Sub
                 End If
                 Me.cboItem.SelectedValue = itemGUID
                 Me.cboItem.Refresh()
@@ -250,6 +251,7 @@ Partial Public Class frmStockTransferDetails
             Dim Validate As Boolean = False
             ' Stock is summed for the chosen reference and item only, not for the whole item.
             Dim StockInHandAtGodown As Object = DataMaster.oSQL.Run.GetValue("SELECT SUM(saleQty) FROM BatchStock WHERE referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " AND itemguid =" & HisabSys.oLIB.Strings.ToSave(CStr(Me.cboItem.SelectedValue)).ToString)
+            If StockInHandAtGodown Is Nothing OrElse IsDBNull(StockInHandAtGodown) Then StockInHandAtGodown = 0D
 
             ' Checks run in order and stop at the first failure, so only one message shows per
             ' save.
