@@ -27,7 +27,7 @@ Public Class frmTasks
             ChkReminder.SetBind(obs, "ReminderOnOff", "Checked", False)
             DtReminderDate.SetBind(obs, "ReminderDate", False)
             dtCompletionDate.SetBind(obs, "DateCompleted", False)
-            cboStatus.SetBind(obs, "Status", "SelectedText", False)
+            cboStatus.SetBind(obs, "Status", "Text", False)
             txtRemarks.SetBindTrim(obs, "Notes", False)
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -222,11 +222,13 @@ Public Class frmTasks
             ' index 2 is shown.
             If CType(lstParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(lstParam(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -387,11 +389,13 @@ Public Class frmTasks
             ' rejected, with the message at index 2.
             If CType(lstParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(lstParam(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
 
     End Sub
