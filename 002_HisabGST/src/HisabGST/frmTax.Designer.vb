@@ -76,7 +76,7 @@ Partial Class frmTax
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
         Me.btnExit.IsClicked = False
-        Me.btnExit.Location = New System.Drawing.Point(973, 443)
+        Me.btnExit.Location = New System.Drawing.Point(134, 321)
         Me.btnExit.Name = "btnExit"
         Me.btnExit.Size = New System.Drawing.Size(87, 33)
         Me.btnExit.TabIndex = 45
