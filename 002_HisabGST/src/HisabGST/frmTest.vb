@@ -32,12 +32,14 @@ Public Class frmTest
         Dim dtTable As DataTable = DataMaster.oSQL.openQuery("SELECT * from Marg_Sales", -100)
         Dim sSQL As String = ""
         If dtTable.Rows.Count > 0 Then
-            ' Copies every row with DrAccID and CrAccID swapped and dr_side 0; earlier copies are
-            ' copied too, so each click doubles the table.
+            ' Copies every row with DrAccID and CrAccID swapped and dr_side 0; rows with dr_side 0
+            ' and journals that already have such copies are skipped.
             sSQL = "insert into Marg_Sales (journalGUID,journal_dt,voucher_no,voucher_id,EntryType,journal_remarks," & vbCrLf &
 "DrAccID,CrAccID,dr_amt,dr_side,entryScreen,PartyName) " & vbCrLf &
 "select journalGUID,journal_dt,voucher_no,voucher_id,EntryType,journal_remarks," & vbCrLf &
-"CrAccID,DrAccID,dr_amt,0,entryScreen,PartyName from Marg_Sales"
+"CrAccID,DrAccID,dr_amt,0,entryScreen,PartyName from Marg_Sales s" & vbCrLf &
+"where (s.dr_side is null or s.dr_side <> 0) and not exists " & vbCrLf &
+"(select 1 from Marg_Sales m where m.journalGUID = s.journalGUID and m.dr_side = 0)"
 
             DataMaster.oSQL.Run.NonQuery(sSQL, -100)
         End If
