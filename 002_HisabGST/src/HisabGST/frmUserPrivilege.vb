@@ -170,9 +170,11 @@ Public Class frmUserPrivilege
                 SystemData.HisabStatusBar.SetMsgText("Saved", False)
             Else
                 MessageBox.Show("Save fail")
+                e.Cancel = True
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 End Class
