@@ -124,7 +124,7 @@ Public Class frmVendor
     Private Sub oAEM1_BeforeSave(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim validFlag As Boolean = False
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.YesNo, Msg.eMsgIcon.Exclamation)
                 validFlag = False
                 txtNM.Focus()
@@ -212,6 +212,7 @@ Public Class frmVendor
             ' not point at them.
             If CollectionA(0).SqlValue = SqlBoolean.False Then
                 MessageBox.Show(CollectionA(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
@@ -219,6 +220,7 @@ Public Class frmVendor
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
     ''' <summary>
@@ -346,11 +348,13 @@ Public Class frmVendor
             ' The same result-flag and message indexes as in the add save apply here.
             If CollectionE(0).SqlValue = SqlBoolean.False Then
                 MessageBox.Show(CollectionE(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 
