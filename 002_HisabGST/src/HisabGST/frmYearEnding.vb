@@ -8,6 +8,7 @@ Public Class frmYearEnding
     Private SourceDb As String = ""
     Private TargetDb As String = ""
     Private lsJournalhGUID As String = ""
+    Private mbJournalFailed As Boolean = False
     ''' <summary>
     ''' The same GUID literal is written inline in the SQL of ImportTransaction. It must stay equal
     ''' to this constant, or the opening stock rows will not line up with their journal pair.
@@ -45,7 +46,7 @@ Public Class frmYearEnding
             Return
         End If
 
-        If txtSourceDatabase.Text.ToString().Contains(txtTargetDatabase.Text.ToString()) = True Then
+        If String.Equals(SourceDb, TargetDb, StringComparison.OrdinalIgnoreCase) = True Then
             MessageBox.Show("Both code must not be same.", "Source and Target Database")
             txtTargetDatabase.Focus()
             Return
@@ -62,7 +63,9 @@ Public Class frmYearEnding
         HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.journal", HisabSys.eConnString.MasterBusiness, -100)
         ' The opening-stock journal pair is written even in list-only mode. Its amount starts at 0
         ' and is filled only by UpdateJournalFromItemTran in Import All.
+        mbJournalFailed = False
         AddToJournalForOpenStock()
+        If mbJournalFailed Then Return
         Me.Enabled = False
         ' In Import All the order matters. Masters come first. ImportTransaction then writes the
         ' stock rows, and UpdateJournalFromItemTran sums those rows into the journal pair.
@@ -90,6 +93,7 @@ Public Class frmYearEnding
         ProgressBarControl1.PerformStep()
         ProgressBarControl1.Update()
 
+        If mbJournalFailed Then Return
         MessageBox.Show("Completed Successfully")
         Me.Close()
     End Sub
@@ -346,6 +350,7 @@ Public Class frmYearEnding
             HisabSys.DataMaster.oSQL.Run.InsertCommand(tblNmJurnl, ColNmJurnl, fldValJurnlCr)
 
         Catch ex As Exception
+            mbJournalFailed = True
             HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
@@ -442,6 +447,7 @@ Public Class frmYearEnding
             HisabSys.DataMaster.oSQL.Run.UpdateCommand(sqlCr.GetSql)
 
         Catch ex As Exception
+            mbJournalFailed = True
             HisabError.clsCommon.ShowError(ex)
         End Try
     End Sub
