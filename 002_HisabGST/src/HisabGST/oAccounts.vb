@@ -526,7 +526,8 @@ Partial Public Class oAccounts
                 dr("MainHeadValue") = SuspenseAccount
                 tblTemp1.Rows.Add(dr)
             End If
-            ' Only a positive difference is shown, and only on the assets side.
+            ' A positive difference is shown on the assets side; a negative one on the liabilities
+            ' side, negated so it reads positive.
             If OpeningBalance > 0 Then
                 Dim dr As DataRow = tblTemp1.NewRow
                 dr("MainHead") = "Difference in Opening Balance"
@@ -554,13 +555,19 @@ Partial Public Class oAccounts
                 isum = isum - 1
             End If
 
-            ' Padding happens only when the gap is more than one row; a gap of exactly one, zero
-            ' or less adds no blank rows.
-            If isum > 1 Then
+            ' Padding happens only when the gap is at least one row; a gap of zero or less adds no
+            ' blank rows.
+            If isum > 0 Then
                 For j As Integer = 0 To isum - 1
                     Dim dr As DataRow = tblTemp2.NewRow
                     tblTemp2.Rows.Add(dr)
                 Next
+            End If
+            If OpeningBalance < 0 Then
+                Dim dr As DataRow = tblTemp2.NewRow
+                dr("MainHead") = "Difference in Opening Balance"
+                dr("MainHeadValue") = -1 * OpeningBalance
+                tblTemp2.Rows.Add(dr)
             End If
             If PandLAcOpening <> 0 Then
                 Dim dr As DataRow = tblTemp2.NewRow
