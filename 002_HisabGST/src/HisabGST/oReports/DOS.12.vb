@@ -49,9 +49,9 @@ Namespace HisabGST.oReports
                     ' N1 of the credit account's accDetails row is the credit period in days.
                     ' CrAccID goes through Val and CLng, so only a whole number reaches the query
                     ' text, and non-numeric text becomes 0.
-                    AddDay = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString)
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
+                            AddDay = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString)
                             TotalAmountMemo = BsMaster.Current("dr_amt")
                             InvoiceNO = BsMaster.Current("voucher_id")
                             InvoiceDate = .Tools.DateAny(BsMaster.Current("journal_dt"))
@@ -437,9 +437,15 @@ Namespace HisabGST.oReports
                             .Cols(2).Text = ""
                             .Cols(3).Text = ""
                             .Cols(4).Text = ""
+                        ElseIf InSameSTATE Then
+                            ' InSameSTATE holds the OtherState flag: the whole tax is IGST, so
+                            ' CGST and SGST stay blank.
+                            .Cols(2).Text = ""
+                            .Cols(3).Text = ""
+                            .Cols(4).Text = .FormatDec(TotalTaxAmount, 2)
                         Else
-                            ' Tax is split equally into CGST and SGST. For example, 37.50 gives
-                            ' 18.75 each.
+                            ' Within the state, tax is split equally into CGST and SGST. For
+                            ' example, 37.50 gives 18.75 each.
                             .Cols(2).Text = .FormatDec(TotalTaxAmount / 2, 2)
                             .Cols(3).Text = .FormatDec(TotalTaxAmount / 2, 2)
                             .Cols(4).Text = .FormatDec(TotalTaxAmount, 2)
