@@ -368,10 +368,9 @@ Namespace HisabGST.oReports
                             tblHead.Cols(7).EscCode = eEscPrint.Compressed
                         End If
 
-                        ' An MFG value longer than four characters is cut to its first three
-                        ' characters, so "ABCDE" prints as "ABC". A value of four characters or
-                        ' fewer prints whole.
-                        If Len(dr("MFG").ToString) > 4 Then
+                        ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                        ' "ABC" and a gap stays before the next column.
+                        If Len(dr("MFG").ToString) > 3 Then
                             f1 = dr("MFG").ToString.Substring(0, 3)   'company
                         Else
                             f1 = dr("MFG").ToString
@@ -602,9 +601,9 @@ Namespace HisabGST.oReports
                                 End If
                             End If
 
-                            ' When the balance is zero and there are no remarks, no branch assigns
-                            ' Cols(0). The column then keeps the amount in words set above, and
-                            ' that text prints a second time.
+                            ' When the balance is zero and there are no remarks, Cols(0) is
+                            ' cleared, so the amount in words set above does not print a second
+                            ' time.
                             If ledgerBalance = 0 And Len(remarks) > 0 Then
 
                                 .Cols(0).Text = remarks
@@ -612,6 +611,8 @@ Namespace HisabGST.oReports
                                 .Cols(0).Text = "Last ledger Balance is " & ledgerBalance.ToString
                             ElseIf ledgerBalance <> 0 And Len(remarks) > 0 Then
                                 .Cols(0).Text = "Last ledger Balance is " & ledgerBalance.ToString & " :: " & remarks
+                            Else
+                                .Cols(0).Text = ""
                             End If
                         Else
                             If Len(remarks) > 0 Then
