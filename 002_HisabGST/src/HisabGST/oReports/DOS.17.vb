@@ -614,6 +614,8 @@ Partial Public Class DOS
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(NetBalance, 2).ToString()
                         ElseIf NetBalance <> 0 And Len(remarks) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(NetBalance, 2).ToString() & " :: " & remarks
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         If Len(remarks) > 0 Then
