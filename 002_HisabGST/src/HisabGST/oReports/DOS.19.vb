@@ -376,10 +376,9 @@ Namespace HisabGST.oReports
                             t_Head.Cols(3).EscCode = eEscPrint.Normal
                             t_Head.Cols(7).EscCode = eEscPrint.Normal
                         End If
-                        ' A maker name longer than 4 characters keeps only its first 3 characters,
-                        ' so "ABCDEF" prints as "ABC". Names of 4 characters or fewer are kept
-                        ' whole to fit the 4-wide column.
-                        If Len(d_rows("MFG").ToString) > 4 Then
+                        ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                        ' "ABC" and a gap stays before the next column.
+                        If Len(d_rows("MFG").ToString) > 3 Then
                             sMfr = d_rows("MFG").ToString.Substring(0, 3)
                         Else
                             sMfr = d_rows("MFG").ToString
@@ -606,6 +605,8 @@ Namespace HisabGST.oReports
                                 .Cols(0).Text = "Last ledger Balance is " & .FormatDec(dLedBalance, 2).ToString
                             ElseIf Not dLedBalance = Decimal.Zero And Len(strRemarks) > 0 Then
                                 .Cols(0).Text = "Last ledger Balance is " & .FormatDec(dLedBalance, 2).ToString & " :: " & strRemarks
+                            Else
+                                .Cols(0).Text = ""
                             End If
 
                         Else
