@@ -155,6 +155,7 @@ Partial Public Class GaldatecBarcode
             ' runs whether or not the save succeeded, so the grid shows whatever the server holds.
             If CType(oParam.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam(2).Value.ToString)
+                e.Cancel = True
             Else
             End If
 
