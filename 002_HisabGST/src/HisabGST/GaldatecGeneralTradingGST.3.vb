@@ -144,6 +144,7 @@ Partial Public Class GaldatecGeneralTradingGST
             DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", CType(5, eConnString), prms, -100)
             If CType(prms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prms(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
