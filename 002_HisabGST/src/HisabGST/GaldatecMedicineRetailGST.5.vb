@@ -9,7 +9,7 @@ Partial Public Class GaldatecMedicineRetailGST
 
     ''' <summary>
     ''' Saves one bill line through usp_InsertItemTran, then reloads this bill's line grid and both
-    ''' discount charts. On error it only shows a message. e.Cancel is never set here.
+    ''' discount charts. A save the procedure reports as failed is cancelled.
     ''' </summary>
     Private Sub oAEM1_OnAddSave(sender As Object, e As CancelEventArgs) Handles oAEM1.OnAddSave
         Try
@@ -154,10 +154,11 @@ Partial Public Class GaldatecMedicineRetailGST
             aps.Add(AddlCessAmt)
 
             oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.BussinessOrData, aps, -100)
-            ' A False status shows the message the procedure returned. Either way, the steps below
-            ' still run.
+            ' A False status shows the message the procedure returned and cancels the save. Either
+            ' way, the steps below still run.
             If (CType(aps(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False) Then
                 MessageBox.Show(aps(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
