@@ -257,6 +257,7 @@ Partial Public Class GaldatecUnsignedDiscount
             If lsSQL(0).SqlValue = SqlTypes.SqlBoolean.False Then
 
                 MessageBox.Show(lsSQL(2).Value.ToString)
+                e.Cancel = True
 
             Else
 
