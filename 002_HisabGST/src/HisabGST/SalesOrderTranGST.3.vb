@@ -348,7 +348,7 @@ Partial Public Class SalesOrderTranGST
             Dim returnValue1 As Object = myParams(0).SqlValue
             If CType(returnValue1, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(myParams(2).Value.ToString())
-
+                e.Cancel = True
             Else
             End If
             ' The grid is reloaded for the whole order in hID order, so lines appear in entry
@@ -360,6 +360,7 @@ Partial Public Class SalesOrderTranGST
 
         Catch ex As Exception
             MyError.ViewSingle(ex, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
