@@ -130,6 +130,7 @@ Partial Public Class GaldatecBarcode
             ' the message, so the first three Add calls must keep their order.
             If (sqlCmd(0).SqlValue = SqlTypes.SqlBoolean.False) Then
                 MessageBox.Show(sqlCmd(2).Value.ToString)
+                e.Cancel = True
                 Exit Sub
             End If
             ' Reload the line grid and the journal totals so they include the saved line.
