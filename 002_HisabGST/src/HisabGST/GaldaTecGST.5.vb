@@ -138,6 +138,7 @@ Partial Public Class GaldatecGST
             ' into sParam, or these reads pick up the wrong parameter.
             If CType(sParam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(sParam(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
