@@ -97,6 +97,7 @@ Partial Public Class GaldatecMedicineRetailGST
             ' be inserted ahead of them.
             If oPara.Item(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oPara(2).Value.ToString)
+                e.Cancel = True
 
             Else
 
@@ -113,6 +114,7 @@ Partial Public Class GaldatecMedicineRetailGST
             btnAdd.Focus()
         Catch ex As Exception
             MyError.ViewSingle(ex)
+            e.Cancel = True
         End Try
     End Sub
 
