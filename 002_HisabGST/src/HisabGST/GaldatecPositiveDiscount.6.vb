@@ -216,10 +216,11 @@ Handles oAEM1.OnEditSave
             pr.Add(p47)
             DataMaster.oSQL.Paramertic.RunStored("usp_UpdateItemTran", eConnString.BussinessOrData, pr)
 
-            ' A false value in the first parameter shows the third parameter's value to the user.
-            ' The grid and totals still reload afterwards.
+            ' A false value in the first parameter shows the third parameter's value to the user
+            ' and cancels the save. The grid and totals still reload afterwards.
             If CType(pr(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 System.Windows.Forms.MessageBox.Show(pr(2).Value.ToString)
+                e.Cancel = True
             End If
 
             ' The grid is reloaded before GoRow so the selection lands on the refreshed rows. Rows
@@ -241,6 +242,7 @@ Handles oAEM1.OnEditSave
             btnAdd.Focus()
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
 
     End Sub
