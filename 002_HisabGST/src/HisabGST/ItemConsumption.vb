@@ -213,7 +213,7 @@ Public Class ItemConsumption
                     SaleItemID = itemList(0)
                     SaleStock = itemList(1)
                 End If
-                If Len(SaleStock) = 0 Then
+                If SaleItemID > 0 AndAlso SaleStock = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
