@@ -60,7 +60,7 @@ Partial Public Class GaldatecPositiveDiscount
 
             DataGridView1.GoRowBottom()
             '=======================================================PreviousSales
-            dgvPreviousSales.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0", CType(5, HisabSys.eConnString), -100)
+            dgvPreviousSales.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1=0", CType(5, HisabSys.eConnString), -100)
             With dgvPreviousSales
                 .ScrollBars = System.Windows.Forms.ScrollBars.Vertical
                 .ReadOnly = True
@@ -190,7 +190,7 @@ Partial Public Class GaldatecPositiveDiscount
                     Stock = arrItemList(1)
                 End If
 
-                If Len(Stock) = 0 Then
+                If ItemID > 0 AndAlso Stock = 0 Then
                     MessageBox.Show("No Stock Available")
                     oAEM1.PerformCancel()
                     Me.Focus()
@@ -392,6 +392,7 @@ Partial Public Class GaldatecPositiveDiscount
             e.Cancel = Not myresult
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
 End Class
