@@ -114,7 +114,7 @@ Partial Public Class GaldatecUnsignedDiscount
 
             ' This grid stays empty until an item is chosen. The query only fixes its columns for
             ' the formatting below.
-            dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,EDamt,LotPercent,LotPercentTxt,totSaleQty FROM CurrentItemTran WHERE 1=0")
+            dgvPreviousSales.DataSource = DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1=0")
 
             With dgvPreviousSales
                 .ScrollBars = ScrollBars.Vertical
@@ -291,7 +291,7 @@ Partial Public Class GaldatecUnsignedDiscount
                 End If
 
 
-                If Len(tmpItemID) = 0 Then
+                If tmpItemHID > 0 AndAlso tmpItemID = 0 Then
                     MessageBox.Show("No Stock Available")
 
 
@@ -532,6 +532,7 @@ Partial Public Class GaldatecUnsignedDiscount
         Catch ex As Exception
 
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
 
         Finally
 
