@@ -353,7 +353,7 @@ Partial Public Class frmMfgOutput
             ' Pressing N turns an amount typed into the field into a percent of rate times
             ' quantity. For example, 50 against rate 50 and quantity 10 becomes 10.
             If e.KeyCode = Keys.N Then
-                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 Then
+                If txtIDiscPer.Value > 0 And txtBillRate.Value > 0 And txtQty.Value > 0 Then
                     txtIDiscPer.Text = (txtIDiscPer.Value * 100) / (txtBillRate.Value * txtQty.Value)
                     txtIDiscPer.Select(Len(txtIDiscPer.Text), 0)
                     txtTDiscPer.Focus()
