@@ -60,6 +60,9 @@ Partial Public Class SalesOrderTranGST
                             obsItemTran.DataSource = oSQL.openQuery( _
                               "SELECT * FROM SalesOrderItemTran WHERE hID =" & xSalesID.ToString(), oOPTION1.ConnPreviousYear, Nothing)
 
+                        Else
+                            obsItemTran.DataSource = oSQL.openQuery( _
+                              "SELECT * FROM SalesOrderItemTran WHERE 1=0", oOPTION1.ConnPreviousYear, Nothing)
                         End If
                     Else
                         ' An empty result keeps the prior-year column layout while giving zero
@@ -67,6 +70,8 @@ Partial Public Class SalesOrderTranGST
                         obsItemTran.DataSource = oSQL.openQuery( _
                           "SELECT * FROM SalesOrderItemTran WHERE 1=0", oOPTION1.ConnPreviousYear, Nothing)
                     End If
+                Else
+                    obsItemTran.DataSource = oSQL.openQuery("SELECT * FROM SalesOrderItemTran WHERE 1=0")
                 End If
             End If
 
