@@ -197,7 +197,8 @@ Public Class frmPReturnAdjustmant
                 ' Sum of the item discount, trade discount and mCPercent amounts. It is added to
                 ' the net amount below.
                 mTotNet = mIdiscAmt + mTradeDiscAmt + mCPercent
-                ' Type 0 taxes rate times quantity plus the discount amounts and cess. With
+                ' Type 0 taxes rate times quantity plus mCPercent and cess, and the discount
+                ' amounts with TaxAfterDiscSales. With
                 ' TaxonFreeSales, TotQty replaces Qty, so the free quantity is taxed too.
                 If oOPTION1.SaleTaxType = 0 Then
                     If oOPTION1.TaxAfterDiscSales Then
@@ -208,9 +209,9 @@ Public Class frmPReturnAdjustmant
                         End If
                     Else
                         If oOPTION1.TaxonFreeSales Then
-                            mTaxableAmount = ((mTotQty * mTradeRate) + (mIdiscAmt + mTradeDiscAmt + mCPercent) + mCessAmt)
+                            mTaxableAmount = ((mTotQty * mTradeRate) + mCPercent + mCessAmt)
                         Else
-                            mTaxableAmount = ((mQty * mTradeRate) + (mIdiscAmt + mTradeDiscAmt + mCPercent) + mCessAmt)
+                            mTaxableAmount = ((mQty * mTradeRate) + mCPercent + mCessAmt)
                         End If
                     End If
                     ' Worked numbers: a taxable amount of 1855.10 at 12 percent gives 222.61 of
