@@ -176,11 +176,13 @@ Partial Public Class GaldatecGeneralTradingGST
                         Dim coCode As String = ""
                         coCode = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
                         ' Previous-year rows load only when co_code1 is exactly three characters.
-                        ' Otherwise the grid keeps whatever it already showed.
+                        ' Otherwise the grid is emptied.
                         If Len(coCode.Trim) = 3 Then
                             Dim Sql As String
                             Sql = "SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & _myCustomerID.ToString() & " AND ItemID = " & tmpItemID.ToString() & " ORDER BY journal_dt DESC "
                             dgvPreviousSales.DataSource = oSQL.openQuery(Sql, oOPTION1.ConnPreviousYear, Nothing, -100)
+                        Else
+                            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", oOPTION1.ConnPreviousYear, Nothing, -100)
                         End If
                     Else
                         ' This query returns the grid's columns with no rows, so the headers stay
