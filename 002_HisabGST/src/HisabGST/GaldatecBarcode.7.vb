@@ -149,9 +149,11 @@ Partial Public Class GaldatecBarcode
                         Dim myConnectionPreviousCompany As String = ""
                         myConnectionPreviousCompany = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
                         ' Previous-year rows are loaded only when co_code1 trims to exactly 3
-                        ' characters; otherwise the grid keeps whatever it held before.
+                        ' characters; otherwise the grid is emptied.
                         If Len(myConnectionPreviousCompany.Trim) = 3 Then
                             dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", oOPTION1.ConnPreviousYear, Nothing, -100)
+                        Else
+                            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", oOPTION1.ConnPreviousYear, Nothing, -100)
                         End If
                     Else
                         ' An empty result with the same columns keeps the grid layout stable when
