@@ -131,10 +131,12 @@ Partial Public Class GaldatecGeneralWholeSaleGST
           If count2 > 0 Then
             Dim coCode As String = ""
             coCode = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
-            ' When previous-year rows exist but the code is not 3 characters, the grid is left
-            ' showing whatever it had before.
+            ' When previous-year rows exist but the code is not 3 characters, the grid is
+            ' emptied.
             If Len(coCode.Trim) = 3 Then ' IF PREVIOUS CO-CODE HAS BEEN FILLED UP
               dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE dr_side=0 AND CrAccID = " + _myCustomerID.ToString + " AND ItemID = " + tmpItemID.ToString + " ORDER BY journal_dt DESC ", OOPTION1.ConnPreviousYear, Nothing, -100)
+            Else
+              dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1 = 0", OOPTION1.ConnPreviousYear, Nothing, -100)
             End If ' IF PREVIOUS CO-CODE HAS BEEN FILLED UP
           Else
             ' The empty queries keep the grid's columns while showing no rows.
