@@ -136,7 +136,7 @@ Namespace HisabGST
                     Case 4
                         'update or insert 
 
-                        Dim myCount As Integer = oSQL.Run.GetCount("trade_discount", "vendorid")
+                        Dim myCount As Integer = oSQL.Run.GetValueCount("trade_discount", "vendorid", _myVendorID)
 
                         If myCount > 0 Then
                             Dim oSu As New sUpdateSQL
