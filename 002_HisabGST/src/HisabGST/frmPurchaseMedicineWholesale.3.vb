@@ -181,9 +181,7 @@ Partial Public Class frmPurchaseMedicineWholesale
             objfrmVendor.ShowDialog()
             objfrmVendor.Dispose()
             objfrmVendor = Nothing
-            ' AND binds before OR, so accounts with PrimaryLavelID=27 are listed whatever their
-            ' is_ledger and is_inactive values.
-            cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm", -100)
+            cboCrAc.DataSource = oSQL.openQuery(If(ModuleMain1.oOPTION1.SundryListType = True, "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm", "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm"), -100)
             'check if anything came in display 
             If combo1value = 0 Then
                 ' -1 leaves the combo with no vendor selected.
