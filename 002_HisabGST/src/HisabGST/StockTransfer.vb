@@ -100,10 +100,8 @@ Public Class StockTransfer
     Private Sub oAEM1_OnAddEdit(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode = True Then
-                ' Keeps the default date inside the company year. The comparisons are strict, so a
-                ' default equal to OpeningDt or ClosingDt matches no branch, and the field keeps
-                ' its previous value.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                ' Keeps the default date inside the company year, ends included.
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
@@ -291,7 +289,7 @@ Public Class StockTransfer
             ' to the customer form.
             If Len(cboTransferTo.SelectedValue) = 36 Then bcs.myAccID = cboTransferTo.SelectedValue
             bcs.ShowDialog() : bcs.Dispose() : bcs = Nothing
-            cboTransferTo.DataSource = oSQL.openQuery("select nm,accGUID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm")
+            cboTransferTo.DataSource = oSQL.openQuery("select nm,accGUID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm")
             If strg = "Blank" Then cboTransferTo.SelectedIndex = -1 Else cboTransferTo.SelectedValue = strg
             Me.Refresh()
         Catch ex As Exception
