@@ -105,7 +105,7 @@ Public Class MultipleJournalEntry
 
                 ' In add mode, the default date is kept inside the company's opening and closing
                 ' dates; an out-of-range default moves to the nearer bound.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
