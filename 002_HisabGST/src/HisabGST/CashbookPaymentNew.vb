@@ -142,14 +142,12 @@ Public Class CashbookPaymentNew
     End Sub
     ''' <summary>
     ''' In add mode, the default date is clamped into the company year: before the opening date
-    ''' gives the opening date, after the closing date gives the closing date. The comparisons are
-    ''' strict, so a default exactly equal to either bound matches no branch and the date is left as
-    ''' it was.
+    ''' gives the opening date, after the closing date gives the closing date.
     ''' </summary>
     Private Sub oAEM1_OnAddEdit(ByVal sender As Object, ByVal e As CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode = True Then
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
