@@ -108,10 +108,7 @@ Public Class JournalEntry
     Private Sub oAEM1_OnAddEdit(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode = True Then
-                ' The comparisons are strict, so a Default_dt equal to OpeningDt or ClosingDt
-                ' matches no branch and the bound date is left unchanged. For example, with
-                ' OpeningDt 1 Apr and Default_dt 1 Apr, nothing is assigned.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
