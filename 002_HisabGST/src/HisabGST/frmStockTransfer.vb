@@ -148,11 +148,9 @@ Public Class frmStockTransfer
                 ' WHERE 1 = 0 returns no rows but keeps the six grid columns, so a new transfer
                 ' starts with an empty item list.
                 DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',prate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData, -100)
-                ' The comparisons are strict. A default date inside the company year is used as it
-                ' is, and one before or after the year is moved to the opening or closing date. A
-                ' default equal to either boundary matches no branch, so the date box keeps its
-                ' previous value.
-                If HisabSys.SystemData.Master.Default_dt > HisabSys.BusinessData.Options.Company.OpeningDt And HisabSys.SystemData.Master.Default_dt < HisabSys.BusinessData.Options.Company.ClosingDt Then
+                ' A default date inside the company year, ends included, is used as it is, and one
+                ' before or after the year is moved to the opening or closing date.
+                If HisabSys.SystemData.Master.Default_dt >= HisabSys.BusinessData.Options.Company.OpeningDt And HisabSys.SystemData.Master.Default_dt <= HisabSys.BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = HisabSys.SystemData.Master.Default_dt
                 ElseIf HisabSys.SystemData.Master.Default_dt < HisabSys.BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = HisabSys.BusinessData.Options.Company.OpeningDt
@@ -404,9 +402,7 @@ Public Class frmStockTransfer
             End If
             oForm.ShowDialog()
             oForm.Dispose() : oForm = Nothing
-            ' AND binds tighter than OR. Rows with PrimaryLavelID=27 are listed whatever their
-            ' ledger or inactive flags are.
-            cboCrAc.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,accGUID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm", -100)
+            cboCrAc.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,accGUID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm", -100)
             If lsSelectedItem = "Blank" Then
                 cboCrAc.SelectedIndex = -1
             Else
@@ -695,9 +691,7 @@ Public Class frmStockTransfer
                 End If
                 oForm.ShowDialog()
                 oForm.Dispose() : oForm = Nothing
-                ' Same precedence as the double-click reload: PrimaryLavelID=27 rows are listed
-                ' regardless of the other conditions.
-                cboCrAc.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,accGUID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                cboCrAc.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,accGUID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm", -100)
                 If lsSelectedItem = "Blank" Then
                     cboCrAc.SelectedIndex = -1
                 Else
