@@ -42,7 +42,7 @@ Public Class frmPurchaseReturn
             Dim strQ As String
 
             With cboCrAc
-                strQ = "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm"
+                strQ = "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm"
                 .DataSource = oSQL.openQuery(strQ)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
@@ -149,10 +149,9 @@ Public Class frmPurchaseReturn
                 ' WHERE 1 = 0 returns no rows but the same columns, so the grid keeps its layout
                 ' for a new voucher.
                 DataGridView1.DataSource = oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',billrate AS 'Rate',TaxPercent AS 'Tax',netAmt AS 'Net Amount' from ItemLedger WHERE 1 = 0", eConnString.BussinessOrData)
-                ' The default date is kept only when strictly inside the company year. An earlier
-                ' date snaps to OpeningDt and a later one to ClosingDt. A default exactly on
-                ' either bound matches no branch and leaves the date box unchanged.
-                If (SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt) Then
+                ' The default date is kept when inside the company year, ends included. An earlier
+                ' date snaps to OpeningDt and a later one to ClosingDt.
+                If (SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt) Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
@@ -498,7 +497,7 @@ Public Class frmPurchaseReturn
                 ' again.
                 intID = obs.Current("hID")
                 With cboCrAc
-                    Dim strQ As String = "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm"
+                    Dim strQ As String = "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm"
                     .DataSource = oSQL.openQuery(strQ)
                 End With
                 With RecNavigator1
@@ -507,7 +506,7 @@ Public Class frmPurchaseReturn
             Else
                 Dim strQ As String
                 With cboCrAc
-                    strQ = "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=36 OR PrimaryLavelID=27 ORDER BY nm"
+                    strQ = "select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=36 OR PrimaryLavelID=27) ORDER BY nm"
                     .DataSource = oSQL.openQuery(strQ)
                     .SelectedIndex = -1
                 End With
