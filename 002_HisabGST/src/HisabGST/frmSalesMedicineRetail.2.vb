@@ -200,10 +200,9 @@ Partial Public Class frmSalesMedicineRetail
                 ' columns.
                 DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm AS 'Item',batch AS 'Batch',totqty AS 'Quantity',Taxrate AS 'Rate',taxAmt AS 'Tax',netAmt AS 'Net Amount' from ItemLedgerForSalePurchaseGrid WHERE 1 = 0", eConnString.BussinessOrData)
 
-                ' The comparisons are strict. A default date equal to OpeningDt or ClosingDt
-                ' matches no branch and leaves the date field as it was. Otherwise the default is
-                ' clamped into the company's year: one before OpeningDt becomes OpeningDt.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                ' The default is clamped into the company's year: one before OpeningDt becomes
+                ' OpeningDt.
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
