@@ -91,8 +91,8 @@ Public Class BundleAccEntry
     Private Sub oAEM1_OnAddEdit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode = True Then
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And
-                    SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And
+                    SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
