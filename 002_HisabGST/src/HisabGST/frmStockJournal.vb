@@ -131,10 +131,9 @@ Public Class frmStockJournal
     Private Sub oAEM1_OnAddEdit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
             If oAEM1.addmode Then
-                ' A date strictly inside the company period is kept as is; earlier dates become
-                ' the opening date and later ones the closing date. A date exactly equal to either
-                ' bound matches no branch and leaves the field unchanged.
-                If SystemData.Master.Default_dt > BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt < BusinessData.Options.Company.ClosingDt Then
+                ' A date inside the company period, ends included, is kept as is; earlier dates
+                ' become the opening date and later ones the closing date.
+                If SystemData.Master.Default_dt >= BusinessData.Options.Company.OpeningDt And SystemData.Master.Default_dt <= BusinessData.Options.Company.ClosingDt Then
                     dtJournalDt.Value = SystemData.Master.Default_dt
                 ElseIf SystemData.Master.Default_dt < BusinessData.Options.Company.OpeningDt Then
                     dtJournalDt.Value = BusinessData.Options.Company.OpeningDt
