@@ -316,10 +316,9 @@ Partial Public Class DOS
                     cloneHeader.Cols(3).EscCode = eEscPrint.NORMAL
                     cloneHeader.Cols(7).EscCode = eEscPrint.NORMAL
                 End If
-                ' Names longer than 4 characters are cut to their first 3. A name of exactly 4 is
-                ' kept whole, which fills the 4-wide column. For example, "ABCDE" prints "ABC" and
-                ' "ABCD" prints "ABCD".
-                If Len(dr("MFG").ToString) > 4 Then
+                ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                ' "ABC" and a gap stays before the next column.
+                If Len(dr("MFG").ToString) > 3 Then
                     Mfg = dr("MFG").ToString.Substring(0, 3)
                 Else
                     Mfg = dr("MFG").ToString
@@ -531,6 +530,8 @@ Partial Public Class DOS
                         .Cols(0).Text = "Last ledger Balance is " & lastLedNetBal.ToString
                     ElseIf lastLedNetBal <> 0 And Len(Remarks) > 0 Then
                         .Cols(0).Text = "Last ledger Balance is " & lastLedNetBal.ToString & " :: " & Remarks
+                    Else
+                        .Cols(0).Text = ""
                     End If
                 Else
                     If Len(Remarks) > 0 Then
