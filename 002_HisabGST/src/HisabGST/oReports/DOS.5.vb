@@ -525,14 +525,15 @@ Partial Public Class DOS
                                 ledgbal = 0
                             End If
                         End If
-                        ' If the balance is zero and remarks are empty, no branch matches and
-                        ' column 0 keeps the amount in words set at 453.
+                        ' If the balance is zero and remarks are empty, column 0 is cleared.
                         If ledgbal = 0 And Len(remarks) > 0 Then
                             .Cols(0).Text = remarks
                         ElseIf Len(remarks) = 0 And ledgbal <> 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(ledgbal, 2).ToString
                         ElseIf ledgbal <> 0 And Len(remarks) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(ledgbal, 2).ToString & " :: " & remarks
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
 
