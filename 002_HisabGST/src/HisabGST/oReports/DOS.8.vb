@@ -320,9 +320,9 @@ Partial Public Class DOS
                     ' The style is set on every row, both ways, so bold from a row with remarks
                     ' does not carry over to the next item.
                     If Len(dtRow!remarks.ToString.Trim) > 0 Then cln5.Cols(3).EscCode = eEscPrint.Bold : cln5.Cols(7).EscCode = eEscPrint.Bold Else cln5.Cols(3).EscCode = eEscPrint.Normal : cln5.Cols(7).EscCode = eEscPrint.Normal
-                    ' Names longer than 4 characters are cut to 3 to fit the 4-wide column, so
-                    ' "ABCDE" prints as "ABC". A name of exactly 4 characters prints whole.
-                    If Len(dtRow!MFG.ToString) > 4 Then
+                    ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                    ' "ABC" and a gap stays before the next column.
+                    If Len(dtRow!MFG.ToString) > 3 Then
                         strMFG = dtRow!MFG.ToString.Substring(0, 3)
                     Else : strMFG = dtRow!MFG.ToString
                     End If
@@ -519,6 +519,8 @@ gt:
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(LastLedgerBal1, 2).ToString
                         ElseIf (Not LastLedgerBal1 = 0 And Len(remaks) > 0) Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(LastLedgerBal1, 2).ToString & " :: " & remaks
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         If Len(remaks) > 0 Then .Cols(0).Text = remaks Else .Cols(0).Text = ""
