@@ -319,9 +319,9 @@ Partial Public Class DOS
                         tblDetailHead.Cols(7).EscCode = eEscPrint.Normal
                     End If
 
-                    ' A maker code longer than 4 characters is cut to its first 3. Codes of 4
-                    ' characters or fewer print whole, matching the 4-wide MFG column.
-                    If Len(oRow("MFG").ToString) > 4 Then
+                    ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                    ' "ABC" and a gap stays before the next column.
+                    If Len(oRow("MFG").ToString) > 3 Then
                         sMFG = oRow("MFG").ToString.Substring(0, 3)
                     Else
                         sMFG = oRow("MFG").ToString
@@ -548,6 +548,8 @@ Partial Public Class DOS
                             .Cols(0).Text = "Last ledger Balance is " & dNetBalance.ToString
                         ElseIf dNetBalance <> 0 And Len(sLastLedgerRemarks) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & dNetBalance.ToString & " :: " & sLastLedgerRemarks
+                        Else
+                            .Cols(0).Text = ""
                         End If
 
                     Else
