@@ -340,9 +340,9 @@ Partial Public Class DOS
                         thdrHead.Cols(7).EscCode = eEscPrint.Normal
                     End If
 
-                    ' A maker code longer than 4 characters is cut to its first 3, so "ABCDE"
-                    ' prints "ABC" while "ABCD" stays whole in the 4-wide column.
-                    If Len(item("MFG").ToString) > 4 Then
+                    ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                    ' "ABC" and a gap stays before the next column.
+                    If Len(item("MFG").ToString) > 3 Then
                         mfg = item("MFG").ToString.Substring(0, 3)
                     Else
                         mfg = item("MFG").ToString
@@ -552,15 +552,16 @@ Partial Public Class DOS
                                 LedgerBalance = 0
                             End If
                         End If
-                        ' When the balance is zero and Remarks is empty, no branch sets column 0,
-                        ' so it still holds the amount in words from the NET row and that text is
-                        ' printed a second time.
+                        ' When the balance is zero and Remarks is empty, column 0 is cleared so
+                        ' the amount in words from the NET row is not printed a second time.
                         If LedgerBalance = 0 And Len(Remarks) > 0 Then
                             .Cols(0).Text = Remarks
                         ElseIf Len(Remarks) = 0 And LedgerBalance <> 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(LedgerBalance, 2).ToString
                         ElseIf LedgerBalance <> 0 And Len(Remarks) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(LedgerBalance, 2).ToString & " :: " & Remarks
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         If Len(Remarks) > 0 Then
