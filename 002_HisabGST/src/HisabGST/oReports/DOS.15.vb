@@ -329,9 +329,9 @@ Partial Public Class DOS
                         obColes.Cols(1).EscCode = eEscPrint.Compressed
                         obColes.Cols(7).EscCode = eEscPrint.Compressed
                     End If
-                    ' MFG longer than 4 characters keeps only its first 3, e.g. "ABCDE" becomes
-                    ' "ABC". Exactly 4 characters print whole in the 4-wide column.
-                    If Len(drRow("MFG").ToString) > 4 Then
+                    ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                    ' "ABC" and a gap stays before the next column.
+                    If Len(drRow("MFG").ToString) > 3 Then
                         dMfg = drRow("MFG").ToString.Substring(0, 3)
                     Else
                         dMfg = drRow("MFG").ToString
@@ -509,8 +509,8 @@ Partial Public Class DOS
 
                 With sFooterLine01
                     ' The note beside the amount in words depends on the ledger balance and the
-                    ' journal remarks. When the balance is 0 and the remarks are empty, no branch
-                    ' sets Cols(0), so it keeps the amount-in-words text from the row above.
+                    ' journal remarks. When the balance is 0 and the remarks are empty, Cols(0) is
+                    ' cleared.
                     If oOPTION1.PrintBalanceOnBill = True Then
                         Dim LedgerBalance As Decimal = 0
                         LedgerBalance = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & BsMaster.Current("CrAccID").ToString, eConnString.BussinessOrData)
@@ -528,6 +528,8 @@ Partial Public Class DOS
                             .Cols(0).Text = "Last ledger Balance is " + LedgerBalance.ToString
                         ElseIf LedgerBalance <> 0 And Len(shipAddress2) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " + LedgerBalance.ToString + " :: " + shipAddress2
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         If Len(shipAddress2) > 0 Then
