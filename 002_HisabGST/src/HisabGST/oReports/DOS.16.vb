@@ -466,8 +466,8 @@ Partial Public Class DOS
                         End If
 
                         ' If the balance is zero and there are no remarks, none of these three
-                        ' lines applies and column 0 keeps the amount in words from the previous
-                        ' line, so the words print twice.
+                        ' lines applies and column 0 stays cleared.
+                        .Cols(0).Text = ""
                         If TrAmt = 0 And Len(BottomInfo) > 0 Then .Cols(0).Text = BottomInfo
                         If Len(BottomInfo) = 0 And TrAmt <> 0 Then .Cols(0).Text = "Last ledger Balance is " & TrAmt.ToString
                         If TrAmt <> 0 And Len(BottomInfo) > 0 Then .Cols(0).Text = "Last ledger Balance is " & TrAmt.ToString & " :: " & BottomInfo
