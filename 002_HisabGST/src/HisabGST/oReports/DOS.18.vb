@@ -599,14 +599,15 @@ Partial Public Class DOS
                                 netBal = 0
                             End If
                         End If
-                        ' If netBal is zero and audit is empty, no branch matches, so column 0
-                        ' keeps the amount-in-words text set at 526.
+                        ' If netBal is zero and audit is empty, column 0 is cleared.
                         If netBal = 0 And Len(audit) > 0 Then
                             .Cols(0).Text = audit
                         ElseIf Len(audit) = 0 And netBal <> 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(netBal, 2).ToString()
                         ElseIf netBal <> 0 And Len(audit) > 0 Then
                             .Cols(0).Text = "Last ledger Balance is " & .FormatDec(netBal, 2).ToString() & " :: " & audit
+                        Else
+                            .Cols(0).Text = ""
                         End If
                     Else
                         If Len(audit) > 0 Then
