@@ -509,6 +509,8 @@ Partial Public Class DOS
                                 .Cols(0).Text = "Last ledger Balance is " & Balance.ToString
                             ElseIf Balance <> 0 And Len(LastRemark) > 0 Then
                                 .Cols(0).Text = "Last ledger Balance is " & Balance.ToString & " :: " & LastRemark
+                            Else
+                                .Cols(0).Text = ""
                             End If
 
                         Else
