@@ -342,10 +342,9 @@ Namespace HisabGST.oReports
                             dRowGrid.Cols(7).EscCode = eEscPrint.Normal
                         End If
 
-                        ' An MFG longer than 4 characters is cut to its first 3, e.g. "ABCDEF"
-                        ' becomes "ABC". Four characters or fewer print whole in the 4-wide
-                        ' column.
-                        If Len(row("MFG").ToString()) > 4 Then
+                        ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                        ' "ABC" and a gap stays before the next column.
+                        If Len(row("MFG").ToString()) > 3 Then
                             h4 = row("MFG").ToString().Substring(0, 3)
                         Else
                             h4 = row("MFG").ToString
@@ -607,6 +606,8 @@ Namespace HisabGST.oReports
 
                             Amt5.Cols(0).Text = "Last ledger Balance is " & lastbalnc.ToString() & " :: " & ZoneNm
 
+                        Else
+                            Amt5.Cols(0).Text = ""
                         End If
 
 
