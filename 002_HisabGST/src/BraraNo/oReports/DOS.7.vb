@@ -338,9 +338,9 @@ Namespace HisabGST.oReports
                             itemTbl.Cols(7).EscCode = HisabSys.eEscPrint.NORMAL
 
                         End If
-                        ' MFG is shortened only when it is longer than 4 characters, and then to
-                        ' its first 3.
-                        If Len(dr("MFG").ToString) > 4 Then
+                        ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                        ' "ABC" and a gap stays before the next column.
+                        If Len(dr("MFG").ToString) > 3 Then
                             htCol04 = dr("MFG").ToString.Substring(0, 3)
                         Else
                             htCol04 = dr("MFG").ToString
@@ -566,6 +566,8 @@ Namespace HisabGST.oReports
                                 .Cols(0).Text = "Last ledger Balance is " + tBalance.ToString
                             ElseIf tBalance <> 0 And Len(Narration) > 0 Then
                                 .Cols(0).Text = "Last ledger Balance is " + tBalance.ToString + " :: " + Narration
+                            Else
+                                .Cols(0).Text = ""
                             End If
                         Else
                             If Len(Narration) > 0 Then
