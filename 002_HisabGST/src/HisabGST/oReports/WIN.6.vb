@@ -396,7 +396,7 @@ Partial Public Class WIN
                 ' 0 below.
                 pk1 = .FormatDec(CDec(tRow("qty")), 1)
                 If tRow("DrugType").ToString.Trim <> "" Then
-                    pk2 = "  " & tRow("nm").ToString.Trim & " (" & tRow("DrugType").ToString.Trim & Left(")", 23)
+                    pk2 = "  " & Left(tRow("nm").ToString.Trim & " (" & tRow("DrugType").ToString.Trim & ")", 23)
                 Else
                     pk2 = "  " & Left(tRow("nm").ToString.Trim, 23)
                 End If
