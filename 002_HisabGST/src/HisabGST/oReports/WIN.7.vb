@@ -438,9 +438,9 @@ Partial Public Class WIN
                 Dim oQtyt = .FormatDec(dr("qty"), 1)
                 Dim oDesct As String
                 If dr("DrugType").ToString.Trim <> "" Then
-                    ' With a drug type the name is printed in full plus the type in brackets. Only
-                    ' the plain name is cut to 23 characters.
-                    oDesct = "  " + dr("nm").ToString.Trim + " (" + dr("DrugType").ToString.Trim + Left(")", 23)
+                    ' With a drug type the name plus the type in brackets is cut to 23
+                    ' characters, as the plain name is.
+                    oDesct = "  " + Left(dr("nm").ToString.Trim + " (" + dr("DrugType").ToString.Trim + ")", 23)
                 Else
                     oDesct = "  " + Left(dr("nm").ToString.Trim, 23)
                 End If
