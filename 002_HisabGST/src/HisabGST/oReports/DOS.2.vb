@@ -383,9 +383,9 @@ Namespace HisabGST.oReports
 
                     Dim RowNo As Integer = 0
                     For Each row As DataRow In BsItemLedger.DataSource.Rows
-                        ' MFG text longer than 4 characters keeps only its first 3. For example,
-                        ' "ABCDE" becomes "ABC". Text of 4 characters or fewer is kept whole.
-                        If Len(row("MFG").ToString) > 4 Then
+                        ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                        ' "ABC" and a gap stays before the next column.
+                        If Len(row("MFG").ToString) > 3 Then
                             tblMFG = row("MFG").ToString.Substring(0, 3)
                         Else
                             tblMFG = row("MFG").ToString
