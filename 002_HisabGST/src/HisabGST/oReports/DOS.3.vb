@@ -276,9 +276,9 @@ Partial Public Class DOS
                 ' Rows come from the bound table's Rows collection, so the BindingSource's current
                 ' position, sort and filter do not apply to the item lines.
                 For Each row As DataRow In BsItemLedger.DataSource.Rows
-                    ' MFG longer than 4 characters is cut to its first 3. A value of up to 4 fits
-                    ' the 4-wide column as is.
-                    If Len(row("MFG").ToString) > 4 Then colMfg = row("MFG").ToString.Substring(0, 3) Else colMfg = row("MFG").ToString
+                    ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                    ' "ABC" and a gap stays before the next column.
+                    If Len(row("MFG").ToString) > 3 Then colMfg = row("MFG").ToString.Substring(0, 3) Else colMfg = row("MFG").ToString
                     ' Only the last 9 characters of the batch are kept, so the tail of a long
                     ' batch number stays visible.
                     colBatch = Microsoft.VisualBasic.Right(row("mybatch").ToString, 9)
