@@ -257,9 +257,9 @@ Partial Public Class DOS
 				FreeQty_H = ""
 			End If
 			Particulars_H = dr.Item("nm").ToString
-			' A maker code longer than 4 characters is cut to its first 3, so "ABCDE" prints
-			' "ABC", while a 4-character code such as "ABCD" prints whole.
-			If Len(dr.Item("MFG").ToString) > 4 Then
+			' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+			' "ABC" and a gap stays before the next column.
+			If Len(dr.Item("MFG").ToString) > 3 Then
 				MFG_H = dr.Item("MFG").ToString.Substring(0, 3)
 			Else
 				MFG_H = dr.Item("MFG").ToString
