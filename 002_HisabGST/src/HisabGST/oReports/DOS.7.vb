@@ -256,9 +256,9 @@ Partial Public Class DOS
                 End If
 
                 c2 = dr("nm").ToString()
-                ' A manufacturer name longer than 4 characters is cut to its first 3. "ABCDE"
-                ' prints as "ABC", while "ABCD" prints whole.
-                If Len(dr("MFG").ToString()) > 4 Then
+                ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                ' "ABC" and a gap stays before the next column.
+                If Len(dr("MFG").ToString()) > 3 Then
                     c3 = dr("MFG").ToString().Substring(0, 3)
                 Else
                     c3 = dr("MFG").ToString()
