@@ -148,10 +148,9 @@ Partial Public Class DOS
                         tblContColums.Cols(2).EscCode = eEscPrint.Normal
                         tblContColums.Cols(7).EscCode = eEscPrint.Normal
                     End If
-                    ' Names longer than 4 characters are cut to their first 3, so "ABCDE" prints
-                    ' as "ABC". A name of exactly 4 characters is kept whole to fit the 4-wide
-                    ' column.
-                    If Len(rw("MFG").ToString()) > 4 Then
+                    ' An MFG longer than 3 characters is cut to its first 3, so "ABCD" prints as
+                    ' "ABC" and a gap stays before the next column.
+                    If Len(rw("MFG").ToString()) > 3 Then
                         strmfg = rw("MFG").ToString().Substring(0, 3)
                     Else
                         strmfg = rw("MFG").ToString()
