@@ -37,7 +37,7 @@ Public Class frmImportNewTransaction
             txtTargetDatabase.Focus()
             Return
         End If
-        If txtSourceDatabase.Text.ToString.Contains(txtTargetDatabase.Text.ToString) Then
+        If String.Equals(txtSourceDatabase.Text.Trim, txtTargetDatabase.Text.Trim, StringComparison.OrdinalIgnoreCase) Then
             MessageBox.Show("Both code must not be same.", "Source and Target Database")
             txtTargetDatabase.Focus()
             Return
