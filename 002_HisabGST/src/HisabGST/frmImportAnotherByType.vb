@@ -25,10 +25,9 @@ Public Class frmImportAnotherByType
             txtTargetDatabase.Focus()
             Exit Sub
         End If
-        ' Rejects whenever the target code appears anywhere inside the source code, which includes
-        ' equal codes. For example, source "001" with target "001" is rejected, and so is source
-        ' "0012" with target "01".
-        If txtSourceDatabase.Text.ToString.Contains(txtTargetDatabase.Text.ToString) Then
+        ' Rejects equal codes only. For example, source "001" with target "001" is rejected, while
+        ' source "0012" with target "01" goes on.
+        If String.Equals(txtSourceDatabase.Text.Trim, txtTargetDatabase.Text.Trim, StringComparison.OrdinalIgnoreCase) Then
             MessageBox.Show("Both code must not be same.", "Source and Target Database")
             txtTargetDatabase.Focus()
             Exit Sub
