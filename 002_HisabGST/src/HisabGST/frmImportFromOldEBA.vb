@@ -37,9 +37,8 @@ Public Class frmImportFromOldEBA
             Exit Sub
         End If
 
-        ' A target code that appears anywhere inside the source code is rejected, which covers
-        ' equal codes.
-        If (txtSourceDatabase.Text.ToString().Contains(txtTargetDatabase.Text.ToString())) Then
+        ' Equal codes are rejected.
+        If (String.Equals(txtSourceDatabase.Text.Trim, txtTargetDatabase.Text.Trim, StringComparison.OrdinalIgnoreCase)) Then
             Dim ss As String = "Both code must not be same."
             MessageBox.Show(ss, "Source and Target Database")
             txtTargetDatabase.Focus()
