@@ -177,12 +177,12 @@ Partial Public Class frmStockTransferDetails
 
     Private Sub lblItem_DoubleClick(sender As Object, e As EventArgs) Handles lblItem.DoubleClick
 
-        Dim lnItemGUID As Integer = 0
+        Dim lnItemGUID As String = ""
 
         If obs.Count > 0 Then
-            lnItemGUID = cboItem.SelectedValue
+            lnItemGUID = CStr(cboItem.SelectedValue)
         Else
-            lnItemGUID = 0
+            lnItemGUID = ""
         End If
         Try
             Select Case HisabGST.oOPTION1.ItemScreen
@@ -190,7 +190,7 @@ Partial Public Class frmStockTransferDetails
                 Case 0
                 Case 1
                     Dim fitem As New frmItems1
-                    If lnItemGUID > 0 Then fitem.myItemid = lnItemGUID
+                    If lnItemGUID <> "" Then fitem.myItemid = obs1.Current("hID")
                     fitem.ShowDialog()
                     fitem.Dispose()
                     fitem = Nothing
@@ -198,7 +198,7 @@ Partial Public Class frmStockTransferDetails
             ' The item list is reloaded after the dialog so added or renamed items show up. The
             ' previous selection is then restored, or cleared when there was none.
             cboItem.DataSource = oSQL.openQuery("select nm,itemGUID from ItemsList ORDER BY nm")
-            If lnItemGUID = 0 Then
+            If lnItemGUID = "" Then
                 cboItem.SelectedIndex = -1
             Else
                 cboItem.SelectedValue = lnItemGUID
