@@ -92,7 +92,7 @@ Public Class ListGroup
         Dim tmpValid As Boolean = False
 
         Try
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 tmpValid = False
                 txtNM.Focus()
