@@ -143,9 +143,8 @@ Public Class frmContacts
     Private Sub oAEM1_BeforeSave(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim ret As Boolean = False
-            ' Only an empty box is rejected. A name of only spaces passes and is saved trimmed to
-            ' empty.
-            If txtNM.Text.ToString = "" Then
+            ' A name that is empty or made only of spaces is rejected.
+            If txtNM.Text.Trim = "" Then
                 HisabSys.oLIB.Msg.Show("Name Blank", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.StopIcon)
                 ret = False
                 txtNM.Focus()
