@@ -124,7 +124,7 @@ Public Class frmHeadListBundle
 
             ' Cancel here means "may save" and is inverted when assigned to e.Cancel at the end.
             Dim Cancel As Boolean = False
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 HisabSys.oLIB.Msg.Show("Name Blank", Me.Text)
                 Cancel = False
                 txtNM.Focus()
