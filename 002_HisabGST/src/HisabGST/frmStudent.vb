@@ -160,7 +160,7 @@ Public Class frmStudent
         Try
             Dim NoError As Boolean = False
 
-            If Me.txtNM.Text.ToString = "" Then
+            If Me.txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.StopIcon)
                 NoError = False
                 Me.txtNM.Focus()
