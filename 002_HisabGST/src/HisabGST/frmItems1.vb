@@ -207,7 +207,7 @@ Public Class frmItems1
     Private Sub oAEM1_BeforeSave(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim valid As Boolean = False
-            If (txtNM.Text.ToString = "") Then
+            If (txtNM.Text.Trim = "") Then
                 Call Msg.Show("Name Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Information)
                 valid = False
                 txtNM.Focus()
@@ -437,7 +437,7 @@ Public Class frmItems1
         Try
             ' With no current record there is nothing to delete, so the delete is cancelled.
             If obs.Count > 0 Then
-                delResult = oSQL.Run.GetValue("SELECT COUNT(ItemID) FROM ItemTran WHERE hID = " & obs.Current("hID").ToString())
+                delResult = oSQL.Run.GetValue("SELECT COUNT(ItemID) FROM ItemTran WHERE ItemID = " & obs.Current("hID").ToString())
                 ' Any counted row in ItemTran blocks the delete.
                 If delResult > 0 Then
                     Msg.Show("Transaction present delete not possible", Me.Text, eMsgBtns.OK, eMsgIcon.Information)
