@@ -124,7 +124,7 @@ Public Class ListMaster
     Private Sub oAEM1_BeforeSave(ByVal sender As Object, ByVal e As CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim oFLAG As Boolean = False
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, eMsgBtns.OK, eMsgIcon.Exclamation)
                 oFLAG = False
                 txtNM.Focus()
