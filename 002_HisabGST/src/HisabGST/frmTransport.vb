@@ -148,7 +148,7 @@ Public Class frmTransport
             Dim tmpRes As Boolean = False
             ' The name is the only required field checked here; a cancelled BeforeSave stops the
             ' save.
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 tmpRes = False
                 txtNM.Focus()
