@@ -176,7 +176,7 @@ Public Class frmPatient
             Dim myValid As Boolean = False
 
 
-            If Me.txtNM.Text.ToString = "" Then
+            If Me.txtNM.Text.Trim = "" Then
                 Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.Exclamation)
                 myValid = False
                 Me.txtNM.Focus()
