@@ -174,7 +174,7 @@ Public Class frmCustomer
             Dim aflg As Boolean = False
             ' Checks run in order and only the first failure is shown. The route is checked only
             ' once the name is present.
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, Msg.eMsgBtns.OK, Msg.eMsgIcon.StopIcon)
                 aflg = False
                 txtNM.Focus()
