@@ -65,7 +65,7 @@ Public Class frmHeadList
     Private Sub oAEM1_BeforeSave(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim ok As Boolean = False
-            If Me.txtNM.Text.ToString = "" Then
+            If Me.txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, oLIB.Msg.eMsgIcon.Information)
                 ok = False
                 txtNM.Focus()
