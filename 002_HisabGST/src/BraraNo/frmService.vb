@@ -108,7 +108,7 @@ Public Class frmService
     Private Sub oAEM1_BeforeSave(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeSave
         Try
             Dim chk As Boolean = False
-            If txtNM.Text.ToString = "" Then
+            If txtNM.Text.Trim = "" Then
                 oLIB.Msg.Show("Name Blank", Me.Text, 0, 3)
                 chk = False
                 txtNM.Focus()
@@ -327,7 +327,7 @@ Public Class frmService
     End Sub
 
     ''' <summary>
-    ''' Delete needs delete rights, a current record, and no ItemTran rows carrying this hID.
+    ''' Delete needs delete rights, a current record, and no ItemTran rows for this item.
     ''' </summary>
     Private Sub oAEM1_BeforeDel(sender As Object, e As CancelEventArgs) Handles oAEM1.BeforeDel
         If LocalUsrRole.DeleteItem = False Then
@@ -339,7 +339,7 @@ Public Class frmService
             ' Count is checked before obs.Current is read, because an empty list has no current
             ' row.
             If obs.Count > 0 Then
-                Dim x As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE hID = " & CInt(obs.Current.Item("hID")), eConnString.Bussiness)
+                Dim x As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE itemID = " & CInt(obs.Current.Item("hID")), eConnString.Bussiness)
                 If x > 0 Then
                     oLIB.Msg.Show("Transaction present delete not possible", Me.Text, 0, 3)
                     e.Cancel = True
