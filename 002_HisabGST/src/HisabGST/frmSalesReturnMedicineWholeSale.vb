@@ -58,7 +58,7 @@ Public Class frmSalesReturnMedicineWholeSale
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
 
-                .DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+                .DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
 
                 .SelectedIndex = -1
             End With
@@ -585,7 +585,7 @@ Public Class frmSalesReturnMedicineWholeSale
 
             ' The list is reloaded so that changes made in the customer form show up, and then the
             ' earlier selection is restored.
-            cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND PrimaryLavelID=35 OR PrimaryLavelID=27 ORDER BY nm", -100)
+            cboCrAc.DataSource = oSQL.openQuery("select nm,hID from accList WHERE is_ledger<2 AND is_inactive = 'False' AND (PrimaryLavelID=35 OR PrimaryLavelID=27) ORDER BY nm", -100)
             If slcCrAC = 0 Then
                 cboCrAc.SelectedIndex = -1
             Else
