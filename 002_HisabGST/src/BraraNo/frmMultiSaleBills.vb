@@ -274,14 +274,17 @@ Public Class frmMultiSaleBills
                                                  "(entryScreen='Receive' or entryScreen='Journal') " &
                                                  "order by journal_dt desc")
                         ' When no receipt row exists, lastReceivedDt, lastReceiveAmt and
-                        ' journalRemarks keep the values from the previous bill in the same run.
-                        ' On the first bill they are Now, 0 and empty.
+                        ' journalRemarks are set to Now, 0 and empty.
                         If tbl91.Rows.Count > 0 Then
                             lastReceivedDt = tbl91.Rows(0)("journal_dt").ToString()
                             ' A null dr_amt turns into an empty string, and Val of an empty string
                             ' is 0.
                             lastReceiveAmt = Val(tbl91.Rows(0)("dr_amt").ToString())
                             journalRemarks = tbl91.Rows(0)("journal_remarks").ToString()
+                        Else
+                            lastReceivedDt = Now
+                            lastReceiveAmt = 0D
+                            journalRemarks = ""
                         End If
                     End Using
                     ' The report reads these parameters by position. The order here is company
@@ -436,12 +439,15 @@ Public Class frmMultiSaleBills
                                                  & obs.Current("CrAccID").ToString() & " and " &
                                                  "(entryScreen='Receive' or entryScreen='Journal') " &
                                                  "order by journal_dt desc")
-                        ' When no receipt row exists, the three fields keep the previous bill's
-                        ' values, or Now, 0 and empty on the first bill.
+                        ' When no receipt row exists, the three fields are set to Now, 0 and empty.
                         If tbl91.Rows.Count > 0 Then
                             lastReceivedDt = tbl91.Rows(0)("journal_dt").ToString()
                             lastReceiveAmt = Val(tbl91.Rows(0)("dr_amt").ToString())
                             journalRemarks = tbl91.Rows(0)("journal_remarks").ToString()
+                        Else
+                            lastReceivedDt = Now
+                            lastReceiveAmt = 0D
+                            journalRemarks = ""
                         End If
                     End Using
                     params.Add(lastReceivedDt)
