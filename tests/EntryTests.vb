@@ -394,6 +394,38 @@ Public Class EntryTests
         Assert.AreEqual(cus0 + 110, Balance(35))
     End Sub
 
+    ' Sales Register [F8] with the options' Tax after Discount off: a line of 1 at 45.50 (12 %) with an extra discount of 5
+    ' is taxed on the full 45.50: taxable 45.50, GST 5.46, as stored with the line.
+    <TestCase(1, "GaldatecGST")>
+    <TestCase(3, "GaldatecGeneralWholeSaleGST")>
+    Public Sub ItemsOfTwoGstRatesSoldWithTaxBeforeDiscountAreTaxedOnTheFullAmount(business As Integer, window As String)
+        Dim restore = ChooseOptions("_BusinessType", CDec(business), "_UseBarcodeBilling", False, "_TaxAfterDiscSales", False)
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Pick(f, "cboCrAc", "Customer")
+                                  Click(f, "btnEdit")
+                                  Click(f, "btnOpenDetails")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Pain Tablet")},
+                 {"frmLOOKList", AddressOf Batch},
+                 {window, Sub(f)
+                              Click(f, "btnAdd")
+                              Type(f, "txtQty", "1")
+                              Type(f, "txtBillRate", "45.50")
+                              Type(f, "TxtExtraDiscount", "5")
+                              Click(f, "btnEdit")
+                          End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim bill = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE hID = (SELECT MAX(hID) FROM journal WHERE EntryType = 'Sales' AND dr_side = 0)")
+        Assert.AreEqual({"45.50 5.46"}, oSQL.openQuery("SELECT TaxableAmt, TaxAmt FROM ItemTran WHERE journalGUID = '" & CStr(bill).Trim & "' ORDER BY hID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00") & " " & CDec(r(1)).ToString("0.00")).ToArray())
+    End Sub
+
     ' Sales Register [F8] with the options' printer type DMP80: the saved bill the window opens on (the last sale) is
     ' printed twice as a text bill; each preview's text view holds the bill's items and its NET.
     <TestCase("SaleBill1")>
