@@ -514,6 +514,46 @@ Public Class EntryTests
         Assert.AreEqual({"A 10", "A 10", "B 5"}, oSQL.openQuery("SELECT t.batch, t.qty FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE i.nm = 'Batch Balm' AND t.dr_side = 0 ORDER BY t.hID").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).Trim & " " & CDec(r(1)).ToString("0")).ToArray())
     End Sub
 
+    ' Items/Products and Sales Register [F8] in the sale line window of business type 7: Cough Syrup given an additional
+    ' cess of 2 a unit (Per Main Unit) is sold 1 at 50 (18 %); its line stores the cess and holds it in its net:
+    ' 50 + 9 + 2 = 61.
+    <Test>
+    Public Sub ItemsSoldWithAdditionalCessHoldItInTheirNet()
+        Dim restore = ChooseOptions("_SupportCST", True, "_BusinessType", 7D)
+        Try
+            Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmItems1", Sub(f)
+                                   Ctl(Of HisabSys.AEM.RecNavigator)(f, "RecNavigator1").GotoID(CInt(oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = 'Cough Syrup'")))
+                                   Row(f, "nm", "Cough Syrup")
+                                   Click(f, "btnEdit")
+                                   Type(f, "txtAddlCess", "2")
+                                   Pick(f, "cboAddlCessOn", "Per Main Unit")
+                                   Click(f, "btnEdit")
+                               End Sub}})
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Pick(f, "cboCrAc", "Customer")
+                                  Click(f, "btnEdit")
+                                  Click(f, "btnOpenDetails")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Cough Syrup")},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"GaldatecPositiveDiscount", Sub(f)
+                                                  Click(f, "btnAdd")
+                                                  Type(f, "txtQty", "1")
+                                                  Type(f, "txtBillRate", "50")
+                                                  Click(f, "btnEdit")
+                                              End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim line = oSQL.openQuery("SELECT AddlCessAmt, NetAmt FROM ItemTran WHERE hID = (SELECT MAX(hID) FROM ItemTran WHERE dr_side = 0)").Rows(0)
+        Assert.AreEqual("2.00 61.00", CDec(line(0)).ToString("0.00") & " " & CDec(line(1)).ToString("0.00"))
+    End Sub
+
     ' List-tables > Others > Create Supplier Wise Manufacturer: the item of manufacturer Self bought from the supplier above
     ' gives the supplier's row with the manufacturer Self (not the doctor of the same list).
     <Test>
