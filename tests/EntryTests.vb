@@ -641,6 +641,7 @@ Public Class EntryTests
                                     lb.SelectedIndex = lb.FindStringExact(picks.Dequeue())
                                     GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lb, {EventArgs.Empty})
                                 End Sub},
+             {"frmLOOKList", AddressOf Batch}, ' the item's purchase this year, for its batch and rates
              {"frmOpenStockMedicine", Sub(f)
                                           For Each ln In {"Pain Tablet|45.50", "Cough Syrup|50"}
                                               picks.Enqueue(ln.Split("|"c)(0))
