@@ -736,6 +736,37 @@ Public Class EntryTests
         Assert.AreEqual(sup0 + 110, Balance(sup))
     End Sub
 
+    ' Purchase Return with the option to tax after discount off: a line of the GST item at 45.50 with an extra discount of 5
+    ' is taxed on its full 45.50, 5.46 at 12 %, the discount left out.
+    <Test>
+    Public Sub PurchaseReturnWithTaxBeforeDiscountTaxesTheFullValue()
+        Dim restore = ChooseOptions("_TaxAfterDiscSales", False)
+        Try
+            Menu("PurchaseReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmPurchaseReturn", Sub(f)
+                                           Click(f, "btnAdd")
+                                           Pick(f, "cboCrAc", "GST Supplier")
+                                           Type(f, "txtVouNum", "PR-2")
+                                           Click(f, "btnEdit")
+                                           Click(f, "btnOpenDetails")
+                                       End Sub},
+                 {"frmItemListGrid", Sub(l) Row(l, "nm", "Pain Tablet")},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"frmPurRetuTranWholesaleGST", Sub(f)
+                                                    Click(f, "btnAdd")
+                                                    Type(f, "txtQty", "1")
+                                                    Type(f, "TxtExtraDiscount", "5")
+                                                    Click(f, "btnEdit")
+                                                End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'PurchaseReturn' AND voucher_id = 'PR-2'")
+        Assert.AreEqual({"Pain Tablet 12% 5.46"}, Gst(guid))
+        Assert.AreEqual({"45.50"}, Taxable(guid))
+    End Sub
+
     ' Purchase Order: an order to the supplier is saved and stored as the supplier's order; its line window lists the item
     ' bought from the supplier above (at its purchase rate), the user orders 5 of it and saves the lines with the order.
     <Test>
