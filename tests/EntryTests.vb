@@ -192,6 +192,30 @@ Public Class EntryTests
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE entryScreen = '" & screen & "' AND dr_side = 1 AND DrAccID = " & drID & " AND CrAccID = " & crID & " AND dr_amt = 1234.5"))
     End Sub
 
+    ' Cash Book > Payment, then Bill Wise: a payment larger than all the supplier's dues, with every bill ticked, is saved
+    ' against them (Save is enabled once all are ticked) and settles each bill in full.
+    <Test>
+    Public Sub PaymentAboveAllDuesIsAdjustedAgainstEveryBill()
+        Const Dues = "SELECT SUM(due) FROM BillPaymentList WHERE due > 0 AND CrAccID = 36"
+        Dim due = oSQL.Run.GetValue(Dues), saveable As Boolean = False
+        Assert.IsFalse(IsDBNull(due), "the supplier's bills")
+        Menu("PaymentToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"CashbookPaymentNew", Sub(f)
+                                        Voucher("Supplier", "Cash", CDec(due) + 100D)(f)
+                                        Click(f, "btnBillWise")
+                                    End Sub},
+             {"frmPayableAccountsList", Sub(l) Choose(l, "AccountsList", "Supplier")},
+             {"frmBillPaymentList", Sub(f)
+                                        Dim v = f.GetType.GetProperty("GridView1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                                        For r = 0 To v.RowCount - 1 : v.SelectRow(r) : Next ' every bill ticked
+                                        saveable = Ctl(Of Button)(f, "btnExit").Enabled
+                                        Click(f, "btnExit")
+                                    End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.IsTrue(saveable)
+        Assert.IsTrue(IsDBNull(oSQL.Run.GetValue(Dues)))
+    End Sub
+
     ' Items/Products, then Purchase Register and Sales Register: an item is made, bought with its line entered through
     ' Open Details, then sold to a customer the same way; the bills, the item lines and the ledgers are read back.
     <Test>
