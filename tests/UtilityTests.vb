@@ -280,6 +280,22 @@ Public Class UtilityTests
         Assert.AreEqual(Item, oSQL.Run.GetValue("SELECT hID FROM " & db & "items WHERE nm = 'Utility Syrup'"))
     End Sub
 
+    ' Utility > Query Analiser: a select of the column createTime runs into the grid (CREATE inside a column's name is no
+    ' statement that changes the data).
+    <Test>
+    Public Sub QueryAnaliserRunsASelectOfCreateTime()
+        Dim rows = 0
+        EntryTests.Menu("QueryAnaliserToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"QueryAnaliser", Sub(f)
+                                   EntryTests.Type(f, "TextBoxQuery", "SELECT nm, createTime FROM items WHERE nm = 'Utility Syrup'")
+                                   EntryTests.Click(f, "btnRun")
+                                   Dim grid = TryCast(CType(EntryTests.Ctl(Of Control)(f, "GridControl1"), Object).DataSource, BindingSource)
+                                   If grid IsNot Nothing Then rows = grid.Count
+                               End Sub}})
+        Assert.IsEmpty(Said, Said)
+        Assert.AreEqual(1, rows)
+    End Sub
+
     ' Utility > Import > Import From Another Hisab Database, Import All into a new company: the lists with the account
     ' and item details, and the vouchers with their lines.
     <Test, Order(1)>
