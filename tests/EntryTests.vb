@@ -279,6 +279,15 @@ Public Class EntryTests
         Assert.AreEqual(4, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE ItemID = " & item & " AND dr_side = 0"))
         Assert.AreEqual(240, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE EntryType = 'Sales' AND dr_side = 0 AND CrAccID = 35"))
         Assert.AreEqual(cus0 + 240, Balance(35))
+
+        ' the item bought and sold is refused on Delete in the item master
+        Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               Ctl(Of HisabSys.AEM.RecNavigator)(f, "RecNavigator1").GotoID(CInt(item))
+                               Click(f, "btnDelete")
+                           End Sub}})
+        Assert.AreEqual({"Transaction present delete not possible"}, Said)
+        Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM items WHERE hID = " & item))
     End Sub
 
     ' Items/Products: two items at the GST rates 12 % and 18 % are made in the item master of the new company, each shown
