@@ -851,6 +851,38 @@ Public Class EntryTests
         Assert.AreEqual(150, oSQL.Run.GetValue("SELECT dr_amt FROM SalesOrder WHERE EntryType = 'SalesOrder' AND dr_side = 0 AND T1 = 'Customer'")) ' its total, kept as the details close
     End Sub
 
+    ' Sales Order with the option to tax after discount off: a line of 1 at 100 with a discount of 10 is taxed on the
+    ' 100 before the discount (12 % GST, 12.00), and a delivery date typed in the order is stored with it.
+    <Test>
+    Public Sub SalesOrderTaxedBeforeDiscountKeepsItsDeliveryDate()
+        Dim restore = ChooseOptions("_TaxAfterDiscSales", False)
+        Try
+            Menu("SalesOrderToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmSalesOrder", Sub(f)
+                                       Click(f, "btnAdd")
+                                       Ctl(Of Control)(f, "dtJournalDt").Focus()
+                                       CType(Ctl(Of Control)(f, "DtDeliveryDate"), Object).Value = BusinessData.Options.Company.OpeningDt.AddDays(9)
+                                       Click(f, "btnEdit")
+                                       Click(f, "btnOpenDetails")
+                                   End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListGrid", Sub(l) Row(l, "nm", "Pain Tablet")},
+                 {"SalesOrderTranGST", Sub(f)
+                                           Click(f, "btnAdd")
+                                           Type(f, "txtQty", "1")
+                                           Type(f, "txtBillRate", "100")
+                                           Type(f, "TxtExtraDiscount", "10")
+                                           Click(f, "btnEdit")
+                                       End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim order = oSQL.openQuery("SELECT journalGUID, DeliveryDate FROM SalesOrder WHERE hID = (SELECT MAX(hID) FROM SalesOrder WHERE dr_side = 0)").Rows(0)
+        Assert.AreEqual({"Pain Tablet 12% 12.00"}, Gst(order(0), "SalesOrderDetails"))
+        Assert.AreEqual(BusinessData.Options.Company.OpeningDt.AddDays(9).ToLongDateString, order(1).ToString.Trim)
+    End Sub
+
     ' Sales Order, then Utility > Convert Sales Order to Sales: an order of the two GST items, at 45.50 (12 %) and 50 (18 %),
     ' is saved with the GST of its lines to the paisa and the total rounded off once (95.50 + 14.46, round-off 0.04), listed
     ' once among the orders to convert, picked and converted to a sale bill with both lines and their GST, and leaves the list.
