@@ -386,7 +386,7 @@ Public Class frmSaleOrderList
         MyTradeDiscAmt = (MyBillAmount - MyIdiscAmt) * MyTdiscPercent * 0.01
         MyGrossAmt = MyBillAmount - MyIdiscAmt - MyTradeDiscAmt
         MyTaxAmt = MyGrossAmt * obs1.Current("taxpercent") * 0.01
-        MyNettAmt = MyGrossAmt + MyTaxAmt + MyGrossAmt * MyCessPercent * 0.01
+        MyNettAmt = MyGrossAmt + MyTaxAmt + MyGrossAmt * MyCessPercent * 0.01D
         If MyQty <> 0D Then
             MyNettTradeRate = MyGrossAmt / MyQty
             MyNettRate = MyNettAmt / MyQty
