@@ -49,9 +49,9 @@ Namespace HisabGST.oReports
                     'Start----
                     Dim DueAmt As Decimal = 0
                     ' N1 on the credit account is a day count added to the journal date to give
-                    ' vDueDate. If no row comes back, or N1 is NULL, CInt throws and the Catch
-                    ' below reports it.
-                    DaysUpTo = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))
+                    ' vDueDate. If no row comes back, or N1 is NULL, the day count is taken
+                    ' as 0.
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then DaysUpTo = CInt(Val(Convert.ToString(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))))
 
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
@@ -89,17 +89,17 @@ Namespace HisabGST.oReports
                     ' the billed qty, ED is per unit × qty, and free goods are valued at MRP ×
                     ' freeqty.
                     Dim GrossQry As String = "SELECT COUNT(ItemID) as totCount,
-                                        SUM(mrpall*totqty) as totMRP,
-                                        SUM(NetAmt) as totAmount,
-                                        SUM(billRate*qty) as totTrade,
-                                        SUM(EDamt*qty) as totED,
-                                        SUM(mrpall*freeqty) as totFree,
-                                        SUM(TaxAmt) as totTax 
+                                        COALESCE(SUM(mrpall*totqty),0) as totMRP,
+                                        COALESCE(SUM(NetAmt),0) as totAmount,
+                                        COALESCE(SUM(billRate*qty),0) as totTrade,
+                                        COALESCE(SUM(EDamt*qty),0) as totED,
+                                        COALESCE(SUM(mrpall*freeqty),0) as totFree,
+                                        COALESCE(SUM(TaxAmt),0) as totTax 
                                         FROM itemtran WHERE journalGUID=" & HisabSys.oLIB.Strings.ToSave(journalGUID)
 
                     ' An aggregate without GROUP BY always returns exactly one row, so this loop
-                    ' reads once. With no item rows, COUNT gives 0 but every SUM comes back NULL,
-                    ' and CDec of DBNull throws, so the outer Catch receives it.
+                    ' reads once. With no item rows, COUNT gives 0 and every SUM is turned from
+                    ' NULL into 0 by COALESCE.
                     Using sdr = HisabSys.DataMaster.oSQL.Run.Reader(GrossQry, HisabSys.eConnString.BussinessOrData)
                         If sdr.HasRows Then
                             Do While sdr.Read
@@ -117,10 +117,10 @@ Namespace HisabGST.oReports
                     ' Item discount per line is idiscPercent × (billRate − EDamt) × qty / 100, so
                     ' the ED part of the rate is never discounted. For example, 10% on rate 50
                     ' with ED 0 and qty 4 gives 20.00.
-                    TotalITEMDISC = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID)))
+                    TotalITEMDISC = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT COALESCE(SUM(idiscPercent*(billRate-EDamt)*qty*0.01),0) FROM itemtran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID)))
                     ' Trade discount uses the same base as the item discount, net of ED. For
                     ' example, 5% on rate 50 with ED 0 and qty 4 gives 10.00.
-                    TotalTRADEDISC = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID)))
+                    TotalTRADEDISC = CDec(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT COALESCE(SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01),0) FROM itemtran WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(journalGUID)))
 
                     TotalDISC = TotalITEMDISC + TotalTRADEDISC
 
@@ -187,7 +187,7 @@ Namespace HisabGST.oReports
 
                     ' GSTN or PAN is taken from the current item-ledger row, not from the master
                     ' row.
-                    CustomerGSTN = BsItemLedger.Current("CrAcGSTN").ToString
+                    If BsItemLedger.Count > 0 Then CustomerGSTN = BsItemLedger.Current("CrAcGSTN").ToString
 
                     '-----------------TITLE2---------------------------------------------------------
                     '---------------------------------------------------------------------------
@@ -570,7 +570,7 @@ Namespace HisabGST.oReports
                         .Cols.Add(.GetNew())
                         .Cols.Add(.GetNew())
 
-                        .Cols(0).SetColumnAttribs(50, True)
+                        .Cols(0).SetColumnAttribs(40, True)
                         .Cols(1).SetColumnAttribs(10, True)
                         .Cols(2).SetColumnAttribs(10, True)
                         .Cols(3).SetColumnAttribs(25, True)
