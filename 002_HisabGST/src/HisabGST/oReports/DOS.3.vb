@@ -42,7 +42,7 @@ Partial Public Class DOS
                 Dim voucherNo, voucherDate, dueDate As String : voucherNo = "" : voucherDate = "" : dueDate = ""
                 Dim creditDays As Integer = 0
 
-                creditDays = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then creditDays = Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
                 ' Voucher fields stay blank when BsMaster is missing or empty.
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
@@ -77,20 +77,20 @@ Partial Public Class DOS
                     If rsT.HasRows Then
                         While rsT.Read
                             itemCount = rsT("totCount")
-                            totMRP = rsT.Item("totMRP")
-                            totAmount = rsT.Item("totAmount")
-                            totTrade = rsT.Item("totTrade")
-                            totED = rsT.Item("totED")
-                            totFree = rsT.Item("totFree")
-                            totTax = rsT.Item("totTax")
+                            If Not IsDBNull(rsT.Item("totMRP")) Then totMRP = rsT.Item("totMRP")
+                            If Not IsDBNull(rsT.Item("totAmount")) Then totAmount = rsT.Item("totAmount")
+                            If Not IsDBNull(rsT.Item("totTrade")) Then totTrade = rsT.Item("totTrade")
+                            If Not IsDBNull(rsT.Item("totED")) Then totED = rsT.Item("totED")
+                            If Not IsDBNull(rsT.Item("totFree")) Then totFree = rsT.Item("totFree")
+                            If Not IsDBNull(rsT.Item("totTax")) Then totTax = rsT.Item("totTax")
                         End While
                     End If
                 End Using
 
                 ' Both discounts are taken on the rate net of ED, times qty, times percent / 100.
                 ' For example, rate 110, ED 10, qty 5 and 10% give 10 * 100 * 5 * 0.01 = 50.
-                itemDisc = oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave)
-                tradeDisc = oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave)
+                itemDisc = oSQL.Run.GetValue("SELECT COALESCE(SUM(idiscPercent*(billRate-EDamt)*qty*0.01),0) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave)
+                tradeDisc = oSQL.Run.GetValue("SELECT COALESCE(SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01),0) FROM itemtran WHERE journalGUID = " & journalGUID.ToSave)
                 totDisc = itemDisc + tradeDisc
                 Dim addLabel, lessLabel, adjLabel, sNote, remarks As String : addLabel = "Add" : lessLabel = "Less" : adjLabel = "" : sNote = "" : remarks = ""
                 Dim adjAmt As Decimal : adjAmt = 0
@@ -135,7 +135,7 @@ Partial Public Class DOS
                     End If
                 End If
                 ' The party GSTN is read from the current item ledger row, not from BsTran.
-                Dim partyGSTN As String = "" : partyGSTN = BsItemLedger.Current("CrAcGSTN").ToString
+                Dim partyGSTN As String = "" : If BsItemLedger.Count > 0 Then partyGSTN = BsItemLedger.Current("CrAcGSTN").ToString
 
 
                 Dim tTitle2 As tDosTbl = .GetClone(cP5C20CWS, "TITLE2", eHoriAlign.Left, eEscPrint.Normal)
