@@ -88,27 +88,27 @@ Namespace HisabGST.oReports
                             End If
                         End If
                         ' SQL Server style 103 formats BillDate as dd/mm/yyyy. BillNo is converted
-                        ' to varchar(5), so only numbers of up to five characters print in full.
+                        ' to varchar(max), so it prints in full.
                         ' AdjPartyGUID receives this reference text.
-                        Dim RefAdj As Object = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT 'Bill No : ' + CONVERT(varchar(5), BillNo) + '  Bill Date : '+ CONVERT(varchar(12), BillDate, 103) AS REFERANCE FROM AdjustedReturn WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        Dim RefAdj As Object = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT 'Bill No : ' + CONVERT(varchar(max), BillNo) + '  Bill Date : '+ CONVERT(varchar(12), BillDate, 103) AS REFERANCE FROM AdjustedReturn WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
                         If RefAdj IsNot Nothing Then
                             If Len(RefAdj) > 0 Then
                                 AdjPartyGUID = RefAdj.ToString
                             End If
                         End If
                         ' COUNT returns 0 when the journal has no itemtran rows. Each SUM below
-                        ' returns NULL in that case, and assigning NULL to a Decimal throws.
+                        ' is wrapped in ISNULL so it gives 0 in that case.
                         iCount = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT COUNT(ItemGUID) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
-                        totMRP = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(mrpall*totqty) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
-                        totFrRate = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(billRate*qty) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
-                        totCd = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(EDamt*qty) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
-                        totFreeMRP = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(mrpall*freeqty) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
-                        TotTaxAmt = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TaxAmt) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        totMRP = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(mrpall*totqty), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        totFrRate = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(billRate*qty), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        totCd = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(EDamt*qty), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        totFreeMRP = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(mrpall*freeqty), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        TotTaxAmt = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(TaxAmt), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
                         ' The discount is taken on the rate less EDamt, for billed qty only. For
                         ' example, 10% on billRate 110, EDamt 10 and qty 5 gives 10 * 100 * 5 *
                         ' 0.01 = 50.
-                        totTrad = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
-                        totDisc = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        totTrad = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(idiscPercent*(billRate-EDamt)*qty*0.01), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        totDisc = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT ISNULL(SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01), 0) FROM itemtran WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
                         ' totscm combines both discount kinds computed above.
                         totscm = totTrad + totDisc
                         ' The "Add "/"Less " prefix is attached before the length test, so these
@@ -327,8 +327,8 @@ Namespace HisabGST.oReports
                 ' The late-bound .Rows call requires openQuery to return a DataTable.
                 For Each row As DataRow In bsTrans.DataSource.Rows
 
-                    tempstr1 = Left(row("qty"), 1)
-                    tempstr2 = Left(row("freeqty"), 1)
+                    tempstr1 = row("qty").ToString
+                    tempstr2 = row("freeqty").ToString
                     ' The two leading spaces line up with the "  Description" heading. Names are
                     ' cut to 25 characters to fit the column.
                     tempstr4 = "  " & Left(row("nm").ToString, 25)
@@ -349,16 +349,20 @@ Namespace HisabGST.oReports
                     Else : tempstr6 = ""
                     End If
 
-                    tempstr7 = Left(row("mrpall"), 2)
-                    Dim tempstr8 As String = Left(row("prate"), 2)
-                    Dim tempstr9 As String = Left(row("netamt"), 2)
+                    tempstr7 = row("mrpall").ToString
+                    Dim tempstr8 As String = row("prate").ToString
+                    Dim tempstr9 As String = row("netamt").ToString
                     With tHdRow
-                        ' Only the description, maker, batch and expiry cells are rewritten for
-                        ' each item.
+                        ' Every cell is rewritten for each item.
+                        .Cols(0).Text = tempstr1
+                        .Cols(1).Text = tempstr2
                         .Cols(2).Text = tempstr4
                         .Cols(3).Text = tempstr_4
                         .Cols(4).Text = tempstr5
                         .Cols(5).Text = tempstr6
+                        .Cols(6).Text = tempstr7
+                        .Cols(7).Text = tempstr8
+                        .Cols(8).Text = tempstr9
                     End With
                     .ToTable(tHdRow)
                 Next
@@ -404,7 +408,9 @@ Namespace HisabGST.oReports
                 ' These labels are set after the columns are added. The cells are the same objects
                 ' held by tR5, so the labels appear in that row.
                 tRL51.Text = "Round Off"
+                tRL52.Text = .Tools.FormatDec(RoundOffAmt, 2)
                 tRL53.Text = "NETT (Round)"
+                tRL54.Text = .Tools.FormatDec(GrossAmt, 2)
 
 
                 Dim tCS7 As HisabSys.Reports.tDosTbl
@@ -452,6 +458,9 @@ Namespace HisabGST.oReports
                     .Cols.Add(tCS5o)
                 End With
 
+                .ToTable(tR5)
+                .ToTable(tCS6)
+                .ToTable(tCS6o)
                 ' All ToTable and ToRepeat calls must come before this call.
                 .TableStop()
             End With
