@@ -63,9 +63,12 @@ Partial Public Class DOS
             Dim roTamt As Decimal = 0.0D
             ' Party name, identifier and DL number all come from the credit account of the current
             ' master row.
-            ItCr = DataMaster.oSQL.Run.GetValue("SELECT nm FROM acclist WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave())
-            ide = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM acclist WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave())
-            Dim oDL = DataMaster.oSQL.Run.GetValue("SELECT t4 FROM accDetails WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave())
+            Dim oDL As Object = Nothing
+            If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
+                ItCr = DataMaster.oSQL.Run.GetValue("SELECT nm FROM acclist WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave())
+                ide = DataMaster.oSQL.Run.GetValue("SELECT identifier FROM acclist WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave())
+                oDL = DataMaster.oSQL.Run.GetValue("SELECT t4 FROM accDetails WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave())
+            End If
             If oDL IsNot Nothing Then
                 If Len(oDL.ToString()) > 0 Then
                     dL = CStr(oDL)
