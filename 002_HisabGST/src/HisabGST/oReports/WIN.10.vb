@@ -37,7 +37,7 @@ Partial Public Class WIN
                     invoiceTotal = BsMaster.Current("dr_amt")
                     voucherID = BsMaster.Current("voucher_id")
                     invoiceDate = repo.Tools.DateAny(BsMaster.Current("journal_dt"))
-                    ChallanRemarks = BsMaster.Current("journal_remarks")
+                    ChallanRemarks = BsMaster.Current("journal_remarks").ToString
                 End If
             End If
             Dim OtherState As Boolean = False
@@ -125,6 +125,7 @@ Partial Public Class WIN
                     ' The latest Receive or Journal entry on the buyer's account is taken as the
                     ' last payment. If dates tie, which row TOP(1) returns is not fixed by this
                     ' ORDER BY.
+                    If BsMaster IsNot Nothing Then
                     Using tbLast As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" _
                                                         & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If tbLast.Rows.Count > 0 Then
@@ -138,6 +139,7 @@ Partial Public Class WIN
                             RemarksPayment = tbLast.Rows(0)("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
 
