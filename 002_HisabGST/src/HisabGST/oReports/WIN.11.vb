@@ -149,6 +149,7 @@ Namespace HisabGST.oReports
                         ' This reads the latest Receive or Journal entry on the customer account,
                         ' newest journal_dt first. It feeds the last-payment note in the closing
                         ' line.
+                        If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                         Using res As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & Val(BsMaster.Current("CrAccID").ToString) & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
 
                             If res.Rows.Count > 0 Then
@@ -160,6 +161,7 @@ Namespace HisabGST.oReports
                             End If
 
                         End Using
+                        End If
 
                     End If
                 End If
@@ -938,7 +940,7 @@ Namespace HisabGST.oReports
 
                 Dim ObV As Decimal
                 'Upper Note Section
-                If ModuleMain1.oOPTION1.PrintBalanceOnBill Then
+                If ModuleMain1.oOPTION1.PrintBalanceOnBill AndAlso BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     ObV = 0
                     ObV = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " & Val(BsMaster.Current("CrAccID").ToString), eConnString.BussinessOrData)
                     If IsDBNull(ObV) Then
