@@ -96,7 +96,7 @@ Partial Public Class WIN
                     ' totqty while the trade total uses qty. Free goods are valued at MRP, e.g.
                     ' mrpall 50 with freeqty 2 adds 100 to totFree. Tot Items counts rows with a
                     ' non-null ItemID.
-                    Dim dsq As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
+                    Dim dsq As String = "SELECT COUNT(ItemID) as totCount,ISNULL(SUM(mrpall*totqty),0) as totMRP,ISNULL(SUM(NetAmt),0) as totAmount,ISNULL(SUM(billRate*qty),0) as totTrade,ISNULL(SUM(EDamt*qty),0) as totED,ISNULL(SUM(mrpall*freeqty),0) as totFree,ISNULL(SUM(TaxAmt),0) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
                     Using drr As SqlClient.SqlDataReader = oSQL.Run.Reader(dsq, eConnString.BussinessOrData)
                         If drr.HasRows Then
                             While drr.Read
@@ -112,8 +112,8 @@ Partial Public Class WIN
                     End Using
                     ' Discount is a percentage of the rate less EDamt, e.g. 10% with billRate 100,
                     ' EDamt 0 and qty 5 gives 10 × 100 × 5 × 0.01 = 50.
-                    IsIdisc = oSQL.Run.GetValue("SELECT SUM(idiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " & journalID.ToString)
-                    IsTdisc = oSQL.Run.GetValue("SELECT SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01) FROM itemtran WHERE journalID = " & journalID.ToString)
+                    IsIdisc = oSQL.Run.GetValue("SELECT ISNULL(SUM(idiscPercent*(billRate-EDamt)*qty*0.01),0) FROM itemtran WHERE journalID = " & journalID.ToString)
+                    IsTdisc = oSQL.Run.GetValue("SELECT ISNULL(SUM(TradeDiscPercent*(billRate-EDamt)*qty*0.01),0) FROM itemtran WHERE journalID = " & journalID.ToString)
                     ' Item and trade discount amounts are added with their signs. The footer
                     ' prints the absolute value of the sum.
                     totDisc = CDec(IsIdisc + IsTdisc)
@@ -837,6 +837,7 @@ Partial Public Class WIN
             style413ft.Text = "NETT (Round)"
             style414ft.Text = .FormatDec(GrossAmt, 2)
             style414ft.Bold = True
+            style414ft.Width = 80
             Dim trw6 As tDocuTbl = .GetNew
             With trw6
                 .Cols.Add(style411ft)
