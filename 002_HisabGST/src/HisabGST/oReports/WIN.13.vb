@@ -143,6 +143,7 @@ Partial Public Class WIN
 
                 ' Takes the latest receipt or journal entry for the same credit account, newest
                 ' journal_dt first; only the top row is read.
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                 Using DT As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                     If DT.Rows.Count > 0 Then
                         LastpayDate = DT.Rows(0)("journal_dt").ToString
@@ -150,6 +151,7 @@ Partial Public Class WIN
                         LastpayNarr = DT.Rows(0)("journal_remarks").ToString
                     End If
                 End Using
+                End If
             End If
         End If
         '------------------------------------------------
@@ -538,6 +540,8 @@ Partial Public Class WIN
             If Len(drugtyp) > 0 Then
                 uName = "  " & ModuleSystem.Left(Row("nm").ToString, 20) & "(" & ModuleSystem.Left(Row("DrugType").ToString, 2) & ")"
                 CNm.Font = New Font("Arial", 8, FontStyle.Bold)
+            Else
+                CNm.Font = New Font("Arial", 8, FontStyle.Regular)
             End If
 
 
