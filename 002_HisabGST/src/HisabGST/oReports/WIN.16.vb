@@ -96,10 +96,10 @@ Partial Public Class WIN
                         End If
                     End If
 
-                    ' CONVERT style 103 gives the bill date as dd/mm/yyyy, and varchar(5) leaves
-                    ' room for at most five characters of the bill number. If BillNo or BillDate
+                    ' CONVERT style 103 gives the bill date as dd/mm/yyyy, and varchar(max) keeps
+                    ' the whole bill number. If BillNo or BillDate
                     ' is NULL, the concatenation gives NULL rather than a partial text.
-                    Dim ReferanceNo As Object = DataMaster.oSQL.Run.GetValue("SELECT 'Bill No : ' + CONVERT(varchar(5), BillNo) + '  Bill Date : '+ CONVERT(varchar(12), BillDate, 103) AS REFERANCE FROM AdjustedReturn WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                    Dim ReferanceNo As Object = DataMaster.oSQL.Run.GetValue("SELECT 'Bill No : ' + CONVERT(varchar(max), BillNo) + '  Bill Date : '+ CONVERT(varchar(12), BillDate, 103) AS REFERANCE FROM AdjustedReturn WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
                     If ReferanceNo IsNot Nothing Then
                         If Len(ReferanceNo) > 0 Then
                             AdjustRD = ReferanceNo.ToString
