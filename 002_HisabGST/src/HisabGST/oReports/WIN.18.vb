@@ -90,8 +90,8 @@ Namespace HisabGST.oReports
                         lrNo = CStr(BsTran.Current("T11"))
 
                         ' This single aggregate runs once per bill. If the journal has no itemtran
-                        ' rows, COUNT gives 0 but each SUM gives NULL, and the CDec calls below do
-                        ' not accept NULL.
+                        ' rows, COUNT gives 0 but each SUM gives NULL, which the reads below take
+                        ' as 0.
                         Dim sql As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
                         Using RD1 As System.Data.SqlClient.SqlDataReader = DataMaster.oSQL.Run.Reader(sql)
                             If RD1.HasRows Then
@@ -99,12 +99,12 @@ Namespace HisabGST.oReports
                                 ' loop body runs once.
                                 While RD1.Read
                                     totalItemCount = CInt(RD1.Item("totCount"))
-                                    totalMRP = CDec(RD1.Item("totMRP"))
-                                    totalTaxableAmount = CDec(RD1.Item("totAmount"))
-                                    totalTradeAmount = CDec(RD1.Item("totTrade"))
-                                    totalED = CDec(RD1.Item("totED"))
-                                    totalFree = CDec(RD1.Item("totFree"))
-                                    totalTax = CDec(RD1.Item("totTax"))
+                                    totalMRP = CDec(If(IsDBNull(RD1.Item("totMRP")), 0, RD1.Item("totMRP")))
+                                    totalTaxableAmount = CDec(If(IsDBNull(RD1.Item("totAmount")), 0, RD1.Item("totAmount")))
+                                    totalTradeAmount = CDec(If(IsDBNull(RD1.Item("totTrade")), 0, RD1.Item("totTrade")))
+                                    totalED = CDec(If(IsDBNull(RD1.Item("totED")), 0, RD1.Item("totED")))
+                                    totalFree = CDec(If(IsDBNull(RD1.Item("totFree")), 0, RD1.Item("totFree")))
+                                    totalTax = CDec(If(IsDBNull(RD1.Item("totTax")), 0, RD1.Item("totTax")))
                                 End While
                             End If
                         End Using
@@ -130,6 +130,7 @@ Namespace HisabGST.oReports
                         ' This takes the newest Receive or Journal entry for the same credit
                         ' account, ordered by journal_dt descending. If none exists, LRdate keeps
                         ' Now() and LRrate stays 0.
+                        If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                         Using dt As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
                             If dt.Rows.Count > 0 Then
                                 LRdate = CDate(dt.Rows(0).Item("journal_dt").ToString())
@@ -139,6 +140,7 @@ Namespace HisabGST.oReports
                                 LRremarks = dt.Rows(0).Item("journal_remarks").ToString()
                             End If
                         End Using
+                        End If
                     End If
                 End If
                 ' FD1 and FD3 are currently the same regular font. Labels use FD1 and body text
