@@ -88,13 +88,13 @@ Partial Public Class WIN
                     Using RD As SqlClient.SqlDataReader = oSQL.Run.Reader(SQL)
                         If RD.HasRows Then
                             Do While RD.Read
-                                qtyFree = RD("totCount")
-                                TotDiscount = RD("totMRP")
-                                totAmount = RD("totAmount")
-                                totTradeDisc = RD("totTrade")
-                                totSchePer = RD("totED")
-                                qty = RD("totFree")
-                                totTax = RD("totTax")
+                                qtyFree = If(IsDBNull(RD("totCount")), 0, RD("totCount"))
+                                TotDiscount = If(IsDBNull(RD("totMRP")), 0, RD("totMRP"))
+                                totAmount = If(IsDBNull(RD("totAmount")), 0, RD("totAmount"))
+                                totTradeDisc = If(IsDBNull(RD("totTrade")), 0, RD("totTrade"))
+                                totSchePer = If(IsDBNull(RD("totED")), 0, RD("totED"))
+                                qty = If(IsDBNull(RD("totFree")), 0, RD("totFree"))
+                                totTax = If(IsDBNull(RD("totTax")), 0, RD("totTax"))
                             Loop
                         End If
                     End Using
@@ -112,6 +112,7 @@ Partial Public Class WIN
                     ' start with a prefix, so their length is never zero at this point.
                     AdrNM = IIf(AdrNM.Length > 0, AdrNM, "Adjustment")
                     AdjNM = BsItemLedger.Current("RouteName")
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using DT As DataTable = oSQL.openQuery($"select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID={CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString} and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If DT.Rows.Count > 0 Then
                             ckdt = DT.Rows(0)("journal_dt").ToString
@@ -119,6 +120,7 @@ Partial Public Class WIN
                             ckremk = DT.Rows(0)("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
             Dim Font As Font = .FontDefault
