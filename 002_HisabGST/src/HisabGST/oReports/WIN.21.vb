@@ -117,6 +117,7 @@ Partial Public Class WIN
                 ' This finds the latest Receive or Journal entry for the same party account. It
                 ' feeds the "Last payment received" footer; with no such row, amtpaid stays 0 and
                 ' that text is not used.
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                 Using dt As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                     If dt.Rows.Count > 0 Then
                         dtpayment = dt.Rows(0).Item("journal_dt").ToString
@@ -126,6 +127,7 @@ Partial Public Class WIN
                         lastRemark = dt.Rows(0).Item("journal_remarks").ToString
                     End If
                 End Using
+                End If
             End If
         End If
 
@@ -922,7 +924,7 @@ Partial Public Class WIN
             If String.IsNullOrEmpty(usrNm) = True Then tbl28A.Text = "[Powered by Hisab] ::  " & oOPTION1.billRemarks Else tbl28A.Text = "[Powered by Hisab] :: Bill Prepared by : " & usrNm.ToString.Trim & " ::  " & oOPTION1.billRemarks
         Else
             If amtpaid > 0 Then
-                If String.IsNullOrEmpty(usrNm) = True Then tbl28A.Text = "[Powered by Hisab] ::  " & oOPTION1.billRemarks Else tbl28A.Text = "[Powered by Hisab] :: Bill Prepared by : " & usrNm.ToString.Trim & ":: Last payment received " & tbl28A.RsSymbol.ToString & " " & amtpaid.ToString & "  Date : " & dtpayment.ToString("dd-MM-yyyy") & " " & lastRemark
+                If String.IsNullOrEmpty(usrNm) = True Then tbl28A.Text = "[Powered by Hisab] :: Last payment received " & tbl28A.RsSymbol.ToString & " " & amtpaid.ToString & "  Date : " & dtpayment.ToString("dd-MM-yyyy") & " " & lastRemark Else tbl28A.Text = "[Powered by Hisab] :: Bill Prepared by : " & usrNm.ToString.Trim & ":: Last payment received " & tbl28A.RsSymbol.ToString & " " & amtpaid.ToString & "  Date : " & dtpayment.ToString("dd-MM-yyyy") & " " & lastRemark
             Else
                 If String.IsNullOrEmpty(usrNm) = True Then tbl28A.Text = "[Powered by Hisab]" Else tbl28A.Text = "[Powered by Hisab] :: Bill Prepared by : " & usrNm.ToString.Trim & " :: " & payDate.ToShortTimeString.ToString
             End If
