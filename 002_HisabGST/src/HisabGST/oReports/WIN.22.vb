@@ -247,9 +247,9 @@ Partial Public Class WIN
             Dim SubHeadValue As String
             Dim MainHeadValue As String
             ' Only the left-side MainHeadValue is added to this total, in both loops, and it is
-            ' never reset between myData and myData2. MainHeadValue2 is printed but never summed.
+            ' reset to zero before myData2 is read. MainHeadValue2 is printed but never summed.
             ' For example, expense heads of 500 and 300 followed by an income head of 1200 give
-            ' 800 on the middle total row and 2000 on the final Total row, each to 2 decimals.
+            ' 800 on the middle total row and 1200 on the final Total row, each to 2 decimals.
             Dim MainHeadValueTot As Decimal = 0
 
             ' Rows are read straight from DataSource.Rows, so a sort or filter on the
@@ -385,8 +385,8 @@ Partial Public Class WIN
             End With
             Dim itmBlank1 As tDocuTbl = .ToTable(Th_A)
 
-            ' MainHeadValueTot is not reset here, so the second table keeps adding to the first
-            ' table's total.
+            ' MainHeadValueTot is reset here, so the second table starts its own total.
+            MainHeadValueTot = 0
             TagItems.DataSource = myData2
             For Each oEtry As DataRow In TagItems.DataSource.Rows
                 MainHead = oEtry("MainHead").ToString
@@ -473,7 +473,7 @@ Partial Public Class WIN
                 .Cols(4).Bold = True : .Cols(6).Bold = True
                 .Cols(0).Text = "Total"
                 .Cols(1).Text = ""
-                ' Both Total cells show the combined left-side sum of myData and myData2.
+                ' Both Total cells show the left-side sum of myData2 alone.
                 .Cols(2).Text = .FormatDec(MainHeadValueTot, 2)
                 .Cols(3).Text = ""
                 .Cols(4).Text = "Total"
