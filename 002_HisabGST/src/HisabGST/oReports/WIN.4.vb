@@ -157,17 +157,19 @@ Partial Public Class WIN
 
 
                     '25 Aug 2022
-                    Using dtLastPayment As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
-                        If (dtLastPayment.Rows.Count > 0) Then
-                            ' lastPayDate keeps its Now default when no entry is found. That
-                            ' default is never printed, because the footer shows the payment only
-                            ' when lastPayAmt is above zero.
-                            lastPayDate = CDate(dtLastPayment.Rows(0).Item("journal_dt").ToString)
-                            lastPayAmt = Val(dtLastPayment.Rows(0).Item("dr_amt").ToString)
-                            lastPayramarks = dtLastPayment.Rows(0).Item("journal_remarks").ToString
-                        End If
+                    If (BsMaster IsNot Nothing AndAlso BsMaster.Count > 0) Then
+                        Using dtLastPayment As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
+                            If (dtLastPayment.Rows.Count > 0) Then
+                                ' lastPayDate keeps its Now default when no entry is found. That
+                                ' default is never printed, because the footer shows the payment only
+                                ' when lastPayAmt is above zero.
+                                lastPayDate = CDate(dtLastPayment.Rows(0).Item("journal_dt").ToString)
+                                lastPayAmt = Val(dtLastPayment.Rows(0).Item("dr_amt").ToString)
+                                lastPayramarks = dtLastPayment.Rows(0).Item("journal_remarks").ToString
+                            End If
 
-                    End Using
+                        End Using
+                    End If
                 End If
             End If
 
