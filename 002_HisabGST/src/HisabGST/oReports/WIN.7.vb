@@ -100,7 +100,7 @@ Partial Public Class WIN
                     ' journal. MRP is counted per pack: mrpall 120 with totqty 10 and
                     ' ConversionRatio 10 adds 120. The left join keeps item lines whose ItemID has
                     ' no ItemsList entry.
-                    Dim sSQL = "SELECT COUNT(ItemTran.ItemID) as totCount,SUM((mrpall*totqty)/ConversionRatio) as totMRP," + "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax " +
+                    Dim sSQL = "SELECT COUNT(ItemTran.ItemID) as totCount,ISNULL(SUM((mrpall*totqty)/ConversionRatio),0) as totMRP," + "SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax " +
                                "FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID " +
                                "WHERE journalID = " + journalID.ToString
                     Using rdr As SqlDataReader = HisabSys.DataMaster.oSQL.Run.Reader(sSQL, eConnString.Bussiness)
@@ -131,6 +131,7 @@ Partial Public Class WIN
                     oRouteName = BsItemLedger.Current("RouteName")
 
                     'last balance & date
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using dt As DataTable = HisabSys.DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " And (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If dt.Rows.Count > 0 Then
                             ' With no earlier entry, mLastDate keeps the time the bill was built.
@@ -141,6 +142,7 @@ Partial Public Class WIN
                             mLastRemarks = dt.Rows(0).Item("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
 
@@ -481,7 +483,11 @@ Partial Public Class WIN
                 oCDt = .FormatDec(Math.Abs(dr("tradediscpercent")) + Math.Abs(dr("idiscPercent")), 1)
                 ' The rate column shows net amount per unit. For example, NetAmt 250 over qty 10
                 ' prints 25.00.
-                oTaxt = .FormatDec(dr("NetAmt") / dr("qty"), 2)
+                If dr("qty") <> 0 Then
+                    oTaxt = .FormatDec(dr("NetAmt") / dr("qty"), 2)
+                Else
+                    oTaxt = ""
+                End If
                 Dim oAmountt As String = .FormatDec(dr("NetAmt"), 2)
 
                 Dim oTaxableM As String = dr("remarks").ToString.Trim
@@ -618,8 +624,8 @@ Partial Public Class WIN
             ' just before each ToSummary, so keep each block of assignments ahead of its own call.
             oHead4_1.Text = "Tot Items"
             oHead4_2.Text = "Taxable AMT"
-            oHead4_3.Text = "Tot CGST"
-            oHead4_4.Text = "Tot SGST"
+            oHead4_3.Text = If(mOtherState, "Tot IGST", "Tot CGST")
+            oHead4_4.Text = If(mOtherState, "", "Tot SGST")
             oHead4_5.Text = "Tot GST"
             oHead4_7.Text = .GetCasing("Gross Total", eStrngCase.Proper)
             ' The Gross Total cell set above is overwritten here. The printed figure is
@@ -652,10 +658,10 @@ Partial Public Class WIN
             ' Taxable amount is the master row's dr_amt. It is 0 when BsMaster is missing or
             ' empty.
             oHead4_2.Text = .FormatDec(BillAmt, 2)
-            ' CGST and SGST are each shown as half of the total item tax. For example, 36.50
-            ' prints as 18.25 and 18.25.
-            oHead4_3.Text = .FormatDec(mTotTax / 2, 2)
-            oHead4_4.Text = .FormatDec(mTotTax / 2, 2)
+            ' Within the state, CGST and SGST are each shown as half of the total item tax. For
+            ' example, 36.50 prints as 18.25 and 18.25. For another state the whole tax is IGST.
+            oHead4_3.Text = .FormatDec(If(mOtherState, mTotTax, mTotTax / 2), 2)
+            oHead4_4.Text = If(mOtherState, "", .FormatDec(mTotTax / 2, 2))
             oHead4_5.Text = .FormatDec(mTotTax, 2)
             oHead4_7.Text = .GetCasing(oCaptionAdd, eStrngCase.Proper)
             oHead4_8.Text = .FormatDec(oAddAmt, 2)
