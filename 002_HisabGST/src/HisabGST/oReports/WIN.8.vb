@@ -38,7 +38,7 @@ Namespace HisabGST.oReports
                     totBill = BsMaster.Current("dr_amt")
                     BillNo = BsMaster.Current("voucher_id")
                     BillDate = objTable.Tools.DateAny(BsMaster.Current("journal_dt"))
-                    BillRemark = BsMaster.Current("journal_remarks")
+                    BillRemark = BsMaster.Current("journal_remarks").ToString
                 End If
             End If
 
@@ -137,9 +137,9 @@ Namespace HisabGST.oReports
 
                     RoutName = BsItemLedger.Current("RouteName")
 
-                    ' BsMaster is read here without a check, so any BsTran row also requires a
-                    ' current BsMaster row. Val turns non-numeric CrAccID text into 0. When no
+                    ' Only with a current BsMaster row: Val turns non-numeric CrAccID text into 0. When no
                     ' receipt or journal entry matches, the LastPay values keep Now, 0 and "".
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using DT As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If DT.Rows.Count > 0 Then
                             LastPayDate = DT.Rows(0).Item("journal_dt").ToString
@@ -147,6 +147,7 @@ Namespace HisabGST.oReports
                             LastPayRem = DT.Rows(0).Item("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
 
@@ -505,7 +506,7 @@ Namespace HisabGST.oReports
                 If RW.Item("HSN").ToString.Trim = Nothing Then
                     HSN = ""
                 Else
-                    HSN = ""
+                    HSN = RW.Item("HSN").ToString.Trim
                 End If
 
                 Dim MRP As String = objTable.FormatDec(RW("mrpall"), 2)
