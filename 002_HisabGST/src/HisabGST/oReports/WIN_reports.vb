@@ -118,6 +118,7 @@ Partial Public Class WIN
 
                 ' Latest Receive or Journal entry for the same credit account. When there is none,
                 ' lastPayDt keeps Now and the amount stays 0.
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                 Using dtt As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
                     If dtt.Rows.Count > 0 Then
                         ' CDate parses the text with the current culture.
@@ -126,6 +127,7 @@ Partial Public Class WIN
                         LastPayRemark = dtt.Rows(0)("journal_remarks").ToString
                     End If
                 End Using
+                End If
             End If
 
 
