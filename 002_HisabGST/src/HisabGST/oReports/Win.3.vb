@@ -142,6 +142,7 @@ Partial Public Class WIN
                     ' This looks up the latest Receive or Journal entry for the customer account.
                     ' With no match, lastPayAmt stays 0 and the last-payment text is never
                     ' printed, so the Now default of lastPayDate never appears.
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using dt = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If dt.Rows.Count > 0 Then
                             ' The date comes back as text and is parsed into DateTime under the
@@ -153,6 +154,7 @@ Partial Public Class WIN
                             lastPayRemarks = dt.Rows(0).Item("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
 
@@ -1040,7 +1042,7 @@ Partial Public Class WIN
 
                     If lastPayAmt > 0 Then
                         If String.IsNullOrEmpty(Username) Then
-                            .Text = "[Powered by Hisab] ::  " + ModuleMain1.oOPTION1.billRemarks
+                            .Text = "[Powered by Hisab] :: Last payment received " & .RsSymbol.ToString & " " & lastPayAmt.ToString & "  Date : " & lastPayDate.ToString("dd-MM-yyyy") & " " & lastPayRemarks
                         Else
                             ' The last payment prints with the amount unformatted and the date as
                             ' dd-MM-yyyy.
