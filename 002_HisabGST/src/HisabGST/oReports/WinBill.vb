@@ -146,6 +146,7 @@ Namespace HisabGST.oReports
                         '
                         TAccountGST = CStr(BsItemLedger.Current("RouteName"))
                         'get last received amt & date
+                        If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                         Using rdr As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks " & _
                                                           "from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & _
                                                           " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
@@ -157,6 +158,7 @@ Namespace HisabGST.oReports
                                 tCrRemarks = rdr.Rows(0)("journal_remarks").ToString
                             End If
                         End Using
+                        End If
                     End If
                 End If
                 '
