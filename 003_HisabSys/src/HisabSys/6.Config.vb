@@ -115,7 +115,7 @@ Partial Friend Class frmConfig
 				Dim sCode As String : sCode = ""
 				Dim dlg As New frmThemeMaker
 				dlg.IsConfigCode.Checked = True : dlg.IsConfigCode.Visible = False
-				dlg.ShowDialog() : sCode = dlg.TxtBox1.Text : dlg = Nothing
+				dlg.ShowDialog() : sCode = dlg.TxtBox1.Text : dlg.Dispose() : dlg = Nothing
 				If (Not IsEmpty(sCode)) Then
 					s &= SPC10 & sCode & vbCrLf
 				Else
