@@ -35,7 +35,7 @@ Public Class DGV_MonthYrControl
                 If IsDate(value) Then
                     Me.Value = Date.Parse(DirectCast(value, String))
                 Else
-                    Me.Value = Nothing
+                    Me.Value = DBNull.Value
                 End If
             End If
         End Set
@@ -170,6 +170,7 @@ Public Class DGV_MonthYrControl
                 Me.Format = DateTimePickerFormat.Custom
                 Me.CustomFormat = " "
             Else
+                If Not Me.realDate Then Me.CustomFormat = GetFormat()
                 Me.realDate = True
                 MyBase.Value = Convert.ToDateTime(value)
                 ' The day is always forced to 1, so any date stored through this property is the
@@ -220,9 +221,10 @@ Public Class DGV_MonthYrControl
     Protected Overrides Sub ShowMonthDropdown()
         Dim calbasePt As Point = MyBase.Location
         If dataGridView IsNot Nothing Then
-            calbasePt = dataGridView.CurrentCellAddress
+            Dim cellRect As Rectangle = dataGridView.GetCellDisplayRectangle(dataGridView.CurrentCellAddress.X, dataGridView.CurrentCellAddress.Y, False)
+            calbasePt = cellRect.Location
             calbasePt.X = calbasePt.X + 15
-            calbasePt.Y = dataGridView.Location.Y
+            calbasePt.Y = cellRect.Bottom
         End If
 
         If DropDownAlign = LeftRightAlignment.Left Then
@@ -230,7 +232,7 @@ Public Class DGV_MonthYrControl
 
         ' The month menu is shown only when the control is hosted in a grid.
         If dataGridView IsNot Nothing Then
-            Me.mnu.Show(Me, Me.dataGridView.PointToClient(calbasePt))
+            Me.mnu.Show(Me, Me.PointToClient(Me.dataGridView.PointToScreen(calbasePt)))
         End If
         If Options.NoDelKeySupport Then
         End If
@@ -311,9 +313,11 @@ Friend Class MonthYrCell
             Return
         End Try
 
-        ' A DBNull cell leaves the editor's value untouched.
-        If Not tstr Is DBNull.Value Then
+        ' A DBNull or empty cell clears the editor's value.
+        If Not tstr Is DBNull.Value AndAlso tstr IsNot Nothing Then
             ctl.Value = CDate(tstr)
+        Else
+            ctl.Value = DBNull.Value
         End If
     End Sub
 
