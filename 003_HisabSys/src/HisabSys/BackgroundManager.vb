@@ -169,8 +169,12 @@ Public Class BackgroundManager
     ''' instances.
     ''' </summary>
     Public Sub New()
-        AddHandler FillColor.FillColorChanged, Sub() OnBackgroundChanged()
+        AddHandler FillColor.FillColorChanged, AddressOf FillColor_Changed
         AddHandler FillImage.FillImageChanged, AddressOf OnBackgroundChanged
+    End Sub
+
+    Private Sub FillColor_Changed(ByVal sender As Object, ByVal e As EventArgs)
+        OnBackgroundChanged()
     End Sub
 
     ''' <summary>
@@ -182,7 +186,9 @@ Public Class BackgroundManager
             Return FillColor_v
         End Get
         Set(value As FillColorManager)
+            If FillColor_v IsNot Nothing Then RemoveHandler FillColor_v.FillColorChanged, AddressOf FillColor_Changed
             FillColor_v = value
+            If FillColor_v IsNot Nothing Then AddHandler FillColor_v.FillColorChanged, AddressOf FillColor_Changed
         End Set
     End Property
     Private FillColor_v As FillColorManager = New FillColorManager
@@ -195,7 +201,9 @@ Public Class BackgroundManager
             Return FillImageOptions_v
         End Get
         Set(value As FillImageManager)
+            If FillImageOptions_v IsNot Nothing Then RemoveHandler FillImageOptions_v.FillImageChanged, AddressOf OnBackgroundChanged
             FillImageOptions_v = value
+            If FillImageOptions_v IsNot Nothing Then AddHandler FillImageOptions_v.FillImageChanged, AddressOf OnBackgroundChanged
         End Set
     End Property
     Private FillImageOptions_v As FillImageManager = New FillImageManager
@@ -210,7 +218,7 @@ Friend Class BackgroundManagerConverter
     Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
         If destinationType Is GetType(System.String) AndAlso TypeOf value Is BackgroundManager Then
             _myClassEG = DirectCast(value, BackgroundManager)
-            Return _myClassEG
+            Return _myClassEG.ToString()
         End If
 
         Return MyBase.ConvertTo(context, culture, value, destinationType)
