@@ -54,6 +54,7 @@ Public Class BarGraph : Inherits UserControl
 			Me._Margin = value
 			MyBase.Margin = value
 			MyBase.OnMarginChanged(New EventArgs)
+			Me.CalculateVisibleItems()
 			Me.Invalidate()
 		End Set
 	End Property
@@ -435,7 +436,7 @@ Public Class BarGraph : Inherits UserControl
                     ' A bar that fills the whole width gets its label drawn inside it, so the bar
                     ' is repainted with the dim brush to keep the label readable.
                     If barWidth = GraphArea.Width And LabelShown Then
-                        e.Graphics.FillRectangle(getDimbrush(Bars(i).Brush), MyRect)
+                        fillDimRect(e.Graphics, Bars(i).Brush, MyRect)
                     End If
                     y += (Me.Space + ElementWidth)
                 Next
@@ -454,7 +455,7 @@ Public Class BarGraph : Inherits UserControl
                     ItemsRect.Add(MyRect)
                     e.Graphics.FillRectangle(Bars(i).Brush, MyRect)
                     If barWidth = GraphArea.Width And LabelShown Then
-                        e.Graphics.FillRectangle(getDimbrush(Bars(i).Brush), MyRect)
+                        fillDimRect(e.Graphics, Bars(i).Brush, MyRect)
                     End If
                     y += (Me.Space + ElementWidth)
                 Next
@@ -475,7 +476,7 @@ Public Class BarGraph : Inherits UserControl
                     ' Labels move inside the bar only when clipping is on, so the dimming follows
                     ' the same rule.
                     If barHeight = GraphArea.Height And LabelShown And GraphBorderClipped Then
-                        e.Graphics.FillRectangle(getDimbrush(Bars(i).Brush), MyRect)
+                        fillDimRect(e.Graphics, Bars(i).Brush, MyRect)
                     End If
                     x += (Me.Space + ElementWidth)
                 Next
@@ -494,7 +495,7 @@ Public Class BarGraph : Inherits UserControl
                     ItemsRect.Add(MyRect)
                     e.Graphics.FillRectangle(Bars(i).Brush, MyRect)
                     If barHeight = GraphArea.Height And LabelShown And GraphBorderClipped Then
-                        e.Graphics.FillRectangle(getDimbrush(Bars(i).Brush), MyRect)
+                        fillDimRect(e.Graphics, Bars(i).Brush, MyRect)
                     End If
                     x += (Me.Space + ElementWidth)
                 Next
@@ -522,6 +523,12 @@ Public Class BarGraph : Inherits UserControl
         End If
         Return b
     End Function
+
+    Private Sub fillDimRect(ByVal g As Graphics, ByVal b As Brush, ByVal r As Rectangle)
+        Dim db As Brush = getDimbrush(b)
+        g.FillRectangle(db, r)
+        If db IsNot b Then db.Dispose()
+    End Sub
 
     Private Sub DrawLabels(ByVal e As PaintEventArgs)
         If LabelShown Then
@@ -590,30 +597,31 @@ Public Class BarGraph : Inherits UserControl
         End If
         ' The caption is drawn whenever it is not hidden, even when it is empty.
         If Not Me.CaptionHide Then
-            e.Graphics.DrawString(Caption, Me.Font, New SolidBrush(ForeColor), GraphRectangle, StringAlign.GetStringFormat(CaptionAlign))
+            Using capBrush As New SolidBrush(ForeColor)
+                e.Graphics.DrawString(Caption, Me.Font, capBrush, GraphRectangle, StringAlign.GetStringFormat(CaptionAlign))
+            End Using
         End If
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        Using (e)
-            e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
-            e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-            e.Graphics.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighSpeed
-            e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.High
-            ' The event fires before UsingData rebuilds the bars, so handlers see the previous
-            ' paint's Bars.
-            RaiseEvent PreAnimationPaint(Me, e)
-            ' Bound data is re-read on every paint, so table changes appear on the next
-            ' invalidate.
-            UsingData()
-            AnimationPaint(e)
-        End Using
+        e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+        e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        e.Graphics.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighSpeed
+        e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.High
+        ' The event fires before UsingData rebuilds the bars, so handlers see the previous
+        ' paint's Bars.
+        RaiseEvent PreAnimationPaint(Me, e)
+        ' Bound data is re-read on every paint, so table changes appear on the next
+        ' invalidate.
+        UsingData()
+        AnimationPaint(e)
         FrameCount += 1
         MyBase.OnPaint(e)
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         Bars_v.owner = Me
+        MyBase.OnLoad(e)
     End Sub
 
     Private Function getMax() As Int32
@@ -693,9 +701,9 @@ Public Class BarGraph : Inherits UserControl
 									' cell gives 0. CInt then rounds half to even, so 12.5 becomes
 									' 12 and 13.5 becomes 14. Values outside the Int32 range
 									' throw.
-									Add(CInt(Val(dr(ValueMember).ToString)), findColo, dr(LabelMember).ToString)
+									Add(CInt(Val(Convert.ToString(dr(ValueMember), Globalization.CultureInfo.InvariantCulture))), findColo, dr(LabelMember).ToString)
 								Else
-									Add(CInt(Val(dr(ValueMember).ToString)), findColo)
+									Add(CInt(Val(Convert.ToString(dr(ValueMember), Globalization.CultureInfo.InvariantCulture))), findColo)
 								End If
 							Next
 						End If
@@ -739,9 +747,9 @@ Public Class BarGraph : Inherits UserControl
                                     End If
                                 End If
                                 If isLabelUsable Then
-                                    Me.Add(CInt(Val(dr(ValueMember).ToString)), findColo, dr(LabelMember).ToString)
+                                    Me.Add(CInt(Val(Convert.ToString(dr(ValueMember), Globalization.CultureInfo.InvariantCulture))), findColo, dr(LabelMember).ToString)
                                 Else
-                                    Me.Add(CInt(Val(dr(ValueMember).ToString)), findColo)
+                                    Me.Add(CInt(Val(Convert.ToString(dr(ValueMember), Globalization.CultureInfo.InvariantCulture))), findColo)
                                 End If
                             Next
                         End If
