@@ -44,8 +44,8 @@ Public Class ReplaceValue
     Private ConditionOperator_v As eDGVCondOperator = eDGVCondOperator.Equal
     ''' <summary>
     ''' This field has no initializer, so it stays Nothing until assigned, even though the
-    ''' property's DefaultValue is "". The string branches of the Equal case call members on
-    ''' Condition, so it needs a value before strings are matched.
+    ''' property's DefaultValue is "". The string and numeric branches of the Equal case treat a
+    ''' Condition of Nothing as blank.
     ''' </summary>
     Private Condition_v As String
     Private Text_v As String = ""
@@ -154,13 +154,13 @@ Public Class ReplaceValue
                 If IsDate Then
                     If String.IsNullOrWhiteSpace(value.ToString) Then ret = Not IsDBNull(value)
                 Else
-                    If String.IsNullOrWhiteSpace(value) Then ret = Not IsDBNull(value)
+                    If Not IsDBNull(value) AndAlso String.IsNullOrWhiteSpace(value) Then ret = Not IsDBNull(value)
                 End If
             Case eDGVCondOperator.NotEmpty
                 If IsDate Then
                     ret = Not String.IsNullOrWhiteSpace(TTOD(value).ToString)
                 Else
-                    ret = Not String.IsNullOrWhiteSpace(value)
+                    ret = Not IsDBNull(value) AndAlso Not String.IsNullOrWhiteSpace(value)
                 End If
             Case eDGVCondOperator.IsOddNumber
                 If IsDate Then
@@ -173,7 +173,7 @@ Public Class ReplaceValue
                         ret = False
                     End If
                 Else
-                    If Not String.IsNullOrWhiteSpace(value) Then
+                    If Not IsDBNull(value) AndAlso Not String.IsNullOrWhiteSpace(value) Then
                         If IsNumeric(value) Then
                             ' Mod keeps fractions and sign. 7 gives 1 (odd), -3 gives -1 (odd) and
                             ' 3.5 gives 1.5, so a fractional number counts as odd and never as
@@ -189,7 +189,7 @@ Public Class ReplaceValue
                         ret = iyy Mod 2 = 0
                     End If
                 Else
-                    If Not String.IsNullOrWhiteSpace(value) Then
+                    If Not IsDBNull(value) AndAlso Not String.IsNullOrWhiteSpace(value) Then
                         If IsNumeric(value) Then
                             ret = value Mod 2 = 0
                         End If
@@ -201,10 +201,10 @@ Public Class ReplaceValue
                 ElseIf TypeOf value Is String Then
                     ' A comma in Condition hands the lowered, trimmed pair to VFP.IsInList.
                     ' Without a comma, the test is case-insensitive equality after trimming.
-                    If Me.Condition.Contains(",") Then
+                    If If(Me.Condition, "").Contains(",") Then
                         ret = VFP.IsInList(value.ToString.ToLower.Trim, Me.Condition.ToString.ToLower.Trim)
                     Else
-                        ret = value.ToString.ToLower.Trim = Me.Condition.ToString.ToLower.Trim
+                        ret = value.ToString.ToLower.Trim = If(Me.Condition, "").ToLower.Trim
 
                     End If
                 ElseIf TypeOf value Is Boolean Then
@@ -215,7 +215,7 @@ Public Class ReplaceValue
                     If IsNumeric(value) Then
                         ' Val reads only the leading number of Condition: "12abc" gives 12 and ""
                         ' gives 0, so a blank Condition matches a numeric 0.
-                        ret = value = Val(Me.Condition.ToString)
+                        ret = value = Val(If(Me.Condition, ""))
                     Else
                         ret = value = Me.Condition
                     End If
