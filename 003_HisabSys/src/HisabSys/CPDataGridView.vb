@@ -131,8 +131,8 @@ Public Class CPDataGridView
                 minBrush = Brushes.Black
                 g.DrawString(minString, minFont, minBrush, x + 1, y)
 
-                linePen1 = New Pen(Color.Gray)
-                linePen2 = New Pen(Color.Gray)
+                linePen1.Color = Color.Gray
+                linePen2.Color = Color.Gray
 
                 ' Draws the elbow line from the bottom of the box (y + 15) down to y + 22, then
                 ' right to the header edge, where the detail control starts.
@@ -297,6 +297,7 @@ Public Class CPDataGridView
             If ctrl.Name = NodeControl.Name & CurrentRow.Index Then
                 Me.Controls.Remove(ctrl)
                 RaiseEvent RowCollapsed()
+                ctrl.Dispose()
                 Exit For
             End If
         Next
@@ -339,11 +340,12 @@ Public Class CPDataGridView
             ctlX = DirectCast(Activator.CreateInstance(typeParent), Control)
         End If
 
-        If ctlX.GetType Is GetType(Form) Then
+        If TypeOf ctlX Is Form Then
             x = ctlX
         Else
             Dim type As Type = Me.Parent.FindForm.GetType
             x = DirectCast(Activator.CreateInstance(type), Control)
+            ctlX.Dispose()
         End If
 
         Dim lstCtr As List(Of Control) = New List(Of Control)
@@ -351,6 +353,8 @@ Public Class CPDataGridView
 
         For i As Integer = 0 To (lstCtr.Count - 1)
             If (lstCtr(i).Name = ctrl.Name) Then
+                lstCtr(i).Parent.Controls.Remove(lstCtr(i))
+                x.Dispose()
                 If lstCtr(i).GetType Is GetType(DataGridView) Then
                     Dim dgvSource As DataGridView = DirectCast(ctrl, DataGridView)
                     Dim dgvDest As DataGridView = DirectCast(lstCtr(i), DataGridView)
@@ -412,8 +416,16 @@ Public Class CPDataGridView
     ''' copy names no longer line up with the rows.
     ''' </summary>
     Public Overridable Sub ClearNodeControls()
-        For Each ctrl As Control In Me.Controls
+        For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+            Dim ctrl As Control = Me.Controls(i)
             Me.Controls.Remove(ctrl)
+            If Not Me.Controls.Contains(ctrl) Then ctrl.Dispose()
+        Next
+        For Each row As DataGridViewRow In Rows
+            If row.Tag = "expanded" Then
+                row.Tag = "collapsed"
+                row.Height = 22
+            End If
         Next
         Refresh()
     End Sub
