@@ -174,7 +174,7 @@ Namespace HisabSys
         Public Overrides Function ConvertTo(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destinationType As System.Type) As Object
             If destinationType Is GetType(String) AndAlso TypeOf value Is CboDataFillAndBindManager Then
                 _myClassEG = CType(value, CboDataFillAndBindManager)
-                Return _myClassEG
+                Return _myClassEG.ToString()
             End If
             Return MyBase.ConvertTo(context, culture, value, destinationType)
         End Function
