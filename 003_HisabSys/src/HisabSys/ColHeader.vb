@@ -56,7 +56,11 @@ Public Class ColHeader : Implements IDisposable
     ''' when the handler is attached.
     ''' </summary>
     Public Sub New()
-        AddHandler FillColor.FillColorChanged, AddressOf OnHeaderChanged
+        AddHandler FillColor.FillColorChanged, AddressOf FillColor_Changed
+    End Sub
+
+    Private Sub FillColor_Changed(ByVal sender As Object, ByVal e As EventArgs)
+        OnHeaderChanged()
     End Sub
 
 #Region "Custom"
@@ -137,7 +141,10 @@ Public Class ColHeader : Implements IDisposable
             Return FillColor_v
         End Get
         Set(value As DgvFillColorManager)
+            If FillColor_v IsNot Nothing Then RemoveHandler FillColor_v.FillColorChanged, AddressOf FillColor_Changed
             FillColor_v = value
+            If FillColor_v IsNot Nothing Then AddHandler FillColor_v.FillColorChanged, AddressOf FillColor_Changed
+            OnHeaderChanged()
         End Set
     End Property
     Private FillColor_v As DgvFillColorManager = New DgvFillColorManager
