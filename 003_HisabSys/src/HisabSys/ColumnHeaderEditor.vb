@@ -34,11 +34,12 @@ Public Class ColumnHeaderEditor : Inherits UITypeEditor
     Public Overrides Sub PaintValue(e As System.Drawing.Design.PaintValueEventArgs)
         Dim ColHead As ColHeader = CType(e.Value, ColHeader)
         If ColHead.ApplyCustom = True Then
-            Dim RectPathGraph As New System.Drawing.Drawing2D.GraphicsPath
-            RectPathGraph.AddRectangle(e.Bounds)
-            ' The path is a plain rectangle of the swatch bounds, so the fill covers the whole
-            ' preview cell.
-            ColHead.FillColor.OnPaint(e.Graphics, e.Bounds.Size, e.Bounds, RectPathGraph, ColHead.BackColor, True)
+            Using RectPathGraph As New System.Drawing.Drawing2D.GraphicsPath
+                RectPathGraph.AddRectangle(e.Bounds)
+                ' The path is a plain rectangle of the swatch bounds, so the fill covers the whole
+                ' preview cell.
+                ColHead.FillColor.OnPaint(e.Graphics, e.Bounds.Size, e.Bounds, RectPathGraph, ColHead.BackColor, True)
+            End Using
             Using stringFormat = New StringFormat()
                 With stringFormat
                     .Alignment = StringAlignment.Center
@@ -46,7 +47,9 @@ Public Class ColumnHeaderEditor : Inherits UITypeEditor
                     .FormatFlags = StringFormatFlags.NoWrap
                 End With
                 Using sb = New SolidBrush(ColHead.ForeColor)
-                    e.Graphics.DrawString("Abc", New Font("Arial", 6), sb, e.Bounds, stringFormat)
+                    Using fnt As New Font("Arial", 6)
+                        e.Graphics.DrawString("Abc", fnt, sb, e.Bounds, stringFormat)
+                    End Using
                 End Using
             End Using
         Else
@@ -56,7 +59,9 @@ Public Class ColumnHeaderEditor : Inherits UITypeEditor
                     .LineAlignment = StringAlignment.Center
                     .FormatFlags = StringFormatFlags.NoWrap
                 End With
-                e.Graphics.DrawString("Abc", New Font("Arial", 6), Brushes.Black, e.Bounds, stringFormat)
+                Using fnt As New Font("Arial", 6)
+                    e.Graphics.DrawString("Abc", fnt, Brushes.Black, e.Bounds, stringFormat)
+                End Using
             End Using
         End If
 
