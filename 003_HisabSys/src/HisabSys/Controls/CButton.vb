@@ -493,7 +493,9 @@ Namespace HisabSys.Controls
 
 					' DrawImageDisabled draws at the image's own size, so the side image is first
 					' scaled into a SideImageSize bitmap.
-					ControlPaint.DrawImageDisabled(g, New Bitmap(SideImage, SideImageSize.Width, SideImageSize.Height), CInt(ipt.X), CInt(ipt.Y), Me.BackColor)
+					Using disabledBmp As New Bitmap(SideImage, SideImageSize.Width, SideImageSize.Height)
+						ControlPaint.DrawImageDisabled(g, disabledBmp, CInt(ipt.X), CInt(ipt.Y), Me.BackColor)
+					End Using
 				End If
 			End If
 		End Sub
@@ -517,7 +519,9 @@ Namespace HisabSys.Controls
 				' The shadow is drawn one pixel down and right, before the text so the text covers
 				' it. The offset is undone so the text uses the unshifted area.
 				TextArea.Offset(1, 1)
-				g.DrawString(Text, Font, New SolidBrush(clTextShadow), TextArea, GetStringFormat(TextAlign))
+				Using shadowBrush As New SolidBrush(clTextShadow)
+					g.DrawString(Text, Font, shadowBrush, TextArea, GetStringFormat(TextAlign))
+				End Using
 				TextArea.Offset(-1, -1)
 			End If
 		End Sub
@@ -525,7 +529,9 @@ Namespace HisabSys.Controls
 		Private Sub PaintText(ByVal g As Graphics)
 			' Disabled text is always Silver, whatever ForeColor is.
 			Dim clText As Color = If(Me.Enabled, Me.ForeColor, Color.Silver)
-			g.DrawString(Text, Font, New SolidBrush(clText), TextArea, GetStringFormat(TextAlign))
+			Using textBrush As New SolidBrush(clText)
+				g.DrawString(Text, Font, textBrush, TextArea, GetStringFormat(TextAlign))
+			End Using
 		End Sub
 
 		''FillByCustom 
@@ -584,6 +590,7 @@ Namespace HisabSys.Controls
 		Dim oldBlendColo As New cBlendItems(New Color() {Color.AliceBlue, Color.RoyalBlue, Color.Navy}, New Single() {0.0F, 0.5F, 1.0F})
 
 		Private _BackImage As Bitmap = Nothing
+		Private _BackImageLocation As Point
 		Protected Sub PaintTransparentBackground(ByVal graphics As Graphics, ByVal clipRect As Rectangle)
 
 			If Parent Is Nothing Then
@@ -603,13 +610,14 @@ Namespace HisabSys.Controls
 
 
 			Try
-				Dim newBmp As New Bitmap(Parent.Width, Parent.Height)
+				Using newBmp As New Bitmap(Parent.Width, Parent.Height)
 
-				Win32.CaptureWindow(Parent, newBmp)
-				With graphics
-					.SmoothingMode = SmoothingMode.HighQuality
-					.DrawImageUnscaled(newBmp, clipRect.Location.X - Left, clipRect.Location.Y - Top)
-				End With
+					Win32.CaptureWindow(Parent, newBmp)
+					With graphics
+						.SmoothingMode = SmoothingMode.HighQuality
+						.DrawImageUnscaled(newBmp, clipRect.Location.X - Left, clipRect.Location.Y - Top)
+					End With
+				End Using
 			Finally
 				graphics.Restore(state)
 				clipRect.Offset(-Location.X, -Location.Y)
@@ -627,12 +635,12 @@ Namespace HisabSys.Controls
 
 			e.Graphics.CompositingQuality = CompositingQuality.HighQuality
 
-			' A new Region is never the same object as Me.Region, so unless the border clips by
-			' region, every paint resets the region to the full client rectangle.
+			' Unless the border clips by region, any region is cleared so the whole client
+			' rectangle is used.
 			If Border.ClippedBy <> eClipBorder.ByRegion Then
 
-				If Me.Region IsNot New Region(ClientRectangle) Then
-					Region = New Region(ClientRectangle)
+				If Me.Region IsNot Nothing Then
+					Region = Nothing
 				End If
 			End If
 
@@ -644,10 +652,14 @@ Namespace HisabSys.Controls
 				e.Graphics.FillRectangle(bckColor, ClientRectangle)
 			End Using
 
-			' The parent snapshot is taken once, on the first paint, and reused by every later
-			' paint; it is one pixel larger each way and drawn at (-1, -1).
-			If _BackImage Is Nothing Then
+			' The parent snapshot is taken on the first paint and again after a resize or move,
+			' and reused otherwise; it is one pixel larger each way and drawn at (-1, -1).
+			If _BackImage Is Nothing OrElse _BackImage.Width <> Width + 1 OrElse _BackImage.Height <> Height + 1 OrElse _BackImageLocation <> Location Then
+				If _BackImage IsNot Nothing Then
+					_BackImage.Dispose()
+				End If
 				_BackImage = New Bitmap(Width + 1, Height + 1)
+				_BackImageLocation = Location
 				Using bgGraphics As Graphics = Graphics.FromImage(_BackImage)
 					bgGraphics.Clear(Color.Transparent)
 					PaintTransparentBackground(bgGraphics, ClientRectangle)
@@ -674,7 +686,7 @@ Namespace HisabSys.Controls
 			'******************
 
 
-			PaintBorder(e.Graphics, e.ClipRectangle)
+			PaintBorder(e.Graphics, ClientRectangle)
 			' The side image is placed against the whole control size, not ButtonArea. For
 			' MiddleLeft, a 48x48 image on a 90x25 button sits at (2, -11.5).
 			Dim SiImgpt As PointF = ImageLocation(GetStringFormat(SideImageAlign), Size, SideImageSize)
