@@ -109,6 +109,7 @@ Namespace HisabSys.Controls
                 .Add(New DesignerActionPropertyItem("BackColorOdd", "Color (odd items)", "Color:"))
 
                 'ColorsNormal
+                .Add(New DesignerActionHeaderItem("ColorsNormal:"))
                 .Add(New DesignerActionPropertyItem("ArrowAndForeColorSame", "Arrow, ForeColor Same?", "ColorsNormal:", "Check - ForeColor will be similar to arrow."))
                 .Add(New DesignerActionPropertyItem("NormalArrow", "Normal Arrow", "ColorsNormal:"))
                 .Add(New DesignerActionPropertyItem("NormalArrowBox", "Normal ArrowBox", "ColorsNormal:"))
