@@ -131,6 +131,7 @@ Public Class CboSp
 	End Property
 
 	Private Sub arrayToObjCollect()
+		If _listBox.DataSource IsNot Nothing Then Return
 		If _ColumnNames.Count > 0 Then
 			_listBox.Items.Clear()
 			For Each columnName As String In _ColumnNames
@@ -508,6 +509,7 @@ Public Class CboSp
 		If DesignMode Then
 			_dropDownWidth = Width
 		End If
+		MyBase.OnResize(e)
 	End Sub
 
 	Public Overrides Property Text() As String
@@ -554,10 +556,12 @@ Public Class CboSp
 			controlBrush = New LinearGradientBrush(pathContentFill.GetBounds(), Color.FromArgb(If(IsDroppedDown, 100, 255), Color.White), Color.FromArgb(If(IsDroppedDown, 255, 100), BackColor), LinearGradientMode.Vertical)
 
 			If hovered Then
+				controlBrush.Dispose()
 				controlBrush = New LinearGradientBrush(pathContentFill.GetBounds(), Color.FromArgb(If(IsDroppedDown, 255, 100), Color.White), Color.FromArgb(If(IsDroppedDown, 100, 255), BackColor), LinearGradientMode.Vertical)
 			End If
 
 			If Focused Then
+				controlBrush.Dispose()
 				controlBrush = New LinearGradientBrush(pathContentFill.GetBounds(), Color.FromArgb(If(IsDroppedDown, 100, 255), Color.White), Color.FromArgb(If(IsDroppedDown, 255, 100), DarkerColor(BackColor, 50F)), LinearGradientMode.Vertical)
 			End If
 		Else
@@ -638,6 +642,8 @@ Public Class CboSp
 			Else
 				ControlPaint.DrawStringDisabled(e.Graphics, _textBox.Text, Font, BackColor, textBounds, stringFormat)
 			End If
+			fillBrushSld.Dispose()
+			stringFormat.Dispose()
 		End If
 
 		pathContent.Dispose()
@@ -685,6 +691,7 @@ Public Class CboSp
 		End Get
 		Set
 			If _listBox IsNot Nothing Then
+				If _listBox.Items.Count <> _ColumnNames.Count Then arrayToObjCollect()
 				If _listBox.Items.Count = 0 Then
 					Return
 				End If
@@ -807,7 +814,7 @@ Public Class CboSp
 			Case Keys.Down
 				' Down with nothing selected starts at the first item, and Up with nothing
 				' selected starts at the last. Neither wraps around at the ends.
-				If _listBox.SelectedIndex < 0 Then
+				If _listBox.SelectedIndex < 0 AndAlso _listBox.Items.Count > 0 Then
 					_listBox.SelectedIndex = 0
 				ElseIf _listBox.SelectedIndex < _listBox.Items.Count - 1 Then
 					_listBox.SelectedIndex += 1
@@ -1017,7 +1024,7 @@ Public Class CboSp
 		RaiseEvent DroppedDown(Me, e)
 		If IsDroppedDown Then
 			_listBox.Focus()
-			_listBox.SelectedIndex = SelectedIndex
+			_listBox.SelectedIndex = If(SelectedIndex < _listBox.Items.Count, SelectedIndex, -1)
 		End If
 	End Sub
 
