@@ -33,8 +33,8 @@ Public Class Borders
         End Get
         Set(ByVal value As CornersProperty)
             _Corners = value
-            ' Requires a control; it forces a repaint so the new corners appear.
-            oO.Invalidate()
+            ' When a control is attached, it forces a repaint so the new corners appear.
+            If oO IsNot Nothing Then oO.Invalidate()
         End Set
     End Property
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Content)>
