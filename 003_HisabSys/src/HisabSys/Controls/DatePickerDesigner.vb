@@ -95,7 +95,7 @@ Public Class DatePickerActionList
             Return _dtPicker.SupressToolTip
         End Get
         Set(ByVal value As Boolean)
-            GetPropertyByName("SupressTip").SetValue(_dtPicker, value)
+            GetPropertyByName("SupressToolTip").SetValue(_dtPicker, value)
         End Set
     End Property
 
@@ -149,7 +149,7 @@ Public Class DatePickerActionList
             Return _dtPicker.EntryValidity.Required
         End Get
         Set(ByVal value As Boolean)
-            GetPropertyByName("Required", _dtPicker.Options).SetValue(_dtPicker.Options, value)
+            GetPropertyByName("Required", _dtPicker.EntryValidity).SetValue(_dtPicker.EntryValidity, value)
             IsChangedByDesigner = Not IsChangedByDesigner
         End Set
     End Property
@@ -159,7 +159,7 @@ Public Class DatePickerActionList
             Return _dtPicker.EntryValidity.ShowErrorIcon
         End Get
         Set(ByVal value As Boolean)
-            GetPropertyByName("ShowErrorIcon", _dtPicker.Options).SetValue(_dtPicker.Options, value)
+            GetPropertyByName("ShowErrorIcon", _dtPicker.EntryValidity).SetValue(_dtPicker.EntryValidity, value)
             IsChangedByDesigner = Not IsChangedByDesigner
         End Set
     End Property
