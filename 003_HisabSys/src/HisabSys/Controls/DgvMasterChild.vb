@@ -255,6 +255,14 @@ Public Class DgvMasterChild
                 Else
                     r = DataMaster.oMySQL.openQuery(sql)
                 End If
+
+                ' Other databases get the Row column numbered here, in the order the rows came back.
+                If Me.RowNumbering AndAlso Me.DatabaseType <> eDataBaseTyp.SQLServer AndAlso r IsNot Nothing Then
+                    r.Columns.Add("Row", GetType(Integer))
+                    For n As Integer = 0 To r.Rows.Count - 1
+                        r.Rows(n)("Row") = n + 1
+                    Next
+                End If
             End If
         End If
 
@@ -347,7 +355,9 @@ Public Class DgvMasterChild
         End If
         'then for every record in column, fill the details accordingly
         Dim iCol As Integer
-        ' Assumes the grid has no rows yet, so Rows(y) is the row just added for record y.
+        ' The grid is emptied first, so Rows(y) is the row just added for record y.
+        clickedRow = -1
+        Me.Rows.Clear()
         For y = 0 To t.Rows.Count - 1
             Me.Rows.Add(New DataGridViewRow())
             ' The image and its Tag are set together. The click handler switches on the Tag, not
@@ -748,7 +758,7 @@ Public Class DgvMasterChild
     <Browsable(False)> _
     Public Overloads Property AllowUserToAddRows() As Boolean
         Get
-            Return MyBase.AllowUserToResizeRows
+            Return MyBase.AllowUserToAddRows
         End Get
         Set(value As Boolean)
         End Set
