@@ -262,11 +262,11 @@ Namespace HisabSys.Controls
 
             ' Use the specified column and sort order.
             ' If they're null, let's use some defaults.
+            ' A missing column falls back to column 0.
+            columnToSort = If(columnToSort Is Nothing, Me.GetColumn(0), columnToSort)
             If Me.ShowGroups Then
-                ' Defaults are filled in only when groups are shown. A missing column falls back
-                ' to column 0. An order of None falls back to the current Sorting, and then to
-                ' Ascending.
-                columnToSort = If(columnToSort Is Nothing, Me.GetColumn(0), columnToSort)
+                ' The order default is filled in only when groups are shown. An order of None
+                ' falls back to the current Sorting, and then to Ascending.
                 If order = SortOrder.None Then
                     order = Me.Sorting
                     If order = SortOrder.None Then order = SortOrder.Ascending
@@ -359,6 +359,7 @@ Namespace HisabSys.Controls
                         Me.SORT_INDICATOR_UP_KEY, Me.SORT_INDICATOR_DOWN_KEY)
                 col = Me.SmallImageList_cols.Images.IndexOfKey(key)
             End If
+            Me.SetSortIcon(columnToSort.Index, sortOrder)
 
             ' The control is repainted so the header indicator shows the new order.
             Me.Invalidate()
@@ -374,8 +375,9 @@ Namespace HisabSys.Controls
             ' A new bitmap starts fully transparent, so only the filled triangle shows. The points
             ' must lie within sz.
             Dim bm As New Bitmap(sz.Width, sz.Height)
-            Dim gr As Graphics = Graphics.FromImage(bm)
-            gr.FillPolygon(New SolidBrush(Color.Gray), pts)
+            Using gr As Graphics = Graphics.FromImage(bm), br As New SolidBrush(Color.Gray)
+                gr.FillPolygon(br, pts)
+            End Using
             Return bm
         End Function
 
