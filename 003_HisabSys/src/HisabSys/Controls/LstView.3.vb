@@ -153,7 +153,7 @@ Partial Public Class LstView
         For Each col As tLvInfoBase In Me.allColumns2_v
             ' Entries with empty bounds are skipped, so they can never match.
             If col.Bounds <> Rectangle.Empty Then
-                If col.Bounds.Contains(MousePosition) = True Then
+                If col.Bounds.Contains(New Point(x, y)) = True Then
                     C_H = CType(col.Item, ColumnHeader)
                     Exit For
                 End If
@@ -252,7 +252,9 @@ Partial Public Class LstView
             ' return "".
             If Me.SelectedItems.Count = 1 Then
                 With Me.SelectedItems(0)
-                    Res = .SubItems(colIndex).Text.ToString
+                    If colIndex < .SubItems.Count Then
+                        Res = .SubItems(colIndex).Text.ToString
+                    End If
                 End With
             End If
         End If
@@ -1020,7 +1022,7 @@ Partial Public Class LstView
 
                                 If subIndex = 0 Then
                                     cRect.X += (MyBmpsRects.BmpRectangle.Width + MyBmpsRects.StateIconRectangle.Width)
-                                    cRect.Width -= (MyBmpsRects.BmpRectangle.Width - MyBmpsRects.StateIconRectangle.Width)
+                                    cRect.Width -= (MyBmpsRects.BmpRectangle.Width + MyBmpsRects.StateIconRectangle.Width)
                                 End If
 
                                 If CheckBoxes And subIndex = 0 Then
@@ -1058,7 +1060,7 @@ Partial Public Class LstView
 
         ' Draw Item images
         Me.DrawItemImages(e.Graphics, e.Item.GetBounds(ItemBoundsPortion.Icon), Me.MyBmpsRects.BmpRectangle, Me.MyBmpsRects.StateIconRectangle, Me.MyBmpsRects.BmpImage, Me.MyBmpsRects.BmpStateIcon)
-        If e.State = ListViewItemStates.Focused Then
+        If (e.State And ListViewItemStates.Focused) = ListViewItemStates.Focused Then
             e.DrawFocusRectangle()
         End If
     End Sub
