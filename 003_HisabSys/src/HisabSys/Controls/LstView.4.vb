@@ -391,9 +391,9 @@ Partial Public Class LstView : Inherits ListView
                                 ByVal bmpSta As Bitmap)
         Dim itmSelectedInThisView As Boolean = e.Item.Selected And IIf(HideSelection, Me.Focused, True)
         Dim b As Rectangle = e.Item.Bounds
-        ' This branch tests Selected alone. The item is highlighted whatever the focus or
-        ' HideSelection.
-        If e.Item.Selected Then
+        ' With HideSelection on, a selected item is highlighted only while the control has
+        ' focus.
+        If itmSelectedInThisView Then
             If HighlightTo = eHighlightTo.Entire Then
                 'select one ...
                 Using br As SolidBrush = New SolidBrush(HighlighterColor)
@@ -496,6 +496,15 @@ Partial Public Class LstView : Inherits ListView
                     DrawHighlightBorder(e.Graphics, b)
                 End If
             ElseIf HighlightTo = eHighlightTo.LabelOnly Then
+                If View = Windows.Forms.View.Details Then
+                    If AlternateRowBackColor <> Color.Empty Then
+                        ' The row stripe is filled first, so the icon, state and label boxes
+                        ' drawn next sit on top of it.
+                        Using br As SolidBrush = New SolidBrush(GetItemBackColor(e.Item.Index))
+                            e.Graphics.FillRectangle(br, e.Item.Bounds)
+                        End Using
+                    End If
+                End If
                 If Me.View = Windows.Forms.View.Details Then
                     If Me.Columns.Count > 0 Then
                         b.Width = Me.Columns.Item(0).Width
@@ -528,16 +537,6 @@ Partial Public Class LstView : Inherits ListView
                     b.Width -= rectBmpSta.Width
                     b.X += rectBmpSta.Width
                 End If
-                If View = Windows.Forms.View.Details Then
-                    If AlternateRowBackColor <> Color.Empty Then
-                        ' The row stripe is filled first, so the label box drawn next sits on top
-                        ' of it.
-                        Using br As SolidBrush = New SolidBrush(GetItemBackColor(e.Item.Index))
-                            e.Graphics.FillRectangle(br, e.Item.Bounds)
-                        End Using
-                    End If
-                End If
-
                 Using br As SolidBrush = New SolidBrush(HighlighterColor)
                     e.Graphics.FillRectangle(br, b)
                 End Using
