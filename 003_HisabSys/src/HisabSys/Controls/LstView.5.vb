@@ -18,7 +18,7 @@ Partial Public Class LstView
         Public Sub New(ByVal gCon As Graphics, ByVal dC As Color)
             g = gCon
             ' You might need to dispose previous allocated buffer
-            Dim mSize As Size = New Size(Int32.Parse(g.VisibleClipBounds.Width.ToString), Int32.Parse(g.VisibleClipBounds.Height.ToString))
+            Dim mSize As Size = New Size(CInt(Math.Ceiling(g.VisibleClipBounds.Width)), CInt(Math.Ceiling(g.VisibleClipBounds.Height)))
             ' BufferedGraphicsManager.Current is the application-wide context, so setting
             ' MaximumBuffer here changes it for every other user of that context as well.
             context = BufferedGraphicsManager.Current
@@ -563,7 +563,7 @@ Partial Public Class LstView
 
 
                         Case View.Tile
-                            rectImage = New Rectangle(itm.Bounds.X + rectState.X + rectState.Width + Me.ImageTopAdjuster, itm.Bounds.Y + Me.ImageTopAdjuster, bmpImage.Width, bmpImage.Height)
+                            rectImage = New Rectangle(If(rectState.IsEmpty, itm.Bounds.X, rectState.X + rectState.Width) + Me.ImageTopAdjuster, itm.Bounds.Y + Me.ImageTopAdjuster, bmpImage.Width, bmpImage.Height)
 
                     End Select
 
@@ -581,12 +581,12 @@ Partial Public Class LstView
                     End If
 
 
-                    ' SmallIcon offsets by the state icon width only. Details and List also add
-                    ' the state icon's X.
+                    ' SmallIcon offsets by the state icon width only. Details and List start
+                    ' past the state icon's right edge.
                     If Me.View = View.SmallIcon Then
                         rectImage = New Rectangle(itm.Bounds.X + rectState.Width + Me.ImageTopAdjuster, itm.Bounds.Y, bmpImage.Width, bmpImage.Height)
                     Else
-                        rectImage = New Rectangle(itm.Bounds.X + rectState.X + rectState.Width + Me.ImageTopAdjuster, itm.Bounds.Y, bmpImage.Width, bmpImage.Height)
+                        rectImage = New Rectangle(If(rectState.IsEmpty, itm.Bounds.X, rectState.X + rectState.Width) + Me.ImageTopAdjuster, itm.Bounds.Y, bmpImage.Width, bmpImage.Height)
                     End If
 
                 End If
@@ -624,11 +624,11 @@ Partial Public Class LstView
             'Image is smaller than our needs
             newWidth = imgW
             newHeight = imgH
-        ElseIf imageW > imgW AndAlso imageH < imgH Then
+        ElseIf imageW >= imgW AndAlso imageH < imgH Then
             'Tall Image
             newHeight = imageH
             newWidth = CInt(Math.Truncate(imageH * actualAspect))
-        ElseIf imageW < imgW AndAlso imageH > imgH Then
+        ElseIf imageW < imgW AndAlso imageH >= imgH Then
             'Wide image
             newWidth = imageW
             newHeight = CInt(Math.Truncate(imageW / actualAspect))
@@ -688,9 +688,9 @@ Partial Public Class LstView
         If howmanyColumnsFit = 0 Then howmanyColumnsFit = 1
 
         ' This counts the rows scrolled past. Example: offset 250, a 120-pixel cell and 3 columns
-        ' give 2 rows and first item 6. Because CInt rounds, an offset of 190 already counts 2
-        ' rows.
-        Dim totalRows As Integer = CInt((Me.VscrollOffset / (spaceBetweenItemsThunmbailsView + ThumbnailsHeight + itemTextHeight)))
+        ' give 2 rows and first item 6. Partial rows are truncated, so an offset of 190 counts 1
+        ' row.
+        Dim totalRows As Integer = CInt(Math.Floor(Me.VscrollOffset / (spaceBetweenItemsThunmbailsView + ThumbnailsHeight + itemTextHeight)))
         Dim firstLineItem As Integer = totalRows * howmanyColumnsFit
 
         ' Make sure the startItem is within range:
@@ -737,6 +737,7 @@ Partial Public Class LstView
                     pe.Graphics.DrawImage(img, New Rectangle(stretchW, stretchH, calcSize.Width, calcSize.Height))
                 End If
                 pe.Graphics.DrawString(s, Me.Font, Brushes.Black, New Rectangle(x, y + ThumbnailsHeight + 1 - realy, ThumbnailsWidth, itemTextHeight), sf)
+                sf.Dispose()
 
                 x += ThumbnailsWidth + spaceBetweenItemsThunmbailsView
 
@@ -803,11 +804,11 @@ Partial Public Class LstView
             Dim totalrightx As Integer = 0
             ' Walks Columns in collection order, adding widths, and the first column whose right
             ' edge passes the mouse wins. Example: widths 100 and 80 with the mouse 130 pixels in
-            ' pick the second column, giving _ColRect X = 100 and width 80.
+            ' pick the second column, giving _ColRect X = HeaderBound.Left + 100 and width 80.
             For Each ch As ColumnHeader In Me.Columns
                 totalrightx += ch.Width
                 If totalrightx > MousePointAdjustedPosition Then
-                    _ColRect = New Rectangle(totalleftx, HeaderBound.Y, ch.Width, HeaderBound.Height)
+                    _ColRect = New Rectangle(HeaderBound.Left + totalleftx, HeaderBound.Y, ch.Width, HeaderBound.Height)
                     'Tracking column is mouse over header
                     CurHeader = ch
                     'This is the column that is mouse over
