@@ -199,7 +199,9 @@ Namespace HisabSys.Controls
 
                     Dim oGrp As ListViewItem
 
-                    oGrp = GetItemAt(MousePosition.X, MousePosition.Y)
+                    Dim ptClient As Point = PointToClient(MousePosition)
+
+                    oGrp = GetItemAt(ptClient.X, ptClient.Y)
 
                     If TypeOf oGrp Is ListViewItem Then
 
@@ -232,7 +234,7 @@ Namespace HisabSys.Controls
 
                     Dim oGrp1 As ListViewGroup
 
-                    oGrp1 = GetNearestItemGroupAt(MousePosition.X, MousePosition.Y)
+                    oGrp1 = GetNearestItemGroupAt(ptClient.X, ptClient.Y)
 
                     If TypeOf oGrp1 Is ListViewGroup Then
 
@@ -271,7 +273,7 @@ Namespace HisabSys.Controls
 
                     End If
 
-                    If mnuCollapse IsNot Nothing Then
+                    If mnuCollapse.Tag Is Nothing Then
 
                         mnuCollapse.Visible = False
 
@@ -682,18 +684,20 @@ Namespace HisabSys.Controls
 
                 textFlags = alignFlags Or _
                             Windows.Forms.TextFormatFlags.SingleLine Or _
+                            Windows.Forms.TextFormatFlags.NoPrefix Or _
                             Windows.Forms.TextFormatFlags.Default Or _
                             Windows.Forms.TextFormatFlags.VerticalCenter Or _
                             Windows.Forms.TextFormatFlags.WordEllipsis
 
                 Dim textRect As Rectangle = e.Bounds
 
-                ' The text area starts after the item bitmap and the state icon, and its width
-                ' shrinks by both. For example, bounds X=100 and width 80 with a 16-pixel bitmap
-                ' and a 16-pixel state icon give X=132 and width 48.
-                textRect = New Rectangle(e.Bounds.X + MyBmpsRects.BmpRectangle().Width + MyBmpsRects.StateIconRectangle().Width, _
+                ' In the first column the text area starts after the item bitmap and the state
+                ' icon, and its width shrinks by both. For example, bounds X=100 and width 80 with
+                ' a 16-pixel bitmap and a 16-pixel state icon give X=132 and width 48.
+                Dim iconOffset As Integer = If(e.ColumnIndex = 0, MyBmpsRects.BmpRectangle().Width + MyBmpsRects.StateIconRectangle().Width, 0)
+                textRect = New Rectangle(e.Bounds.X + iconOffset, _
                                          e.Bounds.Y, _
-                                         e.Bounds.Width - MyBmpsRects.BmpRectangle().Width - MyBmpsRects.StateIconRectangle().Width, _
+                                         e.Bounds.Width - iconOffset, _
                                          e.Bounds.Height)
 
                 ' A disabled control draws its text in grey scale, including highlighted text.
