@@ -564,9 +564,9 @@ Namespace HisabSys.Controls
                             Dim flags As TextFormatFlags = GetTextFormatFlags(colIndex)
                             Dim textRect As Rectangle = subItm.Bounds
                             ' Here the icon widths and the check box width are subtracted for
-                            ' every column, not only column 0 as in OnDrawSubItem.
-                            textRect = New Rectangle(textRect.X + MyBmpsRects.BmpRectangle().Width + MyBmpsRects.StateIconRectangle().Width, textRect.Y, textRect.Width - MyBmpsRects.BmpRectangle().Width - MyBmpsRects.StateIconRectangle().Width, textRect.Height)
-                            If CheckBoxes Then
+                            ' column 0 only, as in OnDrawSubItem.
+                            If colIndex = 0 Then textRect = New Rectangle(textRect.X + MyBmpsRects.BmpRectangle().Width + MyBmpsRects.StateIconRectangle().Width, textRect.Y, textRect.Width - MyBmpsRects.BmpRectangle().Width - MyBmpsRects.StateIconRectangle().Width, textRect.Height)
+                            If CheckBoxes And colIndex = 0 Then
                                 textRect.X += SystemInformation.VerticalScrollBarWidth
                                 textRect.Width -= SystemInformation.VerticalScrollBarWidth
                             End If
