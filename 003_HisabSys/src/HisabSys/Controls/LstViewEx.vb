@@ -8,6 +8,7 @@ Partial Public Class LstView
 
 #Region "HotPreview Element"
     Public Event HotPreviewInfo As HotPreviewEventHandler
+    Private hotPreviewResizedImage_t As Image
 #End Region
 
     'Default Method
@@ -190,7 +191,7 @@ Partial Public Class LstView
     End Sub
 
     Private Function GroupMatch(ByVal item As ListViewItem, ByVal group As ListViewGroup) As Boolean
-        Return item.Text.Length = group.Header.Length
+        Return item.Text = group.Header
     End Function
 
     Protected Sub ToGrouping(ByVal item As ListViewItem, ByVal group_p As ListViewGroup)
@@ -234,10 +235,10 @@ Partial Public Class LstView
     Private Function FindPreviousVisibleColumn(ByVal column As ColumnHeader) As ColumnHeader
         ' Looks up the column's position in the index-ordered columnList to step to the entry
         ' before it.
-        Dim index As Integer = columnList.IndexOfKey(column.Index)
+        Dim index As Integer = columnList.IndexOfValue(column)
         If index > 0 Then
             Dim prevColumn As ColumnHeader = CType(Me.columnList.GetByIndex(index - 1), ColumnHeader)
-            If prevColumn IsNot Nothing Then
+            If prevColumn IsNot Nothing AndAlso Not Columns.Contains(prevColumn) Then
                 prevColumn = FindPreviousVisibleColumn(prevColumn)
             End If
             Return prevColumn
@@ -497,6 +498,10 @@ Partial Public Class LstView
 
                     If picPrevw IsNot Nothing Then
                         picPrevw.Image = Nothing
+                        If hotPreviewResizedImage_t IsNot Nothing Then
+                            hotPreviewResizedImage_t.Dispose()
+                            hotPreviewResizedImage_t = Nothing
+                        End If
                         Dim img As Image = Nothing
                         ' The image from the item's own image list wins. The stored field image is
                         ' used only when there is none and an image field is configured.
@@ -510,7 +515,9 @@ Partial Public Class LstView
                                 Case PictureBoxSizeMode.AutoSize
                                     ' In AutoSize mode the image is scaled to the picture box's
                                     ' current size instead of letting the box grow.
-                                    img = ZENVAREX.Images.ResizeImage(CType(img, Bitmap), picPrevw.Size, True)
+                                    Dim resized As Image = ZENVAREX.Images.ResizeImage(CType(img, Bitmap), picPrevw.Size, True)
+                                    If resized IsNot img Then hotPreviewResizedImage_t = resized
+                                    img = resized
                                     picPrevw.Image = img
                                 Case Else
                                     picPrevw.SizeMode = Me.HotPreviewImageSizeMode
@@ -691,7 +698,7 @@ Partial Public Class LstView
 
     Friend Function GetNearestItemAt(ByVal x As Integer, ByVal y As Integer) As ListViewItem
         Dim item As ListViewItem = GetItemAt(x, y)
-        If item Is Nothing Then
+        If item Is Nothing AndAlso Me.Items.Count > 0 Then
             'no item at location
             'find the nearest item
             Dim p As Point = New Point(x, y)
@@ -719,11 +726,11 @@ Partial Public Class LstView
             If hti IsNot Nothing Then
                 For x_ As Integer = start_t To [end]
                     Dim LI As ListViewItem = Items(x_)
-                    If TypeOf LI Is ListViewItem Then
+                    If LI.Bounds.Contains(p) Then
                         item = LI
                         Exit For
                     Else
-                        itemRect = GetItemRectangle(item.Index)
+                        itemRect = GetItemRectangle(LI.Index)
                         If itemRect.IntersectsWith(newrect) Then
                             hti = HitTest(itemRect.X, itemRect.Y)
                             If hti IsNot Nothing And hti.Item IsNot Nothing Then
