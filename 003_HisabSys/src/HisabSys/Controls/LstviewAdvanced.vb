@@ -8,6 +8,8 @@ Partial Public Class LstView
     Inherits ListView
 
 #Region "Constructors And Destructors"
+    Private comInitThreadId_v As Integer = -1
+
     Public Sub New()
         ' Double buffer the control.
         Me.SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.DoubleBuffer Or ControlStyles.OptimizedDoubleBuffer, True)
@@ -27,6 +29,7 @@ Partial Public Class LstView
 
         ' COM is initialised before SetBkImage runs. The matching CoUninitialize is in Dispose.
         SafeNativeMethods.CoInitialize(IntPtr.Zero)
+        comInitThreadId_v = System.Threading.Thread.CurrentThread.ManagedThreadId
         SetBkImage()
 
         menu_ex()
@@ -76,9 +79,12 @@ Partial Public Class LstView
 
         Finally
             MyBase.Dispose(disposing)
-            ' CoUninitialize sits in Finally after the base Dispose, so it runs once per dispose
-            ' even if a disposal above throws.
-            SafeNativeMethods.CoUninitialize()
+            ' CoUninitialize sits in Finally after the base Dispose, so it runs once, on the
+            ' initialising thread, even if a disposal above throws.
+            If comInitThreadId_v = System.Threading.Thread.CurrentThread.ManagedThreadId Then
+                comInitThreadId_v = -1
+                SafeNativeMethods.CoUninitialize()
+            End If
         End Try
 
     End Sub
@@ -173,6 +179,7 @@ Partial Public Class LstView
         End Get
         Set(ByVal value As FillColorNoMouseManager)
             HeaderBackFillColor_v = value
+            If HeaderBackFillColor_v IsNot Nothing Then AddHandler HeaderBackFillColor_v.FillColorChanged, AddressOf OptionsChanged
             OptionsChanged()
         End Set
     End Property
@@ -201,7 +208,9 @@ Partial Public Class LstView
     ''' Only the family is compared, so Consolas 12 Bold is also treated as the empty font.
     ''' </summary>
     Private Function IsEmptyHeaderFont() As Boolean
-        Return HeaderFont_v.FontFamily.Equals(DefaultHeaderFont.FontFamily)
+        Using df As Font = DefaultHeaderFont()
+            Return HeaderFont_v.FontFamily.Equals(df.FontFamily)
+        End Using
     End Function
 
     Private HeaderCaptionList_v As String = ""
@@ -335,10 +344,12 @@ Partial Public Class LstView
             ' is drawn instead.
             If isMouseOnHeader Then
                 If CurHeader IsNot Nothing Then
-                    If CurHeader.DisplayIndex = e.ColumnIndex Then
+                    If CurHeader.Index = e.ColumnIndex Then
                         Using mybrush As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(HeaderHotColor)
                             e.Graphics.FillRectangle(mybrush, e.Bounds)
                         End Using
+                    Else
+                        e.DrawBackground()
                     End If
                 Else
                     e.DrawBackground()
@@ -354,7 +365,7 @@ Partial Public Class LstView
 
             If isMouseOnHeader Then
                 If CurHeader IsNot Nothing Then
-                    If CurHeader.DisplayIndex = e.ColumnIndex Then
+                    If CurHeader.Index = e.ColumnIndex Then
                         ' A solid fill is simply covered by the hot colour across the whole cell.
                         If HeaderBackFillColor.FillType = eFillType.Solid Then
                             Using mybrush As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(HeaderHotColor)
