@@ -290,11 +290,13 @@ Public Class PwdEye
     End Sub
 
     Private Sub x_button_MouseUp(sender As Object, e As MouseEventArgs)
+        ' A non-empty box raises the event through the inner TextChanged when cleared.
+        Dim wasEmpty As Boolean = (TextBox.Text.Length = 0)
         TextBox.Text = String.Empty
         ' Focus with an empty selection leaves the caret at the start, ready to retype.
         TextBox.Focus()
         TextBox.Select(0, 0)
-        trigger_passwordxeye_text_changed_event()
+        If wasEmpty Then trigger_passwordxeye_text_changed_event()
     End Sub
 
     Private Sub textbox_TextChanged(sender As Object, e As EventArgs)
