@@ -45,9 +45,9 @@ Namespace HisabSys.Controls
 
             Dim _ci As CultureInfo = Thread.CurrentThread.CurrentCulture
 
-            ' Only the first character of the culture's currency separators is used, and it is
+            ' Only the first character of the culture's number separators is used, and it is
             ' read once here. A later change of culture is not picked up.
-            m_decimalSeparator = _ci.NumberFormat.CurrencyDecimalSeparator(0)
+            m_decimalSeparator = _ci.NumberFormat.NumberDecimalSeparator(0)
             m_negativeSign = _ci.NumberFormat.NegativeSign(0)
 
             ' Decimal length and AllowNegative take effect only through this handler. Until it
@@ -90,9 +90,9 @@ Namespace HisabSys.Controls
             ' CheckTyp is tested as a Boolean, so a zero value skips all range checks.
             If EnterRange.CheckTyp Then
                 Dim message As String = ""
-                ' Val reads '.' as the decimal point whatever the culture, and stops at the first
-                ' character it cannot read. Example: "-12.50" gives -12.5.
-                Dim num As Double = Val(Text.ToString())
+                ' Value parses the text with the current culture, and text that will not parse
+                ' gives 0. Example: "-12.50" gives -12.5.
+                Dim num As Double = CDbl(Value)
                 Select Case EnterRange.CheckTyp
                     ' Only the lower bound is checked, and a value equal to the minimum passes.
                     Case eRangeChkType.IgnoreMaximum
@@ -345,20 +345,22 @@ Namespace HisabSys.Controls
 
         ''' <summary>
         ''' Clipboard messages are handled here and never reach the base handler. Paste sends the
-        ''' clipboard text as keystrokes, so each character passes the key filter. SendKeys treats
-        ''' characters such as + ^ % ~ and braces as key codes.
+        ''' clipboard text as keystrokes, so each character passes the key filter. Each character is
+        ''' sent as a character message, so none is read as a key code.
         ''' </summary>
         Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
             If m.Msg = WM_PASTE Then
                 ClearSelection()
-                SendKeys.[Send](Clipboard.GetText())
-                ' SendKeys.Send queues keystrokes without waiting, so this TextChanged is raised
-                ' before the pasted characters are processed.
+                Dim pasteText As String = Clipboard.GetText()
+                For i As Integer = 0 To pasteText.Length - 1
+                    SendCharKey(pasteText.Chars(i))
+                Next
+                ' The pasted characters are processed before this TextChanged is raised.
                 MyBase.OnTextChanged(EventArgs.Empty)
             ElseIf m.Msg = WM_COPY Then
                 Clipboard.SetText(SelectedText)
             ElseIf m.Msg = WM_CUT Then
-                Clipboard.SetText(SelectedText)
+                If SelectedText.Length > 0 Then Clipboard.SetText(SelectedText)
                 ClearSelection()
                 MyBase.OnTextChanged(EventArgs.Empty)
             ElseIf m.Msg = WM_CLEAR Then
@@ -376,7 +378,9 @@ Namespace HisabSys.Controls
         Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, _
             keyData As System.Windows.Forms.Keys) As Boolean
             If keyData = (Keys.V Or Keys.Control) Then
-                ClearSelection()
+                If Not Me.ReadOnly Then
+                    ClearSelection()
+                End If
                 Dim clipText As String = Clipboard.GetText()
                 ' An empty clipboard sends nothing.
                 For i As Integer = 0 To clipText.Length - 1
@@ -384,7 +388,9 @@ Namespace HisabSys.Controls
                 Next
                 Return True
             ElseIf keyData = (Keys.C Or Keys.Control) Then
-                Clipboard.SetText(SelectedText)
+                If SelectedText.Length > 0 Then
+                    Clipboard.SetText(SelectedText)
+                End If
                 Return True
             End If
 
@@ -595,7 +601,9 @@ Namespace HisabSys.Controls
             If VfpLike Then
                 If Not IsEmpty Then
                     If IsBeforeDot() Then
-                        MyBase.Text = Text.Substring(0, SelectionStart) + TxtAfterWithDot()
+                        Dim caretPos As Integer = SelectionStart
+                        MyBase.Text = Text.Substring(0, caretPos) + TxtAfterWithDot()
+                        SelectionStart = caretPos
                         Return True
                     Else
 
