@@ -134,10 +134,11 @@ Public Class CornersProperty
 
 
     ''' <summary>
-    ''' Equal only when All and each corner match. obj is cast directly to this type.
+    ''' Equal only when All and each corner match. obj of any other type, or Nothing, is not equal.
     ''' </summary>
     Public Overrides Function Equals(obj As Object) As Boolean
-        Dim oTmp As HisabSys.CornersProperty = CType(obj, HisabSys.CornersProperty)
+        Dim oTmp As HisabSys.CornersProperty = TryCast(obj, HisabSys.CornersProperty)
+        If oTmp Is Nothing Then Return False
         Return Me.All = oTmp.All AndAlso Me.LowerLeft = oTmp.LowerLeft AndAlso Me.LowerRight = oTmp.LowerRight AndAlso Me.UpperLeft = oTmp.UpperLeft AndAlso Me.UpperRight = oTmp.UpperRight
     End Function
 
