@@ -25,12 +25,12 @@ Public Class SwitchColorsEditor
         Dim rect As Rectangle = e.Bounds
 
         ' One pixel less in width keeps the right edge of DrawRectangle inside the bounds, since
-        ' the outline reaches x + Width. For example, 20x14 bounds give (0, 1, 19, 11).
-        rect = New Rectangle(0, 1, e.Bounds.Width - 1, e.Bounds.Height - 3)
+        ' the outline reaches x + Width. For example, 20x14 bounds at the origin give (0, 1, 19, 11).
+        rect = New Rectangle(e.Bounds.X, e.Bounds.Y + 1, e.Bounds.Width - 1, e.Bounds.Height - 3)
 
         ' Width / 2 is Double division rounded by CInt, so the knob covers about the left half.
         ' For example, width 20 gives 10, and width 21 gives 21 - 10.5 = 10.5, which rounds to 10.
-        Dim onSwitchRect As New Rectangle(0, 1, CInt(e.Bounds.Width - e.Bounds.Width / 2), e.Bounds.Height - 3)
+        Dim onSwitchRect As New Rectangle(e.Bounds.X, e.Bounds.Y + 1, CInt(e.Bounds.Width - e.Bounds.Width / 2), e.Bounds.Height - 3)
 
         Dim penColor As Color = sc.Border
         Dim bgColor As Color = sc.BackUnselect
