@@ -144,7 +144,7 @@ Public Class SumColumn
     Friend Function RowSumGetResult(RowIndex As Integer) As Object
         If _dRowSum.ContainsKey(RowIndex) Then
             Dim _dRowSumValues = _dRowSum.Values
-            Return _dRowSumValues.ElementAtOrDefault(RowIndex)
+            Return _dRowSum(RowIndex)
         Else
             ' -1 is returned when there is no entry for the row.
             Return -1
