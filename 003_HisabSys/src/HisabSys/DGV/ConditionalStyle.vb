@@ -27,7 +27,7 @@ Public Class ConditionalStyle
             _Condition = value
         End Set
     End Property
-    Private _Condition As String
+    Private _Condition As String = ""
 
     ''' <summary>
     ''' The original BackColor stays as set. This property only derives the dimmed shade from it.
@@ -163,7 +163,7 @@ Public Class ConditionalStyle
                 Else
                     ' Whitespace text can match here. A DBNull value gives False, because of the
                     ' IsDBNull test below.
-                    If String.IsNullOrWhiteSpace(e.Value) Then
+                    If IsDBNull(e.Value) OrElse String.IsNullOrWhiteSpace(e.Value) Then
                         _Later_v = Not IsDBNull(e.Value)
                     End If
                 End If
@@ -171,7 +171,7 @@ Public Class ConditionalStyle
                 If IsDate Then
                     _Later_v = Not String.IsNullOrWhiteSpace(e.Value.Date.ToString)
                 Else
-                    _Later_v = Not String.IsNullOrWhiteSpace(e.Value)
+                    _Later_v = Not IsDBNull(e.Value) AndAlso Not String.IsNullOrWhiteSpace(e.Value)
                 End If
             Case eDGVCondOperator.IsOddNumber
                 If IsDate Then
@@ -184,7 +184,7 @@ Public Class ConditionalStyle
                     End If
 
                 Else
-                    If Not String.IsNullOrWhiteSpace(e.Value) Then
+                    If Not IsDBNull(e.Value) AndAlso Not String.IsNullOrWhiteSpace(e.Value) Then
                         ' Only numeric values are tested; other text stays False. Mod keeps
                         ' fractions, so 7.5 Mod 2 = 1.5 and 7.5 counts as odd.
                         If IsNumeric(e.Value) Then
@@ -199,7 +199,7 @@ Public Class ConditionalStyle
                         _Later_v = (_Year Mod 2 = 0)
                     End If
                 Else
-                    If Not String.IsNullOrWhiteSpace(e.Value) Then
+                    If Not IsDBNull(e.Value) AndAlso Not String.IsNullOrWhiteSpace(e.Value) Then
                         If IsNumeric(e.Value) Then
                             _Later_v = (e.Value Mod 2 = 0)
                         End If
@@ -298,7 +298,7 @@ Public Class ConditionalStyle
                 Else
                     ' Whitespace text can match. A DBNull value gives False, because of the
                     ' IsDBNull test below.
-                    If String.IsNullOrWhiteSpace(Value) Then
+                    If IsDBNull(Value) OrElse String.IsNullOrWhiteSpace(Value) Then
                         _Later_v = Not IsDBNull(Value)
                     End If
                 End If
