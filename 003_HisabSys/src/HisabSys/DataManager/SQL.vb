@@ -137,6 +137,7 @@ Public Class SQL
             SetDataTableExtendedProperties(dTemp, eDataTableExtendedProperties.KeyField, keyField)
             Return dTemp
         Catch myException As System.Exception
+            oConn.Close()
             MessageBox.Show(myException.Message)
             Return Nothing
         End Try
