@@ -98,7 +98,7 @@ Public NotInheritable Class BS
     Public Shared Function GetColumnIndex(ByVal oBS As BindingSource, ByVal col As DataColumn) As Integer
         If IsColumnExist(oBS, col) Then
             Return GetColumnIndex(oBS, col.ColumnName)
-        Else
+        Else : Return -1
         End If
     End Function
 
@@ -207,7 +207,11 @@ Public NotInheritable Class BS
                 End If
                 bResult = fOriginal.Equals(fCurrent, stringComparison)
                 If bShowMessage Then MessageBox.Show((Not bResult).ToString & vbNewLine & vbNewLine & fOriginal & vbNewLine & fCurrent, col.ColumnName)
+            Else
+                bResult = False
             End If
+        Else
+            bResult = row.Item(col, DataRowVersion.Current) Is DBNull.Value
         End If
         Return Not bResult
     End Function
@@ -305,14 +309,14 @@ Public NotInheritable Class BS
                 If bCurrentToEnd Then
                     If oBS.Current IsNot Nothing Then
                         drCurrent = CType(oBS.Current, DataRowView).Row
-                        ndxCurrent = drCurrent.Table.Rows.IndexOf(drCurrent)
+                        ndxCurrent = oBS.Position
                     End If
                 End If
 
                 For Each drv As DataRowView In oBS
                     Dim dr As DataRow = drv.Row : Dim cScript As String = ""
                     Dim rndx As Integer = dr.Table.Rows.IndexOf(dr)
-                    If ndxCurrent <> -100 AndAlso rndx < ndxCurrent Then
+                    If ndxCurrent <> -100 AndAlso oBS.IndexOf(drv) < ndxCurrent Then
                         Continue For
                     End If
                     If dr.RowState = DataRowState.Added Then
@@ -338,7 +342,7 @@ Public NotInheritable Class BS
                 For Each drv As DataRowView In rsView
                     For Each col As DataColumn In rsView.Table.Columns
                         Dim cIndex As Integer = rsView.Table.Columns.IndexOf(col)
-                        If cIndex > -1 And cIndex < rsView.Count Then MessageBox.Show(rsView.Item(cIndex)(col.ColumnName).ToString, col.ColumnName)
+                        If cIndex > -1 Then System.Diagnostics.Debug.WriteLine(drv(col.ColumnName).ToString, col.ColumnName)
                     Next
 
                 Next
@@ -400,8 +404,9 @@ Public NotInheritable Class BS
                 Dim keyValue As Object = GetKeyValue(oBS)
                 If keyValue IsNot Nothing Then
                     Dim cKeyField As String = GetKeyField(oBS)
-                    cWhere = " WHERE " & cKeyField & " = " & keyValue.ToString
+                    cWhere = " WHERE " & cKeyField & " = " & IIf(TypeOf keyValue Is String, ToSave(keyValue.ToString), keyValue.ToString)
                 End If
+                If IsEmpty(cWhere) Then Return ""
                 Script = "UPDATE " & CType(oBS.Current, DataRowView).Row.Table.TableName & vbNewLine
                 Script &= " SET " & vbNewLine
                 With oBS.Current
@@ -416,7 +421,7 @@ Public NotInheritable Class BS
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
                                     cSet &= ToSave(cell.ToString)
 
-                                ElseIf TypeOf cell Is Date Then
+                                ElseIf TypeOf cell Is Date AndAlso CType(cell, Date).TimeOfDay = TimeSpan.Zero Then
                                     If saveDbTyp <> eDataBaseTyp.MDB Then
                                         cValue &= IIf(IsEmpty(cValue), "", ", ") & oLIB.Dates.ToSaveSql(cell)
                                         cSet &= oLIB.Dates.ToSaveSql(cell)
@@ -457,8 +462,9 @@ Public NotInheritable Class BS
                 Dim keyValue As Object = GetKeyValue(r)
                 If keyValue IsNot Nothing Then
                     Dim cKeyField As String = GetKeyField(r.Table)
-                    cWhere = " WHERE " & cKeyField & " = " & keyValue.ToString
+                    cWhere = " WHERE " & cKeyField & " = " & IIf(TypeOf keyValue Is String, ToSave(keyValue.ToString), keyValue.ToString)
                 End If
+                If IsEmpty(cWhere) Then Return ""
                 Script = "UPDATE " & r.Table.TableName & vbNewLine
                 Script &= " SET " & vbNewLine
                 With r
@@ -473,7 +479,7 @@ Public NotInheritable Class BS
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
                                     cSet &= ToSave(cell.ToString)
 
-                                ElseIf TypeOf cell Is Date Then
+                                ElseIf TypeOf cell Is Date AndAlso CType(cell, Date).TimeOfDay = TimeSpan.Zero Then
                                     If saveDbTyp <> eDataBaseTyp.MDB Then
                                         cValue &= IIf(IsEmpty(cValue), "", ", ") & oLIB.Dates.ToSaveSql(cell)
                                         cSet &= oLIB.Dates.ToSaveSql(cell)
@@ -527,7 +533,7 @@ Public NotInheritable Class BS
                                 If TypeOf cell Is String Then
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
 
-                                ElseIf TypeOf cell Is Date Then
+                                ElseIf TypeOf cell Is Date AndAlso CType(cell, Date).TimeOfDay = TimeSpan.Zero Then
                                     If saveDbTyp <> eDataBaseTyp.MDB Then
                                         cValue &= IIf(IsEmpty(cValue), "", ", ") & oLIB.Dates.ToSaveSql(cell)
                                     Else
@@ -581,7 +587,7 @@ Public NotInheritable Class BS
                                 If TypeOf cell Is String Then
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
 
-                                ElseIf TypeOf cell Is Date Then
+                                ElseIf TypeOf cell Is Date AndAlso CType(cell, Date).TimeOfDay = TimeSpan.Zero Then
                                     If saveDbTyp <> eDataBaseTyp.MDB Then
                                         cValue &= IIf(IsEmpty(cValue), "", ", ") & oLIB.Dates.ToSaveSql(cell)
                                     Else
