@@ -234,7 +234,7 @@ Public NotInheritable Class ByDataView
             oUpdtSQl.SETc = "roll = " & oLIB.Numbers.NulRpl(oView(counter)("roll")).ToString & ", Status = " & oLIB.Numbers.NulRpl(oView(counter)("Status")).ToString()
             oUpdtSQl.Run()
          Next
-
+         Return (oView.Count > 0)
       End If
 
    End Function
@@ -254,7 +254,6 @@ Public NotInheritable Class ByDataView
             Dim cCurrRow As Integer = oBS.Position
             Dim isLastInsert As Boolean = False
             For i As Integer = 0 To oView.Count - 1
-               MessageBox.Show(oView(i)(cKeyField).ToString, "dd-dd = " & oView.Count.ToString)
                Dim idx As Integer = oBS.Find(cKeyField, oView(i)(cKeyField))
                oBS.Position = idx
                Select Case dbType
@@ -264,13 +263,12 @@ Public NotInheritable Class ByDataView
                      cmd = oSQL.Scripts.UpdateCommand(oBS, cKeyField)
                   Case eDataBaseTyp.MySQL
                End Select
-               MessageBox.Show(cmd)
+               b.AppendLine(cmd)
             Next
             oBS.Position = cCurrRow
 
          End If
          cmd = b.ToString
-         MessageBox.Show(cmd, "UUU")
       End If
       Return cmd
    End Function
