@@ -49,7 +49,7 @@ Partial Public Class oMySQL
             CreateDatabase = False
             'conn to master...coz creating a database
             Dim cConn As String = BusinessData.Master.ConnString
-            cConn = mkConnString("master", "admin", "<admin-password>")
+            cConn = oMySQL.MasterConnString
 
             Dim dbNm As String = ""
 
