@@ -94,9 +94,9 @@ Partial Public NotInheritable Class oSQL
                     sql &= "INNER JOIN sys.partition_schemes ps ON idx.data_space_id = ps.data_space_id " & vbCrLf
                     sql &= "INNER JOIN sys.objects AS o ON o.object_id = idx.object_id " & vbCrLf
                     sql &= "UNION ALL " & vbCrLf
-                    sql &= "SELECT  ps.name, 'PS', 'hard', object_schema_name(o.object_id) + '.' + o.name, o.type " & vbCrLf
+                    sql &= "SELECT  ps.name, 'PS', 'hard', pf.name, 'PF' " & vbCrLf
                     sql &= "FROM sys.partition_schemes ps " & vbCrLf
-                    sql &= "INNER JOIN sys.objects AS o ON ps.function_id = o.object_id " & vbCrLf
+                    sql &= "INNER JOIN sys.partition_functions AS pf ON ps.function_id = pf.function_id " & vbCrLf
                     sql &= "UNION ALL " & vbCrLf
                     sql &= "SELECT  pg.name, 'PG', 'hard', object_schema_name(o.object_id) + '.' + o.name, o.type " & vbCrLf
                     sql &= "FROM sys.objects o " & vbCrLf
@@ -199,7 +199,7 @@ Partial Public NotInheritable Class oSQL
                     it_deps &= "BEGIN " & vbCrLf
                     it_deps &= "INSERT  INTO @References ( ThePath, TheFullEntityName, theType, iteration ) " & vbCrLf
                     it_deps &= "SELECT DISTINCT " & vbCrLf
-                    it_deps &= "ThePath + '/' + EntityName, EntityName, TheType, @ii " & vbCrLf
+                    it_deps &= "ThePath + '/' + EntityName, EntityName, EntityType, @ii " & vbCrLf
                     it_deps &= "FROM    @DatabaseDependencies DatabaseDependencies " & vbCrLf
                     it_deps &= "INNER JOIN @References previousReferences " & vbCrLf
                     it_deps &= "ON previousReferences.TheFullEntityName = TheReferredEntity " & vbCrLf
@@ -293,7 +293,7 @@ Partial Public NotInheritable Class oSQL
                     ' SourceMissingsOnly keeps the reverse, and BothMissingsOnly keeps objects
                     ' missing on either side.
                     If String.IsNullOrEmpty(typ) Then
-                        sql &= "WHERE NOT a.type IN ('S','TT','IT','SQ') " & vbCrLf
+                        sql &= "WHERE NOT COALESCE(a.type, b.type) IN ('S','TT','IT','SQ') " & vbCrLf
                         If joinTyp = eSqlJoin.TargetMissingsOnly Then ' anti left outer
                             sql &= "AND b.name IS NULL " & vbCrLf
                         ElseIf joinTyp = eSqlJoin.SourceMissingsOnly Then
