@@ -18,7 +18,7 @@ Friend NotInheritable Class FieldListAll
             Next
             ListOfFields = cRet
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
     Friend Shared Function ListOfFields(ByVal oBS As BindingSource, ByVal FldListInclude As String, Optional ByVal bExluTimestmp As Boolean = True) As String
@@ -70,7 +70,7 @@ Friend NotInheritable Class FieldListAll
             Dim bShouldAdd As Boolean = False
             For idx As Integer = 0 To dt.Columns.Count - 1
                 ''EXCLUDE PK
-                If bSkipKeyfield Then If dt.Columns(idx).ColumnName.ToString.ToLower.Contains(cKeyField.ToLower) Then bShouldAdd = False : Continue For
+                If bSkipKeyfield Then If String.Equals(dt.Columns(idx).ColumnName.ToString.Trim, cKeyField, StringComparison.OrdinalIgnoreCase) Then bShouldAdd = False : Continue For
                 ''
                 If Not IsEmpty(cFldList) Then
                     If Not bExclude Then
