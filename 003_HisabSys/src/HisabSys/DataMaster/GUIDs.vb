@@ -2,7 +2,8 @@ Imports HisabSys.oLIB.Maintenance
 Namespace HisabSys.DataMaster
 Public NotInheritable Class GUIDs
     Public Shared Function ByDT() As String
-        Return Now.ToString("yyyyMMdd") & "-" & Now.ToString("HHmm") & "-" & Now.ToString("ssff") & Right(System.Guid.NewGuid.ToString(), 18)
+        Dim dtNow As DateTime = Now
+        Return dtNow.ToString("yyyyMMdd") & "-" & dtNow.ToString("HHmm") & "-" & dtNow.ToString("ssff") & Right(System.Guid.NewGuid.ToString(), 18)
     End Function
     Public Shared ReadOnly Property hGUID() As String
         Get
