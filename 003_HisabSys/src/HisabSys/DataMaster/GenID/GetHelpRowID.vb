@@ -38,8 +38,8 @@ Public NotInheritable Class GetHelpRowID
                         With oleCmd.Connection
                             .Open()
                             ' The affected-row count lands in IntBase first and the read below
-                            ' overwrites it; if that read throws, this count is what the caller
-                            ' gets back instead of -1.
+                            ' overwrites it; if that read throws, the Catch below sets IntBase
+                            ' back to -1.
                             If bLocked = True Then IntBase = oleCmd.ExecuteNonQuery() 'assuming we only update 1 record with the 1 ID row (CARY RECORD)
                             oleCmd.CommandText = "SELECT TOP 1 " & fldNm & " FROM " & tblNm
                             ' An empty table gives Nothing here, which CInt turns into 0; a NULL
@@ -52,6 +52,7 @@ Public NotInheritable Class GetHelpRowID
                             .Close()
                         End With
                     Catch excp As Exception
+                        IntBase = -1
                         ' Errors are swallowed here; the message only appears when z_user is set,
                         ' and the caller sees nothing but the return value.
                         If HisabSys.SystemData.Master.z_user Then MessageBox.Show("DEVELOPER Msg: " & vbNewLine & excp.Message, "GenID.GetUpdatedID.Int()")
@@ -73,6 +74,7 @@ Public NotInheritable Class GetHelpRowID
                             .Close()
                         End With
                     Catch excp As Exception
+                        IntBase = -1
                         If HisabSys.SystemData.Master.z_user Then MessageBox.Show("DEVELOPER Msg: " & vbNewLine & excp.Message, "GenID.GetUpdatedID.Int()")
                     End Try
                 End Using
@@ -93,6 +95,7 @@ Public NotInheritable Class GetHelpRowID
                             .Close()
                         End With
                     Catch excp As Exception
+                        IntBase = -1
                         If HisabSys.SystemData.Master.z_user Then MessageBox.Show("DEVELOPER Msg: " & vbNewLine & excp.Message, "GenID.GetUpdatedID.Int()")
                     End Try
                 End Using
@@ -115,15 +118,19 @@ Public NotInheritable Class GetHelpRowID
     End Function
 
     ''' <summary>
-    ''' Keeps calling IntBase until it returns a number above zero.
+    ''' Keeps calling IntBase until it returns a number above zero, or until a pass returns no
+    ''' more than the pass before it.
     ''' </summary>
     Public Overloads Shared Function IntSure(ByVal dataBaseTyp As eDataBaseTyp, ByVal tblNm As String, ByVal fldNm As String, _
     ByVal connString As String) As Integer
         IntSure = -1
         ' Each pass runs the UPDATE again, so a pass that comes back with 0 or -1 after the
         ' increment went through has still advanced the stored counter before the next try.
+        Dim lastTry As Integer = Integer.MinValue
         While Not IntSure > 0
             IntSure = IntBase(dataBaseTyp, tblNm, fldNm, True, connString)
+            If IntSure <= lastTry Then Exit While
+            lastTry = IntSure
         End While
     End Function
     Public Overloads Shared Function IntSure(ByVal dataBaseTyp As eDataBaseTyp, ByVal tblNm As String, ByVal fldNm As String, _
