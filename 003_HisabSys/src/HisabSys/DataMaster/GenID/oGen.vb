@@ -54,11 +54,11 @@ Namespace HisabSys.DataMaster.GenID
                                 ' prefix included.
                                 If nLen <= 0 Then nLen = mxNm.ToString.Length
                             ElseIf TypeOf mxNm Is DBNull Then
-                                ' On an empty table the column's declared MaxLength replaces nLen,
-                                ' even when the caller passed a positive width. If no column info
+                                ' On an empty table the column's declared MaxLength replaces nLen
+                                ' only when the caller passed 0 or less. If no column info
                                 ' comes back, the passed nLen stays.
                                 Dim nmFieldInfo As DataColumn = oMDB.CommaSeparatedList.GetColumnInfo(tblNm, fldNm, connString)
-                                If Not nmFieldInfo Is Nothing Then
+                                If Not nmFieldInfo Is Nothing AndAlso nLen <= 0 Then
                                     nLen = nmFieldInfo.MaxLength
                                 End If
                             End If
@@ -85,7 +85,7 @@ Namespace HisabSys.DataMaster.GenID
                                 ' with nLen 3, "003" is the first one missing and becomes
                                 ' IDMissed. When FoundMax is 0 the loop does not run.
                                 For i As Integer = 1 To FoundMax
-                                    Dim [cStr] As String = oLIB.Strings.ToPaddedID(i, nLen, "", "0")
+                                    Dim [cStr] As String = oLIB.Strings.ToPaddedID(i, nLen, cPreFix, "0")
                                     If oLIB.VFP.IsInList([cStr], allIDs) = False Then
                                         IDMissed = [cStr]
                                         Exit For
@@ -94,7 +94,7 @@ Namespace HisabSys.DataMaster.GenID
                             End If
 
                             ' A gap found below the maximum is taken before FoundMax + 1, and it
-                            ' is inserted without cPreFix.
+                            ' carries cPreFix like the stored codes.
                             If IDMissed.Length > 0 Then
                                 ' Extra columns are added only when both the list and the values
                                 ' are non-empty. extndFldVal goes into the statement as it is, so
@@ -151,7 +151,7 @@ Namespace HisabSys.DataMaster.GenID
                                 If nLen <= 0 Then nLen = mxNm.ToString.Length
                             ElseIf TypeOf mxNm Is DBNull Then
                                 Dim nmFieldInfo As DataColumn = oSQL.CommaSeparatedList.GetColumnInfo(tblNm, fldNm, connString)
-                                If Not nmFieldInfo Is Nothing Then
+                                If Not nmFieldInfo Is Nothing AndAlso nLen <= 0 Then
                                     nLen = nmFieldInfo.MaxLength
                                 End If
                             End If
@@ -170,7 +170,7 @@ Namespace HisabSys.DataMaster.GenID
                                 rd.Close()
 
                                 For i As Integer = 1 To FoundMax
-                                    Dim [cStr] As String = oLIB.Strings.ToPaddedID(i, nLen, "", "0")
+                                    Dim [cStr] As String = oLIB.Strings.ToPaddedID(i, nLen, cPreFix, "0")
                                     If oLIB.VFP.IsInList([cStr], allIDs) = False Then
                                         IDMissed = [cStr]
                                         Exit For
@@ -225,7 +225,7 @@ Namespace HisabSys.DataMaster.GenID
                                 If nLen <= 0 Then nLen = mxNm.ToString.Length
                             ElseIf TypeOf mxNm Is DBNull Then
                                 Dim NmFieldInfo As DataColumn = oMySQL.CommaSeparatedList.GetColumnInfo(tblNm, fldNm, connString)
-                                If Not NmFieldInfo Is Nothing Then
+                                If Not NmFieldInfo Is Nothing AndAlso nLen <= 0 Then
                                     nLen = NmFieldInfo.MaxLength
                                 End If
                             End If
@@ -244,7 +244,7 @@ Namespace HisabSys.DataMaster.GenID
                                 rd.Close()
 
                                 For i As Integer = 1 To FoundMax
-                                    Dim [cStr] As String = oLIB.Strings.ToPaddedID(i, nLen, "", "0")
+                                    Dim [cStr] As String = oLIB.Strings.ToPaddedID(i, nLen, cPreFix, "0")
                                     If oLIB.VFP.IsInList([cStr], allIDs) = False Then
                                         IDMissed = [cStr]
                                         Exit For
@@ -422,9 +422,10 @@ Namespace HisabSys.DataMaster.GenID
                             cnn.Open()
                             sSql = "SELECT MAX(" & fldNm & ") FROM " & tblNm
                             Dim cmd As New System.Data.OleDb.OleDbCommand(sSql, cnn)
-                            ' On an empty table MAX yields DBNull, which CInt cannot convert. The
-                            ' Catch then runs and -1 comes back with no row inserted.
-                            Dim mxID As Integer = CInt(cmd.ExecuteScalar())
+                            ' On an empty table MAX yields DBNull, which is taken as 0, so the
+                            ' first id inserted is 1.
+                            Dim mxVal As Object = cmd.ExecuteScalar()
+                            Dim mxID As Integer = If(IsDBNull(mxVal), 0, CInt(mxVal))
 
                             Dim IDMissed As Integer = -1
                             If bUseMissing = True Then
@@ -482,7 +483,8 @@ Namespace HisabSys.DataMaster.GenID
                             cnn.Open()
                             sSql = "SELECT MAX(" & fldNm & ") FROM " & tblNm
                             Dim cmd As New System.Data.SqlClient.SqlCommand(sSql, cnn)
-                            Dim mxID As Integer = CInt(cmd.ExecuteScalar())
+                            Dim mxVal As Object = cmd.ExecuteScalar()
+                            Dim mxID As Integer = If(IsDBNull(mxVal), 0, CInt(mxVal))
 
                             Dim IDMissed As Integer = -1
                             If bUseMissing = True Then
@@ -531,7 +533,8 @@ Namespace HisabSys.DataMaster.GenID
                             cnn.Open()
                             sSql = "SELECT MAX(" & fldNm & ") FROM " & tblNm
                             Dim cmd As New System.Data.Odbc.OdbcCommand(sSql, cnn)
-                            Dim mxID As Integer = CInt(cmd.ExecuteScalar())
+                            Dim mxVal As Object = cmd.ExecuteScalar()
+                            Dim mxID As Integer = If(IsDBNull(mxVal), 0, CInt(mxVal))
 
                             Dim IDMissed As Integer = -1
                             If bUseMissing = True Then
