@@ -17,7 +17,9 @@ Partial Public Class oMySQL
 
             If imgPath.Length > 0 Then
                 myImg = New Bitmap(imgPath)
-                Return Insert(myImg, tblNm, imgField, connString)
+                Using myImg
+                    Return Insert(myImg, tblNm, imgField, connString)
+                End Using
             End If
         End Function
         Public Shared Function Insert(ByVal ImgFile As String, ByVal tblNm As String, ByVal imgField As String) As Integer
@@ -75,7 +77,9 @@ Partial Public Class oMySQL
 
             If imgPath.Length > 0 Then
                 myImg = New Bitmap(imgPath)
-                Update = Update(myImg, tblNm, imgField, cWhere, connString)
+                Using myImg
+                    Update = Update(myImg, tblNm, imgField, cWhere, connString)
+                End Using
             End If
         End Function
         Public Shared Function Update(ByVal ImgFile As String, ByVal tblNm As String, ByVal imgField As String, ByVal cWhere As String) As Integer
@@ -166,13 +170,18 @@ Partial Public Class oMySQL
                         If Not imgBytes Is Nothing Then
                             Using ms As New System.IO.MemoryStream(imgBytes, 0, imgBytes.Length)
                                 ms.Write(imgBytes, 0, imgBytes.Length)
-                                Retrieve = CType(Image.FromStream(ms, True), Bitmap)
+                                ms.Position = 0
+                                Using img As Image = Image.FromStream(ms, True)
+                                    Retrieve = New Bitmap(img)
+                                End Using
                             End Using
                         End If
                         .Close()
                     End With
                 Catch ex As Exception
                     If SystemData.Master.z_user Then
+                        MessageBox.Show(ex.Message + vbCr + "SQL clip avaialable.", "oMDB,Images.Retrieve()")
+                        oLIB.copyToClip(csql)
                     End If
                 End Try
             End Using
