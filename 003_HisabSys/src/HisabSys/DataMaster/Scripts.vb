@@ -227,7 +227,9 @@ Partial Public NotInheritable Class oSQL
                                         Dim Dflt As String = "", Dflt2 As String = ""
                                         Dflt = rv("DF").ToString()
                                         Dflt2 = _bs2.Item(i).item("df").ToString()
-                                        If Dflt <> Dflt And Not String.IsNullOrEmpty(Dflt) Then
+                                        If Dflt <> Dflt2 And Not String.IsNullOrEmpty(Dflt) Then
+                                            ' A column holds one default, so the target's is dropped first.
+                                            If Not String.IsNullOrEmpty(Dflt2) Then columns += IIf(columns.Length > 0, vbCrLf, "") & DefaValueDropSingle(_tblnm, fld, db2)
                                             '   Terminate Column Scripting, Start Adding
                                             columns += IIf(columns.Length > 0, vbCrLf, "") & _scriptalter & "ADD " & Dflt & " FOR [" & fld & "] "
                                         End If
