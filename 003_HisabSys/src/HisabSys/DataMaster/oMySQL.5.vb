@@ -8,7 +8,6 @@ Partial Public Class oMySQL
 #Region "Insert (strings)"
         Public Shared Function InsertAndGetNewAutoID(ByVal sql As String, oConn As OdbcConnection) As Integer
             InsertAndGetNewAutoID = 0
-            Using oConn
                 Dim cmdNew As OdbcCommand = New OdbcCommand(sql, oConn)
                 ' Attempt to open a database connection. 
                 Dim cnState As ConnectionState = Nothing
@@ -22,7 +21,7 @@ Partial Public Class oMySQL
                         Else
                             .Open()
                         End If
-                        InsertAndGetNewAutoID = cmdNew.ExecuteNonQuery()
+                        cmdNew.ExecuteNonQuery()
                         'this code is supposed to get the auto increment from table
                         Dim SelCmd As OdbcCommand = New OdbcCommand("SELECT @@IDENTITY", oConn)
                         Dim tid As Integer = Nothing
@@ -40,7 +39,6 @@ Partial Public Class oMySQL
                         If oConn.State Then oConn.Close()
                     End If
                 End Try
-            End Using
 
 
         End Function
@@ -72,7 +70,9 @@ Partial Public Class oMySQL
             Return InsertAndGetNewAutoID(sql, oLIB.GetConnString(eConString))
         End Function
         Public Shared Function InsertAndGetNewAutoID(ByVal sql As String, ByVal connString As String) As Integer
-            Return InsertAndGetNewAutoID(sql, New OdbcConnection(connString))
+            Using oConn As New OdbcConnection(connString)
+                Return InsertAndGetNewAutoID(sql, oConn)
+            End Using
         End Function
         Public Shared Function InsertAndGetNewAutoID(ByVal sql As String) As Integer
             Return InsertAndGetNewAutoID(sql, oMySQL.DataConnectionString)
