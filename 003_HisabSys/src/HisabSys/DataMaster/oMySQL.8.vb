@@ -72,8 +72,10 @@ Partial Public Class oMySQL
             Dim cVal As String = ""
             If TypeOf fldVal Is String Then
                 cVal = oLIB.Strings.ToSave(CType(fldVal, String))
-            ElseIf TypeOf fldVal Is Integer Then
-                cVal = fldVal.ToString
+            ElseIf TypeOf fldVal Is Date Then
+                cVal = oLIB.Strings.ToSave(CDate(fldVal).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
+            ElseIf fldVal IsNot Nothing AndAlso IsNumeric(fldVal) Then
+                cVal = Convert.ToString(fldVal, System.Globalization.CultureInfo.InvariantCulture)
             End If
 
             'GET COUNT
@@ -117,8 +119,9 @@ Partial Public Class oMySQL
 
             Try
                 oReadConn.Open()
-                rData = oReadCmd.ExecuteReader()
+                rData = oReadCmd.ExecuteReader(System.Data.CommandBehavior.CloseConnection)
             Catch ex As Exception
+                oReadConn.Close()
                 If SystemData.Master.z_user Then MessageBox.Show(ex.Message, "oMDB.Run.ExecuteReader()")
             End Try
 
