@@ -111,8 +111,9 @@ Partial Public Class oMySQL
 
         Try
             oReadConn.Open()
-            rData = oReadCmd.ExecuteReader()
+            rData = oReadCmd.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            oReadConn.Close()
             If SystemData.Master.z_user Then MessageBox.Show(ex.Message, "oMySQL.Reader()")
         End Try
 
@@ -162,6 +163,8 @@ Partial Public Class oMySQL
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return Nothing
+        Finally
+            sqlConnection.Close()
         End Try
 
     End Function
@@ -212,9 +215,10 @@ Partial Public Class oMySQL
     End Function
     Public Shared Function IsTableExist(tblNm As String, ByVal conString As String) As Boolean
         IsTableExist = False
+        Dim oSqlconn As OdbcConnection = Nothing
         Try
             Dim tblFound As Boolean = False
-            Dim oSqlconn As New OdbcConnection(conString)
+            oSqlconn = New OdbcConnection(conString)
             If OpenThisConnection(oSqlconn) Then
                 Dim dt As New DataTable
                 dt = oSqlconn.GetSchema("Tables")
@@ -234,6 +238,7 @@ Partial Public Class oMySQL
         Catch ex As Exception
             IsTableExist = False
         Finally
+            If oSqlconn IsNot Nothing Then oSqlconn.Dispose()
         End Try
     End Function
 
