@@ -25,6 +25,10 @@ Partial Public NotInheritable Class oSQL
                 Select Case [cType]
                     Case "System.String"
                         cFldVal = oLIB.Strings.ToSave(oFldVal)
+                    Case "System.Guid"
+                        cFldVal = oLIB.Strings.ToSave(oFldVal.ToString)
+                    Case "System.DateTime"
+                        cFldVal = oLIB.Strings.ToSave(CDate(oFldVal).ToString("yyyy-MM-ddTHH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture))
                     Case Else
                         cFldVal = oFldVal.ToString.Trim
                 End Select
@@ -119,6 +123,10 @@ Partial Public NotInheritable Class oSQL
                 cFldValCr = oLIB.Strings.ToSave(fldVal)
             ElseIf TypeOf fldVal Is Int32 Then
                 cFldValCr = fldVal.ToString
+            ElseIf TypeOf fldVal Is Date Then
+                cFldValCr = oLIB.Strings.ToSave(CDate(fldVal).ToString("yyyy-MM-ddTHH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture))
+            ElseIf fldVal IsNot Nothing Then
+                cFldValCr = Convert.ToString(fldVal, System.Globalization.CultureInfo.InvariantCulture)
             End If
             cCmd = "SELECT COUNT(" & fldNm & ") FROM " & tblNm & " WHERE " & fldNm & " = " & cFldValCr
 
@@ -153,9 +161,10 @@ Partial Public NotInheritable Class oSQL
             Dim command As New SqlClient.SqlCommand(sql, c)
             Try
                 c.Open()
-                rdr = command.ExecuteReader()
+                rdr = command.ExecuteReader(CommandBehavior.CloseConnection)
             Catch ex As System.Exception
                 MessageBox.Show(ex.Message, "oSQL.Run.ExecuteReader()")
+                c.Dispose()
             End Try
             Return rdr
         End Function
@@ -243,9 +252,9 @@ Partial Public NotInheritable Class oSQL
             Dim cmd As String = ""
             If db1.Length > 0 Then
                 Dim cFldLst As String = oSQL.CommaSeparatedList.ListOfFields(tblNm, conString, True)
-                cmd = "INSERT INTO [" + db2 + "].[" + tblNm + "] (" + cFldLst + ") " & vbNewLine
+                cmd = "INSERT INTO " + TableNmSchemaExpr(tblNm, db2) + "(" + cFldLst + ") " & vbNewLine
                 cmd += "SELECT " + cFldLst + vbNewLine
-                cmd += "FROM [" + db1 + "].[" + tblNm + "] "
+                cmd += "FROM " + TableNmSchemaExpr(tblNm, db1)
             End If
             Return cmd
         End Function
@@ -372,7 +381,7 @@ Partial Public NotInheritable Class oSQL
                     Dim cColType As String = ""
                     cColType = dr_col.Item(7).ToString.Trim
                     Dim cColSize As String = ""
-                    cColSize = IIf(cColType.ToLower = "char", " (" + dr_col.Item(8).ToString.Trim + ")", IIf(cColType.ToLower = "numeric", " (" + dr_col.Item(10).ToString.Trim + ", " + dr_col.Item(12).ToString.Trim + ")", ""))
+                    cColSize = IIf(Array.IndexOf(New String() {"char", "nchar", "varchar", "nvarchar"}, cColType.ToLower) >= 0, " (" + dr_col.Item(8).ToString.Trim.Replace("-1", "max") + ")", IIf(cColType.ToLower = "numeric" OrElse cColType.ToLower = "decimal", " (" + dr_col.Item(10).ToString.Trim + ", " + dr_col.Item(12).ToString.Trim + ")", ""))
                     Dim isNull As Boolean = (dr_col.Item(6).ToString.Trim = "YES")
                     Dim cOpt As String = ""
                     cOpt = Space(3) + IIf(isNull, "NULL", "NOT NULL")
@@ -416,7 +425,7 @@ Partial Public NotInheritable Class oSQL
                     Dim cColType As String = ""
                     cColType = dr_col.Item(7).ToString.Trim
                     Dim cColSize As String = ""
-                    cColSize = IIf(cColType.ToLower = "char", " (" + dr_col.Item(8).ToString.Trim + ")", IIf(cColType.ToLower = "numeric", " (" + dr_col.Item(10).ToString.Trim + ", " + dr_col.Item(12).ToString.Trim + ")", ""))
+                    cColSize = IIf(Array.IndexOf(New String() {"char", "nchar", "varchar", "nvarchar"}, cColType.ToLower) >= 0, " (" + dr_col.Item(8).ToString.Trim.Replace("-1", "max") + ")", IIf(cColType.ToLower = "numeric" OrElse cColType.ToLower = "decimal", " (" + dr_col.Item(10).ToString.Trim + ", " + dr_col.Item(12).ToString.Trim + ")", ""))
                     Dim isNull As Boolean = (dr_col.Item(6).ToString.Trim = "YES")
                     Dim cOpt As String = ""
                     cOpt = Space(3) + IIf(isNull, "NULL", "NOT NULL")
@@ -444,8 +453,8 @@ Partial Public NotInheritable Class oSQL
                                                     ByVal tblNm2 As String, ByVal conString2 As String) As Boolean
             Dim struC1 As String = "1"
             Dim struC2 As String = "2"
-            struC1 = AnyTableStructure(tblNm1, conString1)
-            struC2 = AnyTableStructure(tblNm2, conString2)
+            struC1 = AnyTableStructure(tblNm1, conString1).Replace(".[" & tblNm1 & "] (", ".[] (")
+            struC2 = AnyTableStructure(tblNm2, conString2).Replace(".[" & tblNm2 & "] (", ".[] (")
             Return (struC1 = struC2)
         End Function
         Public Shared Function IsTableStructureSame(ByVal tblNm1 As String, ByVal tblNm2 As String, ByVal conString As String) As Boolean
