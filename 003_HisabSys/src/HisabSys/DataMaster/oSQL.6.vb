@@ -204,7 +204,8 @@ Partial Public NotInheritable Class oSQL
                                 jo = LastWriteDate.AddDays(-365)
                             End If
                         Else
-                            jo = tmpBs(0).Item("UpdatedOn")
+                            ' A NULL stamp reads as out of date, as the seeded stamp of an empty table does.
+                            If IsDBNull(tmpBs(0).Item("UpdatedOn")) Then jo = LastWriteDate.AddDays(-365) Else jo = tmpBs(0).Item("UpdatedOn")
                         End If
                         ' Only when bUpdatable is set does a read become a write. The stored stamp
                         ' is set to the bak time so that the next isCatalogUpdated check matches.
@@ -590,6 +591,7 @@ Partial Public NotInheritable Class oSQL
                 <STAThread>
                 Public Shared Function FnMissingAll(db As String, db2 As String, Optional e As ProgressEventArgs = Nothing) As Boolean
                     Dim ItDone As Boolean = False
+                    Dim bFailed As Boolean = False
                     ' This flag is set when the two databases' collations differ, and it is passed
                     ' on to the object list.
                     Dim b As Boolean = Not oSQL.IsDbCollationMatched(db, db2)
@@ -605,6 +607,7 @@ Partial Public NotInheritable Class oSQL
                         If Not fnNm.IsEmpty Then
                             Dim fnDdl As String = ""
                             fnDdl = MetaData.Definitions.FN(fnNm, db)
+                            ItDone = False
                             Try
                                 If Not fnDdl.IsEmpty Then
                                     ' The progress step advances only for functions that have a
@@ -620,11 +623,12 @@ Partial Public NotInheritable Class oSQL
                             End Try
                             ' The failed script is logged only when the copy threw an exception.
                             ' The result of DDL.Run itself is not checked.
+                            If Not ItDone Then bFailed = True
                             ActionReport.Line(fnNm, "Copying", ItDone, IIf(Not ItDone, fnDdl, ""))
                         End If
                     Next
                     ActionReport.Line()
-                    Return ItDone
+                    Return ItDone And Not bFailed
                 End Function
 
                 Public Shared Function IsEmptyField(fldNm As String, tblNm As String, db As String) As Boolean
