@@ -158,6 +158,13 @@ Partial Public NotInheritable Class oSQL
                                             ' template column with no default leaves the target's
                                             ' default as it is.
                                             If (DF_TxT = DFTarget_TxT) = False And String.IsNullOrEmpty(DF_TxT) = False Then
+                                                ' Only one default is allowed per column, so the target's default is dropped first.
+                                                If String.IsNullOrEmpty(DFTarget_TxT) = False Then
+                                                    Dim DFTarget_Nm As String = Definitions.DFGetName(TableName, nm, db2)
+                                                    If Not IsEmpty(DFTarget_Nm) Then
+                                                        CmdPer += IIf((CmdPer.Length > 0), vbCrLf, "") + sql + "DROP CONSTRAINT [" + DFTarget_Nm + "]"
+                                                    End If
+                                                End If
                                                 ' Default value constraint.
                                                 CmdPer += IIf((CmdPer.Length > 0), vbCrLf, "") + sql + "ADD " + DF_TxT + " FOR [" + nm + "] "
                                             End If
@@ -267,6 +274,7 @@ Partial Public NotInheritable Class oSQL
                             sScript = Scripts.CreateTable(ObjNm, db, True)
 
                             ' RUN.
+                            Flag = False
                             Try
                                 If Not IsEmpty(sScript) Then
                                     ' Status Message.
@@ -325,6 +333,7 @@ Partial Public NotInheritable Class oSQL
                         ' Build and run DF if not empty.
                         If Not String.IsNullOrEmpty(sScript) Then
                             ' Delete existing of NotMatched.
+                            Flag = False
                             Try
                                 If Not IsEmpty(ColumnName) Then
                                     ' SQL Server allows one default constraint per column, so any
@@ -407,6 +416,7 @@ Partial Public NotInheritable Class oSQL
                         ' Build and run PK if not empty.
                         If Not String.IsNullOrEmpty(sScript) Then
                             ' Delete existing of PK if NotMatched.
+                            Flag = False
                             Try
                                 If Not IsEmpty(ColumnName) Then
                                     Dim PK_nosyn As String = ("")
@@ -473,6 +483,7 @@ Partial Public NotInheritable Class oSQL
                         ' Build and run FK if not empty.
                         If Not String.IsNullOrEmpty(sScript) Then
                             ' Delete existing of NotMatched.
+                            Flag = False
                             Try
                                 If Not IsEmpty(ColumnName) Then
                                     Dim ObjNm_nosyn As String = Definitions.DFGetName(tableNm, ColumnName, db2)
@@ -526,6 +537,7 @@ Partial Public NotInheritable Class oSQL
                             ' The name is not schema-qualified, so the view is resolved against
                             ' the default schema of the connection's user.
                             Dim Script As String = "DROP VIEW [" & ViewNm & "]"
+                            flag = False
                             Try
                                 If Not IsEmpty(Script) Then
                                     ' Status Message.
@@ -567,6 +579,7 @@ Partial Public NotInheritable Class oSQL
                         ViewNm = view("name").ToString
                         If Not IsEmpty(ViewNm) Then
                             Dim Script As String = Definitions.View(ViewNm, db)
+                            flag = False
                             Try
                                 If Not IsEmpty(Script) Then
                                     ' Status Message.
@@ -608,6 +621,7 @@ Partial Public NotInheritable Class oSQL
                         name = view("name").ToString
                         If Not IsEmpty(name) Then
                             Dim Script As String = "DROP PROCEDURE [dbo].[" & name & "]"
+                            flag = False
                             Try
                                 If Not IsEmpty(Script) Then
                                     ' Status Message.
@@ -651,6 +665,7 @@ Partial Public NotInheritable Class oSQL
                             ' The script always ends with a line break before it is checked and
                             ' run.
                             Script = Script & vbNewLine
+                            flag = False
                             Try
                                 If Not IsEmpty(Script) Then
                                     ' Status Message.
@@ -660,8 +675,8 @@ Partial Public NotInheritable Class oSQL
                                     End If
 
                                     DDL.Run(Script, ConnStringOfAnyBusiness(db2), NONQUERY_FAIL)
+                                    flag = True
                                 End If
-                                flag = True
                             Catch ex As Exception
 
                             End Try
@@ -686,8 +701,9 @@ Partial Public NotInheritable Class oSQL
                 Public Shared Function MissingStoredProcedures(ByVal db As String, ByVal db2 As String, Optional ByVal e As ProgressEventArgs = Nothing) As Boolean
                     Dim flag As Boolean = False
 
-                    ' One Try covers the whole loop. The first failing procedure stops the rest
-                    ' and the function returns False, and this method writes no report lines.
+                    ' Each procedure is created and reported on its own. The function returns
+                    ' False if any procedure fails.
+                    Dim allOk As Boolean = True
                     Try
                         ' The collation argument is passed as False here rather than computed from
                         ' the two databases.
@@ -704,11 +720,18 @@ Partial Public NotInheritable Class oSQL
                                         e.PerformStep()
                                     End If
 
-                                    DDL.Run(Script, ConnStringOfAnyBusiness(db2), NONQUERY_FAIL)
+                                    Dim flag2 As Boolean = False
+                                    Try
+                                        DDL.Run(Script, ConnStringOfAnyBusiness(db2), NONQUERY_FAIL)
+                                        flag2 = True
+                                    Catch exRun As Exception
+                                    End Try
+                                    allOk = allOk And flag2
+                                    DDL.MetaData.ActionReport.Line(name, "Creating", flag2, IIf(Not flag2, Script, ""))
                                 End If
                             End If
                         Next
-                        flag = True
+                        flag = allOk
                     Catch ex As Exception
 
                     End Try
