@@ -155,10 +155,9 @@ Partial Public NotInheritable Class oSQL
                     Oy = MkIS_SUCCESS()
                     If params.Count > 0 Then
                         For i As Integer = 0 To params.Count - 1
-                            ' A SqlParameter can belong to only one SqlParameterCollection, and
-                            ' this command is never disposed. Reusing the same list in another
-                            ' call therefore throws ArgumentException, and that happens before the
-                            ' Try, so it reaches the caller.
+                            ' A SqlParameter can belong to only one SqlParameterCollection, so
+                            ' the command's collection is cleared after the call, letting the
+                            ' same list be used again in another call.
                             .Parameters.Add(params(i))
                         Next
                     End If
@@ -193,6 +192,8 @@ Partial Public NotInheritable Class oSQL
                     ' clipboard. The method then returns False unless oRes was already set.
                     MessageBox.Show(ex.Message & vbCr & "SQL clip avaialable.", "oSQL.Parametric.NonQueryCommand()")
                     oLIB.copyToClip(procNm)
+                Finally
+                    sqlCmdX.Parameters.Clear()
                 End Try
             End Using
             Return oRes
