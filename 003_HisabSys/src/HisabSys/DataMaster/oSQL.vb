@@ -23,6 +23,7 @@ Namespace HisabSys.DataMaster
         Public Shared Function IsServiceRunning() As Boolean
             Dim SQLInstanceName As String = "MSSQLSERVER"
             SQLInstanceName = GetDefaultInstanceName()
+            If SQLInstanceName <> "MSSQLSERVER" Then SQLInstanceName = "MSSQL$" & SQLInstanceName
             Dim oServiceController As ServiceController = New ServiceController(SQLInstanceName)
 
             Dim bIsRunning As Boolean = False
@@ -59,9 +60,12 @@ Namespace HisabSys.DataMaster
             Dim instanceKey As RegistryKey = Nothing
             If Environment.Is64BitOperatingSystem Then
 
-                ' On a 64-bit system the 32-bit registration branch is read, though the base key
-                ' is opened in the 64-bit view.
-                instanceKey = baseKey.OpenSubKey("SOFTWARE\WOW6432Node\Microsoft\Microsoft SQL Server\Instance Names\SQL")
+                ' On a 64-bit system the 64-bit registration branch is read first, then the 32-bit
+                ' one.
+                instanceKey = baseKey.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL")
+                If instanceKey Is Nothing Then
+                    instanceKey = baseKey.OpenSubKey("SOFTWARE\WOW6432Node\Microsoft\Microsoft SQL Server\Instance Names\SQL")
+                End If
             Else
 
                 instanceKey = baseKey.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL")
@@ -274,15 +278,16 @@ Namespace HisabSys.DataMaster
         Public Shared Function Reader(sql As String, connString As String) As SqlDataReader
             Dim rdr As SqlDataReader = Nothing
             ' The connection is not disposed here because the returned reader needs it open; it
-            ' stays open until closed by the caller.
+            ' stays open until the caller closes the reader.
             Dim conx As New SqlConnection(connString)
             Dim cmd As New SqlCommand(sql, conx)
             Try
                 conx.Open()
-                rdr = cmd.ExecuteReader()
+                rdr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Catch ex As Exception
                 ' On failure the message is shown and Nothing is returned, so callers must test
                 ' the reader before use.
+                conx.Dispose()
                 MessageBox.Show(ex.Message, "oSQL.Reader()")
             End Try
             Return rdr
@@ -314,6 +319,7 @@ Namespace HisabSys.DataMaster
 
                 Return dt
             Catch ex As Exception
+                conx.Dispose()
                 MessageBox.Show(ex.Message)
                 Return Nothing
             End Try
@@ -435,7 +441,7 @@ Namespace HisabSys.DataMaster
                 nCounter = -1
                 Dim rdr As SqlDataReader
                 rdr = oSQL.Reader(curVer, eConnString.MasterOrLogin)
-                If rdr.HasRows Then
+                If rdr IsNot Nothing AndAlso rdr.HasRows Then
                     While rdr.Read()
                         nCounter = nCounter + 1
                         If bGetDbName Then
@@ -449,6 +455,7 @@ Namespace HisabSys.DataMaster
                     End While
                 Else
                 End If
+                If rdr IsNot Nothing Then rdr.Close()
 
             Else
                 Exit Function
@@ -564,7 +571,7 @@ Namespace HisabSys.DataMaster
             If oSQL.IsTableExist(tblNm, conString) Then
                 ' WHERE 1=0 returns no rows but still yields the column list.
                 Dim dt As DataTable = oSQL.openQuery("SELECT TOP 1 * FROM " & tblNm & " WHERE 1=0 ", conString, Nothing, NONQUERY_FAIL)
-                Return dt.Columns.Contains(colNm)
+                Return dt IsNot Nothing AndAlso dt.Columns.Contains(colNm)
             Else
                 Return False
             End If
@@ -679,7 +686,7 @@ Namespace HisabSys.DataMaster
             Try
                 ' Row counts are summed from partition metadata without scanning the table; the
                 ' name is matched without schema and quotes are doubled.
-                Dim sSql As String = "SELECT Total_Rows = SUM(st.row_count) FROM sys.dm_db_partition_stats st WHERE object_name(object_id) = '" & tblNm.Replace("'", "''") & "' "
+                Dim sSql As String = "SELECT Total_Rows = SUM(st.row_count) FROM sys.dm_db_partition_stats st WHERE object_name(object_id) = '" & tblNm.Replace("'", "''") & "' AND st.index_id < 2 "
                 ' An unknown table gives NULL, which fails the conversion; every error leaves the
                 ' result at 0.
                 r = CInt(oSQL.Run.Scalar(sSql, conString))
