@@ -43,8 +43,10 @@ Public Class DgvDataEditor
                 .FormatFlags = StringFormatFlags.NoWrap
             End With
 
-            e.Graphics.DrawString("Edit", New Font("Arial", 6), Brushes.Black, Rect1, sf)
-            e.Graphics.DrawString("Validate", New Font("Arial", 6), Brushes.Black, Rect2, sf)
+            Using fnt As New Font("Arial", 6)
+                e.Graphics.DrawString("Edit", fnt, Brushes.Black, Rect1, sf)
+                e.Graphics.DrawString("Validate", fnt, Brushes.Black, Rect2, sf)
+            End Using
         End Using
 
     End Sub
