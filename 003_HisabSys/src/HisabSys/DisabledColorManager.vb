@@ -67,7 +67,7 @@ Friend Class DisabledColorManagerConverter
 
             _myClassEG = CType(value, DisabledColorManager)
 
-            Return _myClassEG
+            Return _myClassEG.BackColor.Name & ", " & _myClassEG.ForeColor.Name
         Else
             Return MyBase.ConvertTo(context, culture, value, destinationType)
         End If
@@ -103,9 +103,9 @@ Public Class DisabledColorEditor
                 ' NoWrap keeps the sample on one line inside the small preview rectangle.
                 .FormatFlags = StringFormatFlags.NoWrap
             End With
-            Using br As New SolidBrush(oDcm.ForeColor)
+            Using br As New SolidBrush(oDcm.ForeColor), fnt As New Font("Arial", 6)
                 e.Graphics.DrawString("Abc", _
-                    New Font("Arial", 6), br, e.Bounds, sf)
+                    fnt, br, e.Bounds, sf)
             End Using
         End Using
     End Sub
