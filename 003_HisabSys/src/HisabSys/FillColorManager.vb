@@ -135,7 +135,7 @@ Namespace HisabSys
         End Sub
 
         Private Sub oO_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles oO.MouseMove
-            If oO.Enabled Then
+            If oO.Enabled AndAlso MouseDrawState <> eMouseDrawState.Down Then
                 MouseDrawState = eMouseDrawState.Over
 
             End If
@@ -777,7 +777,7 @@ Namespace HisabSys
                         End Using
                     End If
                 Case eFillType.GradientPath
-                    Dim gp As Drawing2D.GraphicsPath = AdjustRect.GetRectPath(rect)
+                    Using gp As Drawing2D.GraphicsPath = AdjustRect.GetRectPath(rect)
                     Using LGBEN As New PathGradientBrush(gp)
                         Dim CBE As New ColorBlend
                         With CBE
@@ -799,10 +799,11 @@ Namespace HisabSys
                         End With
                         g.FillRectangle(LGBEN, rect)
                     End Using
+                    End Using
                 Case eFillType.GradientLinear
                     Select Case Me.LinearBrushType
                         Case eLinearBrushType.GradientLinear
-                            Dim gp As Drawing2D.GraphicsPath = AdjustRect.GetRectPath(rect)
+                            Using gp As Drawing2D.GraphicsPath = AdjustRect.GetRectPath(rect)
                             Using LGBEN As New LinearGradientBrush(rect, _
                                 Color.White, _
                                 Color.White, _
@@ -821,8 +822,9 @@ Namespace HisabSys
                                 LGBEN.InterpolationColors = CBE
                                 g.FillPath(LGBEN, gp)
                             End Using
+                            End Using
                         Case eLinearBrushType.GradientRotation
-                            Dim gp As Drawing2D.GraphicsPath = AdjustRect.GetRectPath(rect)
+                            Using gp As Drawing2D.GraphicsPath = AdjustRect.GetRectPath(rect)
                             Using LGBEN As New LinearGradientBrush(rect, _
                                 Color.White, _
                                 Color.White, _
@@ -841,6 +843,7 @@ Namespace HisabSys
                                 End With
                                 LGBEN.InterpolationColors = CBE
                                 g.FillPath(LGBEN, gp)
+                            End Using
                             End Using
                     End Select
 
