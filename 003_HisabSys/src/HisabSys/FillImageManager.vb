@@ -120,7 +120,9 @@ Public Class FillImageManager
             Return Alpha_v
         End Get
         Set(ByVal value As AlphaManager)
+            If Alpha_v IsNot Nothing Then RemoveHandler Alpha_v.AlphaChanged, AddressOf OnFillImageChanged
             Alpha_v = value
+            If Alpha_v IsNot Nothing Then AddHandler Alpha_v.AlphaChanged, AddressOf OnFillImageChanged
             Call OnFillImageChanged()
         End Set
     End Property
@@ -135,7 +137,9 @@ Public Class FillImageManager
             Return Rotation_v
         End Get
         Set(ByVal value As ImageRotationManager)
+            If Rotation_v IsNot Nothing Then RemoveHandler Rotation_v.RotationChanged, AddressOf OnFillImageChanged
             Rotation_v = value
+            If Rotation_v IsNot Nothing Then AddHandler Rotation_v.RotationChanged, AddressOf OnFillImageChanged
             Call OnFillImageChanged()
         End Set
     End Property
@@ -431,6 +435,7 @@ Public Class FillImageManager
                 Case eImageFlip.FlipVertical
                     MyImage.RotateFlip(GetFlipTyp())
                 Case Else
+                    MyImage.Dispose()
                     MyImage = CType(FillImage_v.Clone(), Bitmap)
             End Select
             Dim newPoint As Point = GetImageNewPoint(rect)
@@ -451,7 +456,7 @@ Public Class FillImageManager
                 Dim newRect As New Rectangle(zoomRectNewRect.Left, zoomRectNewRect.Top, zoomRectNewRect.Width, zoomRectNewRect.Height)
                 Dim TempImage As New Bitmap(MyImage)
                 If Alpha.AlphaMode Then
-                    Dim ia As New ImageAttributes
+                    Dim ia As ImageAttributes
                     ia = MyIA()
                     If Me.ImageLayout = ImageLayout.Tile Then
                         ia.SetWrapMode(WrapMode.Tile)
@@ -459,19 +464,26 @@ Public Class FillImageManager
                         ' rect's corner.
                         Dim tb As TextureBrush = New TextureBrush(TempImage, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
                         g.FillPath(tb, gp)
+                        tb.Dispose()
                     Else
                         g.DrawImage(TempImage, newRect, 0, 0, TempImage.Width, TempImage.Height, GraphicsUnit.Pixel, ia)
                     End If
+                    ia.Dispose()
                 Else
                     If Me.ImageLayout = ImageLayout.Tile Then
                         Dim ia As New ImageAttributes
                         ia.SetWrapMode(WrapMode.Tile)
                         Dim tb As TextureBrush = New TextureBrush(TempImage, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
                         g.FillPath(tb, gp)
+                        tb.Dispose()
+                        ia.Dispose()
                     Else
-                        g.DrawImage(TempImage, newRect, 0, 0, TempImage.Width, TempImage.Height, GraphicsUnit.Pixel, New ImageAttributes)
+                        Using iaNone As New ImageAttributes
+                            g.DrawImage(TempImage, newRect, 0, 0, TempImage.Width, TempImage.Height, GraphicsUnit.Pixel, iaNone)
+                        End Using
                     End If
                 End If
+                TempImage.Dispose()
             Else
                 g.Transform = GetRotateMatrix(rect)
                 If Me.ImageLayout = ImageLayout.Tile Then
@@ -482,12 +494,19 @@ Public Class FillImageManager
                     Using dg As Graphics = Graphics.FromImage(bmp)
                         Dim ia As New ImageAttributes
                         ia.SetWrapMode(WrapMode.Tile)
-                        Dim tb As TextureBrush = New TextureBrush(Image, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
+                        Dim tb As TextureBrush = New TextureBrush(MyImage, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
                         dg.FillPath(tb, gp)
+                        tb.Dispose()
+                        ia.Dispose()
                     End Using
-                    ControlPaint.DrawImageDisabled(g, New Bitmap(bmp, rect.Width, rect.Height), 0, 0, Color.Transparent)
+                    Using greyImage As New Bitmap(bmp, rect.Width, rect.Height)
+                        ControlPaint.DrawImageDisabled(g, greyImage, 0, 0, Color.Transparent)
+                    End Using
+                    bmp.Dispose()
                 Else
-                    ControlPaint.DrawImageDisabled(g, New Bitmap(Image, w, h), x, y, Color.Transparent)
+                    Using greyImage As New Bitmap(MyImage, w, h)
+                        ControlPaint.DrawImageDisabled(g, greyImage, x, y, Color.Transparent)
+                    End Using
                 End If
             End If
             ' Rotation was applied through g.Transform. Putting back the identity keeps later
@@ -496,6 +515,7 @@ Public Class FillImageManager
             If bTransform Then
                 g.ResetTransform()
             End If
+            MyImage.Dispose()
         End If
 
 
@@ -549,6 +569,7 @@ Public Class FillImageManager
                 Case eImageFlip.FlipVertical
                     MyImage.RotateFlip(GetFlipTyp())
                 Case Else
+                    MyImage.Dispose()
                     MyImage = CType(FillImage_v.Clone(), Bitmap)
             End Select
             Dim newPoint As Point = ImageNewPoint(sender, rect)
@@ -560,7 +581,9 @@ Public Class FillImageManager
             ' With a path, every later draw on g is clipped to it. Without one, the current clip
             ' is kept.
             If gp IsNot Nothing Then
-                g.Clip = New Region(gp)
+                Using clipRegion As New Region(gp)
+                    g.Clip = clipRegion
+                End Using
             End If
             Dim zoomImageSize As Size = New Size(CInt(Fix(newSize.Width * Zoom / 100.0)), CInt(Fix(newSize.Height * Zoom / 100.0)))
             ' Centred on the sender with integer division. For example, sender width 300 and zoom
@@ -570,51 +593,72 @@ Public Class FillImageManager
             Dim zoomY As Integer = zoomRectNewRect.Top
 
             If sender.Enabled = True Then
-                g.Transform = MyRotateMatrix(sender)
+                Using rotateMatrix As Matrix = MyRotateMatrix(sender)
+                    g.Transform = rotateMatrix
+                End Using
                 Dim newRect As New Rectangle(zoomRectNewRect.Left, zoomRectNewRect.Top, zoomRectNewRect.Width, zoomRectNewRect.Height)
                 Dim TempImage As New Bitmap(MyImage)
                 If Alpha.AlphaMode Then
-                    Dim ia As New ImageAttributes
+                    Dim ia As ImageAttributes
                     ia = MyIA()
                     If Me.ImageLayout = ImageLayout.Tile Then
                         ia.SetWrapMode(WrapMode.Tile)
                         Dim tb As TextureBrush = New TextureBrush(TempImage, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
                         ' Fills the whole rect. Any shape comes only from the clip set above.
                         g.FillRectangle(tb, rect)
+                        tb.Dispose()
                     Else
                         g.DrawImage(TempImage, newRect, 0, 0, TempImage.Width, TempImage.Height, GraphicsUnit.Pixel, ia)
                     End If
+                    ia.Dispose()
                 Else
                     If Me.ImageLayout = ImageLayout.Tile Then
                         Dim ia As New ImageAttributes
                         ia.SetWrapMode(WrapMode.Tile)
                         Dim tb As TextureBrush = New TextureBrush(TempImage, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
                         g.FillRectangle(tb, rect)
+                        tb.Dispose()
+                        ia.Dispose()
                     Else
-                        g.DrawImage(TempImage, newRect, 0, 0, TempImage.Width, TempImage.Height, GraphicsUnit.Pixel, New ImageAttributes)
+                        Using iaNone As New ImageAttributes
+                            g.DrawImage(TempImage, newRect, 0, 0, TempImage.Width, TempImage.Height, GraphicsUnit.Pixel, iaNone)
+                        End Using
                     End If
                 End If
+                TempImage.Dispose()
             Else
-                g.Transform = MyRotateMatrix(sender)
+                Using rotateMatrix As Matrix = MyRotateMatrix(sender)
+                    g.Transform = rotateMatrix
+                End Using
                 If Me.ImageLayout = ImageLayout.Tile Then
                     Dim bmp As Bitmap = New Bitmap(CInt(rect.Width), CInt(rect.Height))
                     Using dg As Graphics = Graphics.FromImage(bmp)
                         Dim ia As New ImageAttributes
                         ia.SetWrapMode(WrapMode.Tile)
-                        Dim tb As TextureBrush = New TextureBrush(Image, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
+                        Dim tb As TextureBrush = New TextureBrush(MyImage, New Rectangle(0, 0, MyImage.Width, MyImage.Height), ia)
                         dg.FillRectangle(tb, rect)
+                        tb.Dispose()
+                        ia.Dispose()
                     End Using
-                    ControlPaint.DrawImageDisabled(g, New Bitmap(bmp, rect.Width, rect.Height), 0, 0, Color.Transparent)
+                    Using greyImage As New Bitmap(bmp, rect.Width, rect.Height)
+                        ControlPaint.DrawImageDisabled(g, greyImage, 0, 0, Color.Transparent)
+                    End Using
+                    bmp.Dispose()
                 Else
                     ' The sender's BackColor is passed as the background for the greyed image.
-                    ControlPaint.DrawImageDisabled(g, New Bitmap(Image, w, h), x, y, sender.BackColor)
+                    Using greyImage As New Bitmap(MyImage, w, h)
+                        ControlPaint.DrawImageDisabled(g, greyImage, x, y, sender.BackColor)
+                    End Using
                 End If
             End If
             ' Resets the rotation so later painting on this Graphics is not turned.
-            g.Transform = New Matrix
+            Using identityMatrix As New Matrix
+                g.Transform = identityMatrix
+            End Using
             If bTransform Then
                 g.ResetTransform()
             End If
+            MyImage.Dispose()
         End If
 
 
