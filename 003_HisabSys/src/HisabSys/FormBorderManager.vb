@@ -192,7 +192,7 @@ Public Class FormBorderManager
    End Property
 
    Dim InnerBorderSizeAdjust_v As Size
-   <DefaultValue(GetType(Size), "5, 5")> Public Property InnerBorderSizeAdjust() As Size
+   <DefaultValue(GetType(Size), "0, 0")> Public Property InnerBorderSizeAdjust() As Size
       Get
          Return InnerBorderSizeAdjust_v
       End Get
