@@ -63,7 +63,7 @@ Partial Public Class DOS
                 ' otherwise they print blank or zero.
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
-                        creditlimit = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                        creditlimit = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
                         Mamt = BsMaster.Current("dr_amt")
                         Mbillid = BsMaster.Current("voucher_id")
                         billdate = .Tools.DateAny(BsMaster.Current("journal_dt"))
