@@ -42,7 +42,7 @@ Partial Public Class DOS
                 Dim DueDays As Integer = 0
 
 
-                DueDays = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                DueDays = Val(Convert.ToString(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
 
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
