@@ -53,7 +53,7 @@ Partial Public Class DOS
                 Dim creditDays As Integer = 0
                 ' N1 is the number of credit days added to journal_dt to give the due date. N1 =
                 ' 30 puts the due date 30 days after the invoice date.
-                creditDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(Val(BsMaster.Current("CrAccID").ToString())))
+                creditDays = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(Val(BsMaster.Current("CrAccID").ToString())))))
 
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
