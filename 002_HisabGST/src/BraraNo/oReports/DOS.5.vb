@@ -48,7 +48,7 @@ Namespace HisabGST.oReports
                     ' N1 of the credit account is used as the number of credit days. The due date
                     ' at 55 is journal_dt plus that many days, so a bill with N1 = 30 is due 30
                     ' days after its journal date.
-                    billDueDays = CInt(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString()))
+                    billDueDays = CInt(Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString()))))
 
                     Dim MasterBillAmt As Decimal = 0
                     If BsMaster IsNot Nothing Then
