@@ -53,7 +53,7 @@ Namespace HisabGST.oReports
                     vchdate = ""
                     duedate = ""
                     Dim duedays As Integer = 0
-                    duedays = CInt(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " + BsMaster.Current("CrAccID").ToString))
+                    duedays = CInt(Val(Convert.ToString(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " + BsMaster.Current("CrAccID").ToString))))
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
                             paidC = CDec(BsMaster.Current("dr_amt"))
