@@ -37,7 +37,7 @@ Namespace HisabGST.oReports
                     ' N1 of the credit account is used as a number of days. The due date below is
                     ' the journal date plus these days, so 30 days after the 10th of a month lands
                     ' on the 9th or 10th of the next month.
-                    ledgerDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                    ledgerDays = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
                             _OverallDisc = BsMaster.Current("dr_amt")
