@@ -50,7 +50,7 @@ Partial Public Class DOS
             ' N1 is read as the credit days for the customer account. The due date is the journal
             ' date plus that many days, so 30 credit days puts the due date 30 days after the memo
             ' date.
-            CreditDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString) 'Backend
+            CreditDays = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))) 'Backend
             If BsMaster IsNot Nothing Then
                 If BsMaster.Count > 0 Then
                     NetAmt = CType(BsMaster.Current("dr_amt"), Decimal)
