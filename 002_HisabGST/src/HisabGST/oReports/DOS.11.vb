@@ -29,7 +29,7 @@ Partial Public Class DOS
                 Dim crdays As Integer = 0
                 ' This runs before the Nothing check below, so BsMaster must already have a
                 ' current row with CrAccID here.
-                crdays = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                crdays = Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
                         crAmount = BsMaster.Current("dr_amt") : v_id = BsMaster.Current("voucher_id") : v_dt = .Tools.DateAny(BsMaster.Current("journal_dt"))
