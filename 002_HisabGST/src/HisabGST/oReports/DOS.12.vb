@@ -51,7 +51,7 @@ Namespace HisabGST.oReports
                     ' text, and non-numeric text becomes 0.
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
-                            AddDay = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString)
+                            AddDay = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(Val(BsMaster.Current("CrAccID").ToString)).ToString)))
                             TotalAmountMemo = BsMaster.Current("dr_amt")
                             InvoiceNO = BsMaster.Current("voucher_id")
                             InvoiceDate = .Tools.DateAny(BsMaster.Current("journal_dt"))
@@ -88,7 +88,7 @@ Namespace HisabGST.oReports
                     ' Computes all item totals in one query. totMRP converts the MRP to the billed
                     ' unit: mrpall 120, totqty 10, ConversionRatio 10 gives 120. totFree values
                     ' free quantity at MRP: 120 x 2 gives 240.
-                    Dim tSql As String = "SELECT COUNT(ItemTran.ItemID) as totCount,SUM((mrpall*totqty)/ConversionRatio) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID WHERE journalID = " & journalID.ToString
+                    Dim tSql As String = "SELECT COUNT(ItemTran.ItemID) as totCount,ISNULL(SUM((mrpall*totqty)/ConversionRatio),0) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID WHERE journalID = " & journalID.ToString
 
                     Using oRdr As SqlDataReader = DataMaster.oSQL.Run.Reader(tSql)
                         ' The aggregate always returns one row. With no itemtran rows the SUMs
