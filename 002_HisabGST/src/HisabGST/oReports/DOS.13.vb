@@ -50,7 +50,7 @@ Namespace HisabGST.oReports
 
                     ' N1 is read as the customer's credit days. It is added to the journal date
                     ' below, so a bill dated on day 10 with 15 credit days falls due on day 25.
-                    crDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                    crDays = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
 
 
                     If BsMaster IsNot Nothing Then
