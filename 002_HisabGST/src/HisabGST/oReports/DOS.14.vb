@@ -54,7 +54,7 @@ Partial Public Class DOS
                 ' The credit account's N1 value is the number of days added to journal_dt to get
                 ' the due date, so 30 days on a bill dated 1 March gives a due date of 31 March.
                 ' This reads BsMaster.Current before the Nothing check below.
-                MenoDueDays = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(BsMaster.Current.Item("CrAccID")).ToString()) '-----Billing after no of days.
+                MenoDueDays = Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(BsMaster.Current.Item("CrAccID")).ToString()))) '-----Billing after no of days.
                 ' With no master row, the memo number, dates and phone stay empty and OrgBillAmt
                 ' stays 0.
                 If BsMaster IsNot Nothing Then
