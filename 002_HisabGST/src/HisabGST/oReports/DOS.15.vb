@@ -58,7 +58,7 @@ Partial Public Class DOS
                 Dim creditDays As Integer = 0
 
                 ' N1 of the credit account is taken as the number of credit days.
-                creditDays = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                creditDays = Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
 
 
                 If Not BsMaster Is Nothing Then
