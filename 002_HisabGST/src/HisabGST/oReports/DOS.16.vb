@@ -56,7 +56,7 @@ Partial Public Class DOS
                 Dim creditDays As Integer = 0
                 ' creditDays is the number of days added to the journal date to get DueDate. For
                 ' example, a journal date of the 1st with N1 = 30 gives the 31st.
-                creditDays = CInt(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))
+                creditDays = CInt(Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))))
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
                         AmtRoundedForGst = BsMaster.Current("dr_amt")
