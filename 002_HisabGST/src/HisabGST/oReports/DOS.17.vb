@@ -58,7 +58,7 @@ Partial Public Class DOS
                 ' N1 of the credit account is a number of days added to journal_dt to give the Due
                 ' date in the memo line. With N1 of 15, the due date is the journal date plus 15
                 ' days.
-                CashDiscDay = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(BsMaster.Current("CrAccID")).ToString())
+                CashDiscDay = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & CLng(BsMaster.Current("CrAccID")).ToString())))
 
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
