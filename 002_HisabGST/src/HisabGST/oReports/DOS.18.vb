@@ -34,7 +34,7 @@ Partial Public Class DOS
                      sQuotation As String = "", sMemoDate As String = "", _
                      shortDueDays As String = ""
                 Dim LockDays As Integer = 0
-                LockDays = HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                LockDays = Val(Convert.ToString(HisabSys.DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
                 If Not BsMaster Is Nothing AndAlso BsMaster.Count > 0 Then
                     totDebit = BsMaster.Current("dr_amt")
                     sQuotation = BsMaster.Current("voucher_id")
