@@ -49,7 +49,7 @@ Namespace HisabGST.oReports
                     Dim strponot_nm As String = ""
                     Dim strSchPer As String = ""
                     Dim iDue As Integer = 0
-                    iDue = CInt(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))
+                    iDue = CInt(Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString))))
 
                     If BsMaster IsNot Nothing Then
                         If BsMaster.Count > 0 Then
