@@ -51,7 +51,7 @@ Partial Public Class DOS
                 Dim crAccKey As String = CLng(BsMaster.Current("CrAccID")).ToString
                 ' N1 is added as days to journal_dt for the due date. For example, 30 gives the
                 ' journal date plus 30 days.
-                daysDue = CInt(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & crAccKey))
+                daysDue = CInt(Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & crAccKey))))
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
                         BillAmt = CDec(BsMaster.Current("dr_amt"))
