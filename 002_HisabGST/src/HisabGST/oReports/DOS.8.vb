@@ -46,7 +46,7 @@ Partial Public Class DOS
                 Dim LocalPlace As Integer = 0
                 ' N1 on the customer's account is the number of credit days that is added to the
                 ' bill date to get the due date.
-                LocalPlace = CInt(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current!CrAccID.ToString))
+                LocalPlace = CInt(Val(Convert.ToString(oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current!CrAccID.ToString))))
 
                 If BsMaster IsNot Nothing Then
                     If BsMaster.Count > 0 Then
