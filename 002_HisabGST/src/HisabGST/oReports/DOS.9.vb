@@ -44,7 +44,7 @@ Partial Public Class DOS
 
                 ' The due date at 47 is the journal date plus this many days from the account's N1
                 ' value.
-                iDueDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)
+                iDueDays = Val(Convert.ToString(DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE accID = " & BsMaster.Current("CrAccID").ToString)))
                 If Not BsMaster Is Nothing Then
                     If BsMaster.Count > 0 Then
                         BillAmount = BsMaster.Current("dr_amt")
