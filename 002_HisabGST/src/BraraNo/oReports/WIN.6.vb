@@ -85,7 +85,7 @@ Namespace HisabGST.oReports
                                 CrSAccount = ""
                             End If
                         End If
-                        Dim objBillNo As Object = DataMaster.oSQL.Run.GetValue("SELECT 'Bill No : ' + CONVERT(varchar(5), BillNo) + '  Bill Date : '+ CONVERT(varchar(12), BillDate, 103) AS REFERANCE FROM AdjustedReturn WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
+                        Dim objBillNo As Object = DataMaster.oSQL.Run.GetValue("SELECT 'Bill No : ' + CONVERT(varchar(max), BillNo) + '  Bill Date : '+ CONVERT(varchar(12), BillDate, 103) AS REFERANCE FROM AdjustedReturn WHERE journalGUID = " & oLIB.Strings.ToSave(journalGUID))
                         If Not objBillNo Is Nothing Then
                             If Len(objBillNo) > 0 Then
                                 BillNoStr = objBillNo.ToString
