@@ -91,17 +91,17 @@ Partial Public Class WIN
                     Discount = BsItemLedger.Current("OtherState")
                     pat_reg_no = BsItemLedger.Current("RegNo").ToString
                     ' Without a GROUP BY this aggregate returns one row even when the journal has
-                    ' no item lines. COUNT then gives 0 but every SUM gives NULL, and assigning
-                    ' DBNull to the Decimal totals below throws. The left outer join keeps item
+                    ' no item lines. COUNT then gives 0 but every SUM gives NULL, so each SUM is
+                    ' wrapped in ISNULL to give 0 instead. The left outer join keeps item
                     ' lines with no ItemsList match in the count. For such a line ConversionRatio
                     ' is NULL, so its MRP term is NULL and SUM skips it.
                     Dim sql = "SELECT COUNT(ItemTran.ItemID) as totCount," _
-                & "SUM((mrpall*totqty)/ConversionRatio) as totMRP," _
-                & "SUM(NetAmt) as totAmount," _
-                & "SUM(billRate*qty) as totTrade," _
-                & "SUM(EDamt*qty) as totED," _
-                & "SUM(mrpall*freeqty) as totFree," _
-                & "SUM(TaxAmt) as totTax" _
+                & "ISNULL(SUM((mrpall*totqty)/ConversionRatio),0) as totMRP," _
+                & "ISNULL(SUM(NetAmt),0) as totAmount," _
+                & "ISNULL(SUM(billRate*qty),0) as totTrade," _
+                & "ISNULL(SUM(EDamt*qty),0) as totED," _
+                & "ISNULL(SUM(mrpall*freeqty),0) as totFree," _
+                & "ISNULL(SUM(TaxAmt),0) as totTax" _
                 & " FROM itemtran left outer join ItemsList on ItemTran.ItemID=ItemsList.hID" _
                 & " WHERE journalID = " & journalID.ToString
                     Using ocmd = oSQL.Run.Reader(sql, eConnString.BussinessOrData)
@@ -133,7 +133,7 @@ Partial Public Class WIN
                     network = BsItemLedger.Current("RouteName")
                     Dim crAccID As Long = 0
                     ' TryParse leaves crAccID at 0 when the value is not a whole number.
-                    Long.TryParse(BsMaster.Current("CrAccID").ToString, crAccID)
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then Long.TryParse(BsMaster.Current("CrAccID").ToString, crAccID)
                     ' This fetches the latest Receive or Journal entry credited to the bill's
                     ' credit account, newest by journal_dt. If TryParse failed above, crAccID
                     ' stays 0 and the lookup uses account 0.
