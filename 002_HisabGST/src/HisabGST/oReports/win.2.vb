@@ -143,9 +143,9 @@ Namespace HisabGST.oReports
 
                         sAdhar = BsItemLedger.Current("RouteName")
 
-                        ' Finds the buyer's latest Receive or Journal entry for the footer. This
-                        ' needs BsMaster with a current row, unlike the guarded read above. When
-                        ' nothing is found, dLastBal stays Now and nLastBal stays 0.
+                        ' Finds the buyer's latest Receive or Journal entry for the footer. Without a
+                        ' master row, or when nothing is found, dLastBal stays Now and nLastBal stays 0.
+                        If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                         Using DT As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                             If DT.Rows.Count > 0 Then
                                 dLastBal = DT.Rows(0).Item("journal_dt").ToString
@@ -155,6 +155,7 @@ Namespace HisabGST.oReports
                                 sRemLastBal = DT.Rows(0).Item("journal_remarks").ToString
                             End If
                         End Using
+                        End If
                     End If
                 End If
 
@@ -883,7 +884,7 @@ Namespace HisabGST.oReports
                     Else
                         If nLastBal > 0 Then
                             If String.IsNullOrEmpty(c1) Then
-                                .Text = "[Powered by Hisab] ::  " & OOPTION1.billRemarks
+                                .Text = "[Powered by Hisab] :: Last payment received " & .RsSymbol.ToString & " " & nLastBal.ToString & "  Date : " & dLastBal.ToString("dd-MM-yyyy") & " " & sRemLastBal
                             Else
                                 ' Example: nLastBal 500 prints "Last payment received", the
                                 ' currency symbol, 500, then the date as dd-MM-yyyy and the
