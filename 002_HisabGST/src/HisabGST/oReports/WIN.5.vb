@@ -149,6 +149,7 @@ Partial Public Class WIN
                     ' This finds the latest Receive or Journal entry for the customer account,
                     ' newest journal_dt first. If there is none, the memo defaults stay: the
                     ' current time and an amount of 0.
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using dt_CrAcLedger As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If dt_CrAcLedger.Rows.Count > 0 Then
                             CrAcMemoDate = dt_CrAcLedger.Rows(0)("journal_dt").ToString
@@ -158,6 +159,7 @@ Partial Public Class WIN
                             CrAcremarks = dt_CrAcLedger.Rows(0)("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
             '-------------------------------
