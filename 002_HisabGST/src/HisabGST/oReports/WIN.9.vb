@@ -146,8 +146,8 @@ Partial Public Class WIN
                 routename = BsItemLedger.Current("RouteName")
 
                 ' Last payment is the latest journal row for the same credit account entered from
-                ' the Receive or Journal screen. This reads BsMaster.Current when only BsTran was
-                ' checked, so a master row is required whenever BsTran has rows.
+                ' the Receive or Journal screen. It is looked up only when there is a master row.
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                 Using dt As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & CLng(BsMaster.Current("CrAccID")).ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                     If dt.Rows.Count > 0 Then
                         lastpaymentDT = CDate(dt.Rows(0)("journal_dt").ToString)
@@ -155,6 +155,7 @@ Partial Public Class WIN
                         lastpaymentremarks = (dt.Rows(0)("journal_remarks").ToString)
                     End If
                 End Using
+                End If
             End If
         End If
 
