@@ -126,8 +126,8 @@ Partial Public Class WIN
 
                     Remarks = BsItemLedger.Current("RouteName")
                     ' Finds the newest Receive or Journal entry credited to this bill's account,
-                    ' for the last-payment footer. It reads BsMaster.Current without a count
-                    ' check, so BsMaster needs a current row whenever BsTran has one.
+                    ' for the last-payment footer, when there is a master row.
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using dT As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " And (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc")
                         If dT.Rows.Count > 0 Then
                             lastPostDate = dT.Rows(0)("journal_dt").ToString()
@@ -137,6 +137,7 @@ Partial Public Class WIN
                             lastRemark = dT.Rows(0)("journal_remarks").ToString()
                         End If
                     End Using
+                    End If
                 End If
             End If
 
