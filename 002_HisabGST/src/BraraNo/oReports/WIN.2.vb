@@ -142,6 +142,7 @@ Namespace HisabGST.oReports
                     ' Most recent Receive or Journal entry for the same credit account. It feeds
                     ' the last-payment text in the footer. If no row is found, lastPay stays 0 and
                     ' that text is skipped.
+                    If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                     Using dt As System.Data.DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString + " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                         If dt.Rows.Count > 0 Then
                             ' Relies on implicit String to Date conversion, which parses in the
@@ -151,6 +152,7 @@ Namespace HisabGST.oReports
                             lastPayRem = dt.Rows(0)("journal_remarks").ToString
                         End If
                     End Using
+                    End If
                 End If
             End If
 
