@@ -139,9 +139,9 @@ Partial Public Class WIN
                 sAdjustment = IIf(sAdjustment.Length > 0, sAdjustment, "Adjustment")
                 sRouteName = BsItemLedger.Current("RouteName")
 
-                ' This uses BsMaster.Current without the check used above, so a printed bill needs
-                ' a BsMaster current row here. The newest Receive or Journal entry for the party
+                ' With a BsMaster current row, the newest Receive or Journal entry for the party
                 ' becomes the "last payment" shown in the footer note.
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                 Using dtLast As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                     ' With no such entry, the date stays Now and the amount stays 0, so the footer
                     ' note leaves out the last payment.
@@ -155,6 +155,7 @@ Partial Public Class WIN
                         sLastBillRemarks = dtLast.Rows(0).Item("journal_remarks").ToString
                     End If
                 End Using
+                End If
             End If
         End If
         Dim oFont As New Font("Arial", 9, FontStyle.Regular)
