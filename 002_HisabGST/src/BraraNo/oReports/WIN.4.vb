@@ -128,9 +128,9 @@ Namespace HisabGST.oReports
 
                         'ItemLedger Tab
                         LEDGERROUT = BsItemLedger.Current("RouteName")
-                        ' This reads the latest Receive or Journal entry for the customer account.
-                        ' BsMaster must have a current row here, because CrAccID is read without a
-                        ' check.
+                        ' This reads the latest Receive or Journal entry for the customer account, when
+                        ' there is a master row.
+                        If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                         Using dt As DataTable = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where " _
                                                           & "CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                             If dt.Rows.Count > 0 Then
@@ -139,6 +139,7 @@ Namespace HisabGST.oReports
                                 lastRemer = dt.Rows(0)("journal_remarks").ToString
                             End If
                         End Using
+                        End If
                     End If
                 End If
                 Dim FontNor1 As New Font("Arial", 9, FontStyle.Regular)
