@@ -131,8 +131,8 @@ Namespace HisabGST.oReports
 
                         RouteName = BsItemLedger.Current.Item("RouteName").ToString
                         ' This finds the party's newest Receive or Journal entry, ordered by
-                        ' journal_dt descending. It reads BsMaster.Current, so whenever BsTran has
-                        ' rows, BsMaster must also have a current row.
+                        ' journal_dt descending, when there is a master row.
+                        If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                         Using xOpen = oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks from journal where CrAccID=" & BsMaster.Current("CrAccID").ToString & " and (entryScreen='Receive' or entryScreen='Journal') order by journal_dt desc", -100)
                             If xOpen.Rows.Count > 0 Then
                                 ' DeliveryTime is inferred as Date from Now(), so this string is
@@ -145,6 +145,7 @@ Namespace HisabGST.oReports
                                 LastReceiveRemark = xOpen.Rows(0).Item("journal_remarks").ToString
                             End If
                         End Using
+                        End If
                     End If
                 End If
                 '-----------------------------------------------------------------------
