@@ -113,6 +113,7 @@ Partial Public Class WIN
                 ' that can fall back to its default.
                 adjustmentDesc = IIf(adjustmentDesc.Length > 0, adjustmentDesc, "Adjustment")
                 route = BsItemLedger.Current("RouteName")
+                If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
                 Using dt As DataTable = DataMaster.oSQL.openQuery("select top(1) journal_dt,dr_amt,journal_remarks " +
                                                          "from journal where CrAccID=" + BsMaster.Current("CrAccID").ToString +
                                                         " and (entryScreen='Receive' or entryScreen='Journal')" +
@@ -123,6 +124,7 @@ Partial Public Class WIN
                         lastBillRemarks = dt.Rows(0)("journal_remarks").ToString
                     End If
                 End Using
+                End If
             End If
         End If
         Dim F24 As Font = Fonts.Siyam(14, FontStyle.Bold)
