@@ -65,7 +65,9 @@ Partial Public NotInheritable Class oSQL
             cImg = ZENVAREX.Images.GetPicPATH(ImgFile)
             If cImg.Length > 0 Then
                 oImg = New Bitmap(cImg)
-                fRetVAl = Images.Insert(oImg, tblNm, imgField, connString)
+                Using oImg
+                    fRetVAl = Images.Insert(oImg, tblNm, imgField, connString)
+                End Using
             End If
             Return fRetVAl
         End Function
@@ -115,7 +117,9 @@ Partial Public NotInheritable Class oSQL
             cImg = ZENVAREX.Images.GetPicPATH(ImgFile)
             If cImg.Length > 0 Then
                 oImg = New Bitmap(cImg)
-                fRetVAl = Images.Update(oImg, tblNm, imgField, cWhere, connString)
+                Using oImg
+                    fRetVAl = Images.Update(oImg, tblNm, imgField, cWhere, connString)
+                End Using
             End If
             Return fRetVAl
         End Function
@@ -207,13 +211,18 @@ Partial Public NotInheritable Class oSQL
                                 'Write the stream of byte to the image
                                 oStream.Write(arrImg, 0, arrImg.Length)
                                 'Return the image
-                                Retrieve = CType(Image.FromStream(oStream, True), Bitmap)
+                                oStream.Position = 0
+                                Using img As Image = Image.FromStream(oStream, True)
+                                    Retrieve = New Bitmap(img)
+                                End Using
                             End Using
                         End If
                         .Close()
                     End With
                 Catch ex As Exception
                     If SystemData.Master.z_user Then
+                        MessageBox.Show(ex.Message & vbCr & "SQL clip avaialable.", "oMDB,Images.Retrieve()")
+                        copyToClip(sql)
                     End If
                 End Try
             End Using
@@ -436,7 +445,6 @@ Partial Public NotInheritable Class oSQL
         End Function
         Public Shared Function InsertAndGetNewAutoID(ByVal sql As String, ByVal oConn As System.Data.SqlClient.SqlConnection) As Int32
             Dim fRetVal As Int32 = 0
-            Using oConn
                 Dim cmd As New System.Data.SqlClient.SqlCommand(sql, oConn)
                 Dim cConnState As ConnectionState = Nothing
                 Try
@@ -445,7 +453,7 @@ Partial Public NotInheritable Class oSQL
                         If Not .State = ConnectionState.Open Then
                             .Open()
                         End If
-                        fRetVal = cmd.ExecuteNonQuery()
+                        cmd.ExecuteNonQuery()
 
                         Dim cmd2 As New SqlCommand("SELECT @@IDENTITY", oConn)
                         Dim sequence As Integer = Nothing
@@ -464,7 +472,6 @@ Partial Public NotInheritable Class oSQL
                         End If
                     End If
                 End Try
-            End Using
             Return fRetVal
         End Function
         Public Shared Function InsertAndGetNewAutoID(ByVal tblNm As String,
@@ -496,7 +503,9 @@ Partial Public NotInheritable Class oSQL
             Return InsertAndGetNewAutoID(sql, GetConnString(eConString))
         End Function
         Public Shared Function InsertAndGetNewAutoID(ByVal sql As String, ByVal connString As String) As Int32
-            Return InsertAndGetNewAutoID(sql, New SqlConnection(connString))
+            Using oConn As New SqlConnection(connString)
+                Return InsertAndGetNewAutoID(sql, oConn)
+            End Using
         End Function
         Public Shared Function InsertAndGetNewAutoID(ByVal sql As String) As Int32
             Return InsertAndGetNewAutoID(sql, DataConnectionString)
