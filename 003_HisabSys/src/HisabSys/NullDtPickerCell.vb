@@ -62,8 +62,9 @@ Public Class NullDtPickerCell
             Return
         End Try
 
-        ' An empty cell holds DBNull, and the control's value is then not assigned here.
+        ' An empty cell holds DBNull, and the control is then cleared.
         If dateValue Is DBNull.Value Then
+            ctl.Value = Nothing
             Exit Sub
         End If
 
