@@ -567,7 +567,7 @@ Friend Class MouseColorConverter
 
         If destinationType Is GetType(String) AndAlso TypeOf value Is MouseColor Then
             _myClassEG = value  'set reference to class to be converted
-            Return _myClassEG
+            Return _myClassEG.ToString()
         Else
             Return MyBase.ConvertTo(context, culture, value, destinationType)
 
