@@ -13,7 +13,7 @@ Friend Class RotationManagerConverter
 
         If destinationType Is GetType(String) AndAlso TypeOf value Is RotationManager Then
             _myClassEG = DirectCast(value, RotationManager)
-            Return _myClassEG
+            Return _myClassEG.ToString()
         End If
         Return MyBase.ConvertTo(context, culture, value, destinationType)
     End Function
