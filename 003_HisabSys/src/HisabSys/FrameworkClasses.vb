@@ -538,7 +538,7 @@ Friend Class AlphaManagerConverter : Inherits ComponentModel.ExpandableObjectCon
 
     If destinationType Is GetType(System.String) AndAlso TypeOf value Is AlphaManager Then
       _myClassEG = DirectCast(value, AlphaManager)
-      Return _myClassEG
+      Return _myClassEG.ToString()
     End If
     Return MyBase.ConvertTo(context, culture, value, destinationType)
   End Function
