@@ -61,7 +61,7 @@ Partial Public Class SalesGST
                 ' customer falling due before the sale date blocks opening the details.
                 Dim nINT1 = oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE AccID = " + obs.Current("CrAccID").ToString)
                 If nINT1 IsNot Nothing Then
-                    If Int(nINT1.ToString) > 0 Then
+                    If Int(Val(nINT1.ToString)) > 0 Then
                         ' CDate of ToLongDateString drops the time of day, so due dates are
                         ' compared by date only. Because the test is strictly less than, a bill
                         ' due on the sale's own date does not block.
