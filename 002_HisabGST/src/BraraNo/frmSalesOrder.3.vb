@@ -31,7 +31,7 @@ Partial Public Class frmSalesOrder
                 If lnPrimaryLevelID <> 27 Then
                     Dim lnGraceDays = DataMaster.oSQL.Run.GetValue("SELECT N1 FROM accDetails WHERE AccID = " & obs.Current("CrAccID").ToString())
                     ' A positive N1 turns the overdue check on. Zero or less skips it.
-                    If Int(lnGraceDays.ToString()) > 0 Then
+                    If Int(Val(Convert.ToString(lnGraceDays))) > 0 Then
                         ' One BillWiseDue row is enough to block opening. The row must be for this
                         ' customer and due before the order date. The date passes through
                         ' ToLongDateString, so the time of day is dropped and the cut-off is
