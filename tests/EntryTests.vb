@@ -968,6 +968,33 @@ Public Class EntryTests
         Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
     End Sub
 
+    ' Sales Return with the options' printer type DMP80: a credit note saved before any item line is entered is printed
+    ' as a text note (CrNote1, CrNote2); its preview's text view holds the note's title and its NET.
+    <TestCase("CrNote1")>
+    <TestCase("CrNote2")>
+    Public Sub SalesReturnWithoutItemLinesPrintsAsTextForADotMatrixPrinter(layout As String)
+        Dim shown = "", restore = ChooseOptions("_PrinterType", "DMP80", "_CrNote", layout)
+        Try
+            Menu("SalesReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmSalesReturnMedicineWholeSale", Sub(f)
+                                                         Click(f, "btnAdd")
+                                                         Pick(f, "cboCrAc", "Customer")
+                                                         Click(f, "btnEdit")
+                                                         Click(f, "btnPrint")
+                                                     End Sub},
+                 {"frmPRINT_PREVIEW", Sub(p)
+                                          Do While p.Visible AndAlso Said.Count = 0 AndAlso Ctl(Of Control)(p, "Label1").Text = "" : Application.DoEvents() : Loop
+                                          Ctl(Of CheckBox)(p, "chkDvg").Checked = True
+                                          shown = String.Join(vbLf, Ctl(Of DataGridView)(p, "tDosDVG").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                                      End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.IsTrue(shown.Contains("CREDIT NOTE") AndAlso shown.Contains("NET"), shown)
+    End Sub
+
     ' Entry-level > Stock Transfer / Binning (frmStockTransfer as its menu item opens it past the developer's file it asks
     ' for): a transfer from one branch to another is saved and a line of an item in stock is entered through Open Details;
     ' its tax comes from the item's rate in the transfer's own tax list, its rate from the batch's net rate (560.56 / 11 =
