@@ -490,6 +490,27 @@ Public Class EntryTests
         Next
     End Sub
 
+    ' Sales Register [F8] with the options' printer type Laser and sale bill SaleBill4: a double click on the approval
+    ' label prints the approval slip of the bill the window opens on; its NETT (Round) row keeps to the slip's 780 width.
+    <Test>
+    Public Sub SavedSaleApprovalSlipNetRowKeepsToTheSlipWidth()
+        Dim widths As Integer() = Nothing, restore = ChooseOptions("_PrinterType", "Laser", "_SaleBill", "SaleBill4", "_ApprovalSlip", "ApprovalSlip1")
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f) GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of Control)(f, "lblApproval"), {EventArgs.Empty})},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")}, ' the window's boxes are checked as it closes
+                 {"frmPRINT_PREVIEW", Sub(p)
+                                          Dim pr = p.GetType.GetField("pdPRINTER", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p)
+                                          Dim rows = CType(pr.GetType.GetField("pdSummary", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pr), List(Of Reports.tDocuTbl))
+                                          widths = rows.Single(Function(r) r.Cols.Any(Function(c) c.Text = "NETT (Round)")).Cols.Select(Function(c) c.Width).ToArray()
+                                      End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual(780, widths.Sum(), String.Join("+", widths))
+    End Sub
+
     ' Purchase Register and Sales Register: an item bought in two batches, 20 of A and 30 of B (expiring later), is sold
     ' 10, 10 and 5, each line from the first batch of the sale window's batch list: the list shows each batch's stock left
     ' (A 20, then A 10) and no longer lists A once sold out, so the next line takes B; 26 more of B are refused.
