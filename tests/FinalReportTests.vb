@@ -222,6 +222,7 @@ Public Class FinalReportTests
     ' trading account (purchase, sales, closing stock at cost, gross profit), the net profit and the balance sheet's
     ' sides, which agree with the vouchers.
     <TestCase("ProfitLossToolStripMenuItem_Click", "Purchase Accounts||2000.00||Sales||1160.00", "To GST||300.00||By GST||175.20", "Gross Profit c/o||235.20||Closing Stock||1200.00", "Net Profit c/o||360.00||Gross Profit b/f||235.20", "||||GST Recivable||124.80")>
+    <TestCase("ProfitLossToolStripMenuItem_Click", "Total||360.00||Total||360.00")>
     <TestCase("BalanceSheetToolStripMenuItem_Click", "Current Liabilities||1800.00|||Current Assets||2035.20", "Sundry Creditors|1800.00||||Closing Stock|1200.00|", "|||||Sundry Debtors|1035.20|", "Profit & Loss Current||360.00|||Cash-in-hand|-200.00|", "Total||2160.00|||Total||2160.00")>
     Public Sub FinalReportShowsTheYearsFigures(handler As String, ParamArray rows As String())
         Dim shown As List(Of String) = Nothing
