@@ -18,4 +18,18 @@ Public Class HisabSysTests
         End Using
     End Sub
 
+    ' A VFP-like amount box (as on the service and consumption screens) shows 123.45; with the caret after the 1 the user
+    ' types 7: the integer part restarts at the caret, so the box reads 17.45.
+    <Test>
+    Public Sub VfpLikeNumberBoxTypesTheDigitAtTheCaret()
+        Using f As New Form, t As New HisabSys.Controls.TxtBoxNum With {.VfpLike = True}
+            f.Controls.Add(t) : f.Show()
+            t.EntryNumber.DecimalLength = 2
+            t.Text = "123.45" : t.Focus() : t.Select(1, 0)
+            Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            wndProc.Invoke(t, {Message.Create(t.Handle, &H102, CType(AscW("7"c), IntPtr), IntPtr.Zero)})
+            Assert.AreEqual("17.45", t.Text)
+        End Using
+    End Sub
+
 End Class
