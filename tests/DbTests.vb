@@ -59,6 +59,17 @@ Public Class DbTests
         Assert.AreEqual("Test group", oSQL.Run.GetValue("SELECT nm FROM ListGroup WHERE nm = 'TEST GROUP '", Cs("hisab")))
     End Sub
 
+    ' An insert on the caller's own open connection gives the new row's id and leaves that connection open for its next command.
+    <Test>
+    Public Sub InsertAndGetNewAutoIDKeepsTheCallersConnection()
+        Using c As New SqlConnection(Cs("hisab"))
+            c.Open()
+            Dim id = oSQL.Run.InsertAndGetNewAutoID("INSERT INTO ListGroup (nm) VALUES ('Id group')", c)
+            Assert.AreEqual(ConnectionState.Open, c.State)
+            Assert.AreEqual(id, New SqlCommand("SELECT hID FROM ListGroup WHERE nm = 'Id group'", c).ExecuteScalar())
+        End Using
+    End Sub
+
     <Test>
     Public Sub DatabaseAndTableExistence()
         Assert.IsTrue(oSQL.IsDatabaseExist5("hisab"))
