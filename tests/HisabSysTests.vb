@@ -32,4 +32,14 @@ Public Class HisabSysTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub CboSpSelectsAnItemBeforeItsListFirstOpens()
+        Using cbo As New HisabSys.Controls.CboSp
+            cbo.Items.Add("Cash")
+            cbo.Items.Add("Bank")
+            cbo.SelectedIndex = 1
+            Assert.AreEqual("Bank", cbo.Text)
+        End Using
+    End Sub
+
 End Class
