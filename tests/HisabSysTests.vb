@@ -42,4 +42,14 @@ Public Class HisabSysTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub CboSpBoundToADataSourceOpensItsList()
+        ' Left undisposed: under Mono a disposed popup that was once shown breaks later modal windows.
+        Dim cbo As New HisabSys.Controls.CboSp
+        cbo.DataSource = New List(Of String) From {"Cash", "Bank"}
+        cbo.IsDroppedDown = True
+        cbo.IsDroppedDown = False
+        Assert.AreEqual("Cash", cbo.Text)
+    End Sub
+
 End Class
