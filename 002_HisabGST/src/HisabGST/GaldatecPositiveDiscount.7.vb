@@ -81,13 +81,12 @@ Partial Public Class GaldatecPositiveDiscount
                 ' A blank previous-year connection skips that lookup and just clears the grid.
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     b = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
-                    If b > 0 Then
-                        Dim a1 As String = ""
-                        a1 = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
-                        ' Previous-year rows are shown only when co_code1 is exactly three
-                        ' characters after trimming. Otherwise the grid is emptied.
-                        If Len(a1.Trim) = 3 Then
-                            dgvPreviousSales.DataSource =
+                    Dim a1 As String = ""
+                    If b > 0 Then a1 = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
+                    ' Previous-year rows are shown only when the item has sales there and co_code1 is
+                    ' exactly three characters after trimming. Otherwise the grid is emptied.
+                    If Len(a1.Trim) = 3 Then
+                        dgvPreviousSales.DataSource =
                         oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
                                   "FROM CurrentItemTran " &
                                   "WHERE dr_side=0 AND CrAccID = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString &
@@ -96,17 +95,6 @@ Partial Public Class GaldatecPositiveDiscount
                                      Nothing,
                                      -100
                                      )
-                        Else
-                            dgvPreviousSales.DataSource =
-                                oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' " &
-                                      "FROM CurrentItemTran " &
-                                      "WHERE 1 = 0",
-                                         oOPTION1.ConnPreviousYear,
-                                         Nothing,
-                                         -100
-                                         )
-                        End If
-
                     Else
                         ' This query returns no rows but keeps the same columns, so the grid
                         ' empties without losing its layout.

@@ -97,21 +97,14 @@ Partial Public Class GaldatecUnsignedDiscount
                 ' item and a previous-year connection is set.
                 If Len(oOPTION1.ConnPreviousYear.Trim) > 0 Then
                     sqlRowsPrev = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM CurrentItemTran WHERE ItemID  = " & tmpItemID.ToString & " AND CrAccID = " & _myCustomerID.ToString & " AND dr_side = 0", oOPTION1.ConnPreviousYear)
-                    If sqlRowsPrev > 0 Then
-
-                        Dim tmpCocode As String = ""
-                        tmpCocode = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
-                        ' History is loaded only when the stored code is exactly three characters
-                        ' after trimming. Otherwise the grid is emptied.
-                        If Len(tmpCocode.Trim) = 3 Then
-                            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate," &
+                    Dim tmpCocode As String = ""
+                    If sqlRowsPrev > 0 Then tmpCocode = oSQL.Run.GetValue("SELECT co_code1 FROM PreviousCompany")
+                    ' History is loaded only when the item has sales there and the stored code is
+                    ' exactly three characters after trimming. Otherwise the grid is emptied.
+                    If Len(tmpCocode.Trim) = 3 Then
+                        dgvPreviousSales.DataSource = oSQL.openQuery("SELECT TOP(5) journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate," &
                          "idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran " &
                          "WHERE dr_side=0 AND CrAccID = " & _myCustomerID.ToString & " AND ItemID = " & tmpItemID.ToString & " ORDER BY journal_dt DESC ", oOPTION1.ConnPreviousYear, Nothing, -100)
-                        Else
-                            dgvPreviousSales.DataSource = oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate," &
-                          "idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran " &
-                          "WHERE 1 = 0", oOPTION1.ConnPreviousYear, Nothing, -100)
-                        End If
                     Else
                         ' WHERE 1 = 0 returns the columns with no rows, so the grid shows headers
                         ' and no stale history.
