@@ -53,11 +53,16 @@ Public Class BarGraphElementCollection
     ''' are cleared.
     ''' </summary>
     Protected Overrides Sub OnClear()
+        Max_v = 0
         If owner IsNot Nothing Then
             If owner.InDesign Then
                 owner.Invalidate()
             End If
         End If
+    End Sub
+
+    Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
+        Max_v = GetFullMaxVal()
     End Sub
 
     Default Public ReadOnly Property Item(ByVal index As Integer) As BarGraphElement
