@@ -10,12 +10,12 @@ Public Class GrpBoxOptions
     Public Event OptionsChanged()
     ''' <summary>
     ''' Subscribes to the child objects created by the field initializers, which run before this
-    ''' body. All three share one handler, so a nested edit bubbles up as OptionsChanged.
+    ''' body, so a nested edit bubbles up as OptionsChanged.
     ''' </summary>
     Sub New()
         AddHandler Border.BorderChanged, AddressOf BorderChanged
-        AddHandler FillColor.FillColorChanged, AddressOf BorderChanged
-        AddHandler FillColorDisabled.FillColorChanged, AddressOf BorderChanged
+        AddHandler FillColor.FillColorChanged, AddressOf FillColorChanged
+        AddHandler FillColorDisabled.FillColorChanged, AddressOf FillColorChanged
     End Sub
 
     Dim GroupBoxStyle_v As eGrpBoxStyle = eGrpBoxStyle.XpFrame
@@ -74,11 +74,18 @@ Public Class GrpBoxOptions
             Return Border_v
         End Get
         Set(ByVal value As BorderManager)
+            If Border_v IsNot Nothing Then RemoveHandler Border_v.BorderChanged, AddressOf BorderChanged
             Border_v = value
+            If Border_v IsNot Nothing Then AddHandler Border_v.BorderChanged, AddressOf BorderChanged
+            RaiseEvent OptionsChanged()
         End Set
     End Property
 
     Private Sub BorderChanged()
+        RaiseEvent OptionsChanged()
+    End Sub
+
+    Private Sub FillColorChanged(ByVal sender As Object, ByVal e As EventArgs)
         RaiseEvent OptionsChanged()
     End Sub
 
@@ -128,7 +135,10 @@ Public Class GrpBoxOptions
             Return FillColor_v
         End Get
         Set(ByVal value As FillColorNoMouseManager)
+            If FillColor_v IsNot Nothing Then RemoveHandler FillColor_v.FillColorChanged, AddressOf FillColorChanged
             FillColor_v = value
+            If FillColor_v IsNot Nothing Then AddHandler FillColor_v.FillColorChanged, AddressOf FillColorChanged
+            RaiseEvent OptionsChanged()
         End Set
     End Property
 
@@ -139,7 +149,10 @@ Public Class GrpBoxOptions
             Return FillColorDisabled_v
         End Get
         Set(ByVal value As FillColorDisabledNoMouseManager)
+            If FillColorDisabled_v IsNot Nothing Then RemoveHandler FillColorDisabled_v.FillColorChanged, AddressOf FillColorChanged
             FillColorDisabled_v = value
+            If FillColorDisabled_v IsNot Nothing Then AddHandler FillColorDisabled_v.FillColorChanged, AddressOf FillColorChanged
+            RaiseEvent OptionsChanged()
         End Set
     End Property
 
