@@ -172,7 +172,7 @@ Namespace HisabSys.Inspections
   End Property
 
   ''' <summary>
-  ''' Filled only by makeList and never cleared here. Create_MyObject accepts only names held in
+  ''' Filled only by makeList, which clears it first. Create_MyObject accepts only names held in
   ''' this list.
   ''' </summary>
   Private Shared oList As New ArrayList
@@ -464,6 +464,7 @@ Namespace HisabSys.Inspections
    nLastCounted = nLastCounted + 1
 
    '-------------------------------------------------
+   oList.Clear()
    oList.Add("Reports " + Replicate("-", 20))
    oList.AddRange(oReports.ToArray)            'Reports
 
@@ -513,9 +514,8 @@ Namespace HisabSys.Inspections
 
    '-----
    If ListBox1 IsNot Nothing Then ListBox1.Items.AddRange(oList.ToArray)
-   ' ListCount is the whole of oList. The label and ObjectCount hold the correct total only while
-   ' oList holds the entries of a single makeList run, because nLastCounted is counted again from
-   ' 0 on each call.
+   ' ListCount is the whole of oList, which holds the entries of this makeList run only, as
+   ' nLastCounted is counted again from 0 on each call.
    Dim ListCount As Integer = oList.Count
    If lbl IsNot Nothing Then
     lbl.Text = "List of objects (" + (ListCount - nLastCounted).ToString + "):"
