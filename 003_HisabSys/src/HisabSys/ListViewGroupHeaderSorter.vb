@@ -23,8 +23,8 @@ Public Class ListViewGroupHeaderSorter
         ' Both headers must pass the test. A numeric header paired with a text header falls
         ' through to the date check or the text comparison.
         If IsNumeric(x_val) And IsNumeric(y_val) Then ' 1,2,3,4...
-            Dim x_num As Double = Val(x_val)
-            Dim y_num As Double = Val(y_val)
+            Dim x_num As Double = CDbl(x_val)
+            Dim y_num As Double = CDbl(y_val)
             ' Descending swaps the operands rather than negating the result.
             If _ascending = True Then
                 If x_num < y_num Then
