@@ -23,9 +23,9 @@ Public Class MonthYrColumn
         End Get
 
         Set(ByVal value As DataGridViewCell)
-            ' Passes Nothing, MonthYrCell or a base type of MonthYrCell. A class derived from
+            ' Passes Nothing, MonthYrCell or a class derived from MonthYrCell. A base type of
             ' MonthYrCell is rejected.
-            If (value IsNot Nothing) AndAlso Not value.GetType().IsAssignableFrom(GetType(MonthYrCell)) Then
+            If (value IsNot Nothing) AndAlso Not GetType(MonthYrCell).IsAssignableFrom(value.GetType()) Then
                 Throw New InvalidCastException("Must be a MonthYrCell")
             End If
             MyBase.CellTemplate = value
