@@ -89,8 +89,9 @@ Public Class MyError
 
                 Using g As Graphics = Graphics.FromImage(oBM)
                     g.CopyFromScreen(Screen.PrimaryScreen.Bounds.X, Screen.PrimaryScreen.Bounds.Y, 0, 0, Screen.PrimaryScreen.Bounds.Size, CopyPixelOperation.SourceCopy)
-                    Dim bmp As Bitmap = New Bitmap(oBM)
-                    bmp.Save(Path.Combine(strLocation, "screen.jpg"), ImageFormat.Jpeg)
+                    Using bmp As Bitmap = New Bitmap(oBM)
+                        bmp.Save(Path.Combine(strLocation, "screen.jpg"), ImageFormat.Jpeg)
+                    End Using
                 End Using
             End Using
         Catch ex As Exception
@@ -103,7 +104,7 @@ Public Class MyError
 
             Dim logfile As String = Path.Combine(strLocation, "log.txt")
             ' Each entry is appended, so the shared log keeps growing across errors.
-            File.AppendAllText(logfile, String.Format("Error date : {0:dd-MMM-yyyy}{1}", DateTime.Now.ToString() & vbCrLf & strErrorText, Environment.NewLine))
+            File.AppendAllText(logfile, String.Format("Error date : {0:dd-MMM-yyyy}{1}{2}", DateTime.Now, vbCrLf & strErrorText, Environment.NewLine))
         Catch
 
         End Try
