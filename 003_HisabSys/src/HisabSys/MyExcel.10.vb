@@ -80,7 +80,7 @@ Partial Public Class MyExcel
                 Case eCellBorder.Top, eCellBorder.TopBottom, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.TopBottomRight, _
                 eCellBorder.LeftTop, eCellBorder.RightTop, eCellBorder.LeftTopRight
                     cel.Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = lineStyl
-                    cel.Borders(Excel.XlBordersIndex.xlEdgeTop).Weight = lineWt
+                    If lineStyl <> Excel.XlLineStyle.xlDouble Then cel.Borders(Excel.XlBordersIndex.xlEdgeTop).Weight = lineWt
                     cel.Borders(Excel.XlBordersIndex.xlEdgeTop).Color = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -97,7 +97,7 @@ Partial Public Class MyExcel
                 Case eCellBorder.Bottom, eCellBorder.TopBottom, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.TopBottomRight, _
                 eCellBorder.LeftBottom, eCellBorder.RightBottom, eCellBorder.LeftBottomRight
                     cel.Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = lineStyl
-                    cel.Borders(Excel.XlBordersIndex.xlEdgeBottom).Weight = lineWt
+                    If lineStyl <> Excel.XlLineStyle.xlDouble Then cel.Borders(Excel.XlBordersIndex.xlEdgeBottom).Weight = lineWt
                     cel.Borders(Excel.XlBordersIndex.xlEdgeBottom).Color = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -114,7 +114,7 @@ Partial Public Class MyExcel
                 Case eCellBorder.Left, eCellBorder.LeftRight, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.FirstLeftRightAll, _
                         eCellBorder.LeftTop, eCellBorder.LeftBottom, eCellBorder.LeftTopRight, eCellBorder.LeftBottomRight
                     cel.Borders(Excel.XlBordersIndex.xlEdgeLeft).LineStyle = lineStyl
-                    cel.Borders(Excel.XlBordersIndex.xlEdgeLeft).Weight = lineWt
+                    If lineStyl <> Excel.XlLineStyle.xlDouble Then cel.Borders(Excel.XlBordersIndex.xlEdgeLeft).Weight = lineWt
                     cel.Borders(Excel.XlBordersIndex.xlEdgeLeft).Color = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -131,7 +131,7 @@ Partial Public Class MyExcel
                 Case eCellBorder.Right, eCellBorder.LeftRight, eCellBorder.Grid, eCellBorder.TopBottomRight, eCellBorder.FirstLeftRightAll, _
                     eCellBorder.RightTop, eCellBorder.RightBottom, eCellBorder.LeftTopRight, eCellBorder.LeftBottomRight
                     cel.Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = lineStyl
-                    cel.Borders(Excel.XlBordersIndex.xlEdgeRight).Weight = lineWt
+                    If lineStyl <> Excel.XlLineStyle.xlDouble Then cel.Borders(Excel.XlBordersIndex.xlEdgeRight).Weight = lineWt
                     cel.Borders(Excel.XlBordersIndex.xlEdgeRight).Color = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -166,14 +166,16 @@ Partial Public Class MyExcel
             Set(ByVal value As Integer)
                 ' The format is set only when the cell holds a numeric value. Text and other
                 ' non-numeric contents keep their current format.
-                If IsNumeric(cel.Value()) Then
-                    Dim decs As String = "#0"
-                    ' Zero or a negative count leaves "#0", which shows whole numbers only. The
-                    ' "#0" prefix forces a digit before the point, so 0.25 with two places shows
-                    ' as 0.25 rather than .25.
-                    If value > 0 Then decs = decs & "." & Replicate("0", value)
-                    cel.NumberFormat = decs
-                End If
+                For Each iCel As Excel.Range In cel
+                    If IsNumeric(iCel.Value()) Then
+                        Dim decs As String = "#0"
+                        ' Zero or a negative count leaves "#0", which shows whole numbers only. The
+                        ' "#0" prefix forces a digit before the point, so 0.25 with two places shows
+                        ' as 0.25 rather than .25.
+                        If value > 0 Then decs = decs & "." & Replicate("0", value)
+                        iCel.NumberFormat = decs
+                    End If
+                Next
             End Set
         End Property
 
