@@ -182,10 +182,11 @@ Partial Public Class MyExcel
                 bFILE_SAVE_COMPLETED = File.Exists(exclFileSaveNm)
 
             Catch ex As Exception
+                MyError.ViewSingle(ex, Nothing)
                 WaitThermo.UpdateMessage = ex.Message
             Finally
                 ' Everything in Finally runs after a failure too. The sheet is saved as far as it
-                ' was filled, and the error is only shown as a progress message.
+                ' was filled, and the error is shown but the file is not opened.
                 .ActiveWindow.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized
                 Call saveAndClose(exclFileSaveNm, fileTyp, xlApp)
                 xlApp.Quit()
@@ -290,6 +291,12 @@ Partial Public Class MyExcel
                 For Each dc As DataGridViewColumn In dgv.Columns
                     If dc.Visible Then sDgCol.Add(dc.DisplayIndex, dc)
                 Next
+                ' Re-keyed by position, so keys run 0 to Count - 1 in display order.
+                Dim sDgColPos As New SortedDictionary(Of Integer, DataGridViewColumn)
+                For Each dc As DataGridViewColumn In sDgCol.Values
+                    sDgColPos.Add(sDgColPos.Count, dc)
+                Next
+                sDgCol = sDgColPos
 
                 '===========================================
                 'TITLE ROW EXPORT STARTS
@@ -421,7 +428,7 @@ Partial Public Class MyExcel
                                 For Each col As DataGridViewColumn In sDgCol.Values
                                     If Not oDt.Columns(col.DataPropertyName) Is Nothing Then
                                         If oDt.Columns(col.DataPropertyName).DataType = Type.GetType("System.DateTime") Then
-                                            Dim xlRng As Microsoft.Office.Interop.Excel.Range = xlWorksheet.Cells(1, col.Index + 1)
+                                            Dim xlRng As Microsoft.Office.Interop.Excel.Range = xlWorksheet.Cells(1, New List(Of DataGridViewColumn)(sDgCol.Values).IndexOf(col) + 1)
                                             xlRng.EntireColumn.NumberFormat = "dd-mmm-yy"
                                         End If
                                     End If
@@ -429,7 +436,7 @@ Partial Public Class MyExcel
                             Else
                                 'This is a dirty way of doing it, but I couldn't find any otherway. As you've 
                                 'reverted back to array, I had to save array creation from dataview Column in mind
-                                If UBound(arrData, 2) > 0 Then
+                                If UBound(arrData, 2) >= 0 Then
                                     For iCol As Integer = 0 To UBound(arrData, 2)
                                         If TypeOf arrData(0, iCol) Is DateTime Then
                                             Dim xlRng As Microsoft.Office.Interop.Excel.Range = xlWorksheet.Cells(1, iCol + 1)
@@ -441,7 +448,7 @@ Partial Public Class MyExcel
                         Else
                             'This is a dirty way of doing it, but I couldn't find any otherway. As you've 
                             'reverted back to array, I had to save array creation from dataview Column in mind
-                            If UBound(arrData, 2) > 0 Then
+                            If UBound(arrData, 2) >= 0 Then
                                 For iCol As Integer = 0 To UBound(arrData, 2)
                                     If TypeOf arrData(0, iCol) Is DateTime Then
                                         Dim xlRng As Microsoft.Office.Interop.Excel.Range = xlWorksheet.Cells(1, iCol + 1)
@@ -453,7 +460,7 @@ Partial Public Class MyExcel
                     End If
 
                     If Not bAutofit Then
-                        If UBound(arrData, 2) > 0 Then
+                        If UBound(arrData, 2) >= 0 Then
                             For iCol As Integer = 0 To UBound(arrData, 2)
                                 ' Numeric columns are found from the first row only, and only
                                 ' those are autofitted when fixed widths are in use.
@@ -527,9 +534,9 @@ Partial Public Class MyExcel
                 End If
                 xlWorksheet.Cells(1, 1).Select()
                 bFILE_SAVE_COMPLETED = True
-                bFILE_SAVE_COMPLETED = File.Exists(exclFileSaveNm) 'confirm if file is Really regenrated withsuccess
 
             Catch ex As Exception
+                MyError.ViewSingle(ex, Nothing)
                 WaitThermo.UpdateMessage = ex.Message
             Finally
                 .ActiveWindow.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized
@@ -552,9 +559,9 @@ Partial Public Class MyExcel
         'EXCEL ENDS
 
         WaitThermo.Stop(Nothing)
-        ' The flag is set from the file on disk after saving, and it decides whether the file is
-        ' opened.
-        bFILE_SAVE_COMPLETED = File.Exists(exclFileSaveNm)
+        ' The flag is confirmed from the file on disk after saving, and it decides whether the
+        ' file is opened.
+        bFILE_SAVE_COMPLETED = bFILE_SAVE_COMPLETED AndAlso File.Exists(exclFileSaveNm)
 
         xlApp = Nothing
         ColumnWidth = COL_WIDTH_DEFA 'IT IS IMPORTANT TO RESET THIS COLUMN WIDTH OTHERWISE IF SUBSEQUENT RPT DOESN'T CONTAIN IMAGE, LOAD FUNCTION WILL ALSO APPLY THIS WIDTH 
