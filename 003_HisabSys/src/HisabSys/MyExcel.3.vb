@@ -30,9 +30,8 @@ Partial Public Class MyExcel
             Case eExport.PDF : exclFileSaveNm = oLIB.Files.ForceExt(exclFileSaveNm, "pdf")
             Case eExport.Word : exclFileSaveNm = oLIB.Files.ForceExt(exclFileSaveNm, "docx")
         End Select
-        ' The cut can drop the extension that was just forced. A 230-character name ending in
-        ' ".xlsx" keeps only its first 218 characters.
-        If exclFileSaveNm.Length > 218 Then exclFileSaveNm = exclFileSaveNm.Substring(0, 218)
+        ' The cut keeps the extension that was just forced.
+        exclFileSaveNm = CutKeepExt(exclFileSaveNm, 218)
         Return exclFileSaveNm
     End Function
 
@@ -61,7 +60,8 @@ Partial Public Class MyExcel
             Case eExport.PDF : exclFileSaveNm = oLIB.Files.ForceExt(exclFileSaveNm, "pdf")
             Case eExport.Word : exclFileSaveNm = oLIB.Files.ForceExt(exclFileSaveNm, "docx")
         End Select
-        If exclFileSaveNm.Length > 218 Then exclFileSaveNm = exclFileSaveNm.Substring(0, 218)
+        ' The name goes under the exports folder, so the cut leaves room for that folder's path.
+        exclFileSaveNm = CutKeepExt(exclFileSaveNm, 218 - SystemData.Master.ExportsPath.Length)
         ' Creates the exports folder as a side effect, although the returned value is a bare file
         ' name.
         If Not Directory.Exists(SystemData.Master.ExportsPath) Then Directory.CreateDirectory(SystemData.Master.ExportsPath)
@@ -119,8 +119,8 @@ Partial Public Class MyExcel
             ' If the dialog is cancelled, the name passed in is returned unchanged.
             If .ShowDialog() = DialogResult.OK Then
                 exclFileSaveNm = .FileName
-                .Dispose()
             End If
+            .Dispose()
         End With
         Return exclFileSaveNm
     End Function
@@ -293,7 +293,7 @@ Partial Public Class MyExcel
             Case eExport.Text : exclFileSaveNm = oLIB.Files.ForceExt(exclFileSaveNm, "txt")
             Case eExport.Html : exclFileSaveNm = oLIB.Files.ForceExt(exclFileSaveNm, "html")
         End Select
-        If exclFileSaveNm.Length > 218 Then exclFileSaveNm = exclFileSaveNm.Substring(0, 218)
+        exclFileSaveNm = CutKeepExt(exclFileSaveNm, 218)
         If bPromptFileSave Then
             Dim OpenFile As New OpenFileDialog()
             With OpenFile
@@ -334,10 +334,21 @@ Partial Public Class MyExcel
             If Not IsEmpty(exclFileSaveNm) Then
                 ' ExportsPath is joined by plain concatenation, so it must already end with a path
                 ' separator.
-                exclFileSaveNm = SystemData.Master.ExportsPath + exclFileSaveNm
+                exclFileSaveNm = SystemData.Master.ExportsPath + CutKeepExt(exclFileSaveNm, 218 - SystemData.Master.ExportsPath.Length)
             End If
         End If
         Return exclFileSaveNm
+    End Function
+
+    ''' <summary>
+    ''' Cuts a name to at most maxLen characters, keeping its extension.
+    ''' </summary>
+    Private Shared Function CutKeepExt(ByVal nm As String, ByVal maxLen As Integer) As String
+        If nm.Length <= maxLen Then Return nm
+        Dim dot As Integer = nm.LastIndexOf(".")
+        Dim ext As String = If(dot >= 0, nm.Substring(dot), "")
+        If maxLen <= ext.Length Then Return nm
+        Return nm.Substring(0, maxLen - ext.Length) + ext
     End Function
 
 End Class
