@@ -47,13 +47,13 @@ Partial Public Class MyExcel
                     ' removed, cut to 31 characters.
                     .FileName_v = .GetFileName(sheetNm, cFileSaveNm, BPromptFileSave, CType(excelType, eExport))
                     ' When the dialog is cancelled, OpenSaveDialog returns the name it was given,
-                    ' which is empty when no name was passed.
+                    ' which is the cleaned name placed under ExportsPath.
                     If BPromptFileSave Or IsEmpty(cFileSaveNm) Then
-                        .FileName_v = .OpenSaveDialog(cFileSaveNm, CType(excelType, eExport))
+                        .FileName_v = .OpenSaveDialog(ModuleSystem.AddBs(SystemData.Master.ExportsPath) & .FileName_v, CType(excelType, eExport))
                     Else
                         ' A name containing a colon is taken as a full path. Any other name is
                         ' placed under ExportsPath.
-                        .FileName_v = IIf(cFileSaveNm.Contains(":"), cFileSaveNm, ModuleSystem.AddBs(SystemData.Master.ExportsPath) & cFileSaveNm)
+                        .FileName_v = IIf(cFileSaveNm.Contains(":"), cFileSaveNm, ModuleSystem.AddBs(SystemData.Master.ExportsPath) & .FileName_v)
                     End If
 
                     Dim oX = .oExcel
@@ -73,6 +73,7 @@ Partial Public Class MyExcel
                     End If
                     .oSheet_v = .oBook.Sheets(1)                        'set reference to 1st sheet
 
+                    .SheetName_v = sheetNm
                     .oSheet_v.Name = .SheetName_v
 
                 End If
@@ -84,8 +85,10 @@ Partial Public Class MyExcel
         Public Sub Finish(Optional ByVal bKillForce As Boolean = False)
             With Me
 
+                Try
                 .oExcel.ActiveWindow.WindowState = XlWindowState.xlMaximized
                 .saveFile()
+                Finally
                 .oExcel.ScreenUpdating = True
                 .oExcel.DisplayAlerts = True
                 ' Quit must follow saveFile, because saveFile saves through the running
@@ -99,6 +102,7 @@ Partial Public Class MyExcel
                 .oExcel_v = Nothing
                 .oBook_v = Nothing
                 .oSheet_v = Nothing
+                End Try
                 If bKillForce Then .closeExcelForced()
                 ' The wait indicator is stopped once and the flag reset, so a second Finish does
                 ' not stop it again.
@@ -259,8 +263,8 @@ Partial Public Class MyExcel
 
                 If .ShowDialog() = DialogResult.OK Then
                     exclFileSaveNm = .FileName
-                    .Dispose()
                 End If
+                .Dispose()
 
             End With
             Return exclFileSaveNm
@@ -415,8 +419,8 @@ Partial Public Class MyExcel
 
         Public Function SelectCell(ByVal row1 As Integer, ByVal col1 As Integer) As Excel.Range
             Dim r1 As Excel.Range = GetRange(row1, col1)
-            ' Cells is indexed by the range r1 itself, not by row and column.
-            oExcel.Cells(r1).Select()
+            ' The range r1 at the given row and column is selected directly.
+            r1.Select()
             Return r1
         End Function
         Public WriteOnly Property SelectRange As Excel.Range
