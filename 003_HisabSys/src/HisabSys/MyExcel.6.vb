@@ -37,10 +37,11 @@ Partial Public Class MyExcel
         Public WriteOnly Property ToRange(ByVal c1 As Microsoft.Office.Interop.Excel.Range, ByVal c2 As Microsoft.Office.Interop.Excel.Range) As Object
             Set(ByVal value As Object)
                 Try
-                    ' Any error raised by Excel is discarded, so a failed write leaves the cells
-                    ' as they were and the caller gets no sign of it.
+                    ' Any error raised by Excel is passed on, so a failed write leaves the cells
+                    ' as they were and the caller is told of it.
                     oSheet.Range(c1, c2).Value() = value
                 Catch ex As Exception
+                    Throw
                 End Try
             End Set
         End Property
@@ -219,11 +220,13 @@ Partial Public Class MyExcel
                 Else
                     ' The range is looked up again by its A1 address on oSheet, so the border
                     ' always lands on oSheet, even if value came from another sheet.
-                    With oSheet.Range(value.Address(, , XlReferenceStyle.xlA1)).Borders.Item(borderType)
-                        .LineStyle() = style
-                        If style <> XlLineStyle.xlDouble Then .Weight() = thick
-                        .Color() = RGB(colo.R, colo.G, colo.B)
-                    End With
+                    For Each oCel As Microsoft.Office.Interop.Excel.Range In oSheet.Range(value.Address(, , XlReferenceStyle.xlA1))
+                        With oCel.Borders.Item(borderType)
+                            .LineStyle() = style
+                            If style <> XlLineStyle.xlDouble Then .Weight() = thick
+                            .Color() = RGB(colo.R, colo.G, colo.B)
+                        End With
+                    Next
                 End If
             End Set
         End Property
@@ -291,7 +294,7 @@ Partial Public Class MyExcel
             Select Case CellBorder
                 Case eCellBorder.Top, eCellBorder.TopBottom, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.TopBottomRight, eCellBorder.LeftTop, eCellBorder.RightTop, eCellBorder.LeftTopRight
                     cel.Borders.Item(XlBordersIndex.xlEdgeTop).LineStyle() = lineStyl
-                    cel.Borders.Item(XlBordersIndex.xlEdgeTop).Weight() = lineWt
+                    If lineStyl <> XlLineStyle.xlDouble Then cel.Borders.Item(XlBordersIndex.xlEdgeTop).Weight() = lineWt
                     cel.Borders.Item(XlBordersIndex.xlEdgeTop).Color() = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -299,7 +302,7 @@ Partial Public Class MyExcel
             Select Case CellBorder
                 Case eCellBorder.Bottom, eCellBorder.TopBottom, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.TopBottomRight, eCellBorder.LeftBottom, eCellBorder.RightBottom, eCellBorder.LeftBottomRight
                     cel.Borders.Item(XlBordersIndex.xlEdgeBottom).LineStyle() = lineStyl
-                    cel.Borders.Item(XlBordersIndex.xlEdgeBottom).Weight() = lineWt
+                    If lineStyl <> XlLineStyle.xlDouble Then cel.Borders.Item(XlBordersIndex.xlEdgeBottom).Weight() = lineWt
                     cel.Borders.Item(XlBordersIndex.xlEdgeBottom).Color() = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -307,7 +310,7 @@ Partial Public Class MyExcel
             Select Case CellBorder
                 Case eCellBorder.Left, eCellBorder.LeftRight, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.FirstLeftRightAll, eCellBorder.LeftTop, eCellBorder.LeftBottom, eCellBorder.LeftTopRight, eCellBorder.LeftBottomRight
                     cel.Borders.Item(XlBordersIndex.xlEdgeLeft).LineStyle() = lineStyl
-                    cel.Borders.Item(XlBordersIndex.xlEdgeLeft).Weight() = lineWt
+                    If lineStyl <> XlLineStyle.xlDouble Then cel.Borders.Item(XlBordersIndex.xlEdgeLeft).Weight() = lineWt
                     cel.Borders.Item(XlBordersIndex.xlEdgeLeft).Color() = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
@@ -315,7 +318,7 @@ Partial Public Class MyExcel
             Select Case CellBorder
                 Case eCellBorder.Right, eCellBorder.LeftRight, eCellBorder.Grid, eCellBorder.TopBottomRight, eCellBorder.FirstLeftRightAll, eCellBorder.RightTop, eCellBorder.RightBottom, eCellBorder.LeftTopRight, eCellBorder.LeftBottomRight
                     cel.Borders.Item(XlBordersIndex.xlEdgeRight).LineStyle() = lineStyl
-                    cel.Borders.Item(XlBordersIndex.xlEdgeRight).Weight() = lineWt
+                    If lineStyl <> XlLineStyle.xlDouble Then cel.Borders.Item(XlBordersIndex.xlEdgeRight).Weight() = lineWt
                     cel.Borders.Item(XlBordersIndex.xlEdgeRight).Color() = RGB(colo.R, colo.G, colo.B)
             End Select
         End Sub
