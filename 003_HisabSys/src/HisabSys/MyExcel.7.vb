@@ -85,7 +85,7 @@ Partial Public Class MyExcel
                     If bUsingFormula Then
                         oSheet.Cells(lastRow + 1, i).Formula = ToSUM(typ, oSheet.Range(oSheet.Cells(1, i), oSheet.Cells(lastRow, i)).Address)
                     Else
-                        oSheet.Cells(lastRow + 1, i).Value = ToSUM(typ, oExcel, oSheet.Range(oSheet.Cells(1, i), oSheet.Cells(lastRow + 1, i)))
+                        oSheet.Cells(lastRow + 1, i).Value = ToSUM(typ, oExcel, oSheet.Range(oSheet.Cells(1, i), oSheet.Cells(lastRow, i)))
                     End If
 
                     ' The total cells are collected so the caller can style them together; Nothing
@@ -116,9 +116,9 @@ Partial Public Class MyExcel
                 lastRow = rng.Cells.End(Excel.XlDirection.xlDown).Row
 
                 If lastRow - rng.Rows.Count > 0 Then
-                    lastNumRow = rng.Cells(rng.Cells.End(Excel.XlDirection.xlToLeft).Column, lastRow - rng.Rows.Count).Row
+                    lastNumRow = rng.Cells(1, rng.Cells.End(Excel.XlDirection.xlToLeft).Column).Row
                 Else
-                    lastNumRow = rng.Cells(rng.Cells.End(Excel.XlDirection.xlToLeft).Column, lastRow).Row
+                    lastNumRow = rng.Cells(1, rng.Cells.End(Excel.XlDirection.xlToLeft).Column).Row
                 End If
             End With
 
