@@ -28,7 +28,7 @@ Partial Public Class Making
             ' in the first row or column ends the summed block early.
             cRight = rng.Cells.End(XlDirection.xlToRight).Column
             rBottom = rng.Cells.End(XlDirection.xlDown).Row
-            rTop = rng.Cells(rng.Cells.End(XlDirection.xlToLeft).Column, rBottom - rng.Rows.Count).Row
+            rTop = rng.Row
         End With
         rngSum = Nothing
         For rIndx As Long = rTop To rBottom
@@ -240,7 +240,7 @@ Partial Public Class Making
                 rngData = owner.oSheet.Range(rngStart, cntEn2)
                 If Not ScientificFormat_v Then
                     For Each iCol As Integer In iExpIntCols
-                        Dim rngCell As Range = owner.oSheet.Cells(1, iCol)
+                        Dim rngCell As Range = owner.oSheet.Cells(1, startCol + iCol - 1)
                         Dim p As Integer = iExpIntCols.IndexOf(iCol)
                         If iExpIntColsAsDbl.Item(p).ToString.Contains(".") Then
                             rngCell.EntireColumn.NumberFormat = "0.0#"
@@ -253,7 +253,7 @@ Partial Public Class Making
                 If bGstDtFormat Then
                     For Each oCol As DataColumn In dt.Columns
                         If oCol.DataType = Type.GetType("System.DateTime") Then
-                            Dim rngCell As Range = owner.oSheet.Cells(1, dt.Columns.IndexOf(oCol) + 1)
+                            Dim rngCell As Range = owner.oSheet.Cells(1, startCol + dt.Columns.IndexOf(oCol))
                             rngCell.EntireColumn.NumberFormat = "dd-mmm-yy"
                         End If
                     Next
