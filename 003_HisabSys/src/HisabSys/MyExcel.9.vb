@@ -58,9 +58,9 @@ Partial Public Class MyExcel
                                 For Each dc As System.Data.DataColumn In dt.Columns
                                     exCol += 1
                                     owner.oSheet.Cells(exStartRow, exCol).Value = dc.ColumnName
-                                    ' The first comparison is against 1, so the start of the
-                                    ' header range stays at column 1 whatever startCol is.
-                                    colName_Start = owner.GetRange(exStartRow, Math.Min(If(colName_Start Is Nothing, 1, colName_Start.Column), exCol))
+                                    ' The header range starts at the first header column
+                                    ' written.
+                                    colName_Start = owner.GetRange(exStartRow, Math.Min(If(colName_Start Is Nothing, exCol, colName_Start.Column), exCol))
                                     If owner.ExportType_v = Exports.eExcel.Using_NoHeader Then
                                         ' exCol 1 is sheet column 1, so this renaming applies only
                                         ' when the headers start there.
@@ -97,10 +97,9 @@ Partial Public Class MyExcel
                                 Dim lstItemLargeNumberValue As New List(Of String)
 
                                 Dim rowCtr As Integer = exStartRow
-                                ' The array is sized from the whole DataTable, not from the
-                                ' filtered count. Rows past bs.Count stay Nothing and are written
-                                ' as blank cells.
-                                Dim matrixData(dt.Rows.Count - 1, dt.Columns.Count - 1) As Object
+                                ' The array is sized from the filtered count, so only the rows
+                                ' kept by the filter are written.
+                                Dim matrixData(bs.Count - 1, dt.Columns.Count - 1) As Object
                                 For iR As Integer = 0 To bs.Count - 1
                                     ' Progress is 100 / bs.Count * iR. With 4 rows it reports 0,
                                     ' 25, 50 and 75, and it never reaches 100.
@@ -149,7 +148,7 @@ Partial Public Class MyExcel
                                 If pastecol <= 0 Then pastecol = 1
                                 ' The last row is rowCtr + rows - 1. For example, data starting at
                                 ' row 2 with 10 rows ends at row 11.
-                                Dim fillEnd As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Cells(rowCtr + dt.Rows.Count - 1, pastecol)
+                                Dim fillEnd As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Cells(rowCtr + bs.Count - 1, pastecol)
                                 Dim range As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Range(fillStart, fillEnd)
                                 ' Assigning the 2-D array writes every cell in one call instead of
                                 ' one call per cell. Array row 0 lands on rowCtr and array column
@@ -161,10 +160,9 @@ Partial Public Class MyExcel
                                 excelDataRange = owner.oSheet.Range(excelRange, fillEnd)
                                 If MyExcel.ScientificFormat_v = False Then
                                     For Each pos As Integer In lstItemLargeNumber
-                                        ' pos is the DataTable column index plus one, counted from
-                                        ' sheet column A. It falls on the data's own column only
-                                        ' when startCol is 1.
-                                        Dim activeCell As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Cells(1, pos)
+                                        ' pos is the DataTable column index plus one, so startCol +
+                                        ' pos - 1 is the data's own sheet column.
+                                        Dim activeCell As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Cells(1, startCol + pos - 1)
                                         Dim idx As Integer = lstItemLargeNumber.IndexOf(pos)
                                         ' The stored value decides the column's format. A column
                                         ' listed from "12345678901" and later updated with
@@ -183,7 +181,7 @@ Partial Public Class MyExcel
                                         ' Only columns typed exactly as DateTime are formatted.
                                         ' Dates held as strings keep their text.
                                         If dc.DataType Is System.Type.GetType("System.DateTime") Then
-                                            Dim activeCell As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Cells(1, dt.Columns.IndexOf(dc) + 1)
+                                            Dim activeCell As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Cells(1, startCol + dt.Columns.IndexOf(dc))
                                             activeCell.EntireColumn.NumberFormat = "dd-mmm-yy"    'yyyy-mm-dd
                                         End If
                                     Next
@@ -197,15 +195,13 @@ Partial Public Class MyExcel
                                     ' End(xlDown) and End(xlToRight) stop at the first blank cell.
                                     ' A gap inside the data places the chart next to the gap, not
                                     ' after the last column.
-                                    Dim lastRow As Long = excelDataRange.Cells.End(Microsoft.Office.Interop.Excel.XlDirection.xlDown).Row
-                                    Dim lastCol As Long = excelDataRange.Cells.End(Microsoft.Office.Interop.Excel.XlDirection.xlToRight).Column
+                                    Dim lastRow As Long = If(excelDataRange, excelRange).Cells.End(Microsoft.Office.Interop.Excel.XlDirection.xlDown).Row
+                                    Dim lastCol As Long = If(excelDataRange, excelRange).Cells.End(Microsoft.Office.Interop.Excel.XlDirection.xlToRight).Column
                                     ' The chart's left edge is nLeftOffset columns to the right of
                                     ' the last filled column.
                                     Dim chartLeft As Double = owner.oSheet.Cells(lastRow, lastCol + nLeftOffset).Left
-                                    ' IIf evaluates both branches, so the xlUp lookup on
-                                    ' excelDataRange runs even when a header exists. nTopOffset is
-                                    ' added only when no header range was recorded.
-                                    Dim chartTop As Double = CType(IIf(Not owner.HeaderRangeLast Is Nothing, owner.HeaderRangeLast.Top, excelDataRange.Cells.End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Top + nTopOffset), Double)
+                                    ' nTopOffset is added only when no header range was recorded.
+                                    Dim chartTop As Double = CType(If(Not owner.HeaderRangeLast Is Nothing, owner.HeaderRangeLast.Top, If(excelDataRange, excelRange).Cells.End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Top + nTopOffset), Double)
                                     Dim chrtobj As Microsoft.Office.Interop.Excel.ChartObject = .Add(chartLeft, chartTop, nWidth, nHeight)
                                     Dim cht As Microsoft.Office.Interop.Excel.Chart = chrtobj.Chart
                                     Dim dataSource As Microsoft.Office.Interop.Excel.Range = owner.oSheet.Range("A1", "d5")
@@ -307,8 +303,7 @@ Partial Public Class MyExcel
             End If
             Dim excelEngine As New MyExcel
             sheetName_v = excelEngine.GetValidSheetName(sheetName)
-            ' The file name comes from sheetName. saveFile joins it to the directory with no
-            ' separator, so the directory must end with "\".
+            ' The file name comes from sheetName. saveFile joins it to the directory.
             fileName_v = excelEngine.GetValidFileName(eExport.Excel2007, sheetName)
             excelEngine = Nothing
             oExcel = New Microsoft.Office.Interop.Excel.Application With {.Visible = False}
@@ -400,7 +395,7 @@ Partial Public Class MyExcel
             Dim directory As String = ""
             directory = filePath_v
             If directory.Contains("\") = False Then directory = SystemData.Master.ExportsPath
-            fileName_v = directory & fileName_v
+            fileName_v = System.IO.Path.Combine(directory, fileName_v)
             ' The existing file is deleted first, so SaveAs writes a new file rather than
             ' replacing one.
             If System.IO.File.Exists(fileName_v) Then
@@ -530,7 +525,7 @@ Partial Public Class MyExcel
                 Case eXlLineStyle.xlDashDot
                     Return Microsoft.Office.Interop.Excel.XlLineStyle.xlDashDot
                 Case eXlLineStyle.xlDashDotDot
-                    Return Microsoft.Office.Interop.Excel.XlLineStyle.xlSlantDashDot
+                    Return Microsoft.Office.Interop.Excel.XlLineStyle.xlDashDotDot
                 Case eXlLineStyle.xlDot
                     Return Microsoft.Office.Interop.Excel.XlLineStyle.xlDot
                 Case eXlLineStyle.xlDouble
