@@ -391,6 +391,7 @@ Partial Public Class MyExcel
             isSaved = File.Exists(exclFileSaveNm)
 
         Catch ex As Exception
+            MyError.ViewSingle(ex, Nothing)
             WaitThermo.UpdateMessage = ex.Message
         Finally
             g.ActiveWindow.WindowState = XlWindowState.xlMaximized
