@@ -22,6 +22,7 @@ Public Class MyWord
                 Clipboard.Clear()
                 Clipboard.SetImage(img)
                 cel.Range.Paste()
+                img.Dispose()
             End If
         End If
     End Sub
@@ -49,8 +50,8 @@ Public Class MyWord
         ' On cancel the name passed in is returned as given.
         If fD.ShowDialog = DialogResult.OK Then
             cDocFileNm = fD.FileName
-            fD.Dispose()
         End If
+        fD.Dispose()
         fD = Nothing
         Return cDocFileNm
     End Function
