@@ -63,7 +63,7 @@ Public Class NullDtPickerCell
         End Try
 
         ' An empty cell holds DBNull, and the control is then cleared.
-        If dateValue Is DBNull.Value Then
+        If dateValue Is DBNull.Value OrElse dateValue Is Nothing Then
             ctl.Value = Nothing
             Exit Sub
         End If
