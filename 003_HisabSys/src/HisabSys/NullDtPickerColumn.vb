@@ -24,9 +24,9 @@ Public Class NullDtPickerColumn
         End Get
 
         Set(ByVal value As DataGridViewCell)
-            ' Passes Nothing, NullDtPickerCell or a base type of it. A class derived from
-            ' NullDtPickerCell is rejected.
-            If (value IsNot Nothing) AndAlso Not value.[GetType]().IsAssignableFrom(GetType(NullDtPickerCell)) Then
+            ' Passes Nothing, NullDtPickerCell or a class derived from it. Any other cell
+            ' type is rejected.
+            If (value IsNot Nothing) AndAlso Not GetType(NullDtPickerCell).IsAssignableFrom(value.[GetType]()) Then
                 Throw New InvalidCastException("Must be a NullDtPickerCell")
             End If
             MyBase.CellTemplate = value
