@@ -128,13 +128,15 @@ Public Class OpacityManager
         ' (0,0,100,40) with loc (2,2) and size (-4,-4) gives (2,2,96,36).
         rect = New Rectangle(rect.X + Loc.X, rect.Y + Loc.Y, rect.Width + _Size.Width, rect.Height + _Size.Height)
 
-        If corners IsNot New CornersProperty(0) Then
-            Using path As GraphicsPath = AdjustRect.GetRoundedRectPath(rect, corners)
-                g.FillPath(New SolidBrush(Color.FromArgb(GetOpacityPercent(), OpacityColor)), path)
-            End Using
-        Else
-            g.FillRectangle(New SolidBrush(Color.FromArgb(GetOpacityPercent(), OpacityColor)), rect)
-        End If
+        Using brush As New SolidBrush(Color.FromArgb(GetOpacityPercent(), OpacityColor))
+            If AdjustByCorners AndAlso Not Object.Equals(corners, New CornersProperty(0)) Then
+                Using path As GraphicsPath = AdjustRect.GetRoundedRectPath(rect, corners)
+                    g.FillPath(brush, path)
+                End Using
+            Else
+                g.FillRectangle(brush, rect)
+            End If
+        End Using
     End Sub
 
     Private Sub OnPaint(ByVal g As Graphics, ByVal baseRect As Rectangle)
