@@ -170,8 +170,8 @@ Public Structure sPeriods
       If (Me.Open_dt.Date = Nothing OrElse Me.Open_dt.Date = oLIB.Dates.DateNull) AndAlso (Me.Close_dt.Date = Nothing OrElse Me.Close_dt.Date = oLIB.Dates.DateNull) Then
         IsCompareValid = True
       Else
-        If Not d1.Date = Nothing OrElse Not d1.Date = oLIB.Dates.DateNull Then
-          If Not d2.Date = Nothing OrElse Not d2.Date = oLIB.Dates.DateNull Then
+        If Not d1.Date = Nothing AndAlso Not d1.Date = oLIB.Dates.DateNull Then
+          If Not d2.Date = Nothing AndAlso Not d2.Date = oLIB.Dates.DateNull Then
             If d2.Date >= d1.Date Then
               If d1.Date <= Me.Open_dt.Date AndAlso d2.Date >= Me.Close_dt.Date Then
                 IsCompareValid = True
