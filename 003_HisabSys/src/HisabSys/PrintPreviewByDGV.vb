@@ -152,7 +152,7 @@ Friend Class PreviewByDgvDOS
                             ' first row of a group starts at the left margin, and the rest
                             ' continue to the right of it.
                             If dgvRow.Tag IsNot pDgvRow Then
-                                iCELLCount += 1
+                                iCELLCount = 1
                                 last_key_head = .Tag.Cells(0).Value.ToString + key
                                 ' Grouped cells start at e.MarginBounds.Left, while the
                                 ' five-argument DrawString starts at
@@ -168,8 +168,8 @@ Friend Class PreviewByDgvDOS
                                 DrawString(e, key + iCPOS.ToString, i_WidthUsed, yPos, iCPOS, dgvRow)
                                 i_WidthUsed += iCPOS * POINTS_PER_CHAR
                                 ' The line advances only once the number of cells drawn equals the
-                                ' parent row's Cells(5) value. iCELLCount is reset only by a row
-                                ' with no Tag, not when a new group starts.
+                                ' parent row's Cells(5) value. iCELLCount restarts at 1 when a new
+                                ' group starts.
                                 If iCELLCount = dgvRow.Tag.Cells(5).Value Then count += 1
                             End If
                         Else
@@ -192,7 +192,7 @@ Friend Class PreviewByDgvDOS
         If Not IsEmpty(EscCode) Then   'If not supplied or unknown Font, defaults to "Normal".
             ' Checks run in order and later ones win. "Compressed" replaces Bold, and "Enlarged"
             ' makes whatever font was chosen so far one point larger and bold.
-            If EscCode.Contains("Bold") Then fntCurr = New Font(fntCurr.FontFamily, fntCurr.Size, FontStyle.Bold)
+            If EscCode.Contains("Bold") AndAlso Not EscCode.Contains("Compressed") AndAlso Not EscCode.Contains("Enlarged") Then fntCurr = New Font(fntCurr.FontFamily, fntCurr.Size, FontStyle.Bold)
             If EscCode.Contains("Compressed") Then fntCurr = oDos.GetNew.FontCompress
             If EscCode.Contains("Enlarged") Then fntCurr = New Font(fntCurr.FontFamily, fntCurr.Size + 1, FontStyle.Bold)
         End If
@@ -222,9 +222,14 @@ Friend Class PreviewByDgvDOS
         Dim rct As Rectangle = GetRect(x, Y, w)
         If r.Cells(0).Value = "BANKLINE" Then
             ' The hatch is filled before the text so the text is drawn on top of it.
-            e.Graphics.FillRectangle(New Drawing2D.HatchBrush(Drawing2D.HatchStyle.BackwardDiagonal, Color.Gray, Color.White), rct) ' TO FILL RECTANGLE
+            Using hb As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.BackwardDiagonal, Color.Gray, Color.White)
+                e.Graphics.FillRectangle(hb, rct) ' TO FILL RECTANGLE
+            End Using
         End If
-        e.Graphics.DrawString(txt, GetFont(r.Cells(ZENVAREX.ColIndx.font).Value), Brushes.Black, rct, sf(cAlign))
+        Dim cFont As String = r.Cells(ZENVAREX.ColIndx.font).Value
+        Dim fnt As Font = GetFont(cFont)
+        e.Graphics.DrawString(txt, fnt, Brushes.Black, rct, sf(cAlign))
+        If Not IsEmpty(cFont) AndAlso (cFont.Contains("Bold") OrElse cFont.Contains("Compressed") OrElse cFont.Contains("Enlarged")) Then fnt.Dispose()
         If r.Cells(0).Value <> "LINE" Then
             'Should be drawn only for NON-LINE
             If is_SUMMARY Then
@@ -306,8 +311,8 @@ Friend Class PreviewByDgvWIN
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
         ' Clear repaints the whole page, so it has to come before any other drawing.
         e.Graphics.Clear(Color.FromArgb(255, 255, 205))
-        e.Graphics.DrawRectangle(Pens.DarkGray, e.MarginBounds)
         e.Graphics.FillRectangle(Brushes.White, e.MarginBounds)
+        e.Graphics.DrawRectangle(Pens.DarkGray, e.MarginBounds)
         Using fnt As Font = New Font("Arial", 9, FontStyle.Italic)
             e.Graphics.DrawString(e.PageSettings.PaperSize.ToString, fnt, Brushes.Blue, e.PageBounds, sf("Center"))
             Dim h As Single = e.Graphics.MeasureString("X", fnt).Height
@@ -392,7 +397,7 @@ Friend Class PreviewByDgvWIN
                     Else
                         If dgvRow.Tag IsNot Nothing Then
                             If dgvRow.Tag IsNot pDgvRow Then
-                                iCELLCount += 1
+                                iCELLCount = 1
                                 last_key_head = .Tag.Cells(0).Value.ToString + key
                                 i_WidthUsed = leftMargin
                                 DrawString(e, last_key_head, i_WidthUsed, yPos, iCPOS, dgvRow)
@@ -486,7 +491,9 @@ Friend Class PreviewByDgvWIN
         ' Width is used as given, with a fixed height of 18. The DOS variant uses 16.
         Dim rct As New RectangleF(x, Y, w, 18)
         If r.Cells(0).Value = "BANKLINE" Then
-            e.Graphics.FillRectangle(New Drawing2D.HatchBrush(Drawing2D.HatchStyle.BackwardDiagonal, Color.Gray, Color.White), rct) ' TO FILL RECTANGLE
+            Using hb As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.BackwardDiagonal, Color.Gray, Color.White)
+                e.Graphics.FillRectangle(hb, rct) ' TO FILL RECTANGLE
+            End Using
         End If
         e.Graphics.DrawString(txt, GetFont(r.Cells(ZENVAREX.ColIndx.font).Value), Brushes.Black, rct, sf(cAlign))
         If r.Cells(0).Value <> "LINE" Then
