@@ -44,9 +44,8 @@ Namespace HisabSys
       End Property
 
       Protected Overrides Sub Paint(g As Graphics, clipBounds As Rectangle, cellBounds As Rectangle, rowIndex As Integer, cellState As DataGridViewElementStates, value As Object, formattedValue As Object, errorText As String, cellStyle As DataGridViewCellStyle, advancedBorderStyle As DataGridViewAdvancedBorderStyle, paintParts As DataGridViewPaintParts)
-        ' Nothing becomes 0 through Convert.ToInt16. A DBNull, or a number outside -32768..32767,
-        ' throws here.
-        If Convert.ToInt16(value) = 0 OrElse value Is Nothing Then value = 0
+        ' Nothing and DBNull become 0.
+        If value Is Nothing OrElse IsDBNull(value) OrElse Convert.ToInt32(value) = 0 Then value = 0
         Dim progressVal As Integer = Convert.ToInt32(value)
         ' e.g. 45 gives 0.45.
         Dim percentage As Single = CSng((progressVal / 100.0F))
@@ -108,19 +107,25 @@ Namespace HisabSys
 
           ' The bar starts 2px in from the top-left and is 5px shorter than the cell. Its width is
           ' 80% of the cell at 100. E.g. 45 in a 100px-wide cell gives 0.45 * 100 * 0.8 = 36px.
-          g.FillRectangle(New SolidBrush(_ProgressBarColor), New Rectangle(cellBounds.X + 2, cellBounds.Y + 2, Convert.ToInt32((percentage * cellBounds.Width * 0.8)), CInt((cellBounds.Height / 1.0 - 5))))
+          Using barBrush As New SolidBrush(_ProgressBarColor)
+            g.FillRectangle(barBrush, New Rectangle(cellBounds.X + 2, cellBounds.Y + 2, Convert.ToInt32((percentage * cellBounds.Width * 0.8)), CInt((cellBounds.Height / 1.0 - 5))))
+          End Using
 
           ' Draw Text in cell in desired row index.
           g.DrawString(progressVal.ToString() & "%", cellStyle.Font, foreColorBrush, posX, posY)
         Else
           ' Draw Text in cell if not other rows
-          If DataGridView.CurrentRow.Index = rowIndex Then
+          If DataGridView.CurrentRow IsNot Nothing AndAlso DataGridView.CurrentRow.Index = rowIndex Then
             ' Negative values draw no bar, only the text. On the current row, that text uses the
             ' selection fore colour.
-            g.DrawString(progressVal.ToString() & "%", cellStyle.Font, New SolidBrush(cellStyle.SelectionForeColor), posX, posY)
+            Using selBrush As New SolidBrush(cellStyle.SelectionForeColor)
+              g.DrawString(progressVal.ToString() & "%", cellStyle.Font, selBrush, posX, posY)
+            End Using
           Else : g.DrawString(progressVal.ToString() & "%", cellStyle.Font, foreColorBrush, posX, posY)
           End If
         End If
+        backColorBrush.Dispose()
+        foreColorBrush.Dispose()
       End Sub
 
 
