@@ -69,8 +69,8 @@ Public Class ProgressThread
     ''' <param name="message">The message which will be displayed as start of the task.</param>
     Public Sub [Start](Optional ByVal argument As Object = Nothing, Optional ByVal message As String = "")
 
-        ' A second call while a task is running is ignored. The flag is set only once the worker
-        ' thread begins, not here.
+        ' A second call while a task is running is ignored. The flag is set here, just before the
+        ' worker thread starts.
         If isProcessRunning Then Return
 
         nThreadId = THREAD_INVALID
@@ -101,6 +101,7 @@ Public Class ProgressThread
         i = 0
         If AutoCounter Then Timer1.Start()
         Dim execThread = New Thread(Sub()
+                                        nThreadId = Thread.CurrentThread.ManagedThreadId
                                         Me.isProcessRunning = True
                                         startTime = DateTime.Now
                                         Me.DoWork()
@@ -132,9 +133,10 @@ Public Class ProgressThread
                                         ' before the label text and parent form are restored.
                                         OnTaskFinishAfter(New EventArgs)
                                     End Sub)
+        Me.isProcessRunning = True
         execThread.Start()
-        ' The worker can build its ProgressEventArgs before this assignment, so TaskManaged
-        ' handlers must accept THREAD_INVALID as the thread id.
+        ' The worker records its own id before building its ProgressEventArgs, so this
+        ' assignment only repeats it.
         If execThread.IsAlive Then nThreadId = execThread.ManagedThreadId
     End Sub
 
@@ -165,9 +167,9 @@ Public Class ProgressThread
             cancel = e.Cancel
             OnTaskFinish(New ProgressFinishEventArgs(_Result, ex, errors_v, e.Cancel))
         Finally
-            ' On a failure TaskFinish fires twice: first from the Catch with the exception, then
-            ' from here with Nothing. On success it fires once, from here.
-            OnTaskFinish(New ProgressFinishEventArgs(_Result, Nothing, errors_v, e.Cancel))
+            ' On a failure TaskFinish fires once, from the Catch with the exception. On success it
+            ' fires once, from here.
+            If _Error Is Nothing Then OnTaskFinish(New ProgressFinishEventArgs(_Result, Nothing, errors_v, e.Cancel))
         End Try
         Return _Result
     End Function
