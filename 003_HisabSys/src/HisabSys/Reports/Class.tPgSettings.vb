@@ -375,6 +375,7 @@ Namespace HisabSys.Reports
                     Dim location As PointF = New PointF(e.MarginBounds.Left, e.MarginBounds.Bottom - Bound.Height)
                     Dim r As New RectangleF(e.MarginBounds.Left, e.MarginBounds.Bottom - Bound.Height, e.MarginBounds.Width, Bound.Height)
                     e.Graphics.DrawString(PTOAttribs.Text, fnt, Brushes.Black, r, StringAlign.GetStringFormat(PTOAttribs.Align))
+                    fnt.Dispose()
                 End If
             End If
         End Sub
