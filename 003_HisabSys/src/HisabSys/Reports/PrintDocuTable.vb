@@ -274,9 +274,12 @@ Friend Class PrintDocuTable : Inherits PrintBase
                                     Dim sf1 As StringFormat = .Sf
 
                                     Dim rectF1 As New RectangleF(.X, Y, .W, 80)
-                                    e.Graphics.DrawString(.Text, font1, New SolidBrush(.Color), rectF1, sf1)
+                                    Using br As New SolidBrush(.Color)
+                                        e.Graphics.DrawString(.Text, font1, br, rectF1, sf1)
+                                    End Using
                                 Else
                                     '#DocuTable #IsForColumn
+                                    Dim MaxHt2 As Integer = Y
                                     For Each Col2 As tDocuLines In pdt.Cols
                                         With Col2
 
@@ -294,15 +297,18 @@ Friend Class PrintDocuTable : Inherits PrintBase
                                             e.Graphics.MeasureString(.Text, font1, New SizeF(.W, 50), sf1, charFitted1, LineCount1)
 
                                             Dim rectF1 As New RectangleF(.X, Y, .W, 80)
-                                            e.Graphics.DrawString(.Text, font1, New SolidBrush(.Color), rectF1, sf1)
+                                            Using br As New SolidBrush(.Color)
+                                                e.Graphics.DrawString(.Text, font1, br, rectF1, sf1)
+                                            End Using
 
                                             ' Each row already gets gLINE_HT, so only the extra
                                             ' height of the wrapped lines is added. Example: 3
                                             ' lines at font height 16 give 48 - 20 = 28 more, and
                                             ' the row takes 48 in all.
-                                            If LineCount1 > 1 Then Y += (LineCount1 * font1.Height - gLINE_HT)
+                                            If LineCount1 > 1 Then MaxHt2 = Math.Max(MaxHt2, Y + (LineCount1 * font1.Height - gLINE_HT))
                                         End With
                                     Next
+                                    Y = MaxHt2
                                 End If
                             End With
                         Next
@@ -326,7 +332,9 @@ Friend Class PrintDocuTable : Inherits PrintBase
 
                         Dim rectF1 As New RectangleF(X1, Y, pageWidth, 80)
                         rectF1 = New RectangleF(docuTable.X, Y, docuTable.W, 80)
-                        e.Graphics.DrawString(SS, font1, New SolidBrush(colo), rectF1, sf1)
+                        Using br As New SolidBrush(colo)
+                            e.Graphics.DrawString(SS, font1, br, rectF1, sf1)
+                        End Using
                     End With
                 End If
 
@@ -351,7 +359,9 @@ Friend Class PrintDocuTable : Inherits PrintBase
                         e.Graphics.MeasureString(Col1.Text, font1, New SizeF(Col1.W, 50), sf1, charFitted1, LineCount1)
                         Dim rectF1 As New RectangleF(.X, Y, .W, 80)
 
-                        e.Graphics.DrawString(SS, font1, New SolidBrush(colo), rectF1, sf1)
+                        Using br As New SolidBrush(colo)
+                            e.Graphics.DrawString(SS, font1, br, rectF1, sf1)
+                        End Using
                         ' Same rule as the repeat rows. Each cell's height is measured from the
                         ' row's starting Y, so cells in one row never push each other down.
                         If LineCount1 > 1 Then strHt += (LineCount1 * font1.Height - gLINE_HT)
@@ -363,9 +373,9 @@ Friend Class PrintDocuTable : Inherits PrintBase
                 Y = Math.Max(Y, MaxHt1)
 
                 Dim pgs As Printing.PageSettings = e.PageSettings
-                ' Breaks at 95% of the usable bottom. Example: height 1100 and bottom margin 100
-                ' break once Y passes 950.
-                If Y > 0.95 * (pgs.PaperSize.Height - pgs.Margins.Bottom) Then
+                ' Breaks at 95% of the usable bottom while rows remain. Example: height 1100 and
+                ' bottom margin 100 break once Y passes 950.
+                If Y > 0.95 * (pgs.PaperSize.Height - pgs.Margins.Bottom) AndAlso read_line < pdDocuTable.Count - 1 Then
                     e.HasMorePages = True : IsCurPageCompleted_v = True
 
                     If Y + gLINE_HT < pgs.PaperSize.Height Then
@@ -379,8 +389,9 @@ Friend Class PrintDocuTable : Inherits PrintBase
                             e.Graphics.DrawString(cText2, PgSettings.printFont, Brushes.Black, CSng(pgs.Margins.Right), CSng(Y))
                         End If
                     End If
-                    ' read_line is not advanced before leaving. The next page resumes at this same
-                    ' row, after the repeat rows.
+                    ' read_line moves past this row, already drawn here. The next page resumes at
+                    ' the following row, after the repeat rows.
+                    read_line += 1
                     Exit Sub
 
                 End If
