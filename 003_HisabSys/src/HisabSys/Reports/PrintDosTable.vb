@@ -102,7 +102,7 @@ Class PrintDosTable : Inherits PrintBase
                 LineEjector_v = nLineEjector
                 If PgSettings Is Nothing Then PgSettings = New tPgSettings
                 '----OPEN the File in ANSI -------------
-                cFileNm = txtFile.Replace(".", "_x.")
+                cFileNm = IO.Path.Combine(IO.Path.GetDirectoryName(txtFile), IO.Path.GetFileName(txtFile).Replace(".", "_x."))
                 FileNoV = FreeFile()
                 FileOpen(FileNoV, cFileNm, OpenMode.Output)
 
@@ -126,6 +126,7 @@ Class PrintDosTable : Inherits PrintBase
                 ' bCustom is passed as Not bPrint, so a preview always opens the custom form and a
                 ' print always takes the timer-driven path.
                 DosTablePrint(txtFile, PgSettings, Not bPrint, bPrint)
+                If FileNoV > 0 Then FileClose(FileNoV) : FileNoV = -1
 
             End If
         End If
@@ -199,7 +200,7 @@ Class PrintDosTable : Inherits PrintBase
                                 End Try
                             End If
                             Dim sTmpFile As String = txtFile
-                            sTmpFile = sTmpFile.Replace(".", "_x.")
+                            sTmpFile = IO.Path.Combine(IO.Path.GetDirectoryName(sTmpFile), IO.Path.GetFileName(sTmpFile).Replace(".", "_x."))
                             If IO.File.Exists(sTmpFile) Then
                                 Try
                                     IO.File.Delete(sTmpFile)
@@ -218,7 +219,7 @@ Class PrintDosTable : Inherits PrintBase
                                 ppd.UseAntiAlias = True
                                 pDosRefPREVER = ppd
 
-                                cDosRefTxtFileCreated = txtFile.Replace(".", "_x.")
+                                cDosRefTxtFileCreated = IO.Path.Combine(IO.Path.GetDirectoryName(txtFile), IO.Path.GetFileName(txtFile).Replace(".", "_x."))
                                 ' The timer starts before ShowDialog because ShowDialog blocks
                                 ' until the dialog closes. The tick handler then closes the dialog
                                 ' through pDosRefPREVER.
@@ -372,15 +373,20 @@ Class PrintDosTable : Inherits PrintBase
         If isPreview Then
             ' The mode and pitch marker is drawn in the preview only and never reaches the text
             ' file.
-            e.Graphics.DrawString("(" & dsZ & ")" + IIf(Pitch_v = eDotPitch.CPI12, "12cpi", _
-                  IIf(Pitch_v = eDotPitch.CPI15, "15cpi", _
-                  IIf(Pitch_v = eDotPitch.CPI17, "cmp", ""))), _
-                  New Font(PgSettings.printFont.FontFamily, PgSettings.printFont.Size * 1.25), Brushes.Red, _
-                  e.PageBounds.Left + 17, 0 * PG_ONE36thLINE, sFormat3)
-            If HisabSys.SystemData.Master.z_user Then _
-                e.Graphics.DrawString("PW=" & actW.ToString, _
-                  New Font(PgSettings.printFont.FontFamily, PgSettings.printFont.Size), Brushes.Red, _
-                  e.PageBounds.Left + 17, 20, sFormat3)
+            Using fntMode As New Font(PgSettings.printFont.FontFamily, PgSettings.printFont.Size * 1.25)
+                e.Graphics.DrawString("(" & dsZ & ")" + IIf(Pitch_v = eDotPitch.CPI12, "12cpi", _
+                      IIf(Pitch_v = eDotPitch.CPI15, "15cpi", _
+                      IIf(Pitch_v = eDotPitch.CPI17, "cmp", ""))), _
+                      fntMode, Brushes.Red, _
+                      e.PageBounds.Left + 17, 0 * PG_ONE36thLINE, sFormat3)
+            End Using
+            If HisabSys.SystemData.Master.z_user Then
+                Using fntPw As New Font(PgSettings.printFont.FontFamily, PgSettings.printFont.Size)
+                    e.Graphics.DrawString("PW=" & actW.ToString, _
+                      fntPw, Brushes.Red, _
+                      e.PageBounds.Left + 17, 20, sFormat3)
+                End Using
+            End If
         End If
 
         '*****************************************************
@@ -752,7 +758,7 @@ Class PrintDosTable : Inherits PrintBase
 
     ''' <summary>
     ''' Ticks do nothing until bEndPrint is set. After that, the timer stops, the preview closes,
-    ''' and the _x file is sent to DOS printing and deleted. Errors from both steps are swallowed.
+    ''' and the _x file is sent to DOS printing and deleted. A printing error is shown; a delete error is swallowed.
     ''' </summary>
     Private Sub tDosPrint_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         If bEndPrint Then
@@ -762,6 +768,7 @@ Class PrintDosTable : Inherits PrintBase
                 Try
                     TextFile.PrintDos(cDosRefTxtFileCreated, True)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
 
             End If
