@@ -124,10 +124,12 @@ Partial Class PrintImageFile : Inherits PrintBase : Implements IDisposable
             ' The caller's image becomes bmp and is disposed by Dispose, so the caller should not
             ' dispose it too. Assigning an Image to a Bitmap field fails for non-bitmap images,
             ' and the Catch below shows that message.
-            bmp = img
                 If PgSettings Is Nothing Then PgSettings = New tPgSettings
                 PgSettings_v = PgSettings
              Try
+                Dim newBmp As Bitmap = img
+                If bmp IsNot Nothing AndAlso bmp IsNot newBmp Then bmp.Dispose()
+                bmp = newBmp
                 ' --2013 v3--Here onwards source /codes from the Microsoft article: Printing Images
                 Try
                 Dim pd As New Printing.PrintDocument()
@@ -212,10 +214,10 @@ Partial Class PrintImageFile : Inherits PrintBase : Implements IDisposable
                 e.HasMorePages = False
             Else 
                 Dim src As New Rectangle(e.MarginBounds.Left, e.MarginBounds.Top, e.MarginBounds.Width, e.MarginBounds.Height)
-                ' This is rounded to the nearest whole number, not truncated. For example, a
+                ' This is rounded to the nearest whole number, not truncated, and is at least one. For example, a
                 ' picture 2000 wide on paper 850 wide gives 2.35, so two tiles across.
-                Dim WiParts As Integer = bmp.Size.Width / e.PageSettings.PaperSize.Width
-                Dim HiParts As Integer = bmp.Size.Height / e.PageSettings.PaperSize.Height : Dim totPgs As Integer = HiParts * WiParts
+                Dim WiParts As Integer = Math.Max(1, CInt(bmp.Size.Width / e.PageSettings.PaperSize.Width))
+                Dim HiParts As Integer = Math.Max(1, CInt(bmp.Size.Height / e.PageSettings.PaperSize.Height)) : Dim totPgs As Integer = HiParts * WiParts
 
                 Dim unit As GraphicsUnit = GraphicsUnit.Pixel ' Drawing section
 
