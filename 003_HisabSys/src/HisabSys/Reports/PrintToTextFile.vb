@@ -80,11 +80,19 @@ Friend Class PrintToTextFile
                                 ppd.UseAntiAlias = True
                                 ppd.ShowDialog()
 
-                                ' The preview has closed by this point, so the report file is no
-                                ' longer needed. A failed delete is ignored.
+                                ' The preview has closed by this point, so the report file and its
+                                ' copy are no longer needed. A failed delete is ignored.
                                 If System.IO.File.Exists(txtFile) Then
                                     Try
                                         System.IO.File.Delete(txtFile)
+                                    Catch ex As Exception
+
+                                    End Try
+                                End If
+
+                                If System.IO.File.Exists(GetCopyFilePath(txtFile)) Then
+                                    Try
+                                        System.IO.File.Delete(GetCopyFilePath(txtFile))
                                     Catch ex As Exception
 
                                     End Try
@@ -124,8 +132,8 @@ Friend Class PrintToTextFile
 
                             Dim cFileNo As String = txtFile
                             ' This uses the same naming rule as the page handler: "rep.txt"
-                            ' becomes "rep_x.txt". Every dot is replaced, not just the last one.
-                            cFileNo = cFileNo.Replace(".", "_x.")
+                            ' becomes "rep_x.txt". Every dot in the file name is replaced, not just the last one.
+                            cFileNo = GetCopyFilePath(cFileNo)
 
                             If IO.File.Exists(cFileNo) Then
                                 Try
@@ -166,7 +174,7 @@ Friend Class PrintToTextFile
                             End If
 
                             Dim cFileNoV = txtFile
-                            cFileNoV = cFileNoV.Replace(".", "_x.")
+                            cFileNoV = GetCopyFilePath(cFileNoV)
 
                             If IO.File.Exists(cFileNoV) Then
                                 Try
@@ -181,9 +189,11 @@ Friend Class PrintToTextFile
                     End If
 
                 Finally
-                    ' Closes the reader if the page handler left it open, for example when the
-                    ' preview is closed before the last page.
+                    ' Closes the reader and the copy file if the page handler left them open, for
+                    ' example when the preview is closed before the last page.
                     If streamToPrint Is Nothing = False Then streamToPrint.Close()
+                    streamToPrint = Nothing
+                    If FileNoV > 0 Then FileClose(FileNoV) : FileNoV = -1
                 End Try
 
 #If Not Debug Then
@@ -247,6 +257,14 @@ Friend Class PrintToTextFile
         Return cPgNo
     End Function
 
+    ''' <summary>
+    ''' Gives the copy file path: each dot in the file name becomes "_x.", so "rep.txt" becomes
+    ''' "rep_x.txt". The folder part is kept as it is.
+    ''' </summary>
+    Private Function GetCopyFilePath(ByVal cFile As String) As String
+        Return IO.Path.Combine(IO.Path.GetDirectoryName(cFile), IO.Path.GetFileName(cFile).Replace(".", "_x."))
+    End Function
+
     Private Function GetDosPgNoFormated() As String
 
         ' Prefix "Page" on page 3 gives "Page 3". With an empty prefix, no space is added.
@@ -290,6 +308,8 @@ Friend Class PrintToTextFile
                     ppd = Nothing
                 Finally
                     If streamToPrint Is Nothing = False Then streamToPrint.Close()
+                    streamToPrint = Nothing
+                    If FileNoV > 0 Then FileClose(FileNoV) : FileNoV = -1
                 End Try
 
 #If Not Debug Then
@@ -331,7 +351,7 @@ Friend Class PrintToTextFile
         ' until the end of the file is reached.
         If streamToPrint Is Nothing Then
             Dim cDocNm As String = sender.DocumentName
-            cFileNm = cDocNm.Replace(".", "_x.")
+            cFileNm = GetCopyFilePath(cDocNm)
             FileNoV = FreeFile()
             FileOpen(FileNoV, cFileNm, OpenMode.Output)
             streamToPrint = New IO.StreamReader(cDocNm)
@@ -355,10 +375,17 @@ Friend Class PrintToTextFile
             ' because pgCount cannot be 0.
             If nLnsLeftInLastPge < nSummaryBand AndAlso TotalPossiblePages - 1 = pgCount Then
 
-                If i > LinesPerPage - (nSummaryBand - nLnsLeftInLastPge) Then
+                ' A bottom page number keeps the last line, so the padding ends one line earlier.
+                Dim nPadEnd As Integer = LinesPerPage
+                Select Case PgSettings.AutoPgNo.Align
+                    Case eAutoPgnoAlign.BottomLeft, eAutoPgnoAlign.BottomCenter, eAutoPgnoAlign.BottomRight
+                        nPadEnd -= 1
+                End Select
+
+                If i >= nPadEnd - (nSummaryBand - nLnsLeftInLastPge) Then
 
                     ' This loops nSummaryBand - nLnsLeftInLastPge times. For example, with a band
-                    ' of 15 and 10 lines left, 5 blank lines are written once i passes 55. The
+                    ' of 15 and 10 lines left, 5 blank lines are written once i reaches 55. The
                     ' copy file receives the same blanks.
                     For j = 1 To LinesPerPage - (LinesPerPage - (nSummaryBand - nLnsLeftInLastPge))
                         y = nTopMargin + i * PgSettings.printFont.GetHeight(e.Graphics)
@@ -367,7 +394,8 @@ Friend Class PrintToTextFile
                         PrintLine(FileNoV, "")
                     Next
 
-                    Exit While
+                    ' The next pass draws a bottom page number on the last line, or ends the page.
+                    Continue While
                 End If
 
             End If
