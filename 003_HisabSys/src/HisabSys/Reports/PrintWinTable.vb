@@ -315,7 +315,9 @@ Namespace HisabSys.Reports
                         .Font = WinTableRef.PageTopText.Font
                     End With
                     Dim r As New RectangleF(Left, Top, tdTemp.PgWidth, e.Graphics.MeasureString(tdTemp.Text, tdTemp.Font).Height)
-                    e.Graphics.DrawString(tdTemp.Text, tdTemp.Font, New SolidBrush(tdTemp.Color), r, tdTemp.Sf)
+                    Using brshTop As New SolidBrush(tdTemp.Color)
+                        e.Graphics.DrawString(tdTemp.Text, tdTemp.Font, brshTop, r, tdTemp.Sf)
+                    End Using
                 End If
                 ' Clearing the flag limits the repeats to once per page.
                 IsCurPageCompleted_v = False
@@ -372,7 +374,7 @@ Namespace HisabSys.Reports
                                         Dim colBlock As ColumnBlockInfo = WinTableRef.FindInColumnBlocks(oLinkToVL_Strt)
                                         If Not colBlock Is Nothing Then
                                             If Not colBlock.RowLast Is Nothing Then
-                                                If Not colBlock.RowLast Is oLinkToVL_Strt Then
+                                                If Not colBlock.RowLast Is oLinkToVL_Strt AndAlso Not oLinkToVL_End.Cols.Contains(colBlock.RowLast) Then
                                                     oLinkToVL_End.Cols.Add(colBlock.RowLast)
                                                 End If
                                             End If
@@ -597,9 +599,9 @@ L_1:
                     If curRow.IsMasterSum Then
                         ' A master sum row forces a page break once Y passes the printable share
                         ' of the margin height. With the numbers above, that is Y > 0.96 * 900 =
-                        ' 864. The running total is drawn first. Y counts from the page top, while
-                        ' the limit counts only the margin height.
-                        If Y > ((nPercentagePrintableArea / 100) * e.MarginBounds.Height) Then
+                        ' 864 below the top margin. The running total is drawn first. Y and the
+                        ' limit both count from the page top.
+                        If Y > e.MarginBounds.Top + ((nPercentagePrintableArea / 100) * e.MarginBounds.Height) Then
                             PrintRunningTotal(e, nPixelRunTotalLoc)
                             PrintWhereMorePage(e)
                             e.HasMorePages = True
