@@ -120,7 +120,7 @@ Namespace HisabSys.Reports
         ''' Fields are read by offset, so none may be added, removed or reordered. dmFields marks
         ''' which members the driver should honour.
         ''' </summary>
-        <StructLayout(LayoutKind.Sequential)> _
+        <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)> _
         Friend Structure structDevMode
             <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=32)> _
             Public dmDeviceName As String
