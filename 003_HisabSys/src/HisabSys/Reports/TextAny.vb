@@ -172,13 +172,6 @@ Public Class TextAny
         If cTxt.Length > 0 Then
 
             Dim objLPrint As New LPrinter
-            ' Chr(12) is the ASCII form feed. A failed Open only shows a message, and the method
-            ' still goes on to the printer checks below.
-            If objLPrint.Open(cTxt) Then
-                objLPrint.Print(Chr(12))
-            Else
-                MessageBox.Show("DOS fail!")
-            End If
 
             ' The printer the user chooses is kept in the shared Printer.LptPrinterName, so later
             ' calls skip the dialog. Cancelling leaves the name empty and falls through to the "No
@@ -187,9 +180,16 @@ Public Class TextAny
                 If objLPrint.ChoosePrinter Then Printer.LptPrinterName = objLPrint.PrinterName
             End If
 
+            ' Chr(12) is the ASCII form feed. A failed Open shows a message and ends the method.
+            If Printer.LptPrinterName.Length > 0 AndAlso Not objLPrint.Open(cTxt) Then
+                MessageBox.Show("DOS fail!")
+                Exit Sub
+            End If
+
             If Printer.LptPrinterName.Length > 0 Then
                 If Printer.IsPrinterON Then
                     objLPrint.Print(cTxt)
+                    objLPrint.Print(Chr(12))
                 Else
                     MessageBox.Show("Please attach/on your lpt printer first.", "DOS Print fail!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
