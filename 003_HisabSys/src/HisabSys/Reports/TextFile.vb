@@ -272,9 +272,9 @@ Public Class TextFile
                 If Mid(Printer.LptPrinterName.ToString.Trim, 1, 2) = "\\" Then
 
                     Dim cNewFile As String = txtFile
-                    ' Every dot in the path is replaced, not only the one before the extension.
-                    ' For example, "C:\Rep.2\a.txt" becomes "C:\Rep_x.2\a_x.txt".
-                    cNewFile = cNewFile.Replace(".", "_x.")
+                    ' Every dot in the file name is replaced, while the folder part is kept as is.
+                    ' For example, "C:\Rep.2\a.txt" becomes "C:\Rep.2\a_x.txt".
+                    cNewFile = Path.Combine(Path.GetDirectoryName(txtFile), Path.GetFileName(txtFile).Replace(".", "_x."))
                     ' Falls back to the original file when no "_x" companion exists.
                     If Not File.Exists(cNewFile) Then
                         cNewFile = txtFile
@@ -312,7 +312,7 @@ Public Class TextFile
                     If Printer.IsPrinterON Then
 
                         Dim cNewFile As String = txtFile
-                        cNewFile = cNewFile.Replace(".", "_x.")
+                        cNewFile = Path.Combine(Path.GetDirectoryName(txtFile), Path.GetFileName(txtFile).Replace(".", "_x."))
                         If Not File.Exists(cNewFile) Then
                             cNewFile = txtFile
                         End If
