@@ -617,6 +617,7 @@ Public Class ToExcel
                 ' column order follows what the user sees, not the grid's column order.
                 Dim listDisplayingCols As DataGridViewColumnCollection = GetColumnByDisplayOrder(dgv)
 
+                cLastTransitVal = Nothing
                 Dim iarr As Integer = 0
                 For Each c As DataGridViewColumn In listDisplayingCols
                     ' Columns 5 pixels wide or narrower are treated as hidden: no header is
@@ -674,14 +675,12 @@ Public Class ToExcel
                         ' to hide it still highlights its row.
                         If BooleanFieldName.Length > 0 Then
                             If BooleanFieldName.ToLower = c.Name.ToLower Then
-                                If d.Value = True Then
+                                If Not IsDBNull(d.Value) AndAlso d.Value = True Then
                                     If BooleanFieldToFullRow Then
                                         .Rows(j + iRow).Font.Bold = True
-                                        ' Full-row fill covers columns 1 through the flag column
-                                        ' only, not the whole row. With the flag column at display
-                                        ' position 3 (icol = 2), cells A to C are filled, while
-                                        ' the Bold above applies to the entire sheet row.
-                                        For k As Integer = 1 To icol + iColIndex
+                                        ' Full-row fill covers every exported column, matching
+                                        ' the Bold above, which applies to the entire sheet row.
+                                        For k As Integer = 1 To listDisplayingCols.Count - 1 + iColIndex
                                             .Cells(j + iRow, k).Interior.Color = GetColor(BooleanFieldBColor)
                                         Next
                                     Else
@@ -702,10 +701,10 @@ Public Class ToExcel
                                     ' The group value is compared with the previous row's value,
                                     ' so the first row is highlighted unless it matches the
                                     ' starting value. The comparison is late-bound on Object.
-                                    If cLastTransitVal <> d.Value Then
+                                    If CBool(If(IsDBNull(d.Value) OrElse IsDBNull(cLastTransitVal), Not Object.Equals(cLastTransitVal, d.Value), cLastTransitVal <> d.Value)) Then
                                         If TransitToFullRow Then
                                             .Rows(j + iRow).Font.Bold = True
-                                            For k As Integer = 1 To icol + iColIndex
+                                            For k As Integer = 1 To listDisplayingCols.Count - 1 + iColIndex
                                                 .Cells(j + iRow, k).Interior.Color = GetColor(TransitFieldBColor)
                                             Next
                                         Else
@@ -763,8 +762,8 @@ Public Class ToExcel
     End Sub
 
     ''' <summary>
-    ''' This field is shared across calls and never reset, so a later export on the same instance
-    ''' compares its first row against the last group value of the previous export.
+    ''' This field is shared across calls and is reset at the start of each grid export, so each
+    ''' export compares its first row against the starting value.
     ''' </summary>
     Dim cLastTransitVal As Object = Nothing
     ''' <summary>
