@@ -288,13 +288,14 @@ Friend Class WTExcel
                 ' The bitmap goes through the clipboard, replacing what the user had there; the
                 ' calling thread must be STA.
                 Clipboard.SetDataObject(b, True)
-                oSheet.Paste(cel, b)
+                oSheet.Paste(cel)
                 If Not IsEmpty(dc.Text) Then
                     cel.VerticalAlignment = Microsoft.Office.Interop.Excel.XlVAlign.xlVAlignTop
                 End If
 
                 ' The bitmap's pixel height is used directly as the row height in points.
                 Dim vH As Integer = b.Height
+                b.Dispose()
                 If vH > 400 Then vH = 405
                 cel.Rows.RowHeight = vH
             End If
@@ -364,7 +365,7 @@ Friend Class tVerticalLine
                 Dim isNotEqual As Boolean = False
                 isNotEqual = pgs.Contains("NOT")
 
-                ' NOT is stripped here and inverts the result for lists and single numbers; the
+                ' NOT is stripped here and inverts the result for lists, ranges and single numbers; the
                 ' range path strips it again on its own.
                 If isNotEqual Then pgs = pgs.Replace("NOT", "")
 
@@ -377,6 +378,7 @@ Friend Class tVerticalLine
                     If isNotEqual Then isOk = Not isOk
                 ElseIf pgs.Contains("-") Then
                     isOk = isValidPgRange(pgCount)
+                    If isNotEqual Then isOk = Not isOk
                 Else
                     If IsNumeric(pgs) Then
                         isOk = (Val(pgs) = pgCount)
