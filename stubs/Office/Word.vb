@@ -149,6 +149,8 @@ Namespace Microsoft.Office.Interop.Word
         Public ReadOnly Property Font As New Font
         Public ReadOnly Property ParagraphFormat As New ParagraphFormat
         Public ReadOnly Property InlineShapes As New InlineShapes
+        ''' <summary>The table cells in the range; a range made outside a table holds none.</summary>
+        Public ReadOnly Property Cells As New List(Of Cell)
 
         ''' <summary>Pastes the clipboard: a picture becomes an inline shape, text becomes the range text.</summary>
         Public Sub Paste()
@@ -171,7 +173,7 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
     End Class
 
-    ''' <summary>A table cell. An interface, as in Word, so a Range may be passed where a Cell is asked for.</summary>
+    ''' <summary>A table cell. An interface, as in Word.</summary>
     Public Interface Cell
         ReadOnly Property Range As Range
         ReadOnly Property Borders As Borders
@@ -232,7 +234,7 @@ Namespace Microsoft.Office.Interop.Word
     ''' <summary>Tables and paragraphs are made when first reached by position.</summary>
     Public Class Document
         Private ReadOnly ranges As New Dictionary(Of String, Range)
-        Public ReadOnly Property Paragraph As New Paragraphs
+        Public ReadOnly Property Paragraphs As New Paragraphs
         Public ReadOnly Property Tables As New Tables
         Public ReadOnly Property PageSetup As New PageSetup
 
@@ -264,11 +266,6 @@ Namespace Microsoft.Office.Interop.Word
             If Not ranges.ContainsKey(k) Then ranges(k) = New Range
             Return ranges(k)
         End Function
-
-        ''' <summary>Puts an object (a picture or text) into the given range.</summary>
-        Public Sub Paste(ByVal Range As Range, ByVal Item As Object)
-            Range.PasteObject(Item)
-        End Sub
     End Class
 
 End Namespace

@@ -139,10 +139,12 @@ Namespace HisabSys.Reports
                     CellWidth = Word.WdLineWidth.wdLineWidth225pt
                 Else : CellWidth = Word.WdLineWidth.wdLineWidth050pt
                 End If
-                DrawCellBorderTop(dc, cel, CellStyle, CellWidth)
-                DrawCellBorderBottom(dc, cel, CellStyle, CellWidth)
-                DrawCellBorderLeft(dc, cel, CellStyle, CellWidth)
-                DrawCellBorderRight(dc, cel, CellStyle, CellWidth)
+                For Each rngCel As Word.Cell In cel.Cells
+                    DrawCellBorderTop(dc, rngCel, CellStyle, CellWidth)
+                    DrawCellBorderBottom(dc, rngCel, CellStyle, CellWidth)
+                    DrawCellBorderLeft(dc, rngCel, CellStyle, CellWidth)
+                    DrawCellBorderRight(dc, rngCel, CellStyle, CellWidth)
+                Next
             End If
         End Sub
         'drawing border
@@ -153,6 +155,7 @@ Namespace HisabSys.Reports
                 Case eCellBorder.Top, eCellBorder.TopBottom, eCellBorder.Grid, eCellBorder.TopBottomLeft, _
                 eCellBorder.TopBottomRight, eCellBorder.LeftTop, eCellBorder.RightTop, eCellBorder.LeftTopRight
                     cel.Borders(Word.WdBorderType.wdBorderTop).LineStyle = lineStyl
+                    cel.Borders(Word.WdBorderType.wdBorderTop).LineWidth = lineWt
                     cel.Borders(Word.WdBorderType.wdBorderTop).Color = RGB(dc.CellBorderColo.R, dc.CellBorderColo.G, dc.CellBorderColo.B)
             End Select
         End Sub
@@ -163,6 +166,7 @@ Namespace HisabSys.Reports
                 Case eCellBorder.Bottom, eCellBorder.TopBottom, eCellBorder.Grid, eCellBorder.TopBottomLeft, _
                eCellBorder.TopBottomRight, eCellBorder.LeftBottom, eCellBorder.RightBottom, eCellBorder.LeftBottomRight
                     cel.Borders(Word.WdBorderType.wdBorderBottom).LineStyle = lineStyl
+                    cel.Borders(Word.WdBorderType.wdBorderBottom).LineWidth = lineWt
                     cel.Borders(Word.WdBorderType.wdBorderBottom).Color = RGB(dc.CellBorderColo.R, dc.CellBorderColo.G, dc.CellBorderColo.B)
             End Select
         End Sub
@@ -173,6 +177,7 @@ Namespace HisabSys.Reports
                 Case eCellBorder.Left, eCellBorder.LeftRight, eCellBorder.Grid, eCellBorder.TopBottomLeft, eCellBorder.FirstLeftRightAll, _
                     eCellBorder.LeftTop, eCellBorder.LeftBottom, eCellBorder.LeftTopRight, eCellBorder.LeftBottomRight
                     cel.Borders(Word.WdBorderType.wdBorderLeft).LineStyle = lineStyl
+                    cel.Borders(Word.WdBorderType.wdBorderLeft).LineWidth = lineWt
                     cel.Borders(Word.WdBorderType.wdBorderLeft).Color = RGB(dc.CellBorderColo.R, dc.CellBorderColo.G, dc.CellBorderColo.B)
             End Select
         End Sub
@@ -183,6 +188,7 @@ Namespace HisabSys.Reports
                 Case eCellBorder.Right, eCellBorder.LeftRight, eCellBorder.Grid, eCellBorder.TopBottomRight, eCellBorder.FirstLeftRightAll, _
                 eCellBorder.RightTop, eCellBorder.RightBottom, eCellBorder.LeftTopRight, eCellBorder.LeftBottomRight
                     cel.Borders(Word.WdBorderType.wdBorderRight).LineStyle = lineStyl
+                    cel.Borders(Word.WdBorderType.wdBorderRight).LineWidth = lineWt
                     cel.Borders(Word.WdBorderType.wdBorderRight).Color = RGB(dc.CellBorderColo.R, dc.CellBorderColo.G, dc.CellBorderColo.B)
             End Select
         End Sub
@@ -229,7 +235,8 @@ Namespace HisabSys.Reports
             ' True keeps the bitmap on the clipboard after the application exits. Windows Forms
             ' clipboard calls need an STA thread.
             Clipboard.SetDataObject(bm, True)
-            oDocs.Paste(cel, bm)
+            cel.Paste()
+            bm.Dispose()
         End Sub
 
         ''' <summary>
@@ -242,7 +249,6 @@ Namespace HisabSys.Reports
             End If
             If Not ModuleSystem.IsEmpty(dc.ImageFile) Then
                 If Not ModuleSystem.IsEmpty(Images.GetPicPATH(dc.ImageFile)) Then
-                End If
                 With cel.Range.InlineShapes.AddPicture(Images.GetPicPATH(dc.ImageFile))
                     With .ConvertToShape
                         .WrapFormat.Type = Word.WdWrapType.wdWrapInline
@@ -261,6 +267,7 @@ Namespace HisabSys.Reports
 
                     End With
                 End With
+                End If
             Else
                 ' With no file, the resized bitmap goes through the clipboard and is pasted into
                 ' this cell, replacing the clipboard's previous content.
@@ -268,6 +275,7 @@ Namespace HisabSys.Reports
                 Clipboard.Clear()
                 Clipboard.SetImage(bm)
                 cel.Range.Paste()
+                bm.Dispose()
             End If
         End Sub
         ''' <summary>
@@ -280,18 +288,19 @@ Namespace HisabSys.Reports
             End If
             If Not ModuleSystem.IsEmpty(dc.ImageFile) Then
                 If Not ModuleSystem.IsEmpty(Images.GetPicPATH(dc.ImageFile)) Then
-                End If
                 With oDocs.Tables(ObjIndex).Cell(1, ColIndex).Range.InlineShapes.AddPicture(Images.GetPicPATH(dc.ImageFile))
                     With .ConvertToShape
                         .WrapFormat.Type = Word.WdWrapType.wdWrapInline
                     End With
                 End With
+                End If
             Else
                 Dim bm As System.Drawing.Bitmap = Images.ResizeImage(dc.Image, dc.ImageSize, True)
                 Clipboard.Clear()
                 Clipboard.SetImage(bm)
-                ' This paste goes to document position 1, whatever ObjIndex and ColIndex are.
-                oDocs.Range(1, 1).Paste()
+                ' This paste goes to row 1 of table ObjIndex, column ColIndex.
+                oDocs.Tables(ObjIndex).Cell(1, ColIndex).Range.Paste()
+                bm.Dispose()
             End If
         End Sub
 
@@ -305,17 +314,18 @@ Namespace HisabSys.Reports
             End If
             If Not ModuleSystem.IsEmpty(dc.ImageFile) Then
                 If Not ModuleSystem.IsEmpty(Images.GetPicPATH(dc.ImageFile)) Then
-                End If
-                With oDocs.Paragraph.Item(ObjIndex).Range.InlineShapes.AddPicture(Images.GetPicPATH(dc.ImageFile))
+                With oDocs.Paragraphs.Item(ObjIndex).Range.InlineShapes.AddPicture(Images.GetPicPATH(dc.ImageFile))
                     With .ConvertToShape
                         .WrapFormat.Type = Word.WdWrapType.wdWrapInline
                     End With
                 End With
+                End If
             Else
                 Dim bm As System.Drawing.Bitmap = Images.ResizeImage(dc.Image, dc.ImageSize, True)
                 Clipboard.Clear()
                 Clipboard.SetImage(bm)
-                oDocs.Range(1, 1).Paste()
+                oDocs.Paragraphs.Item(ObjIndex).Range.Paste()
+                bm.Dispose()
             End If
         End Sub
 
