@@ -657,10 +657,12 @@ Public Class tDocuLines : Implements IDisposable
     Private Function DrawColumn(ByVal e As PrintPageEventArgs, ByVal Y As Integer) As Integer
         Dim YRet As Integer = Y
 
-        CalculateStringPoses(e, Text, Font, W, Sf)
+        Using br As New SolidBrush(Color), fmt As StringFormat = Sf
+            CalculateStringPoses(e, Text, Font, W, fmt)
 
-        Dim rect As New RectangleF(X, Y, W, 80)
-        e.Graphics.DrawString(Text, Font, New SolidBrush(Color), rect, Sf)
+            Dim rect As New RectangleF(X, Y, W, 80)
+            e.Graphics.DrawString(Text, Font, br, rect, fmt)
+        End Using
         DrawLineText(e, Y)
         If LinesPoses > 1 Then
             YRet += LinesPoses * Font.Height - gLINE_HT
@@ -793,7 +795,7 @@ Public Class tDocuLines : Implements IDisposable
                 bOnRightSide = pgBreakTextWidth <= e.PageSettings.PaperSize.Width - PgWidth
                 Dim newY As Single = PgHeight + e.PageSettings.Margins.Top - LINE_HT
                 If bOnRightSide Then
-                    e.Graphics.DrawString(Options.PageBreakText, PgSettings.printFont, New SolidBrush(colo), e.PageSettings.PaperSize.Width + pgBreakTextWidth, newY)
+                    e.Graphics.DrawString(Options.PageBreakText, PgSettings.printFont, New SolidBrush(colo), e.PageSettings.PaperSize.Width - pgBreakTextWidth, newY)
                 Else
                     e.Graphics.DrawString(Options.PageBreakText, PgSettings.printFont, New SolidBrush(colo), (e.PageSettings.Margins.Right - pgBreakTextWidth), newY)
                 End If
@@ -847,22 +849,26 @@ Public Class tDocuLines : Implements IDisposable
     End Function
 
     ''' <summary>
-    ''' When ImageFile is set, every read reloads the image from its path and replaces any image
-    ''' that was assigned.
+    ''' When ImageFile is set, the image is loaded from its path on first read and again when the
+    ''' path changes, replacing any image that was assigned.
     ''' </summary>
     Private Image_v As Image = Nothing
+    Private ImageLoadedPath_v As String = ""
     Friend Property Image As Image
         Get
             If Me.ImageFile.Length > 0 Then
                 Dim ipth As String = ZENVAREX.Images.GetPicPATH(Me.ImageFile)
-                If ipth.Length > 0 Then
+                If ipth.Length > 0 AndAlso (Image_v Is Nothing OrElse ipth <> ImageLoadedPath_v) Then
+                    If Image_v IsNot Nothing AndAlso ImageLoadedPath_v.Length > 0 Then Image_v.Dispose()
                     Image_v = ZENVAREX.Images.GetBITMAP(ipth, True)
+                    ImageLoadedPath_v = ipth
                 End If
             End If
             Return Image_v
         End Get
         Set(value As Image)
             Image_v = value
+            ImageLoadedPath_v = ""
         End Set
     End Property
     Private ImageFile_v As String = ""
