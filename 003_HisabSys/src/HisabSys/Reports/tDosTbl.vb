@@ -501,7 +501,7 @@ Public Class tDosTbl
                 ' escape step below gives it no compress codes.
                 If oCol.Pitch = eDotPitch.CPI17 Then
                     'Text cropped to nLen
-                    If txt.Length > nLen Then txt = txt.Substring(0, nLen - nColSeparator)
+                    If txt.Length > nLen - nColSeparator Then txt = txt.Substring(0, nLen - nColSeparator)
                     'Text Align to Left or Right
                     If oCol.bRightAlignCol_v Then
                         If oCol.EscCode = eEscPrint.Compressed Then
@@ -523,7 +523,7 @@ Public Class tDosTbl
                     End If
                 Else
                     'Text cropped to nLen
-                    If txt.Length > nLen Then
+                    If txt.Length > nLen - nColSeparator Then
                         If oCol.EscCode = eEscPrint.Compressed Then
                             ' Compressed cells may hold 1.55 times their width before cropping.
                             ' Example: width 20 allows 31 characters and crops longer text to 30
@@ -591,7 +591,7 @@ Public Class tDosTbl
                         Case eHoriAlign.Left 'to Left
                             txt = Space(LeftSpace) & txt
                         Case eHoriAlign.Center 'to Center
-                            txt = Space((ReportWidth - txt.Length) / 2) & txt
+                            txt = Space(Math.Max(0, CInt((ReportWidth - txt.Length) / 2))) & txt
                         Case eHoriAlign.Right 'to Right
                             txt = txt.PadLeft(ReportWidth)
                     End Select
@@ -879,7 +879,7 @@ Public Class tDosTbl
             .Value = nValue
             .Parent_v = Me
             .DecPlace = nSumDecPlace
-            .IsSumText_v = False
+            Me.IsSumText_v = False
             .Align = align
             .EscCode = escStyle
             .WidthAdj = nAdjWidth
@@ -1181,6 +1181,7 @@ NOCOLGAP:
 
                     With tblCol
                         Col.CloneDeep(tblCol)
+                        Col.Index = .Index
                         ' The right-align flag is rebuilt from Align, and the width is clamped to
                         ' the page width at the copied pitch.
                         Col.SetColumnAttribs(.Width, .Align = eHoriAlign.Right, .ColumnSeparator)
@@ -1247,12 +1248,16 @@ NOCOLGAP:
             DrawString_Path(e, leftMargin, Y, colo)
         ElseIf Pitch = eDotPitch.CPI17 Then
             If SkipFullCompress Then
-                e.Graphics.DrawString(GetText(), GetFont, New SolidBrush(colo), GetRect(leftMargin, Y), Sf)
+                Using br As New SolidBrush(colo)
+                    e.Graphics.DrawString(GetText(), GetFont, br, GetRect(leftMargin, Y), Sf)
+                End Using
             Else
                 DrawString_Path(e, leftMargin, Y, colo)
             End If
         Else
-            e.Graphics.DrawString(GetText(), GetFont, New SolidBrush(colo), GetRect(leftMargin, Y), Sf)
+            Using br As New SolidBrush(colo)
+                e.Graphics.DrawString(GetText(), GetFont, br, GetRect(leftMargin, Y), Sf)
+            End Using
         End If
 
         If HelperRectangleShow Then e.Graphics.DrawRectangle(System.Drawing.Pens.Green, Me.GetRect(leftMargin, Y))
@@ -1281,11 +1286,13 @@ NOCOLGAP:
 
             With tCol
                 If .EscCode = eEscPrint.Compressed Then
-                    .DrawString_Path(e, nLeft, nTop, Color.Green)
+                    .DrawString_Path(e, nLeft, nTop, colo)
                 ElseIf Pitch = eDotPitch.CPI17 Then
-                    .DrawString_Path(e, nLeft, nTop, Color.Green)
+                    .DrawString_Path(e, nLeft, nTop, colo)
                 Else
-                    e.Graphics.DrawString(.GetText(), .GetFont, New SolidBrush(colo), .GetRect(nLeft, nTop), .Sf)
+                    Using br As New SolidBrush(colo)
+                        e.Graphics.DrawString(.GetText(), .GetFont, br, .GetRect(nLeft, nTop), .Sf)
+                    End Using
                 End If
                 If HelperRectangleShow Then e.Graphics.DrawRectangle(System.Drawing.Pens.Green, .GetRect(nLeft, nTop))
                 ' Cells advance by Width alone, so any WidthAdj widening overlaps the next cell.
@@ -1404,9 +1411,9 @@ NOCOLGAP:
         ' Color.Empty falls back to red.
         If colo = Color.Empty Then colo = Color.Red
 
-        Using gp As New System.Drawing.Drawing2D.GraphicsPath
-            gp.AddString(GetText(), Me.GetFont.FontFamily, GetFont.Style, GetFont.Size, GetRect(x, Y), Sf)
-            e.Graphics.FillPath(New System.Drawing.SolidBrush(colo), gp)
+        Using gp As New System.Drawing.Drawing2D.GraphicsPath, fnt As Font = Me.GetFont(), fmt As System.Drawing.StringFormat = Sf, br As New System.Drawing.SolidBrush(colo)
+            gp.AddString(GetText(), fnt.FontFamily, fnt.Style, fnt.Size, GetRect(x, Y), fmt)
+            e.Graphics.FillPath(br, gp)
         End Using
         Return Y
     End Function
