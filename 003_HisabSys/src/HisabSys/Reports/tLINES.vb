@@ -35,6 +35,7 @@ Partial Public Class tLINES
                 Me.pdPRINTER.Dispose()
             End If
             If Not Me.Lpt_v Is Nothing Then
+                If Me.IsLptStart_v = True Then Me.Lpt_v.Close()
             End If
 
             If Not Me.Docu_v Is Nothing Then
@@ -207,6 +208,7 @@ Partial Public Class tLINES
             ' The finished document replaces Docu_v. Docu exposes it and Dispose disposes it.
             ' Clearing IsDocuStart lets a new table start.
             Docu_v = pdPRINTER2.DocuTable(False, False)
+            bOK = True
 
             pdPRINTER = Nothing
 
@@ -540,9 +542,10 @@ Partial Public Class tLINES
                     nrl = Me.PgHeight - nrl - 1
                     If nrl > 0 Then
                         Me.ToLpt(Me.LineFeed(nrl))
+                    Else
+                        PagesPrinted_v += 1
                     End If
                 End If
-                PagesPrinted_v += 1
             End If
 
             ' Sends a form feed after any padding, so the sheet is ejected past the filled page.
