@@ -332,8 +332,9 @@ _SKIP:
         txt = Me.GetCasing(txt, casing)
         ' Alignment is worked out before escape codes are added, so the codes do not shift the
         ' computed indent.
+        Dim nTxtLen As Integer = txt.Length
         txt = Me.GetTextAlignCode(txt, align, style, leftAdj)
-        txt = Me.GetEscCode(txt, style)
+        txt = txt.Substring(0, txt.Length - nTxtLen) & Me.GetEscCode(txt.Substring(txt.Length - nTxtLen), style)
         Return txt
     End Function
     ''' <summary>
@@ -348,6 +349,7 @@ _SKIP:
     Public Function LinePad(ByVal txt As String, Optional ByVal align As eHoriAlign = eHoriAlign.Left, Optional ByVal padChar As String = "", Optional ByVal casing As eStrngCase = eStrngCase.Normal, Optional ByVal lesChrNos As Integer = 0) As String
         If txt.Length <= 0 Then Return ""
         txt = Me.GetCasing(txt, casing)
+        If padChar.Length <= 0 Then padChar = " "
         ' lesChrNos reserves that many columns off the page width.
         Dim npls As Integer = Me.PgWidth - lesChrNos
 
@@ -361,8 +363,9 @@ _SKIP:
                 ' With PgWidth 80, lesChrNos 0, 20 characters and padChar ".", nAdj is 30. The
                 ' result is 30 dots, the text and 30 dots, 80 in all.
                 nAdj = ((npls - nLen) / 2)
+                If nAdj < 0 Then nAdj = 0
 
-                txt = IIf(padChar.Length > 0, Replicate(padChar, nAdj), Space(nAdj)) + txt.PadRight((nLen + nAdj), padChar)
+                txt = IIf(nAdj > 0, Replicate(padChar, nAdj), "") + txt.PadRight((nLen + nAdj), padChar)
             Case eHoriAlign.Right
                 txt = txt.PadLeft(npls, padChar)
         End Select
