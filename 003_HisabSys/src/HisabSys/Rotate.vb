@@ -9,6 +9,7 @@ Public Class Rotate
         ' 25) for 100 by 50.
         If angle <> 0 Then
             Dim nAngle As Single = angle
+            matrix.Dispose()
             matrix = New Matrix()
             matrix.Translate(0, 0)
             matrix.RotateAt(nAngle, New PointF(nWidth / 2.0, nHeight / 2.0))
