@@ -204,7 +204,9 @@ Public Class RowHeaderEditor
             End With
             ' The header width is printed only when row numbering is on; otherwise an empty string
             ' is drawn.
-            e.Graphics.DrawString(IIf(m.RowNumbersOn, m.HeadersWidth.ToString, ""), New Font("Arial", 6), Brushes.Black, e.Bounds, sf)
+            Using fnt As New Font("Arial", 6)
+                e.Graphics.DrawString(IIf(m.RowNumbersOn, m.HeadersWidth.ToString, ""), fnt, Brushes.Black, e.Bounds, sf)
+            End Using
         End Using
         'Restore the SmoothingMode.
         e.Graphics.SmoothingMode = sm
