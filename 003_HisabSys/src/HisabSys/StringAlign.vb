@@ -54,7 +54,7 @@ Public Class StringAlign
     End Function
 
     Public Shared Function GetStringFormat(ByVal contentAlign As ContentAlignment, ByVal bUseMnemonic As Boolean) As StringFormat
-        Dim sf As New StringFormat
+        Dim sf As StringFormat
         sf = GetStringFormat(contentAlign)
         ' Show underlines the character after an ampersand. None leaves the ampersand as plain
         ' text.
@@ -120,7 +120,9 @@ Public Class StringAlign
     End Function
 
     Public Shared Function GetPointF(ByVal contentAlign As ContentAlignment, ByVal parentArea As SizeF, ByVal childArea As SizeF) As PointF
-        Return GetPointF(GetStringFormat(contentAlign), parentArea, childArea)
+        Using sf As StringFormat = GetStringFormat(contentAlign)
+            Return GetPointF(sf, parentArea, childArea)
+        End Using
     End Function
 
     Public Shared Function GetLocationF(ByVal sf As StringFormat, ByVal parentArea As SizeF, ByVal childArea As SizeF) As PointF
@@ -128,7 +130,9 @@ Public Class StringAlign
     End Function
 
     Public Shared Function GetLocationF(ByVal contentAlign As ContentAlignment, ByVal parentArea As SizeF, ByVal childArea As SizeF) As PointF
-        Return GetPointF(GetStringFormat(contentAlign), parentArea, childArea)
+        Using sf As StringFormat = GetStringFormat(contentAlign)
+            Return GetPointF(sf, parentArea, childArea)
+        End Using
     End Function
 
     Public Shared Function GetPoint(ByVal sf As StringFormat, ByVal parentArea As SizeF, ByVal childArea As SizeF) As Point
@@ -156,7 +160,9 @@ Public Class StringAlign
     End Function
 
     Public Shared Function GetPoint(ByVal contentAlign As ContentAlignment, ByVal parentArea As SizeF, ByVal childArea As SizeF) As Point
-        Return GetPoint(GetStringFormat(contentAlign), parentArea, childArea)
+        Using sf As StringFormat = GetStringFormat(contentAlign)
+            Return GetPoint(sf, parentArea, childArea)
+        End Using
     End Function
 
     Public Shared Function GetLocation(ByVal sf As StringFormat, ByVal parentArea As SizeF, ByVal childArea As SizeF) As Point
@@ -168,7 +174,9 @@ Public Class StringAlign
     ''' coordinates.
     ''' </summary>
     Public Shared Function GetLocation(ByVal contentAlign As ContentAlignment, ByVal parentArea As SizeF, ByVal childArea As SizeF) As PointF
-        Return GetPoint(GetStringFormat(contentAlign), parentArea, childArea)
+        Using sf As StringFormat = GetStringFormat(contentAlign)
+            Return GetPoint(sf, parentArea, childArea)
+        End Using
     End Function
 
 End Class
