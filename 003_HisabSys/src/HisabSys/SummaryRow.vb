@@ -72,7 +72,14 @@ Public Class SummaryRow
     Private Sub reCreateSumBoxes()
         If _SummaryPanel IsNot Nothing Then
             With _SummaryPanel
+                Dim oldBoxes(.Controls.Count - 1) As Control
+                .Controls.CopyTo(oldBoxes, 0)
                 .Controls.Clear()
+                For Each oldCtl As Control In oldBoxes
+                    Dim oldFont As Font = If(TypeOf oldCtl Is ReadOnlyTextBox AndAlso CType(oldCtl, ReadOnlyTextBox).IsSummary, oldCtl.Font, Nothing)
+                    oldCtl.Dispose()
+                    If oldFont IsNot Nothing Then oldFont.Dispose()
+                Next
                 sumBoxHash.Clear()
                 Dim tb As ReadOnlyTextBox
                 'Add row header
@@ -122,7 +129,7 @@ Public Class SummaryRow
                                 .BackColor = m_summaryRowBackColor
                             End If
                             .BringToFront()
-                            If dgv.ColumnCount - i = 1 Then .IsLastColumn = True
+                            If dgv.Columns.GetColumnCount(DataGridViewElementStates.Visible) - i = 1 Then .IsLastColumn = True
                             If SumColumns IsNot Nothing AndAlso SumColumns.Count > 0 Then
                                 For Each cc As DGV.SumColumn In SumColumns
                                     ' Matches on DataPropertyName or Name, ignoring case. If
@@ -136,7 +143,7 @@ Public Class SummaryRow
                                         .FormatString = col.CellTemplate.Style.Format
                                         If Not IsEmpty(cc.MultiplyBy) Then
                                             ' MultiplyBy must name an existing grid column.
-                                            If Not IsEmpty(dgv.Columns.Item(cc.MultiplyBy).Name) Then
+                                            If dgv.Columns.Contains(cc.MultiplyBy) AndAlso Not IsEmpty(dgv.Columns.Item(cc.MultiplyBy).Name) Then
                                                 .MultiplyBy = cc.MultiplyBy
                                             End If
                                         End If
@@ -210,6 +217,8 @@ Public Class SummaryRow
                         End If
                         nextLeft = nextLeft + (col.Width + If(cnt = 0, 0, 0))
                         If r <> tb.Bounds Then tb.Invalidate()
+                    ElseIf col.Visible Then
+                        nextLeft = nextLeft + col.Width
                     End If
                     cnt = cnt + 1
                 Next
@@ -261,7 +270,7 @@ Public Class SummaryRow
                                                 End If
                                             End If
                                             If IsInteger(cell.Value) Then
-                                                rtb.Tag = Convert.ToInt64(rtb.Tag) + Convert.ToInt64(cell.Value) * ty
+                                                rtb.Tag = If(TypeOf rtb.Tag Is Decimal, rtb.Tag, Convert.ToInt64(rtb.Tag)) + Convert.ToInt64(cell.Value) * ty
                                             ElseIf IsDecimal(cell.Value) Then
                                                 rtb.Tag = Convert.ToDecimal(rtb.Tag) + Convert.ToDecimal(cell.Value) * ty
                                             End If
@@ -401,6 +410,7 @@ Public Class SummaryRow
         calcSummaries()
     End Sub
     Private Sub dgv_ColumnDisplayIndexChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles dgv.ColumnDisplayIndexChanged
+        resizeSumBoxes()
     End Sub
     Private Sub oBS_ListChanged(ByVal sender As Object, ByVal e As ComponentModel.ListChangedEventArgs) Handles oBS.ListChanged
         ' A list change rebuilds all boxes, which also recomputes totals and layout.
@@ -455,7 +465,9 @@ Public Class SummaryRowEditor
             Dim fn As New FontStyle
 
             fn = FontStyle.Regular
-            e.Graphics.DrawString("Sum", New Font("Arial", 6, fn), Brushes.Black, e.Bounds, sf)
+            Using fnt As New Font("Arial", 6, fn)
+                e.Graphics.DrawString("Sum", fnt, Brushes.Black, e.Bounds, sf)
+            End Using
         End Using
     End Sub
 End Class
