@@ -191,6 +191,7 @@ Namespace HisabSys.SystemData
                         If WallPaper.ByBackPanel Then
                             imgBack = ZENVAREX.Images.FillColorToBMP(pBox.Size, BackPanel.BackColor, BackPanel.Background.FillColor)
                             gEntirePBox.DrawImage(imgBack, 0, 0)
+                            imgBack.Dispose()
                         End If
                     End Using
                 End If
@@ -202,7 +203,9 @@ Namespace HisabSys.SystemData
             If pBox IsNot Nothing Then
                 Dim aBack As Bitmap = Nothing
                 aBack = Preview(pBox)
+                Dim oldImage As Image = pBox.Image
                 pBox.Image = aBack
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         End Sub
 
@@ -228,10 +231,13 @@ Namespace HisabSys.SystemData
                     imgBack = ZENVAREX.Images.FillColorToBMP(pBox.Size, colors.FillColor, colors.ToFillColor())
 
                     gEntirePBox.DrawImage(imgBack, 0, 0)
+                    imgBack.Dispose()
                 End Using
             End If
             If pBox IsNot Nothing Then
+                Dim oldImage As Image = pBox.Image
                 pBox.Image = aBack
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         End Sub
         ''' <summary>
@@ -247,10 +253,13 @@ Namespace HisabSys.SystemData
                     Dim imgBack As Image = Nothing
                     imgBack = ZENVAREX.Images.FillColorToBMP(pBox.Size, colors.FillColor, colors.ToFillColor())
                     gEntirePBox.DrawImage(imgBack, 0, 0)
+                    imgBack.Dispose()
                 End Using
             End If
             If pBox IsNot Nothing Then
+                Dim oldImage As Image = pBox.Image
                 pBox.Image = aBack
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         End Sub
         ''' <summary>
@@ -309,9 +318,7 @@ Namespace HisabSys.SystemData
 #Region "ColorSet"
         Friend Shared Function WallPaperColorSelectionDialog(Optional ByVal bFull As Boolean = True) As ColorDialog
             Dim aDlg As New ColorDialog With {.FullOpen = bFull}
-            Using aDlg
-                Return aDlg
-            End Using
+            Return aDlg
         End Function
         ''' <summary>
         ''' Returns True only when the user confirms with OK. The chosen colour is then written into
@@ -344,6 +351,7 @@ Namespace HisabSys.SystemData
                     colors.ToColor(aColor, coloSet)
                 End If
             End If
+            aDlg.Dispose()
             Return bRet
         End Function
 #End Region
