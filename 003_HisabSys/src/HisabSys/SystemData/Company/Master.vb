@@ -130,7 +130,7 @@ Public Class Master
                 End If
             End While
         End If
-
+        oRdr.Close()
     End Sub
     Public Shared ReadOnly Property CompanyData As tSysData
         Get
@@ -160,6 +160,7 @@ Public Class Master
             LastCode_v = CurCode
             CurCode_v = CoCode
             SetInfo()
+            If CurCode_v <> CoCode Then ValidCo_v = False : Return
             Select Case BusinessData.Master.DataBaseType
                 Case eDataBaseTyp.MDB
                     BusinessData.Master.SetDataPath(SystemData.Master.z_code, CoCode)
@@ -217,10 +218,10 @@ Public Class Master
         End Get
     End Property
     ''' <summary>
-    ''' Co_Close's result is not returned, so this always returns False.
+    ''' Returns Co_Close's result.
     ''' </summary>
     Public Shared Function CompanyClose() As Boolean
-        Co_Close()
+        Return Co_Close()
     End Function
     Public Shared Function Co_Close() As Boolean
         ' Raised before anything is cleared, so handlers still see the open company.
@@ -434,7 +435,7 @@ Public Class Master
                     End Select
 
                     sSql = xSql
-                Case Else : GetInfo = ""
+                Case Else : sSql = ""
             End Select
 
             If sSql.Length Then
@@ -688,7 +689,7 @@ Public Class Master
                                     bsCO.MoveFirst()
                                     Dim SqlStr As String = ""
                                     SqlStr = oSQL.Scripts.UpdateCommand(bsCO)
-                                    oSQL.Run.UpdateCommand(SqlStr, oSQL.MasterConnString)
+                                    oSQL.Run.UpdateCommand(SqlStr, oSQL.ConnStringOfAnyBusiness(NewServerDatabaseName))
                                 End If
 
                             Case eDataBaseTyp.SQLServer
