@@ -160,7 +160,7 @@ Namespace HisabSys.SystemData.Company
         End Function
         Public Shared Function ChangeIt(cCODE As String, Optional cPwd As String = "") As Boolean
             ChangeIt = False
-            If IsPwdProtected(cCODE) Then
+            If IsPwdProtected(cCODE) AndAlso IsMatchedDialog(cCODE, "") Then
                 If cPwd = "" Then cPwd = MyLib.Dialogs.Pwd.TypePwd
                 If cPwd <> "" Then
                     If IsMatchedDialog(cCODE, cPwd) = False Then
@@ -276,7 +276,7 @@ Namespace HisabSys.SystemData.Company
             ListOfCompanyDatabases_v = New List(Of String)
             Dim BusDbNm As String = BusinessData.Master.DataCatalog.ToString
             Dim sql As String = "SELECT name FROM sys.databases WHERE name LIKE '" & BusDbNm.Replace("'", "''") & "%' AND name <>" & MyLib.Strings.ToSave(BusDbNm)
-            Dim dr As SqlDataReader = oSQL.Reader(sql, oSQL.MasterConnString)
+            Using dr As SqlDataReader = oSQL.Reader(sql, oSQL.MasterConnString)
             If dr.HasRows Then
                 Do While dr.Read
                     Dim DB As String = dr("name").ToString.Trim
@@ -291,6 +291,7 @@ Namespace HisabSys.SystemData.Company
                     End If
                 Loop
             End If
+            End Using
             IsCompanyDatabasesPresentIsServer = ListOfCompanyDatabases_v.Count > 0
         End Function
         Public Shared Function ExtractCodeFromCompanyDatabases(companyDbName As String) As String
