@@ -679,6 +679,7 @@ Namespace HisabSys.SystemData
                         Next
                         bOk = cActualFields.ToLower.Trim = cFieldsAll.ToLower.Trim
                     Catch ex As Exception
+                        oLIB.ErrMessage(ex, "At: SystemData.Master.chkCompanyTablePresentAtMdb", False)
                         Application.Exit()
                     End Try
                 Finally
@@ -838,6 +839,10 @@ Namespace HisabSys.SystemData
         End Sub
         Public Shared Sub SetMainForm(ByRef MainForm As Form)
             Dim IsEmpty As Boolean = (MainForm_v Is Nothing)
+            If Not IsEmpty Then
+                RemoveHandler MainForm_v.Load, AddressOf MainFormLoad
+                RemoveHandler MainForm_v.FormClosing, AddressOf MainFormClosing
+            End If
             MainForm_v = MainForm
             OnMainFormChanged(IsEmpty)
         End Sub
