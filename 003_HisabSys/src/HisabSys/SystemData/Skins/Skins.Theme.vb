@@ -171,7 +171,7 @@ Namespace HisabSys.SystemData.Skins
                     .FillColorC = Color.MediumPurple
                     .FillType = eFillType.GradientLinear
                     .FillTypeLinear = LinearGradientMode.Vertical
-                    a.FocalPoints = New cFocalPoints(0.5F, 0.5F, 0F, 0F)
+                    .FocalPoints = New cFocalPoints(0.5F, 0.5F, 0F, 0F)
                     .LinearBrushType = eLinearBrushType.GradientLinear
                     .LinearRotation = 0
                 End With
