@@ -508,13 +508,15 @@ Public Class Master
                             cUids_Fld += IIf(cUids_Fld.Length > 0, ",", "") + rdr_Uids(IdField).ToString.Trim
                         Loop
                     End If
+                    rdr_Uids.Close()
                 Case eDataBaseTyp.SQLServer
-                    Dim rdr_Uids As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Reader(cSQL, UserData.ConnString)
+                    Dim rdr_Uids As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Reader(cSQL, HisabSys.DataMaster.oSQL.MasterConnString)
                     If rdr_Uids.HasRows Then
                         Do While rdr_Uids.Read
                             cUids_Fld += IIf(cUids_Fld.Length > 0, ",", "") + rdr_Uids(IdField).ToString.Trim
                         Loop
                     End If
+                    rdr_Uids.Close()
                 Case eDataBaseTyp.MySQL
                     ' ignore
             End Select
@@ -528,6 +530,7 @@ Public Class Master
                         cRows_Fld += IIf(cRows_Fld.Length > 0, ",", "") + rdr_Rows(FieldId).ToString.Trim
                     Loop
                 End If
+                rdr_Rows.Close()
             Else
                 Select Case SystemDatabaseType
                     Case eDataBaseTyp.MDB
@@ -537,6 +540,7 @@ Public Class Master
                                 cRows_Fld += IIf(cRows_Fld.Length > 0, ",", "") + rdr_Rows(FieldId).ToString.Trim
                             Loop
                         End If
+                        rdr_Rows.Close()
                     Case eDataBaseTyp.SQLServer
                         Dim rdr_Rows As SqlClient.SqlDataReader = HisabSys.DataMaster.oSQL.Reader(cSQL, conString)
                         If rdr_Rows.HasRows Then
@@ -544,6 +548,7 @@ Public Class Master
                                 cRows_Fld += IIf(cRows_Fld.Length > 0, ",", "") + rdr_Rows(FieldId).ToString.Trim
                             Loop
                         End If
+                        rdr_Rows.Close()
                     Case eDataBaseTyp.MySQL
                         ' ignore
                 End Select
