@@ -237,9 +237,10 @@ Public Class WallPaper
 
                 Dim _Bmp As Image = Nothing
                 '/*****   Underneath Wallpaper BackPanel Color picture   *****/
-                If ByBackPanel Then
+                If ByBackPanel AndAlso Not WallColors.BackPanel Is Nothing Then
                     _Bmp = FillColorToBMP(pBox.Size, WallColors.BackPanel.BackColor, WallColors.BackPanel.Background.FillColor)
                     gr.DrawImage(_Bmp, 0, 0)
+                    _Bmp.Dispose()
                 End If
 
                 Dim img1 As Image = Nothing
@@ -272,6 +273,7 @@ Public Class WallPaper
                 ' to Nothing, so it is not drawn a second time here.
                 If Not img1 Is Nothing Then
                     gr.DrawImage(img1, 0, 0)
+                    img1.Dispose()
                 End If
             End Using
             Return ImgPreview
@@ -283,8 +285,9 @@ Public Class WallPaper
     Friend Shared ReadOnly Property Preview(ByVal imgFile As String, ByVal pBox As PictureBox) As Bitmap
         Get
             If IsEmpty(imgFile) Then Return Nothing
-            Dim img As Image = GetBITMAP(imgFile, True)
-            Return Preview(img, pBox)
+            Using img As Image = GetBITMAP(imgFile, True)
+                Return Preview(img, pBox)
+            End Using
         End Get
     End Property
     Friend Shared ReadOnly Property Sample(ByVal img As Image, ByVal siz As Size, ByVal WPPosition As eWallpaperPosition, Optional ByVal pnlBackColo As HisabSys.Controls.Panel = Nothing) As Bitmap
@@ -302,6 +305,7 @@ Public Class WallPaper
                 Using gr As Graphics = Graphics.FromImage(img1)
                     gr.DrawImage(_Bmp, 0, 0)
                 End Using
+                _Bmp.Dispose()
                 Return img1
             End If
             Select Case WPPosition
@@ -327,6 +331,8 @@ Public Class WallPaper
                             Dim w = CInt((siz.Width - img.Width) / 2), h = CInt((siz.Height - img.Height) / 2)
                             gr.DrawImage(img, w, h, img.Width, img.Height)
                         End Using
+                        _Bmp.Dispose()
+                        img.Dispose()
                         Return Img1
                     Else
                         Return ResizeImage(img, szPbox, True)
@@ -340,8 +346,9 @@ Public Class WallPaper
     End Property
     Public Shared Sub PreviewTo(ByVal picFile As String, ByVal pBox As PictureBox, ByVal WPPosition As eWallpaperPosition, Optional ByVal pnlBackColo As HisabSys.Controls.Panel = Nothing)
         If pBox Is Nothing Then Return
-        Dim img As Image = GetImage(picFile, True)
-        pBox.Image = Sample(img, pBox.Size, WPPosition, pnlBackColo)
+        Using img As Image = GetImage(picFile, True)
+            pBox.Image = Sample(img, pBox.Size, WPPosition, pnlBackColo)
+        End Using
     End Sub
 
 End Class
