@@ -73,7 +73,7 @@ Partial Public Class oLIB
                         nAmount = nAmount & decimalPart
                         decimalPart = String.Empty
                     End If
-                    If Math.Round(Val(nAmount), 2) * 100 > 0 Then wAmount = Trim(NumToWords(CStr(Math.Round(Val(nAmount), 2) * 100), wAmount.Trim & " And ", 1))
+                    If Math.Round(Val(nAmount), 2) * 100 > 0 Then wAmount = Trim(NumToWords(CStr(Math.Round(Val(nAmount), 2) * 100), Trim(wAmount) & " And ", 1))
                 End If
             Catch cx As Exception
                 ' Any conversion error is shown to the user and reported as the marker string
