@@ -82,8 +82,9 @@ Public Class ThemeBase
         FlatButtonBack_v = flatBtnBak
         FlatButtonBorder_v = flatBtnBorder
         Description_v = desc
-        ' ThemeChanged is raised only when the form fill reports a change.
+        ' ThemeChanged is raised when the form fill or the buttons fill reports a change.
         AddHandler formBak.FillColorChanged, Sub() OnThemeChanged()
+        AddHandler btnsBak.FillColorChanged, Sub() OnThemeChanged()
     End Sub
     Public Sub New(ByVal formBak As ThemeFillBase, ByVal btnsBak As ThemeFillBase, _
                    ByVal flatBtnsBak As Color, ByVal flatBtnBak As Color, ByVal flatBtnBorder As Color, ByVal desc As String)
@@ -97,7 +98,8 @@ Public Class ThemeBase
         FlatButtonBack_v = flatBtnBak
         FlatButtonBorder_v = flatBtnBorder
         Description_v = desc
-        AddHandler formBak.FillColorChanged, AddressOf OnThemeChanged
+        AddHandler FormBack_v.FillColorChanged, AddressOf OnThemeChanged
+        AddHandler ButtonsBack_v.FillColorChanged, AddressOf OnThemeChanged
     End Sub
 End Class
 ''' <summary>
