@@ -91,7 +91,8 @@ Public Class UnboundWrapper
         If _extra.Contains(value) Then
             IndexOf = _extra.IndexOf(value)
         Else
-            IndexOf = _dataSource.IndexOf(value) + _extra.Count
+            Dim sourceIndex As Integer = _dataSource.IndexOf(value)
+            If sourceIndex < 0 Then IndexOf = -1 Else IndexOf = sourceIndex + _extra.Count
         End If
     End Function
     '
