@@ -43,26 +43,30 @@ Friend Class WaitForm
     ''' CloseProgress closes it for all of them.
     ''' </summary>
     Public Shared Function ShowProgress() As WaitForm
-        If mCurrentProgressForm IsNot Nothing Then
-            Return mCurrentProgressForm
-        End If
+        SyncLock mProgressLock
+            If mCurrentProgressForm IsNot Nothing Then
+                Return mCurrentProgressForm
+            End If
 
-        Debug.WriteLine("WaitWindForm Start Thread " & oLIB.CurrentThreadId.ToString)
-        ' Start a new thread to display a new progress form
-        ThreadPool.QueueUserWorkItem(AddressOf WaitForm.DoLoadProgress)
-        While mCurrentProgressForm Is Nothing OrElse mCurrentProgressForm.Visible = False
-            Thread.Sleep(1)
-        End While
+            Debug.WriteLine("WaitWindForm Start Thread " & oLIB.CurrentThreadId.ToString)
+            ' Start a new thread to display a new progress form
+            ThreadPool.QueueUserWorkItem(AddressOf WaitForm.DoLoadProgress)
+            While mCurrentProgressForm Is Nothing OrElse mCurrentProgressForm.Visible = False
+                Thread.Sleep(1)
+            End While
 
-        ShowProgress = mCurrentProgressForm
+            ShowProgress = mCurrentProgressForm
+        End SyncLock
     End Function
 
     Private Shared Sub DoLoadProgress(ByVal parentForm As Form)
         Debug.WriteLine("WaitWindForm ThreadPool " & oLIB.CurrentThreadId.ToString)
         ' The field is set before ShowDialog, so the waiting loop sees a form that is not yet
         ' visible and keeps polling. ShowDialog holds this pool thread until the form closes.
-        mCurrentProgressForm = New WaitForm(parentForm)
-        mCurrentProgressForm.ShowDialog()
+        Using frm As New WaitForm(parentForm)
+            mCurrentProgressForm = frm
+            frm.ShowDialog()
+        End Using
 
     End Sub
 
@@ -158,6 +162,7 @@ Friend Class WaitForm
     ''' Written on the pool thread and read by the polling loop on the caller's thread.
     ''' </summary>
     Private Shared mCurrentProgressForm As WaitForm
+    Private Shared ReadOnly mProgressLock As New Object
     ' Create delegates used to invoke methods across threads
     Private Delegate Sub CloseProgressDelegate()
     Private Delegate Sub UpdateProgressDelegate(ByVal progressPercent As Integer, ByVal statusText As String)
@@ -222,6 +227,7 @@ Friend Class WaitForm
                 ' The clip stays on this Graphics, so the inner border painted next is cut to the
                 ' outer rounded shape.
                 g.SetClip(gp)
+                gp.Dispose()
 
             End Using
         End If
@@ -309,10 +315,14 @@ Friend Class WaitForm
                 Dim ThePanelArea As RectangleF = AdjustRect.Rect(New RectangleF(Border.Location.X + Border.InnerBorderLocation.X, Border.Location.Y + Border.InnerBorderLocation.Y, Size.Width - Border.InnerBorderSizeAdjust.Width - Border.InnerBorderThick - Border.InnerBorderLocation.X, Size.Height - Border.InnerBorderSizeAdjust.Height - Border.InnerBorderThick - Border.InnerBorderLocation.Y), New Padding(0, 0, 0, 0))
                 Dim gp As GraphicsPath = AdjustRect.GetRoundedRectPath(ThePanelArea, Border.Corners)
                 ' The outer corner radius is used unless InnerBorderCornersUse is set.
-                If Border.InnerBorderCornersUse Then gp = AdjustRect.GetRoundedRectPath(ThePanelArea, Border.InnerBorderCorners)
+                If Border.InnerBorderCornersUse Then
+                    gp.Dispose()
+                    gp = AdjustRect.GetRoundedRectPath(ThePanelArea, Border.InnerBorderCorners)
+                End If
                 g.DrawPath(thePen, gp)
                 ThePanelArea.Inflate(1, 1)
                 PaintBorderInnerFillColor(g, gp, ThePanelArea)
+                gp.Dispose()
             End Using
         End If
     End Sub
