@@ -13,6 +13,7 @@ Public Class WaitThermoForm
     ''' DoCloseProgress.
     ''' </summary>
     Private Shared mCurrentProgressForm As WaitThermoForm
+    Private Shared ReadOnly mProgressLock As New Object
     Private m_InitialStyle As Integer
     Private Shared m_speed As Integer = 100
 
@@ -53,39 +54,43 @@ Public Class WaitThermoForm
     ''' Creates the WaitForm instance and displays it on a thread-pool thread.
     ''' </summary>
     Public Overloads Shared Function ShowProgress() As WaitThermoForm
-        If mCurrentProgressForm IsNot Nothing Then
+        SyncLock mProgressLock
+            If mCurrentProgressForm IsNot Nothing Then
+                Return mCurrentProgressForm
+            End If
+
+            'Kick off showing the progress form
+            ThreadPool.QueueUserWorkItem(AddressOf DoLoadProgress)
+
+            'The form is shown on a thread-pool thread. Wait until it is visible
+            'before any progress is reported to it.
+            While mCurrentProgressForm Is Nothing OrElse Not mCurrentProgressForm.Visible
+                Thread.Sleep(1)
+            End While
+
             Return mCurrentProgressForm
-        End If
-
-        'Kick off showing the progress form
-        ThreadPool.QueueUserWorkItem(AddressOf DoLoadProgress)
-
-        'The form is shown on a thread-pool thread. Wait until it is visible
-        'before any progress is reported to it.
-        While mCurrentProgressForm Is Nothing OrElse Not mCurrentProgressForm.Visible
-            Thread.Sleep(1)
-        End While
-
-        Return mCurrentProgressForm
+        End SyncLock
     End Function
     Public Overloads Shared Function ShowProgress(ByVal speed As Integer) As WaitThermoForm
         ' A speed of zero or less keeps the previous value. The value is shared and read only in
         ' the constructor, so it never reaches a form that is already shown.
         If speed > 0 Then m_speed = speed
-        If mCurrentProgressForm IsNot Nothing Then
+        SyncLock mProgressLock
+            If mCurrentProgressForm IsNot Nothing Then
+                Return mCurrentProgressForm
+            End If
+
+            'Kick off showing the progress form
+            ThreadPool.QueueUserWorkItem(AddressOf DoLoadProgress)
+
+            'The form is shown on a thread-pool thread. Wait until it is visible
+            'before any progress is reported to it.
+            While mCurrentProgressForm Is Nothing OrElse Not mCurrentProgressForm.Visible
+                Thread.Sleep(1)
+            End While
+
             Return mCurrentProgressForm
-        End If
-
-        'Kick off showing the progress form
-        ThreadPool.QueueUserWorkItem(AddressOf DoLoadProgress)
-
-        'The form is shown on a thread-pool thread. Wait until it is visible
-        'before any progress is reported to it.
-        While mCurrentProgressForm Is Nothing OrElse Not mCurrentProgressForm.Visible
-            Thread.Sleep(1)
-        End While
-
-        Return mCurrentProgressForm
+        End SyncLock
     End Function
 
     ''' <summary>
@@ -99,6 +104,7 @@ Public Class WaitThermoForm
         ' the wait loops in ShowProgress poll this field.
         mCurrentProgressForm = waitForm
         waitForm.ShowDialog()
+        waitForm.Dispose()
     End Sub
 
     Private Sub New()
@@ -131,7 +137,7 @@ Public Class WaitThermoForm
         Me.Label1.Text = ""
         Me.lblTitle1.Text = ""
         If WaitThermoForm.m_speed > 0 Then Me.lblProgBar1.ProgressBar.AutoRunSpeed = WaitThermoForm.m_speed
-        If ZENVAREX.WaitThermo.TextColor <> Nothing Or ZENVAREX.WaitThermo.TextColor <> Color.Transparent Then
+        If ZENVAREX.WaitThermo.TextColor <> Nothing AndAlso ZENVAREX.WaitThermo.TextColor <> Color.Transparent Then
             Me.Label1.ForeColor = ZENVAREX.WaitThermo.TextColor
         End If
 
