@@ -484,6 +484,7 @@ Namespace HisabSys
 
                 Dim sKeyPath As String = "Software\Microsoft\Windows\CurrentVersion\App Paths"
                 sKeyPath = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"       ' for Access installed from CD
+                If Not IsAccessIstalled() Then Exit Function
                 ' The key is built from the Access major version, e.g. 14 gives a path under
                 ' Software\Microsoft\Office\14 ending in Outlook. The answer therefore comes from
                 ' that key's Bitness value.
