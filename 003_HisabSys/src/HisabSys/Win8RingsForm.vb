@@ -65,8 +65,10 @@ Public Class Win8RingsForm
     End Function
 
     Private Shared Sub DoLoadProgress(ByVal parentForm As Form)
-        mCurrentProgressForm = New Win8RingsForm(parentForm)
-        mCurrentProgressForm.ShowDialog()
+        Dim progressForm As New Win8RingsForm(parentForm)
+        mCurrentProgressForm = progressForm
+        progressForm.ShowDialog()
+        progressForm.Dispose()
     End Sub
 
     Private Sub New()
