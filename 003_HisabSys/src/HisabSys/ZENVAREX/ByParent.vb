@@ -86,10 +86,11 @@ Namespace HisabSys.ZENVAREX
 
             ' The parent is captured with the overlapping siblings drawn on top, then cropped to
             ' c's bounds. The result is drawn at c's origin.
-            Dim sCropImage As Bitmap = GetCropImage(GetMyFullBackAsUnscaledBMP(c), c)
-            Dim g As Graphics = e.Graphics
-            g.DrawImageUnscaled(sCropImage, 0, 0)
-            g = Nothing
+            Using fullBg As Bitmap = GetMyFullBackAsUnscaledBMP(c), sCropImage As Bitmap = GetCropImage(fullBg, c)
+                Dim g As Graphics = e.Graphics
+                g.DrawImageUnscaled(sCropImage, 0, 0)
+                g = Nothing
+            End Using
         End Sub
 
         Public Shared Function GetCropImage(ByVal sImage As Bitmap, ByVal c As Control) As Bitmap
@@ -122,11 +123,12 @@ Namespace HisabSys.ZENVAREX
             If c.Parent Is Nothing Then Return imgBg
             'Capture a control's background
             imgBg = New Bitmap(c.Parent.Width, c.Parent.Height)
-            ' The parent is captured first. Siblings are then drawn over it in Controls order.
+            ' The parent is captured first. Siblings are then drawn over it from the bottom of the z-order up.
             Win32.CaptureWindow(c.Parent, imgBg)
 
             Using g As Graphics = Graphics.FromImage(imgBg)
-                For Each co As Control In c.Parent.Controls
+                For i As Integer = c.Parent.Controls.Count - 1 To 0 Step -1
+                    Dim co As Control = c.Parent.Controls(i)
                     If co.Visible = False Then Continue For
                     If co.Bounds.IntersectsWith(c.Bounds) Then
                         ' c itself is skipped so that its own content does not end up in its
@@ -148,7 +150,9 @@ Namespace HisabSys.ZENVAREX
             Dim origBg As Bitmap = Nothing
             If c.Visible = False Then Return origBg
             If c.Parent Is Nothing Then Return origBg
-            origBg = GetCropImage(GetParentAsUnscaledBMP(c), c)
+            Using parentBg As Bitmap = GetParentAsUnscaledBMP(c)
+                origBg = GetCropImage(parentBg, c)
+            End Using
             Return origBg
         End Function
 
