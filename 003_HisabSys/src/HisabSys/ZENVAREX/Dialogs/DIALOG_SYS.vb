@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Runtime.InteropServices
 
 Imports System.ComponentModel
 
@@ -298,7 +299,7 @@ Namespace HisabSys.ZENVAREX
                                             ByVal periodSpanType As ePeriodSpan, ByVal SpanRestriction As eSpanRestrict,
                                             Optional ByVal bSysCentury As Boolean = True,
                                             Optional ByVal bApplyExitValidity As Boolean = True) As String
-     Return DialogTo.Periodx(cDtFieldNm, Date.MinValue, Date.MinValue, periodSpanType, SpanRestriction, bSysCentury, True)
+     Return DialogTo.Periodx(cDtFieldNm, Date.MinValue, Date.MinValue, periodSpanType, SpanRestriction, bSysCentury, bApplyExitValidity)
    End Function
 
 
@@ -350,6 +351,7 @@ Namespace HisabSys.ZENVAREX
          ' Cancelling, or closing the form any other way, returns initValue unchanged.
          retValue = initValue
        End If
+       .Dispose()
 
      End With
 
@@ -421,6 +423,7 @@ Namespace HisabSys.ZENVAREX
          Else
            retValue = initValue
          End If
+         If bModal Then .Dispose()
 
        End With
 
@@ -718,7 +721,7 @@ Namespace HisabSys.ZENVAREX
      Dim gPbrush As New Drawing2D.PathGradientBrush(gp)
      Dim gnd As New Drawing2D.ColorBlend()
      gnd.Colors = New Color() {startColor, endColor}
-     gnd.Positions = New Single() {0.0!, 0.5!, 1.0!}
+     gnd.Positions = New Single() {0.0!, 1.0!}
      gPbrush.InterpolationColors = gnd
      With gPbrush
        ' CenterPoint uses the same coordinates as the path. FocusScales takes x and y scale
@@ -741,7 +744,7 @@ Namespace HisabSys.ZENVAREX
 
        If (bDefault) Then
          Dim regionRect As RectangleF = gp.GetBounds()
-         .CenterPoint = New PointF(regionRect.Width / 2, regionRect.Height / 2)
+         .CenterPoint = New PointF(regionRect.X + regionRect.Width / 2, regionRect.Y + regionRect.Height / 2)
          .FocusScales = New Drawing.PointF(regionRect.X, regionRect.Y)
        End If
      End With
@@ -784,9 +787,25 @@ Namespace HisabSys.ZENVAREX
      ' A size left at Nothing equals Size.Empty and keeps the original image size.
      If Not siz = Nothing Then bm = Images.ResizeImage(img, siz, True)
 
-     Dim ico As Icon = Icon.FromHandle(bm.GetHicon())
+     Dim ico As Icon = ToOwnedIcon(bm)
+     If Not bm Is img Then bm.Dispose()
 
      Return ico
+   End Function
+
+   <DllImport("user32.dll")>
+   Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+   End Function
+
+   Private Shared Function ToOwnedIcon(ByVal bm As Bitmap) As Icon
+     Dim hIcon As IntPtr = bm.GetHicon()
+     Try
+       Using tmp As Icon = Icon.FromHandle(hIcon)
+         Return CType(tmp.Clone(), Icon)
+       End Using
+     Finally
+       SafeNativeMethods.OnUser32(Function() DestroyIcon(hIcon))
+     End Try
    End Function
 
    Public Shared Function FromImageFile(ByVal picFile As String, Optional ByVal siz As Size = Nothing, Optional ByVal bUnlock As Boolean = True) As Icon
@@ -802,7 +821,8 @@ Namespace HisabSys.ZENVAREX
 
      ' When the image could not be loaded the result is Nothing rather than an exception.
      If Not bm Is Nothing Then
-       Dim ico As Icon = Icon.FromHandle(bm.GetHicon())
+       Dim ico As Icon = ToOwnedIcon(bm)
+       If Not siz = Nothing Then bm.Dispose()
        Return ico
      Else
        Return Nothing
@@ -935,7 +955,7 @@ Namespace HisabSys.ZENVAREX
                         Optional ByVal bSysCentury As Boolean = True,
                         Optional ByVal bApplyExitValidity As Boolean = True) As String
      ' Both ends are passed as Date.MinValue because this overload takes no starting dates.
-     Return Periodx(cDtFieldNm, Date.MinValue, Date.MinValue, periodSpanType, SpanRestriction, bSysCentury, True)
+     Return Periodx(cDtFieldNm, Date.MinValue, Date.MinValue, periodSpanType, SpanRestriction, bSysCentury, bApplyExitValidity)
    End Function
 
 
