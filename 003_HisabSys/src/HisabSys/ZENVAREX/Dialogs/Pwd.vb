@@ -8,7 +8,7 @@ Public NotInheritable Class Pwd
         Return oLIB.Dialogs.Pwd.TypePwd()
     End Function
     Public Shared Function InputOnePwd(Optional ByVal title As String = "") As String
-        Return oLIB.Dialogs.Pwd.InputOnePwd("")
+        Return oLIB.Dialogs.Pwd.InputOnePwd(title)
     End Function
     Public Shared Function MatchPwd(ByVal profPwd As String) As System.Windows.Forms.DialogResult
         Return oLIB.Dialogs.Pwd.MatchPwd(profPwd)
