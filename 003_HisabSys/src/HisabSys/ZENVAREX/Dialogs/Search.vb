@@ -72,7 +72,7 @@ Public Class Search
         Dim cRes As Object = frm.DisplayList()
         frm = Nothing
         ' Runs only once DisplayList has returned. An exception from the dialog skips it.
-        Lists.TagField = ""
+        TagField = ""
         Return cRes
 
     End Function
@@ -613,7 +613,7 @@ Public Class Search
 
         Dim cRes As Object = frm.DisplayList()
         frm = Nothing
-        Lists.TagField = ""
+        TagField = ""
         Return cRes
 
     End Function
@@ -750,7 +750,7 @@ Public Class Search
 
         Dim cRes As Object = frm.DisplayList()
         frm = Nothing
-        Lists.TagField = ""
+        TagField = ""
         Return cRes
 
     End Function
