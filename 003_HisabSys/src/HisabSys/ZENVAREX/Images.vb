@@ -86,10 +86,11 @@ Public NotInheritable Class Images
         ' as it stands.
         cPic = GetPicPATH(cPic)
         If Not IsEmpty(cPic.ToString) Then
-            Dim oInvImg As Image = GetImage(cPic, bUnlock)
-            ' The loaded image is copied into a new Bitmap, so the result does not share the
-            ' loaded image object.
-            cRet = New Bitmap(oInvImg)
+            Using oInvImg As Image = GetImage(cPic, bUnlock)
+                ' The loaded image is copied into a new Bitmap, so the result does not share the
+                ' loaded image object.
+                cRet = New Bitmap(oInvImg)
+            End Using
         End If
         Return cRet
     End Function
@@ -107,7 +108,10 @@ Public NotInheritable Class Images
             ' The file is opened read-only. If it is removed between the existence check and this
             ' open, FileStream throws.
             Using fs As IO.FileStream = New IO.FileStream(cStringFile, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim img As Image = Bitmap.FromStream(fs)
+                Dim ms As New IO.MemoryStream()
+                fs.CopyTo(ms)
+                ms.Position = 0
+                Dim img As Image = Bitmap.FromStream(ms)
                 Return img
             End Using
         Else
@@ -210,10 +214,14 @@ Public NotInheritable Class Images
                 Dim newSize As Size = GetPropImageSize(image, size)
                 ' The result is at most one pixel smaller than size in each direction, because of
                 ' GetPropImageSize.
-                Return New Bitmap(CType(image.Clone, Image), newSize.Width, newSize.Height)
+                Using imgClone As Image = CType(image.Clone, Image)
+                    Return New Bitmap(imgClone, newSize.Width, newSize.Height)
+                End Using
             Else
                 ' Without aspect ratio the image is stretched to exactly size.
-                Return New Bitmap(CType(image.Clone, Image), size.Width, size.Height)
+                Using imgClone As Image = CType(image.Clone, Image)
+                    Return New Bitmap(imgClone, size.Width, size.Height)
+                End Using
             End If
         End If
         Return Nothing
@@ -252,8 +260,9 @@ Public NotInheritable Class Images
                         Dim width As Integer = img.Width
                         Dim height As Integer = img.Height
                         Dim tileRect As New Rectangle(srcx, srcy, width, height)
-                        Dim temp As New Bitmap(img)
-                        gfx.DrawImage(temp, srcx, srcy, temp.Width, temp.Height)
+                        Using temp As New Bitmap(img)
+                            gfx.DrawImage(temp, srcx, srcy, temp.Width, temp.Height)
+                        End Using
                     Next
                 Next
             End Using
@@ -305,9 +314,9 @@ Public NotInheritable Class Images
     Public Shared Function FillColorToBMP(ByVal size As Size, ByVal bakColo As Color, ByVal filMngr As FillColorManager) As Bitmap
         Dim mRect As New Rectangle(0, 0, size.Width, size.Height)
         Dim bmp As New Bitmap(mRect.Width, mRect.Height)
-        Dim g As Graphics = Graphics.FromImage(bmp)
+        Using g As Graphics = Graphics.FromImage(bmp)
         ' One path is built and used by every fill type below.
-        Dim path As Drawing2D.GraphicsPath = AdjustRect.GetRoundedRectPath(mRect, New CornersProperty(0))
+        Using path As Drawing2D.GraphicsPath = AdjustRect.GetRoundedRectPath(mRect, New CornersProperty(0))
         Select Case filMngr.FillType
             Case eFillType.Solid
                 ' Only Color.Empty itself falls back to bakColo. Color equality compares more than
@@ -356,6 +365,8 @@ Public NotInheritable Class Images
                     g.FillPath(br, path)
                 End Using
         End Select
+        End Using
+        End Using
         Return bmp
     End Function
 
@@ -376,8 +387,8 @@ Public NotInheritable Class Images
             mRect = AdjustRect.Rect(filMngr.FillRectangle, New Padding(0))
         End If
         Dim bmp As New Bitmap(mRect.Width, mRect.Height)
-        Dim g As Graphics = Graphics.FromImage(bmp)
-        Dim path As Drawing2D.GraphicsPath = AdjustRect.GetRoundedRectPath(mRect, New CornersProperty(0))
+        Using g As Graphics = Graphics.FromImage(bmp)
+        Using path As Drawing2D.GraphicsPath = AdjustRect.GetRoundedRectPath(mRect, New CornersProperty(0))
         Select Case filMngr.FillType
             Case eFillType.Solid
                 ' When no fill colour is set, the control's BackColor is used, as bakColo is in
@@ -424,6 +435,8 @@ Public NotInheritable Class Images
                     g.FillPath(br, path)
                 End Using
         End Select
+        End Using
+        End Using
         Return bmp
     End Function
 
@@ -493,10 +506,11 @@ Public NotInheritable Class Images
             ' And evaluates both sides. Either an unresolved file or a non-positive width returns
             ' 0.
             If Not IsEmpty(imgFileNm) And nWidth > 0 Then
-                Dim iImage As Image = GetImage(imgFileNm, True)
-                Dim nMul As Double = nPercent / 100
-                ' For a 400 x 300 image at width 200 and 50 percent: 200 * 0.75 * 0.5 = 75.
-                Return nWidth * (iImage.Height / iImage.Width) * nMul
+                Using iImage As Image = GetImage(imgFileNm, True)
+                    Dim nMul As Double = nPercent / 100
+                    ' For a 400 x 300 image at width 200 and 50 percent: 200 * 0.75 * 0.5 = 75.
+                    Return nWidth * (iImage.Height / iImage.Width) * nMul
+                End Using
             Else
                 Return 0
             End If
@@ -534,10 +548,11 @@ Public NotInheritable Class Images
         Public Shared Function GetScaledWidth(ByVal imgFileNm As String, ByVal nHeight As Integer, Optional ByVal nPercent As Integer = 100) As Double
             imgFileNm = GetPicPATH(imgFileNm)
             If Not IsEmpty(imgFileNm) And nHeight > 0 Then
-                Dim iImage As Image = GetImage(imgFileNm, True)
-                Dim nMul As Double = nPercent / 100
-                ' For a 400 x 300 image at height 150 and 100 percent: 150 * (400/300) = 200.
-                Return nHeight * (iImage.Width / iImage.Height) * nMul
+                Using iImage As Image = GetImage(imgFileNm, True)
+                    Dim nMul As Double = nPercent / 100
+                    ' For a 400 x 300 image at height 150 and 100 percent: 150 * (400/300) = 200.
+                    Return nHeight * (iImage.Width / iImage.Height) * nMul
+                End Using
             Else
                 Return 0
             End If
@@ -567,11 +582,11 @@ Public NotInheritable Class Images
 
     Public Shared Function BmpToByte(myImg As Bitmap) As Byte()
         Dim ms As New IO.MemoryStream()
-        ' RawFormat keeps the encoding the bitmap was loaded with.
-        myImg.Save(ms, myImg.Clone().RawFormat)
-        ' GetBuffer returns the stream's whole internal array, so its length can exceed the
-        ' encoded byte count.
-        Dim bImg As Byte() = ms.GetBuffer()
+        ' RawFormat keeps the encoding the bitmap was loaded with; a bitmap made in memory is
+        ' saved as PNG.
+        myImg.Save(ms, If(myImg.RawFormat.Guid = Imaging.ImageFormat.MemoryBmp.Guid, Imaging.ImageFormat.Png, myImg.RawFormat))
+        ' ToArray returns only the encoded bytes written to the stream.
+        Dim bImg As Byte() = ms.ToArray()
         Return bImg
     End Function
 
@@ -579,7 +594,9 @@ Public NotInheritable Class Images
         Dim r As Bitmap = Nothing
         ' An invisible or parentless control returns Nothing.
         If c.Visible AndAlso c.Parent IsNot Nothing Then
-            r = ByParent.GetCropImage(ByParent.GetParentAsUnscaledBMP(c), c)
+            Using bmp As Bitmap = ByParent.GetParentAsUnscaledBMP(c)
+                r = ByParent.GetCropImage(bmp, c)
+            End Using
         End If
         Return r
     End Function
@@ -588,13 +605,14 @@ Public NotInheritable Class Images
         If c.Visible AndAlso c.Parent IsNot Nothing Then
             If offSet = Nothing Then offSet = Point.Empty
             ' The capture buffer is parent-sized so the parent's full client image fits.
-            Dim bmp As New Bitmap(c.Parent.Width, c.Parent.Height)
+            Using bmp As New Bitmap(c.Parent.Width, c.Parent.Height)
             Win32.CaptureWindow(c.Parent, bmp)
             With g
                 ' Subtracting the control's location puts the parent area behind c at offSet. A
                 ' control at (10, 20) with no offset draws the parent at (-10, -20).
                 .DrawImageUnscaled(bmp, CInt(offSet.X - c.Left), CInt(offSet.Y - c.Top))
             End With
+            End Using
 
         End If
     End Sub
@@ -602,8 +620,9 @@ Public NotInheritable Class Images
         Dim r As Bitmap = Nothing
         ' As in GetMyParent, an invisible or parentless control returns Nothing.
         If c.Visible AndAlso c.Parent IsNot Nothing Then
-            r = ByParent.GetMyFullBackAsUnscaledBMP(c)
-            r = ByParent.GetCropImage(r, c)
+            Using bmp As Bitmap = ByParent.GetMyFullBackAsUnscaledBMP(c)
+                r = ByParent.GetCropImage(bmp, c)
+            End Using
         End If
         Return r
     End Function
