@@ -56,8 +56,8 @@ Public Class Menus
     End Function
 
     ''' <summary>
-    ''' Only one attempt is made. Choosing Retry raises x to 1, which ends the loop and shows the
-    ''' final message below. Cancel returns without that message.
+    ''' Attempts repeat for as long as the user chooses Retry. Cancel returns without the final
+    ''' message below.
     ''' </summary>
     Public Sub open_connection()
         Dim x = 0
@@ -68,7 +68,7 @@ Public Class Menus
                 Exit Sub
             Catch ex As Exception
                 If MessageBox.Show("Unable to connect to Integrated Engineering Tool service. Do you want to retry?", "SQL Server Error", MessageBoxButtons.RetryCancel, MessageBoxIcon.Error) = DialogResult.Retry Then
-                    x += 1
+                    Continue While
                 Else
                     Exit Sub
                 End If
