@@ -72,6 +72,12 @@ Namespace HisabSys.ZENVAREX
                     FilePut(fnum, Now.ToString() & " >SetLock")
                 End If
             Catch ex As Exception
+                If fnum > LOCK_FAIL Then
+                    Try
+                        FileClose(fnum)
+                    Catch
+                    End Try
+                End If
                 fnum = LOCK_FAIL
                 If cMsg.Length > 0 Then
                     MessageBox.Show(cMsg, HisabSys.SystemData.Master.ProductName)
