@@ -40,18 +40,18 @@ Public NotInheritable Class Thermo
 
 
     Public Shared Shadows Function Show(workerMethod As EventHandler(Of ThermoEventArgs), autoCounter As eShowAutoCounter) As Object
-        Return Show(workerMethod, PLEASE_WAIT_DEFAULT_MESSAGE, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New List(Of Object)())
+        Return Show(workerMethod, PLEASE_WAIT_DEFAULT_MESSAGE, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New Object() {})
     End Function
 
     Public Shared Shadows Function Show(workerMethod As EventHandler(Of ThermoEventArgs), autoCounter As eShowAutoCounter, ParamArray args() As Object) As Object
-        Return Show(workerMethod, PLEASE_WAIT_DEFAULT_MESSAGE, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, args)
+        Return Show(workerMethod, PLEASE_WAIT_DEFAULT_MESSAGE, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, args)
     End Function
     Public Shared Shadows Function Show(workerMethod As EventHandler(Of ThermoEventArgs), pTitle As String) As Object
-        Return Show(workerMethod, pTitle, eShowAutoCounter.Details, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New List(Of Object)())
+        Return Show(workerMethod, pTitle, eShowAutoCounter.Details, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New Object() {})
     End Function
 
     Public Shared Shadows Function Show(orkerMethod As EventHandler(Of ThermoEventArgs)) As Object
-        Return Show(orkerMethod, PLEASE_WAIT_DEFAULT_MESSAGE, eShowAutoCounter.Details, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New List(Of Object)())
+        Return Show(orkerMethod, PLEASE_WAIT_DEFAULT_MESSAGE, eShowAutoCounter.Details, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New Object() {})
     End Function
 
 
@@ -59,7 +59,7 @@ Public NotInheritable Class Thermo
         Return Show(workerMethod, pTitle, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, args)
     End Function
     Public Shared Shadows Function Show(workerMethod As EventHandler(Of ThermoEventArgs), pTitle As String, autoCounter As eShowAutoCounter) As Object
-        Return Show(workerMethod, pTitle, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New List(Of Object)())
+        Return Show(workerMethod, pTitle, autoCounter, PLEASE_WAIT_DEFAULT_MESSAGE, Nothing, New Object() {})
     End Function
 
     Public Shared Shadows Function Show(workerMethod As EventHandler(Of ThermoEventArgs), pTitle As String, ParamArray args() As Object) As Object
@@ -177,7 +177,7 @@ Public NotInheritable Class Thermo
 
         Try
             If workerMethod Is Nothing Then
-                Throw New ArgumentNullException("No method to execute has been specified.", "WorkerMethod")
+                Throw New ArgumentNullException("WorkerMethod", "No method to execute has been specified.")
             End If
             m_WorkerMethod = workerMethod
             m_Args = args
@@ -209,6 +209,7 @@ Public NotInheritable Class Thermo
 
             Dim ex As Exception = m_GUI._Error
             If m_GUI IsNot Nothing Then
+                m_GUI.Dispose()
             End If
             If ex IsNot Nothing Then
                 ' Rethrowing routes the worker's error to the same ZErrMessage report as Display's
