@@ -82,15 +82,20 @@ Namespace HisabSys.ZENVAREX.Threaded
         ''' busy queues another DoWork that waits at its SyncLock.
         ''' </summary>
         Public Overridable Sub Start(ByVal ParamArray args() As Object)
-            ' Reset on each run so a cancel request from an earlier run does not carry over.
-            cancel = False
-            m_Args = New List(Of Object)
+            Dim runArgs As New List(Of Object)
             If args IsNot Nothing Then
                 If args.Length > 0 Then
-                    m_Args.AddRange(args)
+                    runArgs.AddRange(args)
                 End If
             End If
-            Dim worker As New FunctionInvoker(Of Object)(AddressOf DoWork)
+            Dim worker As New FunctionInvoker(Of Object)(Function()
+                                                             SyncLock Me
+                                                                 ' Reset on each run so a cancel request from an earlier run does not carry over.
+                                                                 cancel = False
+                                                                 m_Args = runArgs
+                                                                 Return DoWork()
+                                                             End SyncLock
+                                                         End Function)
             ' The delegate itself is passed as the async state because WorkComplete must call
             ' EndInvoke on this same delegate instance.
             m_ThreadResult = worker.BeginInvoke(AddressOf WorkComplete, worker)
@@ -588,13 +593,12 @@ Namespace HisabSys.ZENVAREX.Threaded
         Public Overridable Sub Start(ByVal workerMethod As MethodHandler)
             If isProcessRunning Then
             End If
-            If workerMethod Is Nothing Then Throw New ArgumentNullException("No method to execute has been specified.", "WorkerMethod")
+            If workerMethod Is Nothing Then Throw New ArgumentNullException("WorkerMethod", "No method to execute has been specified.")
             m_WorkerMethod = workerMethod
             LastError_v = Nothing
             isProcessRunning = True
-            ' DoCall invokes the m_WorkerMethod field, not its argument, so a later Start before
-            ' this item runs replaces the method it will call.
-            ThreadPool.QueueUserWorkItem(AddressOf DoCall)
+            ' DoCall invokes its argument, so each queued item runs the method it was started with.
+            ThreadPool.QueueUserWorkItem(Sub(state) DoCall(workerMethod))
         End Sub
         ''' <summary>
         ''' Works only in windows vista, windows 7 or later versions. (TCancellationToken() does not found in earlier versions)
@@ -639,7 +643,7 @@ Namespace HisabSys.ZENVAREX.Threaded
 
         Protected Overridable Sub DoCall(ByVal workerMethod As MethodHandler)
             Try
-                m_WorkerMethod.Invoke()
+                workerMethod.Invoke()
             Catch ex As Exception
                 LastError_v = ex
                 MessageBox.Show(ex.Message & vbCrLf & ex.StackTrace)
