@@ -177,7 +177,7 @@ Public Class ToExcel
             With sfd1
                 .DefaultExt = ".xlsx"
                 .AddExtension = True
-                .InitialDirectory = Environment.SpecialFolder.MyComputer
+                .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyComputer)
                 .FileName = exclFileSaveNm
                 .Filter = "Excel |*.xlsx"
                 .Title = "Save as an Excel File"
@@ -191,6 +191,7 @@ Public Class ToExcel
         End If
 
         Dim lError As Boolean = False
+        Dim exErr As Exception = Nothing
 
         With excl
             .Workbooks.Add()
@@ -260,6 +261,7 @@ Public Class ToExcel
                 lError = True
 
             Catch ex As Exception
+                exErr = ex
             Finally
             End Try
             .ActiveWindow.WindowState = Excel.XlWindowState.xlMaximized
@@ -280,6 +282,9 @@ Public Class ToExcel
 
         If lError Then
             ShellExec.OpenAnyFile(exclFileSaveNm, "xlsx")
+        End If
+        If (Not lError) AndAlso (Not PromptForCompletion) AndAlso exErr IsNot Nothing Then
+            Throw New Exception("Fail to export data in excel.", exErr)
         End If
     End Sub
 
@@ -367,7 +372,7 @@ Public Class ToExcel
             With sfd1
                 .DefaultExt = ".xlsx"
                 .AddExtension = True
-                .InitialDirectory = Environment.SpecialFolder.MyComputer
+                .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyComputer)
                 .FileName = exclFileSaveNm
                 .Filter = "Excel |*.xlsx"
                 .Title = "Save as an Excel File"
@@ -391,6 +396,8 @@ Public Class ToExcel
         End If
 
         lError = False
+        Dim exErr As Exception = Nothing
+        cLastTransitVal = Nothing
 
         With excl
             .Workbooks.Add()
@@ -464,13 +471,12 @@ Public Class ToExcel
                         Dim dgvCell As DataGridViewCell = dgv.Rows(iRows).Cells(dgvCol.Name.ToString)
                         If BooleanFieldName.Length > 0 Then
                             If BooleanFieldName.ToLower = dgvCol.Name.ToLower Then
-                                If (dgvCell.Value = True) Then
+                                If (Not IsDBNull(dgvCell.Value) AndAlso dgvCell.Value = True) Then
                                     If BooleanFieldToFullRow Then
                                         .Rows(iRows + iRow).Font.Bold = True
-                                        ' The full-row option bolds the whole row but shades only
-                                        ' columns 1 up to the flag column. With the flag in the
-                                        ' third exported column, columns 1 to 3 are shaded.
-                                        For iTColC As Integer = 1 To iColC + nColCount
+                                        ' The full-row option bolds the whole row and shades every
+                                        ' exported column.
+                                        For iTColC As Integer = 1 To dgvColCol.Count - 1 + nColCount
                                             .Cells(iRows + iRow, iTColC).Interior.Color = GetColor(BooleanFieldBColor)
                                         Next
                                     Else
@@ -500,12 +506,12 @@ Public Class ToExcel
                                     ' Marks a row when the transit column's value differs from the
                                     ' value in the previous row, so each new group stands out. The
                                     ' last value is kept in a class field.
-                                    If cLastTransitVal <> dgvCell.Value Then
+                                    If CBool(If(IsDBNull(dgvCell.Value) OrElse IsDBNull(cLastTransitVal), Not Object.Equals(cLastTransitVal, dgvCell.Value), cLastTransitVal <> dgvCell.Value)) Then
                                         If TransitToFullRow Then
                                             .Rows(iRows + iRow).Font.Bold = True
-                                            ' As with the boolean field, shading covers columns 1
-                                            ' through the transit column only.
-                                            For iTColC As Integer = 1 To iColC + nColCount
+                                            ' As with the boolean field, shading covers every
+                                            ' exported column.
+                                            For iTColC As Integer = 1 To dgvColCol.Count - 1 + nColCount
                                                 .Cells(iRows + iRow, iTColC).Interior.Color = GetColor(TransitFieldBColor)
                                             Next
                                         Else
@@ -528,6 +534,7 @@ Public Class ToExcel
                 ' opened after saving.
                 lError = True
             Catch ex As Exception
+                exErr = ex
             Finally
             End Try
 
@@ -551,6 +558,9 @@ Public Class ToExcel
 
         If lError Then
             ShellExec.OpenAnyFile(exclFileSaveNm, "xlsx")
+        End If
+        If (Not lError) AndAlso (Not PromptForCompletion) AndAlso exErr IsNot Nothing Then
+            Throw New Exception("Fail to export data in excel.", exErr)
         End If
     End Sub
 
