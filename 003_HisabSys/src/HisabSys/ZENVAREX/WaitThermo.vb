@@ -102,8 +102,9 @@ Public NotInheritable Class WaitThermo
             ' Hide and UnHide may be called from a worker thread. BeginInvoke runs the Visible
             ' change on the form's thread without blocking the caller.
             If p.InvokeRequired Then
-                p.BeginInvoke(Sub()
-                                  p.Visible = False
+                Dim f As WaitThermoForm = p
+                f.BeginInvoke(Sub()
+                                  f.Visible = False
                               End Sub)
             Else
                 p.Visible = False
@@ -115,8 +116,9 @@ Public NotInheritable Class WaitThermo
         If p Is Nothing Then Return
         If p.Visible = False Then
             If p.InvokeRequired Then
-                p.BeginInvoke(Sub()
-                                  p.Visible = True
+                Dim f As WaitThermoForm = p
+                f.BeginInvoke(Sub()
+                                  f.Visible = True
                               End Sub)
             Else
                 p.Visible = True
