@@ -137,7 +137,9 @@ Public Class DgvHighlighterEditor : Inherits UITypeEditor
             End With
             Using sb = New SolidBrush(IIf(dgvHighlighter.ColorMode = eColorSourceMode.Custom, _
                                dgvHighlighter.ForeColor, SystemColors.HighlightText))
-                e.Graphics.DrawString("Text", New Font("Arial", 6), sb, e.Bounds, stringFormat)
+                Using fnt = New Font("Arial", 6)
+                    e.Graphics.DrawString("Text", fnt, sb, e.Bounds, stringFormat)
+                End Using
             End Using
         End Using
     End Sub
