@@ -220,7 +220,7 @@ Partial Public Class fInspectionSheet : Inherits oFormBase
 
     Private Sub Switch1_Switched(ByVal sender As Object, ByVal e As SwitchedEventArgs) Handles Switch1.Switched
         ' This is the same column that OnChangedObject resets on every reload.
-        DataGridView1.Columns("Value").Visible = e.IsChecked
+        If DataGridView1.Columns.Contains("Value") Then DataGridView1.Columns("Value").Visible = e.IsChecked
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -610,10 +610,9 @@ Partial Public Class fInspectionSheet : Inherits oFormBase
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf IncrementPB))
         Else
-            ' Value never goes past Maximum. PerformStep then adds Step, clamped at Maximum.
+            ' Value never goes past Maximum, and advances by one per call.
             If ProgressBar1.Maximum >= (ProgressBar1.Value + 1) Then
                 ProgressBar1.Value += 1
-                ProgressBar1.PerformStep()
             End If
         End If
     End Sub
