@@ -47,6 +47,7 @@ Friend Class frmAppServer
                 bChnged = True
             Else
                 lblFolder.Text = ""
+                bChnged = False
             End If
         End If
         myRefresh()
