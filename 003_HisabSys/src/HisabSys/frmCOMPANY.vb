@@ -143,10 +143,10 @@ Partial Friend Class frmCOMPANY
 
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
-        ' The form closes only when both the opening and closing dates are set. Otherwise the
+        ' The form closes only when the code, the name and both dates are set. Otherwise the
         ' click does nothing and shows no message.
-        If lblCO_CODE1.ToString.Length > 0 Then
-            If txtCO_NM1.ToString.Length > 0 Then
+        If lblCO_CODE1.Text.Length > 0 Then
+            If txtCO_NM1.Text.Length > 0 Then
                 Dim frdt As Date = dtOpening1.Value
                 Dim todt As Date = dtClosing1.Value
                 If Not frdt.IsNullDate Then
@@ -183,7 +183,7 @@ Partial Friend Class frmCOMPANY
             Else
                 ' The in-memory company name is updated only when the trimmed name actually
                 ' changed, so the status bar is refreshed only then.
-                If txtCO_NM1.Text.Trim <> SystemData.Company.Master.Info.Name.Trim Then
+                If SystemData.Company.Master.CurCode = lblCO_CODE1.Text AndAlso txtCO_NM1.Text.Trim <> SystemData.Company.Master.Info.Name.Trim Then
                     SystemData.Company.Master.Info.SetName(txtCO_NM1.Text.Trim)
                     SystemData.HisabStatusBar.AllREFRESH()
                 End If
