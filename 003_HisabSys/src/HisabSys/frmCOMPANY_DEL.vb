@@ -107,6 +107,7 @@ Friend Class frmCOMPANY_DEL
                         lstViewCO1.Items.Add(lstVIT)
                     End With
                 End If
+                oRs.Close()
             Case eDataBaseTyp.SQLServer
                 Dim oRs As SqlDataReader = DataMaster.oSQL.Reader(sSQL, DataMaster.oSQL.MasterConnString)
 
@@ -131,6 +132,7 @@ Friend Class frmCOMPANY_DEL
                         lstViewCO1.Items.Add(lstVIT)
                     End With
                 End If
+                oRs.Close()
             Case eDataBaseTyp.MySQL
         End Select
 
