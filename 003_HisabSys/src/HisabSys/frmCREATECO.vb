@@ -342,8 +342,15 @@ Friend Class frmCREATECO
                             'CO_NAME TEXTBOX IS OTHER THREAD, SO NOT ABLE TO CHANGE IN BACKGROUND THREAD
                             'MEANS MAIN THREAD CONTROL. SO BACKGROUND THREAD NOT ABLE TO CHANGE.
                             'INVOKEREQUIRED, INVOKE, DELEGATE: HELP TO SET WITH KEEPING NO THREAD DIFFERENCE
-                            txtCO_NM1.Text = bs.Current("co_nm").ToString
-                            txtCO_NM1.Refresh()
+                            If txtCO_NM1.InvokeRequired = True Then
+                                txtCO_NM1.Invoke(New d(Sub()
+                                                           txtCO_NM1.Text = bs.Current("co_nm").ToString
+                                                           txtCO_NM1.Refresh()
+                                                       End Sub))
+                            Else
+                                txtCO_NM1.Text = bs.Current("co_nm").ToString
+                                txtCO_NM1.Refresh()
+                            End If
                         End If
                         DataMaster.oMDB.Run.UpdateCommand(myWhere, SystemData.Master.CompanyData.ConnString)
                     End If
@@ -416,13 +423,13 @@ Friend Class frmCREATECO
 
                             Dim bsCo As New BindingSource
                             ' The master MDB row for this code is read back and written as an
-                            ' update to the SQL Server master table.
+                            ' update to the company table of the new business database.
                             bsCo.DataSource = DataMaster.oMDB.OpenQuery("SELECT TOP 1 * FROM " & TableName & " WHERE " & SystemData.Company.Master.IdField & "=" & ModuleSystem.ToSave(CoCode), SystemData.Master.CompanyData.ConnString, Nothing)
                             bsCo.MoveFirst()
 
                             Dim cSql As String = ""
                             cSql = DataMaster.oSQL.Scripts.UpdateCommand(bsCo)
-                            DataMaster.oSQL.Run.UpdateCommand(cSql, DataMaster.oSQL.MasterConnString)
+                            DataMaster.oSQL.Run.UpdateCommand(cSql, DataMaster.oSQL.ConnStringOfAnyBusiness(CoDbName))
                         End If
 
                     Case eDataBaseTyp.SQLServer :
