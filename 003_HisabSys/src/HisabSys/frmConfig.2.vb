@@ -59,7 +59,7 @@ Partial Class frmConfig
         SupportCompanyOpen.Checked = SystemData.Options.SupportCompanyOpen
         ' Index 1 is the same skin that Load picks, so a reset returns to the initial choice.
         Cbo3.SelectedIndex = 1
-        Cbo5.SelectedIndex = 0
+        Cbo4.SelectedIndex = 0
         SetThemeCustom.Checked = False
         SupportFormClose.Checked = SystemData.Options.SupprotCloseDialog
     End Sub
