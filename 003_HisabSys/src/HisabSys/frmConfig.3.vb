@@ -13,15 +13,15 @@ Partial Class frmConfig
 
     ''' <summary>
     ''' Rebuilds the custom wall colour from the four colour labels and the two combos. The
-    ''' comparison is made against a freshly constructed tWallColor, not against WallcolorsCustom_v.
-    ''' So the field is replaced only when some selection differs from what a new tWallColor holds.
+    ''' comparison is made against WallcolorsCustom_v.
+    ''' So the field is replaced only when some selection differs from what it currently holds.
     ''' Otherwise it keeps whatever it held before.
     ''' </summary>
     Private Sub MkWallColor()
 
         Dim Changed As Boolean = False
 
-        Dim staged As New tWallColor
+        Dim staged As tWallColor = WallcolorsCustom_v
 
         ' Both combo indices are cast straight to enums, so the item order in Cbo7 must follow
         ' eFillType. The order in Cbo8 must follow LinearGradientMode: Horizontal, Vertical,
