@@ -78,7 +78,9 @@ Public Class frmDGVPrintOptions
         Using g As Graphics = Graphics.FromImage(BMP)
             g.DrawRectangle(Pens.LightGray, ImageRectangle)
         End Using
+        Dim oldImg As Image = PictureBox1.Image
         PictureBox1.Image = BMP
+        If oldImg IsNot Nothing Then oldImg.Dispose()
 
 
         ImageRectangle = PictureBox2.DisplayRectangle
@@ -91,7 +93,9 @@ Public Class frmDGVPrintOptions
         Using g As Graphics = Graphics.FromImage(BMP)
             g.DrawRectangle(Pens.LightGray, ImageRectangle)
         End Using
+        oldImg = PictureBox2.Image
         PictureBox2.Image = BMP
+        If oldImg IsNot Nothing Then oldImg.Dispose()
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged
