@@ -34,7 +34,9 @@ Friend Class frmMsgSplash
         tR.Height -= 1
         e.Graphics.DrawRectangle(Pens.Firebrick, tR)
         ' lblMessage is hidden, so its text is drawn here within the label's bounds.
-        e.Graphics.DrawString(lblMessage.Text, lblMessage.Font, Brushes.Black, New Rectangle(lblMessage.Left, lblMessage.Top, lblMessage.Width, lblMessage.Height), New StringFormat)
+        Using sf As New StringFormat
+            e.Graphics.DrawString(lblMessage.Text, lblMessage.Font, Brushes.Black, New Rectangle(lblMessage.Left, lblMessage.Top, lblMessage.Width, lblMessage.Height), sf)
+        End Using
     End Sub
 
     Private Sub Label1_Paint(sender As Object, e As PaintEventArgs) Handles Label1.Paint
@@ -64,10 +66,12 @@ Friend Class frmMsgSplash
     End Sub
 
     Public Sub UpdateLabel(Value As String)
-        ' The caller returns at once; as a background thread, it does not keep the process alive.
-        Dim oThread As New System.Threading.Thread(AddressOf UpdateLabelD5)
-        oThread.IsBackground = True
-        oThread.Start(Value)
+        ' The caller returns at once; posted updates run on the UI thread in the order requested.
+        If lblMessage.IsHandleCreated Then
+            lblMessage.BeginInvoke(New dUpdateLabel(AddressOf UpdateLabelD5), New Object() {Value})
+        Else
+            UpdateLabelD5(Value)
+        End If
     End Sub
 
     Private Sub lblMessage_TextChanged(sender As Object, e As EventArgs) Handles lblMessage.TextChanged
