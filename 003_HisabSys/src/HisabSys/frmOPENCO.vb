@@ -96,6 +96,7 @@ Friend Class frmOPENCO : Inherits oFormBase
                         lstViewCO1.Items.Add(lvi)
                     End While
                 End If
+                oReadM.Close()
             Case eDataBaseTyp.SQLServer
                 Dim oRead As System.Data.SqlClient.SqlDataReader = DataMaster.oSQL.Reader(szQuery, DataMaster.oSQL.MasterConnString)
                 If oRead.HasRows() = True Then
@@ -107,6 +108,7 @@ Friend Class frmOPENCO : Inherits oFormBase
                         lstViewCO1.Items.Add(lvi)
                     End While
                 End If
+                oRead.Close()
 
             Case eDataBaseTyp.MySQL
         End Select
@@ -146,20 +148,15 @@ Friend Class frmOPENCO : Inherits oFormBase
         If SystemData.Company.Status.chkCoDataFilePresent(curCoCODE) = True Then
             If SystemData.Company.Pwd.IsMatchedDialog(curCoCODE, "") = True Then
                 If SystemData.Company.Period.chkPeriodValidity(curCoCODE) = True Then
-                    If SystemData.Company.Master.EmptyCo = False Then
-                        ' The open company is closed only when a different code is chosen. This
-                        ' runs before the lock check, so it fires even if the dialog then stays
-                        ' open.
-                        If SystemData.Company.Master.CurCode <> curCoCODE Then SystemEvents.OnBeforeCloseCompany()
-                    End If
-                    If SystemData.Company.Master.SupportDelCoLOCK = False Then
-                        Me.Close()
-                    Else
-                        ' The dialog closes only when IsLockForDel returns True. Otherwise it
-                        ' stays open with nBtnClicked already set to 1.
-                        If IsLockForDel(curCoCODE) = True Then
-                            Me.Close()
+                    ' With the lock supported, the dialog closes only when IsLockForDel returns
+                    ' True. Otherwise it stays open with nBtnClicked already set to 1.
+                    If SystemData.Company.Master.SupportDelCoLOCK = False OrElse IsLockForDel(curCoCODE) = True Then
+                        If SystemData.Company.Master.EmptyCo = False Then
+                            ' The open company is closed only when a different code is chosen
+                            ' and the dialog is about to close.
+                            If SystemData.Company.Master.CurCode <> curCoCODE Then SystemEvents.OnBeforeCloseCompany()
                         End If
+                        Me.Close()
                     End If
                 End If
             End If
