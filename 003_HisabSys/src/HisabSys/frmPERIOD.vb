@@ -149,7 +149,7 @@ Friend Class frmPERIOD
         Dim dt2 As Date
         If SystemData.Company.Master.EmptyCo Then
             dt1 = Now()
-            dt2 = DateAdd(DateInterval.Day, -7, dt1)
+            dt2 = dt1
         Else
             Select Case periodSpanType
                 Case ePeriodSpan.DefaultToClose
@@ -178,7 +178,7 @@ Friend Class frmPERIOD
 
                 Case ePeriodSpan.UptoClose
                     dt1 = tmp1
-                    dt2 = tmp1
+                    dt2 = tmp2
                     DtPicker1.Visible = False
                     lblTo.Text = "Upto"
 
