@@ -143,7 +143,7 @@ Friend Class frmPRINT_PREVIEW
             ' Appended after the five designer items, so it sits at index 5, which maps to
             ' ePageView.CustomPages.
             cboPageView1.Items.Add(PgSettings.PreviewColoumns.ToString.Trim & " by " & PgSettings.PreviewRows.ToString.Trim & " per Page")
-            cboPageView1.SelectedIndex = 0
+            cboPageView1.SelectedIndex = ePageView.CustomPages
             cboPageView1.ForeColor = Color.Green
         Else
             cboPageView1.SelectedIndex = PgSettings.PreviewPages
@@ -397,9 +397,9 @@ Friend Class frmPRINT_PREVIEW
 
         If Not IsEmpty(FilePath.ToString) Then
             Dim fPath As String = FilePath
-            ' Every dot in the path becomes "_x.", so "C:\rep\a.txt" is tried as "C:\rep\a_x.txt".
+            ' Every dot in the file name becomes "_x.", so "C:\rep\a.txt" is tried as "C:\rep\a_x.txt".
             ' The plain path is used when that file does not exist.
-            fPath = fPath.Replace(".", "_x.")
+            fPath = IO.Path.Combine(IO.Path.GetDirectoryName(fPath), IO.Path.GetFileName(fPath).Replace(".", "_x."))
             If Not IO.File.Exists(fPath) Then
                 fPath = FilePath
             End If
@@ -428,7 +428,7 @@ Friend Class frmPRINT_PREVIEW
         Dim dosCmdPrintExt As String = ""
         If FilePath.ToString.Length > 0 Then
             Dim fPath As String = FilePath
-            fPath = fPath.Replace(".", "_x.")
+            fPath = IO.Path.Combine(IO.Path.GetDirectoryName(fPath), IO.Path.GetFileName(fPath).Replace(".", "_x."))
             If Not IO.File.Exists(fPath) Then
                 fPath = FilePath
             End If
@@ -468,7 +468,9 @@ Friend Class frmPRINT_PREVIEW
 
     Private Sub pd_EndPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs)
         ' Maximum is kept at least 1 so it never falls below Minimum, even for an empty document.
-        NumericUpDown1.Maximum = Math.Max(noOfPages, 1)
+        Dim n As Int32 = Math.Max(noOfPages, 1)
+        If cboPageView1.SelectedIndex > 0 Then n = ValidLastPageCount()
+        NumericUpDown1.Maximum = n
         PgDesc()
         ' Dvg_Create does nothing until this is set, so the grid is only built after the preview
         ' has rendered once.
@@ -564,7 +566,8 @@ Friend Class frmPRINT_PREVIEW
             ' removed.
             If FilePath.ToString.Length > 0 Then
                 Dim fPath As String = FilePath
-                fPath = fPath.Replace(".", "_x.")
+                fPath = IO.Path.Combine(IO.Path.GetDirectoryName(fPath), IO.Path.GetFileName(fPath).Replace(".", "_x."))
+                If Not IO.File.Exists(fPath) Then fPath = FilePath
                 If IO.File.Exists(fPath) Then
                     With tDosDVG
                         .ReadOnly = True
