@@ -253,9 +253,15 @@ Friend Class frmSEARCHChk
     End Sub
 
     Private Sub CheckedListBox1_ItemCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles CheckedListBox1.ItemCheck
-        ' ItemCheck fires before the state changes, so this count leaves out the current tick. The
-        ' other handlers refresh the label afterwards.
-        lblCOUNT1.Text = CheckedListBox1.CheckedItems.Count.ToString & "/" & oBS.Count.ToString
+        ' ItemCheck fires before the state changes, so the count is adjusted by the pending
+        ' change. The other handlers refresh the label afterwards.
+        Dim nChecked As Integer = CheckedListBox1.CheckedItems.Count
+        If e.CurrentValue = CheckState.Unchecked AndAlso e.NewValue <> CheckState.Unchecked Then
+            nChecked += 1
+        ElseIf e.CurrentValue <> CheckState.Unchecked AndAlso e.NewValue = CheckState.Unchecked Then
+            nChecked -= 1
+        End If
+        lblCOUNT1.Text = nChecked.ToString & "/" & oBS.Count.ToString
     End Sub
 
 End Class
