@@ -187,11 +187,12 @@ Friend Class frmSEARCH_List
     End Sub
 
     Private Sub txtFIND1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFIND1.KeyUp
-        ' This runs on every key release, arrows included. % and _ are stripped and quotes are
+        ' This runs on every key release, arrows included. % is stripped, brackets and * are
+        ' enclosed in brackets and quotes are
         ' doubled so the typed text stays a literal prefix. For example, "Tom's" gives "
         ' group_name LIKE 'Tom''s%'". Empty text clears the filter.
         Dim fltr As String = sender.Text.ToString().Trim()
-        fltr = fltr.Replace("_", "")
+        fltr = BracketLikeChars(fltr)
         fltr = fltr.Replace("%", "")
         fltr = fltr.Replace("'", "''")
         fltr = CStr(IIf(fltr <> "", " " + cDisplayFld + " LIKE '" & fltr + "%'", ""))
@@ -213,6 +214,18 @@ Friend Class frmSEARCH_List
             End If
         End If
     End Sub
+
+    Private Function BracketLikeChars(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In s
+            If c = "["c OrElse c = "]"c OrElse c = "*"c Then
+                sb.Append("["c).Append(c).Append("]"c)
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
 
     Private Sub ListBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListBox1.KeyUp
         If e.KeyValue = Keys.ControlKey Then
