@@ -354,6 +354,7 @@ Partial Class frmSystemDataView
             .ResetTransform()
 
         End With
+        textFont.Dispose()
     End Sub
 
 
@@ -406,6 +407,8 @@ Partial Class frmSystemDataView
         b = Brushes.Black
         ' draw string at top of bitmap at appropriate offset for centering
         g.DrawString("top left of bitmap", f, b, 200 - s2.Width, -200, StringFormat.GenericTypographic)
+        f.Dispose()
+        g.Dispose()
 
         ' The form keeps bm as its background, so bm has to stay alive while the form shows it.
         Me.BackgroundImage = bm
@@ -443,6 +446,7 @@ Partial Class frmSystemDataView
             ' image set above.
             .Clear(BackColor)
             .FillPath(Brushes.Black, textPath)
+            .Dispose()
         End With
 
         Using New SolidBrush(Me.ForeColor)
