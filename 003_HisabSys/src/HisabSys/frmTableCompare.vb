@@ -75,10 +75,12 @@ Public Class frmTableCompare
             ListBox2.DataSource = Nothing
             cTargetDb = ""  'global
             Label19.Text = "Target Database:"
+            bothObjectListUpdate()
+            Exit Sub
         End If
         '..........................RIGHT LIST TARGET DATABASE...........................
         Dim cDatabaseNm As String = txtTargetDb.Text
-        If (Not IsEmpty(cDatabaseNm)) And (Not cSourceDb = cDatabaseNm) Then
+        If (Not IsEmpty(cDatabaseNm)) And (Not cSourceDb.ToLower = cDatabaseNm.ToLower) Then
             ' determines if db exist and see if to continue -----
             If Not oSQL.IsDatabaseExist5(cDatabaseNm) Then
                 ListBox2.DataSource = Nothing
@@ -130,6 +132,10 @@ Public Class frmTableCompare
             PictureBox5.Image = IMAGE_NA0
             PictureBox6.Image = IMAGE_NA0
             '=========================================================================
+        Else
+            ListBox2.DataSource = Nothing
+            cTargetDb = ""  'global
+            Label19.Text = "Target Database:"
         End If
         bothObjectListUpdate()
     End Sub
@@ -235,8 +241,10 @@ Public Class frmTableCompare
 
                             Else
                                 If cMissingSrcLine.Trim.ToLower = "(" Then
+                                    col_position_Left += 1
                                     Continue For
                                 ElseIf s.Trim.ToLower = ")" Then
+                                    col_position_Left += 1
                                     Continue For
                                 Else
                                     ' Equal after Trim and ToLower means the lines differ only in
@@ -248,6 +256,7 @@ Public Class frmTableCompare
                                         Else
                                             oSQL.DDL.MetaData.ActionReport.MessageAppend = s & vbCrLf & cMissingSrcLine & vbCrLf
                                         End If
+                                        col_position_Left += 1
                                         Continue For
                                     Else
                                         'line differs
@@ -307,6 +316,14 @@ Public Class frmTableCompare
         End If
     End Sub
 
+    Private Sub SetPictureImage(ByVal p As PictureBox, ByVal img As System.Drawing.Image)
+        If p.InvokeRequired Then
+            p.Invoke(New MethodInvoker(Sub() p.Image = img))
+        Else
+            p.Image = img
+        End If
+    End Sub
+
 
     ''' <summary>
     ''' Runs on the ProgressThread1 worker, hence SetLavelVisible for the labels. Order matters:
@@ -326,17 +343,17 @@ Public Class frmTableCompare
             SetLavelVisible(LabelSp2, True)
             oSQL.DDL.MetaData.ActionReport.Header = "TABLES"
             If (oSQL.DDL.MetaData.ModiStructure.ColumnsAlterAll(cTargetDb, 2, e)) Then
-                PictureBox1.Image = IMAGE_OK1
+                SetPictureImage(PictureBox1, IMAGE_OK1)
             Else
-                PictureBox1.Image = IMAGE_FAIL2
+                SetPictureImage(PictureBox1, IMAGE_FAIL2)
             End If
 
             SetLavelVisible(LabelSp3, True)
             oSQL.DDL.MetaData.ActionReport.Header = "Copies absent Table(s):"
             If (oSQL.DDL.MetaData.Creates.MissingTables(cSourceDb, cTargetDb, e)) Then
-                PictureBox2.Image = IMAGE_OK1
+                SetPictureImage(PictureBox2, IMAGE_OK1)
             Else
-                PictureBox2.Image = IMAGE_FAIL2
+                SetPictureImage(PictureBox2, IMAGE_FAIL2)
             End If
 
             oSQL.DDL.MetaData.ActionReport.Header = "DefaultConstraint(s):"
@@ -354,17 +371,17 @@ Public Class frmTableCompare
             SetLavelVisible(LabelSp5, True)
             oSQL.DDL.MetaData.ActionReport.Header = "Drop all existing Views:"
             If (oSQL.DDL.MetaData.Creates.DropViewsAll(cSourceDb, cTargetDb, e)) Then
-                PictureBox3.Image = IMAGE_OK1
+                SetPictureImage(PictureBox3, IMAGE_OK1)
             Else
-                PictureBox3.Image = IMAGE_FAIL2
+                SetPictureImage(PictureBox3, IMAGE_FAIL2)
             End If
 
             SetLavelVisible(LabelSp6, True)
             oSQL.DDL.MetaData.ActionReport.Header = "Recreates all Views:"
             If (oSQL.DDL.MetaData.Creates.CopyViewsAll(cSourceDb, cTargetDb, e)) Then
-                PictureBox4.Image = IMAGE_OK1
+                SetPictureImage(PictureBox4, IMAGE_OK1)
             Else
-                PictureBox4.Image = IMAGE_FAIL2
+                SetPictureImage(PictureBox4, IMAGE_FAIL2)
             End If
 
             '4# ......................................stored procedures
@@ -372,17 +389,17 @@ Public Class frmTableCompare
             SetLavelVisible(LabelSp8, True)
             oSQL.DDL.MetaData.ActionReport.Header = "Drop all existing StoredProcedures:"
             If (oSQL.DDL.MetaData.Creates.DropStoredProceduresAll(cSourceDb, cTargetDb, e)) Then
-                PictureBox5.Image = IMAGE_OK1
+                SetPictureImage(PictureBox5, IMAGE_OK1)
             Else
-                PictureBox5.Image = IMAGE_FAIL2
+                SetPictureImage(PictureBox5, IMAGE_FAIL2)
             End If
 
             SetLavelVisible(LabelSp9, True)
             oSQL.DDL.MetaData.ActionReport.Header = "Creates all StoredProcedures:"
             If (oSQL.DDL.MetaData.Creates.CopyStoredProceduresAll(cSourceDb, cTargetDb, e)) Then
-                PictureBox6.Image = IMAGE_OK1
+                SetPictureImage(PictureBox6, IMAGE_OK1)
             Else
-                PictureBox6.Image = IMAGE_FAIL2
+                SetPictureImage(PictureBox6, IMAGE_FAIL2)
             End If
             oSQL.DDL.MetaData.ActionReport.End()
         End If
