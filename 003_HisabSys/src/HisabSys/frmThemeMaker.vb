@@ -150,6 +150,7 @@ Friend Class frmThemeMaker
                     .Border.Color = SystemData.Skins.Default.FlatButtonBorder
                     .ForeColor = SystemData.Skins.Default.FlatButtonBorder
                     .Text = SystemData.Skins.Default.FlatButtonBorder.ToString
+                    .StatusBarText.StatusBarText = .Text
                 End With
 
                 ' This seeds the working copy from the chosen theme. applyPreview then overwrites
@@ -632,12 +633,12 @@ Friend Class frmThemeMaker
 
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
-        ' Each click lowers the alpha by 5, for example from 255 to 250. Byte arithmetic is
-        ' checked, so when A is below 5 the subtraction throws OverflowException unless integer
-        ' overflow checks are turned off.
+        ' Each click lowers the alpha by 5, for example from 255 to 250. When A is below 5 the
+        ' alpha stops at 0.
         Dim av As Byte = LabelSp233.BackColor.A
-        av -= 5
+        av = CByte(Math.Max(0, av - 5))
         LabelSp233.BackColor = Alpha(LabelSp233.BackColor, av)
+        FlatBtnsPanelBakColor = LabelSp233.BackColor
     End Sub
 
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
