@@ -48,7 +48,7 @@ Partial Friend Class frmWinReport
                 ' "Bold, Italic", written as "FontStyle.Bold OR FontStyle.Italic".
                 Dim sFont As String = "Dim " & FNT & fcount.ToString & " " & _
                  "= New Font(""" & font2.FontFamily.Name & """, " & _
-                    font2.Size.ToString & ", FontStyle." & _
+                    font2.Size.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", FontStyle." & _
                     font2.Style.ToString.Replace(", ", " OR FontStyle.") & ")"
                 ' oFONTS and oFONTS2 are added together, so the same index gives a font's code
                 ' line and its Font object.
@@ -87,6 +87,9 @@ Partial Friend Class frmWinReport
                         cPaperSize = .PaperSize
                     Else
                         cMorePaper = ""
+                        cPaperKind = .PaperSize.Kind
+                        cPaperSize = .PaperSize
+                        Cbo1.SelectedIndex = i
                     End If
                     pageSet()
                 End With
