@@ -588,7 +588,7 @@ okNext2:
             If e.KeyValue = 115 Then 'F4
 
                 Dim oFont As Font = oFONTS2(ListBox1.SelectedIndex - 2)
-                Dim frm As New FontDialog
+                Using frm As New FontDialog
                 With frm
                     .Font = oFont
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -597,7 +597,7 @@ okNext2:
                         ' FontStyle.Bold OR FontStyle.Italic. The variable name uses the list
                         ' index, not the font index.
                         Dim sCode As String = "Dim font" & ListBox1.SelectedIndex.ToString & " = New Font(""" & oFont.FontFamily.Name &
-                            """, " & oFont.Size.ToString & ", FontStyle." & oFont.Style.ToString.Replace(", ", " OR FontStyle.") & ")"
+                            """, " & oFont.Size.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", FontStyle." & oFont.Style.ToString.Replace(", ", " OR FontStyle.") & ")"
                         ' The code text and the Font object are replaced together so the preview
                         ' and the generated code match.
                         oFONTS(ListBox1.SelectedIndex - 2) = sCode
@@ -605,6 +605,7 @@ okNext2:
 
                     End If
                 End With
+                End Using
 
             End If
 
