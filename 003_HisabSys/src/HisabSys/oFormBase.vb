@@ -80,8 +80,8 @@ Namespace HisabSys
             .Tag = "ZENVAREX"
             .Name = "MinBox"
             .Cursor = Cursors.Hand
-            ' -1 sets every flag bit, which includes all four anchor sides.
-            .Anchor = CType(-1, AnchorStyles)
+            ' Anchored top-left like the other buttons; ResetMMC places it after every resize.
+            .Anchor = AnchorStyles.Top Or AnchorStyles.Left
             .ShineColor = Color.White
             .ForeColor = Color.White
             .BackColor = Color.RoyalBlue
@@ -401,10 +401,14 @@ tail:
         If Me.HisabForm.Transparent() Then '=============================================(stage-1)
             Me.Opacity = 1
             Me.TransparencyKey = Me.HisabForm.TransparencyKey()
-            old_backcolor = MyBase.BackColor()
+            If old_backcolor = Color.Empty Then old_backcolor = MyBase.BackColor()
             Me.BackColor() = Me.HisabForm.TransparencyKey()
         Else
             Me.TransparencyKey() = Color.Empty
+            If old_backcolor <> Color.Empty Then
+                Me.BackColor() = old_backcolor
+                old_backcolor = Color.Empty
+            End If
         End If
     End Sub
 
@@ -594,7 +598,7 @@ L1:
             Dim intkey As Short = CType(e.KeyCode(), Short)
             Dim shift_d As Short = CType(CInt(e.KeyData()) \ &H10000, Short)
             ' 27 is the Escape key code.
-            If intkey = 27 Then Me.Close()
+            If intkey = 27 AndAlso Not Me.HisabForm.CloseButtonDisabled() Then Me.Close()
         End If
         ' Compared against KeyCode, so modifier keys are ignored and Ctrl+F12 also opens the
         ' calculator. Keys pressed in a focused child control reach OnKeyDown only while
@@ -649,6 +653,7 @@ L1:
             ' edges outside the path, so the fill does not restart on the last pixel row.
             PanelArea.Inflate(1, 1)
             PaintBorderOutFillColor(g, RoundedRect, PanelArea)
+            RoundedRect.Dispose()
         End Using
 tailBorder:
         Me.PaintInnerBorder(g)
@@ -720,10 +725,14 @@ tailBorder:
             Dim RoundedRect As System.Drawing.Drawing2D.GraphicsPath = AdjustRect.GetRoundedRectPath(PanelArea, Me.Border.Corners())
             ' Uses its own corners only when InnerBorderCornersUse is set; otherwise it copies the
             ' outer border's corners.
-            If Me.Border.InnerBorderCornersUse() = True Then RoundedRect = AdjustRect.GetRoundedRectPath(PanelArea, Me.Border.InnerBorderCorners())
+            If Me.Border.InnerBorderCornersUse() = True Then
+                RoundedRect.Dispose()
+                RoundedRect = AdjustRect.GetRoundedRectPath(PanelArea, Me.Border.InnerBorderCorners())
+            End If
             g.DrawPath(PBw, RoundedRect)
             PanelArea.Inflate(1, 1)
             Me.PaintBorderInnerFillColor(g, RoundedRect, PanelArea)
+            RoundedRect.Dispose()
         End Using
 tailBorder:
     End Sub
@@ -856,10 +865,11 @@ Public Shadows Property Icon() As System.Drawing.Icon
     ''' <summary>
     ''' Handle creates the window handle if none exists yet. MF_BYPOSITION makes RemoveMenu take a
     ''' zero-based position, so noMenus - 1 is the last system menu item. Each call with the flag on
-    ''' removes whichever item is last at that moment.
+    ''' first resets the menu to its defaults, then removes the last item.
     ''' </summary>
     Private Sub DoCloseButtonDisabled()
         If Me.HisabForm.CloseButtonDisabled() Then 'Disable the X button
+            SafeNativeMethods.GetSystemMenu(Me.Handle(), True)
             Dim sysmenu As IntPtr = SafeNativeMethods.GetSystemMenu(Me.Handle(), False)
             Dim noMenus As Int32 = SafeNativeMethods.GetMenuItemCount(sysmenu)
             SafeNativeMethods.RemoveMenu(sysmenu, noMenus - 1, MF_BYPOSITION)
