@@ -231,12 +231,12 @@ Partial Public Class oLIB
 
     Public Shared Function NVL(ByVal value As Object, ByVal nullVal As Object) As Object
         Dim r As Object = Nothing
-        If value <> Nothing Then
+        If Not IsDBNull(value) AndAlso value <> Nothing Then
             r = value
-        ElseIf value = Nothing And nullVal <> Nothing Then
+        ElseIf Not IsDBNull(value) AndAlso value = Nothing AndAlso nullVal <> Nothing Then
             r = nullVal
         Else
-            If nullVal Is Nothing Then
+            If nullVal Is Nothing AndAlso value IsNot Nothing Then
                 Select Case value.GetType.ToString
                     Case "System.String" : nullVal = ""
                     Case "System.Integer" : nullVal = 0
@@ -416,8 +416,8 @@ Partial Public Class oLIB
 
         Select Case (DataTyp)
             Case eDataType.Strings : r &= oLIB.Strings.ToSave(FieldValue.ToString)
-            ' Written with ToString, so it is unquoted and uses current culture formatting.
-            Case eDataType.Numeric, eDataType.TrueFalse : r &= FieldValue.ToString
+            ' Written unquoted, with invariant culture formatting.
+            Case eDataType.Numeric, eDataType.TrueFalse : r &= Convert.ToString(FieldValue, CultureInfo.InvariantCulture)
             Case eDataType.DateMDB : r &= oLIB.Dates.ToSaveTime(CDate(FieldValue), eDataBaseTyp.MDB)
             Case eDataType.DateSQL : r &= oLIB.Dates.ToSaveTime(CDate(FieldValue), eDataBaseTyp.SQLServer)
         End Select
