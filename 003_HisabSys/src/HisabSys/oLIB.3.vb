@@ -225,6 +225,11 @@ Partial Public Class oLIB
                 str2 = tempstr(1)
                 strAmount = tempstr(0)
             End If
+            Dim strSign As String = ""
+            If strAmount.StartsWith("-") Then
+                strSign = "-"
+                strAmount = strAmount.Substring(1)
+            End If
             ' With fewer than three integer digits this is skipped and the loop copies them whole,
             ' so 45 stays 45.
             If strAmount.Length >= 3 Then
@@ -245,7 +250,7 @@ Partial Public Class oLIB
                     strAmount = strAmount.Remove(strAmount.Length - 2)
                 End If
             End While
-            Return str1 + IIf((str2 <> ""), ".", "") + str2
+            Return strSign + str1 + IIf((str2 <> ""), ".", "") + str2
         End Function
         ''' <summary>
         ''' To check value whether it is a Number or not. 
@@ -515,6 +520,7 @@ Partial Public Class oLIB
             Dim cult As CultureInfo
             For Each cult In CultureInfo.GetCultures(CultureTypes.SpecificCultures)
                 Dim newitem As New ListViewItem(cult.Name)
+                newitem.SubItems.Add(cult.EnglishName)
                 newitem.SubItems.Add(CStr(cult.LCID))
                 newitem.SubItems.Add("H" + cult.LCID.ToString("X4"))
                 lv.Items.Add(newitem)
@@ -624,7 +630,7 @@ Partial Public Class oLIB
                 If Not bDisableWhichIsNone Then
                     For i = 0 To o.Controls.Count - 1
                         If isContainer(o.Controls(i)) Then
-                            t = EnableAllSubControls(o.Controls(i), bEnable)
+                            t += EnableAllSubControls(o.Controls(i), bEnable)
                         Else
                             o.Controls(i).Enabled = bEnable
                             t += 1
@@ -705,7 +711,7 @@ Partial Public Class oLIB
         End Function
         Public Shared Function TTOD(cDATE1 As String) As Date
             ' When IsNullDate holds, CDate(Nothing) yields Date.MinValue.
-            Return TTOD(CDate(IIf(IsNullDate(cDATE1), Nothing, cDATE1.ToString)))
+            Return TTOD(CDate(IIf(IsNullDate(cDATE1), Nothing, cDATE1)))
         End Function
         ''' <summary>
         ''' Date datatype to date string.
@@ -770,12 +776,12 @@ Partial Public Class oLIB
 
 
                     Select Case Fld.ToLower
-                        ' Only two-letter day, mm-style month and yy/yyyy year fields match,
-                        ' case-insensitively. A single d or M adds nothing. The year always takes
+                        ' Only d/dd day, m-style month and yy/yyyy year fields match,
+                        ' case-insensitively. The year always takes
                         ' four characters, even for yy.
-                        Case "dd" 'dd,d not even
+                        Case "dd", "d" 'dd,d
                             dateText = dateText + IIf(dateText <> "", DatSep, "") + cDATE1.Substring(6, 2)
-                        Case "mm", "mmm", "mmmm"
+                        Case "mm", "mmm", "mmmm", "m"
                             dateText = dateText + IIf(dateText <> "", DatSep, "") + cDATE1.Substring(4, 2)
                         Case "yy", "yyyy"
                             dateText = dateText + IIf(dateText <> "", DatSep, "") + cDATE1.Substring(0, 4)
@@ -785,10 +791,9 @@ Partial Public Class oLIB
             End If
 
             If dateText <> "" Then
-                ' The thread is switched to en-GB only for this parse. Afterwards it is set to
-                ' Master's culture with its date pattern, not back to whatever it was before. If
-                ' CDate throws, the thread stays in en-GB.
-                CULTURE.SetBritish()
+                ' The text follows the current short date pattern, so it is parsed under the
+                ' current culture. Afterwards the thread is set to Master's culture with its date
+                ' pattern, not back to whatever it was before.
                 Dim sdate As Date
                 sdate = CDate(dateText)
                 CULTURE.SetDefaultCulture()
