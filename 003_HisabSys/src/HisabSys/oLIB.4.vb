@@ -19,7 +19,7 @@ Partial Public Class oLIB
 
         Public Shared ReadOnly Property ToDisplayDate(ByVal dt As Date, ByVal centuryOff As Boolean) As Date
             Get
-                Return CDate(Format(dt, CStr(IIf(centuryOff, Formats.ddMMyy, Formats.ddMMyyyy))))
+                Return Date.ParseExact(Format(dt, CStr(IIf(centuryOff, Formats.ddMMyy, Formats.ddMMyyyy))), CStr(IIf(centuryOff, Formats.ddMMyy, Formats.ddMMyyyy)), Global.System.Globalization.CultureInfo.CurrentCulture)
             End Get
         End Property
 
@@ -55,7 +55,7 @@ Partial Public Class oLIB
         Public Shared Function ToMMYear(ByVal mm As Integer, ByVal yy As Integer) As Date
             Dim dtRet As Date
             If Between(mm, 1, 12) And IsValidYear(yy) Then
-                dtRet = New Date(yy, mm, 1)
+                dtRet = New Date(Global.System.Globalization.CultureInfo.InvariantCulture.Calendar.ToFourDigitYear(yy), mm, 1)
             Else
                 dtRet = Date.MinValue
             End If
@@ -158,9 +158,9 @@ Partial Public Class oLIB
                     Dim f() As String = lcDelim.Split(lcSystemDateSeparator)
                     For liPos = 0 To f.Length - 1
                         Select Case f(liPos).ToLower
-                            Case "dd"
+                            Case "dd", "d"
                                 lcDate += CStr(IIf(lcDate <> "", lcSystemDateSeparator, "")) + cDATE1.Substring(6, 2)
-                            Case "mm", "mmm", "mmmm"
+                            Case "mm", "m", "mmm", "mmmm"
                                 lcDate += CStr(IIf(lcDate <> "", lcSystemDateSeparator, "")) + cDATE1.Substring(4, 2)
 
                             Case "yy", "yyyy"
@@ -207,7 +207,7 @@ Partial Public Class oLIB
             End Function
 
             Public Shared Function TTOD(ByVal cDATE1 As String) As Date
-                Return TTOD(CDate(IIf(IsNullDate(cDATE1), Nothing, cDATE1.ToString)))
+                Return TTOD(CDate(IIf(IsNullDate(cDATE1), Nothing, cDATE1)))
             End Function
 
         End Class
@@ -340,7 +340,7 @@ Partial Public Class oLIB
             Else
                 If bClear Then oControl.DataBindings.Clear()
                 Try
-                    Dim Bnd As New Binding("Text", oBS, fld)
+                    Dim Bnd As New Binding(cBndProp, oBS, fld)
                     AddHandler Bnd.Format, AddressOf StringToTrimEnd
                     oControl.DataBindings.Add(Bnd)
                 Catch ex As Exception
