@@ -123,6 +123,7 @@ Partial Public Class oLIB
             Dim frmDate As New frmSetDT
             With frmDate
                 .ShowDialog()
+                rDate = SystemData.Master.Default_dt
                 .Dispose()
             End With
             frmDate = Nothing
@@ -473,20 +474,26 @@ Partial Public Class oLIB
             ' FileShare.None locks the source against all other access, and FileMode.Create below
             ' truncates an existing destination.
             Dim InputStream As New FileStream(source, FileMode.Open, FileAccess.Read, FileShare.None, BufferSize * 2)
-            Dim Reader As New BinaryReader(InputStream)
-            Dim OutputStream As New FileStream(destination, FileMode.Create, FileAccess.Write, FileShare.None, BufferSize * 2)
-            Dim Writer As New BinaryWriter(OutputStream)
+            Dim OutputStream As FileStream = Nothing
+            Try
+                Dim Reader As New BinaryReader(InputStream)
+                OutputStream = New FileStream(destination, FileMode.Create, FileAccess.Write, FileShare.None, BufferSize * 2)
+                Dim Writer As New BinaryWriter(OutputStream)
 
-            While True
-                Dim Read As Integer = Reader.Read(buffer, 0, BufferSize)
-                ' Read returns 0 only at the end of the stream. A shorter read is written with its
-                ' actual length.
-                If Read = 0 Then Exit While
-                Writer.Write(buffer, 0, Read)
-            End While
+                While True
+                    Dim Read As Integer = Reader.Read(buffer, 0, BufferSize)
+                    ' Read returns 0 only at the end of the stream. A shorter read is written with its
+                    ' actual length.
+                    If Read = 0 Then Exit While
+                    Writer.Write(buffer, 0, Read)
+                End While
 
-            Writer.Close()
-            Reader.Close()
+                Writer.Close()
+                Reader.Close()
+            Finally
+                If OutputStream IsNot Nothing Then OutputStream.Close()
+                InputStream.Close()
+            End Try
 
             ' The source is deleted only after the copy loop finishes and both streams are closed.
             File.Delete(source)
@@ -496,18 +503,24 @@ Partial Public Class oLIB
             Dim BufferSize As Integer = (2 ^ 20) 'i ll chose 1 MB to improve performances with big files
             Dim buffer(BufferSize - 1) As Byte
             Dim InputStream As New FileStream(source, FileMode.Open, FileAccess.Read, FileShare.None, BufferSize * 2)
-            Dim Reader As New BinaryReader(InputStream)
-            Dim OutputStream As New FileStream(destination, FileMode.Create, FileAccess.Write, FileShare.None, BufferSize * 2)
-            Dim Writer As New BinaryWriter(OutputStream)
+            Dim OutputStream As FileStream = Nothing
+            Try
+                Dim Reader As New BinaryReader(InputStream)
+                OutputStream = New FileStream(destination, FileMode.Create, FileAccess.Write, FileShare.None, BufferSize * 2)
+                Dim Writer As New BinaryWriter(OutputStream)
 
-            While True
-                Dim Read As Integer = Reader.Read(buffer, 0, BufferSize)
-                If Read = 0 Then Exit While
-                Writer.Write(buffer, 0, Read)
-            End While
+                While True
+                    Dim Read As Integer = Reader.Read(buffer, 0, BufferSize)
+                    If Read = 0 Then Exit While
+                    Writer.Write(buffer, 0, Read)
+                End While
 
-            Writer.Close()
-            Reader.Close()
+                Writer.Close()
+                Reader.Close()
+            Finally
+                If OutputStream IsNot Nothing Then OutputStream.Close()
+                InputStream.Close()
+            End Try
         End Sub
 
         Public Shared Function DataBackupPath(ByVal co_code As String, Optional ByVal path As String = "") As String
@@ -581,10 +594,13 @@ Partial Public Class oLIB
                                                 ByVal targetPath As String,
                                                 Optional ByVal callingForm As Form = Nothing)
             ZENVAREX.WaitThermo.Start()
-            If callingForm IsNot Nothing Then callingForm.Activate()
-            DeepCopy(New DirectoryInfo(ModuleSystem.AddBs(sourcePath)),
-                               New DirectoryInfo(targetPath))
-            ZENVAREX.WaitThermo.Stop(Nothing)
+            Try
+                If callingForm IsNot Nothing Then callingForm.Activate()
+                DeepCopy(New DirectoryInfo(ModuleSystem.AddBs(sourcePath)),
+                                   New DirectoryInfo(targetPath))
+            Finally
+                ZENVAREX.WaitThermo.Stop(Nothing)
+            End Try
         End Sub
 
         Public Shared Sub DeepCopy(ByVal source As DirectoryInfo, ByVal target As DirectoryInfo)
@@ -838,7 +854,7 @@ Partial Public Class oLIB
                 Case eProcessType.ControlPanel
                     target.StartInfo = New ProcessStartInfo("control.exe")
                 Case eProcessType.MyComputer
-                    target.StartInfo = New ProcessStartInfo("Explorer.exe", Environment.GetFolderPath(Environment.SpecialFolder.MyComputer))
+                    target.StartInfo = New ProcessStartInfo("Explorer.exe", MyComputer())
                 Case eProcessType.NetworkPlaces
                     target.StartInfo = New ProcessStartInfo("Explorer.exe", "::{208D2C60-3AEA-1069-A2D7-08002B30309D}")
                 Case eProcessType.RecycleBin
