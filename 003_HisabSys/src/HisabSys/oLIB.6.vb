@@ -413,8 +413,8 @@ Partial Public Class oLIB
         Public Shared Function Replicate(ByVal txt As String, ByVal n As Integer) As String
             ' A negative count gives an empty result.
             n = IIf(n < 0, 0, n)
-            ' StrDup repeats only the first character of txt, so Replicate("ab", 3) returns "aaa".
-            Return StrDup(n, txt.ToString)
+            ' The whole txt is repeated, so Replicate("ab", 3) returns "ababab".
+            Return New System.Text.StringBuilder().Insert(0, txt, n).ToString
         End Function
 
         '''<summary>
@@ -469,7 +469,7 @@ Partial Public Class oLIB
                         numBank += charArray(i)
                     Else
                         If charArray(i) = "." Then
-                            iDotIndx = IIf(i > iDotIndx, i - 1, iDotIndx)
+                            iDotIndx = numBank.Length
                         End If
                     End If
                 Next
@@ -499,7 +499,7 @@ Partial Public Class oLIB
             If cPrefixChar.Length > 0 Then
                 ' The prefix counts toward nLen, so ToPaddedID(7, 5, "INV") gives "INV07"; a
                 ' number wider than the room left is not cut.
-                cPaddedTxt = cPrefixChar & nNo.ToString.Trim.PadLeft(nLen - cPrefixChar.Length, cPadChar)
+                cPaddedTxt = cPrefixChar & nNo.ToString.Trim.PadLeft(Math.Max(0, nLen - cPrefixChar.Length), cPadChar)
             Else
                 cPaddedTxt = nNo.ToString.Trim.PadLeft(nLen, cPadChar)
             End If
@@ -699,7 +699,7 @@ Partial Public Class oLIB
                                 ' Otherwise the line is cut back to its last whitespace, which is
                                 ' dropped, and nN moves back once for each character removed so
                                 ' those characters are read again for the next line.
-                                For nI As Integer = (cNewText.Length - 1) To 0 Step -1
+                                For nI As Integer = (cNewText.Length - 1) To (cNewText.Length - nCharsPerLine) Step -1
                                     If Char.IsWhiteSpace(cNewText.Substring(nI, 1)) Then
                                         nCount = 0
                                         cNewText = cNewText.Substring(0, nI)
@@ -708,6 +708,11 @@ Partial Public Class oLIB
                                     End If
                                     nN -= 1
                                 Next
+                                If nCount <> 0 Then
+                                    nN += nCharsPerLine
+                                    nCount = 0
+                                    cNewText += Environment.NewLine
+                                End If
                             End If
                         End If
                     Next
