@@ -19,11 +19,12 @@ Partial Public Class oLIB
 
         Public Shared Sub AtivateLastForm()
 
-            ' Walks Application.OpenForms in its own order and activates the first form that is
+            ' Walks Application.OpenForms from the last-opened form back and activates the first form that is
             ' not named "WaitForm" and already has a window handle. If there is none, nothing is
             ' activated.
             If Application.OpenForms.Count > 0 Then
-                For Each f As Form In Application.OpenForms
+                For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                    Dim f As Form = Application.OpenForms(i)
                     If f.Name.Equals("WaitForm") Then
                         Continue For
                     Else
@@ -456,6 +457,7 @@ Partial Public Class oLIB
         End Sub
 
         Private Shared Sub oOBj_MouseDown(sender As Object, e As MouseEventArgs)
+            If sender IsNot oOBj Then Exit Sub
             ' bit is 1 between MouseDown and MouseUp, and MouseMove moves the form only while it
             ' is 1.
             bit = 1
@@ -504,8 +506,9 @@ Partial Public Class oLIB
                         ' otherwise the setter returns only after the process exits.
                         Value = oLIB.Files.ForceExt(Value, "EXE")
                         Try
-                            Dim myProc As Process = Process.Start(Value)
-                            myProc.WaitForExit()
+                            Using myProc As Process = Process.Start(Value)
+                                myProc.WaitForExit()
+                            End Using
                         Catch
                         Finally
                         End Try
