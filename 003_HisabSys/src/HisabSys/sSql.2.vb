@@ -317,7 +317,8 @@ Public Structure sParentChildSQL
             Return True
 
         Catch ex As Exception
-
+            MsgBox(ex.Message + Space(20), MsgBoxStyle.Exclamation, "ParentChildSQL")
+            Return False
         End Try
     End Function
     '</functionality
