@@ -41,6 +41,7 @@ Friend Class tLOOKList
     ''' Returns the form's CurID, which stays Nothing if the dialog closes before a row is chosen.
     ''' </summary>
     Public Function DisplayList()
+        If frmSEARCH1.IsDisposed Then frmSEARCH1 = New frmLOOKList
         With frmSEARCH1
             .Text = "LOOKUP: " & Title
             .lblTitle2.Text = Title2
@@ -96,6 +97,7 @@ Friend Class tLOOKList
     Public Function DisplayListMulti()
         Dim xlist As New ArrayList
 
+        If frmSEARCH1.IsDisposed Then frmSEARCH1 = New frmLOOKList
         With frmSEARCH1
             .Text = "LOOKUP: " & Title
             .lblTitle2.Text = Title2
