@@ -125,6 +125,7 @@ Public Class tListBrow
     ''' declared return type, the result comes back as Object.
     ''' </summary>
     Friend Function DisplayList(ByVal bMultiSelect As Boolean, Optional ByVal srchFieldNm As String = "")
+        If frmSEARCH1.IsDisposed Then frmSEARCH1 = New frmListBrow
         With frmSEARCH1
             .Label1.Text = ""
             ' An empty Title falls back to the fixed caption.
