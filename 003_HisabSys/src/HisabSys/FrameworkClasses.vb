@@ -162,21 +162,21 @@ Public Class AdjustRect
 
     radius = corners.UpperLeft : d = radius << 1
     Call oPath.AddArc(l, t, d, d, 180, 90)
-    ' Both ends of this edge use the upper-left radius. Any gap to the next arc is bridged by the
-    ' path's automatic connecting line.
-    Call oPath.AddLine(l + radius, t, l + w - radius, t)
+    ' Each edge starts one radius in from the current corner and ends one radius in from the
+    ' next corner.
+    Call oPath.AddLine(l + radius, t, l + w - corners.UpperRight, t)
 
     radius = corners.UpperRight : d = radius << 1
     Call oPath.AddArc(l + w - d, t, d, d, 270, 90)
-    Call oPath.AddLine(l + w, t + radius, l + w, t + h - radius)
+    Call oPath.AddLine(l + w, t + radius, l + w, t + h - corners.LowerRight)
 
     radius = corners.LowerRight : d = radius << 1
     Call oPath.AddArc(l + w - d, t + h - d, d, d, 0, 90)
-    Call oPath.AddLine(l + w - radius, t + h, l + radius, t + h)
+    Call oPath.AddLine(l + w - radius, t + h, l + corners.LowerLeft, t + h)
 
     radius = corners.LowerLeft : d = radius << 1
     Call oPath.AddArc(l, t + h - d, d, d, 90, 90)
-    Call oPath.AddLine(l, t + h - radius, l, t + radius)
+    Call oPath.AddLine(l, t + h - radius, l, t + corners.UpperLeft)
 
     Call oPath.CloseFigure()
 
@@ -196,19 +196,19 @@ Public Class AdjustRect
 
     radius = corners.UpperLeft : d = radius << 1
     Call oPath.AddArc(l, t, d, d, 180, 90)
-    Call oPath.AddLine(l + radius, t, l + w - radius, t)
+    Call oPath.AddLine(l + radius, t, l + w - corners.UpperRight, t)
 
     radius = corners.UpperRight : d = radius << 1
     Call oPath.AddArc(l + w - d, t, d, d, 270, 90)
-    Call oPath.AddLine(l + w, t + radius, l + w, t + h - radius)
+    Call oPath.AddLine(l + w, t + radius, l + w, t + h - corners.LowerRight)
 
     radius = corners.LowerRight : d = radius << 1
     Call oPath.AddArc(l + w - d, t + h - d, d, d, 0, 90)
-    Call oPath.AddLine(l + w - radius, t + h, l + radius, t + h)
+    Call oPath.AddLine(l + w - radius, t + h, l + corners.LowerLeft, t + h)
 
     radius = corners.LowerLeft : d = radius << 1
     Call oPath.AddArc(l, t + h - d, d, d, 90, 90)
-    Call oPath.AddLine(l, t + h - radius, l, t + radius)
+    Call oPath.AddLine(l, t + h - radius, l, t + corners.UpperLeft)
 
     Call oPath.CloseFigure()
 
@@ -229,26 +229,27 @@ Public Class AdjustRect
 
         Case ZENVAREX.eShape.Rectangle
           ' Replaces the path created above with the rounded-rectangle path.
+          Call .Dispose()
           oPath = GetRoundedRectPath(rectF, corners)
 
         Case ZENVAREX.eShape.TriangleUp
-          poly = New PointF() {New PointF(CType(rectF.Width / 2, Single), CType(rectF.Y, Single)), New PointF(CType(rectF.Width, Single), rectF.Y + rectF.Height), New PointF(CType(rectF.X, Single), rectF.Y + rectF.Height)}
+          poly = New PointF() {New PointF(CType(rectF.X + rectF.Width / 2, Single), CType(rectF.Y, Single)), New PointF(CType(rectF.X + rectF.Width, Single), rectF.Y + rectF.Height), New PointF(CType(rectF.X, Single), rectF.Y + rectF.Height)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleDown
-          poly = New PointF() {New PointF(CType(rectF.X, Single), rectF.Y), New PointF(CType(rectF.Width / 2, Single), rectF.Y + rectF.Height), New PointF(CType(rectF.X + rectF.Width, Single), rectF.Y)}
+          poly = New PointF() {New PointF(CType(rectF.X, Single), rectF.Y), New PointF(CType(rectF.X + rectF.Width / 2, Single), rectF.Y + rectF.Height), New PointF(CType(rectF.X + rectF.Width, Single), rectF.Y)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleLeft
-          poly = New PointF() {New PointF(CType(rectF.X, Single), CType(rectF.Y + rectF.Height / 2, Single)), New PointF(CType(rectF.Width, Single), CType(rectF.Y, Single)), New PointF(CType(rectF.Width, Single), CType(rectF.Y + rectF.Height, Single))}
+          poly = New PointF() {New PointF(CType(rectF.X, Single), CType(rectF.Y + rectF.Height / 2, Single)), New PointF(CType(rectF.X + rectF.Width, Single), CType(rectF.Y, Single)), New PointF(CType(rectF.X + rectF.Width, Single), CType(rectF.Y + rectF.Height, Single))}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleRight
-          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.Width, CType(rectF.Y + rectF.Height / 2, Single)), New PointF(CType(rectF.X, Single), rectF.Y + rectF.Height)}
+          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.X + rectF.Width, CType(rectF.Y + rectF.Height / 2, Single)), New PointF(CType(rectF.X, Single), rectF.Y + rectF.Height)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleBottomLeft
-          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.X, rectF.Height), New PointF(rectF.Width, rectF.Height)}
+          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.X, rectF.Y + rectF.Height), New PointF(rectF.X + rectF.Width, rectF.Y + rectF.Height)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleBottomRight
@@ -325,17 +326,17 @@ Public Class AdjustRect
         Dim points() As PointF = _
         {
         New PointF(rectF.X, rectF.Y), _
-        New PointF(rectF.X, rectF.Height), _
-        New PointF(rectF.Width, rectF.Height) _
+        New PointF(rectF.X, rectF.Y + rectF.Height), _
+        New PointF(rectF.X + rectF.Width, rectF.Y + rectF.Height) _
         }
         Return points
 
       Case ZENVAREX.eShape.TriangleBottomRight
         Dim points() As PointF = _
         {
-        New PointF(rectF.Width, rectF.Y), _
-        New PointF(rectF.X, rectF.Height), _
-        New PointF(rectF.Width, rectF.Height) _
+        New PointF(rectF.X + rectF.Width, rectF.Y), _
+        New PointF(rectF.X, rectF.Y + rectF.Height), _
+        New PointF(rectF.X + rectF.Width, rectF.Y + rectF.Height) _
         }
         Return points
 
@@ -538,7 +539,7 @@ Friend Class AlphaManagerConverter : Inherits ComponentModel.ExpandableObjectCon
 
     If destinationType Is GetType(System.String) AndAlso TypeOf value Is AlphaManager Then
       _myClassEG = DirectCast(value, AlphaManager)
-      Return _myClassEG.ToString()
+      Return _myClassEG.Alpha.ToString
     End If
     Return MyBase.ConvertTo(context, culture, value, destinationType)
   End Function
