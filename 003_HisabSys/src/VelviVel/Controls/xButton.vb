@@ -2169,6 +2169,7 @@ Namespace HisabSys.Controls
                     path.AddPolygon(AdjustRect.GetPolygonPointsF(Me.Shape, rect))
                 Case ZENVAREX.eShape.TriangleBottomRight
                     rect.X = rect.X + CSng(rect.Width / 2)
+                    rect.Width = CSng(rect.Width / 2)
                     path.AddPolygon(AdjustRect.GetPolygonPointsF(Me.Shape, rect))
 
                 Case Else
