@@ -6,8 +6,8 @@ Public Class LineGraphElementCollection
   Implements System.ComponentModel.ICustomTypeDescriptor
   Friend owner As LineGraph = Nothing
   ''' <summary>
-  ''' Running maximum of each element's MaxValue, taken when the element is inserted. Only inserts
-  ''' raise it, so removals, Clear and later point changes leave it unchanged. Inserting elements
+  ''' Running maximum of each element's MaxValue, taken when the element is inserted. Clear resets
+  ''' it and a removal rescans the rest; later point changes leave it unchanged. Inserting elements
   ''' whose points peak at 7 and then at 5 gives 7.
   ''' </summary>
   Private Max_v As Integer = 0
@@ -45,12 +45,16 @@ Public Class LineGraphElementCollection
     Max_v = System.Math.Max(Max_v, Me(index).Points.MaxValue)
   End Sub
   ''' <summary>
-  ''' Runs before the items are removed. A repaint is requested only in design mode, and nothing
-  ''' happens while owner is unset.
+  ''' Runs before the items are removed. A repaint is requested only in design mode, and none
+  ''' while owner is unset.
   ''' </summary>
   Protected Overrides Sub OnClear()
+    Max_v = 0
     If owner Is Nothing Then Return
     If owner.InDesign Then owner.Invalidate()
+  End Sub
+  Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
+    Max_v = GetFullMaxVal()
   End Sub
   Public Default ReadOnly Property Item(ByVal index As Integer) As LineGraphElement
     Get
