@@ -277,6 +277,7 @@ Public Class FillImageManager
             Dim myMatrix As New Matrix()
             If Rotation.Angle <> 0 Then
                 Dim dblAngle As Single = Rotation.Angle
+                myMatrix.Dispose()
                 myMatrix = New Matrix()
                 myMatrix.Translate(0, 0)
                 ' Rotation pivots on the sender's centre, found by integer division. For example,
@@ -315,6 +316,7 @@ Public Class FillImageManager
         Dim myMatrix As New Matrix()
         If Rotation.Angle <> 0 Then
             Dim dblAngle As Single = Rotation.Angle
+            myMatrix.Dispose()
             myMatrix = New Matrix()
             myMatrix.Translate(0, 0)
             myMatrix.RotateAt(dblAngle, New PointF(sender.Width \ 2, sender.Height \ 2))
