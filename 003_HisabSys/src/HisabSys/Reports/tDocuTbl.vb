@@ -1007,7 +1007,7 @@ Public Class tDocuTbl : Implements IDisposable
                 ' margin of 100 give 980.
                 Dim Y As Single = PgHeight + e.PageSettings.Margins.Top - gLINE_HT
                 If bFitRight Then
-                    e.Graphics.DrawString(Options.PageBreakText, PgSettings.printFont, New SolidBrush(colo), e.PageSettings.PaperSize.Width + bd, Y)
+                    e.Graphics.DrawString(Options.PageBreakText, PgSettings.printFont, New SolidBrush(colo), e.PageSettings.PaperSize.Width - bd, Y)
                 Else
                     e.Graphics.DrawString(Options.PageBreakText, PgSettings.printFont, New SolidBrush(colo), e.PageSettings.Margins.Right - bd, Y)
                 End If
