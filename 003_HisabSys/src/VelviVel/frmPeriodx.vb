@@ -158,7 +158,7 @@ Class frmPERIODx : Inherits oFormBase
 
         If (SystemData.Company.Master.EmptyCo) Then
             dt1 = Now
-            dt2 = DateAdd(DateInterval.Day, -7, dt1)
+            dt2 = dt1
         Else
             Select Case periodSpanType
                 Case ePeriodSpan.DefaultToClose
@@ -188,7 +188,7 @@ Class frmPERIODx : Inherits oFormBase
                     dt2 = SystemData.Master.Default_dt
                 Case ePeriodSpan.UptoClose
                     dt1 = Vdt1
-                    dt2 = Vdt1
+                    dt2 = Vdt2
                     Me.TxtBoxDt1.Visible = False
                     Me.lblTo.Text = "Upto"
                 Case ePeriodSpan.UptoDefault
