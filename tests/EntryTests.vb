@@ -490,6 +490,67 @@ Public Class EntryTests
         Next
     End Sub
 
+    ' Items/Products, Purchase Register and Sales Register [F8] with the options' printer type DMP80 and sale bill
+    ' SaleBill1: an item of MRP 12345.00 is bought and sold, and its bill printed; in the preview's text view the item's
+    ' line keeps the MRP's leading digits, though 12345.00 is as long as its 8-wide column (not 2345.00).
+    <Test>
+    Public Sub SaleBillForADotMatrixPrinterKeepsTheLeadingDigitOfAFullWidthMrp()
+        Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               Click(f, "btnAdd")
+                               Type(f, "txtNM", "Wall Clock")
+                               Pick(f, "cboUnit", "PCS")
+                               Pick(f, "cboTaxType", "0% GST")
+                               Click(f, "btnEdit")
+                           End Sub}})
+        Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+             {"VendorList", Sub(l) Row(l, "nm", "GST Supplier")},
+             {"frmPurchaseMedicineWholesale", NewPurchase("P-CLK")},
+             {"frmItemListGrid", Sub(l) Row(l, "nm", "Wall Clock")},
+             {"frmLOOKList", AddressOf Batch},
+             {"frmPurTranWholesaleGST", Sub(f)
+                                            Click(f, "btnAdd")
+                                            Type(f, "txtQty", "2")
+                                            Type(f, "txtBillRate", "11000")
+                                            Type(f, "txtTradeRate", "11000")
+                                            Type(f, "txtMrpAll", "12345")
+                                            CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, 12, 31)
+                                            Click(f, "btnEdit")
+                                        End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim shown = "", restore = ChooseOptions("_PrinterType", "DMP80", "_SaleBill", "SaleBill1")
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Pick(f, "cboCrAc", "Customer")
+                                  Click(f, "btnEdit")
+                                  Click(f, "btnOpenDetails")
+                                  Click(f, "btnPrint")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Wall Clock")},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"GaldatecGST", Sub(f)
+                                     Click(f, "btnAdd")
+                                     Type(f, "txtQty", "1")
+                                     Type(f, "txtBillRate", "11500")
+                                     Click(f, "btnEdit")
+                                 End Sub},
+                 {"frmPRINT_PREVIEW", Sub(p)
+                                          Do While p.Visible AndAlso Said.Count = 0 AndAlso Ctl(Of Control)(p, "Label1").Text = "" : Application.DoEvents() : Loop
+                                          Ctl(Of CheckBox)(p, "chkDvg").Checked = True
+                                          shown = String.Join(vbLf, Ctl(Of DataGridView)(p, "tDosDVG").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                                      End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim line = shown.Split(ChrW(10)).FirstOrDefault(Function(l) l.Contains("Wall Clock"))
+        Assert.IsNotNull(line, shown)
+        StringAssert.Contains("12345", line)
+    End Sub
+
     ' Sales Register [F8] with the options' printer type Laser and sale bill SaleBill4: a double click on the approval
     ' label prints the approval slip of the bill the window opens on; its NETT (Round) row keeps to the slip's 780 width.
     <Test>
