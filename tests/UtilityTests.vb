@@ -102,6 +102,33 @@ Public Class UtilityTests
         Assert.AreEqual("North Zone Route|2|1", oSQL.Run.GetValue("SELECT nm + '|' + CONVERT(varchar(10), underGroupID) + '|' + CONVERT(varchar(10), edit_user) FROM ListMaster WHERE hID > 100 AND underGroupID = 2"))
     End Sub
 
+    ' Items/Products: an item whose name holds a bracket is added, then found again with Find, its name typed into the
+    ' item search: the search lists it and the user picks it.
+    <Test>
+    Public Sub ItemWithABracketInItsNameIsFoundByItsName()
+        Dim listed = -1
+        EntryTests.Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmItems1", Sub(f)
+                               EntryTests.Click(f, "btnAdd")
+                               EntryTests.Type(f, "txtNM", "Utility Drops [10 ml]")
+                               EntryTests.Type(f, "txtHSN", "3004")
+                               EntryTests.Pick(f, "cboUnit", "BTL")
+                               EntryTests.Pick(f, "cboTaxType", "12% GST")
+                               EntryTests.Click(f, "btnEdit") ' Save
+                               EntryTests.Click(f, "btnFind")
+                           End Sub},
+             {"frmSEARCH_List", Sub(l)
+                                    Dim box = EntryTests.Ctl(Of Control)(l, "txtFIND1"), lb = EntryTests.Ctl(Of ListBox)(l, "ListBox1")
+                                    EntryTests.Type(l, "txtFIND1", "Utility Drops [")
+                                    GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.OemOpenBrackets)})
+                                    listed = lb.Items.Count
+                                    lb.SelectedIndex = 0
+                                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lb, {EventArgs.Empty})
+                                End Sub}})
+        Assert.IsEmpty(Said, Said)
+        Assert.AreEqual(1, listed)
+    End Sub
+
     ' List-tables > Others > GST Information: saved once with the state picked, then opened again (the state shown as
     ' saved), the phone changed and saved again.
     <Test>
