@@ -52,4 +52,22 @@ Public Class HisabSysTests
         Assert.AreEqual("Cash", cbo.Text)
     End Sub
 
+    ' A progress task (as Table Compare's Modify Table(s) Structure runs one) that fails: its finish is reported once,
+    ' with the error; a second report without one marked the failed run as done.
+    <Test>
+    Public Sub ProgressThreadReportsAFailedTaskOnceWithItsError()
+        Using f As New Form, p As New ProgressThread
+            f.Controls.Add(p) : f.Show()
+            Dim finished As New List(Of Exception), done = False
+            AddHandler p.TaskManaged, Sub(s, e) Throw New InvalidOperationException("The task failed.")
+            AddHandler p.TaskFinish, Sub(s, e) finished.Add(e.Error)
+            AddHandler p.TaskFinishAfter, Sub(s, e) done = True
+            p.Start()
+            Dim clock = Stopwatch.StartNew()
+            Do Until (done AndAlso f.Enabled) OrElse clock.Elapsed.TotalSeconds > 30 : Application.DoEvents() : Loop
+            Assert.IsTrue(done)
+            Assert.AreEqual({"The task failed."}, finished.Select(Function(x) If(x Is Nothing, "no error", x.Message)).ToArray)
+        End Using
+    End Sub
+
 End Class
