@@ -70,4 +70,23 @@ Public Class HisabSysTests
         End Using
     End Sub
 
+    ' A grid with its middle column hidden, exported to Excel: the sheet gets the shown columns' headers and the row's
+    ' values under them.
+    <Test>
+    Public Sub GridWithAHiddenColumnExportsItsRowsToExcel()
+        Using g As New HisabSys.Controls.DataGridView With {.AllowUserToAddRows = False}
+            g.Columns.Add("Item", "Item") : g.Columns.Add("Code", "Code") : g.Columns.Add("Qty", "Qty")
+            g.Rows.Add("Widget A", "W1", "4")
+            g.Columns("Code").Visible = False
+            MyExcel.AfterExportJob = MyExcel.eFinishedJob.None ' nothing here opens the file made
+            MyExcel.Exports.Excel("Stock", "GridStock", g)
+            Dim file = SystemData.Master.ExportsPath & "GridStock.xlsx"
+            Try
+                Assert.AreEqual({"Item" & vbTab & "Qty", "Widget A" & vbTab & "4"}, IO.File.ReadAllLines(file))
+            Finally
+                IO.File.Delete(file)
+            End Try
+        End Using
+    End Sub
+
 End Class
