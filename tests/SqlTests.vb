@@ -76,6 +76,27 @@ Public Class SqlTests
         Assert.AreEqual(oSQL.Run.GetValue(procs.Replace("sys.", "hisab.sys.")), oSQL.Run.GetValue(procs), reports(1))
     End Sub
 
+    ' The same window, its target typed: neither the catalog hisab nor the source itself in other letters is taken as the
+    ' target (Modify Table(s) Structure would drop their views and procedures), also after a company's name was there.
+    <Test>
+    Public Sub TableCompareTakesNeitherTheCatalogNorTheSourceAsTarget()
+        Dim own As New HashSet(Of Form), targets As New List(Of String)
+        Dim failed = FormsTests.WithWatch(
+            Sub()
+                Using f As New frmTableCompare With {.cSourceDb = "hisab" & Co, .cTargetDb = "hisab" & Last}
+                    own.Add(f)
+                    f.Show()
+                    For Each typed In {"hisab", "HISAB" & Co}
+                        EntryTests.Type(f, "txtTargetDb", "hisab" & Last)
+                        EntryTests.Type(f, "txtTargetDb", typed)
+                        targets.Add(f.cTargetDb)
+                    Next
+                End Using
+            End Sub, own, Nothing)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual({"", ""}, targets)
+    End Sub
+
     ' System > Previous Company (job 24): last year's code saved, then the take-over (4th Last Year Company, code 080):
     ' last year's item lines are copied into the combined database hisab080 with their item ids matched by name to
     ' this year's (UPDATE db.dbo.T SET db.dbo.T.col = ... FROM).
