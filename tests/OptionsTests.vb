@@ -18,6 +18,24 @@ Public Class OptionsTests
         EntryTests.DeleteCompany() ' the wall panel with it (TestMain.Close)
     End Sub
 
+    ' The main window set again with another window (as Sub Main and Config.Init's MasterForm each set it): the window it
+    ' replaced, closed after, leaves the open company open
+    <Test>
+    Public Sub ReplacedMainWindowClosesWithoutClosingTheCompany()
+        Dim replaced As New Form
+        HisabSys.SystemData.Master.SetMainForm(replaced)
+        HisabSys.SystemData.Master.SetMainForm(EntryTests.Main)
+        Try
+            EntryTests.Run(Sub()
+                               replaced.Show()
+                               replaced.Close()
+                           End Sub, New Dictionary(Of String, Action(Of Form)))
+        Finally
+            replaced.Dispose() ' where its close was refused
+        End Try
+        Assert.AreEqual(EntryTests.Co, HisabSys.SystemData.Company.Master.CurCode)
+    End Sub
+
     ' General/Options of the new company: its business type (the template's 1, General GST) shows in its list
     <Test>
     Public Sub BusinessTypeOfTheNewCompanyShowsInItsOptions()
