@@ -75,22 +75,7 @@ Public Class WaitThermoForm
         ' A speed of zero or less keeps the previous value. The value is shared and read only in
         ' the constructor, so it never reaches a form that is already shown.
         If speed > 0 Then m_speed = speed
-        SyncLock mProgressLock
-            If mCurrentProgressForm IsNot Nothing Then
-                Return mCurrentProgressForm
-            End If
-
-            'Kick off showing the progress form
-            ThreadPool.QueueUserWorkItem(AddressOf DoLoadProgress)
-
-            'The form is shown on a thread-pool thread. Wait until it is visible
-            'before any progress is reported to it.
-            While mCurrentProgressForm Is Nothing OrElse Not mCurrentProgressForm.Visible
-                Thread.Sleep(1)
-            End While
-
-            Return mCurrentProgressForm
-        End SyncLock
+        Return ShowProgress()
     End Function
 
     ''' <summary>

@@ -399,7 +399,7 @@ Friend Class frmPRINT_PREVIEW
             Dim fPath As String = FilePath
             ' Every dot in the file name becomes "_x.", so "C:\rep\a.txt" is tried as "C:\rep\a_x.txt".
             ' The plain path is used when that file does not exist.
-            fPath = IO.Path.Combine(IO.Path.GetDirectoryName(fPath), IO.Path.GetFileName(fPath).Replace(".", "_x."))
+            fPath = HisabSys.Reports.PrintToTextFile.GetCopyFilePath(fPath)
             If Not IO.File.Exists(fPath) Then
                 fPath = FilePath
             End If
@@ -428,7 +428,7 @@ Friend Class frmPRINT_PREVIEW
         Dim dosCmdPrintExt As String = ""
         If FilePath.ToString.Length > 0 Then
             Dim fPath As String = FilePath
-            fPath = IO.Path.Combine(IO.Path.GetDirectoryName(fPath), IO.Path.GetFileName(fPath).Replace(".", "_x."))
+            fPath = HisabSys.Reports.PrintToTextFile.GetCopyFilePath(fPath)
             If Not IO.File.Exists(fPath) Then
                 fPath = FilePath
             End If
@@ -566,7 +566,7 @@ Friend Class frmPRINT_PREVIEW
             ' removed.
             If FilePath.ToString.Length > 0 Then
                 Dim fPath As String = FilePath
-                fPath = IO.Path.Combine(IO.Path.GetDirectoryName(fPath), IO.Path.GetFileName(fPath).Replace(".", "_x."))
+                fPath = HisabSys.Reports.PrintToTextFile.GetCopyFilePath(fPath)
                 If Not IO.File.Exists(fPath) Then fPath = FilePath
                 If IO.File.Exists(fPath) Then
                     With tDosDVG

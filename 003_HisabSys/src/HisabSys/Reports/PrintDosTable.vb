@@ -102,7 +102,7 @@ Class PrintDosTable : Inherits PrintBase
                 LineEjector_v = nLineEjector
                 If PgSettings Is Nothing Then PgSettings = New tPgSettings
                 '----OPEN the File in ANSI -------------
-                cFileNm = IO.Path.Combine(IO.Path.GetDirectoryName(txtFile), IO.Path.GetFileName(txtFile).Replace(".", "_x."))
+                cFileNm = PrintToTextFile.GetCopyFilePath(txtFile)
                 FileNoV = FreeFile()
                 FileOpen(FileNoV, cFileNm, OpenMode.Output)
 
@@ -200,7 +200,7 @@ Class PrintDosTable : Inherits PrintBase
                                 End Try
                             End If
                             Dim sTmpFile As String = txtFile
-                            sTmpFile = IO.Path.Combine(IO.Path.GetDirectoryName(sTmpFile), IO.Path.GetFileName(sTmpFile).Replace(".", "_x."))
+                            sTmpFile = PrintToTextFile.GetCopyFilePath(sTmpFile)
                             If IO.File.Exists(sTmpFile) Then
                                 Try
                                     IO.File.Delete(sTmpFile)
@@ -219,7 +219,7 @@ Class PrintDosTable : Inherits PrintBase
                                 ppd.UseAntiAlias = True
                                 pDosRefPREVER = ppd
 
-                                cDosRefTxtFileCreated = IO.Path.Combine(IO.Path.GetDirectoryName(txtFile), IO.Path.GetFileName(txtFile).Replace(".", "_x."))
+                                cDosRefTxtFileCreated = PrintToTextFile.GetCopyFilePath(txtFile)
                                 ' The timer starts before ShowDialog because ShowDialog blocks
                                 ' until the dialog closes. The tick handler then closes the dialog
                                 ' through pDosRefPREVER.

@@ -261,7 +261,7 @@ Friend Class PrintToTextFile
     ''' Gives the copy file path: each dot in the file name becomes "_x.", so "rep.txt" becomes
     ''' "rep_x.txt". The folder part is kept as it is.
     ''' </summary>
-    Private Function GetCopyFilePath(ByVal cFile As String) As String
+    Friend Shared Function GetCopyFilePath(ByVal cFile As String) As String
         Return IO.Path.Combine(IO.Path.GetDirectoryName(cFile), IO.Path.GetFileName(cFile).Replace(".", "_x."))
     End Function
 

@@ -274,7 +274,7 @@ Public Class TextFile
                     Dim cNewFile As String = txtFile
                     ' Every dot in the file name is replaced, while the folder part is kept as is.
                     ' For example, "C:\Rep.2\a.txt" becomes "C:\Rep.2\a_x.txt".
-                    cNewFile = Path.Combine(Path.GetDirectoryName(txtFile), Path.GetFileName(txtFile).Replace(".", "_x."))
+                    cNewFile = PrintToTextFile.GetCopyFilePath(txtFile)
                     ' Falls back to the original file when no "_x" companion exists.
                     If Not File.Exists(cNewFile) Then
                         cNewFile = txtFile
@@ -312,7 +312,7 @@ Public Class TextFile
                     If Printer.IsPrinterON Then
 
                         Dim cNewFile As String = txtFile
-                        cNewFile = Path.Combine(Path.GetDirectoryName(txtFile), Path.GetFileName(txtFile).Replace(".", "_x."))
+                        cNewFile = PrintToTextFile.GetCopyFilePath(txtFile)
                         If Not File.Exists(cNewFile) Then
                             cNewFile = txtFile
                         End If
