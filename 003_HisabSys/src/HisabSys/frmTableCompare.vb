@@ -67,20 +67,13 @@ Public Class frmTableCompare
     End Sub
     ''' <summary>
     ''' Runs on every keystroke in txtTargetDb, so each edit queries the server for the database. An
-    ''' empty name or "hisab", in any case, clears the target.
+    ''' empty name, "hisab" or the source's name, in any case, clears the target.
     ''' </summary>
     Private Sub mkTargetList()
         lblCompanyNm.Text = ""
-        If IsEmpty(txtTargetDb.Text) Or txtTargetDb.Text.ToLower = "hisab" Then
-            ListBox2.DataSource = Nothing
-            cTargetDb = ""  'global
-            Label19.Text = "Target Database:"
-            bothObjectListUpdate()
-            Exit Sub
-        End If
         '..........................RIGHT LIST TARGET DATABASE...........................
         Dim cDatabaseNm As String = txtTargetDb.Text
-        If (Not IsEmpty(cDatabaseNm)) And (Not cSourceDb.ToLower = cDatabaseNm.ToLower) Then
+        If (Not IsEmpty(cDatabaseNm)) And (Not cDatabaseNm.ToLower = "hisab") And (Not cSourceDb.ToLower = cDatabaseNm.ToLower) Then
             ' determines if db exist and see if to continue -----
             If Not oSQL.IsDatabaseExist5(cDatabaseNm) Then
                 ListBox2.DataSource = Nothing
