@@ -381,12 +381,7 @@ Public Class frmDocuments
 
                     Dim strFile As String = Master.MyServer & "photos\" & obs.Current("hGUID").ToString & ".jpg"
 
-                    Using stream = New System.IO.FileStream(strFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                        Dim ms As New System.IO.MemoryStream()
-                        stream.CopyTo(ms)
-                        ms.Position = 0
-                        PictureBox1.Image = System.Drawing.Image.FromStream(ms)
-                    End Using
+                    PictureBox1.Image = ZENVAREX.Images.GetSafeImage(strFile)
 
                     btnDownload.Visible = True
                 Else
