@@ -19,6 +19,7 @@ Namespace HisabSys
 Class tListVCI
 
     Private WithEvents frmLIST1 As frmLIST = New frmLIST()
+    Private FormBaseSize As Size = frmLIST1.Size
     Private WithEvents oBS As New BindingSource
     Private WithEvents oList As New ListBox
 
@@ -192,10 +193,12 @@ Class tListVCI
 
     ''' <summary>
     ''' The return type is omitted, so under Option Strict Off it returns Object. That value is
-    ''' CurID, or Nothing if no item has been picked on this instance.
+    ''' CurID, or Nothing if no item has been picked in this call.
     ''' </summary>
     Public Function DisplayList(ByVal sql As String)
 
+        CurID = Nothing
+        Info.Reset()
         If IsBusinessDataBase Then
             Select Case BusinessData.Master.DataBaseType
                 Case eDataBaseTyp.MDB
@@ -235,12 +238,12 @@ Class tListVCI
 
             ' Size is a delta added to the form, not an absolute size. For example, MyDefaultSize
             ' 400x300 plus Size 100x50 gives 500x350. With the detail grid, the delta is added to
-            ' the form's current size instead.
+            ' the form's initial size instead.
             If Size <> New Size Then
                 If Not UseDgvDetail Then
                     .Size = New Size(.MyDefaultSize.Width + Size.Width, .MyDefaultSize.Height + Size.Height)
                 Else
-                    .Size = New Size(.Size.Width + Size.Width, .Size.Height + Size.Height)
+                    .Size = New Size(FormBaseSize.Width + Size.Width, FormBaseSize.Height + Size.Height)
                 End If
             End If
             If Not UseDgvDetail Then
@@ -311,7 +314,7 @@ Class tListVCI
             End If
         End With
 
-        ' CurID is set only by the list handlers and is kept between calls on the same instance.
+        ' CurID and Info are cleared at the start of each call and set only by the list handlers.
         Return CurID
     End Function
 
