@@ -120,7 +120,7 @@ Friend Class tSEARCH_List
     End Property
     Private RestrictedFilter_v As String = ""
 
-    Private Title_v As String = "SEARCH: "
+    Private Title_v As String = ""
     Property Title() As String
         Get
             Title = Title_v
