@@ -99,7 +99,7 @@ Friend Class tMultiSEARCH
 #End Region
 
 #Region "PROPERTIES - For Dialog Display"
-    Private Title_v As String = "SEARCH: "
+    Private Title_v As String = ""
     Public Property Title As String
         Get
             Return Title_v
@@ -143,7 +143,7 @@ Friend Class tMultiSEARCH
     Public Function DisplayList() As Object
         Dim _al As New ArrayList
         With frmSEARCH1
-            ' With the default Title the caption reads "SEARCH: SEARCH: ".
+            ' With the default Title the caption reads "SEARCH: ".
             .Text = "SEARCH: " & Title
 
             If DisplayAt IsNot Nothing Then
@@ -304,7 +304,7 @@ Friend Class tSEARCH
 #End Region
 
 #Region "PROPERTIES - For Dialog Display"
-    Private Title_v As String = "SEARCH: "
+    Private Title_v As String = ""
     Public Property Title As String
         Get
             Return Title_v
