@@ -471,8 +471,8 @@ Namespace HisabSys.AEM
     End Property
 
     ''' <summary>
-    ''' Adds seven new labels to InfoPanel on every call. Item(0) to Item(6) address the panel's
-    ''' first seven controls, so the panel is expected to start empty.
+    ''' Disposes the controls in InfoPanel and adds seven new labels on every call, so Item(0) to
+    ''' Item(6) address the new labels.
     ''' </summary>
     Private Sub MkShowInfo()
         If InfoPanel IsNot Nothing Then
@@ -538,6 +538,9 @@ Namespace HisabSys.AEM
             End With
 
             With InfoPanel
+                For i As Integer = .Controls.Count - 1 To 0 Step -1
+                    .Controls(i).Dispose()
+                Next
                 .AutoScroll = True
                 .Controls.Add(lblIdCur)
                 .Controls.Item(0).Text = "IdCur".PadRight(15) + "=  " + IdCur.ToString
@@ -1412,7 +1415,7 @@ Namespace HisabSys.AEM
         Else
             If Me.Parent Is Nothing Then
             Else
-                If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse _
+                If (Form.ActiveForm IsNot Nothing AndAlso Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType) OrElse _
                 Me.Parent.GetType.BaseType Is (New oFormBase).GetType Then
                     Dim pF As Form = Me.Parent
                     pF.Close()
@@ -1462,7 +1465,7 @@ Namespace HisabSys.AEM
 
             If Me.Parent Is Nothing Then
             Else
-                If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse _
+                If (Form.ActiveForm IsNot Nothing AndAlso Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType) OrElse _
                 Me.Parent.GetType.BaseType Is (New oFormBase).GetType Then
                     Dim pF As Form = Me.Parent
                     pF.Close()
@@ -1519,7 +1522,7 @@ Namespace HisabSys.AEM
         Else
             If Me.Parent Is Nothing Then
             Else
-                If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse _
+                If (Form.ActiveForm IsNot Nothing AndAlso Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType) OrElse _
                 Me.Parent.GetType.BaseType Is (New oFormBase).GetType Then
                     Dim pF As Form = Me.Parent
                     pF.Close()
@@ -1577,7 +1580,7 @@ Namespace HisabSys.AEM
 
             If Me.Parent Is Nothing Then
             Else
-                If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse _
+                If (Form.ActiveForm IsNot Nothing AndAlso Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType) OrElse _
                 Me.Parent.GetType.BaseType Is (New oFormBase).GetType Then
                     Dim pF As Form = Me.Parent
                     pF.Close()
