@@ -266,6 +266,19 @@ Public Class BindControlSp
         End If
     End Sub
 
+    Public Overrides Property Site As ISite
+        Get
+            Return MyBase.Site
+        End Get
+        Set(value As ISite)
+            MyBase.Site = value
+            If Me.DesignMode AndAlso value IsNot Nothing Then
+                Text = value.Name
+                Label1.Text = Text
+            End If
+        End Set
+    End Property
+
     <Category("Bind")>
     <Description("The collection of matching replace value(s)/string for the current bind-value.")>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
@@ -402,13 +415,13 @@ Public Class BindControlSp
         val = ""
         If Not IsDBNull(my_value) Then val = my_value
         If TypeOf my_value Is Date Then
-            ' The date's string form must be day-first with "/" or "-" separators, or ParseExact
-            ' throws. An 8-character string such as "05/03/24" cuts the format to "dd/MM/y".
+            ' The date is taken straight from the bound value; its string form only picks the
+            ' default format. An 8-character string such as "05/03/24" cuts the format to "dd/MM/y".
             If IsDate(val) Then
                 fmt = "dd-MM-yyyy"
                 If val.Contains("/") Then fmt = "dd/MM/yyyy"
                 If val.Length = 8 Then fmt = fmt.Substring(0, 7)
-                val_date = DateTime.ParseExact(val, fmt, System.Globalization.DateTimeFormatInfo.InvariantInfo)
+                val_date = DirectCast(my_value, Date)
                 If Not IsEmpty(FormatDate) Then fmt = FormatDate
                 fmt = val_date.ToString(fmt)
             End If
