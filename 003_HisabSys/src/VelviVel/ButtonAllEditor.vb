@@ -41,7 +41,9 @@ Public Class ButtonAllEditor
             Using myBrush As SolidBrush = New SolidBrush(lbtn.ForeColor)
                 ' Size 6 keeps the "Btn" caption inside the small swatch, whatever size the real
                 ' font has.
-                e.Graphics.DrawString("Btn", New Font(lbtn.Font.FontFamily, 6), myBrush, e.Bounds, strFormat)
+                Using swatchFont As Font = New Font(lbtn.Font.FontFamily, 6)
+                    e.Graphics.DrawString("Btn", swatchFont, myBrush, e.Bounds, strFormat)
+                End Using
             End Using
         End Using
     End Sub
