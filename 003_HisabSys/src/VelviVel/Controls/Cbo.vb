@@ -420,7 +420,7 @@ Namespace HisabSys.Controls
             ArrowBoxPosition(left, top, width, height)
             Dim rect As Rectangle = New Rectangle(left - 4, top - 1, width + 5, height + 2)
             Using br As Brush = GetGradient(rect, ColorsNormal.ArrowBox, ColorsDisabled.ArrowBox), _
-                p As Pen = CType(IIf(Me.Enabled, IIf(Me.Focused, New Pen(ColorsFocused.Border), New Pen(ColorsNormal.Border)), New Pen(Me.ColorsDisabled.Border)), Pen)
+                p As Pen = If(Me.Enabled, If(Me.Focused, New Pen(ColorsFocused.Border), New Pen(ColorsNormal.Border)), New Pen(Me.ColorsDisabled.Border))
 
                 g.DrawLine(p, New Point(Me.ClientRectangle.Right - SystemInformation.VerticalScrollBarWidth - 2, Me.ClientRectangle.Top), New Point(Me.ClientRectangle.Right, Me.ClientRectangle.Top))
                 g.DrawLine(p, New Point(Me.ClientRectangle.Right - SystemInformation.VerticalScrollBarWidth - 2, Me.ClientRectangle.Bottom - 1), New Point(Me.ClientRectangle.Right, Me.ClientRectangle.Bottom - 1))
@@ -451,7 +451,7 @@ Namespace HisabSys.Controls
     ''' </summary>
     Private Function GetGradient(ByVal rct As Rectangle, ByVal colo As Color, ByVal coloDiab As Color) As Brush
         Dim lgb As LinearGradientBrush = ZENVAREX.Brusheses.Linear(rct, colo, Color.White, LinearGradientMode.Vertical)
-        If Not Me.Enabled Then lgb = ZENVAREX.Brusheses.Linear(rct, coloDiab, Color.White, LinearGradientMode.Vertical)
+        If Not Me.Enabled Then lgb.Dispose() : lgb = ZENVAREX.Brusheses.Linear(rct, coloDiab, Color.White, LinearGradientMode.Vertical)
 
         Dim cb As ColorBlend = ZENVAREX.Brusheses.Blend(Color.Transparent, ModuleSystem.Dimmer(colo, -50), Color.Transparent)
         If Not Me.Enabled Then cb = ZENVAREX.Brusheses.Blend(Color.Transparent, colo, Color.Transparent)
@@ -850,7 +850,7 @@ Namespace HisabSys.Controls
         SafeNativeMethods.SendMessageA(Me.Handle, CB_SHOWDROPDOWN, 1, 0)
     End Sub
     Public Sub hideDropDown()
-        SafeNativeMethods.SendMessageA(Me.Handle, &H9, 0, 0)
+        SafeNativeMethods.SendMessageA(Me.Handle, CB_SHOWDROPDOWN, 0, 0)
     End Sub
 
     Private MultiColumns_v As Boolean = True
@@ -1118,6 +1118,8 @@ Namespace HisabSys.Controls
                                         Using fB As New Font(Me.Font, FontStyle.Bold)
                                             e.Graphics.DrawString(text, fB, sb, bounds)
                                         End Using
+                                    Else
+                                        e.Graphics.DrawString(text, Me.Font, sb, bounds)
                                     End If
                                 Else
                                     e.Graphics.DrawString(text, Me.Font, sb, bounds)
@@ -1465,7 +1467,7 @@ Namespace HisabSys.Controls
             If DropDownStyle = ComboBoxStyle.DropDownList Then
                 If Items.Count > 0 Then
                     If Text <> HintText Then
-                        rst = Text.ToString.Length > 0 AndAlso SelectedIndex - 1 <> 0
+                        rst = Text.ToString.Length > 0 AndAlso SelectedIndex = -1
                     End If
                 End If
             End If
@@ -1651,13 +1653,17 @@ Namespace HisabSys.Controls
         End If
         SetTooltip()
     End Sub
+    Private enabledFont As Font
+    Private enabledFontHandle As IntPtr
     ''' <summary>
-    ''' The font message is passed through this control's own WndProc before the base handler runs.
+    ''' The font message, with a handle made from Font.ToHfont once for each font, is passed through
+    ''' this control's own WndProc before the base handler runs.
     ''' SelectionLength 0 drops any highlighted text.
     ''' </summary>
     Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
         If Me.Enabled Then
-            WndProc(Message.Create(Me.Handle, &H30, Me.Font.ToHfont, Nothing))
+            If enabledFont IsNot Me.Font Then enabledFont = Me.Font : enabledFontHandle = Me.Font.ToHfont
+            WndProc(Message.Create(Me.Handle, &H30, enabledFontHandle, Nothing))
         End If
         SelectionLength = 0
 
@@ -1822,7 +1828,7 @@ Namespace HisabSys.Controls
     ''' binding is still applied.
     ''' </summary>
     Public Sub FillList()
-        Dim e As New CboDataFillAndBindArgs(Me.DisplayMember, Me.ValueMember, DataFillProperty.Sql, _bsBind, _PropBind)
+        Dim e As New CboDataFillAndBindArgs(Me.DisplayMember, Me.ValueMember, DataFillProperty.Sql, _bsBind, _fldBind)
         If DataFillProperty.ThreadApply Then
             ThreadPool.QueueUserWorkItem(AddressOf doFillList, e)
 
