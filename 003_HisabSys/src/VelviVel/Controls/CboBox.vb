@@ -397,15 +397,18 @@ Namespace HisabSys.Controls
         Private currentColor As Color
         Private enabledBackColor As Color
         Private enabledForeColor As Color
+        Private enabledFont As Font
+        Private enabledFontHandle As IntPtr
 
         ''' <summary>
-        ''' When the control is enabled, a message carrying a new font handle from Font.ToHfont goes
-        ''' through WndProc before the base handler runs.
+        ''' When the control is enabled, a message carrying a font handle, made from Font.ToHfont once
+        ''' for each font, goes through WndProc before the base handler runs.
         ''' </summary>
         Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
             Dim DebugMsg As Message
             If Enabled Then
-                WndProc(Message.Create(Handle, 48, Font.ToHfont, IntPtr.Zero))
+                If enabledFont IsNot Font Then enabledFont = Font : enabledFontHandle = Font.ToHfont
+                WndProc(Message.Create(Handle, 48, enabledFontHandle, IntPtr.Zero))
             End If
             'Fix a bug handled by combobox.
             SelectionLength = 0
@@ -859,7 +862,8 @@ Namespace HisabSys.Controls
                                 ' one.
                                 Case eNextByTab.Auto
                                     If Parent IsNot Nothing Then
-                                        If Parent.GetNextControl(Me, True).Name.ToString.Length <= 0 Then System.Windows.Forms.SendKeys.Send(vbTab)
+                                        Dim nextCtl As Control = Parent.GetNextControl(Me, True)
+                                        If nextCtl IsNot Nothing AndAlso nextCtl.Name.ToString.Length <= 0 Then System.Windows.Forms.SendKeys.Send(vbTab)
                                     End If
                                 Case eNextByTab.Double
                                     System.Windows.Forms.SendKeys.Send(vbTab)
@@ -935,14 +939,17 @@ Namespace HisabSys.Controls
         Private Sub DrawBorder(ByVal g As Graphics, ByVal DrawColor As Color)
             If Not (BorderStyle = TipiBordi.FlatXP) Then Exit Sub
 
-            g.DrawRectangle(New Pen(BackColor, 1), Me.ClientRectangle.Left + 1, Me.ClientRectangle.Top + 1, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 3)
+            Using bp As New Pen(BackColor, 1)
+                g.DrawRectangle(bp, Me.ClientRectangle.Left + 1, Me.ClientRectangle.Top + 1, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 3)
+            End Using
 
             If Not Enabled Then DrawColor = ColorsDisabled.Border
-            Dim p As New Pen(DrawColor, 1)
+            Using p As New Pen(DrawColor, 1)
 
-            g.DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                g.DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
 
-            g.DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - SystemInformation.VerticalScrollBarWidth - 3, Me.ClientRectangle.Height - 1)
+                g.DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - SystemInformation.VerticalScrollBarWidth - 3, Me.ClientRectangle.Height - 1)
+            End Using
         End Sub
 
         ''' <summary>
@@ -976,6 +983,7 @@ Namespace HisabSys.Controls
                     Dim p As New Pen(ColorsFocused.Border)
                     g2.DrawRectangle(p, boxLeft - Gap - 1, boxTop - 2, System.Windows.Forms.SystemInformation.VerticalScrollBarWidth + 2, boxHeight + 4)
                     DrawArrow(g2, False)
+                    p.Dispose()
                     g2.Dispose()
                     Exit Sub
                 End If
@@ -1062,6 +1070,7 @@ Namespace HisabSys.Controls
                 Dim p As New Pen(ColorsNormal.Border)
                 g.DrawLine(p, New Point(Me.ClientRectangle.Right - SystemInformation.VerticalScrollBarWidth - 2, Me.ClientRectangle.Top), New Point(Me.ClientRectangle.Right, Me.ClientRectangle.Top))
                 g.DrawLine(p, New Point(Me.ClientRectangle.Right - SystemInformation.VerticalScrollBarWidth - 2, Me.ClientRectangle.Bottom - 1), New Point(Me.ClientRectangle.Right, Me.ClientRectangle.Bottom - 1))
+                p.Dispose()
                 ' WndProc passes True, which gives the wider fill that also covers any remains of
                 ' the highlight. With False, the highlight is erased first.
                 If Not (disable) Then
@@ -1075,6 +1084,7 @@ Namespace HisabSys.Controls
                 Dim p As New Pen(ColorsDisabled.Border)
                 g.DrawLine(p, New Point(Me.ClientRectangle.Right - SystemInformation.VerticalScrollBarWidth - 2, Me.ClientRectangle.Top), New Point(Me.ClientRectangle.Right, Me.ClientRectangle.Top))
                 g.DrawLine(p, New Point(Me.ClientRectangle.Right - SystemInformation.VerticalScrollBarWidth - 2, Me.ClientRectangle.Bottom - 1), New Point(Me.ClientRectangle.Right, Me.ClientRectangle.Bottom - 1))
+                p.Dispose()
                 g.FillRectangle(brusher, boxLeft - 5, boxTop - 1, boxWidth + 6, boxHeight + 2)
                 DrawArrow(g, True)
             End If
@@ -1113,10 +1123,12 @@ Namespace HisabSys.Controls
                             Dim gFocus As Graphics = Graphics.FromHwnd(Me.Handle)
                             DrawBorder(gFocus, ColorsFocused.Border)
                             DrawHighlightedArrow(gFocus, False)
+                            gFocus.Dispose()
                         Else
                             Dim gNormal As Graphics = Graphics.FromHwnd(Me.Handle)
                             DrawBorder(gNormal, ColorsNormal.Border)
                             DrawNormalArrow(gNormal, True)
+                            gNormal.Dispose()
                         End If
                     Case 675
                         ' A focused control keeps its highlight. Otherwise the normal look comes
@@ -1491,8 +1503,9 @@ Namespace HisabSys.Controls
 
             Dim mRect As Rectangle = aRect
             mRect.Width = mRect.Left + 100
-            Dim fillBrush As New SolidBrush(ForeColor)
-            backGBrush.FillRectangle(fillBrush, mRect)
+            Using fillBrush As New SolidBrush(ForeColor)
+                backGBrush.FillRectangle(fillBrush, mRect)
+            End Using
 
 
             Dim StringFormat As New StringFormat
@@ -1502,16 +1515,22 @@ Namespace HisabSys.Controls
             ' States are compared for equality, not as flags. Any other combination that includes
             ' Selected is painted in the normal colours.
             If e.State = DrawItemState.Selected Then
-                e.Graphics.FillRectangle(New SolidBrush(ColorsFocused.BackColor), aRect)
-                e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, New SolidBrush(ColorsFocused.ForeColor), CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
+                Using backBrush As New SolidBrush(ColorsFocused.BackColor), textBrush As New SolidBrush(ColorsFocused.ForeColor)
+                    e.Graphics.FillRectangle(backBrush, aRect)
+                    e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, textBrush, CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
+                End Using
                 e.DrawFocusRectangle()
             ElseIf e.State = (DrawItemState.NoAccelerator Or DrawItemState.Selected) Or e.State = (DrawItemState.NoAccelerator Or DrawItemState.NoFocusRect Or DrawItemState.Selected) Then
-                e.Graphics.FillRectangle(New SolidBrush(ColorsFocused.BackColor), aRect)
-                e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, New SolidBrush(ColorsFocused.ForeColor), CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
+                Using backBrush As New SolidBrush(ColorsFocused.BackColor), textBrush As New SolidBrush(ColorsFocused.ForeColor)
+                    e.Graphics.FillRectangle(backBrush, aRect)
+                    e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, textBrush, CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
+                End Using
                 e.DrawFocusRectangle()
             Else
-                e.Graphics.FillRectangle(New SolidBrush(BackColor), aRect)
-                e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, New SolidBrush(ForeColor), CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
+                Using backBrush As New SolidBrush(BackColor), textBrush As New SolidBrush(ForeColor)
+                    e.Graphics.FillRectangle(backBrush, aRect)
+                    e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, textBrush, CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
+                End Using
                 e.DrawFocusRectangle()
             End If
         End Sub
@@ -1627,7 +1646,7 @@ Namespace HisabSys.Controls
 
         ''' <summary>
         ''' A search is needed only in DropDownList style, when the list has items, and when the
-        ''' text is non-empty and is not the hint.
+        ''' text is non-empty and is not the hint, with no item selected.
         ''' </summary>
         Private ReadOnly Property NeedFind() As Boolean
             Get
@@ -1635,7 +1654,7 @@ Namespace HisabSys.Controls
                 If DropDownStyle = eCustomDropDownStyle.DropDownList Then
                     If Items.Count > 0 Then
                         If Not Text = HintText Then
-                            bR = (Text.ToString.Length > 0 AndAlso SelectedIndex - 1 <> 0)
+                            bR = (Text.ToString.Length > 0 AndAlso SelectedIndex = -1)
                         End If
                     End If
                 End If
