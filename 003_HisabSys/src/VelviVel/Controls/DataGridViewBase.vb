@@ -79,7 +79,7 @@ Public Class DataGridViewBase
     End Property
     ''' <summary>
     ''' Returns True when the key counts as handled. Keys other than Enter go to the base
-    ''' ProcessDataGridViewKey. On an editable grid, Enter needs CurrentCell to be set.
+    ''' ProcessDataGridViewKey. On an editable grid without a CurrentCell, Enter moves nothing.
     ''' </summary>
     Private Function EnterKeyProc(ByVal e As Keys) As Boolean
         If (e = Keys.Enter) Then
@@ -87,6 +87,7 @@ Public Class DataGridViewBase
                 ' Only displayed columns count, so the wrap happens at the last visible column
                 ' even if hidden columns follow it.
                 Dim oCol1 As DataGridViewColumn = Me.Columns.GetLastColumn(DataGridViewElementStates.Displayed, DataGridViewElementStates.None)
+                If Me.CurrentCell Is Nothing Then Return True
                 Dim o As DataGridViewColumn = Me.Columns(Me.CurrentCell.ColumnIndex)
                 If oCol1 Is o Then
                     Select Case Me.MoveByENTER
@@ -135,13 +136,12 @@ Public Class DataGridViewBase
         If (Me.MoveByENTER = eGridMoveByENTER.NoNextRow) Then
             Return False
         Else
-            Return Me.EnterKeyProc(keyData)
+            Return Me.EnterKeyProc(keyData) OrElse MyBase.ProcessDialogKey(keyData)
         End If
     End Function
 
     ''' <summary>
-    ''' KeyValue holds only the key code. Shift+Enter or Ctrl+Enter is handled like Enter, and other
-    ''' keys are rebuilt without their modifiers.
+    ''' Shift+Enter or Ctrl+Enter is handled like Enter, and other keys keep their modifiers.
     ''' </summary>
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As System.Windows.Forms.KeyEventArgs) As Boolean
         If (Me.ReadOnly) Then
@@ -150,7 +150,7 @@ Public Class DataGridViewBase
             ElseIf (Me.MoveByENTER = eGridMoveByENTER.NextRow) Then
                 Return MyBase.ProcessDialogKey(e.KeyData)
             Else
-                Return Me.EnterKeyProc(e.KeyValue)
+                Return Me.EnterKeyProc(If(e.KeyCode = Keys.Enter, Keys.Enter, e.KeyData))
             End If
         Else
             If (Me.MoveByENTER = eGridMoveByENTER.NextRow) Then
@@ -158,7 +158,7 @@ Public Class DataGridViewBase
             ElseIf (e.KeyData = Keys.Escape AndAlso Me.EditingControl Is Nothing) Then
                 Return MyBase.ProcessDialogKey(e.KeyData)
             Else
-                Return Me.EnterKeyProc(e.KeyValue)
+                Return Me.EnterKeyProc(If(e.KeyCode = Keys.Enter, Keys.Enter, e.KeyData))
             End If
         End If
     End Function
@@ -585,8 +585,11 @@ Public Class DataGridViewBase
         End Get
         Set(ByVal value As DataGridViewEditMode)
             ' OnEditModeChanged is called on every assignment, even when the value is unchanged.
-            MyBase.EditMode = value
-            MyBase.OnEditModeChanged(New System.EventArgs)
+            If MyBase.EditMode = value Then
+                MyBase.OnEditModeChanged(New System.EventArgs)
+            Else
+                MyBase.EditMode = value
+            End If
         End Set
     End Property
     Public Sub New()
