@@ -288,8 +288,8 @@ Namespace HisabSys.Controls
                 If bIsNull Then
                     Me.Format = oldFormat
                     Me.CustomFormat = oldCustomFormat
-                    MyBase.OnValueChanged(New EventArgs)
                     bIsNull = False
+                    MyBase.OnValueChanged(New EventArgs)
                 End If
             End If
 
@@ -323,7 +323,7 @@ Namespace HisabSys.Controls
 
                         With Me
 
-                            If .oBS_v IsNot Nothing And .oBS_Field IsNot Nothing Then
+                            If .oBS_v IsNot Nothing AndAlso .oBS_Field IsNot Nothing AndAlso .oBS_v.Current IsNot Nothing Then
                                 Dim oVal = .oBS_v.Current.Item(oBS_Field)
 
                                 If oVal Is Nothing OrElse oVal Is DBNull.Value OrElse oVal.GetType.ToString.Contains("System.DBNull") Then
@@ -563,11 +563,11 @@ Namespace HisabSys.Controls
                         Me.CustomFormat = oldCustomFormat
                         bIsNull = False
                     End If
-                    ' ValueChanged is raised before the base Value is assigned, so handlers see
-                    ' the previous base date. The base raises the event again only if the assigned
-                    ' date differs.
-                    MyBase.OnValueChanged(New EventArgs)
+                    ' The base Value is assigned first, so handlers see the new date. The base
+                    ' raises the event if the assigned date differs; otherwise it is raised here.
+                    Dim prevDt As Date = MyBase.Value
                     MyBase.Value = CDate(value)
+                    If prevDt = MyBase.Value Then MyBase.OnValueChanged(New EventArgs)
 
                 End If
             End Set
@@ -625,7 +625,7 @@ Namespace HisabSys.Controls
         <Description("Sets date to display in the control")> _
         Public Sub setDate(ByVal dt As Object, ByVal isCenturyOff As Boolean, ByVal noDelKey As Boolean)
             Options.NoDelKeySupport = noDelKey
-            Options.CenturyOn = isCenturyOff
+            Options.CenturyOn = Not isCenturyOff
             If Me.Format <> DateTimePickerFormat.Custom Then
                 Me.CustomFormat = Nothing
                 Me.Format = DateTimePickerFormat.Custom
@@ -676,7 +676,7 @@ Namespace HisabSys.Controls
 
         End Sub
         Public Sub setDate(ByVal dt As Object)
-            setDate(dt, Options.CenturyOn, (Options.NoDelKeySupport = False))
+            setDate(dt, Not Options.CenturyOn, Options.NoDelKeySupport)
         End Sub
         ''' <summary>
         ''' The year must have exactly four digits, from 1000 to 9999. Otherwise a message box is
@@ -689,7 +689,7 @@ Namespace HisabSys.Controls
             Else
                 Try
                     Dim fDate As New Date(yyyy, mm, dd)
-                    setDate(fDate, Options.CenturyOn, (Options.NoDelKeySupport = False))
+                    setDate(fDate, Not Options.CenturyOn, Options.NoDelKeySupport)
                 Catch ex As Exception
 
                 End Try
@@ -822,7 +822,9 @@ Namespace HisabSys.Controls
 
             If m.Msg = 20 Then
                 Dim g As Graphics = Graphics.FromHdc(m.WParam)
-                g.FillRectangle(New SolidBrush(BackColor), Me.ClientRectangle)
+                Using bgBrush As New SolidBrush(BackColor)
+                    g.FillRectangle(bgBrush, Me.ClientRectangle)
+                End Using
                 g.Dispose()
             Else
                 MyBase.WndProc(m)
