@@ -316,6 +316,7 @@ Public Class Label
             ' Corners are rounded only with a Custom border. Other styles fill a square path.
             If Border.BorderStyle = eBorderStyle.Custom Then
             Else
+                gPath.Dispose()
                 gPath = AdjustRect.GetRoundedRectPath(r, New CornersProperty(0))
             End If
 
@@ -383,7 +384,7 @@ Public Class Label
 
             End Select
 
-
+            gPath.Dispose()
         End If
     End Sub
 
@@ -595,6 +596,7 @@ Public Class Label
 
         If Not AutoSize Then
 
+            sf.Dispose()
             If AutoEllipsis Then
                 ' NoWrap keeps a single line so the ellipsis trimming can show.
                 sf = New StringFormat(StringFormatFlags.NoWrap)
@@ -722,7 +724,7 @@ Public Class Label
         PaintFillColor(e.Graphics)
         ' Errors from the bar or glow are ignored so that the text and border still paint.
         Try
-            PaintProgressBar(e.Graphics, e.ClipRectangle)
+            PaintProgressBar(e.Graphics, Me.ClientRectangle)
             PaintGlow(e.Graphics)
         Catch ex As Exception
 
@@ -750,7 +752,7 @@ Public Class Label
         End If
 
         PaintText(e.Graphics)
-        PaintBorder5(e.Graphics, e.ClipRectangle)
+        PaintBorder5(e.Graphics, Me.ClientRectangle)
         PaintDividerLine(e.Graphics)
 
         'Paint Opacity
@@ -776,7 +778,6 @@ Public Class Label
                 End Using
             End If
         End If
-        e.Dispose()
     End Sub
 
     <DefaultValue(GetType(Drawing.Text.TextRenderingHint), "SystemDefault")> _
@@ -1136,9 +1137,8 @@ DesignerSerializationVisibilityAttribute(System.ComponentModel. _
             ' A raw Value of 0 draws nothing. Other values use the clamped mVal for the width.
             If ProgressBar.Value = 0 Then Exit Sub
 
-            ' The width scales the rectangle passed in by OnPaint, which is the clip rectangle,
-            ' not the whole client area. For example, mVal 45 on a 200 px rectangle gives a 90 px
-            ' bar.
+            ' The width scales the rectangle passed in by OnPaint, which is the whole client area.
+            ' For example, mVal 45 on a 200 px rectangle gives a 90 px bar.
             Dim percent = New Decimal(mVal / 100)
             Dim height As Integer = mbarHeight
 
@@ -1260,6 +1260,7 @@ DesignerSerializationVisibilityAttribute(System.ComponentModel. _
 
 
         g.FillRectangle(lgb, glowRect)
+        lgb.Dispose()
 
         ' Clears the clip so the text and borders painted afterwards are not cut to the bar.
         g.ResetClip()
@@ -1272,6 +1273,9 @@ DesignerSerializationVisibilityAttribute(System.ComponentModel. _
             _mGlowPosition += 4
             If _mGlowPosition > Me.Width Then
                 _mGlowPosition = -300
+                Me.Invalidate()
+            ElseIf Appearance = eLabelTyp.ProgressBar Then
+                ' The band is meant for a progress bar, so only a progress bar repaints on every tick.
                 Me.Invalidate()
             End If
         Else
