@@ -301,9 +301,15 @@ Public Class LabelSp
     Private Sub BlinkOptionsChanged()
         TimerBlinking.Interval = Blinking.BlinkInterval
         With TimerBlinking
-            ' Both statements after Else belong to the Else branch, so stopping also restores the
-            ' saved color.
-            If Blinking.BlinkingOn = True Then .Start() Else : .Stop() : Me.ForeColor = _TextColor
+            ' Starting saves the current ForeColor, and stopping restores the saved color only when
+            ' the timer was running.
+            If Blinking.BlinkingOn = True Then
+                If Not .Enabled Then _TextColor = Me.ForeColor : bBlnk = True
+                .Start()
+            Else
+                If .Enabled Then Me.ForeColor = _TextColor
+                .Stop()
+            End If
         End With
         Me.Invalidate()
     End Sub
