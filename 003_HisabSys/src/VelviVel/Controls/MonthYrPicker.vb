@@ -269,8 +269,7 @@ Namespace HisabSys.Controls
             screenLoc = Me.Location
             If Not Me.FindForm Is Nothing Then
                 Dim fForm As Form = Me.FindForm()
-                screenLoc.X = fForm.Left
-                screenLoc.Y = fForm.Top
+                screenLoc = Me.Parent.PointToScreen(Me.Location)
             End If
 
             If DropDownAlign = LeftRightAlignment.Left Then
@@ -278,7 +277,7 @@ Namespace HisabSys.Controls
             Else
                 screenLoc.X -= mnu.Width
             End If
-            mnu.Show(Me, Me.Parent.PointToClient(screenLoc))
+            mnu.Show(Me, Me.PointToClient(screenLoc))
             Me.Focus()
         End Sub
 
