@@ -28,7 +28,9 @@ Namespace HisabSys.Controls
             Return Opacity_v
         End Get
         Set(ByVal value As OpacityManager)
+            If Opacity_v IsNot Nothing Then RemoveHandler Opacity_v.OpacityChanged, AddressOf OpacityChanged
             Opacity_v = value
+            If Opacity_v IsNot Nothing Then AddHandler Opacity_v.OpacityChanged, AddressOf OpacityChanged
             Me.Refresh()
         End Set
     End Property
@@ -42,7 +44,9 @@ Namespace HisabSys.Controls
             Return Background_v
         End Get
         Set(ByVal value As BackgroundManager)
+            If Background_v IsNot Nothing Then RemoveHandler Background_v.BackgroundChanged, AddressOf BackgroundChanged
             Background_v = value
+            If Background_v IsNot Nothing Then AddHandler Background_v.BackgroundChanged, AddressOf BackgroundChanged
             Me.Refresh()
         End Set
     End Property
@@ -58,10 +62,10 @@ Namespace HisabSys.Controls
         ' Width and height are reduced by the border thickness, then passed with Padding to
         ' AdjustRect.Rect. For example, 200 x 100 with Thick 2 starts as 198 x 98.
         Dim mR As RectangleF = AdjustRect.Rect(New RectangleF(0, 0, Me.Size.Width - Border.Thick, Me.Size.Height - Border.Thick), Me.Padding)
-        Dim mGP As Drawing2D.GraphicsPath = AdjustRect.GetRoundedRectPath(mR, Corners)
+        Dim mGP As Drawing2D.GraphicsPath
         ' Only the Custom border style keeps rounded corners. Every other style fills a path with
         ' zero radii.
-        If Border.BorderStyle <> eBorderStyle.Custom Then mGP = AdjustRect.GetRoundedRectPath(mR, New CornersProperty(0))
+        If Border.BorderStyle <> eBorderStyle.Custom Then mGP = AdjustRect.GetRoundedRectPath(mR, New CornersProperty(0)) Else mGP = AdjustRect.GetRoundedRectPath(mR, Corners)
         Dim mColor As Color
         ' Color.Empty means no fill colour was chosen, so BackColor is used.
         If Background.FillColor.FillColor = Color.Empty Then mColor = Me.BackColor Else mColor = Background.FillColor.FillColor
@@ -117,6 +121,7 @@ Namespace HisabSys.Controls
 
                 End Select
         End Select
+        mGP.Dispose()
     End Sub
     Private Sub PaintFillImage(ByVal g As Graphics)
         If Background.FillImage.Image Is Nothing Then Exit Sub
@@ -148,6 +153,7 @@ Namespace HisabSys.Controls
         Border.OnPaint(e.Graphics, mR, Corners, Me.Enabled)
         Opacity.PaintOpacity(e.Graphics, Me.ClientRectangle, Corners)
         Border.OnResetRegion(Me, Corners, Me.DesignMode)
+        MyBase.OnPaint(e)
         e.Dispose()
         Me.ResumeLayout()
     End Sub
@@ -164,7 +170,9 @@ Namespace HisabSys.Controls
             Return Border_v
         End Get
         Set(ByVal value As BorderManager)
+            If Border_v IsNot Nothing Then RemoveHandler Border_v.BorderChanged, AddressOf BorderChanged
             Border_v = value
+            If Border_v IsNot Nothing Then AddHandler Border_v.BorderChanged, AddressOf BorderChanged
         End Set
     End Property
     Private Sub BorderChanged()
