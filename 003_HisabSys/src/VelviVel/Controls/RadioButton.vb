@@ -37,12 +37,13 @@ Namespace HisabSys.Controls
             Return Enabled_v
         End Get
         Set(ByVal Value As Boolean)
-            ' The first set records the original colours and TabStop. An empty BackColor marks
-            ' that they have not been recorded yet.
-            If mBackColor.IsEmpty Then
+            ' A set made while the control is enabled records the current colours, TabStop and
+            ' AutoCheck, so that re-enabling restores them.
+            If Enabled_v AndAlso Not InternalChange Then
                 mBackColor = Me.BackColor
                 mForeColor = Me.ForeColor
                 pTabStop = Me.TabStop
+                pAutoCheck = Me.AutoCheck
             End If
             ' Guards against this setter running again while it is still applying a change.
             If InternalChange Then Exit Property
@@ -52,7 +53,7 @@ Namespace HisabSys.Controls
                 Me.BackColor = mBackColor
                 Me.ForeColor = mForeColor
 
-                Me.AutoCheck = True
+                Me.AutoCheck = pAutoCheck
                 Me.TabStop = pTabStop
             Else
                 Me.BackColor = Me.DisabledColors.BackColor
@@ -69,5 +70,6 @@ Namespace HisabSys.Controls
     Private mBackColor As Color
     Private mForeColor As Color
     Private pTabStop As Boolean
+    Private pAutoCheck As Boolean
 End Class
 End Namespace
