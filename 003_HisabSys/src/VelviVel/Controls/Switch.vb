@@ -83,8 +83,8 @@ Namespace HisabSys.Controls
             AddHandler MouseEnter, AddressOf Switch_MouseEnter
             AddHandler MouseLeave, AddressOf Switch_MouseLeave
             ' Field initialisers run before this body, so ColorOn and ColorOff already exist here.
-            ' These handlers are attached only to those first instances; an object assigned later
-            ' through the ColorOn or ColorOff setter is not hooked by this code.
+            ' These handlers are attached to those first instances; the ColorOn and ColorOff
+            ' setters move them to an object assigned later.
             AddHandler ColorOn.ColorChanged, AddressOf ColorsChanged
             AddHandler ColorOff.ColorChanged, AddressOf ColorsChanged
         End Sub
@@ -148,7 +148,9 @@ Namespace HisabSys.Controls
                 Return Me.ColorOn_v
             End Get
             Set(ByVal value As SwitchColors)
+                If Me.ColorOn_v IsNot Nothing Then RemoveHandler Me.ColorOn_v.ColorChanged, AddressOf ColorsChanged
                 Me.ColorOn_v = value
+                If value IsNot Nothing Then AddHandler value.ColorChanged, AddressOf ColorsChanged
                 Me.Refresh()
             End Set
         End Property
@@ -165,13 +167,15 @@ Namespace HisabSys.Controls
                 Return Me.ColorOff_v
             End Get
             Set(ByVal value As SwitchColorsOff)
+                If Me.ColorOff_v IsNot Nothing Then RemoveHandler Me.ColorOff_v.ColorChanged, AddressOf ColorsChanged
                 Me.ColorOff_v = value
+                If value IsNot Nothing Then AddHandler value.ColorChanged, AddressOf ColorsChanged
                 Me.Refresh()
             End Set
         End Property
 
         ''' <summary>
-        ''' A change inside the initial colour objects triggers a repaint.
+        ''' A change inside the current colour objects triggers a repaint.
         ''' </summary>
         Private Sub ColorsChanged(ByVal sender As Object, ByVal e As EventArgs)
             Me.Invalidate()
@@ -352,6 +356,7 @@ Namespace HisabSys.Controls
 
                 g.ResetClip()
             End If
+            clipPath.Dispose()
         End Sub
 
 #End Region
@@ -562,24 +567,31 @@ Namespace HisabSys.Controls
                 End Using
 
                 If ImageVisible_v = True Then
-                    Dim img As Bitmap = My.Resources.r_ok
+                    Dim img As Bitmap = Nothing
+                    Dim ownsImg As Boolean = False
                     If Checked_v Then
                         If Me.ImageOn_v IsNot Nothing Then
                             ' A custom image is cast to Bitmap, so an Image of another kind, such
                             ' as a Metafile, makes this cast throw while painting. Images are
                             ' drawn only in Round style.
                             img = CType(Me.ImageOn_v, Bitmap)
+                        Else
+                            img = My.Resources.r_ok
+                            ownsImg = True
                         End If
                     Else
-                        img = My.Resources.r_cross
                         If Me.ImageOff_v IsNot Nothing Then
                             img = CType(Me.ImageOff_v, Bitmap)
+                        Else
+                            img = My.Resources.r_cross
+                            ownsImg = True
                         End If
 
                     End If
                     ' The image fills the innermost ring of the knob, which is Height - 6 pixels
                     ' wide, for example 11x11 at the default height of 17.
                     g.DrawImage(img, rectCircle.X, rectCircle.Y, rectCircle.Width, rectCircle.Height)
+                    If ownsImg Then img.Dispose()
                 End If
 
                 g.ResetClip()
@@ -777,10 +789,11 @@ Namespace HisabSys.Controls
 #Region " OnSizeChanged "
 
         ''' <summary>
-        ''' Repaints synchronously on every size change. The base method is not called, so
-        ''' SizeChanged handlers on this control are not raised.
+        ''' Repaints synchronously on every size change. The base method is called, so
+        ''' SizeChanged handlers on this control are raised.
         ''' </summary>
         Protected Overrides Sub OnSizeChanged(ByVal e As System.EventArgs)
+            MyBase.OnSizeChanged(e)
             Me.Refresh()
         End Sub
 
@@ -793,22 +806,21 @@ Namespace HisabSys.Controls
 
             Select Case Me.CurrentState
                 Case SwitchStates.on
-                    ' Assigning Checked already raises Switched once, so subscribers also receive
-                    ' the second raise below, both carrying the new state. Any mouse button
+                    ' The field is set directly, so subscribers receive Switched once, from the
+                    ' raise below, carrying the new state. Any mouse button
                     ' toggles, because e.Button is not checked.
-                    Checked = False
+                    Checked_v = False
                     Me.Refresh()
                 Case SwitchStates.off
-                    Checked = True
+                    Checked_v = True
                     Me.Refresh()
             End Select
 
-            ' Exceptions from handlers are discarded only for this raise. A handler that throws
-            ' during the setter's raise stops the click before Focus is called.
+            ' An exception from a handler propagates and stops the click before Focus is called.
             Try
                 OnSwitched(New SwitchedEventArgs(Me, CurrentState))
             Catch ex As Exception
-
+                Throw
             End Try
 
             Me.Focus()
@@ -898,67 +910,70 @@ Namespace HisabSys.Controls
 
         ''' <summary>
         ''' Toggling on key-up gives one change per press even while the key auto-repeats on
-        ''' key-down. In ReadOnly mode the method returns before the base call, so KeyUp subscribers
-        ''' receive no keys at all. The arrow keys never reach the base method.
+        ''' key-down. In ReadOnly mode every key is passed to the base method and nothing toggles.
+        ''' Otherwise the arrow keys never reach the base method.
         ''' </summary>
         Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
-            If ReadOnly_v Then Exit Sub
+            If ReadOnly_v Then
+                MyBase.OnKeyUp(e)
+                Exit Sub
+            End If
 
             If e.KeyCode = Keys.Left Then
                 ' Without SingleKeyToggle, Left only turns the switch off and Right only turns it
                 ' on. Pressing toward the current state does nothing and raises nothing.
                 If Me.SingleKeyToggle = False Then
                     If Not Me.CurrentState = SwitchStates.off Then
-                        Checked = False
+                        Checked_v = False
 
                         Me.Refresh()
                         Try
                             OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                         Catch ex As Exception
-
+                            Throw
                         End Try
 
                     End If
 
                 Else
                     If Me.CurrentState = SwitchStates.on Then
-                        Checked = False
+                        Checked_v = False
                         Me.Refresh()
                     ElseIf Me.CurrentState = SwitchStates.off Then
-                        Checked = True
+                        Checked_v = True
                         Me.Refresh()
                     End If
                     Try
                         OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 End If
             ElseIf e.KeyCode = Keys.Right Then
                 If Me.SingleKeyToggle = False Then
                     If CurrentState = SwitchStates.off Then
-                        Checked = True
+                        Checked_v = True
 
                         Me.Refresh()
                         Try
                             OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                         Catch ex As Exception
-
+                            Throw
                         End Try
                     End If
 
                 Else
                     If CurrentState = SwitchStates.on Then
-                        Checked = False
+                        Checked_v = False
                         Me.Refresh()
                     ElseIf CurrentState = SwitchStates.off Then
-                        Checked = True
+                        Checked_v = True
                         Me.Refresh()
                     End If
                     Try
                         OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 End If
             Else
