@@ -143,7 +143,13 @@ Public Class TbControl
             ' converted to client coordinates. OnMouseMove reads it up to four times per event,
             ' and DrawTab reads it again for each tab.
             Dim myPosition As [TCHITTESTINFO] = New [TCHITTESTINFO](PointToClient(Control.MousePosition))
-            Dim returnValue = TbControl.SendMessage(Me.Handle, TbControl.TCM_HITTEST, IntPtr.Zero, TbControl.ToIntPtr(myPosition)).ToInt32()
+            Dim hitInfo As IntPtr = TbControl.ToIntPtr(myPosition)
+            Dim returnValue As Integer
+            Try
+                returnValue = TbControl.SendMessage(Me.Handle, TbControl.TCM_HITTEST, IntPtr.Zero, hitInfo).ToInt32()
+            Finally
+                Marshal.FreeCoTaskMem(hitInfo)
+            End Try
             ' A result of -1 means the point is on no tab. A tab whose page is disabled also
             ' reports -1, so it never gets hover styling.
             If returnValue <> -1 Then
@@ -179,6 +185,9 @@ Public Class TbControl
                     End If
                 End If
             End If
+        ElseIf HotTrack AndAlso oldMusIndx <> -1 AndAlso (Me.Alignment = TabAlignment.Left OrElse Me.Alignment = TabAlignment.Right) Then
+            Invalidate()
+            oldMusIndx = -1
         End If
     End Sub
 #End Region
@@ -226,6 +235,7 @@ Public Class TbControl
             Dim g2 As Graphics = Graphics.FromImage(_BackImage)
             g2.Clear(Color.Transparent)
             PaintTransparentBackground(g2, ClientRectangle)
+            g2.Dispose()
         End If
 
         g.Clear(Color.Transparent)
@@ -503,6 +513,7 @@ Public Class TbControl
         ' TabColorDimmer. The selected tab ignores both values and uses TabSelectdBackColor.
         Dim br As Brush = New SolidBrush(HisabSys.TheColo.DimTheColor(fillColor, TabColorDimmer))
         If selected Then
+            br.Dispose()
             br = New SolidBrush(TabSelectdBackColor)
         End If
 
@@ -550,8 +561,7 @@ Public Class TbControl
         ' page, so the gray outline and frame disappear there and the tab joins the page. Top
         ' needs two lines; the other placements need three.
         If selected Then
-            Dim lightColor As New Pen(tabPage.BackColor)
-            lightColor = New Pen(TabSelectdBackColor)
+            Dim lightColor As New Pen(TabSelectdBackColor)
 
             Select Case Me.Alignment
                 Case TabAlignment.Top
@@ -611,8 +621,8 @@ Public Class TbControl
         ' not consulted.
         If tabPage.ImageIndex >= 0 Then
             If ImageList IsNot Nothing Then
-                If ImageList.Images(tabPage.ImageIndex) IsNot Nothing Then
-                    Dim img As Image = ImageList.Images(tabPage.ImageIndex)
+                Dim img As Image = ImageList.Images(tabPage.ImageIndex)
+                If img IsNot Nothing Then
 
                     ' Images are turned 270 degrees on the left and 90 degrees on the right, which
                     ' matches the text rotation below.
@@ -626,6 +636,7 @@ Public Class TbControl
 
 
                     g.DrawImage(img, Me.GetTabImageRect(nIndex))
+                    img.Dispose()
                 End If
             End If
         End If
@@ -683,6 +694,7 @@ Public Class TbControl
 
         br = New SolidBrush(tabPage.ForeColor)
         If Not TabSelectdForeColor = Color.Empty AndAlso selected Then
+            br.Dispose()
             br = New SolidBrush(TabSelectdForeColor)
         End If
         g.DrawString(tabPage.Text, fnt, br, tabBounds2, sf)
@@ -692,6 +704,10 @@ Public Class TbControl
 
         br.Dispose()
         sf.Dispose()
+        path.Dispose()
+        If TabSelectedBold AndAlso selected Then
+            fnt.Dispose()
+        End If
 #End Region
 
 
@@ -876,6 +892,7 @@ Public Class TbControl
             ' image at 0,0 in the translated space. Example: with Location (10,30), parent pixel
             ' (10,30) lands on control pixel (0,0).
             g.DrawImageUnscaled(bBack, clipRect.Location.X - Me.Left, clipRect.Location.Y - Me.Top)
+            bBack.Dispose()
             g = Nothing
 
         Finally
@@ -913,7 +930,9 @@ Public Class TbControl
         Dim img = New Bitmap(20, 20)
         Dim g2 As Graphics = Graphics.FromImage(img)
         g2.Clear(Color.Transparent)
-        g2.FillRectangle(New SolidBrush(colorBack), glyphRect)
+        Using fillBr As New SolidBrush(colorBack)
+            g2.FillRectangle(fillBr, glyphRect)
+        End Using
         g2.DrawRectangle(System.Drawing.SystemPens.Highlight, bounds2)
 
         Dim smv As SmoothingMode
@@ -925,6 +944,7 @@ Public Class TbControl
         g2.FillPolygon(System.Drawing.Brushes.Black, New Point() {New Point(glyphRect.Left + CInt(glyphRect.Width / 3) - 2, CInt(glyphRect.Height / 2) + 2), _
             New Point(glyphRect.Right - CInt(glyphRect.Width / 3), CInt(glyphRect.Height / 2) + 2), _
             New Point(glyphRect.Left + CInt(glyphRect.Width / 2) - 1, glyphRect.Bottom - 4)})
+        g2.Dispose()
 
         Select Case Me.Alignment
             Case TabAlignment.Top
@@ -947,6 +967,7 @@ Public Class TbControl
                 Exit Select
         End Select
 
+        img.Dispose()
         smv = g.SmoothingMode
         g.SmoothingMode = SmoothingMode.Default
         g.SmoothingMode = smv
