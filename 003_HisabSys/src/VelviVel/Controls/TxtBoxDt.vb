@@ -51,12 +51,12 @@ Public Class TxtBoxDt
         Get
             ' Returns the string "null", not Nothing or DBNull, when nothing is entered or the
             ' text does not parse, and a Date otherwise. Callers and bindings must accept both
-            ' types. Parsing follows the current culture.
+            ' types. Parsing follows the day, month, year order of the mask.
             If IsEmpty Then
                 Return "null"
             Else
                 Dim oDate As Date
-                If Date.TryParse(Text, oDate) Then
+                If Date.TryParseExact(Text, "dd'" & Separator & "'MM'" & Separator & "'" & IIf(CenturyOn, "yyyy", "yy"), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, oDate) Then
                     Return oDate
                 Else
                     Return "null"
@@ -66,12 +66,12 @@ Public Class TxtBoxDt
         Set(ByVal value As Object)
             ' Nothing, DBNull and any value whose type name contains "String" clear the entry to
             ' the blank mask, so a string is never parsed. Other values are formatted day first,
-            ' with a two- or four-digit year chosen by CenturyOn.
+            ' with a two- or four-digit year chosen by CenturyOn and the Separator property.
             If Not (value IsNot Nothing AndAlso value IsNot DBNull.Value AndAlso Not value.GetType.ToString.Contains("System.DBNull")) OrElse value.GetType.ToString.Contains("String") Then
                 Text = ""
                 OnMaskChanged()
             Else
-                Text = Format(value, GetFormat())
+                Text = Format(value, GetFormat().Replace("/", "\" & Separator))
             End If
         End Set
     End Property
@@ -427,6 +427,8 @@ Public Property SkipKeylevelValidity() As Boolean
                         strOrg = strOrg.Remove(3, 1).Insert(3, "0").Remove(4, 1).Insert(4, KeyValue)
                         KeyValue = "0"
                         iSkip = 2
+                    ElseIf iTest = 1 AndAlso Val(KeyValue & strOrg.Substring(4, 1)) > 12 Then
+                        strOrg = strOrg.Remove(4, 1).Insert(4, "_")
                     End If
                 ElseIf iIndex = 4 Then
                     Dim iTest As Integer = Val(strOrg.Substring(3, 1))
@@ -477,7 +479,7 @@ Public Property SkipKeylevelValidity() As Boolean
                         Dim DayMax As Integer
                         ' The year is taken as typed, so the two digits "20" are year 20, not
                         ' 2020. With century on, a first year digit "2" reads as 2000.
-                        If yy > 0 AndAlso mm > 0 Then DayMax = IndianCalendar.GetDaysInMonth(yy, mm) _
+                        If yy > 0 AndAlso mm > 0 Then DayMax = IndianCalendar.GetDaysInMonth(IIf(strOrg.Substring(6).Contains("_"), 2000, yy), mm) _
                         Else DayMax = mm
 
                         ' The day is clamped to the month's length and the text is rewritten in
@@ -550,7 +552,7 @@ Public Property SkipKeylevelValidity() As Boolean
                     If (Me.Text.Contains("_")) Then
                         Dim strDate As Object = Me.Text
                         strDate = strDate.ToString.Replace("_", "0") '-Validating'
-                        If IsDate(strDate) Then 'Try to carry gobbled entry on userInterface'
+                        If Date.TryParseExact(CStr(strDate), GetFormat().Replace("/", "\" & Separator), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, Nothing) Then 'Try to carry gobbled entry on userInterface'
                             Me.Text = CStr(strDate)
 
                         Else
