@@ -279,6 +279,8 @@ Namespace HisabSys.Controls
                             s = s.Remove(0, 1).Insert(0, "0").Remove(I + 1, 1).Insert(I + 1, keyChar)
                             keyChar = "0"
                             inCrease = 2
+                        ElseIf lpar = 1 AndAlso Val(keyChar & s.Substring(1, 1)) > 12 Then
+                            s = s.Remove(1, 1).Insert(1, "_")
                         End If
 
                     ElseIf I = 1 Then
@@ -371,7 +373,7 @@ Namespace HisabSys.Controls
         ''' An empty box returns 0, since Nothing converts to 0 for Integer.
         ''' </summary>
         Public Function GetMonth() As Integer
-            If Me.IsEmpty = False Then
+            If IsDate(Me.Value) Then
                 Return CDate(Me.Value).Month
             Else
                 Return Nothing
@@ -379,7 +381,7 @@ Namespace HisabSys.Controls
 
         End Function
         Public Function GetMonthName() As String
-            If Me.IsEmpty = False Then
+            If IsDate(Me.Value) Then
                 Return MonthName(CDate(Me.Value).Month)
             Else
                 Return "(None)"
@@ -390,7 +392,7 @@ Namespace HisabSys.Controls
         ''' An empty box returns 0, since Nothing converts to 0 for Integer.
         ''' </summary>
         Public Function GetYear() As Integer
-            If Me.IsEmpty = False Then
+            If IsDate(Me.Value) Then
                 Return CDate(Me.Value).Year
             Else
                 Return Nothing
@@ -458,9 +460,11 @@ Namespace HisabSys.Controls
                 Dim s = GetTextToDtString()
                 Dim parsedDate As Date
 
-                ' Date.TryParse reads the "01"-prefixed string using the current culture's date
-                ' order.
-                If Date.TryParse(s, parsedDate) Then
+                ' The "01"-prefixed string is read as day, month and year in that order, with the
+                ' Separator property as the separator.
+                Dim lSepFmt As String = "\" & Me.Separator
+                If Date.TryParseExact(s, {"dd" & lSepFmt & "MM" & lSepFmt & "yyyy", "dd" & lSepFmt & "MM" & lSepFmt & "yy"},
+                                      Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, parsedDate) Then
                     Return parsedDate
                 Else
                     Return "null"
@@ -475,7 +479,7 @@ Namespace HisabSys.Controls
                     Me.Text = ""
                     Me.OnMaskChanged()
                 Else
-                    Me.Text = Format(value, Me.GetFormat)
+                    Me.Text = Format(value, Me.GetFormat.Replace("/", "\" & Me.Separator))
                 End If
             End Set
         End Property
