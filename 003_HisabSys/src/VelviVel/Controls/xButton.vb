@@ -104,7 +104,10 @@ Namespace HisabSys.Controls
                 If Not TextSideFont_v Is Nothing Then TextSideFont_v.Dispose()
                 If Not CheckedImage_v Is Nothing Then CheckedImage_v.Dispose()
                 If Not CheckedImageNot_v Is Nothing Then CheckedImageNot_v.Dispose()
+                If Not _imageButton Is Nothing AndAlso Not _imageButton.Parent Is Nothing Then _imageButton.Parent.Dispose()
                 If Not _imageButton Is Nothing Then _imageButton.Dispose()
+                If Not timer Is Nothing Then timer.Dispose()
+                DestroyFrames()
             End If
             ' Release unmanaged resources here
             _SideImage = Nothing
@@ -619,9 +622,11 @@ Namespace HisabSys.Controls
 
         '================================================================== xButton - OnPaint
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            ' The region is reset to the full client rectangle on every paint. PaintBorder may
+            ' The region is reset to the full client rectangle on a paint when it differs. PaintBorder may
             ' narrow it again to the shape when the border clips by region.
-            If Not Me.Region Is New Region(Me.ClientRectangle) Then Me.Region = New Region(Me.ClientRectangle)
+            Using fullRegion As New Region(Me.ClientRectangle)
+                If Me.Region Is Nothing OrElse Not Me.Region.Equals(fullRegion, e.Graphics) Then Me.Region = New Region(Me.ClientRectangle)
+            End Using
             '
             '--------------------------------------------------------------------------- Initialize and Calculate CButton
             '
@@ -687,6 +692,8 @@ Namespace HisabSys.Controls
                         e.Graphics.FillPath(TempBrush, TemppenB)
                     End Using
                 End Using
+            Else
+                mainPath.Dispose()
             End If
             PaintColorBox(e.Graphics)
 
@@ -791,7 +798,9 @@ Namespace HisabSys.Controls
                         iAttr)
                 Else
                     ' When disabled, a copy scaled to SideImageSize is drawn grayed.
-                    ControlPaint.DrawImageDisabled(g, New Bitmap(SideImage, SideImageSize.Width, SideImageSize.Height), CInt(ipt.X), CInt(ipt.Y), Me.BackColor)
+                    Using scaledImage As New Bitmap(SideImage, SideImageSize.Width, SideImageSize.Height)
+                        ControlPaint.DrawImageDisabled(g, scaledImage, CInt(ipt.X), CInt(ipt.Y), Me.BackColor)
+                    End Using
                 End If
             End If
         End Sub
@@ -897,14 +906,16 @@ Namespace HisabSys.Controls
                 ' The shadow is the text drawn 1 px right and 1 px down before the text itself.
                 ' The offset is undone so PaintText uses the original area.
                 Me.TextArea.Offset(1, 1)
-                g.DrawString(Me.Text, Me.Font, New SolidBrush(textColor), Me.TextArea, Me.GetStringFormat)
+                Using shadowBrush As New SolidBrush(textColor), shadowFormat As StringFormat = Me.GetStringFormat
+                    g.DrawString(Me.Text, Me.Font, shadowBrush, Me.TextArea, shadowFormat)
+                End Using
                 Me.TextArea.Offset(-1, -1)
             End If
         End Sub
 
         '================================================================== StringFormat
         Private Function GetStringFormat() As StringFormat
-            Dim sf As New StringFormat
+            Dim sf As StringFormat
 
             ' Alignment comes from TextAlign. With UseMnemonic, '&' marks the next character,
             ' which is shown underlined; otherwise '&' is drawn as is.
@@ -932,10 +943,15 @@ Namespace HisabSys.Controls
             Dim textSideFontDefault As New Font("Arial", 8, FontStyle.Regular)
 
             ' Draw side text
-            g.DrawString(Me.TextSide, Me.TextSideFont, New SolidBrush(Me.TextSideColor), Me.TextSideLoc, New StringFormat())
+            Using sideBrush As New SolidBrush(Me.TextSideColor), sideFormat As New StringFormat()
+                g.DrawString(Me.TextSide, Me.TextSideFont, sideBrush, Me.TextSideLoc, sideFormat)
+            End Using
 
             ' Draw text
-            g.DrawString(Me.Text, Me.Font, New SolidBrush(textColor), TextArea, Me.GetStringFormat)
+            Using textBrush As New SolidBrush(textColor), textFormat As StringFormat = Me.GetStringFormat
+                g.DrawString(Me.Text, Me.Font, textBrush, TextArea, textFormat)
+            End Using
+            textSideFontDefault.Dispose()
 
         End Sub
 
@@ -1139,9 +1155,9 @@ Namespace HisabSys.Controls
                     For Each ctrl As System.Windows.Forms.Control In Me.Parent.Controls
 
                         If ctrl.Visible Then
-                            Dim aBut As New xButton
+                            Dim aBut As xButton
                             ' Exact type match here too: derived controls are skipped.
-                            If ctrl.GetType Is aBut.GetType Then
+                            If ctrl.GetType Is GetType(xButton) Then
                                 If Not ctrl Is Me Then
                                     aBut = CType(ctrl, xButton)
                                     If aBut.IsClickMaintain Then
@@ -1182,7 +1198,8 @@ Namespace HisabSys.Controls
                 If Not CheckedSupport Then Exit Property
                 If Checked_v = value Then Exit Property
                 Checked_v = value
-                Me.OnClick(EventArgs.Empty)
+                OnCheckChanged()
+                Me.Invalidate()
             End Set
         End Property
 
@@ -1434,6 +1451,8 @@ Namespace HisabSys.Controls
                 _frames.Add(CreateBackgroundFrameForResize(False, False, False, False, 0.0F))
                 _frames.Add(CreateBackgroundFrameForResize(True, True, False, True, 0.0F))
                 _frames.Add(CreateBackgroundFrameForResize(False, False, False, True, 0.0F))
+            ElseIf GlassEffect Then
+                DestroyFrames()
             End If
 
         End Sub
@@ -2030,9 +2049,11 @@ Namespace HisabSys.Controls
                                     End Using
                             End Select
                     End Select
+                    gp.Dispose()
                 End If
                 grph.DrawImage(bmp, New Point(0, 0))
             End Using
+            bmp.Dispose()
 
         End Sub
 
@@ -2069,6 +2090,7 @@ Namespace HisabSys.Controls
                     Dim gpPath As GraphicsPath = GetPath()
                     ' The glow rectangle is the lower half of the shape bounds.
                     Dim glowRectangle As New Rectangle(gpPath.GetBounds.X, gpPath.GetBounds.Y + gpPath.GetBounds.Height / 2, gpPath.GetBounds.Width, gpPath.GetBounds.Height / 2)
+                    gpPath.Dispose()
                     Using path As GraphicsPath = CreateBottomRadialPath(glowRectangle)
                         Using brush = New PathGradientBrush(path)
                             ' The glow centre alpha scales with the frame's opacity up to 178.
