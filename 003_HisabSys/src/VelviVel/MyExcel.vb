@@ -94,7 +94,7 @@ Partial Public Class MyExcel
             Dim cht As Microsoft.Office.Interop.Excel.Chart = chartObj.Chart
             cht.SetSourceData(CType(dataRange, Excel.Range), XlRowCol.xlRows)
             cht.ChartType = XlChartType.xlLineMarkers
-            CObj(chartObj).Axes(Excel.XlAxisType.xlValue).DisplayUnit = XlDisplayUnit.xlThousands
+            CType(cht, Excel._Chart).Axes(Excel.XlAxisType.xlValue).DisplayUnit = XlDisplayUnit.xlThousands
         End Sub
 
     End Class
@@ -211,8 +211,8 @@ Partial Public Class MyExcel
                         .HasTitle = Not IsEmpty(value.ToString)
                         If IsEmpty(value.ToString) = False Then
                             .AxisTitle.Text = value
+                            .AxisTitle.Orientation = orientation
                         End If
-                        .AxisTitle.Orientation = orientation
                     End With
                 End If
             End Set
@@ -230,8 +230,8 @@ Partial Public Class MyExcel
                         .HasTitle = Not IsEmpty(value.ToString)
                         If IsEmpty(value.ToString) = False Then
                             .AxisTitle.Text = value
+                            .AxisTitle.Orientation = orientation
                         End If
-                        .AxisTitle.Orientation = orientation
                     End With
                 End If
             End Set
@@ -393,6 +393,11 @@ Partial Public Class MyExcel
             Dim app As New Microsoft.Office.Interop.Excel.Application()
             Dim appWorkbook As Workbook = app.ThisWorkbook.Application.Workbooks.Open(cFileSaveNm)
             Dim appWorksheet As Worksheet = TryCast(appWorkbook.Sheets(1), Worksheet)
+            If appWorksheet IsNot Nothing Then Marshal.ReleaseComObject(appWorksheet)
+            appWorkbook.Close(False)
+            Marshal.ReleaseComObject(appWorkbook)
+            app.Quit()
+            Marshal.ReleaseComObject(app)
 
 
         End Sub
