@@ -53,10 +53,6 @@ Friend Class frmActionReport
 
     Private Sub btnOpen_Click(sender As System.Object, e As System.EventArgs) Handles btnOpen.Click
 
-        ' Save writes the in-memory report, not the text box, so it is disabled once an older log
-        ' is shown, keeping a save from pairing that log's name with other contents.
-        btnSave.Enabled = False
-
         Dim xPath As String = AddBs(SystemData.Master.RootDataPath)
         xPath &= "Logs"
         xPath = AddBs(xPath)
@@ -68,7 +64,8 @@ Friend Class frmActionReport
 
             Dim xPrePath As String = ""
 
-            With New OpenFileDialog
+            Using xDlg As New OpenFileDialog
+            With xDlg
                 .Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
                 .FilterIndex = 1
                 .Multiselect = False
@@ -79,6 +76,7 @@ Friend Class frmActionReport
                 End If
 
             End With
+            End Using
 
             If File.Exists(xPrePath) Then
                 Dim xText As String = ""
@@ -86,6 +84,9 @@ Friend Class frmActionReport
 
                 ' An empty log leaves the current text in place.
                 If Not IsEmpty(xText) Then
+                    ' Save writes the in-memory report, not the text box, so it is disabled once an older log
+                    ' is shown, keeping a save from pairing that log's name with other contents.
+                    btnSave.Enabled = False
                     TxtBox1.Text = xText
                 End If
 
