@@ -23,9 +23,9 @@ Class frmErrorBox
     ''' the form, so any report attempt ends the application thread.
     ''' </summary>
     Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+        Dim client As New SmtpClient()
+        Dim mail As New MailMessage()
         Try
-            Dim client As New SmtpClient()
-            Dim mail As New MailMessage()
 
             client.UseDefaultCredentials = False
             client.Credentials = New System.Net.NetworkCredential("support@mail.example", "<smtp-password>")
@@ -45,9 +45,9 @@ Class frmErrorBox
             ' Both files must exist in LocationPath; a missing file throws here, before Send, so
             ' no mail goes out.
             Dim _Attachment1 As New Attachment(Path.Combine(Me.LocationPath, "log.txt"), System.Net.Mime.MediaTypeNames.Application.Octet)
+            mail.Attachments.Add(_Attachment1)
             Dim attachment As Attachment
             attachment = New System.Net.Mail.Attachment(Path.Combine(Me.LocationPath, "screen.jpg"), System.Net.Mime.MediaTypeNames.Application.Octet)
-            mail.Attachments.Add(_Attachment1)
             mail.Attachments.Add(attachment)
             client.Send(mail)
 
@@ -55,6 +55,8 @@ Class frmErrorBox
         Catch mi1 As Exception
             MessageBox.Show("Error in sending log report, please contact administraton." & vbCrLf & mi1.Message)
         Finally
+            mail.Dispose()
+            client.Dispose()
             Application.ExitThread()
             Me.Close()
         End Try
