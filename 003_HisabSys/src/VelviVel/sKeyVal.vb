@@ -22,8 +22,8 @@ Public Structure sKeyValStr
 
     Public Sub New(ByVal cKeyVal As String)
 
-        ' A Nothing key throws at ToString here.
-        cKeyVal = IIf(cKeyVal.ToString.Length > 0, cKeyVal, "")
+        ' A Nothing key defaults to an empty string here.
+        cKeyVal = If(cKeyVal, "")
         cKeyValue = cKeyVal
     End Sub
 
