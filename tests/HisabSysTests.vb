@@ -52,6 +52,19 @@ Public Class HisabSysTests
         Assert.AreEqual("Cash", cbo.Text)
     End Sub
 
+    ' A list (CboBox, Cbo) showing Cash, below Cash Book and Bank, put into Edit: it still shows Cash.
+    <Test>
+    Public Sub ListKeepsItsItemOnEdit()
+        For Each c As ComboBox In {New HisabSys.Controls.CboBox, New HisabSys.Controls.Cbo With {.DropDownStyle = ComboBoxStyle.DropDownList}}
+            Using f As New Form
+                f.Controls.Add(c) : f.Show() ' the list goes with its form: under Mono a shown CboBox disposed before its form ended the run
+                c.Items.AddRange({"Cash Book", "Bank", "Cash"}) : c.SelectedIndex = 2
+                CType(c, IAEMSupport).setMode(True, False)
+                Assert.AreEqual("Cash", c.Text, c.GetType.Name)
+            End Using
+        Next
+    End Sub
+
     ' A progress task (as Table Compare's Modify Table(s) Structure runs one) that fails: its finish is reported once,
     ' with the error; a second report without one marked the failed run as done.
     <Test>
