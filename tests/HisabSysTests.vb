@@ -65,6 +65,19 @@ Public Class HisabSysTests
         Next
     End Sub
 
+    ' A blinking label set to red after its blinking is on (as the wait window's "Wait ....") shows red again
+    ' after a dim and a restore, not the colour the label was made with.
+    <Test>
+    Public Sub BlinkingLabelComesBackInItsOwnColour()
+        Using l As New HisabSys.Controls.LabelSp
+            l.Blinking.BlinkingOn = True
+            l.ForeColor = Color.Red
+            Dim tick = GetType(HisabSys.Controls.LabelSp).GetMethod("Timer1_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            tick.Invoke(l, {l, EventArgs.Empty}) : tick.Invoke(l, {l, EventArgs.Empty})
+            Assert.AreEqual(Color.Red, l.ForeColor)
+        End Using
+    End Sub
+
     ' A progress task (as Table Compare's Modify Table(s) Structure runs one) that fails: its finish is reported once,
     ' with the error; a second report without one marked the failed run as done.
     <Test>
