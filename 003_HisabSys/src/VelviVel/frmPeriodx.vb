@@ -317,7 +317,7 @@ Class frmPERIODx : Inherits oFormBase
             Exit Sub
         End If
         If EntryIsNotValid(False) Then
-            TxtBoxDt1.Focus()
+            TxtBoxDt2.Focus()
             Exit Sub
         End If
 
@@ -340,8 +340,8 @@ Class frmPERIODx : Inherits oFormBase
             MessageBox.Show("Sorry !" + vbCr + vbCr + "Date " + Format(TxtBoxDt1.Text, "Short Date") + vbCr + "is larger than" + Space(40) + vbCr + "Date " + Format(TxtBoxDt2.Text, "Short Date"))
             Exit Sub
         End If
-        dt1_v = Format(CDate(strdt1), oLIB.Dates.Formats.ddMMyy)
-        dt2_v = Format(CDate(strdt2), oLIB.Dates.Formats.ddMMyy)
+        dt1_v = CDate(TxtBoxDt1.Text).Date
+        dt2_v = CDate(TxtBoxDt2.Text).Date
 
         ' Both ends are inclusive. For dtFIELD "VDate" the result is " (VDate >= #2015/04/01# AND
         ' VDate <= #2016/03/31# ) ". dtFIELD must be set by the caller, or the expression has no
