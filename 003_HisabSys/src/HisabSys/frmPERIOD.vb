@@ -337,8 +337,8 @@ Friend Class frmPERIOD
 
             Exit Sub
         Else
-            dt1_v = CDate(Format(CDate(tmp1), oLIB.Dates.Formats.ddMMyy))
-            dt2_v = CDate(Format(CDate(tmp2), oLIB.Dates.Formats.ddMMyy))
+            dt1_v = CDate(tmp1)
+            dt2_v = CDate(tmp2)
 
             ' Both ends are inclusive. The result has the shape " (F >= #yyyy/MM/dd# AND F <=
             ' #yyyy/MM/dd# ) ", where F is dtFIELD.
