@@ -121,6 +121,23 @@ Public Class MenuTests
         opt.SetMyPeriod(BusinessData.Options.Company.OpeningDt, BusinessData.Options.Company.ClosingDt)
     End Sub
 
+    ' System > Set Period on a working period from 2030, OK as the window shows it: the period stays, not a century back.
+    <Test, Order(1)>
+    Public Sub SetPeriodKeepsAPeriodFrom2030()
+        Dim opt = TestMain.Options, period = {New Date(2030, 4, 1), New Date(2031, 3, 31)}
+        opt.SetMyPeriod(period(0), period(1))
+        Dim mi = MenuItems(CType(Main.Controls("My_MenuStrip"), MenuStrip).Items).First(Function(i) i.Name = "ToolStripMenuSetPeriod")
+        Dim failed = FormsTests.WithWatch(AddressOf mi.PerformClick, New HashSet(Of Form)({Main}),
+            Function(f)
+                If f.Name = "frmPERIODx" Then f.ClickLater("btnOK") : Return True
+                Return False
+            End Function)
+        Dim chosen = {opt.MyFromDt, opt.MyToDt}
+        opt.SetMyPeriod(BusinessData.Options.Company.OpeningDt, BusinessData.Options.Company.ClosingDt)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual(period, chosen)
+    End Sub
+
     <Test, Order(1)>
     Public Sub ViewToolbarShowsAndHidesTheToolbar()
         Dim bar = Main.Controls.OfType(Of ToolStrip).First(Function(t) t.Name = "ToolStrip")
