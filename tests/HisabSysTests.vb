@@ -32,6 +32,21 @@ Public Class HisabSysTests
         End Using
     End Sub
 
+    ' A date box with a four-digit year: the user types 29 02 1996, and the box keeps 29 February (the year's first
+    ' digit alone was checked as year 1000, so the day became 28).
+    <Test>
+    Public Sub DateBoxKeepsTheLeapDayTypedDigitByDigit()
+        Using f As New Form, t As New HisabSys.Controls.TxtBoxDt With {.CenturyBySystem = False, .CenturyOn = True}
+            f.Controls.Add(t) : f.Show()
+            t.Focus() : t.Select(0, 0)
+            Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            For Each c In "29021996"
+                wndProc.Invoke(t, {Message.Create(t.Handle, &H102, CType(AscW(c), IntPtr), IntPtr.Zero)})
+            Next
+            Assert.AreEqual("29/02/1996", t.Text)
+        End Using
+    End Sub
+
     <Test>
     Public Sub CboSpSelectsAnItemBeforeItsListFirstOpens()
         Using cbo As New HisabSys.Controls.CboSp
