@@ -489,8 +489,8 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
     Private ShowInfo_v As System.Windows.Forms.Panel = Nothing
 
     ''' <summary>
-    ''' Adds seven new labels to InfoPanel on every call. The writes through Controls(0) to
-    ''' Controls(6) reach the first seven children of the panel. The pad widths line up the "="
+    ''' Disposes the controls in InfoPanel and adds seven new labels on every call, so the writes
+    ''' through Controls(0) to Controls(6) reach the new labels. The pad widths line up the "="
     ''' signs.
     ''' </summary>
     Private Sub MkShowInfo()
@@ -552,6 +552,9 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
         End With
 
         With Me.InfoPanel
+            For i As Integer = .Controls.Count - 1 To 0 Step -1
+                .Controls(i).Dispose()
+            Next
             .AutoScroll = True
 
             .Controls.Add(lblIdCur)
@@ -1014,7 +1017,7 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
 
         Else
             If Me.Parent IsNot Nothing Then
-                If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse Me.Parent.GetType.BaseType Is New oFormBase().GetType Then
+                If (Form.ActiveForm IsNot Nothing AndAlso Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType) OrElse Me.Parent.GetType.BaseType Is New oFormBase().GetType Then
                     Dim li As Form = Parent
                     li.Close()
                     If SystemData.Master.z_user Then MessageBox.Show("Closing this Form due to Me.ValidCoSupported = True" & vbCrLf & "And SystemData.Company.Master.ValidCo = " & HisabSys.SystemData.Company.Master.ValidCo.ToString, "RecNavigator.SetParent()")
@@ -1121,7 +1124,7 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
 
         Else
             If Me.Parent IsNot Nothing Then
-                If Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType OrElse Me.Parent.GetType.BaseType Is New oFormBase().GetType Then
+                If (Form.ActiveForm IsNot Nothing AndAlso Me.Parent.GetType.BaseType Is Form.ActiveForm.GetType) OrElse Me.Parent.GetType.BaseType Is New oFormBase().GetType Then
                     Dim li As Form = Parent
                     li.Close()
                     If SystemData.Master.z_user Then MessageBox.Show("Closing this Form due to Me.ValidCoSupported = True" & vbCrLf & "And SystemData.Company.Master.ValidCo = " & HisabSys.SystemData.Company.Master.ValidCo.ToString, "RecNavigator.SetParentChild()")
