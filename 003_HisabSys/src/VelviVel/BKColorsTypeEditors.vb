@@ -228,6 +228,7 @@ Public Class FillColorDisabledManager
         End Get
         Set(ByVal value As Color)
             Me.FillColorA_v = value
+            Me._FillColorBlend = New cBlendItems({Me.FillColorA, Me.FillColorB, Me.FillColorC}, {0.0F, 0.5F, 1.0F})
             Me.RefreshBlend()
             Me.OnFillColorChanged(New EventArgs())
         End Set
@@ -241,6 +242,7 @@ Public Class FillColorDisabledManager
         End Get
         Set(ByVal value As Color)
             Me.FillColorB_v = value
+            Me._FillColorBlend = New cBlendItems({Me.FillColorA, Me.FillColorB, Me.FillColorC}, {0.0F, 0.5F, 1.0F})
             Me.RefreshBlend()
             Me.OnFillColorChanged(New EventArgs())
         End Set
@@ -254,6 +256,7 @@ Public Class FillColorDisabledManager
         End Get
         Set(ByVal value As Color)
             Me.FillColorC_v = value
+            Me._FillColorBlend = New cBlendItems({Me.FillColorA, Me.FillColorB, Me.FillColorC}, {0.0F, 0.5F, 1.0F})
             Me.RefreshBlend()
             Me.OnFillColorChanged(New EventArgs())
         End Set
@@ -263,13 +266,10 @@ Public Class FillColorDisabledManager
      System.ComponentModel.Editor(GetType(BlendTypeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     Public Property FillColorBlend() As cBlendItems
         Get
-            ' The getter always rebuilds the blend from FillColorA, B and C at 0, 0.5 and 1. A
-            ' blend assigned through the setter is kept in _FillColorBlend, but reading this
-            ' property does not return it.
-            Return New cBlendItems({Me.FillColorA, _
-                                    Me.FillColorB, _
-                                    Me.FillColorC}, _
-                                {0.0F, 0.5F, 1.0F})
+            ' Returns the blend kept in _FillColorBlend, which starts as FillColorA, B and C at
+            ' 0, 0.5 and 1, is replaced by any blend assigned through the setter, and is built
+            ' again from FillColorA, B and C when one of them is set.
+            Return Me._FillColorBlend
         End Get
         Set(ByVal value As cBlendItems)
             Me._FillColorBlend = value
