@@ -190,7 +190,10 @@ Public Class FillColorDisabledManager
     ''' Field initializers run in declaration order, so A, B and C already hold White, Gray and
     ''' Black here. Positions 0, 0.5 and 1 put A at the start, B in the middle and C at the end.
     ''' </summary>
-    Private _FillColorBlend As New cBlendItems({FillColorA, FillColorB, FillColorC}, {0F, 0.5F, 1.0F})
+    Private _FillColorBlend As cBlendItems = ThreeColorBlend()
+    Private Function ThreeColorBlend() As cBlendItems
+        Return New cBlendItems({FillColorA, FillColorB, FillColorC}, {0F, 0.5F, 1.0F})
+    End Function
 
 #End Region
 
@@ -228,7 +231,7 @@ Public Class FillColorDisabledManager
         End Get
         Set(ByVal value As Color)
             Me.FillColorA_v = value
-            Me._FillColorBlend = New cBlendItems({Me.FillColorA, Me.FillColorB, Me.FillColorC}, {0.0F, 0.5F, 1.0F})
+            Me._FillColorBlend = Me.ThreeColorBlend()
             Me.RefreshBlend()
             Me.OnFillColorChanged(New EventArgs())
         End Set
@@ -242,7 +245,7 @@ Public Class FillColorDisabledManager
         End Get
         Set(ByVal value As Color)
             Me.FillColorB_v = value
-            Me._FillColorBlend = New cBlendItems({Me.FillColorA, Me.FillColorB, Me.FillColorC}, {0.0F, 0.5F, 1.0F})
+            Me._FillColorBlend = Me.ThreeColorBlend()
             Me.RefreshBlend()
             Me.OnFillColorChanged(New EventArgs())
         End Set
@@ -256,7 +259,7 @@ Public Class FillColorDisabledManager
         End Get
         Set(ByVal value As Color)
             Me.FillColorC_v = value
-            Me._FillColorBlend = New cBlendItems({Me.FillColorA, Me.FillColorB, Me.FillColorC}, {0.0F, 0.5F, 1.0F})
+            Me._FillColorBlend = Me.ThreeColorBlend()
             Me.RefreshBlend()
             Me.OnFillColorChanged(New EventArgs())
         End Set

@@ -1514,13 +1514,7 @@ Namespace HisabSys.Controls
 
             ' States are compared for equality, not as flags. Any other combination that includes
             ' Selected is painted in the normal colours.
-            If e.State = DrawItemState.Selected Then
-                Using backBrush As New SolidBrush(ColorsFocused.BackColor), textBrush As New SolidBrush(ColorsFocused.ForeColor)
-                    e.Graphics.FillRectangle(backBrush, aRect)
-                    e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, textBrush, CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)
-                End Using
-                e.DrawFocusRectangle()
-            ElseIf e.State = (DrawItemState.NoAccelerator Or DrawItemState.Selected) Or e.State = (DrawItemState.NoAccelerator Or DrawItemState.NoFocusRect Or DrawItemState.Selected) Then
+            If e.State = DrawItemState.Selected Or e.State = (DrawItemState.NoAccelerator Or DrawItemState.Selected) Or e.State = (DrawItemState.NoAccelerator Or DrawItemState.NoFocusRect Or DrawItemState.Selected) Then
                 Using backBrush As New SolidBrush(ColorsFocused.BackColor), textBrush As New SolidBrush(ColorsFocused.ForeColor)
                     e.Graphics.FillRectangle(backBrush, aRect)
                     e.Graphics.DrawString(GetItemText(Items(e.Index)), e.Font, textBrush, CType(mRect.X, Single), CType(mRect.Y, Single), StringFormat)

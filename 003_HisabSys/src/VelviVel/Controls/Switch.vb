@@ -817,11 +817,7 @@ Namespace HisabSys.Controls
             End Select
 
             ' An exception from a handler propagates and stops the click before Focus is called.
-            Try
-                OnSwitched(New SwitchedEventArgs(Me, CurrentState))
-            Catch ex As Exception
-                Throw
-            End Try
+            OnSwitched(New SwitchedEventArgs(Me, CurrentState))
 
             Me.Focus()
 
@@ -927,11 +923,7 @@ Namespace HisabSys.Controls
                         Checked_v = False
 
                         Me.Refresh()
-                        Try
-                            OnSwitched(New SwitchedEventArgs(Me, CurrentState))
-                        Catch ex As Exception
-                            Throw
-                        End Try
+                        OnSwitched(New SwitchedEventArgs(Me, CurrentState))
 
                     End If
 
@@ -943,11 +935,7 @@ Namespace HisabSys.Controls
                         Checked_v = True
                         Me.Refresh()
                     End If
-                    Try
-                        OnSwitched(New SwitchedEventArgs(Me, CurrentState))
-                    Catch ex As Exception
-                        Throw
-                    End Try
+                    OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                 End If
             ElseIf e.KeyCode = Keys.Right Then
                 If Me.SingleKeyToggle = False Then
@@ -955,11 +943,7 @@ Namespace HisabSys.Controls
                         Checked_v = True
 
                         Me.Refresh()
-                        Try
-                            OnSwitched(New SwitchedEventArgs(Me, CurrentState))
-                        Catch ex As Exception
-                            Throw
-                        End Try
+                        OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                     End If
 
                 Else
@@ -970,11 +954,7 @@ Namespace HisabSys.Controls
                         Checked_v = True
                         Me.Refresh()
                     End If
-                    Try
-                        OnSwitched(New SwitchedEventArgs(Me, CurrentState))
-                    Catch ex As Exception
-                        Throw
-                    End Try
+                    OnSwitched(New SwitchedEventArgs(Me, CurrentState))
                 End If
             Else
                 MyBase.OnKeyUp(e)

@@ -56,7 +56,7 @@ Public Class TxtBoxDt
                 Return "null"
             Else
                 Dim oDate As Date
-                If Date.TryParseExact(Text, "dd'" & Separator & "'MM'" & Separator & "'" & IIf(CenturyOn, "yyyy", "yy"), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, oDate) Then
+                If Date.TryParseExact(Text, GetFormat(), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, oDate) Then
                     Return oDate
                 Else
                     Return "null"
@@ -71,7 +71,7 @@ Public Class TxtBoxDt
                 Text = ""
                 OnMaskChanged()
             Else
-                Text = Format(value, GetFormat().Replace("/", "\" & Separator))
+                Text = Format(value, GetFormat())
             End If
         End Set
     End Property
@@ -260,6 +260,8 @@ Public Class TxtBoxDt
         Else
             GetFormat = oLIB.Dates.Formats.ddMMyyyy
         End If
+        ' The box's own Separator, taken literally, so the text reads back under any culture.
+        GetFormat = GetFormat.Replace("/", "\" & Separator)
     End Function
 
     ''' <summary>
@@ -552,7 +554,7 @@ Public Property SkipKeylevelValidity() As Boolean
                     If (Me.Text.Contains("_")) Then
                         Dim strDate As Object = Me.Text
                         strDate = strDate.ToString.Replace("_", "0") '-Validating'
-                        If Date.TryParseExact(CStr(strDate), GetFormat().Replace("/", "\" & Separator), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, Nothing) Then 'Try to carry gobbled entry on userInterface'
+                        If Date.TryParseExact(CStr(strDate), GetFormat(), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, Nothing) Then 'Try to carry gobbled entry on userInterface'
                             Me.Text = CStr(strDate)
 
                         Else
