@@ -1,6 +1,6 @@
 -- Hisab: the template catalog "hisab" (SQL Server, T-SQL).
 -- Each company's database hisabNNN is restored from hisab.bak, which is made from this script.
--- Written from the program's own SQL, bindings and stored-procedure callers (issue 8).
+-- Written from the program's own SQL, bindings and stored-procedure callers.
 -- Order: function, tables, views, stored procedures, starting rows.
 
 CREATE FUNCTION [dbo].[gcd](@a int, @b int)
