@@ -1,5 +1,5 @@
 -- Hisab: system tables of the SQL Server "master" catalog that HisabSys reads and does not create itself.
--- usr, company and dPERMIT are created by the code at start (DataMaster oSQL.11.vb CreateUsrTableInMasterDb,
+-- usr, company and dPERMIT are created by the code at start (DataMaster oSQL.QueriesTableScripts.vb CreateUsrTableInMasterDb,
 -- CreateCompanyTableInMasterDb, CreateDpermitTableInMasterDb); Privilege (per-user rights, read and written by
 -- HisabGST UserPrivilege / frmUserPrivilege through LocalUsrRole, one row per usr.user_id) is not.
 
