@@ -284,7 +284,7 @@ Namespace HisabGST
         ''' </summary>
         Public Sub ResetByCompanyChanged()
             Try
-                oOPTION1.Get_Dummy()
+                oOPTION1.LoadOptions()
             Catch ex As Exception
                 HisabError.clsCommon.ShowError(ex)
             End Try

@@ -4,7 +4,7 @@ Imports System.Math
 Namespace HisabGST
 ''' <summary>
 ''' Holds one company's options as read from its GeneralOptions and PreviousCompany tables.
-''' Get_Dummy loads them, and everything else is exposed read-only. Until a load succeeds, numbers
+''' LoadOptions loads them, and everything else is exposed read-only. Until a load succeeds, numbers
 ''' and flags are zero or False, and most strings are Nothing.
 ''' </summary>
 Public Class oOption
@@ -426,7 +426,7 @@ Public Class oOption
     ''' ReadGeneral, PreviousCompany and SetByBusinessOptions are caught there, so they do not turn
     ''' this into False.
     ''' </summary>
-    Public Function Get_Dummy() As Boolean
+    Public Function LoadOptions() As Boolean
         Try
             Dim oLab As New HisabSys.Controls.Label
             With oLab
@@ -442,7 +442,7 @@ Public Class oOption
             End With
 
 
-            Get_Dummy = True
+            LoadOptions = True
             ' With no current company code, nothing is read, and the label stays blank.
             If (SystemData.Company.Master.CurCode.Length > 0) Then
                 ' ReadGeneral must run before SetByBusinessOptions, because the wallpaper and fill
@@ -719,7 +719,7 @@ Public Class oOption
 
     ''' <summary>
     ''' Sets the working period directly without checking that dt1 is on or before dt2. The next
-    ''' Get_Dummy run overwrites it with the company's own dates.
+    ''' LoadOptions run overwrites it with the company's own dates.
     ''' </summary>
     Public Sub SetMyPeriod(ByVal dt1 As DateTime, ByVal dt2 As DateTime)
         Try
