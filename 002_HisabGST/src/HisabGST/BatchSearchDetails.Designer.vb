@@ -62,7 +62,7 @@ Partial Class BatchSearchDetails
         Me.TxtTaxPercent.DisabledColors.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.TxtTaxPercent.Enabled = False
         Me.TxtTaxPercent.EntryNumber.DecimalLength = 3
-        Me.TxtTaxPercent.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.TxtTaxPercent.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.TxtTaxPercent.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtTaxPercent.ForeColor = System.Drawing.SystemColors.WindowFrame
         Me.TxtTaxPercent.Location = New System.Drawing.Point(590, 152)
@@ -132,7 +132,7 @@ Partial Class BatchSearchDetails
         Me.TxtExtraDiscount.DisabledColors.BackColor = System.Drawing.Color.White
         Me.TxtExtraDiscount.Enabled = False
         Me.TxtExtraDiscount.EntryNumber.DecimalLength = 3
-        Me.TxtExtraDiscount.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.TxtExtraDiscount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.TxtExtraDiscount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtExtraDiscount.Location = New System.Drawing.Point(590, 118)
         Me.TxtExtraDiscount.Name = "TxtExtraDiscount"
@@ -161,7 +161,7 @@ Partial Class BatchSearchDetails
         Me.txtTDiscPer.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtTDiscPer.Enabled = False
         Me.txtTDiscPer.EntryNumber.DecimalLength = 3
-        Me.txtTDiscPer.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtTDiscPer.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtTDiscPer.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtTDiscPer.Location = New System.Drawing.Point(367, 118)
         Me.txtTDiscPer.Name = "txtTDiscPer"
@@ -190,7 +190,7 @@ Partial Class BatchSearchDetails
         Me.txtIDiscPer.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtIDiscPer.Enabled = False
         Me.txtIDiscPer.EntryNumber.DecimalLength = 3
-        Me.txtIDiscPer.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtIDiscPer.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtIDiscPer.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtIDiscPer.Location = New System.Drawing.Point(132, 118)
         Me.txtIDiscPer.Name = "txtIDiscPer"
@@ -219,7 +219,7 @@ Partial Class BatchSearchDetails
         Me.txtEDAmt.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtEDAmt.Enabled = False
         Me.txtEDAmt.EntryNumber.DecimalLength = 2
-        Me.txtEDAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtEDAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtEDAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtEDAmt.IsChangedByDesigner = True
         Me.txtEDAmt.Location = New System.Drawing.Point(366, 152)
@@ -280,7 +280,7 @@ Partial Class BatchSearchDetails
         Me.txtFree.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtFree.Enabled = False
         Me.txtFree.EntryNumber.DecimalLength = 1
-        Me.txtFree.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtFree.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtFree.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtFree.IsChangedByDesigner = True
         Me.txtFree.Location = New System.Drawing.Point(366, 85)
@@ -310,7 +310,7 @@ Partial Class BatchSearchDetails
         Me.txtQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtQty.Enabled = False
         Me.txtQty.EntryNumber.DecimalLength = 1
-        Me.txtQty.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtQty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtQty.IsChangedByDesigner = True
         Me.txtQty.Location = New System.Drawing.Point(132, 85)
@@ -330,7 +330,7 @@ Partial Class BatchSearchDetails
         Me.txtMrpAll.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtMrpAll.Enabled = False
         Me.txtMrpAll.EntryNumber.DecimalLength = 2
-        Me.txtMrpAll.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtMrpAll.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtMrpAll.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtMrpAll.IsChangedByDesigner = True
         Me.txtMrpAll.Location = New System.Drawing.Point(590, 47)
@@ -359,7 +359,7 @@ Partial Class BatchSearchDetails
         Me.txtBillRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtBillRate.Enabled = False
         Me.txtBillRate.EntryNumber.DecimalLength = 2
-        Me.txtBillRate.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtBillRate.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtBillRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtBillRate.IsChangedByDesigner = True
         Me.txtBillRate.Location = New System.Drawing.Point(132, 152)
@@ -435,7 +435,7 @@ Partial Class BatchSearchDetails
         Me.txtTotQty.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtTotQty.Enabled = False
         Me.txtTotQty.EntryNumber.DecimalLength = 1
-        Me.txtTotQty.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtTotQty.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtTotQty.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtTotQty.IsChangedByDesigner = True
         Me.txtTotQty.Location = New System.Drawing.Point(590, 85)

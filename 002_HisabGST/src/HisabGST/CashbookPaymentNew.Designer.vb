@@ -111,7 +111,7 @@ Partial Class CashbookPaymentNew
         Me.txtDrAmt.Calculator.SupportOn = true
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.Required = true
-        Me.txtDrAmt.EntryValidity.ValidityTyp = CType(-4,HisabSys.eEntryValidity)
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = true
         Me.txtDrAmt.Location = New System.Drawing.Point(182, 121)
@@ -591,8 +591,8 @@ Partial Class CashbookPaymentNew
         PrintOptions1.PorportionalColumns = false
         PrintOptions1.PreviewDialog = Nothing
         PrintOptions1.PreviewDialogIcon = Nothing
-        PrintOptions1.PreviewPages = CType(0,HisabSys.ePreviewPages)
-        PrintOptions1.PreviewZoom = CType(4,HisabSys.ePreviewZoom)
+        PrintOptions1.PreviewPages = HisabSys.ePreviewPages.OnePage
+        PrintOptions1.PreviewZoom = HisabSys.ePreviewZoom.z100
         PrintOptions1.PrintColumnHeaders = Nothing
         PrintOptions1.PrinterName = Nothing
         PrintOptions1.PrintFooter = true

@@ -42,11 +42,11 @@ Partial Class CustomerGSTN
         '
         'CButton1
         '
-        Me.CButton1.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        Me.CButton1.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         CType(Me.CButton1.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.CButton1.Border.ModeOn = True
         Me.CButton1.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton1.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.CButton1.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CButton1.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton1.ForeColor = System.Drawing.Color.White
         Me.CButton1.ImageIndex = 0
@@ -60,11 +60,11 @@ Partial Class CustomerGSTN
         '
         'CButton3
         '
-        Me.CButton3.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        Me.CButton3.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         CType(Me.CButton3.Border, HisabSys.BorderManager).Color = System.Drawing.Color.DimGray
         Me.CButton3.Border.ModeOn = True
         Me.CButton3.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.CButton3.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.CButton3.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.CButton3.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CButton3.ForeColor = System.Drawing.Color.White
         Me.CButton3.ImageIndex = 0

@@ -13,7 +13,7 @@ Public Class CustomerGSTN
 FROM                                                dbo.ListMaster LEFT OUTER JOIN
                                                     dbo.accDetails ON dbo.ListMaster.hGUID = dbo.accDetails.id1 RIGHT OUTER JOIN
                                                     dbo.acclist ON dbo.accDetails.accGUID = dbo.acclist.accGUID
-WHERE                                               (dbo.acclist.PrimaryLavelID = 35) AND (dbo.acclist.is_ledger < 2)", CType(5, eConnString), -100)
+WHERE                                               (dbo.acclist.PrimaryLavelID = 35) AND (dbo.acclist.is_ledger < 2)", eConnString.Bussiness, -100)
 
 
         dgvPurchaseOrder.DataSource = obs

@@ -141,7 +141,7 @@ Partial Public Class GaldatecGeneralTradingGST
             prms.Add(retCode_AddlCessAmt)
 
             ' Runs on the same connection that the grid query below reads from.
-            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", CType(5, eConnString), prms, -100)
+            DataMaster.oSQL.Paramertic.RunStored("usp_InsertItemTran", eConnString.Bussiness, prms, -100)
             If CType(prms(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prms(2).Value.ToString)
                 e.Cancel = True
@@ -152,7 +152,7 @@ Partial Public Class GaldatecGeneralTradingGST
 
             ' The grid is reloaded from the database instead of having a row appended, so it shows
             ' the rows as stored, ordered by hID.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", CType(5, eConnString), -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", eConnString.Bussiness, -100)
             ' Moves to the last row in hID order.
             DataGridView1.GoRowBottom()
 

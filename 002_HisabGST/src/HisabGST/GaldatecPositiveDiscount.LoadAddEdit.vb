@@ -22,12 +22,12 @@ Partial Public Class GaldatecPositiveDiscount
 
 
             If obs.Count > 0 Then
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", CType(5, HisabSys.eConnString), -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE journalGUID = " & HisabSys.oLIB.Strings.ToSave(_myHguid) & " ORDER BY hID", HisabSys.eConnString.Bussiness, -100)
                 obsTotal.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE JournalID = " & _myJournalID.ToString, -100)
             Else
                 ' WHERE 1 = 0 returns no rows but keeps the same columns, so the grid can still be
                 ' laid out and formatted for a new voucher.
-                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", CType(5, HisabSys.eConnString), -100)
+                DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm, totQty, netAmt,hID from ItemLedgerForSalePurchaseGrid WHERE 1 = 0 ", HisabSys.eConnString.Bussiness, -100)
                 obsTotal.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT TotMRP,TotTrade,NetAmt,TotNetTrade,TotPrate,TotProfit FROM ItemTranGroupByJournalGUID WHERE 1 = 0 ", -100)
             End If
 
@@ -60,7 +60,7 @@ Partial Public Class GaldatecPositiveDiscount
 
             DataGridView1.GoRowBottom()
             '=======================================================PreviousSales
-            dgvPreviousSales.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1=0", CType(5, HisabSys.eConnString), -100)
+            dgvPreviousSales.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT journal_dt,voucher_id,Party,RTRIM(batch) AS Batch,mrpall,TradeRate,idiscPercent,TradeDiscPercent,totSaleQty,LotPercent,LotPercentTxt AS 'Lot Ratio' FROM CurrentItemTran WHERE 1=0", HisabSys.eConnString.Bussiness, -100)
             With dgvPreviousSales
                 .ScrollBars = System.Windows.Forms.ScrollBars.Vertical
                 .ReadOnly = True
@@ -147,7 +147,7 @@ Partial Public Class GaldatecPositiveDiscount
             If oAEM1.editmode = True And oAEM1.addmode = False Then
                 ' In edit mode, the latest debit ledger row for this batch and item is reloaded so
                 ' the purchase discounts can be shown again.
-                obsItemLedger.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString & " ORDER BY journal_dt DESC", CType(5, HisabSys.eConnString), -100)
+                obsItemLedger.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " AND itemID =" & obs.Current("ItemID").ToString & " ORDER BY journal_dt DESC", HisabSys.eConnString.Bussiness, -100)
 
                 If obsItemLedger.Count > 0 Then
                     txtTdisP.Text = obsItemLedger.Current("TradeDiscPercent")
@@ -261,7 +261,7 @@ Partial Public Class GaldatecPositiveDiscount
                     End If
                 End Using
 
-                obsItemLedger.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString & " ORDER BY journal_dt DESC", CType(5, HisabSys.eConnString), -100)
+                obsItemLedger.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & HisabSys.oLIB.Strings.ToSave(myReferance) & " AND itemID =" & tmpItemID.ToString & " ORDER BY journal_dt DESC", HisabSys.eConnString.Bussiness, -100)
                 If obsItemLedger.Count > 0 Then
                     myBatch = CStr(obsItemLedger.Current("batch"))
                     txtBatch.Text = myBatch
@@ -355,7 +355,7 @@ Partial Public Class GaldatecPositiveDiscount
             ' A zero or negative total quantity is rejected before any stock query is run.
             If txtTotQty.Value <= 0 Then
 
-                HisabSys.oLIB.Msg.Show("Stock Blank or Negative", Me.Text, CType(0, HisabSys.oLIB.Msg.eMsgBtns), CType(3, HisabSys.oLIB.Msg.eMsgIcon))
+                HisabSys.oLIB.Msg.Show("Stock Blank or Negative", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 myresult = False
                 txtQty.Focus()
                 e.Cancel = True
@@ -368,20 +368,20 @@ Partial Public Class GaldatecPositiveDiscount
             ' SUM returns NULL when no stock rows match, which gives an empty string here and
             ' blocks the save.
             If Len(myavailable.ToString) <= 0 Then
-                HisabSys.oLIB.Msg.Show("Adequete stock not available", Me.Text, CType(0, HisabSys.oLIB.Msg.eMsgBtns), CType(3, HisabSys.oLIB.Msg.eMsgIcon))
+                HisabSys.oLIB.Msg.Show("Adequete stock not available", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 myresult = False
                 txtQty.Focus()
             ElseIf txtTotQty.Value > myavailable And oAEM1.addmode = True Then
 
-                HisabSys.oLIB.Msg.Show("Adequete stock not available", Me.Text, CType(0, HisabSys.oLIB.Msg.eMsgBtns), CType(3, HisabSys.oLIB.Msg.eMsgIcon))
+                HisabSys.oLIB.Msg.Show("Adequete stock not available", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 myresult = False
                 txtQty.Focus()
             ElseIf txtTotQty.Value - StockBeforeEdit > myavailable And oAEM1.editmode = True Then
-                HisabSys.oLIB.Msg.Show("Adequete stock not available", Me.Text, CType(0, HisabSys.oLIB.Msg.eMsgBtns), CType(3, HisabSys.oLIB.Msg.eMsgIcon))
+                HisabSys.oLIB.Msg.Show("Adequete stock not available", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 myresult = False
                 txtQty.Focus()
             ElseIf lnDueLimit > 0 And txtTotNet.Value > lnAvailableLimit Then
-                HisabSys.oLIB.Msg.Show("Credit Limit Exceed", Me.Text, CType(0, HisabSys.oLIB.Msg.eMsgBtns), CType(3, HisabSys.oLIB.Msg.eMsgIcon))
+                HisabSys.oLIB.Msg.Show("Credit Limit Exceed", Me.Text, HisabSys.oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                 myresult = False
                 oAEM1.PerformCancel()
             Else

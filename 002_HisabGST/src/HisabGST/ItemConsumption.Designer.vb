@@ -435,7 +435,7 @@ Partial Class ItemConsumption
         Me.txtBillRate.IsChangedByDesigner = True
         Me.txtBillRate.Location = New System.Drawing.Point(561, 131)
         Me.txtBillRate.Name = "txtBillRate"
-        Me.txtBillRate.NextKey = CType(1, HisabSys.eNextByTab)
+        Me.txtBillRate.NextKey = HisabSys.eNextByTab.Single
         Me.txtBillRate.Size = New System.Drawing.Size(123, 29)
         Me.txtBillRate.StatusBarText.StatusBarText = Nothing
         Me.txtBillRate.TabIndex = 9

@@ -273,7 +273,7 @@ Partial Class ListMaster
         Me.txtValue.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtValue.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtValue.EntryNumber.DecimalLength = 4
-        Me.txtValue.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtValue.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtValue.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtValue.Location = New System.Drawing.Point(153, 53)
         Me.txtValue.Name = "txtValue"

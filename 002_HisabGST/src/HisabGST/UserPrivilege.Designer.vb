@@ -163,7 +163,7 @@ Partial Class UserPrivilege
         '
         'Label3
         '
-        Me.Label3.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label3.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label3.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.Location = New System.Drawing.Point(14, 36)
         Me.Label3.Name = "Label3"
@@ -387,7 +387,7 @@ Partial Class UserPrivilege
         'btnExit
         '
         Me.btnExit.BackColorOfGp = System.Drawing.Color.Violet
-        Me.btnExit.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        Me.btnExit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnExit.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnExit.Corners.All = CType(0, Short)
         Me.btnExit.Corners.LowerLeft = CType(0, Short)
@@ -406,7 +406,7 @@ Partial Class UserPrivilege
         'btnDelete
         '
         Me.btnDelete.BackColorOfGp = System.Drawing.Color.DarkOrange
-        Me.btnDelete.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        Me.btnDelete.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnDelete.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnDelete.Corners.All = CType(0, Short)
         Me.btnDelete.Corners.LowerLeft = CType(0, Short)
@@ -426,7 +426,7 @@ Partial Class UserPrivilege
         'btnEdit
         '
         Me.btnEdit.BackColorOfGp = System.Drawing.Color.DeepSkyBlue
-        Me.btnEdit.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
+        Me.btnEdit.Border.BorderStyle = HisabSys.eBorderStyle.Custom
         Me.btnEdit.ColorBoxColor = System.Drawing.Color.Empty
         Me.btnEdit.Corners.All = CType(0, Short)
         Me.btnEdit.Corners.LowerLeft = CType(0, Short)
@@ -446,8 +446,8 @@ Partial Class UserPrivilege
         '
         Me.pnlSystem.BackColor = System.Drawing.Color.Transparent
         Me.pnlSystem.Background.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.pnlSystem.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
-        Me.pnlSystem.Border.ClippedBy = CType(2, HisabSys.eClipBorder)
+        Me.pnlSystem.Border.BorderStyle = HisabSys.eBorderStyle.Custom
+        Me.pnlSystem.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.pnlSystem.Border.Color = System.Drawing.Color.Silver
         Me.pnlSystem.Controls.Add(Me.dtSales2)
         Me.pnlSystem.Controls.Add(Me.Label14)
@@ -495,7 +495,7 @@ Partial Class UserPrivilege
         '
         'Label14
         '
-        Me.Label14.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label14.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label14.Divider.Gap = 5
         Me.Label14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label14.Location = New System.Drawing.Point(3, 239)
@@ -571,7 +571,7 @@ Partial Class UserPrivilege
         '
         'Label8
         '
-        Me.Label8.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label8.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label8.Divider.Gap = 5
         Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label8.Location = New System.Drawing.Point(2, 37)
@@ -584,8 +584,8 @@ Partial Class UserPrivilege
         '
         Me.Panel1.BackColor = System.Drawing.Color.Transparent
         Me.Panel1.Background.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.Panel1.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
-        Me.Panel1.Border.ClippedBy = CType(2, HisabSys.eClipBorder)
+        Me.Panel1.Border.BorderStyle = HisabSys.eBorderStyle.Custom
+        Me.Panel1.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel1.Border.Color = System.Drawing.Color.Silver
         Me.Panel1.Controls.Add(Me.ChkAdjustSalesReturn)
         Me.Panel1.Controls.Add(Me.ChkBoxViewProfit)
@@ -640,7 +640,7 @@ Partial Class UserPrivilege
         '
         'Label7
         '
-        Me.Label7.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label7.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label7.Divider.Gap = 5
         Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label7.Location = New System.Drawing.Point(9, 5)
@@ -651,7 +651,7 @@ Partial Class UserPrivilege
         '
         'Label15
         '
-        Me.Label15.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label15.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label15.Divider.Gap = 5
         Me.Label15.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label15.Location = New System.Drawing.Point(12, 212)
@@ -729,8 +729,8 @@ Partial Class UserPrivilege
         '
         Me.Panel2.BackColor = System.Drawing.Color.Transparent
         Me.Panel2.Background.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.Panel2.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
-        Me.Panel2.Border.ClippedBy = CType(2, HisabSys.eClipBorder)
+        Me.Panel2.Border.BorderStyle = HisabSys.eBorderStyle.Custom
+        Me.Panel2.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel2.Border.Color = System.Drawing.Color.Silver
         Me.Panel2.Controls.Add(Me.ChkPrintAnalysis)
         Me.Panel2.Controls.Add(Me.Label20)
@@ -773,7 +773,7 @@ Partial Class UserPrivilege
         '
         'Label20
         '
-        Me.Label20.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label20.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label20.Divider.Gap = 5
         Me.Label20.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label20.Location = New System.Drawing.Point(10, 215)
@@ -850,7 +850,7 @@ Partial Class UserPrivilege
         '
         'Label11
         '
-        Me.Label11.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label11.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label11.Divider.Gap = 5
         Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label11.Location = New System.Drawing.Point(9, 5)
@@ -861,7 +861,7 @@ Partial Class UserPrivilege
         '
         'Label19
         '
-        Me.Label19.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label19.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label19.Divider.Gap = 5
         Me.Label19.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label19.Location = New System.Drawing.Point(10, 85)
@@ -952,8 +952,8 @@ Partial Class UserPrivilege
         '
         Me.Panel3.BackColor = System.Drawing.Color.Transparent
         Me.Panel3.Background.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.Panel3.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
-        Me.Panel3.Border.ClippedBy = CType(2, HisabSys.eClipBorder)
+        Me.Panel3.Border.BorderStyle = HisabSys.eBorderStyle.Custom
+        Me.Panel3.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel3.Border.Color = System.Drawing.Color.Silver
         Me.Panel3.Controls.Add(Me.Label6)
         Me.Panel3.Controls.Add(Me.Label10)
@@ -979,7 +979,7 @@ Partial Class UserPrivilege
         '
         'Label6
         '
-        Me.Label6.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label6.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label6.Divider.Gap = 5
         Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label6.Location = New System.Drawing.Point(9, 5)
@@ -990,7 +990,7 @@ Partial Class UserPrivilege
         '
         'Label10
         '
-        Me.Label10.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label10.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label10.Divider.Gap = 5
         Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label10.Location = New System.Drawing.Point(10, 209)
@@ -1132,8 +1132,8 @@ Partial Class UserPrivilege
         '
         Me.Panel4.BackColor = System.Drawing.Color.Transparent
         Me.Panel4.Background.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.Panel4.Border.BorderStyle = CType(1, HisabSys.eBorderStyle)
-        Me.Panel4.Border.ClippedBy = CType(2, HisabSys.eClipBorder)
+        Me.Panel4.Border.BorderStyle = HisabSys.eBorderStyle.Custom
+        Me.Panel4.Border.ClippedBy = HisabSys.eClipBorder.ByRegion
         Me.Panel4.Border.Color = System.Drawing.Color.Silver
         Me.Panel4.Controls.Add(Me.Label18)
         Me.Panel4.Controls.Add(Me.ChkPrintJournal)
@@ -1162,7 +1162,7 @@ Partial Class UserPrivilege
         '
         'Label18
         '
-        Me.Label18.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label18.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label18.Divider.Gap = 5
         Me.Label18.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label18.Location = New System.Drawing.Point(12, 234)
@@ -1224,7 +1224,7 @@ Partial Class UserPrivilege
         '
         'Label17
         '
-        Me.Label17.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label17.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label17.Divider.Gap = 5
         Me.Label17.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label17.Location = New System.Drawing.Point(10, 121)
@@ -1286,7 +1286,7 @@ Partial Class UserPrivilege
         '
         'Label16
         '
-        Me.Label16.Appearance = CType(1, HisabSys.eLabelTyp)
+        Me.Label16.Appearance = HisabSys.eLabelTyp.Divider
         Me.Label16.Divider.Gap = 5
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.Location = New System.Drawing.Point(9, 5)
@@ -1378,7 +1378,7 @@ Partial Class UserPrivilege
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = CType(0, HisabSys.eFormPosition)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "UserPrivilege"
         Me.Opacity = 1.0R

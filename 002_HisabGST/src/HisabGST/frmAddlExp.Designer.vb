@@ -116,7 +116,7 @@ Partial Class frmAddlExp
         Me.txtDrAmt.Calculator.SupportOn = True
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.Required = True
-        Me.txtDrAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.IsChangedByDesigner = True
         Me.txtDrAmt.Location = New System.Drawing.Point(532, 120)

@@ -169,7 +169,7 @@ Partial Class frmBACKUP
         '
         Me.txtTimOut1.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtTimOut1.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
-        Me.txtTimOut1.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtTimOut1.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtTimOut1.Location = New System.Drawing.Point(246, 32)
         Me.txtTimOut1.Name = "txtTimOut1"
         Me.txtTimOut1.Size = New System.Drawing.Size(56, 20)

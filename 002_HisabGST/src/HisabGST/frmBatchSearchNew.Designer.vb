@@ -164,8 +164,8 @@ Partial Class frmBatchSearchNew
         DGVPrinter8.PorportionalColumns = False
         DGVPrinter8.PreviewDialog = Nothing
         DGVPrinter8.PreviewDialogIcon = Nothing
-        DGVPrinter8.PreviewPages = CType(0, HisabSys.ePreviewPages)
-        DGVPrinter8.PreviewZoom = CType(4, HisabSys.ePreviewZoom)
+        DGVPrinter8.PreviewPages = HisabSys.ePreviewPages.OnePage
+        DGVPrinter8.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter8.PrintColumnHeaders = Nothing
         DGVPrinter8.PrinterName = Nothing
         DGVPrinter8.PrintFooter = True
@@ -263,7 +263,7 @@ Partial Class frmBatchSearchNew
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = CType(0, HisabSys.eFormPosition)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmBatchSearchNew"
         Me.Opacity = 1.0R

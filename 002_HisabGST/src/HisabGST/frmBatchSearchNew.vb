@@ -24,7 +24,7 @@ Public Class frmBatchSearchNew
             ' Only active items with is_ledger below 2 are listed, sorted by name. The list shows
             ' nm, but each row also carries hID, which every later query uses to filter
             ' currentitemtran by itemID.
-            obsItemList.DataSource = DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND is_ledger < 2 ORDER BY nm", CType(5, HisabSys.eConnString), -100)
+            obsItemList.DataSource = DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND is_ledger < 2 ORDER BY nm", eConnString.Bussiness, -100)
             With ItemList1
                 .DataSource = obsItemList
                 .DisplayMember = "nm"
@@ -34,7 +34,7 @@ Public Class frmBatchSearchNew
             ' The condition 1 = 0 returns the column layout with no rows. This gives the grid its
             ' columns before any batch is chosen, so the caption, width and format settings below
             ' have columns to apply to.
-            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid from currentitemtran where 1 = 0 ", CType(5, HisabSys.eConnString), -100)
+            DataGridView1.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid from currentitemtran where 1 = 0 ", eConnString.Bussiness, -100)
             With DataGridView1
 
                 '--- ensures right scrollbar
@@ -92,8 +92,8 @@ Public Class frmBatchSearchNew
                     Dim dcDataColumn As New DataColumn
                     ' This empty query provides only the batch column to merge into. Rows from
                     ' each database are added to it below.
-                    dtblCurrentItemTranAll = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where 1 = 0", CType(5, HisabSys.eConnString), -100)
-                    dtblCurrentItemTran = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString, CType(5, HisabSys.eConnString), -100)
+                    dtblCurrentItemTranAll = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where 1 = 0", eConnString.Bussiness, -100)
+                    dtblCurrentItemTran = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString, eConnString.Bussiness, -100)
 
                     If dtblCurrentItemTran.Rows.Count > 0 Then
                         For i As Integer = 0 To dtblCurrentItemTran.Rows.Count - 1
@@ -177,7 +177,7 @@ Public Class frmBatchSearchNew
                     dtblCurrentItemTranAll.Dispose()
                     dtblCurrentItemTranAll = Nothing
                 Else
-                    obsBatchList.DataSource = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " ORDER BY batch", CType(5, HisabSys.eConnString), -100)
+                    obsBatchList.DataSource = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " ORDER BY batch", eConnString.Bussiness, -100)
                 End If
 
                 With BatchList1
@@ -217,7 +217,7 @@ Public Class frmBatchSearchNew
                         End With
                         dtblCurrentItemTranAll.Columns.Add(dcDataColumn)
 
-                        dtblCurrentItemTran = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString, CType(5, HisabSys.eConnString), -100)
+                        dtblCurrentItemTran = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString, eConnString.Bussiness, -100)
 
                         If dtblCurrentItemTran.Rows.Count > 0 Then
                             For i As Integer = 0 To dtblCurrentItemTran.Rows.Count - 1
@@ -293,7 +293,7 @@ Public Class frmBatchSearchNew
                         dtblCurrentItemTranAll.Dispose()
                         dtblCurrentItemTranAll = Nothing
                     Else
-                        obsBatchList.DataSource = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " ORDER BY batch", CType(5, HisabSys.eConnString), -100)
+                        obsBatchList.DataSource = DataMaster.oSQL.openQuery("select distinct(batch) from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " ORDER BY batch", eConnString.Bussiness, -100)
                     End If
 
                     With BatchList1
@@ -326,8 +326,8 @@ Public Class frmBatchSearchNew
                     ' copied in field by field: first the current database, then earlier years one
                     ' to four. Each block is ordered by journal_dt, but the combined table is not
                     ' sorted again, so dates start over at the beginning of each year's block.
-                    dtblCurrentItemTranAll = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where 1 = 0", CType(5, HisabSys.eConnString), -100)
-                    dtblCurrentItemTran = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", CType(5, HisabSys.eConnString), -100)
+                    dtblCurrentItemTranAll = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where 1 = 0", eConnString.Bussiness, -100)
+                    dtblCurrentItemTran = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", eConnString.Bussiness, -100)
                     If dtblCurrentItemTran.Rows.Count > 0 Then
                         For i As Integer = 0 To dtblCurrentItemTran.Rows.Count - 1
                             Dim dr As DataRow = dtblCurrentItemTranAll.NewRow
@@ -439,7 +439,7 @@ Public Class frmBatchSearchNew
                     ' Both paths bind the grid through obsCurrentItemTran.
                     ' The Enter and double-click handlers on the grid take hID and journalguid
                     ' from that source's current row.
-                    obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", CType(5, HisabSys.eConnString), -100)
+                    obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", eConnString.Bussiness, -100)
 
                     DataGridView1.DataSource = obsCurrentItemTran
                 End If
@@ -458,7 +458,7 @@ Public Class frmBatchSearchNew
                     If ChkBox1.Checked = True Then
                         BatchList1_DoubleClick(sender, EventArgs.Empty)
                     Else
-                        obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", CType(5, HisabSys.eConnString), -100)
+                        obsCurrentItemTran.DataSource = DataMaster.oSQL.openQuery("select journal_dt,voucher_id,party,totsaleqty,dr_side,journalguid,hID from currentitemtran where itemID = " & obsItemList.Current("hID").ToString & " AND batch = " & oLIB.Strings.ToSave(obsBatchList.Current("batch").ToString) & " ORDER BY journal_dt", eConnString.Bussiness, -100)
                     End If
 
                     DataGridView1.DataSource = obsCurrentItemTran

@@ -43,7 +43,7 @@ Public Class frmMFG_MultiListByName
         Try
             ' KeyPreview lets the form see Enter before the focused list does.
             Me.KeyPreview = True
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hGUID from listMaster where underGroupGUID='EA2D36E9-0F58-4569-95A5-F68B23313526' ORDER BY nm", CType(5, HisabSys.eConnString), -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hGUID from listMaster where underGroupGUID='EA2D36E9-0F58-4569-95A5-F68B23313526' ORDER BY nm", HisabSys.eConnString.Bussiness, -100)
             With MFGList
                 .DataSource = obs
                 .DisplayMember = "nm"

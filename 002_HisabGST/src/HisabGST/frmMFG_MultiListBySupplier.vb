@@ -54,7 +54,7 @@ Public Class frmMFG_MultiListBySupplier
     Private Sub frmMFG_MultiListBySupplier_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Me.KeyPreview = True
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select MfgName,MfgID from SupplierWiseMfg where vendorID= " & _mySupplierID.ToString & " ORDER BY MfgName", CType(5, HisabSys.eConnString), -100)
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select MfgName,MfgID from SupplierWiseMfg where vendorID= " & _mySupplierID.ToString & " ORDER BY MfgName", HisabSys.eConnString.Bussiness, -100)
             With MFGList
                 .DataSource = obs
                 .DisplayMember = "MfgName"

@@ -304,7 +304,7 @@ Partial Class frmManufactItems
         Me.txtRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtRate.EntryNumber.DecimalLength = CType(1, Short)
         Me.txtRate.EntryValidity.ShowErrorIcon = False
-        Me.txtRate.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtRate.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtRate.Location = New System.Drawing.Point(651, 97)
         Me.txtRate.Name = "txtRate"
@@ -354,7 +354,7 @@ Partial Class frmManufactItems
         Me.txtCessPercent.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtCessPercent.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCessPercent.EntryNumber.DecimalLength = CType(1, Short)
-        Me.txtCessPercent.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtCessPercent.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtCessPercent.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCessPercent.IsChangedByDesigner = True
         Me.txtCessPercent.Location = New System.Drawing.Point(650, 203)
@@ -458,7 +458,7 @@ Partial Class frmManufactItems
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
         DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
-        DGVPrinter3.PreviewZoom = CType(4, HisabSys.ePreviewZoom)
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True

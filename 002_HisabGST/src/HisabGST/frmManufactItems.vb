@@ -15,13 +15,13 @@ Public Class frmManufactItems
     Private Sub frmManufactItems_DE() Handles Me.DE
         Try
             With cboUnit
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select UnitSymbol,hID from units ORDER BY UnitSymbol", CType(5, HisabSys.eConnString), -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select UnitSymbol,hID from units ORDER BY UnitSymbol", eConnString.Bussiness, -100)
                 .DisplayMember = "UnitSymbol"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
             End With
             With cboTaxType
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", CType(5, HisabSys.eConnString), -100)
+                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=8 and is_inactive = 'False' ORDER BY nm", eConnString.Bussiness, -100)
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
                 .SelectedIndex = -1
@@ -198,7 +198,7 @@ Public Class frmManufactItems
             pam.Add(xAddlCess)
             pam.Add(xAddlCessOn)
 
-            oSQL.Paramertic.RunStored("usp_AddItems", CType(5, HisabSys.eConnString), pam, -100)
+            oSQL.Paramertic.RunStored("usp_AddItems", eConnString.Bussiness, pam, -100)
             ' A False flag means the procedure refused the row. Its message is shown, but the save
             ' is not cancelled from here.
             If CType(pam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
@@ -290,7 +290,7 @@ Public Class frmManufactItems
             pam.Add(xAddlCess)
             pam.Add(xAddlCessOn)
 
-            oSQL.Paramertic.RunStored("usp_UpdateItems", CType(5, HisabSys.eConnString), pam, -100)
+            oSQL.Paramertic.RunStored("usp_UpdateItems", eConnString.Bussiness, pam, -100)
             If CType(pam(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(pam(2).Value.ToString)
             End If
@@ -312,7 +312,7 @@ Public Class frmManufactItems
         Try
             If obs.Count > 0 Then
                 ' CInt makes the id an integer before it is joined into the SQL text.
-                Dim recount As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE itemID = " & CInt(obs.Current("hID")), CType(5, HisabSys.eConnString))
+                Dim recount As Integer = oSQL.Run.GetValue("SELECT COUNT(itemID) FROM ItemTran WHERE itemID = " & CInt(obs.Current("hID")), eConnString.Bussiness)
                 If recount > 0 Then
                     oLIB.Msg.Show("Transaction present delete not possible", Me.Text, oLIB.Msg.eMsgBtns.OK, HisabSys.oLIB.Msg.eMsgIcon.Exclamation)
                     e.Cancel = True
@@ -341,8 +341,8 @@ Public Class frmManufactItems
             ' Button2 (No) is the default, so pressing Enter does not delete.
             If oLIB.Msg.Show("Want to delete this record ?" & s, "items", oLIB.Msg.eMsgBtns.YesNo, oLIB.Msg.eMsgIcon.Question, oLIB.Msg.eMsgBtnDefault.Button2) = eYesNoANS.Yes Then
                 Dim tablename As String = "items"
-                Dim whexpr As String = HisabSys.oLIB.GetExpr("hID", obs.Current("hID"), CType(0, HisabSys.eDataType))
-                oSQL.Run.DeleteCommand(tablename, whexpr, CType(5, HisabSys.eConnString))
+                Dim whexpr As String = HisabSys.oLIB.GetExpr("hID", obs.Current("hID"), eDataType.Strings)
+                oSQL.Run.DeleteCommand(tablename, whexpr, eConnString.Bussiness)
             Else
                 e.Cancel = True
             End If
@@ -368,7 +368,7 @@ Public Class frmManufactItems
             frm.ShowDialog()
             frm.Dispose()
             frm = Nothing
-            cboUnit.DataSource = HisabSys.DataMaster.oSQL.openQuery("select UnitSymbol,hID from units ORDER BY UnitSymbol", CType(5, HisabSys.eConnString), -100)
+            cboUnit.DataSource = HisabSys.DataMaster.oSQL.openQuery("select UnitSymbol,hID from units ORDER BY UnitSymbol", eConnString.Bussiness, -100)
             If unitid = 0 Then
                 cboUnit.SelectedIndex = -1
             Else
@@ -430,11 +430,11 @@ Public Class frmManufactItems
         If obs.Count > 0 Then
             ' Trims the names so padded values line up in the 320-pixel column. The id is an
             ' integer, made so by CInt.
-            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.hID" & vbCrLf & "                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & CInt(obs.Current("hID")).ToString, CType(5, HisabSys.eConnString), -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.hID" & vbCrLf & "                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & CInt(obs.Current("hID")).ToString, eConnString.Bussiness, -100)
         Else
             ' WHERE 1 = 0 returns no rows but the same three columns, so the captions, widths and
             ' qty format still apply when the list is empty.
-            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT items.nm, CompositeItems.qty, CompositeItems.hID" & vbCrLf & "                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE 1 = 0", CType(5, HisabSys.eConnString), -100)
+            DataGridView1.DataSource = HisabSys.DataMaster.oSQL.openQuery("SELECT items.nm, CompositeItems.qty, CompositeItems.hID" & vbCrLf & "                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE 1 = 0", eConnString.Bussiness, -100)
         End If
     End Sub
 

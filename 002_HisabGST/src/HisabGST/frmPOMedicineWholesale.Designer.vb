@@ -89,7 +89,7 @@ Partial Class frmPOMedicineWholesale
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -103,13 +103,13 @@ Partial Class frmPOMedicineWholesale
         Me.dtJournalDt.TabIndex = 1
         Me.dtJournalDt.Text = "__/__/__"
         Me.dtJournalDt.TextSelectFull = True
-        Me.dtJournalDt.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.dtJournalDt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.dtJournalDt.Value = "null"
         '
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -118,7 +118,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtVouNum.Size = New System.Drawing.Size(89, 29)
         Me.txtVouNum.StatusBarText.StatusBarText = Nothing
         Me.txtVouNum.TabIndex = 0
-        Me.txtVouNum.TextSelectionType.SelectionType = CType(2, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtVouNum.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Ending
         '
         'Label6
         '
@@ -133,7 +133,7 @@ Partial Class frmPOMedicineWholesale
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
@@ -200,7 +200,7 @@ Partial Class frmPOMedicineWholesale
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -220,7 +220,7 @@ Partial Class frmPOMedicineWholesale
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -240,7 +240,7 @@ Partial Class frmPOMedicineWholesale
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -260,7 +260,7 @@ Partial Class frmPOMedicineWholesale
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -280,7 +280,7 @@ Partial Class frmPOMedicineWholesale
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -300,7 +300,7 @@ Partial Class frmPOMedicineWholesale
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -362,10 +362,10 @@ Partial Class frmPOMedicineWholesale
         'txtGrossAmount
         '
         Me.txtGrossAmount.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossAmount.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtGrossAmount.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossAmount.EntryNumber.DecimalLength = 2
         Me.txtGrossAmount.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossAmount.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtGrossAmount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtGrossAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossAmount.Location = New System.Drawing.Point(929, 48)
         Me.txtGrossAmount.Name = "txtGrossAmount"
@@ -374,7 +374,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtGrossAmount.StatusBarText.StatusBarText = Nothing
         Me.txtGrossAmount.TabIndex = 15
         Me.txtGrossAmount.Text = "0.00"
-        Me.txtGrossAmount.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtGrossAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.txtGrossAmount.VfpLike = True
         '
         'Label8
@@ -429,9 +429,9 @@ Partial Class frmPOMedicineWholesale
         'txtDays
         '
         Me.txtDays.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDays.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtDays.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDays.EntryValidity.ShowErrorIcon = False
-        Me.txtDays.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtDays.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtDays.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDays.IsChangedByDesigner = True
         Me.txtDays.Location = New System.Drawing.Point(622, 47)
@@ -440,7 +440,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtDays.Size = New System.Drawing.Size(56, 29)
         Me.txtDays.StatusBarText.StatusBarText = Nothing
         Me.txtDays.TabIndex = 4
-        Me.txtDays.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtDays.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.txtDays.VfpLike = True
         Me.txtDays.Visible = False
         '
@@ -478,10 +478,10 @@ Partial Class frmPOMedicineWholesale
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(931, 382)
         Me.txtAddAmt.Name = "txtAddAmt"
@@ -490,16 +490,16 @@ Partial Class frmPOMedicineWholesale
         Me.txtAddAmt.StatusBarText.StatusBarText = Nothing
         Me.txtAddAmt.TabIndex = 6
         Me.txtAddAmt.Text = "0.00"
-        Me.txtAddAmt.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtAddAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.txtAddAmt.VfpLike = True
         '
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(931, 415)
         Me.txtLessAmt.Name = "txtLessAmt"
@@ -508,13 +508,13 @@ Partial Class frmPOMedicineWholesale
         Me.txtLessAmt.StatusBarText.StatusBarText = Nothing
         Me.txtLessAmt.TabIndex = 8
         Me.txtLessAmt.Text = "0.00"
-        Me.txtLessAmt.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtLessAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.txtLessAmt.VfpLike = True
         '
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -527,7 +527,7 @@ Partial Class frmPOMedicineWholesale
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -550,10 +550,10 @@ Partial Class frmPOMedicineWholesale
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 448)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
@@ -562,7 +562,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtRoundOffAmt.StatusBarText.StatusBarText = Nothing
         Me.txtRoundOffAmt.TabIndex = 10
         Me.txtRoundOffAmt.Text = "0.00"
-        Me.txtRoundOffAmt.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtRoundOffAmt.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.txtRoundOffAmt.VfpLike = True
         '
         'Label11
@@ -578,10 +578,10 @@ Partial Class frmPOMedicineWholesale
         'txtNetAmount
         '
         Me.txtNetAmount.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNetAmount.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtNetAmount.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNetAmount.EntryNumber.DecimalLength = 2
         Me.txtNetAmount.EntryValidity.ShowErrorIcon = False
-        Me.txtNetAmount.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtNetAmount.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtNetAmount.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtNetAmount.Location = New System.Drawing.Point(932, 483)
         Me.txtNetAmount.Name = "txtNetAmount"
@@ -590,7 +590,7 @@ Partial Class frmPOMedicineWholesale
         Me.txtNetAmount.StatusBarText.StatusBarText = Nothing
         Me.txtNetAmount.TabIndex = 11
         Me.txtNetAmount.Text = "0.00"
-        Me.txtNetAmount.TextSelectionType.SelectionType = CType(1, HisabSys.TextSelectionType.eTextSelectTyp)
+        Me.txtNetAmount.TextSelectionType.SelectionType = HisabSys.TextSelectionType.eTextSelectTyp.Begenning
         Me.txtNetAmount.VfpLike = True
         '
         'dgvPurchaseOrder
@@ -676,7 +676,7 @@ Partial Class frmPOMedicineWholesale
         DGVPrinter3.PreviewDialog = Nothing
         DGVPrinter3.PreviewDialogIcon = Nothing
         DGVPrinter3.PreviewPages = HisabSys.ePreviewPages.OnePage
-        DGVPrinter3.PreviewZoom = CType(4, HisabSys.ePreviewZoom)
+        DGVPrinter3.PreviewZoom = HisabSys.ePreviewZoom.z100
         DGVPrinter3.PrintColumnHeaders = Nothing
         DGVPrinter3.PrinterName = Nothing
         DGVPrinter3.PrintFooter = True
@@ -746,7 +746,7 @@ Partial Class frmPOMedicineWholesale
         Me.BtnFill.FillColor.FillColor = System.Drawing.Color.Empty
         Me.BtnFill.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.BtnFill.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.BtnFill.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.BtnFill.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.BtnFill.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.BtnFill.ForeColor = System.Drawing.Color.Black
         Me.BtnFill.ImageIndex = 0
@@ -806,7 +806,7 @@ Partial Class frmPOMedicineWholesale
         Me.HisabForm.ImageMaxBox = CType(resources.GetObject("resource.ImageMaxBox"), System.Drawing.Image)
         Me.HisabForm.ImageMinBox = CType(resources.GetObject("resource.ImageMinBox"), System.Drawing.Image)
         Me.HisabForm.ImageRestoreBox = CType(resources.GetObject("resource.ImageRestoreBox"), System.Drawing.Image)
-        Me.HisabForm.StartPosition = CType(0, HisabSys.eFormPosition)
+        Me.HisabForm.StartPosition = HisabSys.eFormPosition.Center
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmPOMedicineWholesale"
         Me.Opacity = 1.0R

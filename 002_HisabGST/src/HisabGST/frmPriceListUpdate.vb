@@ -24,7 +24,7 @@ Public Class frmPriceListUpdate
             dt = DataMaster.oSQL.openQuery("select Items.hid as ItemID, Items.nm, Items.itemAlias,Items.packing, units.UnitName, PriceList.ItemID, PriceList.mrp, PriceList.rate1, PriceList.rate2, PriceList.rate3 from Items 
 left join units on items.unitID = units.hID
 left join PriceList on items.hID = PriceList.ItemID
-where Items.hid>20 and Items.is_ledger<2 order by nm", CType(5, eConnString), -100)
+where Items.hid>20 and Items.is_ledger<2 order by nm", eConnString.Bussiness, -100)
 
             With GridControl1
                 .DataSource = dt
@@ -80,8 +80,8 @@ where Items.hid>20 and Items.is_ledger<2 order by nm", CType(5, eConnString), -1
                     ' rate2, rate3.
                     sColumnValues = item("ItemID").ToString.Trim & "," & strMRP.ToString.Trim & "," & strRate1.ToString.Trim & "," & strRate2.ToString.Trim & "," & strRate3.ToString.Trim
 
-                    DataMaster.oSQL.Run.DeleteCommand(tableName, oLIB.GetExpr("ItemID", CInt(item("ItemID")), eDataType.Numeric), CType(5, eConnString))
-                    DataMaster.oSQL.Run.InsertCommand(tableName, sColumnNames, sColumnValues, CType(5, eConnString))
+                    DataMaster.oSQL.Run.DeleteCommand(tableName, oLIB.GetExpr("ItemID", CInt(item("ItemID")), eDataType.Numeric), eConnString.Bussiness)
+                    DataMaster.oSQL.Run.InsertCommand(tableName, sColumnNames, sColumnValues, eConnString.Bussiness)
                 Next
             End If
             MessageBox.Show("Completed Successfully")

@@ -89,7 +89,7 @@ Partial Class frmPurchaseReturn
         'dtJournalDt
         '
         Me.dtJournalDt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.dtJournalDt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.dtJournalDt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.dtJournalDt.CenturyBySystem = False
         Me.dtJournalDt.DefaultValue = New Date(2015, 3, 15, 0, 0, 0, 0)
         Me.dtJournalDt.EntryRange.DateMax = New Date(CType(0, Long))
@@ -110,7 +110,7 @@ Partial Class frmPurchaseReturn
         'txtVouNum
         '
         Me.txtVouNum.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVouNum.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtVouNum.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVouNum.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtVouNum.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtVouNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -134,7 +134,7 @@ Partial Class frmPurchaseReturn
         'txtNarration
         '
         Me.txtNarration.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtNarration.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtNarration.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtNarration.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtNarration.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtNarration.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -147,10 +147,10 @@ Partial Class frmPurchaseReturn
         'txtDrAmt
         '
         Me.txtDrAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtDrAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtDrAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtDrAmt.EntryNumber.DecimalLength = 2
         Me.txtDrAmt.EntryValidity.ShowErrorIcon = False
-        Me.txtDrAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtDrAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtDrAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtDrAmt.Location = New System.Drawing.Point(938, 8)
         Me.txtDrAmt.Name = "txtDrAmt"
@@ -172,7 +172,7 @@ Partial Class frmPurchaseReturn
         Me.cboCrAc.IsChangedByDesigner = True
         Me.cboCrAc.Location = New System.Drawing.Point(130, 44)
         Me.cboCrAc.Name = "cboCrAc"
-        Me.cboCrAc.NextKey = CType(2, HisabSys.eNextByTab)
+        Me.cboCrAc.NextKey = HisabSys.eNextByTab.Double
         Me.cboCrAc.Size = New System.Drawing.Size(422, 30)
         Me.cboCrAc.TabIndex = 2
         '
@@ -217,7 +217,7 @@ Partial Class frmPurchaseReturn
         Me.btnExit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnExit.FillColor.FillColorB = System.Drawing.Color.Orchid
         Me.btnExit.FillColor.FillColorC = System.Drawing.Color.Violet
-        Me.btnExit.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnExit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnExit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnExit.ForeColor = System.Drawing.Color.Black
         Me.btnExit.ImageIndex = 0
@@ -237,7 +237,7 @@ Partial Class frmPurchaseReturn
         Me.btnDelete.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnDelete.FillColor.FillColorB = System.Drawing.Color.Salmon
         Me.btnDelete.FillColor.FillColorC = System.Drawing.Color.Tomato
-        Me.btnDelete.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnDelete.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnDelete.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnDelete.ForeColor = System.Drawing.Color.Black
         Me.btnDelete.ImageIndex = 0
@@ -257,7 +257,7 @@ Partial Class frmPurchaseReturn
         Me.btnEdit.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnEdit.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.btnEdit.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.btnEdit.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnEdit.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnEdit.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnEdit.ForeColor = System.Drawing.Color.Black
         Me.btnEdit.ImageIndex = 0
@@ -277,7 +277,7 @@ Partial Class frmPurchaseReturn
         Me.btnAdd.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnAdd.FillColor.FillColorB = System.Drawing.Color.YellowGreen
         Me.btnAdd.FillColor.FillColorC = System.Drawing.Color.LimeGreen
-        Me.btnAdd.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnAdd.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnAdd.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnAdd.ForeColor = System.Drawing.Color.Black
         Me.btnAdd.ImageIndex = 0
@@ -297,7 +297,7 @@ Partial Class frmPurchaseReturn
         Me.btnPrint.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnPrint.FillColor.FillColorB = System.Drawing.Color.Silver
         Me.btnPrint.FillColor.FillColorC = System.Drawing.Color.RosyBrown
-        Me.btnPrint.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnPrint.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnPrint.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.btnPrint.ForeColor = System.Drawing.Color.Black
         Me.btnPrint.ImageIndex = 0
@@ -317,7 +317,7 @@ Partial Class frmPurchaseReturn
         Me.btnFind.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFind.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFind.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFind.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnFind.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFind.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFind.ForeColor = System.Drawing.Color.Black
         Me.btnFind.ImageIndex = 0
@@ -537,10 +537,10 @@ Partial Class frmPurchaseReturn
         'txtRoundOffAmt
         '
         Me.txtRoundOffAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtRoundOffAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtRoundOffAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtRoundOffAmt.Calculator.SupportOn = True
         Me.txtRoundOffAmt.EntryNumber.DecimalLength = 2
-        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtRoundOffAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtRoundOffAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtRoundOffAmt.Location = New System.Drawing.Point(932, 402)
         Me.txtRoundOffAmt.Name = "txtRoundOffAmt"
@@ -565,10 +565,10 @@ Partial Class frmPurchaseReturn
         'txtLessAmt
         '
         Me.txtLessAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtLessAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessAmt.Calculator.SupportOn = True
         Me.txtLessAmt.EntryNumber.DecimalLength = 2
-        Me.txtLessAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtLessAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtLessAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtLessAmt.Location = New System.Drawing.Point(932, 367)
         Me.txtLessAmt.Name = "txtLessAmt"
@@ -583,10 +583,10 @@ Partial Class frmPurchaseReturn
         'txtAddAmt
         '
         Me.txtAddAmt.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddAmt.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtAddAmt.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddAmt.Calculator.SupportOn = True
         Me.txtAddAmt.EntryNumber.DecimalLength = 2
-        Me.txtAddAmt.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtAddAmt.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtAddAmt.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtAddAmt.Location = New System.Drawing.Point(932, 332)
         Me.txtAddAmt.Name = "txtAddAmt"
@@ -601,7 +601,7 @@ Partial Class frmPurchaseReturn
         'txtAddDescription
         '
         Me.txtAddDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtAddDescription.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtAddDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtAddDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtAddDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtAddDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -614,7 +614,7 @@ Partial Class frmPurchaseReturn
         'txtLessDescription
         '
         Me.txtLessDescription.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtLessDescription.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtLessDescription.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtLessDescription.EntryRange.DateMax = New Date(CType(0, Long))
         Me.txtLessDescription.EntryRange.DateMin = New Date(CType(0, Long))
         Me.txtLessDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
@@ -647,10 +647,10 @@ Partial Class frmPurchaseReturn
         'txtGrossPurchase
         '
         Me.txtGrossPurchase.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtGrossPurchase.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtGrossPurchase.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtGrossPurchase.EntryNumber.DecimalLength = 2
         Me.txtGrossPurchase.EntryValidity.ShowErrorIcon = False
-        Me.txtGrossPurchase.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtGrossPurchase.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtGrossPurchase.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtGrossPurchase.Location = New System.Drawing.Point(932, 435)
         Me.txtGrossPurchase.Name = "txtGrossPurchase"
@@ -684,7 +684,7 @@ Partial Class frmPurchaseReturn
         Me.cmdDocuments.FillColor.FillColor = System.Drawing.Color.Empty
         Me.cmdDocuments.FillColor.FillColorB = System.Drawing.Color.LightSteelBlue
         Me.cmdDocuments.FillColor.FillColorC = System.Drawing.Color.RoyalBlue
-        Me.cmdDocuments.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.cmdDocuments.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.cmdDocuments.Font = New System.Drawing.Font("Arial", 12.0!)
         Me.cmdDocuments.ForeColor = System.Drawing.Color.Black
         Me.cmdDocuments.ImageIndex = 0
@@ -709,10 +709,10 @@ Partial Class frmPurchaseReturn
         'txtVAT
         '
         Me.txtVAT.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtVAT.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtVAT.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtVAT.EntryNumber.DecimalLength = 2
         Me.txtVAT.EntryValidity.ShowErrorIcon = False
-        Me.txtVAT.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtVAT.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtVAT.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtVAT.Location = New System.Drawing.Point(938, 44)
         Me.txtVAT.Name = "txtVAT"
@@ -758,7 +758,7 @@ Partial Class frmPurchaseReturn
         Me.btnFilter.FillColor.FillColor = System.Drawing.Color.Empty
         Me.btnFilter.FillColor.FillColorB = System.Drawing.Color.DarkOrange
         Me.btnFilter.FillColor.FillColorC = System.Drawing.Color.DarkGoldenrod
-        Me.btnFilter.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.btnFilter.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.btnFilter.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnFilter.ForeColor = System.Drawing.Color.Black
         Me.btnFilter.ImageIndex = 0
@@ -784,10 +784,10 @@ Partial Class frmPurchaseReturn
         'txtCess
         '
         Me.txtCess.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
-        Me.txtCess.Calculator.FillColor.FillType = CType(1, HisabSys.eFillType)
+        Me.txtCess.Calculator.FillColor.FillType = HisabSys.eFillType.GradientLinear
         Me.txtCess.EntryNumber.DecimalLength = 2
         Me.txtCess.EntryValidity.ShowErrorIcon = False
-        Me.txtCess.EntryValidity.ValidityTyp = CType(-4, HisabSys.eEntryValidity)
+        Me.txtCess.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtCess.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCess.Location = New System.Drawing.Point(598, 402)
         Me.txtCess.Name = "txtCess"

@@ -68,7 +68,7 @@ Namespace HisabGST
                 With cboMFG
                     ' Lists only active items with PrimaryLavelID 3 and is_ledger below 2, ordered
                     ' by name.
-                    .DataSource = (oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", CType(5, eConnString), -100))
+                    .DataSource = (oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", eConnString.Bussiness, -100))
 
                     .DisplayMember = "nm"
                     .ValueMember = "hID"
@@ -96,12 +96,12 @@ Namespace HisabGST
 
                 If cboMFG.SelectedIndex >= 0 Then
                     dt = oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID
-                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & CInt(cboMFG.SelectedValue).ToString, CType(5, eConnString), -100)
+                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE MasterItemHID = " & CInt(cboMFG.SelectedValue).ToString, eConnString.Bussiness, -100)
                 Else
                     ' WHERE 1 = 0 gives the same columns with no rows, so with no bundle chosen
                     ' the grid is bound to an empty table.
                     dt = oSQL.openQuery("SELECT ltrim(rtrim(items.nm)) as nm, CompositeItems.qty, CompositeItems.ChildItemHID
-                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE 1 = 0", CType(5, eConnString), -100)
+                                                                              FROM CompositeItems INNER JOIN items ON CompositeItems.ChildItemHID = items.hID WHERE 1 = 0", eConnString.Bussiness, -100)
 
                 End If
 
@@ -149,7 +149,7 @@ Namespace HisabGST
 
                             ' Shows Prate from the latest dr_side = 1 ledger entry for this batch
                             ' reference.
-                            Using dtItemLedger As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & ToSave(dtStk.Rows(0)("referance").ToString) & " AND itemID =" & CInt(rr("ChildItemHID")).ToString & " ORDER BY journal_dt DESC", CType(5, eConnString), -100)
+                            Using dtItemLedger As DataTable = oSQL.openQuery("SELECT TOP(1) * FROM ItemLedgerForSalePurchaseGrid WHERE  dr_side=1 AND referance = " & ToSave(dtStk.Rows(0)("referance").ToString) & " AND itemID =" & CInt(rr("ChildItemHID")).ToString & " ORDER BY journal_dt DESC", eConnString.Bussiness, -100)
                                 If dtItemLedger.Rows.Count > 0 Then
                                     MessageBox.Show(dtItemLedger.Rows(0)("Prate").ToString)
                                 End If
@@ -236,7 +236,7 @@ Namespace HisabGST
 
                 ' Save replaces every detail line of this journal, so saving twice does not
                 ' duplicate lines.
-                oSQL.Run.NonQuery("delete from PurchaseOrderDetails where journalGUID = " & ToSave(_myJournalGUID), CType(5, eConnString), -100)
+                oSQL.Run.NonQuery("delete from PurchaseOrderDetails where journalGUID = " & ToSave(_myJournalGUID), eConnString.Bussiness, -100)
 
                 If dgvSaleBundle.RowCount > 0 Then
                     For j As Integer = 0 To (dgvSaleBundle.RowCount() - 1)
@@ -256,7 +256,7 @@ Namespace HisabGST
 
                 ' Re-read from the table so the grid shows only what was stored, then disabled so
                 ' it cannot be edited after saving.
-                dgvSaleBundle.DataSource = oSQL.openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", CType(5, eConnString), -100)
+                dgvSaleBundle.DataSource = oSQL.openQuery("SELECT nm,billRate,'' as SALES,'' AS CLOSING,qty AS [ORDER],freeqty,GST,((billRate*qty)+(billRate*qty*GST*0.01)) AS AMOUNT,remarks,itemID from PurchaseOrderDetails WHERE journalGUID = " & ToSave(_myJournalGUID.ToString) & " ORDER BY hID", eConnString.Bussiness, -100)
                 dgvSaleBundle.Enabled = False
             Catch ex As Exception
                 HisabError.clsCommon.ShowError(ex)

@@ -289,7 +289,7 @@ Partial Class frmService
         Me.txtRate.DisabledColors.BackColor = System.Drawing.Color.White
         Me.txtRate.EntryNumber.DecimalLength = 1
         Me.txtRate.EntryValidity.ShowErrorIcon = false
-        Me.txtRate.EntryValidity.ValidityTyp = CType(-4,HisabSys.eEntryValidity)
+        Me.txtRate.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtRate.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.txtRate.Location = New System.Drawing.Point(199, 81)
         Me.txtRate.Name = "txtRate"
@@ -339,12 +339,12 @@ Partial Class frmService
         Me.txtCessPercent.Calculator.FillColor.FillColor = System.Drawing.Color.Empty
         Me.txtCessPercent.Calculator.FillColor.FillType = HisabSys.eFillType.Solid
         Me.txtCessPercent.EntryNumber.DecimalLength = 1
-        Me.txtCessPercent.EntryValidity.ValidityTyp = CType(-4,HisabSys.eEntryValidity)
+        Me.txtCessPercent.EntryValidity.ValidityTyp = HisabSys.eEntryValidity.NegativeNos
         Me.txtCessPercent.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!)
         Me.txtCessPercent.IsChangedByDesigner = true
         Me.txtCessPercent.Location = New System.Drawing.Point(198, 187)
         Me.txtCessPercent.Name = "txtCessPercent"
-        Me.txtCessPercent.NextKey = CType(1,HisabSys.eNextByTab)
+        Me.txtCessPercent.NextKey = HisabSys.eNextByTab.Single
         Me.txtCessPercent.Size = New System.Drawing.Size(104, 29)
         Me.txtCessPercent.StatusBarText.StatusBarText = Nothing
         Me.txtCessPercent.TabIndex = 5

@@ -106,7 +106,7 @@ Partial Public Class WIN
                     ' MRP: 2 free units at MRP 50 add 100. COUNT(ItemID) counts only lines with a
                     ' non-null ItemID.
                     Dim sqlGetDisc As String = "SELECT COUNT(ItemID) as totCount,SUM(mrpall*totqty) as totMRP,SUM(NetAmt) as totAmount,SUM(billRate*qty) as totTrade,SUM(EDamt*qty) as totED,SUM(mrpall*freeqty) as totFree,SUM(TaxAmt) as totTax FROM itemtran WHERE journalID = " & journalID.ToString
-                    Using r = oSQL.Run.Reader(sqlGetDisc, CType(5, eConnString))
+                    Using r = oSQL.Run.Reader(sqlGetDisc, eConnString.Bussiness)
                         If r.HasRows Then
                             ' The aggregate has no GROUP BY, so at most one row is read.
                             While r.Read
@@ -445,18 +445,18 @@ Partial Public Class WIN
                 .Cols(11).Font = fontTitleBold
             End With
             With tblColHead
-                .Cols(0).CellBorder = CType(5, eCellBorder)
-                .Cols(1).CellBorder = CType(5, eCellBorder)
-                .Cols(2).CellBorder = CType(5, eCellBorder)
-                .Cols(3).CellBorder = CType(5, eCellBorder)
-                .Cols(4).CellBorder = CType(5, eCellBorder)
-                .Cols(5).CellBorder = CType(5, eCellBorder)
-                .Cols(6).CellBorder = CType(5, eCellBorder)
-                .Cols(7).CellBorder = CType(5, eCellBorder)
-                .Cols(8).CellBorder = CType(5, eCellBorder)
-                .Cols(9).CellBorder = CType(5, eCellBorder)
-                .Cols(10).CellBorder = CType(5, eCellBorder)
-                .Cols(11).CellBorder = CType(5, eCellBorder)
+                .Cols(0).CellBorder = eCellBorder.TopBottom
+                .Cols(1).CellBorder = eCellBorder.TopBottom
+                .Cols(2).CellBorder = eCellBorder.TopBottom
+                .Cols(3).CellBorder = eCellBorder.TopBottom
+                .Cols(4).CellBorder = eCellBorder.TopBottom
+                .Cols(5).CellBorder = eCellBorder.TopBottom
+                .Cols(6).CellBorder = eCellBorder.TopBottom
+                .Cols(7).CellBorder = eCellBorder.TopBottom
+                .Cols(8).CellBorder = eCellBorder.TopBottom
+                .Cols(9).CellBorder = eCellBorder.TopBottom
+                .Cols(10).CellBorder = eCellBorder.TopBottom
+                .Cols(11).CellBorder = eCellBorder.TopBottom
             End With
             .ToTable(tblColHead, 0)
 
@@ -935,10 +935,10 @@ Partial Public Class WIN
             If ModuleMain1.oOPTION1.PrintBalanceOnBill = True Then
 
                 TotBal = 0
-                TotBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, CType(5, eConnString))
+                TotBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                 If IsDBNull(TotBal) Then
                 ElseIf TotBal <> 0 Then
-                    TotBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, CType(5, eConnString))
+                    TotBal = oSQL.Run.GetValue("select NetBalance from AccLedgerList where hID = " + BsMaster.Current("CrAccID").ToString, eConnString.Bussiness)
                 Else
                     TotBal = 0
                 End If
@@ -1021,12 +1021,12 @@ Partial Public Class WIN
             With tdBOTLine
 
                 Dim UserID As Integer = 0
-                UserID = oSQL.Run.GetValue("Select create_user From journal where hID = " & journalID.ToString, CType(5, eConnString))
+                UserID = oSQL.Run.GetValue("Select create_user From journal where hID = " & journalID.ToString, eConnString.Bussiness)
                 Dim CreateTime As DateTime = Now
-                CreateTime = oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, CType(5, eConnString))
+                CreateTime = oSQL.Run.GetValue("Select createTime From journal where hID = " & journalID.ToString, eConnString.Bussiness)
                 Dim Username As String = ""
 
-                Username = oSQL.Run.GetValue("Select user_name From usr where user_id = " & UserID.ToString, CType(3, eConnString))
+                Username = oSQL.Run.GetValue("Select user_name From usr where user_id = " & UserID.ToString, eConnString.MasterOrLogin)
 
                 ' Bill remarks from the options take precedence over both the last-payment text
                 ' and the creation time.
