@@ -308,7 +308,7 @@ Partial Public Class GaldatecMedicineRetailGST
                         If docid > 0 Then
                             Dim sqlq As New sUpdateSQL
                             sqlq.TABLEc = "item_discount"
-                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.Numeric)
+                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text, eDataType.Numeric)
                             sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString & " AND ItemID = " & obs1.Current("hID").ToString
                             Try
 
@@ -351,7 +351,7 @@ Partial Public Class GaldatecMedicineRetailGST
                         If docid > 0 Then
                             Dim sqlq As New sUpdateSQL
                             sqlq.TABLEc = "mfg_discount"
-                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.Numeric)
+                            sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text, eDataType.Numeric)
                             sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString & " AND mfgID = " & mfgid.ToString
                             Try
 
@@ -385,7 +385,7 @@ Partial Public Class GaldatecMedicineRetailGST
                     If docid > 0 Then
                         Dim sqlq As New sUpdateSQL
                         sqlq.TABLEc = "trade_discount"
-                        sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", CStr(txtTDiscPer.Text.ToString), eDataType.Numeric)
+                        sqlq.SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text, eDataType.Numeric)
                         sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString
 
                         Try
@@ -440,7 +440,7 @@ Partial Public Class GaldatecMedicineRetailGST
                         If docid > 0 Then
                             Dim sqlq As New sUpdateSQL
                             sqlq.TABLEc = "item_discount"
-                            sqlq.SETc = oLIB.GetExpr("idiscPercent", CStr(txtIDiscPer.Text.ToString), eDataType.Numeric)
+                            sqlq.SETc = oLIB.GetExpr("idiscPercent", txtIDiscPer.Text, eDataType.Numeric)
                             sqlq.WHEREc = "customerid= " & Me._myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString
                             Try
 

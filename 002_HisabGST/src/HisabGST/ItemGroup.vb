@@ -85,7 +85,7 @@ Public Class ItemGroup
             Dim fldList As String = "itemGUID,nm,underGroupGUID,is_ledger,is_item_add,PrimaryLavelID,create_user,CreateTime"
             strhGUID = GUIDs.GUID
             Dim PrimaryLavelID As Integer = oSQL.Run.GetValue("SELECT PrimaryLavelID FROM items WHERE itemGUID = " & oLIB.Strings.ToSave(CStr(cboUnderGroup.SelectedValue)))
-            Dim valList As String = oLIB.Strings.ToSave(strhGUID) & "," & oLIB.Strings.ToSave(txtNM.Text.Trim.ToString) & "," & oLIB.Strings.ToSave(CStr(cboUnderGroup.SelectedValue)) & "," & oLIB.Strings.ToSave("2") & "," & oLIB.Strings.ToSave(CStr(cboYesNo.SelectedIndex)) & "," & PrimaryLavelID.ToString & "," & oLIB.Strings.ToSave(oLIB.update_by) & "," & oLIB.update_time(eDataBaseTyp.SQLServer)
+            Dim valList As String = oLIB.Strings.ToSave(strhGUID) & "," & oLIB.Strings.ToSave(txtNM.Text.Trim) & "," & oLIB.Strings.ToSave(CStr(cboUnderGroup.SelectedValue)) & "," & oLIB.Strings.ToSave("2") & "," & oLIB.Strings.ToSave(CStr(cboYesNo.SelectedIndex)) & "," & PrimaryLavelID.ToString & "," & oLIB.Strings.ToSave(oLIB.update_by) & "," & oLIB.update_time(eDataBaseTyp.SQLServer)
 
             oSQL.Run.InsertCommand(tblName, fldList, valList)
 

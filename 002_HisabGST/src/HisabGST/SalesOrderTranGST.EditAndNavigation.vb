@@ -40,8 +40,8 @@ Namespace HisabGST
                 ' the item of the line.
                 Dim oLedgerID As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@ItemID", System.Data.SqlDbType.Int, obs.Current("ItemID"), ParameterDirection.Input)
                 Dim oBarcodeID As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@barcodeID", System.Data.SqlDbType.NVarChar, "", ParameterDirection.Input)
-                Dim oBatch As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@batch", System.Data.SqlDbType.NVarChar, CType(txtBatch, TextBox).Text.ToString, ParameterDirection.Input)
-                Dim oMyBatch As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@mybatch", System.Data.SqlDbType.VarChar, CType(txtMyBatch, TextBox).Text.ToString, ParameterDirection.Input)
+                Dim oBatch As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@batch", System.Data.SqlDbType.NVarChar, txtBatch.Text, ParameterDirection.Input)
+                Dim oMyBatch As SqlClient.SqlParameter = oSQL.Paramertic.MkParam("@mybatch", System.Data.SqlDbType.VarChar, txtMyBatch.Text, ParameterDirection.Input)
                 Dim oexpdt As SqlClient.SqlParameter
                 ' An empty expiry date is sent as SQL NULL rather than as a date.
                 If dtExpDt.IsEmpty = True Then

@@ -120,16 +120,16 @@ Public Class StockTransfer
             ' Checks run in order and stop at the first failure, which shows a message and focuses
             ' the offending field. From is reported as the Dr account and To as the Cr account.
             If (oLIB.isNullDate(dtJournalDt.Value)) Then
-                Msg.Show("Date Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
+                Msg.Show("Date Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : dtJournalDt.Focus()
             ElseIf cboTransferFrom.SelectedIndex = -1 Then
-                Msg.Show("Dr A/C Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
+                Msg.Show("Dr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : cboTransferFrom.Focus()
             ElseIf cboTransferTo.SelectedIndex = -1 Then
-                Msg.Show("Cr A/C Blank", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
+                Msg.Show("Cr A/C Blank", Me.Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : cboTransferTo.Focus()
             ElseIf dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
-                Msg.Show("Date beyond limit", CType(Me, Form).Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
+                Msg.Show("Date beyond limit", Me.Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : dtJournalDt.Focus()
             Else
                 OK_Save = True

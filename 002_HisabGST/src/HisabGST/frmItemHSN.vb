@@ -75,7 +75,7 @@ Public Class frmItemHSN
                     Dim intCnt As Integer = DataMaster.oSQL.Run.GetCount("ItemHSN",
                                                           "hsn",
                                                           eConnString.BussinessOrData,
-                                                          "hsn= " & CStr(dr("NewHSN").ToString.Trim.ToSave))
+                                                          "hsn= " & dr("NewHSN").ToString.Trim.ToSave)
                     If intCnt > 0 Then
                         oSQLu.TABLEc = "ItemHSN"
                         oSQLu.SETc = GetExpr("description", dr("nm").ToString.Trim) & "," & GetExpr("gstpercent", If(IsDBNull(dr("TaxPercent")), "NULL", dr("TaxPercent").ToString.Trim), eDataType.Numeric)

@@ -71,14 +71,14 @@ Partial Public Class frmSalesOrder
             With cboRoute
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                CType(cboRoute, ComboBox).DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
+                cboRoute.DataSource = oSQL.openQuery("select nm,hID from ListMaster WHERE underGroupID=2 ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
 
             With cboCostCentre
                 .DisplayMember = "nm"
                 .ValueMember = "hID"
-                CType(cboCostCentre, ComboBox).DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData, -100)
+                cboCostCentre.DataSource = oSQL.openQuery("select nm, hID, PrimaryLavelID from CostCentre ORDER BY nm", eConnString.BussinessOrData, -100)
                 .SelectedIndex = -1
             End With
 

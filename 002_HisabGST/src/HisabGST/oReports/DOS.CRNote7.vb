@@ -63,9 +63,9 @@ Partial Public Class DOS
 		CustSTIn = ""
 		Dim CustDl As Object = Nothing
 		If BsMaster IsNot Nothing AndAlso BsMaster.Count > 0 Then
-			CustomerAddress = CStr(DataMaster.oSQL.Run.GetValue("SELECT nm FROM acclist WHERE accGUID = " & CStr(BsMaster.Current("CrAccGUID").ToString).ToSave))
-			CustSTIn = CStr(DataMaster.oSQL.Run.GetValue("SELECT identifier FROM acclist WHERE accGUID = " & CStr(BsMaster.Current("CrAccGUID").ToString).ToSave))
-			CustDl = DataMaster.oSQL.Run.GetValue("SELECT t4 FROM accDetails WHERE accGUID = " & CStr(BsMaster.Current("CrAccGUID").ToString).ToSave)
+			CustomerAddress = CStr(DataMaster.oSQL.Run.GetValue("SELECT nm FROM acclist WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave))
+			CustSTIn = CStr(DataMaster.oSQL.Run.GetValue("SELECT identifier FROM acclist WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave))
+			CustDl = DataMaster.oSQL.Run.GetValue("SELECT t4 FROM accDetails WHERE accGUID = " & BsMaster.Current("CrAccGUID").ToString.ToSave)
 		End If
 		If (CustDl IsNot Nothing) Then
 			If Len(CustDl.ToString) > 0 Then

@@ -441,18 +441,18 @@ Partial Public Class WIN
 
             End With
             With t_spaceRowClone
-                .Cols.Item(0).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(1).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(2).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(3).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(4).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(5).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(6).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(7).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(8).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(9).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(10).CellBorder = CType(eCellBorder.Grid, eCellBorder)
-                .Cols.Item(11).CellBorder = CType(eCellBorder.Grid, eCellBorder)
+                .Cols.Item(0).CellBorder = eCellBorder.Grid
+                .Cols.Item(1).CellBorder = eCellBorder.Grid
+                .Cols.Item(2).CellBorder = eCellBorder.Grid
+                .Cols.Item(3).CellBorder = eCellBorder.Grid
+                .Cols.Item(4).CellBorder = eCellBorder.Grid
+                .Cols.Item(5).CellBorder = eCellBorder.Grid
+                .Cols.Item(6).CellBorder = eCellBorder.Grid
+                .Cols.Item(7).CellBorder = eCellBorder.Grid
+                .Cols.Item(8).CellBorder = eCellBorder.Grid
+                .Cols.Item(9).CellBorder = eCellBorder.Grid
+                .Cols.Item(10).CellBorder = eCellBorder.Grid
+                .Cols.Item(11).CellBorder = eCellBorder.Grid
             End With
             .ToTable(t_spaceRowClone, 0)
             .ToRepeat(t_HeadBar)
@@ -699,15 +699,15 @@ Partial Public Class WIN
                 .Cols.Add(t_Summary7)
             End With
             With t_SummaryStripe1
-                .Cols.Item(0).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(1).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(2).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(3).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(4).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(5).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(6).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(7).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
-                .Cols.Item(8).CellBorder = CType(eCellBorder.Bottom, eCellBorder)
+                .Cols.Item(0).CellBorder = eCellBorder.Bottom
+                .Cols.Item(1).CellBorder = eCellBorder.Bottom
+                .Cols.Item(2).CellBorder = eCellBorder.Bottom
+                .Cols.Item(3).CellBorder = eCellBorder.Bottom
+                .Cols.Item(4).CellBorder = eCellBorder.Bottom
+                .Cols.Item(5).CellBorder = eCellBorder.Bottom
+                .Cols.Item(6).CellBorder = eCellBorder.Bottom
+                .Cols.Item(7).CellBorder = eCellBorder.Bottom
+                .Cols.Item(8).CellBorder = eCellBorder.Bottom
             End With
             'FILL DATA
             t_Summary1.Text = .GetCasing("Tot Items", eStrngCase.ProperSentence)
@@ -743,14 +743,14 @@ Partial Public Class WIN
             End With
 
             With t_SummaryStripe2
-                .Cols.Item(0).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(1).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(2).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(3).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(4).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(5).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(6).CellBorder = CType(eCellBorder.None, eCellBorder)
-                .Cols.Item(7).CellBorder = CType(eCellBorder.None, eCellBorder)
+                .Cols.Item(0).CellBorder = eCellBorder.None
+                .Cols.Item(1).CellBorder = eCellBorder.None
+                .Cols.Item(2).CellBorder = eCellBorder.None
+                .Cols.Item(3).CellBorder = eCellBorder.None
+                .Cols.Item(4).CellBorder = eCellBorder.None
+                .Cols.Item(5).CellBorder = eCellBorder.None
+                .Cols.Item(6).CellBorder = eCellBorder.None
+                .Cols.Item(7).CellBorder = eCellBorder.None
             End With
             t_Summary1.Text = .FormatDec(ItmCount, 0)
             t_Summary1.Color = Color.Black
