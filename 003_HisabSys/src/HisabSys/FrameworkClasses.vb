@@ -233,19 +233,19 @@ Public Class AdjustRect
           oPath = GetRoundedRectPath(rectF, corners)
 
         Case ZENVAREX.eShape.TriangleUp
-          poly = New PointF() {New PointF(CType(rectF.X + rectF.Width / 2, Single), CType(rectF.Y, Single)), New PointF(CType(rectF.X + rectF.Width, Single), rectF.Y + rectF.Height), New PointF(CType(rectF.X, Single), rectF.Y + rectF.Height)}
+          poly = New PointF() {New PointF(rectF.X + rectF.Width / 2, rectF.Y), New PointF(rectF.X + rectF.Width, rectF.Y + rectF.Height), New PointF(rectF.X, rectF.Y + rectF.Height)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleDown
-          poly = New PointF() {New PointF(CType(rectF.X, Single), rectF.Y), New PointF(CType(rectF.X + rectF.Width / 2, Single), rectF.Y + rectF.Height), New PointF(CType(rectF.X + rectF.Width, Single), rectF.Y)}
+          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.X + rectF.Width / 2, rectF.Y + rectF.Height), New PointF(rectF.X + rectF.Width, rectF.Y)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleLeft
-          poly = New PointF() {New PointF(CType(rectF.X, Single), CType(rectF.Y + rectF.Height / 2, Single)), New PointF(CType(rectF.X + rectF.Width, Single), CType(rectF.Y, Single)), New PointF(CType(rectF.X + rectF.Width, Single), CType(rectF.Y + rectF.Height, Single))}
+          poly = New PointF() {New PointF(rectF.X, rectF.Y + rectF.Height / 2), New PointF(rectF.X + rectF.Width, rectF.Y), New PointF(rectF.X + rectF.Width, rectF.Y + rectF.Height)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleRight
-          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.X + rectF.Width, CType(rectF.Y + rectF.Height / 2, Single)), New PointF(CType(rectF.X, Single), rectF.Y + rectF.Height)}
+          poly = New PointF() {New PointF(rectF.X, rectF.Y), New PointF(rectF.X + rectF.Width, rectF.Y + rectF.Height / 2), New PointF(rectF.X, rectF.Y + rectF.Height)}
           Call .AddPolygon(poly)
 
         Case ZENVAREX.eShape.TriangleBottomLeft

@@ -111,8 +111,7 @@ Public NotInheritable Class Images
                 Dim ms As New IO.MemoryStream()
                 fs.CopyTo(ms)
                 ms.Position = 0
-                Dim img As Image = Bitmap.FromStream(ms)
-                Return img
+                Return Bitmap.FromStream(ms)
             End Using
         Else
             Return Nothing
@@ -586,8 +585,7 @@ Public NotInheritable Class Images
         ' saved as PNG.
         myImg.Save(ms, If(myImg.RawFormat.Guid = Imaging.ImageFormat.MemoryBmp.Guid, Imaging.ImageFormat.Png, myImg.RawFormat))
         ' ToArray returns only the encoded bytes written to the stream.
-        Dim bImg As Byte() = ms.ToArray()
-        Return bImg
+        Return ms.ToArray()
     End Function
 
     Public Shared Function GetMyParent(ByVal c As Control) As Bitmap

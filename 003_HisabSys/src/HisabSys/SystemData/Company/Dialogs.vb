@@ -33,7 +33,7 @@ Public NotInheritable Class Dialogs
                 If rsDr.HasRows Then
                     While rsDr.Read
                         sCoCode = rsDr(Master.IdField).ToString.Trim()
-                        If Not Status.chkCoDataFilePresent(CStr(sCoCode)) Then
+                        If Not Status.chkCoDataFilePresent(sCoCode) Then
                             ' Empty codes are skipped, so a row with a blank code is never deleted
                             ' or listed.
                             If sCoCode.Length > 0 Then
@@ -102,7 +102,7 @@ Public NotInheritable Class Dialogs
                         sCoCode = rsDr(Master.IdField).ToString.Trim()
                         ' A row is acted on only when both the server database is missing and the
                         ' data file check fails.
-                        If Not Status.chkCoDataFilePresent(CStr(sCoCode)) Then
+                        If Not Status.chkCoDataFilePresent(sCoCode) Then
                             If sCoCode.Length > 0 Then
                                 Try
                                     If Options.RemoveInvalidCompaniesFromList Then
