@@ -426,7 +426,7 @@ ORDER BY journal.voucher_no"
     Private Sub CreateDataFile(JournalIdS As String)
 
         Dim CommandString As String = ""
-        Dim CommandInditat As String = ""
+        Dim CommandWhere As String = ""
         Dim CommandSTcd As String = ""
 
         obsGSTinfo.DataSource = DataMaster.oSQL.openQuery("select * from GSTinfo", -100)
@@ -443,19 +443,19 @@ ORDER BY journal.voucher_no"
             If CboTransactionType.SelectedIndex = 0 Then
                 ' Sales filter on the line's JournalID and returns on ItemTranSummary.JournalID;
                 ' the join makes the two equal.
-                CommandInditat = "ItemLedgerForSaleBillPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15 and ItemLedgerForSaleBillPrint.JournalID in(" & JournalIdS.ToString.Trim & ")"
+                CommandWhere = "ItemLedgerForSaleBillPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15 and ItemLedgerForSaleBillPrint.JournalID in(" & JournalIdS.ToString.Trim & ")"
             ElseIf CboTransactionType.SelectedIndex = 1 Then
-                CommandInditat = "ItemLedgerForSaleReturnPrint.is_memo = 0 and ItemLedgerForSaleReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15 and ItemTranSummary.JournalID in(" & JournalIdS.ToString.Trim & ")"
+                CommandWhere = "ItemLedgerForSaleReturnPrint.is_memo = 0 and ItemLedgerForSaleReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15 and ItemTranSummary.JournalID in(" & JournalIdS.ToString.Trim & ")"
             ElseIf CboTransactionType.SelectedIndex = 2 Then
-                CommandInditat = "ItemLedgerForPurchaseReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15 and ItemTranSummary.JournalID in(" & JournalIdS.ToString.Trim & ")"
+                CommandWhere = "ItemLedgerForPurchaseReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15 and ItemTranSummary.JournalID in(" & JournalIdS.ToString.Trim & ")"
             End If
         Else
             If CboTransactionType.SelectedIndex = 0 Then
-                CommandInditat = "ItemLedgerForSaleBillPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15"
+                CommandWhere = "ItemLedgerForSaleBillPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15"
             ElseIf CboTransactionType.SelectedIndex = 1 Then
-                CommandInditat = "ItemLedgerForSaleReturnPrint.is_memo = 0 and ItemLedgerForSaleReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15"
+                CommandWhere = "ItemLedgerForSaleReturnPrint.is_memo = 0 and ItemLedgerForSaleReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15"
             ElseIf CboTransactionType.SelectedIndex = 2 Then
-                CommandInditat = "ItemLedgerForPurchaseReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15"
+                CommandWhere = "ItemLedgerForPurchaseReturnPrint.journal_dt = " & oLIB.Strings.ToSave(TxtBoxDtFrom.Value.ToLongDateString) & " and len(acclist.GSTN)=15"
             End If
         End If
 
@@ -519,7 +519,7 @@ ORDER BY journal.voucher_no"
                             GROUP BY JournalID
                             ) ItemTranSummary on ItemTranSummary.JournalID=ItemLedgerForSaleBillPrint.JournalID
                             inner join Sales on Sales.voucher_id=ItemLedgerForSaleBillPrint.voucher_id
-                            where " & CommandInditat & " ORDER BY journal.voucher_no"
+                            where " & CommandWhere & " ORDER BY journal.voucher_no"
         ElseIf CboTransactionType.SelectedIndex = 1 Then
             ' Memo entries are left out (is_memo = 0) and lines are labelled 'Credit Note'. [11]
             ' is fixed text while [14], [16] and [32] take the state name. [67] negates LessAmt
@@ -569,7 +569,7 @@ ORDER BY journal.voucher_no"
                             GROUP BY JournalID
                             ) ItemTranSummary on ItemTranSummary.JournalID=ItemLedgerForSaleReturnPrint.JournalID
                             inner join SalesReturn on SalesReturn.voucher_id=ItemLedgerForSaleReturnPrint.voucher_id
-                            where " & CommandInditat & " ORDER BY journal.voucher_no"
+                            where " & CommandWhere & " ORDER BY journal.voucher_no"
         ElseIf CboTransactionType.SelectedIndex = 2 Then
 
             ' Same layout as the sale return query, labelled 'Debit Note' and joined to
@@ -619,7 +619,7 @@ ORDER BY journal.voucher_no"
                             GROUP BY JournalID
                             ) ItemTranSummary on ItemTranSummary.JournalID=ItemLedgerForPurchaseReturnPrint.JournalID
                             inner join PurchaseReturn on PurchaseReturn.voucher_id=ItemLedgerForPurchaseReturnPrint.voucher_id
-                            where " & CommandInditat & " ORDER BY journal.voucher_no"
+                            where " & CommandWhere & " ORDER BY journal.voucher_no"
         End If
 
         ' Replacing the DataSource resets obs to the first row of the new result.

@@ -170,10 +170,10 @@ Partial Public Class GaldatecGeneralTradingGST
 					Dim qCess = oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 					If qCess IsNot Nothing Then
 						If qCess = True Then
-							Dim myachar As Decimal = 0
+							Dim GrossAmt As Decimal = 0
 							If txtMrpAll.Value > 0 Then
-								myachar = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtQty.Value)
-								txtCessAmt.Text = ((txtCessPercent.Value * myachar) * 0.01)
+								GrossAmt = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtQty.Value)
+								txtCessAmt.Text = ((txtCessPercent.Value * GrossAmt) * 0.01)
 							End If
 						Else
 							txtCessAmt.Text = (txtCessPercent.Value * TxtTaxableAmt.Value) * 0.01
@@ -189,10 +189,10 @@ Partial Public Class GaldatecGeneralTradingGST
                 ' other non-blank basis charges a percent of the bill amount. A blank basis leaves
                 ' the previous amount.
                 If txtAddlCessRt.Value > 0 Then
-                    Dim qocess = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim oCessType = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
-                    If qocess.ToString.Trim <> "" Then
-                        If qocess.ToString.Trim = "Per Main Unit" Or qocess = "Per Alt Unit" Then
+                    If oCessType.ToString.Trim <> "" Then
+                        If oCessType.ToString.Trim = "Per Main Unit" Or oCessType = "Per Alt Unit" Then
                             txtAddlCessAmt.Text = (txtAddlCessRt.Value * txtQty.Value)
                         Else
                             txtAddlCessAmt.Text = (txtAddlCessRt.Value * txtBillAmount.Value) * 0.01

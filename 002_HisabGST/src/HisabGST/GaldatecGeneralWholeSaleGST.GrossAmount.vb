@@ -170,13 +170,13 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     ' When YN1 is true, cess is charged on MRP per unit times billed qty, with
                     ' free qty left out. For example, MRP 120, ratio 12, qty 5 and 10% cess give
                     ' 5. Otherwise cess is charged on the taxable amount.
-                    Dim bnNeettt As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
-                    If bnNeettt IsNot Nothing AndAlso bnNeettt = True Then
-                        Dim bnTTejjjssss As Decimal
-                        bnTTejjjssss = 0
+                    Dim oYN As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    If oYN IsNot Nothing AndAlso oYN = True Then
+                        Dim GrossAmt As Decimal
+                        GrossAmt = 0
                         If txtMrpAll.Value > 0 Then
-                            bnTTejjjssss = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtQty.Value)
-                            txtCessAmt.Text = (Convert.ToDouble(txtCessPercent.Value * (bnTTejjjssss))) * 0.01
+                            GrossAmt = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtQty.Value)
+                            txtCessAmt.Text = (Convert.ToDouble(txtCessPercent.Value * (GrossAmt))) * 0.01
                         End If
 
                     Else
@@ -190,9 +190,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     ' When itemcode holds "Per Main Unit" or "Per Alt Unit", the additional cess
                     ' is a fixed amount per billed unit. Any other text makes it a percent of the
                     ' bill amount. A blank itemcode leaves the amount as it was.
-                    Dim bntejaibey As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
-                    If bntejaibey.ToString.Trim <> "" Then
-                        If bntejaibey.ToString.Trim = "Per Main Unit" Or bntejaibey = "Per Alt Unit" Then
+                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    If oCessType.ToString.Trim <> "" Then
+                        If oCessType.ToString.Trim = "Per Main Unit" Or oCessType = "Per Alt Unit" Then
                             txtAddlCessAmt.Text = (txtAddlCessRt.Value * txtQty.Value)
                         Else
                             txtAddlCessAmt.Text = (Convert.ToDouble(txtAddlCessRt.Value * txtBillAmount.Value)) * 0.01
@@ -267,19 +267,19 @@ Partial Public Class GaldatecGeneralWholeSaleGST
 
 
     Private Sub btnItem_Click1(sender As Object, e As EventArgs) Handles btnItem.Click
-        Dim AAnnChutiyaItemid As Integer = 0
+        Dim lnItemid As Integer = 0
 
         ' An item id of 0 opens the item master with nothing preselected.
         If obs.Count > 0 Then
-            AAnnChutiyaItemid = obs.Current("itemID")
-        Else : AAnnChutiyaItemid = 0
+            lnItemid = obs.Current("itemID")
+        Else : lnItemid = 0
         End If
 
         Try
 
             Dim oItemForm As New frmItems1
-            If AAnnChutiyaItemid > 0 Then
-                oItemForm.myItemid = AAnnChutiyaItemid
+            If lnItemid > 0 Then
+                oItemForm.myItemid = lnItemid
             End If
             Call oItemForm.ShowDialog()
             Call oItemForm.Dispose()
@@ -305,9 +305,9 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                     Case 1
                     Case 2
                         'With_Item.TRADE_DISCOUNT
-                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
-                        If STPTE IsNot Nothing Then
-                            If STPTE > 0 Then
+                        Dim RecCount As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM item_discount WHERE customerid= " & _myCustomerID.ToString & " AND itemID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                        If RecCount IsNot Nothing Then
+                            If RecCount > 0 Then
                                 Dim oChartREC As New sUpdateSQL
                                 With oChartREC
                                     .TABLEc = "item_discount"
@@ -340,17 +340,17 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                         End If
                     Case 3
                         'With_Mfg.TRADE_DISCOUNT
-                        Dim OIOITEEJKUIKTEJ As Integer = 0
-                        OIOITEEJKUIKTEJ = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                        Dim iMfgID As Integer = 0
+                        iMfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
-                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & OIOITEEJKUIKTEJ.ToString, eConnString.BussinessOrData)
-                        If STPTE IsNot Nothing Then
-                            If STPTE > 0 Then
+                        Dim RecCount As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM mfg_discount WHERE customerid= " & _myCustomerID.ToString & " AND mfgID = " & iMfgID.ToString, eConnString.BussinessOrData)
+                        If RecCount IsNot Nothing Then
+                            If RecCount > 0 Then
                                 Dim oChartREC As New sUpdateSQL
                                 With oChartREC
                                     .TABLEc = "mfg_discount"
                                     .SETc = oLIB.GetExpr("TradeDiscPercent", txtTDiscPer.Text.ToString, eDataType.Numeric)
-                                    .WHEREc = "customerid= " & _myCustomerID.ToString & " AND mfgID = " & OIOITEEJKUIKTEJ.ToString
+                                    .WHEREc = "customerid= " & _myCustomerID.ToString & " AND mfgID = " & iMfgID.ToString
                                 End With
                                 Try
                                     Call DataMaster.oSQL.Run.UpdateCommand(oChartREC.GetSql)
@@ -362,7 +362,7 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                             Else
                                 Dim TABLEc As String = "mfg_discount"
                                 Dim COLUMNc As String = "customerid,mfgID,TradeDiscPercent"
-                                Dim VALUEc As String = _myCustomerID.ToString & "," & OIOITEEJKUIKTEJ.ToString & "," & txtTDiscPer.Text.ToString
+                                Dim VALUEc As String = _myCustomerID.ToString & "," & iMfgID.ToString & "," & txtTDiscPer.Text.ToString
                                 Try
                                     Call DataMaster.oSQL.Run.InsertCommand(TABLEc, COLUMNc, VALUEc, eConnString.BussinessOrData)
                                 Catch ex As Exception
@@ -374,8 +374,8 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                         End If
                     Case 4
                         'With_CS_Trade_Disc_PER100.TRADE_DISCOUNT
-                        Dim STPTE As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
-                        If STPTE > 0 Then
+                        Dim RecCount As Object = DataMaster.oSQL.Run.GetValue("SELECT count(customerid) FROM trade_discount WHERE customerid= " & _myCustomerID.ToString, eConnString.BussinessOrData)
+                        If RecCount > 0 Then
                             Dim oChartREC As New sUpdateSQL
                             With oChartREC
                                 .TABLEc = "trade_discount"

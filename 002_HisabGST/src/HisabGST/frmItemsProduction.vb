@@ -861,10 +861,10 @@ Public Class frmItemsProduction
                     returnDisc = tmpDisc
                 Else
                     'mfg discount not set so try to see vendor_discount
-                    Dim exvendist As Object
-                    exvendist = Run.GetValue("SELECT count(vendorid) FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.BussinessOrData)
-                    If exvendist IsNot Nothing Then
-                        If exvendist > 0 Then
+                    Dim vendorDiscCount As Object
+                    vendorDiscCount = Run.GetValue("SELECT count(vendorid) FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.BussinessOrData)
+                    If vendorDiscCount IsNot Nothing Then
+                        If vendorDiscCount > 0 Then
                             tmpDisc = Run.GetValue("SELECT TradeDiscPercent FROM trade_discount WHERE vendorid= " & myVendorID.ToString(), eConnString.BussinessOrData)
                             returnDisc = tmpDisc
                         End If
@@ -912,13 +912,13 @@ Public Class frmItemsProduction
                     lst.Add(d2)
                     lst.Add(valStk)
                     lst.Add(qtyStk)
-                    Dim fxlX As sCrystalAttribs
-                    fxlX.SetDefault()
-                    fxlX.WinTitle = "ITEMS LEDGER"
-                    fxlX.DisplayGroupTree = False
-                    fxlX.ShowGroupTreeButton = False
+                    Dim oCrystalAttribs As sCrystalAttribs
+                    oCrystalAttribs.SetDefault()
+                    oCrystalAttribs.WinTitle = "ITEMS LEDGER"
+                    oCrystalAttribs.DisplayGroupTree = False
+                    oCrystalAttribs.ShowGroupTreeButton = False
                     ' Both period ends are inclusive in the report filter.
-                    HisabSAP.Reports.Preview("ReportItemsLedger.rpt", fxlX, "{ItemLedger.itemID} = " & obs.Current("itemID").ToString() _
+                    HisabSAP.Reports.Preview("ReportItemsLedger.rpt", oCrystalAttribs, "{ItemLedger.itemID} = " & obs.Current("itemID").ToString() _
                                     & " AND {ItemLedger.journal_dt} >= DateTime(" & oLIB.Dates.ToSaveSql(d1) _
                                     & ") AND {ItemLedger.journal_dt} <= DateTime(" & oLIB.Dates.ToSaveSql(d2) & ")", lst, Nothing)
 

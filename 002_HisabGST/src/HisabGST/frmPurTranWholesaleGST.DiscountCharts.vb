@@ -25,9 +25,9 @@ Partial Public Class frmPurTranWholesaleGST
             ' The manufacturer is looked up from the item, so every item of one manufacturer
             ' shares the same manufacturer rate.
             myMfgID = oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString)
-            Dim iCouMancy As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & myMfgID.ToString)
-            If iCouMancy IsNot Nothing Then
-                If iCouMancy > 0 Then
+            Dim mfgDiscCount As Object = oSQL.Run.GetValue("SELECT count(vendorid) FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & myMfgID.ToString)
+            If mfgDiscCount IsNot Nothing Then
+                If mfgDiscCount > 0 Then
                     'Manufacturer based 
                     TradeDiscPerCentage = oSQL.Run.GetValue("SELECT TradeDiscPercent FROM mfg_discount WHERE vendorid= " & myVendorID.ToString & " AND mfgID = " & myMfgID.ToString)
                 Else
@@ -227,18 +227,18 @@ Partial Public Class frmPurTranWholesaleGST
                     ZENVAREX.DialogTo.Periodx(mD1, mD2, ePeriodSpan.DefaultToDefault, eSpanRestrict.NoRestrict, True, True)
                     ' Opening figures are sums of ledger rows strictly before the period start.
                     ' With rows of 100 and -30 before mD1, the opening is 70.
-                    Dim openQtyX As Object = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & Dates.ToSaveSql(mD1))
+                    Dim objOpVal As Object = oSQL.Run.GetValue("SELECT SUM(prodval) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & Dates.ToSaveSql(mD1))
                     ' SUM gives NULL when no rows match. DBNull's text is empty, so the opening
                     ' stays 0.
-                    If openQtyX IsNot Nothing Then
-                        If openQtyX.ToString.Length > 0 Then
-                            myOpnVal = openQtyX
+                    If objOpVal IsNot Nothing Then
+                        If objOpVal.ToString.Length > 0 Then
+                            myOpnVal = objOpVal
                         End If
                     End If
-                    Dim openValX As Object = oSQL.Run.GetValue("SELECT SUM(SignedSaleQty) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & Dates.ToSaveSql(mD1))
-                    If openValX IsNot Nothing Then
-                        If openValX.ToString.Length > 0 Then
-                            myOpnQty = openValX
+                    Dim objOpQty As Object = oSQL.Run.GetValue("SELECT SUM(SignedSaleQty) FROM ItemLedger WHERE itemID = " & obs.Current("itemID").ToString & " AND journal_dt < " & Dates.ToSaveSql(mD1))
+                    If objOpQty IsNot Nothing Then
+                        If objOpQty.ToString.Length > 0 Then
+                            myOpnQty = objOpQty
                         End If
                     End If
                     ' Parameters are passed by position: start, end, opening value, opening

@@ -174,16 +174,16 @@ Namespace HisabGST
 
         Private Sub btnCalculate_Click(sender As Object, e As EventArgs) Handles btnCalculate.Click
             Try
-                Dim Colindex As Integer
+                Dim rowIndex As Integer
                 Dim GrossAmount As Decimal = 0
-                Dim valdusai As String = ""
+                Dim cellText As String = ""
                 ' Counts down because RemoveAt shifts the later rows up; going upward would skip
                 ' the row after each one removed.
-                For Colindex = dgvSaleBundle.Rows().Count - 1 To 0 Step -1
-                    valdusai = dgvSaleBundle.Rows()(Colindex).Cells(4).Value.ToString
+                For rowIndex = dgvSaleBundle.Rows().Count - 1 To 0 Step -1
+                    cellText = dgvSaleBundle.Rows()(rowIndex).Cells(4).Value.ToString
                     ' A row whose column 4 is empty is dropped from the grid before any amount is
                     ' worked out.
-                    If Len(valdusai) = 0 Then dgvSaleBundle.Rows().RemoveAt(Colindex)
+                    If Len(cellText) = 0 Then dgvSaleBundle.Rows().RemoveAt(rowIndex)
                 Next
 
                 For i As Integer = 0 To (dgvSaleBundle.RowCount() - 1)
@@ -211,12 +211,12 @@ Namespace HisabGST
         Private Sub btnSaveDetails_Click(sender As Object, e As EventArgs) Handles btnSaveDetails.Click
             Try
 
-                Dim Colindex As Integer
+                Dim rowIndex As Integer
                 Dim GrossAmount As Decimal = 0
-                Dim valdusai As String = ""
-                For Colindex = dgvSaleBundle.Rows().Count - 1 To 0 Step -1
-                    valdusai = dgvSaleBundle.Rows()(Colindex).Cells(4).Value.ToString
-                    If Len(valdusai) = 0 Then dgvSaleBundle.Rows().RemoveAt(Colindex)
+                Dim cellText As String = ""
+                For rowIndex = dgvSaleBundle.Rows().Count - 1 To 0 Step -1
+                    cellText = dgvSaleBundle.Rows()(rowIndex).Cells(4).Value.ToString
+                    If Len(cellText) = 0 Then dgvSaleBundle.Rows().RemoveAt(rowIndex)
                 Next
 
                 For i As Integer = 0 To (dgvSaleBundle.RowCount() - 1)

@@ -156,12 +156,12 @@ Partial Public Class frmSalesMedicineRetail
                                         Dim img As String = ""
                                         img = (Application.StartupPath & "\photos\jdoe.png")
                                         oList.Add(img)
-                                        Dim Pererice As String = ""
+                                        Dim amountInWords As String = ""
 
                                         ' The amount in words uses the same rounding as the QR
                                         ' text, so the two match.
-                                        Pererice = oACC1.AmountToKD(Math.Round(obs1.Current("GrossAmt"), ModuleMain1.oOPTION1.DecimalAmt))
-                                        oList.Add(Pererice)
+                                        amountInWords = oACC1.AmountToKD(Math.Round(obs1.Current("GrossAmt"), ModuleMain1.oOPTION1.DecimalAmt))
+                                        oList.Add(amountInWords)
                                         Dim CreateUsr As Integer = 0
                                         Dim CreateTime As Date = Now
 
