@@ -413,10 +413,10 @@ Public NotInheritable Class BS
                     If .row.RowState = DataRowState.Unchanged Then
                         Return ""
                     Else
-                        For Each row As DataColumn In .row.Table.Columns
-                            If hasColumnChanged(oBS, row) Then
-                                cSet &= IIf(IsEmpty(cSet), "", ", ") & row.ColumnName & " = "
-                                Dim cell = VersionData.Current(.Row, row)
+                        For Each col As DataColumn In .row.Table.Columns
+                            If hasColumnChanged(oBS, col) Then
+                                cSet &= IIf(IsEmpty(cSet), "", ", ") & col.ColumnName & " = "
+                                Dim cell = VersionData.Current(.Row, col)
                                 If TypeOf cell Is String Then
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
                                     cSet &= ToSave(cell.ToString)
@@ -471,10 +471,10 @@ Public NotInheritable Class BS
                     If .RowState = DataRowState.Unchanged Then
                         Return ""
                     Else
-                        For Each row As DataColumn In .Table.Columns
-                            If hasColumnChanged(r, row) Then
-                                cSet &= IIf(IsEmpty(cSet), "", ", ") & row.ColumnName & " = "
-                                Dim cell = VersionData.Current(r, row)
+                        For Each col As DataColumn In .Table.Columns
+                            If hasColumnChanged(r, col) Then
+                                cSet &= IIf(IsEmpty(cSet), "", ", ") & col.ColumnName & " = "
+                                Dim cell = VersionData.Current(r, col)
                                 If TypeOf cell Is String Then
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
                                     cSet &= ToSave(cell.ToString)
@@ -524,12 +524,12 @@ Public NotInheritable Class BS
                 Dim cValue As String = "" : Dim cField As String = ""
                 With oBS.Current
                     If .row.RowState = DataRowState.Added Then
-                        For Each row As DataColumn In .row.Table.Columns
-                            If Not IsEmpty(cKeyField) AndAlso row.ColumnName.ToLower.Equals(cKeyField.ToLower) Then
+                        For Each col As DataColumn In .row.Table.Columns
+                            If Not IsEmpty(cKeyField) AndAlso col.ColumnName.ToLower.Equals(cKeyField.ToLower) Then
 
                             Else
-                                cField &= IIf(IsEmpty(cField), "", ", ") & row.ColumnName
-                                Dim cell = VersionData.Current(.Row, row)
+                                cField &= IIf(IsEmpty(cField), "", ", ") & col.ColumnName
+                                Dim cell = VersionData.Current(.Row, col)
                                 If TypeOf cell Is String Then
                                     cValue &= IIf(IsEmpty(cValue), "", ", ") & ToSave(cell.ToString)
 

@@ -223,9 +223,9 @@ Class PrintDosTable : Inherits PrintBase
                                 ' The timer starts before ShowDialog because ShowDialog blocks
                                 ' until the dialog closes. The tick handler then closes the dialog
                                 ' through pDosRefPREVER.
-                                Dim splilsam As New Timer
-                                splilsam.Enabled = True
-                                AddHandler splilsam.Tick, AddressOf tDosPrint_Tick
+                                Dim closeTimer As New Timer
+                                closeTimer.Enabled = True
+                                AddHandler closeTimer.Tick, AddressOf tDosPrint_Tick
                                 ppd.ShowDialog()
                             End Using
 
