@@ -387,7 +387,7 @@ Public Class FinalReportTests
         Raise(l, "LinkClicked", New LinkLabelLinkClickedEventArgs(l.Links(0)))
     End Sub
 
-    ' The power-user console (job 4) and SQL Server maintenance (job 5), behind their gate: with the super-user file the
+    ' The power-user console and SQL Server maintenance, behind their gate: with the super-user file the
     ' code looks for ("G:\A_SUPER_USER\su.txt": under Mono a name in the current folder) the start (MainSql.Config, Submit)
     ' takes a login in group Developer as admin, with admin's password read back, and its company step shows the console.
     ' Each link opens its tool: the maintenance finds the one table that differs in the other company, copies all tables

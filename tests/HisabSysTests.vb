@@ -32,8 +32,7 @@ Public Class HisabSysTests
         End Using
     End Sub
 
-    ' A date box with a four-digit year: the user types 29 02 1996, and the box keeps 29 February (the year's first
-    ' digit alone was checked as year 1000, so the day became 28).
+    ' A date box with a four-digit year: the user types 29 02 1996 digit by digit, and the box keeps 29 February, not 28.
     <Test>
     Public Sub DateBoxKeepsTheLeapDayTypedDigitByDigit()
         Using f As New Form, t As New HisabSys.Controls.TxtBoxDt With {.CenturyBySystem = False, .CenturyOn = True}
@@ -94,7 +93,7 @@ Public Class HisabSysTests
     End Sub
 
     ' A progress task (as Table Compare's Modify Table(s) Structure runs one) that fails: its finish is reported once,
-    ' with the error; a second report without one marked the failed run as done.
+    ' with the error, and no second report without one follows.
     <Test>
     Public Sub ProgressThreadReportsAFailedTaskOnceWithItsError()
         Using f As New Form, p As New ProgressThread

@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 Imports HisabSys.DataMaster
 
-''' <summary>Jobs that Mono ran otherwise than .NET, each from its menu in a company of its own: a unit and two items
+''' <summary>Jobs where Mono and .NET differ, each from its menu in a company of its own: a unit and two items
 ''' bought from the template's supplier are made first, as EntryTests makes them. The item master is worked with keys and
 ''' the mouse as Mono's X11 driver delivers them: keys as the X key events SendKeys makes, sent to the window that holds
 ''' the focus; a mouse press and release posted to the window under the pointer (a combo's open list is a window of its
@@ -137,8 +137,8 @@ Public Class MonoInputTests
     End Function
 
     ' HSN and Description: Fill Items, a description typed into the first item code's row, Save; opened again, one typed
-    ' into the second's, Save: each description stays in its own row (the grid's incremental search took the "P" of the
-    ' second for a search and moved to the row described "Paracetamol ...": the rest of the text left its row).
+    ' into the second's, Save: each description stays whole in its own row (the "P" that starts the second is typed into
+    ' its cell, not taken by the grid's incremental search).
     <Test>
     Public Sub HsnDescriptionsTypedStayInTheirRows()
         Run("HSNAndDescriptionToolStripMenuItem_Click", "frmItemHSN",
@@ -159,8 +159,7 @@ Public Class MonoInputTests
         Assert.AreEqual("PCS|18% GST", oSQL.Run.GetValue("SELECT u.UnitSymbol + '|' + t.nm FROM items i JOIN Units u ON u.hID = i.unitID JOIN ListMaster t ON t.hID = i.taxID WHERE i.nm = 'Key Soap'"))
     End Sub
     ' Customer Discount Chart: the item chart recreated, a discount typed into the second item's row (its current row),
-    ' Save: under Mono removing the empty rows from the bound grid took the current row instead; the chart keeps the
-    ' row chosen.
+    ' Save: the empty rows are removed from the bound grid, and the chart keeps the row chosen, with its discount, alone.
     <Test>
     Public Sub DiscountChartKeepsTheItemRowChosen()
         Dim customer = 0
@@ -207,7 +206,7 @@ Public Class MonoInputTests
     End Sub
 
     ' Student, then its Documents: a picture picked in the file dialog is saved with its title; opened again, the
-    ' documents show it (under Mono the picture was written under a name holding backslashes).
+    ' documents show it, and the picture is kept in the install folder's photos under the document's id.
     <Test>
     Public Sub StudentDocumentShowsAgain()
         ' in a folder of its own: Mono's file dialog draws thumbnails of the pictures in the folder it shows, on a thread

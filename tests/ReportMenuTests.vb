@@ -219,9 +219,8 @@ Public Class ReportMenuTests
     End Sub
 
     ' Batch Search closed by Esc (a key press posted to the focused control, as Mono's X driver posts it), with the item's
-    ' batch picked by Enter (the lines' grid has the focus) and with nothing picked: the window closes, and the main
-    ' window's menu opens it again (in the grid, Esc went round between its key handling and Mono's until the stack
-    ' overflowed, and the program ended).
+    ' batch picked by Enter (the lines' grid has the focus) and with nothing picked: the window closes each time with no
+    ' error, and the main window stays shown and its menu opens it again.
     <Test>
     Public Sub BatchSearchClosesOnEsc()
         Dim failed As New List(Of String), closed As New List(Of Boolean), x = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")

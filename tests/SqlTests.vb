@@ -41,7 +41,7 @@ Public Class SqlTests
         TestCompany.Delete(Last) : Last = Nothing
     End Sub
 
-    ' Utility > Update Database, Mismatch Table (jobs 6, 120): each table's script is read from the catalog views with
+    ' Utility > Update Database, Mismatch Table: each table's script is read from the catalog views with
     ' x + CASE ... END; a column added to the company's ListGroup is its one mismatch against the catalog hisab. Then Modify
     ' Table(s) Structure drops the company's stored procedures and makes them again from the catalog's text (syscomments,
     ' ordered by its procedure number). The form is built as Catalog.ModifyStructure builds it: that menu refuses a
@@ -97,7 +97,7 @@ Public Class SqlTests
         Assert.AreEqual({"", ""}, targets)
     End Sub
 
-    ' System > Previous Company (job 24): last year's code saved, then the take-over (4th Last Year Company, code 080):
+    ' System > Previous Company: last year's code saved, then the take-over (4th Last Year Company, code 080):
     ' last year's item lines are copied into the combined database hisab080 with their item ids matched by name to
     ' this year's (UPDATE db.dbo.T SET db.dbo.T.col = ... FROM).
     <Test>
@@ -121,7 +121,7 @@ Public Class SqlTests
         End Try
     End Sub
 
-    ' Utility > Run Programs, Very & Rectify Data (job 122): it ends "Completed Successfully" with no error; the lines of
+    ' Utility > Run Programs, Very & Rectify Data: it ends "Completed Successfully" with no error; the lines of
     ' an item and batch that came back damaged on a sales return are made invalid (UPDATE ... FROM ... JOIN (subquery)
     ' ON), others are left valid; COL_LENGTH finds no CompanyGUID column to drop.
     <Test>
@@ -139,7 +139,7 @@ Public Class SqlTests
         Assert.AreEqual(2, oSQL.Run.GetValue("SELECT COUNT(*) FROM ItemTran WHERE referance = '" & Ref & "' AND isvalid = 1"))
     End Sub
 
-    ' Inventory Wise Profit (job 97): the grid shows the view InventoryProfit's columns by their names, spaces and all;
+    ' Inventory Wise Profit: the grid shows the view InventoryProfit's columns by their names, spaces and all;
     ' the sale's Profit Percent keeps its fraction (96 * 100 / 336 of decimal amounts: 28.57, not 28).
     <Test>
     Public Sub InventoryProfitGridShowsTheViewsColumnNames()
