@@ -16,7 +16,7 @@ Public Class frmErrorBox
         Try
             oSmtp = New SmtpClient
             oSmtp.UseDefaultCredentials = False
-            oSmtp.Credentials = New System.Net.NetworkCredential("support@mailhost.example", "YOUR_SMTP_PASSWORD") ' Enter seders User name and password
+            oSmtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("ReportMailUser"), System.Configuration.ConfigurationManager.AppSettings("ReportMailPassword")) ' Sender's user name and password, from the program's configuration
             oSmtp.Port = 587 ' Specify the Port Details
             oSmtp.EnableSsl = True
             oSmtp.Host = "smtp.mailhost.example" ' Specify the SMTP Server

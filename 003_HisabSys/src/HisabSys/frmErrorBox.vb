@@ -28,7 +28,7 @@ Class frmErrorBox
         Try
 
             client.UseDefaultCredentials = False
-            client.Credentials = New System.Net.NetworkCredential("support@mail.example", "<smtp-password>")
+            client.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("ErrorMailUser"), System.Configuration.ConfigurationManager.AppSettings("ErrorMailPassword"))
             client.Port = 587
             client.EnableSsl = True
             client.Host = "smtp.mail.example"

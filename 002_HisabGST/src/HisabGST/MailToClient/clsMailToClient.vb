@@ -24,7 +24,7 @@ Public Class clsMailToClient
             ' UseDefaultCredentials must be set to False before Credentials is assigned. Setting
             ' it afterwards replaces or clears the credentials just given.
             smtp.UseDefaultCredentials = False
-            smtp.Credentials = New System.Net.NetworkCredential("billtomail@mailer-service.example", "<SMTP_PASSWORD>")
+            smtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("BillMailUser"), System.Configuration.ConfigurationManager.AppSettings("BillMailPassword"))
             smtp.Port = 587
             ' Port 587 with EnableSsl upgrades the plain connection with STARTTLS. SmtpClient has
             ' no implicit-TLS mode for port 465.
@@ -459,7 +459,7 @@ Public Class clsMailToClient
             ' UseDefaultCredentials has to be False before Credentials is set, or the assigned
             ' credentials are cleared.
             smtp.UseDefaultCredentials = False
-            smtp.Credentials = New System.Net.NetworkCredential("info@mailer.example", "<GMAIL_PASSWORD>")
+            smtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("InfoMailUser"), System.Configuration.ConfigurationManager.AppSettings("InfoMailPassword"))
             smtp.EnableSsl = True
             smtp.DeliveryMethod = SmtpDeliveryMethod.Network
             smtp.Port = 587
@@ -559,7 +559,7 @@ Public Class clsMailToClient
             ' UseDefaultCredentials has to be False before Credentials is set, or the assigned
             ' credentials are cleared.
             smtp.UseDefaultCredentials = False
-            smtp.Credentials = New System.Net.NetworkCredential("info@mailer.example", "<GMAIL_PASSWORD>")
+            smtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("InfoMailUser"), System.Configuration.ConfigurationManager.AppSettings("InfoMailPassword"))
             smtp.EnableSsl = True
             smtp.DeliveryMethod = SmtpDeliveryMethod.Network
             smtp.Port = 587
@@ -591,7 +591,7 @@ Public Class clsMailToClient
             Dim smtp As New SmtpClient
             Dim Mail As New MailMessage()
             smtp.UseDefaultCredentials = False
-            smtp.Credentials = New System.Net.NetworkCredential("billtomail@mailer-service.example", "<SMTP_PASSWORD>")
+            smtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("BillMailUser"), System.Configuration.ConfigurationManager.AppSettings("BillMailPassword"))
             smtp.Port = 587
             smtp.EnableSsl = True
             smtp.Host = "smtp.mailer-service.example"
@@ -901,7 +901,7 @@ Public Class clsMailToClient
             ' UseDefaultCredentials has to be False before Credentials is set, or the assigned
             ' credentials are cleared.
             smtp.UseDefaultCredentials = False
-            smtp.Credentials = New System.Net.NetworkCredential("info@mailer.example", "<GMAIL_PASSWORD>")
+            smtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("InfoMailUser"), System.Configuration.ConfigurationManager.AppSettings("InfoMailPassword"))
             smtp.EnableSsl = True
             smtp.DeliveryMethod = SmtpDeliveryMethod.Network
             smtp.Port = 587
