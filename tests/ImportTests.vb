@@ -97,5 +97,11 @@ Public Class ImportTests
         Import(file)
         StringAssert.StartsWith("Unexpected character encountered while parsing value: n.", String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'Purchase' AND dr_side = 1"))
+
+        ' A rate of more than seven digits comes in to the paisa.
+        bill(1)("DocDtls")("No") = "GP-103" : bill(1)("ItemList")("UnitPrice") = 1234567.89D
+        IO.File.WriteAllText(file, New JArray(bill(1)).ToString)
+        Import(file)
+        Assert.AreEqual(1234567.89D, CDec(oSQL.Run.GetValue("SELECT billRate FROM itemtran WHERE journalID = (SELECT hID FROM journal WHERE voucher_id = 'GP-103' AND EntryType = 'Purchase' AND dr_side = 1)")), String.Join(vbLf, EntryTests.Said))
     End Sub
 End Class

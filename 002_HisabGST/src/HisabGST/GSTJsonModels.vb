@@ -36,20 +36,16 @@ Public Class Buyerdtls
 End Class
 
 Public Class Valdtls
-    ''' <summary>
-    ''' Single keeps about 7 significant digits: 1234567.89 is stored as 1234567.875, so large
-    ''' totals can lose paise.
-    ''' </summary>
-    Public Property AssVal As Single
-    Public Property IgstVal As Single
-    Public Property CgstVal As Single
-    Public Property SgstVal As Single
-    Public Property CesVal As Single
-    Public Property StCesVal As Single
-    Public Property Discount As Single
-    Public Property OthChrg As Single
-    Public Property RndOffAmt As Single
-    Public Property TotInvVal As Single
+    Public Property AssVal As Decimal
+    Public Property IgstVal As Decimal
+    Public Property CgstVal As Decimal
+    Public Property SgstVal As Decimal
+    Public Property CesVal As Decimal
+    Public Property StCesVal As Decimal
+    Public Property Discount As Decimal
+    Public Property OthChrg As Decimal
+    Public Property RndOffAmt As Decimal
+    Public Property TotInvVal As Decimal
 End Class
 
 Public Class Itemlist
@@ -57,30 +53,26 @@ Public Class Itemlist
     Public Property PrdDesc As String
     Public Property IsServc As String
     Public Property HsnCd As String
-    ''' <summary>
-    ''' Line quantities and amounts are also Single and share the same precision limit as the
-    ''' invoice totals.
-    ''' </summary>
-    Public Property Qty As Single
-    Public Property FreeQty As Single
+    Public Property Qty As Decimal
+    Public Property FreeQty As Decimal
     Public Property Unit As String
-    Public Property UnitPrice As Single
-    Public Property TotAmt As Single
-    Public Property Discount As Single
-    Public Property PreTaxVal As Single
-    Public Property AssAmt As Single
-    Public Property GstRt As Single
-    Public Property IgstAmt As Single
-    Public Property CgstAmt As Single
-    Public Property SgstAmt As Single
-    Public Property CesRt As Single
-    Public Property CesAmt As Single
-    Public Property CesNonAdvlAmt As Single
-    Public Property StateCesRt As Single
-    Public Property StateCesAmt As Single
-    Public Property StateCesNonAdvlAmt As Single
-    Public Property OthChrg As Single
-    Public Property TotItemVal As Single
+    Public Property UnitPrice As Decimal
+    Public Property TotAmt As Decimal
+    Public Property Discount As Decimal
+    Public Property PreTaxVal As Decimal
+    Public Property AssAmt As Decimal
+    Public Property GstRt As Decimal
+    Public Property IgstAmt As Decimal
+    Public Property CgstAmt As Decimal
+    Public Property SgstAmt As Decimal
+    Public Property CesRt As Decimal
+    Public Property CesAmt As Decimal
+    Public Property CesNonAdvlAmt As Decimal
+    Public Property StateCesRt As Decimal
+    Public Property StateCesAmt As Decimal
+    Public Property StateCesNonAdvlAmt As Decimal
+    Public Property OthChrg As Decimal
+    Public Property TotItemVal As Decimal
 End Class
 
 #End Region
