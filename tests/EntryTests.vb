@@ -261,6 +261,7 @@ Public Class EntryTests
         Dim cus0 = Balance(35)
         Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"SalesGST", Sub(f)
+                              Click(f, "btnOpenDetails") ' no sale yet: nothing opens
                               Click(f, "btnAdd") ' the customer list opens as the date is left
                               Pick(f, "cboCrAc", "Customer")
                               Click(f, "btnEdit")

@@ -23,6 +23,7 @@ Partial Public Class SalesGST
             Exit Sub
         End If
 
+        If obs.Count = 0 Then Exit Sub
         lastCreateTime = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" + oLIB.Strings.ToSave(obs.Current("journalGUID").ToString), eConnString.BussinessOrData)
         Dim dayDiff As Integer = 0
         Dim miniDiff As Integer = 0
