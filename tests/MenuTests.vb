@@ -163,6 +163,23 @@ Public Class MenuTests
         Assert.AreEqual(35, CInt(dt.Rows(0)(0)))
     End Sub
 
+    ' List-tables > Accounts Heads (hidden, run by its Click): Add, a ledger under Sundry Debtors with its GSTN typed in
+    ' small letters, Save, and the GSTN is in acclist in capitals.
+    <Test, Order(1)>
+    Public Sub AccountHeadAddedKeepsItsGstnInCapitals()
+        Dim failed = Run("AccountHeadsToolStripMenuItem", "frmHeadList", drive:=
+            Sub(f)
+                CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                f.Controls.Find("txtNM", True)(0).Text = "Sea Traders"
+                f.Controls.Find("txtGSTN", True)(0).Text = "19aabcs1234a1z5"
+                CType(f.Controls.Find("cboUnderGroup", True)(0), ComboBox).SelectedValue = 26
+                CType(f.Controls.Find("cboIs_ledger", True)(0), ComboBox).SelectedIndex = 0
+                CType(f.Controls.Find("btnEdit", True)(0), Button).PerformClick() ' Save
+            End Sub)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+        Assert.AreEqual("19AABCS1234A1Z5", DataMaster.oSQL.Run.GetValue("SELECT RTRIM(GSTN) FROM acclist WHERE nm = 'Sea Traders'"))
+    End Sub
+
     ' Utility > Backup/Restore: Backup, a row deleted after it, then the backup picked and Restore (Yes) brings it back.
     <Test, Order(1)>
     Public Sub BackupThenRestoreInTheBackupWindowBringsTheDataBack()

@@ -341,7 +341,7 @@ Partial Class frmHeadList
         CType(Me.txtGSTN.Calculator.FillColor, HisabSys.FillColorManager).FillType = HisabSys.eFillType.GradientLinear
         Me.txtGSTN.EntryRange.DateMax = New Date(0L)
         Me.txtGSTN.EntryRange.DateMin = New Date(0L)
-        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.LowerCaseOnly
+        Me.txtGSTN.EntryTimeCasing = HisabSys.eEntryCaseMask.UpperCaseOnly
         Me.txtGSTN.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtGSTN.Location = New System.Drawing.Point(156, 123)
         Me.txtGSTN.MaxLength = 15
