@@ -428,6 +428,39 @@ Public Class EntryTests
         Assert.AreEqual(cus0 + 110, Balance(35))
     End Sub
 
+    ' List-tables > Manufacturing: a kit is made; then Sales Register, the bill shown opened in the sale line window of
+    ' business type 4, Fill Items: a part of the kit's name and Search list the kit.
+    <Test>
+    Public Sub ManufacturedItemIsFoundByNameInFillItems()
+        Dim found As String() = Nothing
+        Menu("ManufacturingToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmManufactItems", Sub(f)
+                                      Click(f, "btnAdd")
+                                      Type(f, "txtNM", "Gift Kit")
+                                      Pick(f, "cboUnit", "PCS")
+                                      Ctl(Of ComboBox)(f, "cboTaxType").SelectedIndex = 0
+                                      Click(f, "btnEdit")
+                                  End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim restore = ChooseOptions("_BusinessType", 4D)
+        Try
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f) Click(f, "btnOpenDetails")},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")}, ' as the bill's window closes
+                 {"GaldatecGeneralWholeSaleGST", Sub(f) Click(f, "btnFillItems")},
+                 {"frmManufactItemList", Sub(l)
+                                             Type(l, "TxtBox1", "Kit")
+                                             Click(l, "btnSearch")
+                                             Dim items = Ctl(Of ListBox)(l, "ItemList1")
+                                             found = items.Items.Cast(Of Object).Select(Function(i) items.GetItemText(i).Trim).ToArray()
+                                         End Sub}})
+        Finally
+            restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual({"Gift Kit"}, found)
+    End Sub
+
     ' Sales Register [F8] with the options' Tax after Discount off: a line of 1 at 45.50 (12 %) with an extra discount of 5
     ' is taxed on the full 45.50: taxable 45.50, GST 5.46, as stored with the line.
     <TestCase(1, "GaldatecGST")>

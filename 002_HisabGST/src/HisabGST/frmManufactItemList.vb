@@ -79,7 +79,7 @@ Public Class frmManufactItemList
             strQry = ""
         End If
         If Len(strQry) > 0 Then
-            obs.DataSource = oSQL.openQuery("select nm,hID from items " & strQry & " AND is_inactive = 'False' AND PrimaryLavelID=14 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
+            obs.DataSource = oSQL.openQuery("select nm,hID from items " & strQry & " AND is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         Else
             obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
         End If
