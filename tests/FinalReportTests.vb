@@ -251,30 +251,36 @@ Public Class FinalReportTests
         Assert.AreEqual(If(viewer Is Nothing, {}, {viewer}), shown)
     End Sub
 
-    ' Print-level > Batch Search: the item, its batch and the batch's purchase line opened in its details window, whose
-    ' Open Entry Screen (a hidden button, run by its handler) tells the voucher.
+    ' Print-level > Batch Search: the item, its batch and the batch's purchase line (given an extra discount) opened in its
+    ' details window, whose Open Entry Screen (a hidden button, run by its handler) tells the voucher.
     <Test>
     Public Sub BatchSearchFindsThePurchaseOfTheBatch()
         Dim lines As String() = Nothing, details As String = ""
-        Menu("BatchSearchToolStripMenuItem1_Click", New Dictionary(Of String, Action(Of Form)) From {
-             {"frmBatchSearchNew", Sub(f)
-                                       Dim items = Ctl(Of ListBox)(f, "ItemList1")
-                                       items.SelectedIndex = items.FindStringExact("Widget A")
-                                       Raise(items, "DoubleClick", EventArgs.Empty)
-                                       Dim batches = Ctl(Of ListBox)(f, "BatchList1")
-                                       batches.SelectedIndex = 0
-                                       Raise(batches, "DoubleClick", EventArgs.Empty)
-                                       Dim g = Ctl(Of DataGridView)(f, "DataGridView1")
-                                       lines = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(5).Select(Function(c) c.FormattedValue))).ToArray()
-                                       g.CurrentCell = g.Rows(0).Cells(0)
-                                       Raise(g, "KeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
-                                   End Sub},
-             {"BatchSearchDetails", Sub(f)
-                                        details = Ctl(Of Control)(f, "txtProductName").Text & "|" & Ctl(Of Control)(f, "txtQty").Text & "|" & Ctl(Of Control)(f, "txtBillRate").Text
-                                        f.GetType.GetMethod("btnOpenBatchDetails_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
-                                    End Sub}})
+        Const Disc = "UPDATE ItemTran SET SplDiscAmt = {0} WHERE dr_side = 1 AND ItemID = (SELECT hID FROM items WHERE nm = 'Widget A')"
+        oSQL.Run.UpdateCommand(String.Format(Disc, "2.5"))
+        Try
+            Menu("BatchSearchToolStripMenuItem1_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmBatchSearchNew", Sub(f)
+                                           Dim items = Ctl(Of ListBox)(f, "ItemList1")
+                                           items.SelectedIndex = items.FindStringExact("Widget A")
+                                           Raise(items, "DoubleClick", EventArgs.Empty)
+                                           Dim batches = Ctl(Of ListBox)(f, "BatchList1")
+                                           batches.SelectedIndex = 0
+                                           Raise(batches, "DoubleClick", EventArgs.Empty)
+                                           Dim g = Ctl(Of DataGridView)(f, "DataGridView1")
+                                           lines = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(5).Select(Function(c) c.FormattedValue))).ToArray()
+                                           g.CurrentCell = g.Rows(0).Cells(0)
+                                           Raise(g, "KeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
+                                       End Sub},
+                 {"BatchSearchDetails", Sub(f)
+                                            details = Ctl(Of Control)(f, "txtProductName").Text & "|" & Ctl(Of Control)(f, "txtQty").Text & "|" & Ctl(Of Control)(f, "txtBillRate").Text & "|" & Ctl(Of Control)(f, "TxtExtraDiscount").Text
+                                            f.GetType.GetMethod("btnOpenBatchDetails_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                                        End Sub}})
+        Finally
+            oSQL.Run.UpdateCommand(String.Format(Disc, "0"))
+        End Try
         Assert.AreEqual({"31-03-2025|P-1|Sun Suppliers|10.0000|1", "31-03-2025|1|Moon Retail|4.0000|0"}, lines)
-        Assert.AreEqual("Widget A|10.0|100.00", details)
+        Assert.AreEqual("Widget A|10.0|100.00|2.500", details)
         Assert.AreEqual({"It is Purchase Voucher No : P-1"}, Said)
     End Sub
 

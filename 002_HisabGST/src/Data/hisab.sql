@@ -1312,7 +1312,7 @@ SELECT j.journal_dt, j.voucher_no, j.voucher_id, j.DrAccID, j.CrAccID, cr.accGUI
 	t.qty, t.freeqty, t.totqty, t.totSaleQty, t.SaleUnitID, t.billRate, t.idiscPercent, t.TradeDiscPercent, t.LotPercent, t.LotPercentTxt,
 	t.dr_side, t.prate, t.mrpall, t.hID, t.hGUID, t.TradeRate, t.NetTradeRate, ISNULL(cr.nm, '') AS Party, t.NetRate, t.journalGUID, j.EntryType,
 	t.TaxPercent, t.Excise, t.EDamt, t.NCCDPercent, t.NCCDAmt, t.CessPercent, t.CessAmt, t.cst_rt, t.itemtype,
-	0 AS PrevYear, 0 AS IdReplaced, t.referance, t.SignedSaleQty, t.is_memo, t.isvalid
+	0 AS PrevYear, 0 AS IdReplaced, t.referance, t.SignedSaleQty, t.is_memo, t.isvalid, t.SplDiscAmt
 FROM ItemTran t
 	INNER JOIN journal j ON t.JournalID = j.hID
 	LEFT OUTER JOIN acclist cr ON j.CrAccID = cr.hID

@@ -35,7 +35,7 @@ Public Class BatchSearchDetails
         txtTotQty.Text = oBS.Current("totqty").ToString
         txtIDiscPer.Text = oBS.Current("idiscPercent").ToString
         txtTDiscPer.Text = oBS.Current("TradeDiscPercent").ToString
-        TxtExtraDiscount.Text = oBS.Current("batch").ToString
+        TxtExtraDiscount.Text = oBS.Current("SplDiscAmt").ToString
         txtBillRate.Text = oBS.Current("billRate").ToString
         txtEDAmt.Text = oBS.Current("EDamt").ToString
         TxtTaxPercent.Text = oBS.Current("TaxPercent").ToString
