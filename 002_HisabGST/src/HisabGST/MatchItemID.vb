@@ -33,7 +33,7 @@ Public Class MatchItemID
                 dt = HisabSys.DataMaster.oSQL.openQuery("SELECT itemnm, '' as EbaItemName, OldItemID, NewItemID,PrevYear from hisab" & _PreviousCompany & ".dbo.ItemIdUnatched where NewItemID is null", eConnString.MasterBusiness, -100)
                 dgvImportBill.DataSource = dt
             Else
-                dt = Nothing
+                dt = New DataTable
                 dgvImportBill.DataSource = dt
             End If
 
