@@ -115,6 +115,10 @@ Public Class SqlTests
                              f.Hide()
                          End Sub}})
             Assert.AreEqual({"New database created successfully. Now import records.", "Records taken from last year successfully", "ID matched completed"}, EntryTests.Said)
+            ' the saved code links last year's company: its purchase is read through the link the options make
+            Dim linked As Object = Nothing
+            EntryTests.Run(Sub() linked = oSQL.Run.GetValue("SELECT COUNT(*) FROM CurrentItemTran WHERE dr_side = 1", TestMain.Options().ConnPreviousYear), New Dictionary(Of String, Action(Of Form)))
+            Assert.AreEqual(1, linked, String.Join(vbLf, EntryTests.Said))
             Assert.AreEqual(Item, oSQL.Run.GetValue("SELECT ItemID FROM hisab080.dbo.CurrentItemTran WHERE dr_side = 1"))
         Finally
             oSQL.Run.NonQuery("DROP DATABASE hisab080")

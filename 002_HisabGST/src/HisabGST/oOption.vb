@@ -761,10 +761,10 @@ Public Class oOption
             ' This must come after the read loop, because it replaces the code in the same field
             ' with the connection string. Running it twice without a fresh read would wrap a
             ' connection string inside another one.
-            If Len(_ConnPreviousYear) > 0 Then _ConnPreviousYear = oSQL.mkConnString("hisab" & _ConnPreviousYear.Trim, "admin", "DB_PASSWORD_PLACEHOLDER")
-            If Len(_ConnPreviousYear2) > 0 Then _ConnPreviousYear2 = oSQL.mkConnString("hisab" & _ConnPreviousYear2.Trim, "admin", "DB_PASSWORD_PLACEHOLDER")
-            If Len(_ConnPreviousYear3) > 0 Then _ConnPreviousYear3 = oSQL.mkConnString("hisab" & _ConnPreviousYear3.Trim, "admin", "DB_PASSWORD_PLACEHOLDER")
-            If Len(_ConnPreviousYear4) > 0 Then _ConnPreviousYear4 = oSQL.mkConnString("hisab" & _ConnPreviousYear4.Trim, "admin", "DB_PASSWORD_PLACEHOLDER")
+            If Len(_ConnPreviousYear) > 0 Then _ConnPreviousYear = oSQL.mkConnString("hisab" & _ConnPreviousYear.Trim, BusinessData.Master.UserId(HisabGstES.MainSql.s_go), BusinessData.Master.DataFilePwd(HisabGstES.MainSql.s_go))
+            If Len(_ConnPreviousYear2) > 0 Then _ConnPreviousYear2 = oSQL.mkConnString("hisab" & _ConnPreviousYear2.Trim, BusinessData.Master.UserId(HisabGstES.MainSql.s_go), BusinessData.Master.DataFilePwd(HisabGstES.MainSql.s_go))
+            If Len(_ConnPreviousYear3) > 0 Then _ConnPreviousYear3 = oSQL.mkConnString("hisab" & _ConnPreviousYear3.Trim, BusinessData.Master.UserId(HisabGstES.MainSql.s_go), BusinessData.Master.DataFilePwd(HisabGstES.MainSql.s_go))
+            If Len(_ConnPreviousYear4) > 0 Then _ConnPreviousYear4 = oSQL.mkConnString("hisab" & _ConnPreviousYear4.Trim, BusinessData.Master.UserId(HisabGstES.MainSql.s_go), BusinessData.Master.DataFilePwd(HisabGstES.MainSql.s_go))
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
