@@ -433,7 +433,7 @@ Public Class frmDocuments
 
         Dim strSQL As String = "SELECT fileData FROM journalDocuments WHERE hGUID = " + ToSave(hGUID)
 
-        Dim conn_string As String = oSQL.mkConnString("hisab002", "admin", "<db-password>")
+        Dim conn_string As String = oSQL.mkConnString(BusinessData.Master.DataFile, BusinessData.Master.UserId(HisabGstES.MainSql.s_go), BusinessData.Master.DataFilePwd(HisabGstES.MainSql.s_go))
         Using dataReader = oSQL.Run.Reader(strSQL, conn_string)
 
             If dataReader.HasRows Then
