@@ -60,7 +60,7 @@ Public Class frmFileBank
 
         Try
             Dim strSql As String
-            Dim sconstr As String = "Data Source=.;database=hisab003;Persist Security Info=True;User ID=sa;Password=YOUR_PASSWORD"
+            Dim sconstr As String = oSQL.mkConnString(BusinessData.Master.DataFile, BusinessData.Master.UserId(HisabGstES.MainSql.s_go), BusinessData.Master.DataFilePwd(HisabGstES.MainSql.s_go))
             Dim dt As New DataTable
             strSql = " select 1	[ID] ,''	[FILE_NAME], '' [FILE_TYPE] , 0 [FILE_SIZE],0 [ID_MODULE] ,	'' [ID_PK],''	[PK_CODE] ,0	[ORIGIN] ,	[FILE_DATA] ,getdate()	[DATE_TIME],1	[U],''	[FILE_TAG] ,0	[DEL]  from filebank where 1=2"
             Dim sdp As New SqlDataAdapter(strSql, sconstr)
