@@ -28,7 +28,7 @@ Public Class AutoUpdate
             Dim Status As Boolean = False
             Dim latestVersionFileName As String = "LatestVersion.txt"
             Dim asmName As String = System.Reflection.Assembly.GetEntryAssembly.GetName.Name
-            Dim updateWebSiteDomain As String = "http://www.updates-server.example/updates/"
+            Dim updateWebSiteDomain As String = "https://www.updates-server.example/updates/"
             Dim updateWebSite As String = updateWebSiteDomain & asmName & "/"
             Try
                 Download_files()
@@ -79,7 +79,7 @@ Public Class AutoUpdate
     Private Sub Download_files()
         Try
             Using client As New System.Net.WebClient
-            Dim updateWebSite As String = "http://www.updates-server.example/updates/SoldalixEBA/"
+            Dim updateWebSite As String = "https://www.updates-server.example/updates/SoldalixEBA/"
             If My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\updates\downloaded") = True Then
                 My.Computer.FileSystem.DeleteDirectory(Application.StartupPath & "\updates\downloaded", FileIO.DeleteDirectoryOption.DeleteAllContents)
             End If
@@ -145,7 +145,7 @@ Public Class AutoUpdate
         Try
             While True
                 Dim rClient As New System.Net.WebClient
-                Dim latestversion As String = rClient.DownloadString("http://www.updates-server.example/updates/latestVersion.txt")
+                Dim latestversion As String = rClient.DownloadString("https://www.updates-server.example/updates/latestVersion.txt")
                 Dim presentVersion As String = System.Reflection.Assembly.GetEntryAssembly.GetName.Name
                 MessageBox.Show(presentVersion)
                 Dim presentversion_new As String = System.IO.File.ReadAllText(HisabSys.SystemData.Master.HisabHome + "latestVersion.txt")
