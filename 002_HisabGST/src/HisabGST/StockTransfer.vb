@@ -131,6 +131,9 @@ Public Class StockTransfer
             ElseIf dtJournalDt.Value < BusinessData.Options.Company.OpeningDt Or dtJournalDt.Value > BusinessData.Options.Company.ClosingDt Then
                 Msg.Show("Date beyond limit", Me.Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
                 OK_Save = False : dtJournalDt.Focus()
+            ElseIf LocalUsrRole.EditSalesDtBound And oAEM1.addmode And DateDiff(DateInterval.Day, dtJournalDt.Value, Now) > 1 Then
+                Msg.Show("You are not authorised to add sales other than system date", Me.Text, oLIB.Msg.eMsgBtns.OK, (oLIB.Msg.eMsgIcon.Exclamation))
+                OK_Save = False : dtJournalDt.Focus()
             Else
                 OK_Save = True
             End If
