@@ -176,12 +176,14 @@ Public Class EntryTests
                End Sub
     End Function
 
-    ' Cash Book > Payment, Receipt, Contra and Journal Proper: one voucher each; the Dr account's balance rises by the
-    ' amount and the Cr account's falls, and the voucher is stored under its screen.
+    ' Cash Book > Payment, Receipt, Contra, Journal Proper and Journal by Bundle A/C (two accounts of no bundle): one
+    ' voucher each; the Dr account's balance rises by the amount and the Cr account's falls, and the voucher is stored
+    ' under its screen.
     <TestCase("PaymentToolStripMenuItem_Click", "CashbookPaymentNew", "Payment", "Indirect Expenses", 34, "Cash", 27)>
     <TestCase("ReceiptToolStripMenuItem_Click", "CashbookReceiveNew", "Receive", "Cash", 27, "Customer", 35)>
     <TestCase("ContraToolStripMenuItem_Click", "CashbookContra", "Contra", "Bank Accounts", 28, "Cash", 27)>
     <TestCase("JournalProperToolStripMenuItem_Click", "JournalEntry", "Journal", "Indirect Expenses", 34, "Capital Account", 7)>
+    <TestCase("JournalByBundleACToolStripMenuItem_Click", "BundleAccEntry", "Journal", "Indirect Expenses", 34, "Cash", 27)>
     Public Sub CashBookAndJournalVoucherIsSavedAndPostedToBothLedgers(handler As String, form As String, screen As String, dr As String, drID As Integer, cr As String, crID As Integer)
         Dim dr0 = Balance(drID), cr0 = Balance(crID)
         Menu(handler, New Dictionary(Of String, Action(Of Form)) From {{form, Voucher(dr, cr, 1234.5D)},

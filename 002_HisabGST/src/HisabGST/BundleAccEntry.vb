@@ -183,7 +183,23 @@ Public Class BundleAccEntry
         End If
 
         Try
+            If nlPrimaryLevelIdDr <> 68 And nlPrimaryLevelIdCr <> 68 Then
+                Dim prm As List(Of SqlClient.SqlParameter) = DataMaster.oSQL.Paramertic.MkParam3Collection(100)
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@journal_dt", SqlDbType.NVarChar, dtJournalDt.Value.ToLongDateString, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@journal_remarks", SqlDbType.VarChar, txtNarration.Text.ToString, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@DrAccID", SqlDbType.Int, cboDrAc.SelectedValue.ToString, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@CrAccID", SqlDbType.Int, cboCrAc.SelectedValue.ToString, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@dr_amt", SqlDbType.Decimal, txtDrAmt.Value.ToString, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@dr_side", SqlDbType.Int, 1, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@entryScreen", SqlDbType.Char, "Journal", ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@create_user", SqlDbType.Int, oLIB.update_by.ToString, ParameterDirection.Input))
+                prm.Add(DataMaster.oSQL.Paramertic.MkParam("@EntryType", SqlDbType.Char, "Journal", ParameterDirection.Input))
+                DataMaster.oSQL.Paramertic.RunStored("usp_InsertJournal", eConnString.BussinessOrData, prm, -100)
 
+                If CType(prm(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
+                    MessageBox.Show(prm(2).Value.ToString)
+                End If
+            End If
         Catch ex As Exception
             clsCommon.ShowError(ex)
         End Try
