@@ -705,6 +705,61 @@ Public Class EntryTests
         Assert.AreEqual("2.00 61.00", CDec(line(0)).ToString("0.00") & " " & CDec(line(1)).ToString("0.00"))
     End Sub
 
+    ' Items/Products, Purchase Register (business type 1) and Sales Register [F8] in the sale line window of business type
+    ' 9: an item made with an additional cess of 2 a unit (Per Main Unit) is bought and sold 3 at 50 (0 %); its line
+    ' stores the cess of the 3 units and holds it in its net: 150 + 6 = 156.
+    <Test>
+    Public Sub ItemsSoldWithAdditionalCessPerUnitPayItForEachUnit()
+        Dim restore = ChooseOptions("_SupportCST", True, "_BusinessType", 1D), trading As Action = Nothing
+        Try
+            Menu("ItemsProductsToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+                 {"frmItems1", Sub(f)
+                                   Click(f, "btnAdd")
+                                   Type(f, "txtNM", "Cess Candy")
+                                   Pick(f, "cboUnit", "PCS")
+                                   Pick(f, "cboTaxType", "0% GST")
+                                   Type(f, "txtAddlCess", "2")
+                                   Pick(f, "cboAddlCessOn", "Per Main Unit")
+                                   Click(f, "btnEdit")
+                               End Sub}})
+            Menu("PurchaseRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"VendorList", Sub(l) Row(l, "nm", "Supplier")},
+                 {"frmPurchaseMedicineWholesale", NewPurchase("P-CES")},
+                 {"frmItemListGrid", Sub(l) Row(l, "nm", "Cess Candy")},
+                 {"frmPurTranWholesaleGST", Sub(f)
+                                                Click(f, "btnAdd")
+                                                Type(f, "txtQty", "10")
+                                                Type(f, "txtBillRate", "40")
+                                                Type(f, "txtTradeRate", "40")
+                                                Type(f, "txtMrpAll", "60")
+                                                CType(Ctl(Of Control)(f, "dtExpDt"), Object).Value = New Date(2027, 12, 31)
+                                                Click(f, "btnEdit")
+                                            End Sub}})
+            trading = ChooseOptions("_BusinessType", 9D)
+            Menu("SalesRegisterToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
+                 {"SalesGST", Sub(f)
+                                  Click(f, "btnAdd")
+                                  Pick(f, "cboCrAc", "Customer")
+                                  Click(f, "btnEdit")
+                                  Click(f, "btnOpenDetails")
+                              End Sub},
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
+                 {"frmItemListsStockGrid", Sub(l) Row(l, "nm", "Cess Candy")},
+                 {"frmLOOKList", AddressOf Batch},
+                 {"GaldatecGeneralTradingGST", Sub(f)
+                                                   Click(f, "btnAdd")
+                                                   Type(f, "txtQty", "3")
+                                                   Type(f, "txtBillRate", "50")
+                                                   Click(f, "btnEdit")
+                                               End Sub}})
+        Finally
+            trading?.Invoke() : restore()
+        End Try
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Dim line = oSQL.openQuery("SELECT AddlCessAmt, NetAmt FROM ItemTran WHERE hID = (SELECT MAX(hID) FROM ItemTran WHERE dr_side = 0)").Rows(0)
+        Assert.AreEqual("6.00 156.00", CDec(line(0)).ToString("0.00") & " " & CDec(line(1)).ToString("0.00"))
+    End Sub
+
     ' List-tables > Others > Create Supplier Wise Manufacturer: the item of manufacturer Self bought from the supplier above
     ' gives the supplier's row with the manufacturer Self (not the doctor of the same list).
     <Test>

@@ -182,11 +182,11 @@ Partial Public Class GaldatecBarcode
                     txtCessAmt.Text = 0
                 End If
                 If txtAddlCessRt.Value > 0 Then
-                    ' The item's itemcode column decides the additional cess basis. "Per Main
+                    ' The item's AddlCessOn column decides the additional cess basis. "Per Main
                     ' Unit" or "Per Alt Unit" charges the rate per billed unit. Any other
                     ' non-blank value charges a percent of the bill amount. A blank value leaves
                     ' the amount unchanged.
-                    Dim mySatBasis As Object = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString)
+                    Dim mySatBasis As Object = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString)
                     If mySatBasis.ToString().Trim() <> "" Then
                         If mySatBasis.ToString().Trim() = "Per Main Unit" Or mySatBasis = "Per Alt Unit" Then
                             txtAddlCessAmt.Text = txtAddlCessRt.Value * txtQty.Value

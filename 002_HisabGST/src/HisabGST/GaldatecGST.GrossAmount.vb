@@ -209,10 +209,10 @@ Partial Public Class GaldatecGST
                 End If
 
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If oCessType.ToString.Trim <> "" Then
-                        ' The text read from items.itemcode decides the basis. The two unit forms
+                        ' The text read from items.AddlCessOn decides the basis. The two unit forms
                         ' give a flat rate per billed quantity; anything else gives a percentage
                         ' of the bill amount. An empty value leaves the amount unchanged.
                         If oCessType.ToString.Trim = "Per Main Unit" Or oCessType = "Per Alt Unit" Then

@@ -189,7 +189,7 @@ Partial Public Class GaldatecGeneralTradingGST
                 ' other non-blank basis charges a percent of the bill amount. A blank basis leaves
                 ' the previous amount.
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oCessType = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim oCessType = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If oCessType.ToString.Trim <> "" Then
                         If oCessType.ToString.Trim = "Per Main Unit" Or oCessType = "Per Alt Unit" Then

@@ -187,10 +187,10 @@ Partial Public Class GaldatecGeneralWholeSaleGST
                 End If
 
                 If txtAddlCessRt.Value > 0 Then
-                    ' When itemcode holds "Per Main Unit" or "Per Alt Unit", the additional cess
+                    ' When AddlCessOn holds "Per Main Unit" or "Per Alt Unit", the additional cess
                     ' is a fixed amount per billed unit. Any other text makes it a percent of the
-                    ' bill amount. A blank itemcode leaves the amount as it was.
-                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    ' bill amount. A blank AddlCessOn leaves the amount as it was.
+                    Dim oCessType As Object = DataMaster.oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If oCessType.ToString.Trim <> "" Then
                         If oCessType.ToString.Trim = "Per Main Unit" Or oCessType = "Per Alt Unit" Then
                             txtAddlCessAmt.Text = (txtAddlCessRt.Value * txtQty.Value)

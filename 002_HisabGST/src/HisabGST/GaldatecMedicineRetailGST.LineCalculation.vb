@@ -178,7 +178,7 @@ Partial Public Class GaldatecMedicineRetailGST
                 If txtAddlCessRt.Value > 0 Then
                     ' The additional cess type is read from the item row. A blank result leaves
                     ' the previous cess amount in place.
-                    Dim AddlCessType = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim AddlCessType = DataMaster.oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If Not AddlCessType.ToString.Trim = "" Then
                         ' Per-unit types charge the rate on sold qty, free units excluded, so 2 on
                         ' qty 10 gives 20. Any other type treats the rate as a percent of the

@@ -164,9 +164,9 @@ Partial Public Class GaldatecPositiveDiscount
                 'Addl Cess Amount
                 If txtAddlCessRt.Value > 0 Then
 
-                    ' The item's itemcode column decides how additional cess is charged. When it
+                    ' The item's AddlCessOn column decides how additional cess is charged. When it
                     ' is blank, the previous additional cess amount stays.
-                    Dim s = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString(), eConnString.BussinessOrData)
+                    Dim s = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString(), eConnString.BussinessOrData)
 
                     If s.ToString.Trim <> "" Then
 

@@ -160,10 +160,10 @@ Partial Public Class GaldatecUnsignedDiscount
                 'Addl case for Addl Cess Rate
                 If txtAddlCessRt.Value > 0 Then
                     Dim aCOde As Object
-                    ' The item's itemcode decides the basis. For "Per Main Unit" or "Per Alt Unit"
+                    ' The item's AddlCessOn decides the basis. For "Per Main Unit" or "Per Alt Unit"
                     ' the rate is charged per quantity unit. Otherwise it is a percentage of the
                     ' bill amount. An empty value leaves the previous amount unchanged.
-                    aCOde = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    aCOde = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     If Not aCOde.ToString.Trim = "" Then
                         If aCOde.ToString.Trim = "Per Main Unit" Or aCOde = "Per Alt Unit" Then

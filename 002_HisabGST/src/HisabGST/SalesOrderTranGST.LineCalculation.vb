@@ -136,7 +136,7 @@ Partial Public Class SalesOrderTranGST
                 End If
 
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oCessType As Object = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & Me.obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim oCessType As Object = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & Me.obs1.Current("hID").ToString, eConnString.BussinessOrData)
 
                     ' An empty type leaves the additional cess amount unchanged.
                     If oCessType.ToString.Trim <> "" Then

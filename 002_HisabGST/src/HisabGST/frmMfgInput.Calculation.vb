@@ -180,7 +180,7 @@ Partial Public Class frmMfgInput
                     End If
                 End If
                 If txtAddlCessRt.Value > 0 Then
-                    Dim oBase = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    Dim oBase = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If oBase.ToString.Trim <> "" Then
                         ' A flat-rate item is charged the rate per paid unit, for example 2 × 10
                         ' gives 20. Any other value makes the rate a percent of the bill amount.

@@ -137,7 +137,7 @@ Partial Public Class frmMfgOutput
                 ' charges a percent of the bill amount. A blank value leaves the amount unchanged.
                 If txtAddlCessRt.Value > 0 Then
                     Dim TEMPDATA As Object = Nothing
-                    TEMPDATA = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                    TEMPDATA = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " + obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If TEMPDATA.ToString.Trim <> "" Then
                         If (TEMPDATA.ToString.Trim = "Per Main Unit" Or TEMPDATA = "Per Alt Unit") Then
                             txtAddlCessAmt.Text = txtAddlCessRt.Value * txtQty.Value

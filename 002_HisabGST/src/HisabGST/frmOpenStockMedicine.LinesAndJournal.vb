@@ -184,8 +184,8 @@ Partial Public Class frmOpenStockMedicine
             ' When the rate is zero, txtAddlCessAmt keeps whatever value it held before.
             If txtAddlCessRt.Value > 0 Then
                 Dim vborNot As String = ""
-                vborNot = DataMaster.oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
-                ' The item code text chooses the mode. "Per Main Unit" and "Per Alt Unit" charge a
+                vborNot = DataMaster.oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " & obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                ' The item's AddlCessOn text chooses the mode. "Per Main Unit" and "Per Alt Unit" charge a
                 ' fixed amount per quantity (rate 2, qty 5 gives 10). Anything else is a
                 ' percentage of the bill (2% of 1000 gives 20).
                 If vborNot.ToString.Trim = "Per Main Unit" Or vborNot = "Per Alt Unit" Then

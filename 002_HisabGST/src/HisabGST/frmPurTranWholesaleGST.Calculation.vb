@@ -154,7 +154,7 @@ Partial Public Class frmPurTranWholesaleGST
 
 
                 If txtAddlCessRt.Value > 0 Then
-                    Dim CessOn = oSQL.Run.GetValue("SELECT itemcode FROM items WHERE hID= " + _
+                    Dim CessOn = oSQL.Run.GetValue("SELECT AddlCessOn FROM items WHERE hID= " + _
                                                        obs1.Current("hID").ToString, eConnString.BussinessOrData)
                     If CessOn.ToString.Trim <> "" Then
                         ' These two values make the additional cess a fixed rate per quantity. Any
