@@ -187,6 +187,35 @@ Public Class ReportMenuTests
         Assert.IsEmpty(bad, String.Join(vbLf, bad))
     End Sub
 
+    ' Analysis Reports, its first report (sale bill wise profit) for the month picked: the sale in May, no bill in June.
+    <Test>
+    Public Sub SalesProfitListsTheMonthPicked()
+        Dim rows As New List(Of Integer)
+        ShowMain()
+        Dim mi = MenuItems(CType(Main.Controls.Find("My_MenuStrip", True)(0), MenuStrip).Items).First(Function(i) i.Name = "AnalysisReportsToolStripMenuItem")
+        For Each m In {5, 6}
+            Assert.IsEmpty(FormsTests.WithWatch(Sub() mi.PerformClick(), New HashSet(Of Form) From {Main},
+                Function(f)
+                    Select Case f.GetType.Name
+                        Case "frmAnalysisReports"
+                            f.Later(Sub()
+                                        CType(f.Controls.Find("ListBoxAnalysis", True)(0), ListBox).SelectedIndex = 0
+                                        CType(f.Controls.Find("btnPrint", True)(0), Button).PerformClick()
+                                        f.Close()
+                                    End Sub)
+                        Case "MonthPicker" : CType(f.Controls.Find("dtExpDt", True)(0), Controls.TxtBoxMYr).Value = New Date(2024, m, 1) : f.ClickLater("btnExit")
+                        Case "frmSalesProfit"
+                            Dim bound = CObj(f.Controls.Find("GridControl1", True)(0)).DataSource
+                            rows.Add(If(bound Is Nothing, 0, CType(bound, BindingSource).Count))
+                            f.Later(New MethodInvoker(AddressOf f.Close))
+                        Case Else : Return False
+                    End Select
+                    Return True
+                End Function))
+        Next
+        Assert.AreEqual({1, 0}, rows.ToArray())
+    End Sub
+
     ' GST Reports > Export to CSV for the sale's month, and Periodic Sale Purchase to CSV: the returns' files, the HSN summary with the sale
     <TestCase("btnExportCSV")>
     <TestCase("btnPeriodicGST")>

@@ -49,7 +49,7 @@ Public Class frmAnalysisReports
                         alist.Add(FromDate46)
                         alist.Add(ToDate46)
 
-                        Dim frmSalesProfit As New frmSalesProfit
+                        Dim frmSalesProfit As New frmSalesProfit With {.DateFrom = alist(0), .DateTo = alist(1)}
                         frmSalesProfit.ShowDialog()
                         frmSalesProfit.Dispose()
                         frmSalesProfit = Nothing

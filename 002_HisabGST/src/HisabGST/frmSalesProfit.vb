@@ -2,6 +2,12 @@ Imports DevExpress.XtraPrinting
 Namespace HisabGST
 Public Class frmSalesProfit
     Dim obs As New BindingSource
+    ''' <summary>
+    ''' The first and last bill date of the month Analysis Reports picks. Left unset, as Sale Bill
+    ''' Wise Profit leaves them, every bill is listed.
+    ''' </summary>
+    Public Property DateFrom As Date
+    Public Property DateTo As Date
 
 
     Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
@@ -46,9 +52,10 @@ Public Class frmSalesProfit
             ' by zero.
             vSql = "select voucher_id as [Bill Number],journal_dt as [Bill Date],nm as Customer,GrossAmt as Amount,(Sales-Pvalue) as Profit, " & vbCrLf &
             "CASE WHEN Pvalue > 0 THEN CONVERT(Decimal(10, 2), (Sales-Pvalue) * 100 / Pvalue) END AS [Profit Percent] " & vbCrLf &
-            "from SalesProfit ORDER BY voucher_no"
+            "from SalesProfit " & If(DateTo = Nothing, "", "WHERE journal_dt BETWEEN @DateFrom AND @DateTo ") & "ORDER BY voucher_no"
 
-            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery(vSql, 5000)
+            obs.DataSource = If(DateTo = Nothing, HisabSys.DataMaster.oSQL.openQuery(vSql, 5000),
+                                ParamSql.OpenTable(vSql, HisabSys.DataMaster.oSQL.Paramertic.MkParam("@DateFrom", SqlDbType.DateTime, DateFrom), HisabSys.DataMaster.oSQL.Paramertic.MkParam("@DateTo", SqlDbType.DateTime, DateTo)))
             ' With no rows the grid is left unbound, so it shows no columns at all.
             If obs.Count > 0 Then
                 GridControl1.DataSource = obs
