@@ -127,4 +127,27 @@ Public Class FormJobTests
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual(3, oSQL.Run.GetValue("SELECT SUM(qty) FROM ItemTran WHERE journalGUID IN (SELECT journalGUID FROM journal WHERE entryScreen = 'StockJournal') AND ItemID = " & Item))
     End Sub
+
+    ' List-tables > Manufacturing: a kit made, then Fill Items: 2 of Test Soap, a quantity typed on the kit's own row
+    ' cleared again (left blank), Save Details: the kit is made of the 2 Test Soap.
+    <Test>
+    Public Sub ManufacturedItemKeepsItsPartsPastABlankQuantity()
+        EntryTests.Menu("ManufacturingToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmManufactItems", Sub(f)
+                                      EntryTests.Click(f, "btnAdd")
+                                      EntryTests.Type(f, "txtNM", "Soap Kit")
+                                      EntryTests.Pick(f, "cboUnit", "PCS")
+                                      EntryTests.Ctl(Of ComboBox)(f, "cboTaxType").SelectedIndex = 0
+                                      EntryTests.Click(f, "btnEdit")
+                                      EntryTests.Click(f, "btnFillItems")
+                                  End Sub},
+             {"frmFillManufactItems", Sub(f)
+                                          Dim parts = CType(EntryTests.Ctl(Of DevExpress.XtraGrid.GridControl)(f, "GridControl1").DataSource, DataTable)
+                                          parts.Select("nm LIKE 'Test Soap%'")(0)("qty") = 2
+                                          parts.Select("nm LIKE 'Soap Kit%'")(0)("qty") = DBNull.Value
+                                          EntryTests.Click(f, "btnSaveDetails")
+                                      End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(2, oSQL.Run.GetValue("SELECT qty FROM CompositeItems WHERE MasterItemHID = (SELECT hID FROM items WHERE nm = 'Soap Kit') AND ChildItemHID = " & CStr(Item)))
+    End Sub
 End Class

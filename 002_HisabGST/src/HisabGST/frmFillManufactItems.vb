@@ -54,9 +54,9 @@ Public Class frmFillManufactItems
             DataMaster.oSQL.Run.NonQuery("delete from CompositeItems where MasterItemHID = " + _myItemID.ToString, eConnString.BussinessOrData, -100)
             Dim xQty As Decimal = 0
             For Each dr As DataRow In dt.Rows
-                ' A blank or non-numeric qty throws here and ends the save after the delete has
-                ' already run.
-                xQty = CDec(dr("qty").ToString)
+                ' A blank qty counts as 0, so its row is skipped and the rows after it are still
+                ' written.
+                xQty = Val(dr("qty").ToString)
                 If xQty > 0 Then
                     Try
                         DataMaster.oSQL.Run.InsertCommand("CompositeItems", "MasterItemHID,ChildItemHID,qty", _myItemID.ToString + "," + dr("hID").ToString + "," + dr("qty").ToString)
