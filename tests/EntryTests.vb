@@ -836,7 +836,8 @@ Public Class EntryTests
     End Sub
 
     ' List-tables > Opening Stock: one of each GST item at 45.50 (12 %) and 50 (18 %), each picked in the item search as the
-    ' line is added: the lines store 45.50 and 5.46, 50 and 9, and the opening stock voucher their value, 95.50. (Named to
+    ' line is added: the lines store 45.50 and 5.46, 50 and 9, and the opening stock voucher their value, 95.50; a cess of
+    ' 2 % typed before the quantity is taken on the taxable value that quantity gives, 0.91. (Named to
     ' run after the jobs above that take the first batch in stock: the opening stock's batch is listed first.)
     <Test>
     Public Sub TwoItemsOfOpeningStockKeepTheirPaise()
@@ -849,11 +850,12 @@ Public Class EntryTests
                                 End Sub},
              {"frmLOOKList", AddressOf Batch}, ' the item's purchase this year, for its batch and rates
              {"frmOpenStockMedicine", Sub(f)
-                                          For Each ln In {"Pain Tablet|45.50", "Cough Syrup|50"}
+                                          For Each ln In {"Pain Tablet|45.50|2", "Cough Syrup|50|0"}
                                               picks.Enqueue(ln.Split("|"c)(0))
                                               Click(f, "btnAdd")
-                                              Type(f, "txtQty", "1")
+                                              Type(f, "txtCessPercent", ln.Split("|"c)(2))
                                               Type(f, "txtBillRate", ln.Split("|"c)(1))
+                                              Type(f, "txtQty", "1")
                                               Click(f, "btnEdit")
                                           Next
                                       End Sub}})
@@ -861,6 +863,7 @@ Public Class EntryTests
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE entryScreen = 'OpenStock' AND dr_side = 1")
         Assert.AreEqual({"Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(guid))
         Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
+        Assert.AreEqual({0.91D, 0D}, oSQL.openQuery("SELECT CessAmt FROM ItemTran WHERE journalGUID = '" & CStr(guid).Trim & "' ORDER BY hID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
         Assert.AreEqual(95.5D, oSQL.Run.GetValue("SELECT dr_amt FROM journal WHERE journalGUID = '" & CStr(guid).Trim & "' AND dr_side = 1"))
     End Sub
 

@@ -109,36 +109,11 @@ Partial Public Class frmOpenStockMedicine
             'add iDisamt,tDisAmt & spldiscamt to get total
             txtTotDiscAmt.Text = txtIDiscAmt.Value + txtTdiscAmt.Value + txtSplDiscAmt.Value
 
-            'evaluate Nccd and cess
+            'evaluate Nccd
             If txtNCCDpercent.Value > 0 Then
                 txtNCCDAmt.Text = (txtNCCDpercent.Value * txtBillAmount.Value / 100)
             ElseIf txtNCCDpercent.Value = 0 Then
                 txtNCCDAmt.Text = 0
-            End If
-            If txtCessPercent.Value > 0 Then
-                Dim p As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " &
-                                                               obs1.Current("hID").ToString, eConnString.BussinessOrData)
-                If p IsNot Nothing Then
-                    If p = True Then
-                        Dim mrpcess As Decimal = 0
-                        If txtMrpAll.Value > 0 Then
-                            ' For MRP-based cess, the MRP is scaled by ConversionRatio and
-                            ' multiplied by quantity. With MRP 120, ratio 10 and qty 5 this gives
-                            ' 60, and a 2% cess gives 1.2.
-                            mrpcess = txtMrpAll.Value / obs1.Current("ConversionRatio") * txtQty.Value
-                            txtCessAmt.Text = (txtCessPercent.Value * mrpcess) * 0.01
-                        End If
-
-                    Else
-                        ' txtTaxableAmt is only recomputed further down, so this cess uses the
-                        ' taxable value left from the previous calculation.
-                        txtCessAmt.Text = (txtCessPercent.Value * txtTaxableAmt.Value) * 0.01
-                    End If
-                Else
-                    txtCessAmt.Text = (txtCessPercent.Value * txtTaxableAmt.Value) * 0.01
-                End If
-            ElseIf txtCessPercent.Value = 0 Then
-                txtCessAmt.Text = 0
             End If
             'evaluate taxable & tax amount
             If oOPTION1.SaleTaxType = 0 Then
@@ -173,6 +148,30 @@ Partial Public Class frmOpenStockMedicine
                     End If
                 End If
                 txtTaxAmt.Text = (txtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01
+            End If
+            'evaluate cess
+            If txtCessPercent.Value > 0 Then
+                Dim p As Object = DataMaster.oSQL.Run.GetValue("SELECT YN1 FROM ItemDetails WHERE itemID = " &
+                                                               obs1.Current("hID").ToString, eConnString.BussinessOrData)
+                If p IsNot Nothing Then
+                    If p = True Then
+                        Dim mrpcess As Decimal = 0
+                        If txtMrpAll.Value > 0 Then
+                            ' For MRP-based cess, the MRP is scaled by ConversionRatio and
+                            ' multiplied by quantity. With MRP 120, ratio 10 and qty 5 this gives
+                            ' 60, and a 2% cess gives 1.2.
+                            mrpcess = txtMrpAll.Value / obs1.Current("ConversionRatio") * txtQty.Value
+                            txtCessAmt.Text = (txtCessPercent.Value * mrpcess) * 0.01
+                        End If
+
+                    Else
+                        txtCessAmt.Text = (txtCessPercent.Value * txtTaxableAmt.Value) * 0.01
+                    End If
+                Else
+                    txtCessAmt.Text = (txtCessPercent.Value * txtTaxableAmt.Value) * 0.01
+                End If
+            ElseIf txtCessPercent.Value = 0 Then
+                txtCessAmt.Text = 0
             End If
             ' Rate types other than 1 and 2 leave txtTradeRate unchanged.
             If oOPTION1.SaleRateType = 1 Then
