@@ -34,7 +34,7 @@ Partial Public Class frmMfgInput
 
             If Not found Then
                 Dim myMfgID As Integer = 0
-                myMfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
+                myMfgID = Val(DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData) & "")
                 Using dt As DataTable = DataMaster.oSQL.openQuery("SELECT TradeDiscPercent FROM mfg_discount WHERE TradeDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString, -100)
                     If dt.Rows.Count > 0 Then
                         found = True
@@ -94,7 +94,7 @@ Partial Public Class frmMfgInput
 
             If Not found Then
                 Dim myMfgID As Integer = 0
-                myMfgID = DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData)
+                myMfgID = Val(DataMaster.oSQL.Run.GetValue("SELECT mfgID FROM Items WHERE hID = " & myitemID.ToString, eConnString.BussinessOrData) & "")
                 Using dt As DataTable = DataMaster.oSQL.openQuery("SELECT HiddenDiscPercent FROM mfg_discount WHERE HiddenDiscPercent IS NOT NULL AND customerID= " & myCustomerID.ToString & " AND mfgID = " & myMfgID.ToString, -100)
                     If dt.Rows.Count > 0 Then
                         found = True
