@@ -84,7 +84,7 @@ Public Class FormsTests
         {"HisabGST.frmAnalysisReport", "frmAnalysisReports hands it its query"},
         {"HisabGST.UserPrivilege", "reads the start's user table (MenuTests opens it from the menu, logged in)"},
         {"HisabGST.frmUserPrivilege", "no code opens it (a twin of UserPrivilege)"},
-        {"HisabGST.frmFileBank", "no code opens it (fixed D:\ paths, no FileBank table)"},
+        {"HisabGST.frmFileBank", "no code opens it (no FileBank table)"},
         {"HisabGST.VersionInformation", "reads HisabGST.exe beside the running exe, here the test runner"}}
 
     Private Shared Function Describe(ex As Exception) As String

@@ -67,64 +67,19 @@ Public Class frmFileBank
             sdp.Fill(dt)
             Dim objRow1 As DataRow = dt.NewRow
             objRow1.Item("ID") = 1
-            objRow1.Item("FILE_NAME") = "2.jpg"
-            objRow1.Item("FILE_TYPE") = ".jpg"
-            objRow1.Item("FILE_SIZE") = My.Computer.FileSystem.GetFileInfo("D:\New folder\2.jpg").Length
+            objRow1.Item("FILE_NAME") = txtNM.Text
+            objRow1.Item("FILE_TYPE") = System.IO.Path.GetExtension(OpenFileDialog1.FileName)
+            objRow1.Item("FILE_SIZE") = My.Computer.FileSystem.GetFileInfo(OpenFileDialog1.FileName).Length
             objRow1.Item("ID_MODULE") = 1
             objRow1.Item("ID_PK") = 1
             objRow1.Item("PK_CODE") = 1
             objRow1.Item("ORIGIN") = 1
-            objRow1.Item("FILE_DATA") = My.Computer.FileSystem.ReadAllBytes("D:\New folder\2.jpg")
+            objRow1.Item("FILE_DATA") = My.Computer.FileSystem.ReadAllBytes(OpenFileDialog1.FileName)
             objRow1.Item("DATE_TIME") = DateTime.Now
             objRow1.Item("U") = 1
-            objRow1.Item("FILE_TAG") = "Testing 1"
+            objRow1.Item("FILE_TAG") = txtTitle.Text
             objRow1.Item("DEL") = False
             dt.Rows.Add(objRow1)
-            Dim objRow2 As DataRow = dt.NewRow
-            objRow2.Item("ID") = 1
-            objRow2.Item("FILE_NAME") = "sample4.jpg"
-            objRow2.Item("FILE_TYPE") = ".jpg"
-            objRow2.Item("FILE_SIZE") = My.Computer.FileSystem.GetFileInfo("D:\New folder\sample4.jpg").Length
-            objRow2.Item("ID_MODULE") = 1
-            objRow2.Item("ID_PK") = 1
-            objRow2.Item("PK_CODE") = 1
-            objRow2.Item("ORIGIN") = 1
-            objRow2.Item("FILE_DATA") = My.Computer.FileSystem.ReadAllBytes("D:\New folder\sample4.jpg")
-            objRow2.Item("DATE_TIME") = DateTime.Now
-            objRow2.Item("U") = 1
-            objRow2.Item("FILE_TAG") = "Testing 2"
-            objRow2.Item("DEL") = False
-            dt.Rows.Add(objRow2)
-            Dim objRow3 As DataRow = dt.NewRow
-            objRow3.Item("ID") = 1
-            objRow3.Item("FILE_NAME") = "education.xlsx"
-            objRow3.Item("FILE_TYPE") = ".xlsx"
-            objRow3.Item("FILE_SIZE") = My.Computer.FileSystem.GetFileInfo("D:\New folder\education.xlsx").Length
-            objRow3.Item("ID_MODULE") = 1
-            objRow3.Item("ID_PK") = 1
-            objRow3.Item("PK_CODE") = 1
-            objRow3.Item("ORIGIN") = 1
-            objRow3.Item("FILE_DATA") = My.Computer.FileSystem.ReadAllBytes("D:\New folder\education.xlsx")
-            objRow3.Item("DATE_TIME") = DateTime.Now
-            objRow3.Item("U") = 1
-            objRow3.Item("FILE_TAG") = "Testing 3"
-            objRow3.Item("DEL") = False
-            dt.Rows.Add(objRow3)
-            Dim objRow4 As DataRow = dt.NewRow
-            objRow4.Item("ID") = 1
-            objRow4.Item("FILE_NAME") = "prayer.mp3"
-            objRow4.Item("FILE_TYPE") = ".mp3"
-            objRow4.Item("FILE_SIZE") = My.Computer.FileSystem.GetFileInfo("D:\New folder\prayer.mp3").Length
-            objRow4.Item("ID_MODULE") = 1
-            objRow4.Item("ID_PK") = 1
-            objRow4.Item("PK_CODE") = 1
-            objRow4.Item("ORIGIN") = 1
-            objRow4.Item("FILE_DATA") = My.Computer.FileSystem.ReadAllBytes("D:\New folder\prayer.mp3")
-            objRow4.Item("DATE_TIME") = DateTime.Now
-            objRow4.Item("U") = 1
-            objRow4.Item("FILE_TAG") = "Testing 4"
-            objRow4.Item("DEL") = False
-            dt.Rows.Add(objRow4)
             dt.AcceptChanges()
             Using connection As New SqlConnection(sconstr)
             Dim parameters(3) As SqlParameter
