@@ -147,20 +147,29 @@ Public Class MenuTests
         Assert.IsFalse(bar.Visible)
     End Sub
 
-    ' A master job to its end: List-tables > Customers (Alt+C), Add, a name, Save (oAEM), and the customer is in acclist.
+    ' A master job to its end: List-tables > Customers (Alt+C), Add, a name and a PDF picked, Save (oAEM), and the customer
+    ' is in acclist; then Edit and Save with no new pick: the document saved first stays.
     <Test, Order(1)>
     Public Sub CustomerAddedInTheCustomerWindowIsSavedToTheAccounts()
-        Dim nm = "Menu Test Customer " & Now.Ticks
+        Dim nm = "Menu Test Customer " & Now.Ticks, pdf = IO.Path.GetTempFileName(), docs As New List(Of String)
+        IO.Directory.CreateDirectory(SystemData.Master.HisabHome & "Documents")
         Dim failed = Run("CustomersToolStripMenuItem", "frmCustomer", drive:=
             Sub(f)
                 CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
                 f.Controls.Find("txtNM", True)(0).Text = nm
-                CType(f.Controls.Find("btnEdit", True)(0), Button).PerformClick() ' Save
+                CType(f.GetType.GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), OpenFileDialog).FileName = pdf
+                f.Controls.Find("txtSecurity", True)(0).Text = IO.Path.GetFileName(pdf) ' as btnOpenFile leaves a pick
+                For Each b In {"Save", "Edit", "Save"}
+                    CType(f.Controls.Find("btnEdit", True)(0), Button).PerformClick()
+                    If b = "Save" Then docs.Add(CStr(DataMaster.oSQL.Run.GetValue("SELECT d.T7 FROM acclist a INNER JOIN accDetails d ON d.accID = a.hID WHERE a.nm = " & oLIB.Strings.ToSave(nm))))
+                Next
             End Sub)
+        For Each d In docs.Distinct() : IO.File.Delete(SystemData.Master.HisabHome & "Documents\" & d.Trim) : Next : IO.File.Delete(pdf) ' the runner's folder keeps no copy
         Assert.IsEmpty(failed, String.Join(vbLf, failed))
         Dim dt = DataMaster.oSQL.openQuery("SELECT PrimaryLavelID, underGroupID FROM acclist WHERE nm = " & oLIB.Strings.ToSave(nm))
         Assert.AreEqual(1, dt.Rows.Count)
         Assert.AreEqual(35, CInt(dt.Rows(0)(0)))
+        Assert.AreEqual(docs(0), docs(1))
     End Sub
 
     ' List-tables > Accounts Heads (hidden, run by its Click): Add, a ledger under Sundry Debtors with its GSTN typed in

@@ -154,6 +154,8 @@ Public Class frmCustomer
 
     Private Sub oAEM1_OnAddEdit(sender As Object, e As CancelEventArgs) Handles oAEM1.OnAddEdit
         Try
+            ' A PDF picked in an earlier add or edit is not this record's: the saves copy only a new pick.
+            OpenFileDialog1.FileName = "OpenFileDialog1"
             If oAEM1.addmode Then
                 ' 77, 35 and 19 are hID defaults for a new record. Only the route is checked
                 ' later; BeforeSave rejects the save when SelectedIndex is -1.
@@ -198,8 +200,8 @@ Public Class frmCustomer
 
     Private Sub oAEM1_OnAddSave(sender As Object, e As CancelEventArgs) Handles oAEM1.OnAddSave
         If txtSecurity.Text <> "" Then
-            ' "OpenFileDialog1" is the FileName set in the designer. Any other value means a PDF
-            ' was picked on this form.
+            ' "OpenFileDialog1" is the FileName set in the designer and again at each add or edit. Any
+            ' other value means a PDF was picked in this add or edit.
             If OpenFileDialog1.FileName <> "OpenFileDialog1" Then
                 Dim filepath As String = HisabSys.SystemData.Master.HisabHome & "Documents\"
                 Dim pdfFileName As String = ""
