@@ -226,9 +226,7 @@ Public Class HSN
         ' Every item whose trimmed code equals the old code gets the new code.
         ups.WHEREc = "itemcode=" & oLIB.Strings.ToSave(CboOldHSN.Text.ToString.Trim)
         DataMaster.oSQL.Run.UpdateCommand(ups.GetSql)
-        Dim id As Integer = 0
-        id = CboOldHSN.SelectedValue
-        DataMaster.oSQL.Run.DeleteCommand("ItemHSN", oLIB.GetExpr("hID", id, eDataType.Numeric), eConnString.BussinessOrData)
+        ParamSql.Execute("DELETE FROM ItemHSN WHERE HSN = @HSN", DataMaster.oSQL.Paramertic.MkParam("@HSN", SqlDbType.NVarChar, CboOldHSN.Text.ToString.Trim))
 
         obs.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemHSN ORDER BY HSN")
         ListBox1.DataSource = obs
