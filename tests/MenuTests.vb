@@ -172,6 +172,26 @@ Public Class MenuTests
         Assert.AreEqual(docs(0), docs(1))
     End Sub
 
+    ' List-tables > Transporter: a transporter added, Edit, the account deleted meanwhile (another window), Save: the
+    ' procedure's "Account not found" shows and the status bar does not call the edit saved.
+    <Test, Order(1)>
+    Public Sub TransporterSaveThatTheProcedureRefusesStaysInEdit()
+        Dim nm = "Menu Test Transporter " & Now.Ticks, status = ""
+        Dim failed = Run("TransporterToolStripMenu", "frmTransport", drive:=
+            Sub(f)
+                Dim btnEdit = CType(f.Controls.Find("btnEdit", True)(0), Button)
+                CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                f.Controls.Find("txtNM", True)(0).Text = nm
+                btnEdit.PerformClick() : btnEdit.PerformClick() ' Save, Edit
+                DataMaster.oSQL.Run.UpdateCommand("DELETE FROM acclist WHERE nm = " & oLIB.Strings.ToSave(nm))
+                btnEdit.PerformClick() ' Save
+                status = CObj(f.GetType.GetProperty("oAEM1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).StatusBarText
+            End Sub)
+        Assert.AreEqual(1, failed.Count, String.Join(vbLf, failed))
+        StringAssert.EndsWith("Account not found", failed(0))
+        Assert.AreNotEqual("Edited data saved successfully", status)
+    End Sub
+
     ' List-tables > Accounts Heads (hidden, run by its Click): Add, a ledger under Sundry Debtors with its GSTN typed in
     ' small letters, Save, and the GSTN is in acclist in capitals.
     <Test, Order(1)>

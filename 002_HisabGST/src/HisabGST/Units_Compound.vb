@@ -148,6 +148,7 @@ Public Class Units_Compound
             ' message text. Parameters added ahead of these positions would shift what is read.
             If oParam(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam(2).Value.ToString)
+                e.Cancel = True
             Else
                 RefreshList()
                 obs.MoveLast()
@@ -193,6 +194,7 @@ Public Class Units_Compound
             DataMaster.oSQL.Paramertic.RunStored("usp_UpdateCompoundUnit", oParam)
             If oParam(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(oParam(2).Value.ToString)
+                e.Cancel = True
             Else
                 RefreshList()
                 Me.Refresh()

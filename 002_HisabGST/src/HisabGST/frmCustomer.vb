@@ -277,6 +277,7 @@ Public Class frmCustomer
             '' Check for success.
             If CType(param(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param(2).Value.ToString)
+                e.Cancel = True
             Else
             End If
         Catch ex As Exception
@@ -434,6 +435,7 @@ Public Class frmCustomer
             '' Check for success.
             If CType(param(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(param(2).Value.ToString)
+                e.Cancel = True
             Else
             End If
         Catch ex As Exception

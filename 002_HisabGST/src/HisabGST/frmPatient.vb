@@ -270,9 +270,10 @@ Public Class frmPatient
             prm.Add(prmSV22)
 
             DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", eConnString.BussinessOrData, prm, -100)
-            ' A false flag only shows the returned message. The save is not cancelled here.
+            ' A false flag shows the returned message and cancels the save, so the entry stays.
             If CType(prm.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prm.Item(2).Value.ToString)
+                e.Cancel = True
             End If
         Catch ex As Exception
             MyError.Show(ex, True)
@@ -436,6 +437,7 @@ Public Class frmPatient
             ' @hID.
             If CType(prm.Item(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(prm.Item(2).Value.ToString)
+                e.Cancel = True
             End If
         Catch ex As Exception
             MyError.Show(ex, True)

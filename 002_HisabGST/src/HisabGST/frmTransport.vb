@@ -235,6 +235,7 @@ Public Class frmTransport
             HisabSys.DataMaster.oSQL.Paramertic.RunStored("usp_AddCustomerVendor", HisabSys.eConnString.BussinessOrData, ps, -100)
             If CType(ps(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(ps(2).Value.ToString)
+                e.Cancel = True
             Else
             End If
         Catch ex As Exception
@@ -385,6 +386,7 @@ Public Class frmTransport
             ' This reads the same result positions as the add path.
             If CType(ps(0).SqlValue, SqlTypes.SqlBoolean) = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(ps(2).Value.ToString)
+                e.Cancel = True
             Else
             End If
 
