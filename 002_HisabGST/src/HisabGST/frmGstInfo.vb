@@ -78,12 +78,11 @@ Public Class frmGstInfo
                             oLIB.Strings.ToSave(TxtPath.Text.Trim)
 
             Try
-                DataMaster.oSQL.Run.InsertCommand(Table, Fields, Values, eConnString.BussinessOrData)
+                ' A failed insert shows its own error and returns -100, so only a stored row says saved.
+                If DataMaster.oSQL.Run.InsertCommand(Table, Fields, Values, eConnString.BussinessOrData) > 0 Then MessageBox.Show("Data Saved")
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 MessageBox.Show("Stack Trace: " & vbNewLine & ex.StackTrace)
-            Finally
-                MessageBox.Show("Data Saved")
             End Try
 
 
@@ -114,15 +113,13 @@ Public Class frmGstInfo
                     ' with an empty Gstin is not matched.
                     .WHEREc = "len(Gstin)>0"
                 End With
-                DataMaster.oSQL.Run.UpdateCommand(oUpdate.GetSql, eConnString.BussinessOrData)
+                If DataMaster.oSQL.Run.UpdateCommand(oUpdate.GetSql, eConnString.BussinessOrData) > 0 Then MessageBox.Show("Data Saved")
 
             End If
 
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
-        Finally
-            MessageBox.Show("Data Saved")
         End Try
 
 
