@@ -192,6 +192,22 @@ Public Class MenuTests
         Assert.AreNotEqual("Edited data saved successfully", status)
     End Sub
 
+    ' List-tables > GST Information: saved first with no GSTIN, then opened again, the GSTIN typed and saved: it is stored.
+    <Test, Order(1)>
+    Public Sub GstInformationSavedFirstWithNoGstinTakesItLater()
+        For Each gstin In {"", "19AAACM1234F1Z2"}
+            Dim failed = Run("GSTInformationToolStripMenuItem", "frmGstInfo", drive:=
+                Sub(f)
+                    f.Controls.Find("TxtGstNo", True)(0).Text = gstin
+                    f.Controls.Find("TxtTradeName", True)(0).Text = "Menu Test Traders"
+                    CType(f.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                End Sub)
+            Assert.AreEqual(1, failed.Count, String.Join(vbLf, failed))
+            StringAssert.EndsWith("Data Saved", failed(0))
+        Next
+        Assert.AreEqual("19AAACM1234F1Z2", DataMaster.oSQL.Run.GetValue("SELECT Gstin FROM GSTinfo"))
+    End Sub
+
     ' List-tables > Accounts Heads (hidden, run by its Click): Add, a ledger under Sundry Debtors with its GSTN typed in
     ' small letters, Save, and the GSTN is in acclist in capitals.
     <Test, Order(1)>

@@ -109,9 +109,9 @@ Public Class frmGstInfo
                     "," + oLIB.GetExpr("Ph", TxtPhone.Text.Trim) +
                     "," + oLIB.GetExpr("Em", TxtEmail.Text.Trim) +
                     "," + oLIB.GetExpr("ExportPath", TxtPath.Text.Trim)
-                    ' Only rows whose stored Gstin is non-empty are updated, so a record saved
-                    ' with an empty Gstin is not matched.
-                    .WHEREc = "len(Gstin)>0"
+                    ' GSTinfo holds one row, which the first save inserts; it is updated whatever its
+                    ' stored Gstin, so one saved with an empty Gstin takes the edit too.
+                    .WHEREc = ""
                 End With
                 If DataMaster.oSQL.Run.UpdateCommand(oUpdate.GetSql, eConnString.BussinessOrData) > 0 Then MessageBox.Show("Data Saved")
 
