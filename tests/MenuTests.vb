@@ -172,6 +172,20 @@ Public Class MenuTests
         Assert.AreEqual(docs(0), docs(1))
     End Sub
 
+    ' List-tables > Units > Compound: Add, a first unit picked, no second unit, Save: refused before the save, no error.
+    <Test, Order(1)>
+    Public Sub CompoundUnitWithNoSecondUnitIsRefusedAtSave()
+        DataMaster.oSQL.Run.UpdateCommand("INSERT INTO Units (UnitName, UnitSymbol, UnitType, IsCompound) VALUES ('Box', 'BOX', 'Inventory', 0)")
+        Dim failed = Run("CompoundInventoryUnitsToolStripMenuItem", "Units_Compound", yes:={"Second Unit Blank"}, drive:=
+            Sub(f)
+                CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                CType(f.Controls.Find("cboFirstUnit", True)(0), ComboBox).SelectedIndex = 0
+                f.Controls.Find("txtSymbol", True)(0).Text = "BOX of 10"
+                CType(f.Controls.Find("btnEdit", True)(0), Button).PerformClick() ' Save
+            End Sub)
+        Assert.IsEmpty(failed, String.Join(vbLf, failed))
+    End Sub
+
     ' List-tables > Transporter: a transporter added, Edit, the account deleted meanwhile (another window), Save: the
     ' procedure's "Account not found" shows and the status bar does not call the edit saved.
     <Test, Order(1)>

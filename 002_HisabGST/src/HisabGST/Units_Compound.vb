@@ -102,11 +102,15 @@ Public Class Units_Compound
 
             Dim isValid As Boolean = False
             ' The checks run in order and stop at the first blank field, putting focus back on
-            ' that field.
-            If cboFirstUnit.Text.ToString = "" Then
+            ' that field. A unit counts as chosen only when it is one of the list's units.
+            If cboFirstUnit.SelectedValue Is Nothing Then
                 Msg.Show("Name Blank", Me.Text, , Msg.eMsgIcon.Exclamation)
                 isValid = False
                 cboFirstUnit.Focus()
+            ElseIf cboSecondUnit.SelectedValue Is Nothing Then
+                Msg.Show("Second Unit Blank", Me.Text, , Msg.eMsgIcon.Exclamation)
+                isValid = False
+                cboSecondUnit.Focus()
             ElseIf txtSymbol.Text.ToString = "" Then
                 Msg.Show("'Symbol Blank", Me.Text, , Msg.eMsgIcon.Exclamation)
                 isValid = False
