@@ -189,6 +189,7 @@ Public Class JournalEntry
             ' text, so those positions must not shift when inputs are added.
             If CType(Params(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(Params(2).Value.ToString)
+                e.Cancel = True
             Else
 
             End If
@@ -245,6 +246,7 @@ Public Class JournalEntry
             ' the message shown when it is false.
             If CType(Params(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(Params(2).Value.ToString)
+                e.Cancel = True
             Else
 
                 showBal()
