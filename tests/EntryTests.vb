@@ -791,9 +791,11 @@ Public Class EntryTests
     ' List-tables > Items > Services at 12 % and 18 % come back in the note's details at 45.50 and 50, their GST picked as
     ' the option to take it from the item is off in a new company; the lines store 45.50 and 5.46, 50 and 9, and the note
     ' rounds once, in its round-off. The MRP box, left empty as the details close, says so (the goods return's check).
+    ' With the options' sale tax on MRP, the lines' MRP typed as their rate gives them the same taxable value and GST.
     <TestCase("ServiceReturnToolStripMenuItem_Click", "frmSerViceReturn", "Customer", "SalesReturn")>
     <TestCase("ServiceReceiveReturnToolStripMenuItem_Click", "frmServiceReturnDrNote", "Supplier", "PurchaseReturn")>
-    Public Sub ServiceReturnLinesKeepTheirPaise(handler As String, form As String, party As String, entry As String)
+    <TestCase("ServiceReturnToolStripMenuItem_Click", "frmSerViceReturn", "Customer", "SalesReturn", 1)>
+    Public Sub ServiceReturnLinesKeepTheirPaise(handler As String, form As String, party As String, entry As String, Optional taxType As Integer = 0)
         If CInt(oSQL.Run.GetValue("SELECT COUNT(*) FROM items WHERE nm = 'Repair Service'")) = 0 Then
             Menu("ServicesToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
                  {"frmService", Sub(f)
@@ -807,32 +809,37 @@ Public Class EntryTests
                                 End Sub}})
             Assert.IsEmpty(Said, String.Join(vbLf, Said))
         End If
-        Dim picks As New Queue(Of String), before = oSQL.Run.GetValue("SELECT MAX(hID) FROM journal")
-        Menu(handler, New Dictionary(Of String, Action(Of Form)) From {
-             {"CustomerListRoute", Sub(l) Row(l, "nm", party)},
-             {form, Sub(f)
-                        Click(f, "btnAdd")
-                        Pick(f, "cboCrAc", party)
-                        Click(f, "btnEdit")
-                        Click(f, "btnOpenDetails")
-                    End Sub},
-             {"frmServiceList", Sub(l) Row(l, "nm", picks.Dequeue())},
-             {"frmServiceRetuTran", Sub(f)
-                                        For Each ln In {"Repair Service|45.50|12% GST", "Transport Service|50|18% GST"}
-                                            Dim v = ln.Split("|"c)
-                                            picks.Enqueue(v(0))
-                                            Click(f, "btnAdd")
-                                            Type(f, "txtQty", "1")
-                                            Type(f, "txtBillRate", v(1))
-                                            Pick(f, "cboTaxPercent", v(2))
-                                            Click(f, "btnEdit")
-                                        Next
-                                    End Sub}})
-        Assert.AreEqual({"MRP blank"}, Said)
+        Dim picks As New Queue(Of String), before = oSQL.Run.GetValue("SELECT MAX(hID) FROM journal"), restore = ChooseOptions("_SaleTaxType", taxType)
+        Try
+            Menu(handler, New Dictionary(Of String, Action(Of Form)) From {
+                 {"CustomerListRoute", Sub(l) Row(l, "nm", party)},
+                 {form, Sub(f)
+                            Click(f, "btnAdd")
+                            Pick(f, "cboCrAc", party)
+                            Click(f, "btnEdit")
+                            Click(f, "btnOpenDetails")
+                        End Sub},
+                 {"frmServiceList", Sub(l) Row(l, "nm", picks.Dequeue())},
+                 {"frmServiceRetuTran", Sub(f)
+                                            For Each ln In {"Repair Service|45.50|12% GST", "Transport Service|50|18% GST"}
+                                                Dim v = ln.Split("|"c)
+                                                picks.Enqueue(v(0))
+                                                Click(f, "btnAdd")
+                                                Type(f, "txtQty", "1")
+                                                Type(f, "txtBillRate", v(1))
+                                                If taxType = 1 Then Type(f, "txtMrpAll", v(1))
+                                                Pick(f, "cboTaxPercent", v(2))
+                                                Click(f, "btnEdit")
+                                            Next
+                                        End Sub}})
+        Finally
+            restore()
+        End Try
+        If taxType = 0 Then Assert.AreEqual({"MRP blank"}, Said) ' (an MRP typed is looked up in the sales as it is left)
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = '" & entry & "' AND hID > " & CStr(before))
         Assert.AreEqual({"Repair Service 12% 5.46", "Transport Service 18% 9.00"}, Gst(guid))
         Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
-        Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
+        If taxType = 0 Then Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
     End Sub
 
     ' List-tables > Opening Stock: one of each GST item at 45.50 (12 %) and 50 (18 %), each picked in the item search as the

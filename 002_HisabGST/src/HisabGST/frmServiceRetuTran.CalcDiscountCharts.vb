@@ -94,11 +94,25 @@ Partial Public Class frmServiceRetuTran
                     End If
                     Me.txtTaxAmt.Text = ((TxtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01)
                 ElseIf oOPTION1.SaleTaxType = 1 Then
+                    ' For this tax type the taxable amount is taken from the MRP per base unit. With
+                    ' no MRP it is not recalculated, and tax uses the amount the field already holds.
                     If oOPTION1.TaxAfterDiscSales = True Then
+                        If txtMrpAll.Value > 0 Then
+                            If oOPTION1.TaxonFreeSales = True Then
+                                Me.TxtTaxableAmt.Text = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtTotQty.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            Else
+                                Me.TxtTaxableAmt.Text = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtQty.Value) + (txtIDiscAmt.Value + txtTdiscAmt.Value + TxtExtraDiscount.Value) + txtNccdAmt.Value + txtTaxSuff.Value
+                            End If
+                        End If
                     Else
+                        If txtMrpAll.Value > 0 Then
+                            If oOPTION1.TaxonFreeSales = True Then
+                                Me.TxtTaxableAmt.Text = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtTotQty.Value)
+                            Else
+                                Me.TxtTaxableAmt.Text = ((txtMrpAll.Value / obs1.Current("ConversionRatio")) * txtQty.Value)
+                            End If
+                        End If
                     End If
-                    ' For this tax type the taxable amount is not recalculated here. Tax uses
-                    ' whatever taxable amount the field already holds.
                     Me.txtTaxAmt.Text = ((TxtTaxableAmt.Value * TxtTaxPercent.Value) * 0.01)
                 End If
                 ' Example with 18% tax: taxable 500 - 72.5 = 427.5, tax 76.95, net = 500 + 76.95 -
