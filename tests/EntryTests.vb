@@ -1118,10 +1118,11 @@ Public Class EntryTests
     ' Sales Return: a credit note for a customer is saved and stored as the customer's sales return; in its details one of
     ' each GST item sold to the customer comes back (the customer's sale of it picked as the MRP box is left), at 45.50 with
     ' 12 % GST and at 50 with 18 %, the GST picked as the option to take it from the item is off in a new company: the lines
-    ' store 45.50 and 5.46, 50 and 9, and the note rounds once, in its round-off.
+    ' store 45.50 and 5.46, 50 and 9, and the note rounds once, in its round-off. Adj, under a culture of decimal commas,
+    ' lists the customer's sales above the note's net of 109.96.
     <Test>
     Public Sub SalesReturnVoucherIsSaved()
-        Dim picks As New Queue(Of String)
+        Dim picks As New Queue(Of String), sales = -1
         Menu("SalesReturnToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {
              {"CustomerListRoute", Sub(l) Row(l, "nm", "Customer")},
              {"frmSalesReturnMedicineWholeSale", Sub(f)
@@ -1142,8 +1143,15 @@ Public Class EntryTests
                                                    Pick(f, "cboTaxPercent", v(2))
                                                    Click(f, "btnEdit")
                                                Next
-                                           End Sub}})
+                                               Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                                               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE") ' a decimal comma
+                                               Click(f, "btnAdj")
+                                               Threading.Thread.CurrentThread.CurrentCulture = culture
+                                           End Sub},
+             {"frmListBrow", Sub(l) sales = Ctl(Of DataGridView)(l, "DataGridView1").RowCount}})
         Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.Greater(sales, 0)
+        Assert.AreEqual(oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'Sales' AND entryScreen = 'Sales' AND dr_side = 0 AND CrAccID = 35 AND dr_amt > 109.96"), sales)
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'SalesReturn' AND dr_side = 1 AND CrAccID = 35"))
         Dim guid = oSQL.Run.GetValue("SELECT journalGUID FROM journal WHERE EntryType = 'SalesReturn' AND dr_side = 1 AND CrAccID = 35")
         Assert.AreEqual({"Pain Tablet 12% 5.46", "Cough Syrup 18% 9.00"}, Gst(guid))

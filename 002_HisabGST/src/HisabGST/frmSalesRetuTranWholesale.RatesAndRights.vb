@@ -392,7 +392,7 @@ Partial Public Class frmSalesRetuTranWholesale
             ListBrow.CloseSupportForFilteredBlank = True
             ListBrow.BinarySearch = True
             Dim sqlText As String = "SELECT voucher_id,journal_dt,dr_amt,CrAccNm,CrAccIdentifier,hID FROM AccountsLedger " & _
-                                    "WHERE dr_side=0 AND entryScreen='Sales'  AND EntryType='Sales' AND CrAccID=" + _myCustomerID.ToString + " AND journal_dt<=" & ToSaveSql(_myJournalDate) & " AND dr_amt>" + obsTotal.Current("NetAmt").ToString + " ORDER BY journal_dt,voucher_no"
+                                    "WHERE dr_side=0 AND entryScreen='Sales'  AND EntryType='Sales' AND CrAccID=" + _myCustomerID.ToString + " AND journal_dt<=" & ToSaveSql(_myJournalDate) & " AND dr_amt>" + System.Convert.ToString(obsTotal.Current("NetAmt"), System.Globalization.CultureInfo.InvariantCulture) + " ORDER BY journal_dt,voucher_no"
             Dim rv As Object
             rv = ListBrow.Show(sqlText, "hID", "CrAccNm", "Sales List", Nothing, 3)
             If Not rv Is Nothing Then
