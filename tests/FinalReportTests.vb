@@ -251,6 +251,27 @@ Public Class FinalReportTests
         Assert.AreEqual(If(viewer Is Nothing, {}, {viewer}), shown)
     End Sub
 
+    ''' <summary>The row of a form's grid (GridView1) with the name given, focused as the user's click focuses it.</summary>
+    Private Shared Sub Focus(f As Form, name As String)
+        Dim v = CObj(f.GetType.GetProperty("GridView1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+        v.FocusedRowHandle = v.LocateByDisplayText(0, v.Columns("nm"), name)
+    End Sub
+
+    ' Print-level > Print Combined Ledger: a search that finds no account lists every ledger again; Moon Retail, picked
+    ' there and printed for the day of the bills, goes to the combined ledger report with its figures.
+    <Test>
+    Public Sub CombinedLedgerPrintsTheLedgerPickedAfterASearchFindsNone()
+        Menu("PrintCombinedLedgerToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"frmPERIODx", AddressOf Period},
+             {"PrintCombindLedger", Sub(f)
+                                       EntryTests.Type(f, "TxtBox1", "Nobody")
+                                       EntryTests.Click(f, "btnSearch")
+                                       Focus(f, "Moon Retail")
+                                       EntryTests.Click(f, "btnPrint")
+                                   End Sub}})
+        Assert.AreEqual({"No such accounts available"}, Said)
+        Assert.AreEqual({"ReportCombinedLedger.rpt,31-03-2025,31-03-2025,0,0,0,1335.20,300.00,1035.20," & CStr(oSQL.Run.GetValue("SELECT hID FROM acclist WHERE nm = 'Moon Retail'"))}, Viewers())
+    End Sub
+
     ' Print-level > Batch Search: the item, its batch and the batch's purchase line (given an extra discount) opened in its
     ' details window, whose Open Entry Screen (a hidden button, run by its handler) tells the voucher.
     <Test>

@@ -208,7 +208,7 @@ Public Class PrintCombindLedger
             GridControl1.Focus()
         Else
             MessageBox.Show("No such accounts available")
-            GridControl1.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.BussinessOrData, -100)
+            obs.DataSource = DataMaster.oSQL.openQuery("SELECT nm,hID,identifier,UnderGroup,NetBalance FROM AccLedgerList ORDER BY nm", eConnString.BussinessOrData, -100)
             TxtBox1.Focus()
         End If
     End Sub
