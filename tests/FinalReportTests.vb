@@ -272,6 +272,24 @@ Public Class FinalReportTests
         Assert.AreEqual({"ReportCombinedLedger.rpt,31-03-2025,31-03-2025,0,0,0,1335.20,300.00,1035.20," & CStr(oSQL.Run.GetValue("SELECT hID FROM acclist WHERE nm = 'Moon Retail'"))}, Viewers())
     End Sub
 
+    ' The item list of the sale windows (frmItemListsStockGrid): a search that finds no item lists the items again;
+    ' Gadget B, picked there, comes back with its stock (5 bought, 2 sold).
+    <Test>
+    Public Sub ItemListReturnsTheItemPickedAfterASearchFindsNone()
+        Dim frm As New HisabGST.frmItemListsStockGrid
+        EntryTests.Run(Sub()
+                           frm.ShowDialog()
+                           frm.Dispose()
+                       End Sub, New Dictionary(Of String, Action(Of Form)) From {
+                       {"frmItemListsStockGrid", Sub(f)
+                                                     EntryTests.Type(f, "TxtBox1", "Nothing")
+                                                     EntryTests.Click(f, "btnSearch")
+                                                     Focus(f, "Gadget B")
+                                                 End Sub}})
+        Assert.AreEqual({"No item having stock available"}, Said)
+        Assert.AreEqual({CInt(oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = 'Gadget B'")), 3D}, {frm.myChoice, frm.myChoiceQty})
+    End Sub
+
     ' Print-level > Batch Search: the item, its batch and the batch's purchase line (given an extra discount) opened in its
     ' details window, whose Open Entry Screen (a hidden button, run by its handler) tells the voucher.
     <Test>

@@ -87,7 +87,7 @@ Public Class frmItemListsStockGrid
             Me.GridControl1.Focus()
         Else
             MessageBox.Show("No item having stock available")
-            Me.GridControl1.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
+            Me.obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,SignedSaleQty,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             Me.TxtBox1.Focus()
         End If
 
