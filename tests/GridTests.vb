@@ -89,4 +89,25 @@ Public Class GridTests
         CollectionAssert.AreEqual(saved.Select(Function(r) r(0).ToString = "28% GST"), saved.Select(Function(r) CBool(r(2))))
     End Sub
 
+    ' Task Manager's Find list (frmTaskListGrid): a search that finds no task lists the tasks again; the task picked
+    ' there with Enter is the one returned.
+    <Test>
+    Public Sub TaskListReturnsTheTaskPickedAfterASearchFindsNone()
+        DataMaster.oSQL.Run.NonQuery("INSERT INTO Tasks (TaskTitle, ProposedStartDate, PresentStatus) VALUES ('Call the bank', '2025-03-31', 'Open')")
+        Dim frm As New HisabGST.frmTaskListGrid, v As GridView = Nothing, g As DataGridView = Nothing
+        EntryTests.Run(Sub()
+                           frm.ShowDialog()
+                           frm.Dispose()
+                       End Sub, New Dictionary(Of String, Action(Of Form)) From {
+                       {"frmTaskListGrid", Sub(f)
+                                               EntryTests.Type(f, "TxtBox1", "Nothing")
+                                               EntryTests.Click(f, "btnSearch")
+                                               Shown(f, v, g)
+                                               v.FocusedRowHandle = v.LocateByDisplayText(0, v.Columns("TaskTitle"), "Call the bank")
+                                               g.Focus() : Press(g, Keys.Enter, ChrW(13))
+                                           End Sub}})
+        Assert.AreEqual(Query("SELECT hID FROM Tasks WHERE TaskTitle = 'Call the bank'").Rows(0)(0), frm.myChoice)
+        Assert.AreEqual({"No such task available"}, EntryTests.Said)
+    End Sub
+
 End Class

@@ -71,9 +71,10 @@ Public Class frmTaskListGrid
             End With
             GridControl1.Focus()
         Else
-            MessageBox.Show("No item having stock available")
+            MessageBox.Show("No such task available")
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select hid,ProposedStartDate,ltrim(rtrim(TaskTitle)) as TaskTitle,ltrim(rtrim(AssignedByNm)) as AssignedByNm,ltrim(rtrim(AssignedToNm)) as AssignedToNm,ltrim(rtrim(PresentStatus)) as PresentStatus from TasksDetailsView order by ProposedStartDate", HisabSys.eConnString.BussinessOrData, -100)
             With GridControl1
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select ltrim(rtrim(nm)) as nm,hID from ItemStockForSaleList ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
+                .DataSource = obs
             End With
             TxtBox1.Focus()
         End If
