@@ -81,8 +81,9 @@ Public Class frmItemListNegative
             Me.ItemList1.Focus()
         Else
             MessageBox.Show("No item having stock available")
+            obs.DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With ItemList1
-                .DataSource = HisabSys.DataMaster.oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=2 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
+                .DataSource = obs
             End With
             Me.TxtBox1.Focus()
         End If
