@@ -809,7 +809,7 @@ Public Class EntryTests
                                 End Sub}})
             Assert.IsEmpty(Said, String.Join(vbLf, Said))
         End If
-        Dim picks As New Queue(Of String), before = oSQL.Run.GetValue("SELECT MAX(hID) FROM journal"), restore = ChooseOptions("_SaleTaxType", taxType)
+        Dim picks As New Queue(Of String), before = oSQL.Run.GetValue("SELECT MAX(hID) FROM journal"), restore = ChooseOptions("_SaleTaxType", taxType), sales = -1
         Try
             Menu(handler, New Dictionary(Of String, Action(Of Form)) From {
                  {"CustomerListRoute", Sub(l) Row(l, "nm", party)},
@@ -831,7 +831,14 @@ Public Class EntryTests
                                                 Pick(f, "cboTaxPercent", v(2))
                                                 Click(f, "btnEdit")
                                             Next
-                                        End Sub}})
+                                            If entry = "SalesReturn" AndAlso taxType = 0 Then
+                                                Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE") ' a decimal comma
+                                                Click(f, "btnAdj")
+                                                Threading.Thread.CurrentThread.CurrentCulture = culture
+                                            End If
+                                        End Sub},
+                 {"frmListBrow", Sub(l) sales = Ctl(Of DataGridView)(l, "DataGridView1").RowCount}})
         Finally
             restore()
         End Try
@@ -840,6 +847,7 @@ Public Class EntryTests
         Assert.AreEqual({"Repair Service 12% 5.46", "Transport Service 18% 9.00"}, Gst(guid))
         Assert.AreEqual({"45.50", "50.00"}, Taxable(guid))
         If taxType = 0 Then Assert.AreEqual("14.46|0.04|110.00", Totals(guid))
+        If entry = "SalesReturn" AndAlso taxType = 0 Then Assert.AreEqual(oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE EntryType = 'Sales' AND entryScreen = 'Sales' AND dr_side = 0 AND CrAccID = 35 AND dr_amt > 109.96"), sales)
     End Sub
 
     ' List-tables > Opening Stock: one of each GST item at 45.50 (12 %) and 50 (18 %), each picked in the item search as the

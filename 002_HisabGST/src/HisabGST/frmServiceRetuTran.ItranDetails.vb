@@ -265,7 +265,7 @@ Partial Public Class frmServiceRetuTran
             "FROM AccountsLedger WHERE dr_side=0 AND entryScreen='Sales' " & _
               " AND EntryType='Sales' AND CrAccID=" & Me._myCustomerID.ToString & _
               " AND journal_dt<=" & Me._myJournalDate.ToSaveSql & _
-              " AND dr_amt>" & obsTotal.Current.item("NetAmt").ToString & " ORDER BY journal_dt,voucher_no"
+              " AND dr_amt>" & System.Convert.ToString(obsTotal.Current.item("NetAmt"), System.Globalization.CultureInfo.InvariantCulture) & " ORDER BY journal_dt,voucher_no"
 
             Dim id As String = "hID"
             Dim Nm As String = "CrAccNm"
