@@ -272,22 +272,26 @@ Public Class FinalReportTests
         Assert.AreEqual({"ReportCombinedLedger.rpt,31-03-2025,31-03-2025,0,0,0,1335.20,300.00,1035.20," & CStr(oSQL.Run.GetValue("SELECT hID FROM acclist WHERE nm = 'Moon Retail'"))}, Viewers())
     End Sub
 
-    ' The item list of the sale windows (frmItemListsStockGrid): a search that finds no item lists the items again;
-    ' Gadget B, picked there, comes back with its stock (5 bought, 2 sold).
-    <Test>
-    Public Sub ItemListReturnsTheItemPickedAfterASearchFindsNone()
-        Dim frm As New HisabGST.frmItemListsStockGrid
+    ' The item lists of the sale windows (frmItemListsStockGrid) and of the purchase window (frmItemListGrid):
+    ' a search that finds no item lists the items again; Gadget B, picked there, comes back, with its stock (5 bought,
+    ' 2 sold) where the list returns it.
+    <TestCase("frmItemListsStockGrid")>
+    <TestCase("frmItemListGrid")>
+    Public Sub ItemListReturnsTheItemPickedAfterASearchFindsNone(form As String)
+        Dim frm = CType(Activator.CreateInstance(GetType(HisabGST.frmItemListGrid).Assembly.GetType("HisabGST." & form)), Form)
+        If form = "frmItemListGrid" Then CObj(frm).myEntryMode = "Purchase" ' as the purchase window opens it
         EntryTests.Run(Sub()
                            frm.ShowDialog()
                            frm.Dispose()
                        End Sub, New Dictionary(Of String, Action(Of Form)) From {
-                       {"frmItemListsStockGrid", Sub(f)
+                       {form, Sub(f)
                                                      EntryTests.Type(f, "TxtBox1", "Nothing")
                                                      EntryTests.Click(f, "btnSearch")
                                                      Focus(f, "Gadget B")
                                                  End Sub}})
         Assert.AreEqual({"No item having stock available"}, Said)
-        Assert.AreEqual({CInt(oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = 'Gadget B'")), 3D}, {frm.myChoice, frm.myChoiceQty})
+        Assert.AreEqual(CInt(oSQL.Run.GetValue("SELECT hID FROM items WHERE nm = 'Gadget B'")), CObj(frm).myChoice)
+        If form = "frmItemListsStockGrid" Then Assert.AreEqual(3D, CObj(frm).myChoiceQty)
     End Sub
 
     ' Print-level > Batch Search: the item, its batch and the batch's purchase line (given an extra discount) opened in its

@@ -131,14 +131,15 @@ Public Class frmItemListGrid
             MessageBox.Show("No item having stock available")
             With GridControl1
                 If _myEntryMode = "Purchase Return" Then
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
+                    obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStockAll ORDER BY nm", eConnString.BussinessOrData, -100)
                 ElseIf _myEntryMode = "Purchase" Then
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.BussinessOrData, -100)
+                    obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock ORDER BY nm", eConnString.BussinessOrData, -100)
                 ElseIf _myEntryMode = "Sales" Then
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
+                    obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemListMfgStock WHERE SignedSaleQty>0 ORDER BY nm", eConnString.BussinessOrData, -100)
                 Else
-                    .DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.BussinessOrData, -100)
+                    obs.DataSource = DataMaster.oSQL.openQuery("select nm,mfg,SignedSaleQty,hID from ItemStock ORDER BY nm", eConnString.BussinessOrData, -100)
                 End If
+                .DataSource = obs
             End With
             TxtBox1.Focus()
         End If
