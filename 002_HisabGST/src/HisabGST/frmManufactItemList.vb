@@ -93,8 +93,9 @@ Public Class frmManufactItemList
             ' When nothing matches, the full list is shown and focus returns to the first box for
             ' a new search.
             MessageBox.Show("No item having stock available")
+            obs.DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
             With Me.ItemList1
-                .DataSource = oSQL.openQuery("select nm,hID from items where is_inactive = 'False' AND PrimaryLavelID=3 AND is_ledger < 2 ORDER BY nm", HisabSys.eConnString.BussinessOrData, -100)
+                .DataSource = obs
             End With
             Me.TxtBox1.Focus()
         End If
