@@ -129,4 +129,30 @@ Public Class HisabSysTests
         End Using
     End Sub
 
+    ' A report table (WinTable, as a bill's export builds it) exported to a new Excel file with the message after: the
+    ' message names the file made.
+    <Test>
+    Public Sub WinTableExportToANewFileShowsItsMessage()
+        Dim file = SystemData.Master.ExportsPath & "WinTableStock.xlsx", said As New List(Of String)
+        IO.File.Delete(file)
+        Dim t As New Reports.WinTable(Nothing, 0, Reports.WinTable.eWaitWindType.None)
+        t.ToTable("Stock at close")
+        Dim rows = GetType(Reports.WinTable).GetField("pdDocuTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(t)
+        Dim export = GetType(MyExcel).GetMethod("ExportForWinTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Try
+            Dim failed = FormsTests.WithWatch(Sub() export.Invoke(New MyExcel, {"Stock", "WinTableStock", rows, New List(Of Reports.tDocuTbl), t, False, eExport.Excel2007, MyExcel.eFinishedJob.ShowMessage, False, 0}), Nothing,
+                                              Function(f)
+                                                  If BoxText(f) Is Nothing Then Return False
+                                                  said.Add(BoxText(f)) : f.Later(New MethodInvoker(AddressOf f.Close))
+                                                  Return True
+                                              End Function)
+            Assert.IsEmpty(failed, String.Join(vbLf, failed))
+            Assert.AreEqual(1, said.Count)
+            StringAssert.StartsWith("Successfully exported to the file", said(0))
+            StringAssert.EndsWith("WinTableStock.xlsx", said(0))
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class

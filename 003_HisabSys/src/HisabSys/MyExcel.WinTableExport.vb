@@ -528,7 +528,6 @@ Partial Public Class MyExcel
 
                     oSheet.Cells(1, 1).Select()
                     bSavedBook = True
-                    bSavedBook = File.Exists(exclFileSaveNm)
                 Catch ex As Exception
                     ' Errors are not rethrown. The message goes to the progress window, and
                     ' Finally still saves and quits.
@@ -559,7 +558,8 @@ Partial Public Class MyExcel
             oExcel = Nothing
 
             ' An exception in the Try block leaves bSavedBook False, so no follow-up action runs.
-            If bSavedBook Then
+            ' Nor does one run when the save in Finally made no file.
+            If bSavedBook AndAlso File.Exists(exclFileSaveNm) Then
                 If AfterExportJob = eFinishedJob.None Then
 
                 ElseIf AfterExportJob = eFinishedJob.OpenLocation Then
