@@ -155,4 +155,31 @@ Public Class HisabSysTests
         End Try
     End Sub
 
+    ' The configuration code maker (frmConfig) with the theme BlackBeauty picked: the code made sets that theme.
+    <Test>
+    Public Sub ConfigCodeSetsThePickedTheme()
+        Dim byPanel = SystemData.WallPaper.ByBackPanel, code = ""
+        SystemData.WallPaper.ByBackPanel = False ' no main window's wall panel here for the wallpaper preview
+        IO.File.Copy(GetType(oLIB).Assembly.Location, IO.Path.Combine(SqlServerStandIn.Home, "HisabSys.dll"), True) ' the install folder, whose versions Load shows
+        Try
+            Using f = CType(Activator.CreateInstance(GetType(oLIB).Assembly.GetType("HisabSys.frmConfig"), True), Form)
+                Dim failed = FormsTests.WithWatch(Sub()
+                                                      f.Show()
+                                                      EntryTests.Type(f, "TxtBoxHint1", "Hisab")
+                                                      EntryTests.Type(f, "TxtBoxHint2", "Hisab Accounts")
+                                                      EntryTests.Type(f, "TxtBoxHint3", "HISAB-KEY-2024")
+                                                      EntryTests.Type(f, "TxtBoxHint8", "sa")
+                                                      EntryTests.Type(f, "PwdEye2", "secret")
+                                                      EntryTests.Pick(f, "Cbo4", "BlackBeauty")
+                                                      EntryTests.Click(f, "btnCode")
+                                                      code = EntryTests.Ctl(Of Control)(f, "TxtBox5").Text
+                                                  End Sub, New HashSet(Of Form)({f}), Nothing)
+                Assert.IsEmpty(failed, String.Join(vbLf, failed))
+            End Using
+        Finally
+            SystemData.WallPaper.ByBackPanel = byPanel
+        End Try
+        StringAssert.Contains(".SetTheme = eTheme.BlackBeauty" & vbCrLf, code)
+    End Sub
+
 End Class

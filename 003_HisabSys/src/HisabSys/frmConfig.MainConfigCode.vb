@@ -123,8 +123,8 @@ Partial Friend Class frmConfig
 				End If
 			Else
 				' Index 0 is the default theme and emits nothing.
-				If (Cbo5.SelectedIndex <> 0) Then '-- if not default
-					s &= SPC10 & ".SetTheme = eTheme." + Cbo5.Text.ToString().Trim() + vbCrLf
+				If (Cbo4.SelectedIndex <> 0) Then '-- if not default
+					s &= SPC10 & ".SetTheme = eTheme." + Cbo4.Text.ToString().Trim() + vbCrLf
 				End If
 			End If
 
@@ -370,8 +370,8 @@ Partial Friend Class frmConfig
 					s &= SPC10 & ".SetTheme = eTheme.Custom" & vbCrLf
 				End If
 			Else
-				If (Cbo5.SelectedIndex <> 0) Then '-- if not default
-					s &= SPC10 & ".SetTheme = eTheme." + Cbo5.Text.ToString().Trim() + vbCrLf
+				If (Cbo4.SelectedIndex <> 0) Then '-- if not default
+					s &= SPC10 & ".SetTheme = eTheme." + Cbo4.Text.ToString().Trim() + vbCrLf
 				End If
 			End If
 
