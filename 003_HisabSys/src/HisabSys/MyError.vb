@@ -32,8 +32,7 @@ Public Class MyError
                 If Not Directory.Exists(strLocation) Then Directory.CreateDirectory(strLocation)
 
                 CaptureErrorScreen(strLocation)
-                ' Written after the screenshot, so a failed capture ends the thread before any log
-                ' entry or dialog.
+                ' Written after the screenshot. A failed capture leaves only the screenshot out.
                 StoreLog(strLocation, "Message : " & ex.Message & vbCrLf & "Trace : " & ex.StackTrace.TrimStart & vbCrLf & "Source : " & ex.Source)
 
                 Dim myerrobx As New frmErrorBox
@@ -95,7 +94,7 @@ Public Class MyError
                 End Using
             End Using
         Catch ex As Exception
-            Application.ExitThread()
+            ' No screenshot is taken; the error is still logged and shown.
         End Try
     End Sub
     Private Shared Sub StoreLog(strLocation As String, strErrorText As String)
