@@ -271,10 +271,10 @@ Public Class ShowProgressUI
             Return Me.Timer1.Interval
         End Get
         Set(ByVal value As Integer)
-            ' The field is assigned before the timer, so a value the timer rejects is still kept
+            ' The timer is assigned before the field, so a value the timer rejects is not kept
             ' in the field.
-            AutoCounterSpeed_v = value
             Me.Timer1.Interval = value
+            AutoCounterSpeed_v = value
         End Set
     End Property
 
