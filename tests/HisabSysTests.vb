@@ -167,7 +167,7 @@ Public Class HisabSysTests
                                                       f.Show()
                                                       EntryTests.Type(f, "TxtBoxHint1", "Hisab")
                                                       EntryTests.Type(f, "TxtBoxHint2", "Hisab Accounts")
-                                                      EntryTests.Type(f, "TxtBoxHint3", "HISAB-KEY-2024")
+                                                      EntryTests.Type(f, "TxtBoxHint3", "ABCDEFGHIJKL")
                                                       EntryTests.Type(f, "TxtBoxHint8", "sa")
                                                       EntryTests.Type(f, "PwdEye2", "secret")
                                                       EntryTests.Pick(f, "Cbo4", "BlackBeauty")
