@@ -592,8 +592,7 @@ Public Class oOption
     Private Sub ReadGeneral()
         Try
             Dim sSQL As String = "SELECT TOP 1 * FROM [GeneralOptions] ;"
-            Dim oREAD As SqlClient.SqlDataReader
-            oREAD = oSQL.Reader(sSQL, eConnString.BussinessOrData)
+            Using oREAD As SqlClient.SqlDataReader = oSQL.Reader(sSQL, eConnString.BussinessOrData)
             If oREAD.HasRows Then
                 While oREAD.Read()
                     _TaxonFreePurchase = oREAD("TaxonFreePurchase")
@@ -711,6 +710,7 @@ Public Class oOption
                     End If
                 End While
             End If
+            End Using
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
@@ -747,8 +747,7 @@ Public Class oOption
     Private Sub PreviousCompany()
         Try
             Dim sSQL As String = "SELECT TOP 1 * FROM [PreviousCompany] ;"
-            Dim oREAD As SqlClient.SqlDataReader
-            oREAD = oSQL.Reader(sSQL, eConnString.BussinessOrData)
+            Using oREAD As SqlClient.SqlDataReader = oSQL.Reader(sSQL, eConnString.BussinessOrData)
             If oREAD.HasRows Then
                 While oREAD.Read()
                     _ConnPreviousYear = IIf(IsDBNull(oREAD("co_code1")), "", oREAD("co_code1")).ToString.Trim
@@ -757,6 +756,7 @@ Public Class oOption
                     _ConnPreviousYear4 = IIf(IsDBNull(oREAD("co_code4")), "", oREAD("co_code4")).ToString.Trim
                 End While
             End If
+            End Using
 
             ' This must come after the read loop, because it replaces the code in the same field
             ' with the connection string. Running it twice without a fresh read would wrap a
