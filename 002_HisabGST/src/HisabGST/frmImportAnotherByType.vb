@@ -72,7 +72,7 @@ Public Class frmImportAnotherByType
     ''' <summary>
     ''' Copies the master lists in the order below. Keyed tables skip rows whose key already exists
     ''' in the target, so running it again adds only the missing rows. Any exception stops the
-    ''' remaining steps; it is shown here and control returns to the caller.
+    ''' remaining steps and goes on to the caller, which shows it in place of the success message.
     ''' </summary>
     Private Sub ImportList()
         Try
@@ -187,7 +187,7 @@ Public Class frmImportAnotherByType
                 HisabSys.DataMaster.oSQL.Run.NonQuery("DELETE FROM " & TargetDb & ".dbo.acclist WHERE PrimaryLavelID<>36 AND PrimaryLavelID<>35 AND PrimaryLavelID<>20 AND hID>100", HisabSys.eConnString.MasterBusiness, -100)
             End If
         Catch ex As Exception
-            HisabError.clsCommon.ShowError(ex)
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -245,7 +245,7 @@ Public Class frmImportAnotherByType
                         on master.dbo.company.co_code=table2.co_code", -100)
 
         Catch ex As Exception
-            HisabError.clsCommon.ShowError(ex)
+            Throw
         End Try
     End Sub
     ''' <summary>
