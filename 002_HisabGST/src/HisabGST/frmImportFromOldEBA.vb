@@ -334,11 +334,11 @@ Public Class frmImportFromOldEBA
             ' step. They fall back to PrimaryLavelID. This must run after that join.
             Run.NonQuery("Update " + TargetDb + ".dbo.acclist set underGroupID=PrimaryLavelID where underGroupID=0", -100)
 
-        Catch ex As Exception
-
+        Finally
+            ' Runs whether or not a step above threw; a throw then goes on to the caller, which
+            ' shows it in place of the success message.
+            LocalUsrRole.ResetByCompanyChanged()
         End Try
-        ' Runs whether or not a step above threw.
-        LocalUsrRole.ResetByCompanyChanged()
     End Sub
 
     Private Sub SetAllTableIdentityInsertOff()
