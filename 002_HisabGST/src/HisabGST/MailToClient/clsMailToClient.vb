@@ -233,12 +233,14 @@ Public Class clsMailToClient
                         End If
 
                     Catch Ex As Exception
-                        ' A failure while building or exporting the table only shows this message.
-                        ' The method carries on and still tries to send.
+                        ' A failure while building or exporting the table shows this message and
+                        ' then ends in error 516, so a CSV left from an earlier send is not mailed.
                         MessageBox.Show("Error in making datatable")
+                        Throw
                     End Try
                 End With
             Catch ex As Exception
+                Throw
             End Try
             Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
             Mail = New MailMessage()
@@ -249,9 +251,9 @@ Public Class clsMailToClient
             Mail.Subject = filename
             Mail.IsBodyHtml = True
             Mail.Body = body
-            ' The CSV is read from Reports\EXPORTS\ under the cleaned file name. If the table step
-            ' failed, no file by that name exists. The constructor then throws, and the outer
-            ' handler raises error 516 rather than sending without an attachment.
+            ' The CSV is read from Reports\EXPORTS\ under the cleaned file name. If no file by that
+            ' name exists, the constructor throws, and the outer handler raises error 516 rather
+            ' than sending without an attachment.
             Dim attach As New Attachment(AttachmentPath + filename & ".csv", "application/octet-stream")
             Mail.Attachments.Add(attach)
             smtp.Send(Mail)
@@ -445,9 +447,11 @@ Public Class clsMailToClient
 
                     Catch Ex As Exception
                         MessageBox.Show("Error in making datatable")
+                        Throw
                     End Try
                 End With
             Catch ex As Exception
+                Throw
             End Try
             Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
             Mail = New MailMessage()
@@ -728,9 +732,11 @@ Public Class clsMailToClient
 
                     Catch Ex As Exception
                         MessageBox.Show("Error in making datatable")
+                        Throw
                     End Try
                 End With
             Catch ex As Exception
+                Throw
             End Try
 
             Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
@@ -886,9 +892,11 @@ Public Class clsMailToClient
 
                     Catch Ex As Exception
                         MessageBox.Show("Error in making datatable")
+                        Throw
                     End Try
                 End With
             Catch ex As Exception
+                Throw
             End Try
 
             Dim AttachmentPath As String = SystemData.Master.HisabHome + "Reports\EXPORTS\"
