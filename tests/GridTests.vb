@@ -110,4 +110,17 @@ Public Class GridTests
         Assert.AreEqual({"No such task available"}, EntryTests.Said)
     End Sub
 
+    ' A list (LstView) bound to a table whose key column comes first, the key hidden: each value shows under its own header.
+    <Test>
+    Public Sub ListWithItsKeyColumnHiddenShowsEachValueUnderItsHeader()
+        Using l As New HisabSys.Controls.LstView With {.KeyField = "hID", .View = View.Details}
+            Dim t As New DataTable
+            t.Columns.Add("hID") : t.Columns.Add("nm") : t.Columns.Add("city")
+            t.Rows.Add("7", "Ram Traders", "Pune")
+            l.DataSource = t
+            Assert.AreEqual({"nm", "city"}, l.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).ToArray)
+            Assert.AreEqual({"Ram Traders", "Pune"}, l.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray)
+        End Using
+    End Sub
+
 End Class

@@ -340,13 +340,16 @@ Namespace HisabSys.Controls
                 End If
             Next
 
-            ' The row array covers every table column, including a hidden key field, so each item
-            ' gets one subitem per table column.
-            Dim ar(t.Columns.Count - 1) As String
+            ' The row array covers the shown columns only, skipping a hidden key field the same way
+            ' as the headers, so each item gets one subitem per header.
+            Dim ar(Columns.Count - 1) As String
             For Each r As DataRow In t.Rows
+                Dim n As Integer = 0
                 For x As Integer = 0 To t.Columns.Count - 1
+                    If BindAndHideKeyField And (t.Columns(x).ColumnName.Contains(KeyField)) Then Continue For
                     ' DBNull values become empty strings through ToString.
-                    ar(x) = If(r.Item(x) IsNot Nothing, r.Item(x).ToString, String.Empty)
+                    ar(n) = If(r.Item(x) IsNot Nothing, r.Item(x).ToString, String.Empty)
+                    n = n + 1
                 Next
                 Dim l As New ListViewItem(ar)
                 Items.Add(l)
