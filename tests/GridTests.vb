@@ -123,4 +123,15 @@ Public Class GridTests
         End Using
     End Sub
 
+    ' A record navigator (RecStrNavigator) bound to a table with no rows (the company's contacts): it binds, on no record.
+    <Test>
+    Public Sub RecordNavigatorBindsToATableWithNoRows()
+        Using f As New Form, nav As New HisabSys.AEM.RecStrNavigator
+            f.Controls.Add(nav) : f.Show()
+            nav.SetConnString()
+            nav.SetPARENT(New BindingSource, "Contacts", "hID")
+            Assert.AreEqual("", nav.IdCur)
+        End Using
+    End Sub
+
 End Class

@@ -1068,8 +1068,8 @@ ToolboxItemFilter("System.Windows.Forms")> Public Class RecStrNavigator
 
         Dim rsRecAdmin As Object = DataMaster.oSQL.Reader(sql, oDataManager.ConnString)
 
-        ' With no rows the list holds only the placeholder, and the index fields keep their
-        ' earlier values.
+        ' With no rows the list holds only the placeholder, and every index points at it.
+        nCurIndex = 0 : n_IdTop = 0 : n_IdBottom = 0 : n_IdNext = 0 : n_IdPrev = 0
         If rsRecAdmin.HasRows Then
 
             Do While rsRecAdmin.Read
