@@ -134,4 +134,20 @@ Public Class GridTests
         End Using
     End Sub
 
+    ' A grid with an image column put in by ColImageInsert, shown by its DisplayList: it takes a table, then another, and
+    ' keeps the one image column.
+    <Test>
+    Public Sub GridWithAnImageColumnTakesANewDataSource()
+        Using f As New Form, g As New HisabSys.Controls.DataGridView
+            f.Controls.Add(g) : f.Show()
+            g.ColDisplay.DisplayList = "nm"
+            g.ColImageInsert("Pic", 0)
+            Dim t As New DataTable
+            t.Columns.Add("nm") : t.Rows.Add("Widget A")
+            g.DataSource = t
+            g.DataSource = t.Copy
+            Assert.AreEqual(1, g.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Name = "Pic"))
+        End Using
+    End Sub
+
 End Class

@@ -1295,7 +1295,7 @@ Namespace HisabSys.Controls
         'the image columns added by ColImageInsert
         Dim ColImagesArray_v() As DataGridViewImageColumn = Nothing
         ''' <summary>
-        ''' Each layout pass inserts these columns at index 1.
+        ''' Each layout pass inserts those of these columns not yet in the grid at index 1.
         ''' </summary>
         Property ColImagesArray() As DataGridViewImageColumn()
             Get
@@ -1328,7 +1328,7 @@ Namespace HisabSys.Controls
                 Me.Columns.Insert(insAt, imgCol)
             End If
 
-            ReDim Preserve ColImagesArray(ColImagesArray.Length)
+            ReDim Preserve ColImagesArray(If(ColImagesArray Is Nothing, 0, ColImagesArray.Length))
             ColImagesArray.SetValue(imgCol, ColImagesArray.Length - 1)
         End Sub
 
@@ -2581,7 +2581,7 @@ Namespace HisabSys.Controls
                     If Me.ColImagesArray.Length > 0 Then
                         'inseting the image-preview columns
                         For i As Integer = 0 To ColImagesArray.Length - 1
-                            Me.Columns.Insert(1, Me.ColImagesArray(i))
+                            If Not Me.Columns.Contains(Me.ColImagesArray(i)) Then Me.Columns.Insert(1, Me.ColImagesArray(i))
                         Next
                     End If
                 End If
@@ -2797,7 +2797,7 @@ Namespace HisabSys.Controls
                     If Me.ColImagesArray.Length > 0 Then
                         'inseting the image-preview columns
                         For i As Integer = 0 To ColImagesArray.Length - 1
-                            Me.Columns.Insert(1, Me.ColImagesArray(i))
+                            If Not Me.Columns.Contains(Me.ColImagesArray(i)) Then Me.Columns.Insert(1, Me.ColImagesArray(i))
                         Next
                     End If
                 End If
