@@ -150,4 +150,15 @@ Public Class GridTests
         End Using
     End Sub
 
+    ' The print preview's line grid (a read-only DataGridViewBase): Down moves to the next line.
+    <Test>
+    Public Sub ReadOnlyLineGridMovesDownALine()
+        Using f As New Form, g As New HisabSys.Controls.DataGridViewBase With {.ReadOnly = True, .AllowUserToAddRows = False, .ColumnCount = 1}
+            f.Controls.Add(g) : f.Show()
+            g.Rows.Add("Line 1") : g.Rows.Add("Line 2")
+            g.Focus() : Press(g, Keys.Down)
+            Assert.AreEqual(1, g.CurrentCell.RowIndex)
+        End Using
+    End Sub
+
 End Class

@@ -206,8 +206,8 @@ Namespace HisabSys.Controls
                     'Call base.ProcessDialogKey to change focus to next/prev-control(Control.WndProc).
                     Return BaseDialogKey(e.KeyData)
                 Else
-                    'Call Me.ProcessDialogKey.
-                    Return ProcessDialogKey(CType(e.KeyValue, Keys))
+                    'Call MyClass.ProcessDialogKey.
+                    Return MyClass.ProcessDialogKey(CType(e.KeyValue, Keys))
                 End If
             Else
                 If Me.MoveByENTER = eGridMoveByENTER.NextRow Then
@@ -218,7 +218,7 @@ Namespace HisabSys.Controls
                 Else
                     ' KeyValue carries only the key code, so modifiers are dropped here:
                     ' Shift+Enter and Ctrl+Enter both reach EnterKeyProc as plain Enter.
-                    Return ProcessDialogKey(CType(e.KeyValue, Keys))
+                    Return MyClass.ProcessDialogKey(CType(e.KeyValue, Keys))
                 End If
             End If
         End Function
