@@ -130,9 +130,9 @@ Namespace HisabSys.Controls
             If e = Windows.Forms.Keys.Enter Then
                 'move by enter-key to next-col etc.
                 If Me.ReadOnly = False Then
-                    ' The last displayed column is compared, so hidden trailing columns do not
-                    ' count as the end of the row.
-                    lastCol = Me.Columns.GetLastColumn(DataGridViewElementStates.Displayed, DataGridViewElementStates.None)
+                    ' The last visible column is compared, so hidden trailing columns do not
+                    ' count as the end of the row and columns scrolled out of view are reached.
+                    lastCol = Me.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
                     If lastCol Is Me.Columns(Me.CurrentCell.ColumnIndex) Then
                         Select Case Me.MoveByENTER
                             Case eGridMoveByENTER.NextColToNoNextRow

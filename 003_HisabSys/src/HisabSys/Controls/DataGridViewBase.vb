@@ -45,7 +45,7 @@ Public Class DataGridViewBase
 
 #Region " Move & KeyDown "
     ''' <summary>
-    ''' With the default, Enter steps right, and on the last displayed column it goes to the first
+    ''' With the default, Enter steps right, and on the last visible column it goes to the first
     ''' column of the next row.
     ''' </summary>
     Private MoveByENTER_v As eGridMoveByENTER = eGridMoveByENTER.NextColToNexRowHome
@@ -84,9 +84,9 @@ Public Class DataGridViewBase
     Private Function EnterKeyProc(ByVal e As Keys) As Boolean
         If (e = Keys.Enter) Then
             If Not (Me.ReadOnly) Then
-                ' Only displayed columns count, so the wrap happens at the last visible column
-                ' even if hidden columns follow it.
-                Dim oCol1 As DataGridViewColumn = Me.Columns.GetLastColumn(DataGridViewElementStates.Displayed, DataGridViewElementStates.None)
+                ' Only visible columns count, so the wrap happens at the last visible column
+                ' even if hidden columns follow it, and columns scrolled out of view are reached.
+                Dim oCol1 As DataGridViewColumn = Me.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
                 If Me.CurrentCell Is Nothing Then Return True
                 Dim o As DataGridViewColumn = Me.Columns(Me.CurrentCell.ColumnIndex)
                 If oCol1 Is o Then
