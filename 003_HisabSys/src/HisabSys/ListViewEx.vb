@@ -228,9 +228,8 @@ Friend Class LstViewCollapsibleGroup
         If lvGroup Is Nothing OrElse lvGroup.ListView Is Nothing Then Return
 
         If lvGroup.ListView.InvokeRequired Then
-            ' The delegate has no bAppended, so the call made on the control's thread uses its
-            ' default of True.
-            lvGroup.ListView.Invoke(New CallbackSetGroupString(AddressOf setGroupHeader), lvGroup, header)
+            ' bAppended goes along, so the call made on the control's thread sets the same text.
+            lvGroup.ListView.Invoke(New Action(Of ListViewGroup, String, Boolean)(AddressOf setGroupHeader), lvGroup, header, bAppended)
         Else
             Dim GrpId As Integer? = GetGroupID(lvGroup)
             Dim gIndex As Integer = lvGroup.ListView.Groups.IndexOf(lvGroup)
