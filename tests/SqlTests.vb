@@ -157,4 +157,23 @@ Public Class SqlTests
         Assert.AreEqual("Date|Bill No|Party|Item Name|Batch|Qty|Sale Value|Purchase Value|Profit|Profit Percent", columns)
         Assert.AreEqual(28.57D, Math.Round(CDec(percent), 2))
     End Sub
+
+    Private Shared Function Cs(db As String) As String
+        Return oSQL.mkConnString(db, SystemData.Master.LoginNm, SystemData.Master.LoginPwd("<security-code>"))
+    End Function
+
+    ' A picture removed from a row of the catalog (Images.Remove with the catalog's connection): the catalog's row loses it,
+    ' the same row in the open company keeps its own.
+    <Test>
+    Public Sub ImageRemovedFromTheCatalogStaysInTheCompany()
+        Dim make = "CREATE TABLE PicNote (id int, pic image); INSERT INTO PicNote VALUES (1, 0x0102)"
+        oSQL.Run.NonQuery(make) : oSQL.Run.NonQuery(make, Cs("hisab"))
+        Try
+            Assert.AreEqual(1, oSQL.Images.Remove("PicNote", "pic", "id = 1", eConnString.BussinessCatalog))
+            Assert.AreEqual(0, oSQL.Run.GetValue("SELECT COUNT(pic) FROM PicNote", Cs("hisab")))
+            Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(pic) FROM PicNote"))
+        Finally
+            oSQL.Run.NonQuery("DROP TABLE PicNote") : oSQL.Run.NonQuery("DROP TABLE PicNote", Cs("hisab"))
+        End Try
+    End Sub
 End Class

@@ -160,7 +160,7 @@ Partial Public NotInheritable Class oSQL
 #End Region
 #Region "Remove"
         Public Shared Function Remove(ByVal tblNm As String, ByVal imgField As String, ByVal cWhere As String, ByVal eConString As eConnString) As Int32
-            Return Remove(tblNm, imgField, cWhere)
+            Return Remove(tblNm, imgField, cWhere, GetConnString(eConString))
         End Function
         Public Shared Function Remove(ByVal tblNm As String, ByVal imgField As String, ByVal cWhere As String, ByVal connString As String) As Int32
             Dim fRetVAl As Int32 = 0
