@@ -176,4 +176,15 @@ Public Class SqlTests
             oSQL.Run.NonQuery("DROP TABLE PicNote") : oSQL.Run.NonQuery("DROP TABLE PicNote", Cs("hisab"))
         End Try
     End Sub
+
+    ' Modify Structure's primary key of a table (Definitions.PK), for a key of two columns: one list of both, closed once.
+    <Test>
+    Public Sub PrimaryKeyScriptListsBothKeyColumns()
+        oSQL.Run.NonQuery("CREATE TABLE PairKey (a int NOT NULL, b int NOT NULL, CONSTRAINT PK_PairKey PRIMARY KEY (a, b))")
+        Try
+            StringAssert.EndsWith("([a], [b])", oSQL.DDL.MetaData.Definitions.PK("PairKey", "hisab" & Co).Trim)
+        Finally
+            oSQL.Run.NonQuery("DROP TABLE PairKey")
+        End Try
+    End Sub
 End Class

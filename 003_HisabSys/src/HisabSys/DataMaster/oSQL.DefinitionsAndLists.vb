@@ -66,7 +66,7 @@ Partial Public NotInheritable Class oSQL
                     ' to NVARCHAR(MAX) keeps characters such as & and < from coming back as XML
                     ' entities.
                     tSql &= "SELECT STUFF(CAST(( " & vbCrLf
-                    tSql &= "SELECT ', [' + COL_NAME(ic.object_id, ic.column_id) + ']) ' + " & vbCrLf
+                    tSql &= "SELECT ', [' + COL_NAME(ic.object_id, ic.column_id) + ']' + " & vbCrLf
                     tSql &= "CASE WHEN ic.is_descending_key = 1 " & vbCrLf
                     tSql &= "THEN ' DESC' " & vbCrLf
                     tSql &= "ELSE '' " & vbCrLf
@@ -74,7 +74,7 @@ Partial Public NotInheritable Class oSQL
                     tSql &= "FROM sys.index_columns ic " & vbCrLf
                     tSql &= "WHERE i.object_id = ic.object_id " & vbCrLf
                     tSql &= " AND i.index_id = ic.index_id " & vbCrLf
-                    tSql &= "FOR XML PATH(N''), TYPE) AS NVARCHAR(MAX)), 1, 2, '')) " & vbCrLf
+                    tSql &= "FOR XML PATH(N''), TYPE) AS NVARCHAR(MAX)), 1, 2, '')) + ')' " & vbCrLf
                     tSql &= "FROM sys.indexes i " & vbCrLf
                     ' OBJECT_NAME matching ignores schema, so tables of the same name in different
                     ' schemas all match.
