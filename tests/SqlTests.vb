@@ -187,4 +187,20 @@ Public Class SqlTests
             oSQL.Run.NonQuery("DROP TABLE PairKey")
         End Try
     End Sub
+
+    ' The maintenance's script of all objects, for a table that only last year's company has: its part, run, makes the
+    ' table in this company with its row.
+    <Test>
+    Public Sub ObjectScriptCopiesATableAbsentInTheTarget()
+        oSQL.Run.NonQuery("CREATE TABLE CopyNote (nm nvarchar(20)); INSERT INTO CopyNote VALUES ('kept')", Cs("hisab" & Last))
+        Try
+            Dim script = oSQL.DDL.MetaData.ScriptCopyTableFromDb1ToDb2("CopyNote", "hisab" & Last, "hisab" & Co, False)
+            StringAssert.StartsWith("SELECT * INTO", script.Trim)
+            oSQL.Run.NonQuery(script)
+            Assert.AreEqual("kept", oSQL.Run.GetValue("SELECT nm FROM CopyNote"))
+        Finally
+            oSQL.Run.NonQuery("DROP TABLE CopyNote", Cs("hisab" & Last))
+            If oSQL.IsTableExist5("CopyNote", Cs("hisab" & Co)) Then oSQL.Run.NonQuery("DROP TABLE CopyNote")
+        End Try
+    End Sub
 End Class

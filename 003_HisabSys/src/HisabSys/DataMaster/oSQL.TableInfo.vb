@@ -402,7 +402,7 @@ Namespace HisabSys.DataMaster
                         Dim copyTableScript As String = ""
                         copyTableScript &= "SELECT * INTO [" & db2 & "].dbo.[" & tblNm & "] "
                         copyTableScript &= "FROM [" & db1 & "].dbo.[" & tblNm & "] "
-                        script &= vbCrLf & vbCrLf
+                        script &= copyTableScript & vbCrLf & vbCrLf
                         Dim primaryKeyScript As String = ""
                         Dim indexScript As String = ""
                         Dim defaultScript As String = ""
