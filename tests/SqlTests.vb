@@ -203,4 +203,40 @@ Public Class SqlTests
             If oSQL.IsTableExist5("CopyNote", Cs("hisab" & Co)) Then oSQL.Run.NonQuery("DROP TABLE CopyNote")
         End Try
     End Sub
+
+    ''' <summary>The power-user console's maintenance window (frmSqlServerMaintain, as its first link opens it) with the
+    ''' source and target typed, worked by work; its message boxes answered as EntryTests.Run answers them.</summary>
+    Private Shared Sub Maintain(source As String, target As String, work As Action(Of Form))
+        EntryTests.Run(Sub()
+                           Using f = CType(Activator.CreateInstance(GetType(oSQL).Assembly.GetType("HisabSys.frmSqlServerMaintain"), True), Form)
+                               f.ShowDialog()
+                           End Using
+                       End Sub, New Dictionary(Of String, Action(Of Form)) From {
+                       {"frmSqlServerMaintain", Sub(f)
+                                                    EntryTests.Type(f, "txtSourceDb", source)
+                                                    EntryTests.Type(f, "txtTargetDb", target)
+                                                    work(f)
+                                                End Sub}})
+    End Sub
+
+    ' Report Extras in Target, where the source has more tables than the target: the one table only the target has is
+    ' listed and counted, the source's own are not.
+    <Test>
+    Public Sub MaintenanceReportsTheTargetsExtraTable()
+        Dim extras As String() = Nothing, label = ""
+        oSQL.Run.NonQuery("CREATE TABLE SrcOnlyA (id int); CREATE TABLE SrcOnlyB (id int)")
+        oSQL.Run.NonQuery("CREATE TABLE TgtOnly (id int)", Cs("hisab" & Last))
+        Try
+            Maintain("hisab" & Co, "hisab" & Last, Sub(f)
+                                                        EntryTests.Click(f, "btnReportExtrasTarget")
+                                                        extras = EntryTests.Ctl(Of ListBox)(f, "ListBox5").Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray
+                                                        label = EntryTests.Ctl(Of Control)(f, "Label29").Text
+                                                    End Sub)
+            Assert.AreEqual({"TgtOnly"}, extras)
+            Assert.AreEqual("Extras In Target: 1", label)
+        Finally
+            oSQL.Run.NonQuery("DROP TABLE SrcOnlyA; DROP TABLE SrcOnlyB")
+            oSQL.Run.NonQuery("DROP TABLE TgtOnly", Cs("hisab" & Last))
+        End Try
+    End Sub
 End Class

@@ -697,11 +697,11 @@ Friend Class frmSqlServerMaintain
 
             ListBox5.Items.Clear()
             Dim lbItem As Object
-            For Each lbItem In ListBox1.Items
-                Dim n As Integer = ListBox2.FindStringExact(lbItem(ListBox1.ValueMember).ToString)
+            For Each lbItem In ListBox2.Items
+                Dim n As Integer = ListBox1.FindStringExact(lbItem(ListBox2.ValueMember).ToString)
                 If n = -1 Then
-                    ListBox4.Items.Add(lbItem(ListBox1.ValueMember).ToString)
-                    txtOperation.Text &= IIf(txtOperation.Text.Length > 0, vbCrLf, "") & lbItem(ListBox1.ValueMember).ToString & " :Extra in Target Table"
+                    ListBox5.Items.Add(lbItem(ListBox2.ValueMember).ToString)
+                    txtOperation.Text &= IIf(txtOperation.Text.Length > 0, vbCrLf, "") & lbItem(ListBox2.ValueMember).ToString & " :Extra in Target Table"
                 End If
             Next
             txtOperation.Text &= IIf(txtOperation.Text.Length > 0, vbCrLf & vbCrLf, "") _
