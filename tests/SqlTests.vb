@@ -239,4 +239,21 @@ Public Class SqlTests
             oSQL.Run.NonQuery("DROP TABLE TgtOnly", Cs("hisab" & Last))
         End Try
     End Sub
+
+    ' Copy All from last year's company into a new, empty database: its tables are copied (none shares a name to drop).
+    <Test>
+    Public Sub MaintenanceCopiesAllIntoANewDatabase()
+        Dim log = ""
+        oSQL.Run.NonQuery("CREATE DATABASE hisab081", Cs("master"))
+        Try
+            Maintain("hisab" & Last, "hisab081", Sub(f)
+                                                      EntryTests.Click(f, "btnCopyAll")
+                                                      log = EntryTests.Ctl(Of Control)(f, "txtOperation").Text
+                                                  End Sub)
+            StringAssert.Contains("Copied table: items From hisab" & Last & " To hisab081", log)
+            Assert.AreEqual("Old Filler", oSQL.Run.GetValue("SELECT TOP 1 nm FROM items ORDER BY hID", Cs("hisab081")))
+        Finally
+            oSQL.Run.NonQuery("DROP DATABASE hisab081", Cs("master"))
+        End Try
+    End Sub
 End Class

@@ -71,8 +71,8 @@ Partial Public NotInheritable Class oSQL
                         ' case that is always qualified with db2.
                         Dim OkForTableCol As Boolean = False
 
-                        ' Everything below, including the copy phase, runs only when db2 shares at
-                        ' least one object name with db1.
+                        ' The drops below run only when db2 shares at least one object name with
+                        ' db1; the copy phase after them runs either way.
                         If bsObjFromDb2.Count > 0 Then
                             For Each foundRow As DataRowView In bsObjFromDb2
                                 Dim dj_type As Object = foundRow.Item("dj_type")
@@ -136,6 +136,7 @@ Partial Public NotInheritable Class oSQL
                                 ' A To B".
                                 OperationMsg &= If(OperationMsg.Length > 0, vbCrLf, "") & OperationNo.ToString() & "] Removes matching objects" & If(tmr_done, "(Success)", "(Partly Success)") & ": " & " From " & db1 & " To " & db2
                             End If
+                        End If
 
                             ' This query must run after the drops. Objects just removed from db2
                             ' then count as missing and are recreated from db1's definitions.
@@ -416,7 +417,6 @@ Partial Public NotInheritable Class oSQL
                                     End If
                                 Next
                             End If
-                        End If
                         If SystemData.Master.z_user Then
                         End If
                     Catch ex As Exception
