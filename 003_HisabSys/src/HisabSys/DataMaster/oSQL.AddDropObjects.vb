@@ -468,14 +468,15 @@ Partial Public NotInheritable Class oSQL
                 Return bDone
             End Function
             ''' <summary>
-            ''' Returns the stored trigger bodies from syscomments joined by blank lines. The
-            ''' enabled, event and type columns are selected but not used in the script.
+            ''' Returns the trigger bodies (OBJECT_DEFINITION, one row per trigger: the first of its
+            ''' syscomments rows) joined by blank lines. The enabled, event and type columns are
+            ''' selected but not used in the script.
             ''' </summary>
             Friend Shared Function ScriptTriggerAddAll(db1 As String) As String
                 Dim sScript As String = ""
                 Dim sSQL As String
                 sSQL = "SELECT sys1.name trigger_name," & vbCrLf
-                sSQL &= "sys2.name table_name,c.text trigger_body,c.encrypted is_encripted," & vbCrLf
+                sSQL &= "sys2.name table_name,OBJECT_DEFINITION(sys1.id) trigger_body,c.encrypted is_encripted," & vbCrLf
                 sSQL &= "CASE" & vbCrLf
                 sSQL &= "WHEN OBJECTPROPERTY(sys1.id, 'ExecIsTriggerDisabled') = 1" & vbCrLf
                 sSQL &= "THEN 0 ELSE 1" & vbCrLf
@@ -491,7 +492,7 @@ Partial Public NotInheritable Class oSQL
                 sSQL &= "FROM sysobjects sys1" & vbCrLf
                 sSQL &= "JOIN sysobjects sys2 ON sys1.parent_obj = sys2.id" & vbCrLf
                 sSQL &= "JOIN syscomments c ON sys1.id = c.id" & vbCrLf
-                sSQL &= " WHERE sys1.xtype = 'TR'"
+                sSQL &= " WHERE sys1.xtype = 'TR' AND c.colid = 1"
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
                     Dim bs As BindingSource = GetBs(sSQL, cnStr)
@@ -516,7 +517,7 @@ Partial Public NotInheritable Class oSQL
                 End If
                 Dim sSQL As String
                 sSQL = "SELECT sys1.name trigger_name," & vbCrLf
-                sSQL &= "sys2.name table_name,c.text trigger_body,c.encrypted is_encripted," & vbCrLf
+                sSQL &= "sys2.name table_name,OBJECT_DEFINITION(sys1.id) trigger_body,c.encrypted is_encripted," & vbCrLf
                 sSQL &= "CASE" & vbCrLf
                 sSQL &= "WHEN OBJECTPROPERTY(sys1.id, 'ExecIsTriggerDisabled') = 1" & vbCrLf
                 sSQL &= "THEN 0 ELSE 1" & vbCrLf
@@ -532,7 +533,7 @@ Partial Public NotInheritable Class oSQL
                 sSQL &= "FROM sysobjects sys1" & vbCrLf
                 sSQL &= "JOIN sysobjects sys2 ON sys1.parent_obj = sys2.id" & vbCrLf
                 sSQL &= "JOIN syscomments c ON sys1.id = c.id" & vbCrLf
-                sSQL &= " WHERE sys1.xtype = 'TR'"
+                sSQL &= " WHERE sys1.xtype = 'TR' AND c.colid = 1"
                 Try
                     Dim cnStr As String = ConnStringOfAnyBusiness(db1)
                     Dim bs As BindingSource = GetBs(sSQL, cnStr)

@@ -294,7 +294,7 @@ Partial Public NotInheritable Class oSQL
                             bsObjFromDb2.Filter = "dj_type = 2"
                             For Each foundRow As DataRowView In bsObjFromDb2
                                 sql = "SELECT sys1.name trigger_name," & vbCrLf
-                                sql &= "sys2.name table_name,c.text trigger_body,c.encrypted is_encripted," & vbCrLf
+                                sql &= "sys2.name table_name,OBJECT_DEFINITION(sys1.id) trigger_body,c.encrypted is_encripted," & vbCrLf
                                 sql &= "CASE" & vbCrLf
                                 sql &= "WHEN OBJECTPROPERTY(sys1.id, 'ExecIsTriggerDisabled') = 1" & vbCrLf
                                 sql &= "THEN 0 ELSE 1" & vbCrLf
@@ -310,9 +310,10 @@ Partial Public NotInheritable Class oSQL
                                 sql &= "FROM sysobjects sys1" & vbCrLf
                                 sql &= "JOIN sysobjects sys2 ON sys1.parent_obj = sys2.id" & vbCrLf
                                 sql &= "JOIN syscomments c ON sys1.id = c.id" & vbCrLf
-                                ' The trigger's name and body are read from db1's legacy
-                                ' sysobjects and syscomments views through conn1.
-                                sql &= " WHERE sys1.xtype = 'TR' AND sys1.name=" & oLIB.Strings.ToSave(foundRow.Item("name").ToString())
+                                ' The trigger's name and whole body are read from db1 through
+                                ' conn1, one row per trigger (its first syscomments row), as
+                                ' syscomments splits a long body over several rows.
+                                sql &= " WHERE sys1.xtype = 'TR' AND c.colid = 1 AND sys1.name=" & oLIB.Strings.ToSave(foundRow.Item("name").ToString())
                                 Dim bsObjArray2 As BindingSource = GetBs(sql, conn1)
                                 If bsObjArray2.Count > 0 Then
                                     For Each foundRow2 As DataRowView In bsObjArray2
