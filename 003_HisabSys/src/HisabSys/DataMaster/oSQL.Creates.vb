@@ -486,7 +486,7 @@ Partial Public NotInheritable Class oSQL
                             Flag = False
                             Try
                                 If Not IsEmpty(ColumnName) Then
-                                    Dim ObjNm_nosyn As String = Definitions.DFGetName(tableNm, ColumnName, db2)
+                                    Dim ObjNm_nosyn As String = Definitions.FKGetName(tableNm, ColumnName, db2)
 
                                     If Not IsEmpty(ObjNm_nosyn) Then
                                         Dim sScriptDrop As String = "ALTER TABLE [dbo].[" & tableNm & "] DROP CONSTRAINT [" & ObjNm_nosyn & "]"
