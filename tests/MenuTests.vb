@@ -206,6 +206,51 @@ Public Class MenuTests
         Assert.AreNotEqual("Edited data saved successfully", status)
     End Sub
 
+    ' List-tables > Contact List and Student: Add, a name, the state cleared (as Delete clears it), Save: the error shows
+    ' and the status bar does not call the entry saved.
+    <Test, Order(1)>
+    <TestCase("ContactListToolStripMenuItem", "frmContacts")>
+    <TestCase("StudentToolStripMenuItem", "frmStudent")>
+    Public Sub SaveWithNoStateStaysInAdd(item As String, form As String)
+        Dim status = ""
+        Dim failed = Run(item, form, drive:=
+            Sub(f)
+                CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                f.Controls.Find("txtNM", True)(0).Text = "Menu Test No State"
+                CType(f.Controls.Find("cboState", True)(0), Controls.CboBox).SelectedIndex = -1 ' as its Delete key clears it
+                CType(f.Controls.Find("btnEdit", True)(0), Button).PerformClick() ' Save
+                status = CObj(f.GetType.GetProperty("oAEM1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).StatusBarText
+            End Sub)
+        Assert.AreEqual(1, failed.Count, String.Join(vbLf, failed))
+        Assert.AreNotEqual("Added data saved successfully", status)
+    End Sub
+
+    ' List-tables > Contact List and Task Manager: a record added, Edit, the record deleted meanwhile (another window),
+    ' Save: the procedure's "Record not found" shows and the status bar does not call the edit saved.
+    <Test, Order(1)>
+    <TestCase("ContactListToolStripMenuItem", "frmContacts", "txtNM", "Contacts")>
+    <TestCase("TaskManagerToolStripMenuItem", "frmTaskSchedule", "TxtTaskName", "Tasks")>
+    Public Sub EditThatTheProcedureRefusesStaysInEdit(item As String, form As String, box As String, table As String)
+        DataMaster.oSQL.Run.UpdateCommand("INSERT INTO Contacts (nm, StateCode) VALUES ('Menu Test Contact', 19); INSERT INTO acclist (nm, underGroupID, PrimaryLavelID) VALUES ('Menu Test Staff', 40, 40)")
+        Dim status = ""
+        Dim failed = Run(item, form, drive:=
+            Sub(f)
+                Dim btnEdit = CType(f.Controls.Find("btnEdit", True)(0), Button)
+                CType(f.Controls.Find("btnAdd", True)(0), Button).PerformClick()
+                f.Controls.Find(box, True)(0).Text = "Menu Test Record"
+                For Each c In {"CboContact", "cboAssignedBy", "cboAssignedTo"}.SelectMany(Function(n) f.Controls.Find(n, True))
+                    CType(c, ComboBox).SelectedIndex = 0
+                Next
+                btnEdit.PerformClick() : btnEdit.PerformClick() ' Save, Edit
+                DataMaster.oSQL.Run.UpdateCommand("DELETE FROM " & table & " WHERE hID = (SELECT MAX(hID) FROM " & table & ")")
+                btnEdit.PerformClick() ' Save
+                status = CObj(f.GetType.GetProperty("oAEM1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).StatusBarText
+            End Sub)
+        Assert.AreEqual(1, failed.Count, String.Join(vbLf, failed))
+        StringAssert.EndsWith("Record not found", failed(0))
+        Assert.AreNotEqual("Edited data saved successfully", status)
+    End Sub
+
     ' List-tables > GST Information: saved first with no GSTIN, then opened again, the GSTIN typed and saved: it is stored.
     <Test, Order(1)>
     Public Sub GstInformationSavedFirstWithNoGstinTakesItLater()

@@ -185,8 +185,8 @@ Public Class frmContacts
             Dim parmOCity As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@City", SqlDbType.NVarChar, txtCity.Text.Trim.ToString, ParameterDirection.Input)
             Dim parmPIN As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@PIN", SqlDbType.NVarChar, txtPIN.Text.Trim.ToString, ParameterDirection.Input)
             ' StateCode is the ListMaster hID picked in cboState. With no state selected,
-            ' SelectedValue is Nothing, so ToString throws and the catch reports it before the
-            ' procedure runs.
+            ' SelectedValue is Nothing, so ToString throws and the catch reports it and cancels the
+            ' save before the procedure runs.
             Dim parmState As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@StateCode", SqlDbType.Int, cboState.SelectedValue.ToString, ParameterDirection.Input)
             Dim parmDis As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@Distance", SqlDbType.Int, txtDistance.Text.Trim.ToString, ParameterDirection.Input)
             Dim parmNt As SqlClient.SqlParameter = DataMaster.oSQL.Paramertic.MkParam("@Notes", SqlDbType.NVarChar, txtNotes.Text.Trim.ToString, ParameterDirection.Input)
@@ -207,13 +207,16 @@ Public Class frmContacts
             plist.Add(parmNt)
             plist.Add(parmConSou)
             DataMaster.oSQL.Paramertic.RunStored("usp_AddContacts", eConnString.BussinessOrData, plist, -100)
-            ' A False outcome shows the procedure's message. Success shows nothing.
+            ' A False outcome shows the procedure's message and cancels the save, so the entry
+            ' stays. Success shows nothing.
             If CType(plist.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(plist.Item(2).Value.ToString())
+                e.Cancel = True
             Else
             End If
         Catch ex As Exception
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -309,10 +312,12 @@ Public Class frmContacts
             DataMaster.oSQL.Paramertic.RunStored("usp_UpdateContacts", eConnString.BussinessOrData, plist, -100)
             If CType(plist.Item(0).SqlValue, System.Data.SqlTypes.SqlBoolean) = System.Data.SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(plist.Item(2).Value.ToString())
+                e.Cancel = True
             Else
             End If
         Catch ex As Exception
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
     End Sub
 

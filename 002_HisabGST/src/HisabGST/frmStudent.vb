@@ -295,9 +295,11 @@ Public Class frmStudent
 
             If VLU(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(VLU.Item(2).Value.ToString)
+                e.Cancel = True
             End If
         Catch ex As Exception
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -499,9 +501,11 @@ Public Class frmStudent
             oSQL.Paramertic.RunStored("usp_UpdateCustomerVendor", eConnString.BussinessOrData, VLU, -100)
             If VLU(0).SqlValue = SqlTypes.SqlBoolean.False Then
                 MessageBox.Show(VLU.Item(2).Value.ToString)
+                e.Cancel = True
             End If
         Catch ex As Exception
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
     End Sub
 

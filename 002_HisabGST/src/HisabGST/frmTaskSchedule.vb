@@ -229,10 +229,12 @@ Public Class frmTaskSchedule
             oSQL.Paramertic.RunStored("usp_AddTasks", eConnString.BussinessOrData, parm, -100)
             If CType(parm(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(parm(2).Value.ToString())
+                e.Cancel = True
             End If
 
         Catch ex As Exception
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub oAEM1_OnEditSave(ByVal sender As Object, e As CancelEventArgs) Handles oAEM1.OnEditSave
@@ -290,9 +292,11 @@ Public Class frmTaskSchedule
             oSQL.Paramertic.RunStored("usp_UpdateTasks", eConnString.BussinessOrData, parm, -100)
             If CType(parm(0).SqlValue, SqlBoolean) = SqlBoolean.False Then
                 MessageBox.Show(parm(2).Value.ToString())
+                e.Cancel = True
             End If
         Catch ex As Exception
             MyError.Show(ex, True)
+            e.Cancel = True
         End Try
     End Sub
 
