@@ -33,7 +33,7 @@ Public Class DbTests
         UseCatalog(If(Co Is Nothing, "hisab", "hisab" & Co))
     End Sub
 
-    Private Shared Function Cs(db As String) As String
+    Friend Shared Function Cs(db As String) As String
         Return oSQL.mkConnString(db, SystemData.Master.LoginNm, SystemData.Master.LoginPwd(Sec))
     End Function
 

@@ -158,22 +158,18 @@ Public Class SqlTests
         Assert.AreEqual(28.57D, Math.Round(CDec(percent), 2))
     End Sub
 
-    Private Shared Function Cs(db As String) As String
-        Return oSQL.mkConnString(db, SystemData.Master.LoginNm, SystemData.Master.LoginPwd("<security-code>"))
-    End Function
-
     ' A picture removed from a row of the catalog (Images.Remove with the catalog's connection): the catalog's row loses it,
     ' the same row in the open company keeps its own.
     <Test>
     Public Sub ImageRemovedFromTheCatalogStaysInTheCompany()
         Dim make = "CREATE TABLE PicNote (id int, pic image); INSERT INTO PicNote VALUES (1, 0x0102)"
-        oSQL.Run.NonQuery(make) : oSQL.Run.NonQuery(make, Cs("hisab"))
+        oSQL.Run.NonQuery(make) : oSQL.Run.NonQuery(make, DbTests.Cs("hisab"))
         Try
             Assert.AreEqual(1, oSQL.Images.Remove("PicNote", "pic", "id = 1", eConnString.BussinessCatalog))
-            Assert.AreEqual(0, oSQL.Run.GetValue("SELECT COUNT(pic) FROM PicNote", Cs("hisab")))
+            Assert.AreEqual(0, oSQL.Run.GetValue("SELECT COUNT(pic) FROM PicNote", DbTests.Cs("hisab")))
             Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(pic) FROM PicNote"))
         Finally
-            oSQL.Run.NonQuery("DROP TABLE PicNote") : oSQL.Run.NonQuery("DROP TABLE PicNote", Cs("hisab"))
+            oSQL.Run.NonQuery("DROP TABLE PicNote") : oSQL.Run.NonQuery("DROP TABLE PicNote", DbTests.Cs("hisab"))
         End Try
     End Sub
 
@@ -192,15 +188,15 @@ Public Class SqlTests
     ' table in this company with its row.
     <Test>
     Public Sub ObjectScriptCopiesATableAbsentInTheTarget()
-        oSQL.Run.NonQuery("CREATE TABLE CopyNote (nm nvarchar(20)); INSERT INTO CopyNote VALUES ('kept')", Cs("hisab" & Last))
+        oSQL.Run.NonQuery("CREATE TABLE CopyNote (nm nvarchar(20)); INSERT INTO CopyNote VALUES ('kept')", DbTests.Cs("hisab" & Last))
         Try
             Dim script = oSQL.DDL.MetaData.ScriptCopyTableFromDb1ToDb2("CopyNote", "hisab" & Last, "hisab" & Co, False)
             StringAssert.StartsWith("SELECT * INTO", script.Trim)
             oSQL.Run.NonQuery(script)
             Assert.AreEqual("kept", oSQL.Run.GetValue("SELECT nm FROM CopyNote"))
         Finally
-            oSQL.Run.NonQuery("DROP TABLE CopyNote", Cs("hisab" & Last))
-            If oSQL.IsTableExist5("CopyNote", Cs("hisab" & Co)) Then oSQL.Run.NonQuery("DROP TABLE CopyNote")
+            oSQL.Run.NonQuery("DROP TABLE CopyNote", DbTests.Cs("hisab" & Last))
+            If oSQL.IsTableExist5("CopyNote", DbTests.Cs("hisab" & Co)) Then oSQL.Run.NonQuery("DROP TABLE CopyNote")
         End Try
     End Sub
 
@@ -225,7 +221,7 @@ Public Class SqlTests
     Public Sub MaintenanceReportsTheTargetsExtraTable()
         Dim extras As String() = Nothing, label = ""
         oSQL.Run.NonQuery("CREATE TABLE SrcOnlyA (id int); CREATE TABLE SrcOnlyB (id int)")
-        oSQL.Run.NonQuery("CREATE TABLE TgtOnly (id int)", Cs("hisab" & Last))
+        oSQL.Run.NonQuery("CREATE TABLE TgtOnly (id int)", DbTests.Cs("hisab" & Last))
         Try
             Maintain("hisab" & Co, "hisab" & Last, Sub(f)
                                                         EntryTests.Click(f, "btnReportExtrasTarget")
@@ -236,7 +232,7 @@ Public Class SqlTests
             Assert.AreEqual("Extras In Target: 1", label)
         Finally
             oSQL.Run.NonQuery("DROP TABLE SrcOnlyA; DROP TABLE SrcOnlyB")
-            oSQL.Run.NonQuery("DROP TABLE TgtOnly", Cs("hisab" & Last))
+            oSQL.Run.NonQuery("DROP TABLE TgtOnly", DbTests.Cs("hisab" & Last))
         End Try
     End Sub
 
@@ -244,16 +240,16 @@ Public Class SqlTests
     <Test>
     Public Sub MaintenanceCopiesAllIntoANewDatabase()
         Dim log = ""
-        oSQL.Run.NonQuery("CREATE DATABASE hisab081", Cs("master"))
+        oSQL.Run.NonQuery("CREATE DATABASE hisab081", DbTests.Cs("master"))
         Try
             Maintain("hisab" & Last, "hisab081", Sub(f)
                                                       EntryTests.Click(f, "btnCopyAll")
                                                       log = EntryTests.Ctl(Of Control)(f, "txtOperation").Text
                                                   End Sub)
             StringAssert.Contains("Copied table: items From hisab" & Last & " To hisab081", log)
-            Assert.AreEqual("Old Filler", oSQL.Run.GetValue("SELECT TOP 1 nm FROM items ORDER BY hID", Cs("hisab081")))
+            Assert.AreEqual("Old Filler", oSQL.Run.GetValue("SELECT TOP 1 nm FROM items ORDER BY hID", DbTests.Cs("hisab081")))
         Finally
-            oSQL.Run.NonQuery("DROP DATABASE hisab081", Cs("master"))
+            oSQL.Run.NonQuery("DROP DATABASE hisab081", DbTests.Cs("master"))
         End Try
     End Sub
 End Class
