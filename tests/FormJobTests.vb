@@ -150,4 +150,27 @@ Public Class FormJobTests
         Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
         Assert.AreEqual(2, oSQL.Run.GetValue("SELECT qty FROM CompositeItems WHERE MasterItemHID = (SELECT hID FROM items WHERE nm = 'Soap Kit') AND ChildItemHID = " & CStr(Item)))
     End Sub
+
+    ' List-tables > Manufacturing: a kit made, then Fill Items: 2 of Test Soap, the list filtered to the kit's own name,
+    ' Save Details: the kit is still made of the 2 Test Soap typed before the filter.
+    <Test>
+    Public Sub ManufacturedItemKeepsItsPartsPastAFilter()
+        EntryTests.Menu("ManufacturingToolStripMenuItem_Click_1", New Dictionary(Of String, Action(Of Form)) From {
+             {"frmManufactItems", Sub(f)
+                                      EntryTests.Click(f, "btnAdd")
+                                      EntryTests.Type(f, "txtNM", "Soap Box")
+                                      EntryTests.Pick(f, "cboUnit", "PCS")
+                                      EntryTests.Ctl(Of ComboBox)(f, "cboTaxType").SelectedIndex = 0
+                                      EntryTests.Click(f, "btnEdit")
+                                      EntryTests.Click(f, "btnFillItems")
+                                  End Sub},
+             {"frmFillManufactItems", Sub(f)
+                                          CType(EntryTests.Ctl(Of DevExpress.XtraGrid.GridControl)(f, "GridControl1").DataSource, DataTable).Select("nm LIKE 'Test Soap%'")(0)("qty") = 2
+                                          EntryTests.Type(f, "TxtBox1", "Box")
+                                          EntryTests.Click(f, "btnSearch")
+                                          EntryTests.Click(f, "btnSaveDetails")
+                                      End Sub}})
+        Assert.IsEmpty(EntryTests.Said, String.Join(vbLf, EntryTests.Said))
+        Assert.AreEqual(2, oSQL.Run.GetValue("SELECT qty FROM CompositeItems WHERE MasterItemHID = (SELECT hID FROM items WHERE nm = 'Soap Box') AND ChildItemHID = " & CStr(Item)))
+    End Sub
 End Class

@@ -50,7 +50,7 @@ Public Class frmFillManufactItems
     Private Sub btnSaveDetails_Click(sender As Object, e As EventArgs) Handles btnSaveDetails.Click
         Try
             ' Runs before any insert, so a save with no quantity above zero leaves the item with
-            ' no composition. Only rows in the current, possibly filtered, table are written back.
+            ' no composition. Every row of the table is written back, also those a filter hides.
             DataMaster.oSQL.Run.NonQuery("delete from CompositeItems where MasterItemHID = " + _myItemID.ToString, eConnString.BussinessOrData, -100)
             Dim xQty As Decimal = 0
             For Each dr As DataRow In dt.Rows
@@ -83,16 +83,14 @@ Public Class frmFillManufactItems
         Else
             sWhere = ""
         End If
-        ' Replacing the table drops any quantities typed before filtering.
-        dt.Clear()
+        ' The rows found are shown from the table already loaded, so quantities typed before
+        ' stay, and the save still writes the rows that the filter hides.
         If Len(sWhere) > 0 Then
-            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList " + sWhere + " ORDER BY nm", eConnString.BussinessOrData, -100)
+            Dim found = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList " + sWhere + " ORDER BY nm", eConnString.BussinessOrData, -100).Rows.Cast(Of DataRow).Select(Function(r) r("hID").ToString)
+            dt.DefaultView.RowFilter = "hID IN (" & String.Join(",", found.DefaultIfEmpty("-1")) & ")"
         Else
-            dt = DataMaster.oSQL.openQuery("SELECT nm,0.00 as qty,hID from ItemsList ORDER BY nm", eConnString.BussinessOrData, -100)
+            dt.DefaultView.RowFilter = ""
         End If
-        With GridControl1
-            .DataSource = dt
-        End With
         GridControl1.Focus()
     End Sub
 End Class
