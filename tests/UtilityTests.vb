@@ -129,6 +129,27 @@ Public Class UtilityTests
         Assert.AreEqual(1, listed)
     End Sub
 
+    ' HSN (the window of the item codes' HSN rows): the row of the item's code 3004 edited to 3005, with a description,
+    ' unit and tax rate, Save: the item takes the new code.
+    <Test>
+    Public Sub HsnCodeEditedReachesTheItem()
+        oSQL.Run.NonQuery("UPDATE items SET itemcode = '3004' WHERE hID = " & Item)
+        EntryTests.Run(Sub()
+                           Using f As New HisabGST.HSN : f.ShowDialog() : End Using
+                       End Sub, New Dictionary(Of String, Action(Of Form)) From {
+             {"HSN", Sub(f)
+                         EntryTests.Choose(f, "ListBox1", "3004")
+                         EntryTests.Click(f, "btnEdit") ' Edit
+                         EntryTests.Type(f, "txtHSN", "3005")
+                         EntryTests.Type(f, "txtDescription", "Syrups")
+                         EntryTests.Pick(f, "cboUnit", "BTL")
+                         EntryTests.Pick(f, "cboTaxType", "12% GST")
+                         EntryTests.Click(f, "btnEdit") ' Save
+                     End Sub}})
+        Assert.IsEmpty(Said, Said)
+        Assert.AreEqual("3005", oSQL.Run.GetValue("SELECT RTRIM(itemcode) FROM items WHERE hID = " & Item))
+    End Sub
+
     ' List-tables > Others > GST Information: saved once with the state picked, then opened again (the state shown as
     ' saved), the phone changed and saved again.
     <Test>

@@ -171,7 +171,8 @@ Public Class HSN
             ups.SETc = oLIB.GetExpr("HSN", txtHSN.Text.ToString.Trim) & "," & oLIB.GetExpr("Description", txtDescription.Text.ToString.Trim) & "," & oLIB.GetExpr("taxGUID", cboTaxType.SelectedValue.ToString) & "," & oLIB.GetExpr("unitGUID", cboUnit.SelectedValue.ToString)
             ups.WHEREc = "hID=" & id.ToString
             DataMaster.oSQL.Run.UpdateCommand(ups.GetSql)
-            ReplaceHSN(HSNBeforeChange, txtHSN.Text)
+            ' Only a changed code is passed on: the replace removes the old code's rows.
+            If HSNBeforeChange.Trim <> txtHSN.Text.Trim Then ReplaceHSN(HSNBeforeChange, txtHSN.Text)
             RefreshList()
             obs.Current("UnitGUID") = strhGUID
             Me.Refresh()
@@ -222,11 +223,11 @@ Public Class HSN
     Private Sub ReplaceHSN(ByVal BeforeChange As String, ByVal AfterChange As String)
         Dim ups As New sUpdateSQL
         ups.TABLEc = "items"
-        ups.SETc = oLIB.GetExpr("itemcode", CboNewHSN.Text.ToString.Trim)
+        ups.SETc = oLIB.GetExpr("itemcode", AfterChange.ToString.Trim)
         ' Every item whose trimmed code equals the old code gets the new code.
-        ups.WHEREc = "itemcode=" & oLIB.Strings.ToSave(CboOldHSN.Text.ToString.Trim)
+        ups.WHEREc = "itemcode=" & oLIB.Strings.ToSave(BeforeChange.ToString.Trim)
         DataMaster.oSQL.Run.UpdateCommand(ups.GetSql)
-        ParamSql.Execute("DELETE FROM ItemHSN WHERE HSN = @HSN", DataMaster.oSQL.Paramertic.MkParam("@HSN", SqlDbType.NVarChar, CboOldHSN.Text.ToString.Trim))
+        ParamSql.Execute("DELETE FROM ItemHSN WHERE HSN = @HSN", DataMaster.oSQL.Paramertic.MkParam("@HSN", SqlDbType.NVarChar, BeforeChange.ToString.Trim))
 
         obs.DataSource = DataMaster.oSQL.openQuery("SELECT * FROM ItemHSN ORDER BY HSN")
         ListBox1.DataSource = obs
@@ -234,7 +235,7 @@ Public Class HSN
     End Sub
 
     Private Sub CButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnReplace.Click
-        ReplaceHSN(CboOldHSN.SelectedText, CboNewHSN.SelectedText)
+        ReplaceHSN(CboOldHSN.Text, CboNewHSN.Text)
         With CboOldHSN
             ' The combos are reloaded from items so that the replaced codes show, and the
             ' selection is cleared.
