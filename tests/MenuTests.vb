@@ -206,11 +206,12 @@ Public Class MenuTests
         Assert.AreNotEqual("Edited data saved successfully", status)
     End Sub
 
-    ' List-tables > Contact List and Student: Add, a name, the state cleared (as Delete clears it), Save: the error shows
-    ' and the status bar does not call the entry saved.
+    ' List-tables > Contact List, Student and Transporter: Add, a name, the state cleared (as Delete clears it), Save: the
+    ' error shows and the status bar does not call the entry saved.
     <Test, Order(1)>
     <TestCase("ContactListToolStripMenuItem", "frmContacts")>
     <TestCase("StudentToolStripMenuItem", "frmStudent")>
+    <TestCase("TransporterToolStripMenu", "frmTransport")>
     Public Sub SaveWithNoStateStaysInAdd(item As String, form As String)
         Dim status = ""
         Dim failed = Run(item, form, drive:=

@@ -188,7 +188,7 @@ Public Class frmTransport
                 p6a = MkParam("@GSTNDT", SqlDbType.Date, dtGSTNdt.Value.ToLongDateString, ParameterDirection.Input)
             End If
             ' A state must be selected. With none, SelectedValue is Nothing, so ToString raises an
-            ' exception that the Catch reports, and nothing is saved.
+            ' exception that the Catch reports, and the save is cancelled, so the entry stays.
             p7 = MkParam("@StateCode", SqlDbType.Int, cboState.SelectedValue.ToString, ParameterDirection.Input)
             p8 = MkParam("@is_ledger", SqlDbType.Int, 0, ParameterDirection.Input)
             p9 = MkParam("@create_user", SqlDbType.Int, oLIB.update_by.ToString(), ParameterDirection.Input)
@@ -240,6 +240,7 @@ Public Class frmTransport
             End If
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub oAEM1_BeforeEdit(sender As Object, e As ComponentModel.CancelEventArgs) Handles oAEM1.BeforeEdit
@@ -392,6 +393,7 @@ Public Class frmTransport
 
         Catch ex As Exception
             HisabError.clsCommon.ShowError(ex)
+            e.Cancel = True
         End Try
 
     End Sub
