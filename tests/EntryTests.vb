@@ -194,6 +194,24 @@ Public Class EntryTests
         Assert.AreEqual(1, oSQL.Run.GetValue("SELECT COUNT(*) FROM journal WHERE entryScreen = '" & screen & "' AND dr_side = 1 AND DrAccID = " & drID & " AND CrAccID = " & crID & " AND dr_amt = 1234.5"))
     End Sub
 
+    ' Journal Proper: a voucher saved, Edit, the voucher deleted meanwhile (another window), Save: the procedure's
+    ' "Voucher not found" shows and the status bar does not call the edit saved.
+    <Test>
+    Public Sub JournalEditThatTheProcedureRefusesStaysInEdit()
+        Dim status = ""
+        Menu("JournalProperToolStripMenuItem_Click", New Dictionary(Of String, Action(Of Form)) From {{"JournalEntry",
+             Sub(f)
+                 Voucher("Indirect Expenses", "Capital Account", 10D)(f)
+                 Click(f, "btnEdit") ' Edit
+                 Dim obs = CType(f.GetType.GetField("obs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), BindingSource)
+                 oSQL.Run.UpdateCommand("DELETE FROM journal WHERE journalGUID = '" & CStr(obs.Current("journalGUID")).Trim & "'")
+                 Click(f, "btnEdit") ' Save
+                 status = CObj(f.GetType.GetProperty("oAEM1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)).StatusBarText
+             End Sub}})
+        Assert.AreEqual("Voucher not found", Said.FirstOrDefault, String.Join(vbLf, Said))
+        Assert.AreNotEqual("Edited data saved successfully", status)
+    End Sub
+
     ' Cash Book > Payment, then Bill Wise: a payment larger than all the supplier's dues, with every bill ticked, is saved
     ' against them (Save is enabled once all are ticked) and settles each bill in full.
     <Test>
