@@ -750,7 +750,7 @@ Namespace HisabSys.Controls
                 ' synchronous, so the buffer is freed only after the control has handled it.
                 Dim pObj As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(obj))
                 Marshal.StructureToPtr(obj, pObj, False)
-                SafeNativeMethods.SendMessageA(CInt(Me.Handle), LVM_SETBKIMAGEW, 0, CInt(pObj))
+                SafeNativeMethods.SendMessage(Me.Handle, LVM_SETBKIMAGEW, IntPtr.Zero, pObj)
                 Marshal.FreeCoTaskMem(pObj)
             End If
         End If
