@@ -268,15 +268,17 @@ Friend Class LstViewCollapsibleGroup
             lvg.CbSize = Marshal.SizeOf(lvg)
             lvg.PszFooter = DirectCast(lvGroup.ListView, Controls.LstView).GroupFooterPrefix & footer
             lvg.Mask = ListViewGroupMask.Footer
-            ' With a known id, the state around the send depends on Tag. A Tag of Collapsible is
-            ' set to Collapsible|Collapsed, then back to Collapsible. A Tag of Nothing is
-            ' collapsed, then set to Normal. Any other Tag is set to Normal after the send, so a
-            ' collapsed group ends expanded. Each setGroupState call also rewrites Tag.
+            ' With a known id, the state around the send depends on Tag. A Tag holding Collapsible
+            ' (collapsed or not) is set to Collapsible|Collapsed, then back to that Tag. A Tag of
+            ' Nothing is collapsed, then set to Normal. Any other Tag is set to Normal after the
+            ' send, so a collapsed group ends expanded. Each setGroupState call also rewrites Tag.
             If GrpId.HasValue Then
                 Dim bCollapsible As Boolean = False
+                Dim lastState As ListViewGroupState = ListViewGroupState.Collapsible
                 If lvGroup.Tag IsNot Nothing Then
-                    If lvGroup.Tag = ListViewGroupState.Collapsible And lvGroup.Tag <> ListViewGroupState.Collapsed Then
+                    If (lvGroup.Tag And ListViewGroupState.Collapsible) = ListViewGroupState.Collapsible Then
                         bCollapsible = True
+                        lastState = lvGroup.Tag
                         setGroupState(lvGroup, ListViewGroupState.Collapsible Or ListViewGroupState.Collapsed)
                     End If
                 Else
@@ -285,7 +287,7 @@ Friend Class LstViewCollapsibleGroup
                 lvg.IGroupId = GrpId.Value
                 SendMessage(lvGroup.ListView.Handle, LVM_SETGROUPINFO, GrpId.Value, lvg)
                 If bCollapsible Then
-                    setGroupState(lvGroup, ListViewGroupState.Collapsible)
+                    setGroupState(lvGroup, lastState)
                 Else
                     setGroupState(lvGroup, ListViewGroupState.Normal)
                 End If
