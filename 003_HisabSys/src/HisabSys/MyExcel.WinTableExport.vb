@@ -272,10 +272,10 @@ Partial Public Class MyExcel
                         If .IsHisabPaper Then
                             With oSheet.PageSetup
                                 .Orientation = Microsoft.Office.Interop.Excel.XlPageOrientation.xlLandscape
-                                .LeftMargin = .Application.InchesToPoints(.LeftMargin / 100)
-                                .RightMargin = .Application.InchesToPoints(.RightMargin / 100)
-                                .TopMargin = .Application.InchesToPoints(.TopMargin / 100)
-                                .BottomMargin = .Application.InchesToPoints(.BottomMargin / 100)
+                                .LeftMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Left / 100)
+                                .RightMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Right / 100)
+                                .TopMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Top / 100)
+                                .BottomMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Bottom / 100)
                                 ' 0.3 inch equals 21.6 points.
                                 .HeaderMargin = .Application.InchesToPoints(0.3)
                                 .FooterMargin = .Application.InchesToPoints(0.3)
@@ -283,10 +283,10 @@ Partial Public Class MyExcel
                         Else
 
                             With oSheet.PageSetup
-                                .LeftMargin = .Application.InchesToPoints(.LeftMargin / 100)
-                                .RightMargin = .Application.InchesToPoints(.RightMargin / 100)
-                                .TopMargin = .Application.InchesToPoints(.TopMargin / 100)
-                                .BottomMargin = .Application.InchesToPoints(.BottomMargin / 100)
+                                .LeftMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Left / 100)
+                                .RightMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Right / 100)
+                                .TopMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Top / 100)
+                                .BottomMargin = .Application.InchesToPoints(ref.PgSettings.Margins.Bottom / 100)
                                 .HeaderMargin = .Application.InchesToPoints(0.3)
                                 .FooterMargin = .Application.InchesToPoints(0.3)
                             End With
