@@ -200,6 +200,19 @@ Public Class SqlTests
         End Try
     End Sub
 
+    ' The same script for a table whose primary key has two columns: run, it gives the copy a key of both.
+    <Test>
+    Public Sub ObjectScriptKeysTheCopyOnBothKeyColumns()
+        oSQL.Run.NonQuery("CREATE TABLE CopyKey (a int NOT NULL, b int NOT NULL, CONSTRAINT PK_CopyKey PRIMARY KEY (a, b))", DbTests.Cs("hisab" & Last))
+        Try
+            oSQL.Run.NonQuery(oSQL.DDL.MetaData.ScriptCopyTableFromDb1ToDb2("CopyKey", "hisab" & Last, "hisab" & Co, False))
+            StringAssert.EndsWith("([a], [b])", oSQL.DDL.MetaData.Definitions.PK("CopyKey", "hisab" & Co).Trim)
+        Finally
+            oSQL.Run.NonQuery("DROP TABLE CopyKey", DbTests.Cs("hisab" & Last))
+            If oSQL.IsTableExist5("CopyKey", DbTests.Cs("hisab" & Co)) Then oSQL.Run.NonQuery("DROP TABLE CopyKey")
+        End Try
+    End Sub
+
     ''' <summary>The power-user console's maintenance window (frmSqlServerMaintain, as its first link opens it) with the
     ''' source and target typed, worked by work; its message boxes answered as EntryTests.Run answers them.</summary>
     Private Shared Sub Maintain(source As String, target As String, work As Action(Of Form))

@@ -71,19 +71,23 @@ Namespace HisabSys.DataMaster
                         Dim scon As String = ConnStringOfAnyBusiness(db1)
                         Dim bs As BindingSource = GetBs(sql, scon)
                         If bs.Count > 0 Then
+                            ' A key of several columns gives one row per column; each row adds its
+                            ' column to the list, so the last row's script names them all.
+                            Dim flds As String = ""
                             For Each drv As DataRowView In bs
+                                flds &= If(flds.Length > 0, "," & vbCrLf, "") & "  " & drv("ColumnName").ToString & " ASC "
                                 If bAlterTableScript Then
                                     addScript = "ALTER TABLE [dbo].[" & tbl & "] " & vbCrLf
                                     ' type_desc supplies CLUSTERED or NONCLUSTERED, so the key
                                     ' keeps the storage kind it has in db1.
                                     addScript &= "ADD CONSTRAINT [" & drv("name").ToString() & "] PRIMARY KEY " & drv("type_desc").ToString() & vbCrLf & "("
-                                    addScript &= "  " & drv("ColumnName").ToString & " ASC " & vbCrLf & ") ON [PRIMARY] "
+                                    addScript &= flds & vbCrLf & ") ON [PRIMARY] "
                                 Else
                                     ' Without the ALTER TABLE header the fragment starts with a
                                     ' comma so it can be added inside a CREATE TABLE column list.
                                     addScript = "," & vbCrLf
                                     addScript &= "CONSTRAINT [" & drv("name").ToString() & "] PRIMARY KEY " & drv("type_desc").ToString() & vbCrLf & "("
-                                    addScript &= "  " & drv("ColumnName").ToString & " ASC " & vbCrLf & ") ON [PRIMARY] "
+                                    addScript &= flds & vbCrLf & ") ON [PRIMARY] "
                                 End If
                             Next drv
                         End If
