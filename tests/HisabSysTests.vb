@@ -66,6 +66,18 @@ Public Class HisabSysTests
         Assert.AreEqual("Cash", cbo.Text)
     End Sub
 
+    ' A child list's binding source set on its parent's (the parent on a DataSet's first table, the child on their
+    ' relation, as a parent-child pair is bound): its table is the child table.
+    <Test>
+    Public Sub ChildBindingSourceGivesTheChildTable()
+        Dim ds As New DataSet
+        ds.Tables.Add("Bills").Columns.Add("hID", GetType(Integer))
+        ds.Tables.Add("Lines").Columns.Add("BillID", GetType(Integer))
+        ds.Relations.Add("BillLines", ds.Tables(0).Columns(0), ds.Tables(1).Columns(0))
+        Dim parent As New BindingSource(ds, "Bills")
+        Assert.AreSame(ds.Tables(1), DataMaster.CommonAll.GetDataTableFromBs(New BindingSource(parent, "BillLines")))
+    End Sub
+
     ' A list (CboBox, Cbo) showing Cash, below Cash Book and Bank, put into Edit: it still shows Cash.
     <Test>
     Public Sub ListKeepsItsItemOnEdit()

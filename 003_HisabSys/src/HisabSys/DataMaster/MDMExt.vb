@@ -220,7 +220,7 @@ Namespace HisabSys.DataMaster
                 ' For a DataSet the table is the one named by DataMember.
                 GetDataTableFromBs = CType(oBS.DataSource.Tables(oBS.DataMember), DataTable)
             ElseIf TypeOf (oBS.DataSource) Is BindingSource Then
-                If TypeOf (oBS.DataSource) Is DataSet Then
+                If TypeOf (oBS.DataSource.DataSource) Is DataSet Then
                     GetDataTableFromBs = (oBS.DataSource.DataSource).Tables(1)
                 Else
                     GetDataTableFromBs = CType(oBS.DataSource.Tables(oBS.DataMember), DataTable)
