@@ -98,8 +98,10 @@ Partial Public NotInheritable Class oSQL
                     Dim strSql As String
                     Dim strRet As String = Strings.EmptyString
                     '--
-                    strSql = "SELECT COL_NAME(k.parent_object_id,k.unique_index_id) AS column_nm "
-                    strSql &= vbCrLf & "FROM sys.key_constraints AS k "
+                    ' unique_index_id names the key's index, not a column: the key's columns are
+                    ' that index's columns.
+                    strSql = "SELECT COL_NAME(ic.object_id,ic.column_id) AS column_nm "
+                    strSql &= vbCrLf & "FROM sys.key_constraints AS k INNER JOIN sys.index_columns AS ic ON ic.object_id = k.parent_object_id AND ic.index_id = k.unique_index_id "
                     strSql &= vbCrLf & "WHERE k.type = 'PK' AND OBJECT_NAME(k.parent_object_id) = " & oLIB.Strings.ToSave(tblNm) & vbCrLf
                     '--
                     Try
@@ -114,9 +116,9 @@ Partial Public NotInheritable Class oSQL
                     Dim strRet As String = Strings.EmptyString
                     '--
                     strSql = "SELECT i.name "
-                    strSql &= vbCrLf & "FROM sys.key_constraints AS i "
+                    strSql &= vbCrLf & "FROM sys.key_constraints AS i INNER JOIN sys.index_columns AS ic ON ic.object_id = i.parent_object_id AND ic.index_id = i.unique_index_id "
                     strSql &= vbCrLf & "WHERE i.type = 'PK' AND OBJECT_NAME(i.parent_object_id)=" & oLIB.Strings.ToSave(tbl) & vbCrLf
-                    strSql &= " AND COL_NAME(i.parent_object_id,i.unique_index_id) = " & oLIB.Strings.ToSave(fld) & vbCrLf
+                    strSql &= " AND COL_NAME(ic.object_id,ic.column_id) = " & oLIB.Strings.ToSave(fld) & vbCrLf
                     '--
                     Try
                         strRet = oSQL.Run.GetValue(strSql, ConnStringOfAnyBusiness(db))
