@@ -420,6 +420,9 @@ Partial Public NotInheritable Class oSQL
                             End If
                         If SystemData.Master.z_user Then
                         End If
+                        ' The run has gone through every step; a step that failed is marked in
+                        ' OperationMsg.
+                        Return True
                     Catch ex As Exception
 
                     End Try
