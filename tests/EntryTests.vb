@@ -1247,4 +1247,21 @@ Public Class EntryTests
         Assert.AreEqual("Pain Tablet|3|12", oSQL.Run.GetValue("SELECT i.nm + '|' + CONVERT(varchar(20), CONVERT(int, t.totSaleQty)) + '|' + CONVERT(varchar(20), CONVERT(int, t.TaxPercent)) FROM ItemTran t INNER JOIN items i ON t.ItemID = i.hID WHERE t.journalGUID = '" & CStr(guid).Trim & "'"))
         Assert.AreEqual(152.88D, oSQL.Run.GetValue("SELECT NetAmt FROM ItemTran WHERE journalGUID = '" & CStr(guid).Trim & "'"))
     End Sub
+
+    ' Stock Transfer (the window StockTransfer): a transfer saved today as its save leaves it (EntryType StockTransfer, no
+    ' CrAccGUID) is opened for edit by the admin, whose rights include the one-day edit bound; the edit is let in, with no message.
+    <Test>
+    Public Sub StockTransferSavedTodayOpensForEdit()
+        oSQL.Run.NonQuery("INSERT INTO StockTransferJournal (journalGUID, journal_dt, voucher_no, FromLocation, ToLocation, EntryType) VALUES (NEWID(), '2024-06-01', 1, 'A', 'B', 'StockTransfer')")
+        Dim caption = ""
+        Run(Sub()
+                Using f As New HisabGST.StockTransfer : f.ShowDialog() : End Using
+            End Sub, New Dictionary(Of String, Action(Of Form)) From {
+             {"StockTransfer", Sub(f)
+                                   Click(f, "btnEdit")
+                                   caption = Ctl(Of Button)(f, "btnEdit").Text
+                               End Sub}})
+        Assert.IsEmpty(Said, String.Join(vbLf, Said))
+        Assert.AreEqual("&Save", caption)
+    End Sub
 End Class

@@ -198,7 +198,7 @@ Public Class StockTransfer
             e.Cancel = True
         Else
             Dim EditDt As DateTime = Now
-            EditDt = oSQL.Run.GetValue("SELECT createTime FROM journal WHERE EntryType='Sales' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
+            EditDt = oSQL.Run.GetValue("SELECT createTime FROM StockTransferJournal WHERE EntryType='StockTransfer' and journalGUID=" & oLIB.Strings.ToSave(obs.Current("journalGUID").ToString))
             Dim nDays As Integer = 0
             ' DateDiff by day counts midnights crossed, not hours elapsed. A record created late
             ' yesterday gives 1 and may still be edited; one created two days ago gives 2 and is
@@ -214,7 +214,7 @@ Public Class StockTransfer
                         MessageBox.Show("No record") : e.Cancel = True
                     Else
                         ' Reads the current row only after the empty check above.
-                        lsCrAccGuid = obs.Current("CrAccGUID")
+                        lsCrAccGuid = obs.Current("CrAccGUID").ToString
                     End If
                 Catch ex As Exception
                     HisabGST.HisabError.clsCommon.ShowError(ex)
